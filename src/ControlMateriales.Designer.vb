@@ -1,0 +1,57 @@
+Partial Class ControlMateriales
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer5 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Button117 As System.Windows.Forms.Button
+    Friend WithEvents SplitContainer16 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TextBox64 As System.Windows.Forms.TextBox
+    Friend WithEvents SplitContainer17 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Button101 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton76 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton77 As System.Windows.Forms.RadioButton
+    Friend WithEvents DataGridView24 As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer19 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer10 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Button105 As System.Windows.Forms.Button
+    Friend WithEvents TextBox67 As System.Windows.Forms.TextBox
+    Friend WithEvents Label271 As System.Windows.Forms.Label
+    Friend WithEvents TextBox65 As System.Windows.Forms.TextBox
+    Friend WithEvents Button103 As System.Windows.Forms.Button
+    Friend WithEvents Button104 As System.Windows.Forms.Button
+    Friend WithEvents TextBox66 As System.Windows.Forms.TextBox
+    Friend WithEvents DataGridView23 As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Button108 As System.Windows.Forms.Button
+    Friend WithEvents Button115 As System.Windows.Forms.Button
+    Friend WithEvents Button109 As System.Windows.Forms.Button
+    Friend WithEvents TextBox69 As System.Windows.Forms.TextBox
+    Friend WithEvents Button107 As System.Windows.Forms.Button
+    Friend WithEvents TextBox68 As System.Windows.Forms.TextBox
+    Friend WithEvents Button106 As System.Windows.Forms.Button
+    Friend WithEvents TextBox63 As System.Windows.Forms.TextBox
+    Friend WithEvents Label269 As System.Windows.Forms.Label
+    Friend WithEvents Panel43 As System.Windows.Forms.Panel
+    Friend WithEvents RadioButton72 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton71 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton70 As System.Windows.Forms.RadioButton
+    Friend WithEvents DataGridView22 As System.Windows.Forms.DataGridView
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Button100 As System.Windows.Forms.Button
+    Friend WithEvents SplitContainer25 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+End Class

@@ -1,0 +1,64 @@
+Partial Class FormParteDiario
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Button57 As System.Windows.Forms.Button
+    Friend WithEvents Panel64 As System.Windows.Forms.Panel
+    Friend WithEvents Button66 As System.Windows.Forms.Button
+    Friend WithEvents DataGridView10 As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Button49 As System.Windows.Forms.Button
+    Friend WithEvents Panel74 As System.Windows.Forms.Panel
+    Friend WithEvents ComboBox15 As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel75 As System.Windows.Forms.Panel
+    Friend WithEvents Button55 As Button
+    Friend WithEvents Panel76 As Panel
+    Friend WithEvents CheckBox25 As CheckBox
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents Button48 As Button
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents CheckBox23 As CheckBox
+    Friend WithEvents Panel29 As Panel
+    Friend WithEvents CheckBox20 As CheckBox
+    Friend WithEvents Panel30 As Panel
+    Friend WithEvents TextBox109 As TextBox
+    Friend WithEvents Panel22 As Panel
+    Friend WithEvents TextBox108 As TextBox
+    Friend WithEvents Panel31 As Panel
+    Friend WithEvents CheckBox19 As CheckBox
+    Friend WithEvents Panel32 As Panel
+    Friend WithEvents ComboBox11 As ComboBox
+    Friend WithEvents Panel18 As Panel
+    Friend WithEvents TextBox99 As TextBox
+    Friend WithEvents Panel33 As Panel
+    Friend WithEvents Button61 As Button
+    Friend WithEvents Panel23 As Panel
+    Friend WithEvents TextBox100 As TextBox
+    Friend WithEvents Panel14 As Panel
+    Friend WithEvents CheckBox15 As CheckBox
+    Friend WithEvents Panel26 As Panel
+    Friend WithEvents CheckBox17 As CheckBox
+    Friend WithEvents Panel27 As Panel
+    Friend WithEvents CheckBox22 As CheckBox
+    Friend WithEvents Panel15 As Panel
+    Friend WithEvents TextBox97 As TextBox
+    Friend WithEvents Panel24 As Panel
+    Friend WithEvents CheckBox18 As CheckBox
+    Friend WithEvents Panel21 As Panel
+    Friend WithEvents Button59 As Button
+    Friend WithEvents Panel25 As Panel
+    Friend WithEvents TextBox112 As TextBox
+    Friend WithEvents Panel20 As Panel
+    Friend WithEvents ComboBox10 As ComboBox
+    Friend WithEvents Panel19 As Panel
+    Friend WithEvents CheckBox16 As CheckBox
+    Friend WithEvents Panel28 As Panel
+    Friend WithEvents TextBox98 As TextBox
+    Friend WithEvents Panel16 As Panel
+    Friend WithEvents CheckBox21 As CheckBox
+    Friend WithEvents Panel17 As Panel
+    Friend WithEvents TextBox111 As TextBox
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+
+End Class
