@@ -30,7 +30,7 @@ Public Class autenticarLDAP
         Dim obj As Object
 
         Try
-            obj = dominio_.NativeObject
+            obj = dominio_.Name
 
             validado = True
             lect = cnx.consulta("SELECT cod_empleado FROM empleados WHERE email LIKE '" + (usuario + "@" + correo_domain).Replace("\", "\\").Replace("'", "''") + "'")

@@ -91,6 +91,24 @@ Namespace My
                 Me("ChkPass") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Port=3306;Database=norlalor;User ID=norlalor;Password=norlalor;Allow User Variables=True;Ignore Command Transaction=True")>  _
+        Public ReadOnly Property CadenaConexion() As String
+            Get
+                Return CType(Me("CadenaConexion"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public ReadOnly Property ServidorLDAP() As String
+            Get
+                Return CType(Me("ServidorLDAP"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

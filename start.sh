@@ -1,0 +1,17 @@
+#!/bin/sh
+# Starts NorlaLor on this machine: its servers (servers.sh), then the program under Mono with Spanish
+# culture, in the working folder run/ (the code's C:\... paths become files there). It shows on
+# $DISPLAY, or on a new Xvfb display :99 when there is none. Run as root.
+set -e
+cd "$(dirname "$0")"
+./servers.sh
+dotnet build src/NorlaLor.vbproj -nologo -v q
+mkdir -p run && cd run
+export LANG=es_ES.UTF-8
+if [ -z "$DISPLAY" ]; then
+    export DISPLAY=:99
+    Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+    sleep 1
+    echo "NorlaLor runs on display :99; a screenshot: import -display :99 -window root shot.png"
+fi
+exec mono ../src/bin/Debug/net48/NorlaLor.exe
