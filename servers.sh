@@ -15,6 +15,7 @@ GRANT ALL ON norlalor.* TO 'norlalor'@'127.0.0.1'; GRANT ALL ON murano.* TO 'nor
 
 ldap=/tmp/norlalor-ldap
 if ! { [ -f $ldap/slapd.pid ] && kill -0 "$(cat $ldap/slapd.pid)" 2>/dev/null; }; then
+    service slapd stop >/dev/null 2>&1 || true
     rm -rf $ldap && mkdir -p $ldap/data
     sed "s|LDAPDIR|$ldap|" db/slapd.conf > $ldap/slapd.conf
     slapadd -f $ldap/slapd.conf -l db/ldap.ldif 2>/dev/null
