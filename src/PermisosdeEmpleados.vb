@@ -8,6 +8,7 @@ Public Module PermisosdeEmpleados
     Public Function permisos_empleado(usuario As Integer) As ArrayList
         Dim permisos As New ArrayList
         Dim c As New Conexion
+        If Not c.isOpen Then c.abrirConexion()
         Dim cmd As New MySqlCommand("SELECT permiso FROM gstpr_permisos_empleado WHERE usuario = @usuario", c.conexion)
         cmd.Parameters.AddWithValue("@usuario", usuario)
         Dim dr As MySqlDataReader = cmd.ExecuteReader()
