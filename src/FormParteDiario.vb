@@ -37,35 +37,5 @@ Partial Public Class FormParteDiario
     Public columna_parte_horas As Integer
     Public columna_Seleccionada As Integer
     Dim valor_horas As String
-    Public h_extras As Integer
-    Public h_nocturnas As Integer
-    Public h_adm As Integer
-    Public h_festivas As Integer
-    Public h_reten As Integer
-    Public h_taller As Integer
-    Public h_improd As Integer
-    Public h_incidencia As Integer
-    Public h_tnp As Integer
-    ''' <summary>
-    ''' This one declaration creates eight separate String fields, each holding Nothing until
-    ''' assigned.
-    ''' </summary>
-    Public dos As String
-    Public tres As String
-    Public cuatro As String
-    Public cinco As String
-    Public seis As String
-    Public siete As String
-    Public ocho As String
-    Public fijar_subasunto As Integer
-    Public fijar_ot As Integer
-    Public multiempleado As Integer
-    Public fijar_N As Integer
-    Public fijar_E As Integer
-    Public fijar_T As Integer
-    Public fijar_Nc As Integer
-    Public fijar_A As Integer
-    Public fijar_F As Integer
-    Public fijar_R As Integer
 
 End Class

@@ -66,4 +66,13 @@ Partial Class Form_Produccion
     Friend WithEvents TextBox33 As TextBox
     Friend WithEvents TextBox37 As TextBox
     Friend WithEvents Label24 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label33 As Label
+    Friend WithEvents Label56 As Label
+    Friend WithEvents Label61 As Label
+    Friend WithEvents Label65 As Label
+    Friend WithEvents Label66 As Label
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Button3 As Button
 End Class

@@ -6,8 +6,6 @@ Imports System.Text.RegularExpressions
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla31 As DataTable
-    Private tabla32 As DataTable
 
     Private Sub ComboBox39_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox39.SelectedIndexChanged
         ' Changing the line recalculates only when a test is chosen, because every step below

@@ -5,8 +5,6 @@ Partial Public Class Isometrico
 
 #Region "VARIABLES"
 
-    Dim tabla33 As DataTable
-    Dim tabla34 As DataTable
 
 #End Region
 #Region "FUNCIONES"

@@ -3,15 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla23_12 As DataTable
-    Private tabla29 As DataTable
-    Private tabla29_1 As DataTable
-    Private tabla29_2 As DataTable
-    Private tabla35 As DataTable
-    Private tabla37 As DataTable
-    Private tabla38 As DataTable
-    Private tabla49 As DataTable
-    Private tabla49_1 As DataTable
     Private localizadory As Integer
     Private nombrex As String
 

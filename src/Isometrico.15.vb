@@ -3,8 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla50 As DataTable
-    Private tabla50_1 As DataTable
 
     Private fecha_soldado As DateTime
     Private fecha_armado As DateTime

@@ -3,8 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Dim tabla39 As DataTable
-    Dim tabla39_1 As DataTable
     Dim rbutonUbicacion As RadioButton
     Private Sub marcar_uniones_remesa()
         rbutonUbicacion = Me.GroupBox10.Controls.OfType(Of RadioButton).FirstOrDefault(Function(r) r.Checked = True)

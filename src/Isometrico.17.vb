@@ -9,8 +9,6 @@ Imports MySqlConnector.Authentication
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Dim tabla40 As DataTable
-    Dim tabla42 As DataTable
 
     ''' <summary>
     ''' Rebuilds Panel4 with the pending joints of the batch in ComboBox22: one header per test

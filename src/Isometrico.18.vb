@@ -5,7 +5,6 @@ Imports Renci.SshNet
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla41 As DataTable
 
     Private Sub datos_no_aceptado_rx(sender As CheckBox, e As EventArgs)
         ' Zero until the check finishes; 1 means the union had no unreleased result and sector

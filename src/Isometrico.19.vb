@@ -38,7 +38,7 @@ Partial Public Class Isometrico
 
         id_iso = ComboBox54.SelectedValue
 
-        For Each tab In TabPage8.Controls
+        For Each tab As Control In TabPage8.Controls
             If TypeOf tab Is GroupBox Then
                 Dim groupbox = DirectCast(tab, GroupBox)
                 tabla = tabla + 1
@@ -182,7 +182,7 @@ Partial Public Class Isometrico
 
         id_iso = ComboBox54.SelectedValue
 
-        For Each tab In TabPage8.Controls
+        For Each tab As Control In TabPage8.Controls
             If TypeOf tab Is GroupBox Then
                 Dim groupbox = DirectCast(tab, GroupBox)
                 tabla = tabla + 1

@@ -3,8 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Dim tabla44 As DataTable
-    Dim tabla46 As DataTable
 
     Public _asunto As Integer
     Public _id_imprimir As String

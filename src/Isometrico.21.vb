@@ -3,8 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Dim tabla4_2 As DataTable
-    Dim tabla15 As DataTable
 
 #Region "GESTION DEL DIBUJO"
     ''' <summary>

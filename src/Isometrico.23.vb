@@ -5,8 +5,6 @@ Imports System.ComponentModel
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla48 As DataTable
-    Private tabla51 As DataTable
 
     Dim cliente As Integer
 

@@ -2,7 +2,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla52, tabla53 As DataTable
 
     Private Sub Button44_Click(sender As Object, e As EventArgs) Handles Button44.Click
         'botonañadir a lista de materiales

@@ -3,7 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla60 As DataTable
 
     ''' <summary>
     ''' Fills DataGridView13 with one row per breakdown row of the list chosen in ComboBox44, and

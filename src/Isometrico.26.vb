@@ -1,7 +1,6 @@
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Dim tabla54 As DataTable
 
     Private codigo_elemento_listado_materiales As Integer
     Private codigo_material As Integer

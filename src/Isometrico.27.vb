@@ -6,10 +6,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Must be created before consultar_uniones_con_materiales runs, which clears and refills it.
-    ''' </summary>
-    Private tabla55 As DataTable
 
 
 #Region "botones"

@@ -9,10 +9,6 @@ Imports DataGridViewAutoFilter
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla11 As DataTable
-    Private tabla16 As DataTable
-    Private tabla23_7 As DataTable
-    Private tabla30 As DataTable
 
     ''' <summary>
     ''' This value is stored as id_empleado on both insert and update, so an update changes the

@@ -3,11 +3,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' These must be assigned before rellenar_configuracion runs, since it clears them before
-    ''' filling.
-    ''' </summary>
-    Dim tabla61, tabla62, tabla63 As DataTable
     Private Sub DataGridView11_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView11.CellContentDoubleClick
         Dim _fila1 As Integer = e.RowIndex
         Dim _columna1 As Integer = e.ColumnIndex

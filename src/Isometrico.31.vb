@@ -7,7 +7,6 @@ Partial Public Class Isometrico
     ''' from under an active For Each. All six must already hold DataTable instances, since Clear on
     ''' Nothing throws.
     ''' </summary>
-    Dim tabla64, tabla65, tabla66, tabla67, tabla68, tabla69 As DataTable
 
     ''' <summary>
     ''' Draws department 1's chart for _asunto into Panel18 as indented labels, six nested levels

@@ -2,10 +2,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Dim tabla70 As DataTable
-    Dim tabla71 As DataTable
-    Dim tabla72 As DataTable
-    Dim tabla73 As DataTable
 
     ''' <summary>
     ''' Adds the selected employee to the current asunto. It refuses if the employee already has a

@@ -4,9 +4,6 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla74 As DataTable
-    Private tabla75 As DataTable
-    Private tabla76 As DataTable
 
     Private Sub Button67_Click(sender As Object, e As EventArgs) Handles Button67.Click
         Dim NCN As New Conexion

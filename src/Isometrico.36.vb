@@ -4,7 +4,6 @@ Imports Renci.SshNet
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private tabla77 As DataTable
 
     Dim id_soporte_ingenieria As Integer
     Dim id_variante_soporte_ingenieria As Integer

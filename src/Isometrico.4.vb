@@ -2,11 +2,6 @@ Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
     Dim lect As MySqlConnector.MySqlDataReader
-    Dim tabla56_1 As DataTable
-    Dim tabla56_2 As DataTable
-    Dim tabla56_3 As DataTable
-    Dim tabla56_4 As DataTable
-    Dim tabla59 As DataTable
 
     Dim tab_select As Integer
 

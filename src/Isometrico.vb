@@ -62,6 +62,9 @@ Partial Public Class Isometrico
     Dim cod_08 As Integer = 0
 
     Public id_cliente As Integer
+    Public _obra_generica As Integer
+    Public id_acceso As Integer
+    Dim _id_imprimir_remesa As Integer
     Dim activar_ubicacion As Integer = 0
     Dim bindingsource_6 As New BindingSource
     Private guardar_rechazos As Integer = 0
