@@ -13,13 +13,29 @@ Namespace DataGridViewAutoFilter
     Public Class DataGridViewAutoFilterTextBoxColumn
         Inherits DataGridViewTextBoxColumn
 
+        Private _grid As DataGridView
+
         Public Sub New()
             HeaderCell = New AutoFilterHeaderCell()
             SortMode = DataGridViewColumnSortMode.Programmatic
         End Sub
+
+        ' Header clicks come through the grid's ColumnHeaderMouseClick event (Mono never calls
+        ' a header cell's OnMouseDown).
+        Protected Overrides Sub OnDataGridViewChanged()
+            MyBase.OnDataGridViewChanged()
+            If _grid IsNot Nothing Then RemoveHandler _grid.ColumnHeaderMouseClick, AddressOf HeaderClicked
+            _grid = DataGridView
+            If _grid IsNot Nothing Then AddHandler _grid.ColumnHeaderMouseClick, AddressOf HeaderClicked
+        End Sub
+
+        Private Sub HeaderClicked(sender As Object, e As DataGridViewCellMouseEventArgs)
+            Dim cell = TryCast(HeaderCell, AutoFilterHeaderCell)
+            If e.ColumnIndex = Index AndAlso cell IsNot Nothing Then cell.Clicked(e)
+        End Sub
     End Class
 
-    ''' <summary>The header cell: caption, a drop-down button at the right, click elsewhere sorts.</summary>
+    ''' <summary>The header cell: caption and a drop-down button at the right; it holds the column's filter.</summary>
     Friend Class AutoFilterHeaderCell
         Inherits DataGridViewColumnHeaderCell
 
@@ -49,13 +65,13 @@ Namespace DataGridViewAutoFilter
             Return New Rectangle(cell.Right - ButtonWidth - 2, cell.Top + (cell.Height - h) \ 2, ButtonWidth, h)
         End Function
 
-        Protected Overrides Sub OnMouseDown(e As DataGridViewCellMouseEventArgs)
+        ''' <summary>On the button: the list of values. Elsewhere: sort, as the automatic sort mode would.</summary>
+        Friend Sub Clicked(e As DataGridViewCellMouseEventArgs)
             If DataGridView Is Nothing OrElse OwningColumn Is Nothing Then Return
             Dim bounds = DataGridView.GetCellDisplayRectangle(ColumnIndex, -1, False)
             If e.Button = MouseButtons.Left AndAlso e.X >= bounds.Width - ButtonWidth - 4 Then
                 ShowValues(bounds)
             ElseIf e.Button = MouseButtons.Left Then
-                ' Programmatic sort mode: sort here, as the automatic mode would.
                 Dim descending = DataGridView.SortedColumn Is OwningColumn AndAlso DataGridView.SortOrder = SortOrder.Ascending
                 Try
                     DataGridView.Sort(OwningColumn, If(descending, ListSortDirection.Descending, ListSortDirection.Ascending))
@@ -63,7 +79,6 @@ Namespace DataGridViewAutoFilter
                     ' The data source cannot sort.
                 End Try
             End If
-            MyBase.OnMouseDown(e)
         End Sub
 
         ' The distinct values of the rows the other columns' filters let through.
@@ -75,12 +90,12 @@ Namespace DataGridViewAutoFilter
             Dim values = New DataView(view.Table, others, "", DataViewRowState.CurrentRows).ToTable(True, column.ColumnName).Rows.Cast(Of DataRow)().Select(Function(r) r(0)).ToList()
             values.Sort(Function(a, b) Comparer.Default.Compare(If(IsDBNull(a), Nothing, a), If(IsDBNull(b), Nothing, b)))
 
-            Dim list As New ListBox With {.IntegralHeight = False, .BorderStyle = BorderStyle.None}
+            Dim list As New ListBox With {.IntegralHeight = False, .BorderStyle = BorderStyle.None, .Font = DataGridView.Font, .BackColor = SystemColors.Window}
             list.Items.Add(AllValues)
             For Each v In values
                 list.Items.Add(If(IsDBNull(v), Blank, v))
             Next
-            list.Size = New Size(Math.Max(bounds.Width, 160), Math.Min(320, list.ItemHeight * list.Items.Count + 6))
+            list.Size = New Size(Math.Max(bounds.Width, 160), Math.Min(320, list.GetItemHeight(0) * list.Items.Count + 8))
             Dim host As New ToolStripControlHost(list) With {.AutoSize = False, .Size = list.Size, .Margin = Padding.Empty, .Padding = Padding.Empty}
             Dim drop As New ToolStripDropDown With {.Padding = Padding.Empty}
             drop.Items.Add(host)
@@ -141,7 +156,6 @@ Namespace DataGridViewAutoFilter
                 Dim view = BoundView()
                 If view IsNot Nothing Then view.RowFilter = all
             End If
-            DataGridView.InvalidateRow(-1)
             DataGridView.Invalidate()
         End Sub
 

@@ -25,7 +25,7 @@ Namespace Microsoft.Office.Interop.Excel
                     Dim row = s.GetRow(r)
                     If row Is Nothing Then Continue For
                     Dim nr = d.CreateRow(r)
-                    If row.HasCustomHeight() Then nr.HeightInPoints = row.HeightInPoints
+                    If Math.Abs(row.HeightInPoints - s.DefaultRowHeightInPoints) > 0.01 Then nr.HeightInPoints = row.HeightInPoints
                     If row.IsFormatted AndAlso row.RowStyle IsNot Nothing Then nr.RowStyle = CopyStyle(row.RowStyle, src, dst, styles)
                     For Each cell In row.Cells
                         If cell.ColumnIndex >= maxCols Then Continue For
