@@ -467,7 +467,8 @@ Namespace Microsoft.Office.Interop.Excel
             If r1 = 0 AndAlso r2 = 0 Then r1 = 1 : r2 = maxRow
             If c1 = 0 AndAlso c2 = 0 Then c1 = 1 : c2 = maxCol
             If r1 = 0 OrElse r2 = 0 OrElse c1 = 0 OrElse c2 = 0 Then Return Nothing
-            Return {Math.Min(r1, r2), Math.Min(c1, c2), Math.Min(Math.Max(r1, r2), maxRow), Math.Min(Math.Max(c1, c2), maxCol)}
+            ' Past the last row/column of the format (e.g. "A1000000" in an .xls) means the last one.
+            Return {Math.Min(Math.Min(r1, r2), maxRow), Math.Min(Math.Min(c1, c2), maxCol), Math.Min(Math.Max(r1, r2), maxRow), Math.Min(Math.Max(c1, c2), maxCol)}
         End Function
 
         Private Function ParsePart(p As String) As Integer()

@@ -915,7 +915,7 @@ Namespace Microsoft.Office.Interop.Excel
                 End Try
             End If
             Dim d As Double
-            If s.Trim() <> "" AndAlso Double.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then
+            If s.Trim() <> "" AndAlso Double.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) AndAlso Not Double.IsNaN(d) AndAlso Not Double.IsInfinity(d) Then
                 cell.SetCellValue(d)
             Else
                 cell.SetCellValue(Clip(s))
