@@ -154,6 +154,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer25 = New System.Windows.Forms.SplitContainer()
         Me.Button30 = New System.Windows.Forms.Button()
         Me.Button31 = New System.Windows.Forms.Button()
+        Me.Button24 = New System.Windows.Forms.Button()
         Me.SplitContainer11 = New System.Windows.Forms.SplitContainer()
         Me.SplitContainer5 = New System.Windows.Forms.SplitContainer()
         Me.Button16 = New System.Windows.Forms.Button()
@@ -171,7 +172,6 @@ Partial Class Subcontratas_Mantenimiento
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Button32 = New System.Windows.Forms.Button()
         Me.Button33 = New System.Windows.Forms.Button()
-        Me.Button24 = New System.Windows.Forms.Button()
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.TextBox16 = New System.Windows.Forms.TextBox()
@@ -332,8 +332,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer1.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer1.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer1.Name = "SplitContainer1"
-        Me.SplitContainer1.Size = New System.Drawing.Size(1580, 940)
-        Me.SplitContainer1.SplitterDistance = 440
+        Me.SplitContainer1.Size = New System.Drawing.Size(1355, 823)
+        Me.SplitContainer1.SplitterDistance = 420
         Me.SplitContainer1.TabIndex = 0
         '
         'SplitContainer26
@@ -355,8 +355,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer26.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer26.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer26.Name = "SplitContainer26"
-        Me.SplitContainer26.Size = New System.Drawing.Size(1580, 440)
-        Me.SplitContainer26.SplitterDistance = 330
+        Me.SplitContainer26.Size = New System.Drawing.Size(1355, 420)
+        Me.SplitContainer26.SplitterDistance = 260
         Me.SplitContainer26.TabIndex = 0
         '
         'Label60
@@ -373,7 +373,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.ComboBox4.FormattingEnabled = True
         Me.ComboBox4.Location = New System.Drawing.Point(100, 6)
         Me.ComboBox4.Name = "ComboBox4"
-        Me.ComboBox4.Size = New System.Drawing.Size(220, 21)
+        Me.ComboBox4.Size = New System.Drawing.Size(150, 21)
         Me.ComboBox4.TabIndex = 1
         '
         'Label62
@@ -389,7 +389,7 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.TextBox12.Location = New System.Drawing.Point(100, 32)
         Me.TextBox12.Name = "TextBox12"
-        Me.TextBox12.Size = New System.Drawing.Size(220, 20)
+        Me.TextBox12.Size = New System.Drawing.Size(150, 20)
         Me.TextBox12.TabIndex = 3
         '
         'Label15
@@ -446,7 +446,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer16.Panel2Collapsed = True
         Me.SplitContainer16.Location = New System.Drawing.Point(6, 136)
         Me.SplitContainer16.Name = "SplitContainer16"
-        Me.SplitContainer16.Size = New System.Drawing.Size(314, 22)
+        Me.SplitContainer16.Size = New System.Drawing.Size(244, 22)
         Me.SplitContainer16.TabIndex = 10
         '
         'SplitContainer17
@@ -456,7 +456,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer17.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer17.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer17.Name = "SplitContainer17"
-        Me.SplitContainer17.Size = New System.Drawing.Size(314, 22)
+        Me.SplitContainer17.Size = New System.Drawing.Size(244, 22)
         Me.SplitContainer17.SplitterDistance = 94
         Me.SplitContainer17.TabIndex = 0
         '
@@ -474,7 +474,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.TextBox17.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TextBox17.Location = New System.Drawing.Point(0, 0)
         Me.TextBox17.Name = "TextBox17"
-        Me.TextBox17.Size = New System.Drawing.Size(216, 20)
+        Me.TextBox17.Size = New System.Drawing.Size(146, 20)
         Me.TextBox17.TabIndex = 0
         '
         'Label27
@@ -491,7 +491,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.TextBox6.Multiline = True
         Me.TextBox6.Location = New System.Drawing.Point(6, 184)
         Me.TextBox6.Name = "TextBox6"
-        Me.TextBox6.Size = New System.Drawing.Size(314, 90)
+        Me.TextBox6.Size = New System.Drawing.Size(244, 90)
         Me.TextBox6.TabIndex = 12
         '
         'SplitContainer27
@@ -501,7 +501,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer27.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer27.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer27.Name = "SplitContainer27"
-        Me.SplitContainer27.Size = New System.Drawing.Size(1246, 440)
+        Me.SplitContainer27.Size = New System.Drawing.Size(1091, 420)
         Me.SplitContainer27.SplitterDistance = 570
         Me.SplitContainer27.TabIndex = 0
         '
@@ -564,7 +564,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel9.AutoScroll = True
         Me.Panel9.Location = New System.Drawing.Point(0, 0)
         Me.Panel9.Name = "Panel9"
-        Me.Panel9.Size = New System.Drawing.Size(570, 440)
+        Me.Panel9.Size = New System.Drawing.Size(570, 420)
         Me.Panel9.TabIndex = 0
         '
         'Label1
@@ -1026,8 +1026,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer28.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer28.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer28.Name = "SplitContainer28"
-        Me.SplitContainer28.Size = New System.Drawing.Size(672, 440)
-        Me.SplitContainer28.SplitterDistance = 215
+        Me.SplitContainer28.Size = New System.Drawing.Size(517, 420)
+        Me.SplitContainer28.SplitterDistance = 200
         Me.SplitContainer28.TabIndex = 0
         '
         'Panel7
@@ -1057,7 +1057,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel7.AutoScroll = True
         Me.Panel7.Location = New System.Drawing.Point(0, 0)
         Me.Panel7.Name = "Panel7"
-        Me.Panel7.Size = New System.Drawing.Size(672, 215)
+        Me.Panel7.Size = New System.Drawing.Size(517, 200)
         Me.Panel7.TabIndex = 0
         '
         'Label2
@@ -1229,7 +1229,7 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.TextBox5.Location = New System.Drawing.Point(110, 132)
         Me.TextBox5.Name = "TextBox5"
-        Me.TextBox5.Size = New System.Drawing.Size(400, 20)
+        Me.TextBox5.Size = New System.Drawing.Size(390, 20)
         Me.TextBox5.TabIndex = 17
         '
         'Button8
@@ -1274,7 +1274,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel6.Location = New System.Drawing.Point(0, 18)
         Me.Panel6.Name = "Panel6"
-        Me.Panel6.Size = New System.Drawing.Size(665, 100)
+        Me.Panel6.Size = New System.Drawing.Size(510, 100)
         Me.Panel6.TabIndex = 1
         '
         'Panel8
@@ -1296,7 +1296,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel8.Controls.Add(Me.Button12)
         Me.Panel8.Location = New System.Drawing.Point(0, 120)
         Me.Panel8.Name = "Panel8"
-        Me.Panel8.Size = New System.Drawing.Size(665, 100)
+        Me.Panel8.Size = New System.Drawing.Size(510, 95)
         Me.Panel8.TabIndex = 2
         '
         'Label73
@@ -1319,9 +1319,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         'TextBox39
         '
-        Me.TextBox39.Location = New System.Drawing.Point(80, 22)
+        Me.TextBox39.Location = New System.Drawing.Point(90, 22)
         Me.TextBox39.Name = "TextBox39"
-        Me.TextBox39.Size = New System.Drawing.Size(200, 20)
+        Me.TextBox39.Size = New System.Drawing.Size(190, 20)
         Me.TextBox39.TabIndex = 2
         '
         'Label72
@@ -1383,9 +1383,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         'TextBox40
         '
-        Me.TextBox40.Location = New System.Drawing.Point(80, 48)
+        Me.TextBox40.Location = New System.Drawing.Point(90, 48)
         Me.TextBox40.Name = "TextBox40"
-        Me.TextBox40.Size = New System.Drawing.Size(300, 20)
+        Me.TextBox40.Size = New System.Drawing.Size(290, 20)
         Me.TextBox40.TabIndex = 7
         '
         'Button7
@@ -1410,15 +1410,15 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.ComboBox22.FormattingEnabled = True
         Me.ComboBox22.Enabled = False
-        Me.ComboBox22.Location = New System.Drawing.Point(80, 74)
+        Me.ComboBox22.Location = New System.Drawing.Point(90, 74)
         Me.ComboBox22.Name = "ComboBox22"
-        Me.ComboBox22.Size = New System.Drawing.Size(120, 21)
+        Me.ComboBox22.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox22.TabIndex = 10
         '
         'Label74
         '
         Me.Label74.AutoSize = True
-        Me.Label74.Location = New System.Drawing.Point(210, 77)
+        Me.Label74.Location = New System.Drawing.Point(200, 77)
         Me.Label74.Name = "Label74"
         Me.Label74.Size = New System.Drawing.Size(50, 13)
         Me.Label74.TabIndex = 11
@@ -1428,17 +1428,17 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.ComboBox20.FormattingEnabled = True
         Me.ComboBox20.Enabled = False
-        Me.ComboBox20.Location = New System.Drawing.Point(260, 74)
+        Me.ComboBox20.Location = New System.Drawing.Point(250, 74)
         Me.ComboBox20.Name = "ComboBox20"
-        Me.ComboBox20.Size = New System.Drawing.Size(120, 21)
+        Me.ComboBox20.Size = New System.Drawing.Size(100, 21)
         Me.ComboBox20.TabIndex = 12
         '
         'Button11
         '
         Me.Button11.Enabled = False
-        Me.Button11.Location = New System.Drawing.Point(390, 73)
+        Me.Button11.Location = New System.Drawing.Point(360, 73)
         Me.Button11.Name = "Button11"
-        Me.Button11.Size = New System.Drawing.Size(80, 23)
+        Me.Button11.Size = New System.Drawing.Size(70, 23)
         Me.Button11.TabIndex = 13
         Me.Button11.Text = "(sin uso)"
         Me.Button11.UseVisualStyleBackColor = True
@@ -1446,9 +1446,9 @@ Partial Class Subcontratas_Mantenimiento
         'Button12
         '
         Me.Button12.Enabled = False
-        Me.Button12.Location = New System.Drawing.Point(475, 73)
+        Me.Button12.Location = New System.Drawing.Point(435, 73)
         Me.Button12.Name = "Button12"
-        Me.Button12.Size = New System.Drawing.Size(80, 23)
+        Me.Button12.Size = New System.Drawing.Size(70, 23)
         Me.Button12.TabIndex = 14
         Me.Button12.Text = "(sin uso)"
         Me.Button12.UseVisualStyleBackColor = True
@@ -1463,7 +1463,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer2.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
         Me.SplitContainer2.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer2.Name = "SplitContainer2"
-        Me.SplitContainer2.Size = New System.Drawing.Size(1580, 496)
+        Me.SplitContainer2.Size = New System.Drawing.Size(1355, 399)
         Me.SplitContainer2.SplitterDistance = 66
         Me.SplitContainer2.TabIndex = 0
         '
@@ -1477,6 +1477,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel1.Controls.Add(Me.SplitContainer15)
         Me.Panel1.Controls.Add(Me.SplitContainer20)
         Me.Panel1.Controls.Add(Me.SplitContainer23)
+        Me.Panel1.Controls.Add(Me.Button24)
         Me.Panel1.Controls.Add(Me.SplitContainer11)
         Me.Panel1.Controls.Add(Me.Button5)
         Me.Panel1.Controls.Add(Me.Button22)
@@ -1488,12 +1489,11 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel1.Controls.Add(Me.Label22)
         Me.Panel1.Controls.Add(Me.Button32)
         Me.Panel1.Controls.Add(Me.Button33)
-        Me.Panel1.Controls.Add(Me.Button24)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.AutoScroll = True
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(1580, 66)
+        Me.Panel1.Size = New System.Drawing.Size(1355, 66)
         Me.Panel1.TabIndex = 0
         '
         'SplitContainer6
@@ -1502,8 +1502,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer6.Panel2.Controls.Add(Me.Button3)
         Me.SplitContainer6.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer6.Name = "SplitContainer6"
-        Me.SplitContainer6.Size = New System.Drawing.Size(230, 28)
-        Me.SplitContainer6.SplitterDistance = 113
+        Me.SplitContainer6.Size = New System.Drawing.Size(200, 28)
+        Me.SplitContainer6.SplitterDistance = 98
         Me.SplitContainer6.TabIndex = 0
         '
         'Button4
@@ -1530,9 +1530,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer7.Panel1.Controls.Add(Me.SplitContainer3)
         Me.SplitContainer7.Panel2Collapsed = True
-        Me.SplitContainer7.Location = New System.Drawing.Point(238, 3)
+        Me.SplitContainer7.Location = New System.Drawing.Point(208, 3)
         Me.SplitContainer7.Name = "SplitContainer7"
-        Me.SplitContainer7.Size = New System.Drawing.Size(200, 28)
+        Me.SplitContainer7.Size = New System.Drawing.Size(140, 28)
         Me.SplitContainer7.TabIndex = 1
         '
         'SplitContainer3
@@ -1542,7 +1542,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer3.Panel2Collapsed = True
         Me.SplitContainer3.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer3.Name = "SplitContainer3"
-        Me.SplitContainer3.Size = New System.Drawing.Size(200, 28)
+        Me.SplitContainer3.Size = New System.Drawing.Size(140, 28)
         Me.SplitContainer3.TabIndex = 0
         '
         'SplitContainer4
@@ -1552,8 +1552,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer4.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer4.Name = "SplitContainer4"
-        Me.SplitContainer4.Size = New System.Drawing.Size(200, 28)
-        Me.SplitContainer4.SplitterDistance = 98
+        Me.SplitContainer4.Size = New System.Drawing.Size(140, 28)
+        Me.SplitContainer4.SplitterDistance = 68
         Me.SplitContainer4.TabIndex = 0
         '
         'Button14
@@ -1582,9 +1582,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer8.Panel1.Controls.Add(Me.SplitContainer9)
         Me.SplitContainer8.Panel2Collapsed = True
-        Me.SplitContainer8.Location = New System.Drawing.Point(443, 3)
+        Me.SplitContainer8.Location = New System.Drawing.Point(353, 3)
         Me.SplitContainer8.Name = "SplitContainer8"
-        Me.SplitContainer8.Size = New System.Drawing.Size(100, 28)
+        Me.SplitContainer8.Size = New System.Drawing.Size(70, 28)
         Me.SplitContainer8.TabIndex = 2
         '
         'SplitContainer9
@@ -1594,7 +1594,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer9.Panel2Collapsed = True
         Me.SplitContainer9.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer9.Name = "SplitContainer9"
-        Me.SplitContainer9.Size = New System.Drawing.Size(100, 28)
+        Me.SplitContainer9.Size = New System.Drawing.Size(70, 28)
         Me.SplitContainer9.TabIndex = 0
         '
         'SplitContainer10
@@ -1604,7 +1604,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer10.Panel2Collapsed = True
         Me.SplitContainer10.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer10.Name = "SplitContainer10"
-        Me.SplitContainer10.Size = New System.Drawing.Size(100, 28)
+        Me.SplitContainer10.Size = New System.Drawing.Size(70, 28)
         Me.SplitContainer10.TabIndex = 0
         '
         'Button21
@@ -1622,9 +1622,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer12.Panel1.Controls.Add(Me.Button23)
         Me.SplitContainer12.Panel2Collapsed = True
-        Me.SplitContainer12.Location = New System.Drawing.Point(548, 3)
+        Me.SplitContainer12.Location = New System.Drawing.Point(428, 3)
         Me.SplitContainer12.Name = "SplitContainer12"
-        Me.SplitContainer12.Size = New System.Drawing.Size(130, 28)
+        Me.SplitContainer12.Size = New System.Drawing.Size(120, 28)
         Me.SplitContainer12.TabIndex = 3
         '
         'Button23
@@ -1641,9 +1641,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer13.Panel1.Controls.Add(Me.SplitContainer14)
         Me.SplitContainer13.Panel2Collapsed = True
-        Me.SplitContainer13.Location = New System.Drawing.Point(683, 3)
+        Me.SplitContainer13.Location = New System.Drawing.Point(553, 3)
         Me.SplitContainer13.Name = "SplitContainer13"
-        Me.SplitContainer13.Size = New System.Drawing.Size(100, 28)
+        Me.SplitContainer13.Size = New System.Drawing.Size(70, 28)
         Me.SplitContainer13.TabIndex = 4
         '
         'SplitContainer14
@@ -1653,7 +1653,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer14.Panel2Collapsed = True
         Me.SplitContainer14.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer14.Name = "SplitContainer14"
-        Me.SplitContainer14.Size = New System.Drawing.Size(100, 28)
+        Me.SplitContainer14.Size = New System.Drawing.Size(70, 28)
         Me.SplitContainer14.TabIndex = 0
         '
         'Button25
@@ -1671,10 +1671,10 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer15.Panel1.Controls.Add(Me.Button26)
         Me.SplitContainer15.Panel2.Controls.Add(Me.Button27)
-        Me.SplitContainer15.Location = New System.Drawing.Point(788, 3)
+        Me.SplitContainer15.Location = New System.Drawing.Point(628, 3)
         Me.SplitContainer15.Name = "SplitContainer15"
-        Me.SplitContainer15.Size = New System.Drawing.Size(260, 28)
-        Me.SplitContainer15.SplitterDistance = 128
+        Me.SplitContainer15.Size = New System.Drawing.Size(220, 28)
+        Me.SplitContainer15.SplitterDistance = 118
         Me.SplitContainer15.TabIndex = 5
         '
         'Button26
@@ -1701,9 +1701,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer20.Panel1.Controls.Add(Me.SplitContainer19)
         Me.SplitContainer20.Panel2Collapsed = True
-        Me.SplitContainer20.Location = New System.Drawing.Point(1053, 3)
+        Me.SplitContainer20.Location = New System.Drawing.Point(853, 3)
         Me.SplitContainer20.Name = "SplitContainer20"
-        Me.SplitContainer20.Size = New System.Drawing.Size(230, 28)
+        Me.SplitContainer20.Size = New System.Drawing.Size(180, 28)
         Me.SplitContainer20.TabIndex = 6
         '
         'SplitContainer19
@@ -1713,7 +1713,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer19.Panel2Collapsed = True
         Me.SplitContainer19.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer19.Name = "SplitContainer19"
-        Me.SplitContainer19.Size = New System.Drawing.Size(230, 28)
+        Me.SplitContainer19.Size = New System.Drawing.Size(180, 28)
         Me.SplitContainer19.TabIndex = 0
         '
         'SplitContainer21
@@ -1723,7 +1723,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer21.Panel2Collapsed = True
         Me.SplitContainer21.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer21.Name = "SplitContainer21"
-        Me.SplitContainer21.Size = New System.Drawing.Size(230, 28)
+        Me.SplitContainer21.Size = New System.Drawing.Size(180, 28)
         Me.SplitContainer21.TabIndex = 0
         '
         'SplitContainer22
@@ -1733,8 +1733,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer22.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer22.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer22.Name = "SplitContainer22"
-        Me.SplitContainer22.Size = New System.Drawing.Size(230, 28)
-        Me.SplitContainer22.SplitterDistance = 113
+        Me.SplitContainer22.Size = New System.Drawing.Size(180, 28)
+        Me.SplitContainer22.SplitterDistance = 68
         Me.SplitContainer22.TabIndex = 0
         '
         'Button13
@@ -1762,9 +1762,9 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.SplitContainer23.Panel1.Controls.Add(Me.SplitContainer24)
         Me.SplitContainer23.Panel2Collapsed = True
-        Me.SplitContainer23.Location = New System.Drawing.Point(1288, 3)
+        Me.SplitContainer23.Location = New System.Drawing.Point(1038, 3)
         Me.SplitContainer23.Name = "SplitContainer23"
-        Me.SplitContainer23.Size = New System.Drawing.Size(280, 28)
+        Me.SplitContainer23.Size = New System.Drawing.Size(230, 28)
         Me.SplitContainer23.TabIndex = 7
         '
         'SplitContainer24
@@ -1774,7 +1774,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer24.Panel2Collapsed = True
         Me.SplitContainer24.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer24.Name = "SplitContainer24"
-        Me.SplitContainer24.Size = New System.Drawing.Size(280, 28)
+        Me.SplitContainer24.Size = New System.Drawing.Size(230, 28)
         Me.SplitContainer24.TabIndex = 0
         '
         'SplitContainer25
@@ -1784,8 +1784,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer25.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer25.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer25.Name = "SplitContainer25"
-        Me.SplitContainer25.Size = New System.Drawing.Size(280, 28)
-        Me.SplitContainer25.SplitterDistance = 108
+        Me.SplitContainer25.Size = New System.Drawing.Size(230, 28)
+        Me.SplitContainer25.SplitterDistance = 88
         Me.SplitContainer25.TabIndex = 0
         '
         'Button30
@@ -1808,14 +1808,24 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button31.Text = "Acciones Albarán"
         Me.Button31.UseVisualStyleBackColor = True
         '
+        'Button24
+        '
+        Me.Button24.Enabled = False
+        Me.Button24.Location = New System.Drawing.Point(1273, 3)
+        Me.Button24.Name = "Button24"
+        Me.Button24.Size = New System.Drawing.Size(65, 28)
+        Me.Button24.TabIndex = 8
+        Me.Button24.Text = "(sin uso)"
+        Me.Button24.UseVisualStyleBackColor = True
+        '
         'SplitContainer11
         '
         Me.SplitContainer11.Panel1.Controls.Add(Me.SplitContainer5)
         Me.SplitContainer11.Panel2Collapsed = True
         Me.SplitContainer11.Location = New System.Drawing.Point(3, 34)
         Me.SplitContainer11.Name = "SplitContainer11"
-        Me.SplitContainer11.Size = New System.Drawing.Size(420, 28)
-        Me.SplitContainer11.TabIndex = 8
+        Me.SplitContainer11.Size = New System.Drawing.Size(370, 28)
+        Me.SplitContainer11.TabIndex = 9
         '
         'SplitContainer5
         '
@@ -1827,8 +1837,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.SplitContainer5.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer5.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer5.Name = "SplitContainer5"
-        Me.SplitContainer5.Size = New System.Drawing.Size(420, 28)
-        Me.SplitContainer5.SplitterDistance = 100
+        Me.SplitContainer5.Size = New System.Drawing.Size(370, 28)
+        Me.SplitContainer5.SplitterDistance = 75
         Me.SplitContainer5.TabIndex = 0
         '
         'Button16
@@ -1836,7 +1846,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button16.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button16.Location = New System.Drawing.Point(0, 0)
         Me.Button16.Name = "Button16"
-        Me.Button16.Size = New System.Drawing.Size(100, 28)
+        Me.Button16.Size = New System.Drawing.Size(75, 28)
         Me.Button16.TabIndex = 0
         Me.Button16.Text = "Periodo"
         Me.Button16.UseVisualStyleBackColor = True
@@ -1855,13 +1865,13 @@ Partial Class Subcontratas_Mantenimiento
         Me.DateTimePicker6.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
         Me.DateTimePicker6.Location = New System.Drawing.Point(42, 4)
         Me.DateTimePicker6.Name = "DateTimePicker6"
-        Me.DateTimePicker6.Size = New System.Drawing.Size(100, 20)
+        Me.DateTimePicker6.Size = New System.Drawing.Size(95, 20)
         Me.DateTimePicker6.TabIndex = 1
         '
         'Label14
         '
         Me.Label14.AutoSize = True
-        Me.Label14.Location = New System.Drawing.Point(150, 7)
+        Me.Label14.Location = New System.Drawing.Point(144, 7)
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(35, 13)
         Me.Label14.TabIndex = 2
@@ -1870,110 +1880,100 @@ Partial Class Subcontratas_Mantenimiento
         'DateTimePicker7
         '
         Me.DateTimePicker7.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
-        Me.DateTimePicker7.Location = New System.Drawing.Point(190, 4)
+        Me.DateTimePicker7.Location = New System.Drawing.Point(182, 4)
         Me.DateTimePicker7.Name = "DateTimePicker7"
-        Me.DateTimePicker7.Size = New System.Drawing.Size(100, 20)
+        Me.DateTimePicker7.Size = New System.Drawing.Size(95, 20)
         Me.DateTimePicker7.TabIndex = 3
         '
         'Button5
         '
-        Me.Button5.Location = New System.Drawing.Point(428, 34)
+        Me.Button5.Location = New System.Drawing.Point(376, 34)
         Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(85, 28)
-        Me.Button5.TabIndex = 9
+        Me.Button5.Size = New System.Drawing.Size(80, 28)
+        Me.Button5.TabIndex = 10
         Me.Button5.Text = "Artículo"
         Me.Button5.UseVisualStyleBackColor = True
         '
         'Button22
         '
-        Me.Button22.Location = New System.Drawing.Point(516, 34)
+        Me.Button22.Location = New System.Drawing.Point(459, 34)
         Me.Button22.Name = "Button22"
-        Me.Button22.Size = New System.Drawing.Size(85, 28)
-        Me.Button22.TabIndex = 10
+        Me.Button22.Size = New System.Drawing.Size(75, 28)
+        Me.Button22.TabIndex = 11
         Me.Button22.Text = "Albarán"
         Me.Button22.UseVisualStyleBackColor = True
         '
         'Button18
         '
-        Me.Button18.Location = New System.Drawing.Point(604, 34)
+        Me.Button18.Location = New System.Drawing.Point(537, 34)
         Me.Button18.Name = "Button18"
-        Me.Button18.Size = New System.Drawing.Size(60, 28)
-        Me.Button18.TabIndex = 11
+        Me.Button18.Size = New System.Drawing.Size(50, 28)
+        Me.Button18.TabIndex = 12
         Me.Button18.Text = "OT"
         Me.Button18.UseVisualStyleBackColor = True
         '
         'Button9
         '
-        Me.Button9.Location = New System.Drawing.Point(667, 34)
+        Me.Button9.Location = New System.Drawing.Point(590, 34)
         Me.Button9.Name = "Button9"
-        Me.Button9.Size = New System.Drawing.Size(110, 28)
-        Me.Button9.TabIndex = 12
+        Me.Button9.Size = New System.Drawing.Size(105, 28)
+        Me.Button9.TabIndex = 13
         Me.Button9.Text = "Abierto/Cerrado"
         Me.Button9.UseVisualStyleBackColor = True
         '
         'Button20
         '
-        Me.Button20.Location = New System.Drawing.Point(780, 34)
+        Me.Button20.Location = New System.Drawing.Point(698, 34)
         Me.Button20.Name = "Button20"
-        Me.Button20.Size = New System.Drawing.Size(120, 28)
-        Me.Button20.TabIndex = 13
+        Me.Button20.Size = New System.Drawing.Size(115, 28)
+        Me.Button20.TabIndex = 14
         Me.Button20.Text = "Facturado/No fact."
         Me.Button20.UseVisualStyleBackColor = True
         '
         'Button29
         '
-        Me.Button29.Location = New System.Drawing.Point(903, 34)
+        Me.Button29.Location = New System.Drawing.Point(816, 34)
         Me.Button29.Name = "Button29"
-        Me.Button29.Size = New System.Drawing.Size(110, 28)
-        Me.Button29.TabIndex = 14
+        Me.Button29.Size = New System.Drawing.Size(100, 28)
+        Me.Button29.TabIndex = 15
         Me.Button29.Text = "Cargo a Cliente"
         Me.Button29.UseVisualStyleBackColor = True
         '
         'Button28
         '
-        Me.Button28.Location = New System.Drawing.Point(1016, 34)
+        Me.Button28.Location = New System.Drawing.Point(919, 34)
         Me.Button28.Name = "Button28"
         Me.Button28.Size = New System.Drawing.Size(150, 28)
-        Me.Button28.TabIndex = 15
+        Me.Button28.TabIndex = 16
         Me.Button28.Text = "Agrupar"
         Me.Button28.UseVisualStyleBackColor = True
         '
         'Label22
         '
         Me.Label22.AutoSize = True
-        Me.Label22.Location = New System.Drawing.Point(1172, 41)
+        Me.Label22.Location = New System.Drawing.Point(1075, 41)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(40, 13)
-        Me.Label22.TabIndex = 16
+        Me.Label22.TabIndex = 17
         Me.Label22.Text = "Acción"
         '
         'Button32
         '
-        Me.Button32.Location = New System.Drawing.Point(1215, 34)
+        Me.Button32.Location = New System.Drawing.Point(1118, 34)
         Me.Button32.Name = "Button32"
-        Me.Button32.Size = New System.Drawing.Size(110, 28)
-        Me.Button32.TabIndex = 17
+        Me.Button32.Size = New System.Drawing.Size(105, 28)
+        Me.Button32.TabIndex = 18
         Me.Button32.Text = "Acciones Línea"
         Me.Button32.UseVisualStyleBackColor = True
         '
         'Button33
         '
-        Me.Button33.Location = New System.Drawing.Point(1328, 34)
+        Me.Button33.Location = New System.Drawing.Point(1226, 34)
         Me.Button33.Name = "Button33"
-        Me.Button33.Size = New System.Drawing.Size(110, 28)
-        Me.Button33.TabIndex = 18
+        Me.Button33.Size = New System.Drawing.Size(100, 28)
+        Me.Button33.TabIndex = 19
         Me.Button33.Text = "Aplicar acción"
         Me.Button33.UseVisualStyleBackColor = True
-        '
-        'Button24
-        '
-        Me.Button24.Enabled = False
-        Me.Button24.Location = New System.Drawing.Point(1441, 34)
-        Me.Button24.Name = "Button24"
-        Me.Button24.Size = New System.Drawing.Size(80, 28)
-        Me.Button24.TabIndex = 19
-        Me.Button24.Text = "(sin uso)"
-        Me.Button24.UseVisualStyleBackColor = True
         '
         'DataGridView1
         '
@@ -1985,7 +1985,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DataGridView1.Location = New System.Drawing.Point(0, 0)
         Me.DataGridView1.Name = "DataGridView1"
-        Me.DataGridView1.Size = New System.Drawing.Size(1580, 386)
+        Me.DataGridView1.Size = New System.Drawing.Size(1355, 289)
         Me.DataGridView1.TabIndex = 0
         '
         'Panel2
@@ -2020,9 +2020,9 @@ Partial Class Subcontratas_Mantenimiento
         Me.Panel2.Controls.Add(Me.TextBox54)
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel2.AutoScroll = True
-        Me.Panel2.Location = New System.Drawing.Point(0, 386)
+        Me.Panel2.Location = New System.Drawing.Point(0, 289)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(1580, 40)
+        Me.Panel2.Size = New System.Drawing.Size(1355, 40)
         Me.Panel2.TabIndex = 1
         '
         'TextBox16
@@ -2253,7 +2253,7 @@ Partial Class Subcontratas_Mantenimiento
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1580, 940)
+        Me.ClientSize = New System.Drawing.Size(1355, 823)
         Me.Controls.Add(Me.SplitContainer1)
         Me.Name = "Subcontratas_Mantenimiento"
         Me.Text = "Subcontratas - Mantenimiento"
