@@ -766,6 +766,7 @@ Partial Class Subcontratas_Mantenimiento
         'Label6
         '
         Me.Label6.AutoSize = True
+        Me.Label6.Visible = False
         Me.Label6.Location = New System.Drawing.Point(6, 269)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(21, 13)
@@ -783,11 +784,11 @@ Partial Class Subcontratas_Mantenimiento
         'CheckBox1
         '
         Me.CheckBox1.AutoSize = True
-        Me.CheckBox1.Location = New System.Drawing.Point(252, 268)
+        Me.CheckBox1.Location = New System.Drawing.Point(6, 268)
         Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(63, 17)
+        Me.CheckBox1.Size = New System.Drawing.Size(80, 17)
         Me.CheckBox1.TabIndex = 25
-        Me.CheckBox1.Text = "Cerrado"
+        Me.CheckBox1.Text = "Desmontado"
         Me.CheckBox1.UseVisualStyleBackColor = True
         '
         'Button15
