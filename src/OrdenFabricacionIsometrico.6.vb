@@ -340,14 +340,6 @@ Partial Public Class OrdenFabricacionIsometrico
 
     End Sub
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
-        Dim id_asunto, _auth_id, id_cliente As Integer
-        id_asunto = Me.id_asunto
-        _auth_id = Me._auth_id
-        id_cliente = Me.id_cliente
-
-    End Sub
-
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim id_asunto, _auth_id, id_cliente As Integer
         id_asunto = Me.id_asunto
