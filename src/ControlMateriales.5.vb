@@ -177,14 +177,6 @@ Partial Public Class ControlMateriales
         get_listbox = get_metodos.Get_Listbox(TextBox66, todosproveedores)
 
     End Sub
-    Private Sub Button108_Click(sender As Object, e As EventArgs)
-
-    End Sub
-
-    Private Sub Rbt_Origen_ListaMaterial_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton76.CheckedChanged, RadioButton77.CheckedChanged
-
-    End Sub
-
     Private Sub Button118_Click(sender As Object, e As EventArgs)
 
 

@@ -188,8 +188,5 @@ Partial Public Class ControlMateriales
 
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-
-    End Sub
 
 End Class
