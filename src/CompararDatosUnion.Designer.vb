@@ -163,7 +163,7 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel1.Controls.Add(Me.TextBox7, 1, 5)
         Me.TableLayoutPanel1.Controls.Add(Me.Button9, 0, 6)
         Me.TableLayoutPanel1.Controls.Add(Me.TextBox8, 1, 6)
-        Me.TableLayoutPanel1.RowCount = 10
+        Me.TableLayoutPanel1.RowCount = 11
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
@@ -174,6 +174,7 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel1.AutoScroll = True
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.SetColumnSpan(Me.Button1, 2)
@@ -217,37 +218,37 @@ Partial Class CompararDatosUnion
         '
         'TextBox3
         '
-        Me.TextBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.TabIndex = 5
         '
         'TextBox4
         '
-        Me.TextBox4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.TabIndex = 6
         '
         'TextBox5
         '
-        Me.TextBox5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.TabIndex = 7
         '
         'TextBox6
         '
-        Me.TextBox6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.TabIndex = 8
         '
         'TextBox7
         '
-        Me.TextBox7.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox7.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.TabIndex = 9
         '
         'TextBox8
         '
-        Me.TextBox8.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.TabIndex = 10
         '
@@ -282,7 +283,7 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel3.Controls.Add(Me.TextBox10, 1, 8)
         Me.TableLayoutPanel3.Controls.Add(Me.Button12, 0, 9)
         Me.TableLayoutPanel3.Controls.Add(Me.TextBox11, 1, 9)
-        Me.TableLayoutPanel3.RowCount = 10
+        Me.TableLayoutPanel3.RowCount = 11
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
@@ -293,6 +294,7 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
+        Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Right
         Me.TableLayoutPanel3.Size = New System.Drawing.Size(150, 290)
         Me.TableLayoutPanel3.SetColumnSpan(Me.TextBox12, 2)
@@ -306,37 +308,37 @@ Partial Class CompararDatosUnion
         '
         'TextBox12
         '
-        Me.TextBox12.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox12.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.TabIndex = 0
         '
         'TextBox13
         '
-        Me.TextBox13.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox13.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.TabIndex = 1
         '
         'TextBox14
         '
-        Me.TextBox14.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox14.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox14.Name = "TextBox14"
         Me.TextBox14.TabIndex = 2
         '
         'TextBox15
         '
-        Me.TextBox15.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox15.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.TabIndex = 3
         '
         'TextBox16
         '
-        Me.TextBox16.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox16.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox16.Name = "TextBox16"
         Me.TextBox16.TabIndex = 4
         '
         'TextBox17
         '
-        Me.TextBox17.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox17.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox17.Name = "TextBox17"
         Me.TextBox17.TabIndex = 5
         '
@@ -349,7 +351,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox9
         '
-        Me.TextBox9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox9.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.TabIndex = 7
         '
@@ -362,7 +364,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox10
         '
-        Me.TextBox10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox10.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.TabIndex = 9
         '
@@ -375,7 +377,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox11
         '
-        Me.TextBox11.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox11.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.TabIndex = 11
         '
@@ -410,7 +412,7 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel2.Controls.Add(Me.TextBox33, 1, 8)
         Me.TableLayoutPanel2.Controls.Add(Me.Button23, 0, 9)
         Me.TableLayoutPanel2.Controls.Add(Me.TextBox34, 1, 9)
-        Me.TableLayoutPanel2.RowCount = 10
+        Me.TableLayoutPanel2.RowCount = 11
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
@@ -421,6 +423,7 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel2.AutoScroll = True
         Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel2.SetColumnSpan(Me.Button2, 3)
@@ -467,37 +470,37 @@ Partial Class CompararDatosUnion
         '
         'TextBox19
         '
-        Me.TextBox19.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox19.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox19.Name = "TextBox19"
         Me.TextBox19.TabIndex = 5
         '
         'TextBox20
         '
-        Me.TextBox20.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox20.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox20.Name = "TextBox20"
         Me.TextBox20.TabIndex = 6
         '
         'TextBox21
         '
-        Me.TextBox21.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox21.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox21.Name = "TextBox21"
         Me.TextBox21.TabIndex = 7
         '
         'TextBox22
         '
-        Me.TextBox22.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox22.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox22.Name = "TextBox22"
         Me.TextBox22.TabIndex = 8
         '
         'TextBox23
         '
-        Me.TextBox23.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox23.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox23.Name = "TextBox23"
         Me.TextBox23.TabIndex = 9
         '
         'TextBox24
         '
-        Me.TextBox24.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox24.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox24.Name = "TextBox24"
         Me.TextBox24.TabIndex = 10
         '
@@ -517,37 +520,37 @@ Partial Class CompararDatosUnion
         '
         'TextBox26
         '
-        Me.TextBox26.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox26.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox26.Name = "TextBox26"
         Me.TextBox26.TabIndex = 13
         '
         'TextBox27
         '
-        Me.TextBox27.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox27.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox27.Name = "TextBox27"
         Me.TextBox27.TabIndex = 14
         '
         'TextBox28
         '
-        Me.TextBox28.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox28.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox28.Name = "TextBox28"
         Me.TextBox28.TabIndex = 15
         '
         'TextBox29
         '
-        Me.TextBox29.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox29.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox29.Name = "TextBox29"
         Me.TextBox29.TabIndex = 16
         '
         'TextBox30
         '
-        Me.TextBox30.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox30.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox30.Name = "TextBox30"
         Me.TextBox30.TabIndex = 17
         '
         'TextBox31
         '
-        Me.TextBox31.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox31.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox31.Name = "TextBox31"
         Me.TextBox31.TabIndex = 18
         '
@@ -560,7 +563,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox32
         '
-        Me.TextBox32.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox32.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox32.Name = "TextBox32"
         Me.TextBox32.TabIndex = 20
         '
@@ -573,7 +576,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox33
         '
-        Me.TextBox33.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox33.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox33.Name = "TextBox33"
         Me.TextBox33.TabIndex = 22
         '
@@ -586,7 +589,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox34
         '
-        Me.TextBox34.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox34.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox34.Name = "TextBox34"
         Me.TextBox34.TabIndex = 24
         '
@@ -639,10 +642,11 @@ Partial Class CompararDatosUnion
         Me.TableLayoutPanel14.Controls.Add(Me.TextBox35, 1, 2)
         Me.TableLayoutPanel14.Controls.Add(Me.Button27, 2, 2)
         Me.TableLayoutPanel14.Controls.Add(Me.TextBox46, 3, 2)
-        Me.TableLayoutPanel14.RowCount = 3
+        Me.TableLayoutPanel14.RowCount = 4
         Me.TableLayoutPanel14.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel14.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel14.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
+        Me.TableLayoutPanel14.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel14.Dock = System.Windows.Forms.DockStyle.Top
         Me.TableLayoutPanel14.Size = New System.Drawing.Size(400, 90)
         Me.TableLayoutPanel14.Name = "TableLayoutPanel14"
@@ -650,7 +654,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox46
         '
-        Me.TextBox46.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox46.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox46.Name = "TextBox46"
         Me.TextBox46.TabIndex = 0
         '
@@ -677,7 +681,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox36
         '
-        Me.TextBox36.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox36.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox36.Name = "TextBox36"
         Me.TextBox36.TabIndex = 4
         '
@@ -690,7 +694,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox47
         '
-        Me.TextBox47.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox47.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox47.Name = "TextBox47"
         Me.TextBox47.TabIndex = 6
         '
@@ -703,13 +707,13 @@ Partial Class CompararDatosUnion
         '
         'TextBox1
         '
-        Me.TextBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.TabIndex = 8
         '
         'TextBox2
         '
-        Me.TextBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.TabIndex = 9
         '
@@ -722,8 +726,8 @@ Partial Class CompararDatosUnion
         '
         'SplitContainer1
         '
-        Me.SplitContainer1.Panel1.Controls.Add(Me.TableLayoutPanel14)
         Me.SplitContainer1.Panel1.Controls.Add(Me.TableLayoutPanel4)
+        Me.SplitContainer1.Panel1.Controls.Add(Me.TableLayoutPanel14)
         Me.SplitContainer1.Panel2.Controls.Add(Me.SplitContainer2)
         Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer1.Location = New System.Drawing.Point(0, 0)
@@ -767,7 +771,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox35
         '
-        Me.TextBox35.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox35.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox35.Name = "TextBox35"
         Me.TextBox35.TabIndex = 11
         '
@@ -810,7 +814,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox43
         '
-        Me.TextBox43.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox43.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox43.Name = "TextBox43"
         Me.TextBox43.TabIndex = 1
         '
@@ -837,7 +841,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox39
         '
-        Me.TextBox39.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox39.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox39.Name = "TextBox39"
         Me.TextBox39.TabIndex = 1
         '
@@ -864,7 +868,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox18
         '
-        Me.TextBox18.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox18.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox18.Name = "TextBox18"
         Me.TextBox18.TabIndex = 1
         '
@@ -891,7 +895,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox42
         '
-        Me.TextBox42.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox42.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox42.Name = "TextBox42"
         Me.TextBox42.TabIndex = 1
         '
@@ -918,7 +922,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox45
         '
-        Me.TextBox45.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox45.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox45.Name = "TextBox45"
         Me.TextBox45.TabIndex = 1
         '
@@ -945,7 +949,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox38
         '
-        Me.TextBox38.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox38.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox38.Name = "TextBox38"
         Me.TextBox38.TabIndex = 1
         '
@@ -972,7 +976,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox41
         '
-        Me.TextBox41.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox41.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox41.Name = "TextBox41"
         Me.TextBox41.TabIndex = 1
         '
@@ -999,7 +1003,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox40
         '
-        Me.TextBox40.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox40.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox40.Name = "TextBox40"
         Me.TextBox40.TabIndex = 1
         '
@@ -1026,7 +1030,7 @@ Partial Class CompararDatosUnion
         '
         'TextBox37
         '
-        Me.TextBox37.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox37.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox37.Name = "TextBox37"
         Me.TextBox37.TabIndex = 1
         '

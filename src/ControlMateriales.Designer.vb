@@ -324,7 +324,7 @@ Partial Class ControlMateriales
         '
         'TextBox64
         '
-        Me.TextBox64.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox64.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox64.Name = "TextBox64"
         Me.TextBox64.TabIndex = 1
         '
@@ -406,7 +406,7 @@ Partial Class ControlMateriales
         '
         'TextBox67
         '
-        Me.TextBox67.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox67.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox67.Name = "TextBox67"
         Me.TextBox67.TabIndex = 6
         '
@@ -443,7 +443,7 @@ Partial Class ControlMateriales
         '
         'TextBox66
         '
-        Me.TextBox66.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox66.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox66.Name = "TextBox66"
         Me.TextBox66.TabIndex = 9
         '
@@ -495,7 +495,7 @@ Partial Class ControlMateriales
         '
         'TextBox69
         '
-        Me.TextBox69.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox69.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox69.Name = "TextBox69"
         Me.TextBox69.TabIndex = 2
         '
@@ -509,7 +509,7 @@ Partial Class ControlMateriales
         '
         'TextBox68
         '
-        Me.TextBox68.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox68.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox68.Name = "TextBox68"
         Me.TextBox68.TabIndex = 4
         '
@@ -599,10 +599,11 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel2.Controls.Add(Me.TextBox66, 1, 2)
         Me.TableLayoutPanel2.Controls.Add(Me.Button105, 2, 2)
         Me.TableLayoutPanel2.Controls.Add(Me.TextBox67, 3, 2)
-        Me.TableLayoutPanel2.RowCount = 3
+        Me.TableLayoutPanel2.RowCount = 4
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel2.SetColumnSpan(Me.TextBox64, 2)
         Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
@@ -741,7 +742,7 @@ Partial Class ControlMateriales
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DateTimePicker1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.TabIndex = 11
         '
@@ -754,7 +755,7 @@ Partial Class ControlMateriales
         '
         'TextBox1
         '
-        Me.TextBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.TabIndex = 8
         '
@@ -816,9 +817,10 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel3.Controls.Add(Me.TextBox3, 3, 1)
         Me.TableLayoutPanel3.Controls.Add(Me.Label6, 4, 1)
         Me.TableLayoutPanel3.Controls.Add(Me.TextBox4, 5, 1)
-        Me.TableLayoutPanel3.RowCount = 2
+        Me.TableLayoutPanel3.RowCount = 3
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel3.SetColumnSpan(Me.Panel1, 5)
         Me.TableLayoutPanel3.Name = "TableLayoutPanel3"
@@ -826,19 +828,19 @@ Partial Class ControlMateriales
         '
         'TextBox4
         '
-        Me.TextBox4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.TabIndex = 0
         '
         'TextBox3
         '
-        Me.TextBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.TabIndex = 1
         '
         'TextBox2
         '
-        Me.TextBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.TabIndex = 2
         '
@@ -982,13 +984,14 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel4.Controls.Add(Me.TableLayoutPanel6, 0, 4)
         Me.TableLayoutPanel4.Controls.Add(Me.TableLayoutPanel10, 1, 4)
         Me.TableLayoutPanel4.Controls.Add(Me.TableLayoutPanel11, 0, 5)
-        Me.TableLayoutPanel4.RowCount = 6
+        Me.TableLayoutPanel4.RowCount = 7
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel4.Visible = False
         Me.TableLayoutPanel4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel4.Name = "TableLayoutPanel4"
@@ -1004,12 +1007,13 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel11.RowCount = 1
         Me.TableLayoutPanel11.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel11.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel11.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel11.Name = "TableLayoutPanel11"
         Me.TableLayoutPanel11.TabIndex = 0
         '
         'TextBox11
         '
-        Me.TextBox11.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox11.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.TabIndex = 0
         '
@@ -1033,12 +1037,13 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel10.RowCount = 1
         Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel10.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel10.Name = "TableLayoutPanel10"
         Me.TableLayoutPanel10.TabIndex = 1
         '
         'TextBox10
         '
-        Me.TextBox10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox10.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.TabIndex = 0
         '
@@ -1068,12 +1073,13 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel9.RowCount = 1
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel9.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel9.Name = "TableLayoutPanel9"
         Me.TableLayoutPanel9.TabIndex = 2
         '
         'TextBox9
         '
-        Me.TextBox9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox9.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.TabIndex = 0
         '
@@ -1094,12 +1100,13 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel8.RowCount = 1
         Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel8.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel8.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel8.Name = "TableLayoutPanel8"
         Me.TableLayoutPanel8.TabIndex = 3
         '
         'TextBox8
         '
-        Me.TextBox8.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.TabIndex = 0
         '
@@ -1122,12 +1129,13 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel7.RowCount = 1
         Me.TableLayoutPanel7.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel7.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel7.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel7.Name = "TableLayoutPanel7"
         Me.TableLayoutPanel7.TabIndex = 4
         '
         'TextBox7
         '
-        Me.TextBox7.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox7.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.TabIndex = 0
         '
@@ -1161,12 +1169,13 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel6.RowCount = 1
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel6.Margin = New System.Windows.Forms.Padding(0)
         Me.TableLayoutPanel6.Name = "TableLayoutPanel6"
         Me.TableLayoutPanel6.TabIndex = 5
         '
         'TextBox6
         '
-        Me.TextBox6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.TabIndex = 0
         '
@@ -1196,13 +1205,13 @@ Partial Class ControlMateriales
         '
         'DateTimePicker2
         '
-        Me.DateTimePicker2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DateTimePicker2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.DateTimePicker2.TabIndex = 6
         '
         'ComboBox1
         '
-        Me.ComboBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.TabIndex = 7
         '
@@ -1222,7 +1231,7 @@ Partial Class ControlMateriales
         '
         'ComboBox3
         '
-        Me.ComboBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.TabIndex = 10
         '
@@ -1261,16 +1270,17 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel5.Controls.Add(Me.Button109, 3, 1)
         Me.TableLayoutPanel5.Controls.Add(Me.Button115, 4, 1)
         Me.TableLayoutPanel5.Controls.Add(Me.Button13, 5, 1)
-        Me.TableLayoutPanel5.RowCount = 2
+        Me.TableLayoutPanel5.RowCount = 3
         Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel5.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel5.Name = "TableLayoutPanel5"
         Me.TableLayoutPanel5.TabIndex = 0
         '
         'TextBox5
         '
-        Me.TextBox5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.TabIndex = 10
         '
@@ -1304,7 +1314,7 @@ Partial Class ControlMateriales
         '
         'ComboBox6
         '
-        Me.ComboBox6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox6.Name = "ComboBox6"
         Me.ComboBox6.TabIndex = 14
         '

@@ -317,7 +317,7 @@ Partial Class HomologacionSoldador
         Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel17, 1, 6)
         Me.TableLayoutPanel1.Controls.Add(Me.Button1, 0, 7)
         Me.TableLayoutPanel1.Controls.Add(Me.ComboBox5, 1, 7)
-        Me.TableLayoutPanel1.RowCount = 8
+        Me.TableLayoutPanel1.RowCount = 9
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
@@ -326,6 +326,7 @@ Partial Class HomologacionSoldador
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel1.AutoScroll = True
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
@@ -351,7 +352,7 @@ Partial Class HomologacionSoldador
         Me.SplitContainer4.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer4.Orientation = System.Windows.Forms.Orientation.Vertical
         Me.SplitContainer4.Size = New System.Drawing.Size(1150, 557)
-        Me.SplitContainer4.SplitterDistance = 520
+        Me.SplitContainer4.SplitterDistance = 420
         Me.SplitContainer4.Name = "SplitContainer4"
         Me.SplitContainer4.TabIndex = 0
         '
@@ -364,7 +365,7 @@ Partial Class HomologacionSoldador
         Me.SplitContainer5.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer5.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer5.Size = New System.Drawing.Size(626, 557)
-        Me.SplitContainer5.SplitterDistance = 160
+        Me.SplitContainer5.SplitterDistance = 195
         Me.SplitContainer5.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
         Me.SplitContainer5.Name = "SplitContainer5"
         Me.SplitContainer5.TabIndex = 0
@@ -401,41 +402,38 @@ Partial Class HomologacionSoldador
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DateTimePicker1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.TabIndex = 4
         '
         'TableLayoutPanel10
         '
-        Me.TableLayoutPanel10.ColumnCount = 9
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
-        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 11.11111111111111!))
+        Me.TableLayoutPanel10.ColumnCount = 5
+        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
+        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
+        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
+        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
+        Me.TableLayoutPanel10.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 20.0!))
         Me.TableLayoutPanel10.Controls.Add(Me.DateTimePicker1, 0, 0)
         Me.TableLayoutPanel10.Controls.Add(Me.Button39, 1, 0)
         Me.TableLayoutPanel10.Controls.Add(Me.Button15, 2, 0)
         Me.TableLayoutPanel10.Controls.Add(Me.Button41, 3, 0)
-        Me.TableLayoutPanel10.Controls.Add(Me.Button5, 4, 0)
-        Me.TableLayoutPanel10.Controls.Add(Me.Button6, 5, 0)
-        Me.TableLayoutPanel10.Controls.Add(Me.Button18, 6, 0)
-        Me.TableLayoutPanel10.Controls.Add(Me.Button38, 7, 0)
-        Me.TableLayoutPanel10.Controls.Add(Me.Button40, 8, 0)
-        Me.TableLayoutPanel10.RowCount = 1
-        Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel10.Controls.Add(Me.Button18, 4, 0)
+        Me.TableLayoutPanel10.Controls.Add(Me.Button5, 0, 1)
+        Me.TableLayoutPanel10.Controls.Add(Me.Button6, 1, 1)
+        Me.TableLayoutPanel10.Controls.Add(Me.Button38, 2, 1)
+        Me.TableLayoutPanel10.Controls.Add(Me.Button40, 3, 1)
+        Me.TableLayoutPanel10.RowCount = 2
+        Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel10.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.TableLayoutPanel10.Size = New System.Drawing.Size(626, 34)
+        Me.TableLayoutPanel10.Size = New System.Drawing.Size(626, 64)
         Me.TableLayoutPanel10.Name = "TableLayoutPanel10"
         Me.TableLayoutPanel10.TabIndex = 0
         '
         'ComboBox2
         '
-        Me.ComboBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.TabIndex = 0
         '
@@ -448,7 +446,7 @@ Partial Class HomologacionSoldador
         '
         'ComboBox3
         '
-        Me.ComboBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.TabIndex = 2
         '
@@ -468,7 +466,7 @@ Partial Class HomologacionSoldador
         '
         'DateTimePicker2
         '
-        Me.DateTimePicker2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DateTimePicker2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.DateTimePicker2.TabIndex = 5
         '
@@ -481,7 +479,7 @@ Partial Class HomologacionSoldador
         '
         'ComboBox4
         '
-        Me.ComboBox4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox4.Name = "ComboBox4"
         Me.ComboBox4.TabIndex = 7
         '
@@ -547,7 +545,7 @@ Partial Class HomologacionSoldador
         Me.TableLayoutPanel16.Controls.Add(Me.TextBox28, 1, 7)
         Me.TableLayoutPanel16.Controls.Add(Me.Label18, 0, 8)
         Me.TableLayoutPanel16.Controls.Add(Me.CheckBox1, 1, 8)
-        Me.TableLayoutPanel16.RowCount = 9
+        Me.TableLayoutPanel16.RowCount = 10
         Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
@@ -557,6 +555,7 @@ Partial Class HomologacionSoldador
         Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel16.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel16.AutoScroll = True
         Me.TableLayoutPanel16.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel16.Name = "TableLayoutPanel16"
@@ -564,13 +563,13 @@ Partial Class HomologacionSoldador
         '
         'TextBox28
         '
-        Me.TextBox28.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox28.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox28.Name = "TextBox28"
         Me.TextBox28.TabIndex = 5
         '
         'TextBox27
         '
-        Me.TextBox27.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox27.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox27.Name = "TextBox27"
         Me.TextBox27.TabIndex = 6
         '
@@ -693,11 +692,12 @@ Partial Class HomologacionSoldador
         Me.TableLayoutPanel13.Controls.Add(Me.TextBox6, 1, 3)
         Me.TableLayoutPanel13.Controls.Add(Me.Button9, 2, 3)
         Me.TableLayoutPanel13.Controls.Add(Me.TextBox7, 3, 3)
-        Me.TableLayoutPanel13.RowCount = 4
+        Me.TableLayoutPanel13.RowCount = 5
         Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
+        Me.TableLayoutPanel13.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel13.Dock = System.Windows.Forms.DockStyle.Top
         Me.TableLayoutPanel13.Size = New System.Drawing.Size(626, 124)
         Me.TableLayoutPanel13.Name = "TableLayoutPanel13"
@@ -744,7 +744,7 @@ Partial Class HomologacionSoldador
         '
         'TextBox6
         '
-        Me.TextBox6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.TabIndex = 0
         '
@@ -764,13 +764,13 @@ Partial Class HomologacionSoldador
         '
         'TextBox4
         '
-        Me.TextBox4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.TabIndex = 3
         '
         'TextBox2
         '
-        Me.TextBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.TabIndex = 4
         '
@@ -797,13 +797,13 @@ Partial Class HomologacionSoldador
         '
         'TextBox3
         '
-        Me.TextBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.TabIndex = 8
         '
         'TextBox1
         '
-        Me.TextBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.TabIndex = 9
         '
@@ -816,7 +816,7 @@ Partial Class HomologacionSoldador
         '
         'TextBox14
         '
-        Me.TextBox14.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox14.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox14.Name = "TextBox14"
         Me.TextBox14.TabIndex = 11
         '
@@ -839,7 +839,7 @@ Partial Class HomologacionSoldador
         '
         'ComboBox5
         '
-        Me.ComboBox5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox5.Name = "ComboBox5"
         Me.ComboBox5.TabIndex = 9
         '
@@ -881,7 +881,7 @@ Partial Class HomologacionSoldador
         '
         'TextBox5
         '
-        Me.TextBox5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.TabIndex = 14
         '
@@ -894,13 +894,13 @@ Partial Class HomologacionSoldador
         '
         'ComboBox1
         '
-        Me.ComboBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.TabIndex = 13
         '
         'TextBox7
         '
-        Me.TextBox7.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox7.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.TabIndex = 15
         '
@@ -913,7 +913,7 @@ Partial Class HomologacionSoldador
         '
         'ComboBox6
         '
-        Me.ComboBox6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox6.Name = "ComboBox6"
         Me.ComboBox6.TabIndex = 15
         '
@@ -1019,25 +1019,25 @@ Partial Class HomologacionSoldador
         '
         'TextBox11
         '
-        Me.TextBox11.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox11.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.TabIndex = 8
         '
         'TextBox10
         '
-        Me.TextBox10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox10.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.TabIndex = 9
         '
         'TextBox9
         '
-        Me.TextBox9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox9.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.TabIndex = 10
         '
         'TextBox8
         '
-        Me.TextBox8.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.TabIndex = 11
         '
@@ -1051,9 +1051,9 @@ Partial Class HomologacionSoldador
         'SplitContainer10
         '
         Me.SplitContainer10.Panel1.Controls.Add(Me.TableLayoutPanel3)
+        Me.SplitContainer10.Panel2.Controls.Add(Me.TableLayoutPanel2)
         Me.SplitContainer10.Panel2.Controls.Add(Me.TextBox12)
         Me.SplitContainer10.Panel2.Controls.Add(Me.TextBox13)
-        Me.SplitContainer10.Panel2.Controls.Add(Me.TableLayoutPanel2)
         Me.SplitContainer10.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer10.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer10.Orientation = System.Windows.Forms.Orientation.Horizontal

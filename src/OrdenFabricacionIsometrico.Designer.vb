@@ -258,12 +258,10 @@ Partial Class OrdenFabricacionIsometrico
         Me.TableLayoutPanel1.Controls.Add(Me.Button12, 0, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.Button39, 1, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.Panel1, 0, 3)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button16, 0, 4)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button19, 1, 4)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button17, 0, 5)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button13, 1, 5)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button34, 0, 6)
-        Me.TableLayoutPanel1.Controls.Add(Me.Button35, 1, 6)
+        Me.TableLayoutPanel1.Controls.Add(Me.Button34, 0, 4)
+        Me.TableLayoutPanel1.Controls.Add(Me.Button35, 1, 4)
+        Me.TableLayoutPanel1.Controls.Add(Me.Button33, 0, 5)
+        Me.TableLayoutPanel1.Controls.Add(Me.Button36, 1, 5)
         Me.TableLayoutPanel1.RowCount = 7
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
@@ -271,7 +269,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel1.AutoScroll = True
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel1, 2)
@@ -311,7 +309,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.TableLayoutPanel2.Controls.Add(Me.ComboBox6, 1, 6)
         Me.TableLayoutPanel2.Controls.Add(Me.Button28, 0, 7)
         Me.TableLayoutPanel2.Controls.Add(Me.Button27, 1, 7)
-        Me.TableLayoutPanel2.RowCount = 8
+        Me.TableLayoutPanel2.RowCount = 9
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
@@ -320,6 +318,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel2.AutoScroll = True
         Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
@@ -327,7 +326,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox6
         '
-        Me.ComboBox6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox6.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox6.Name = "ComboBox6"
         Me.ComboBox6.TabIndex = 0
         '
@@ -362,31 +361,31 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox1
         '
-        Me.ComboBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.TabIndex = 5
         '
         'ComboBox2
         '
-        Me.ComboBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.TabIndex = 6
         '
         'ComboBox3
         '
-        Me.ComboBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.TabIndex = 7
         '
         'ComboBox5
         '
-        Me.ComboBox5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox5.Name = "ComboBox5"
         Me.ComboBox5.TabIndex = 8
         '
         'ComboBox4
         '
-        Me.ComboBox4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox4.Name = "ComboBox4"
         Me.ComboBox4.TabIndex = 9
         '
@@ -426,25 +425,29 @@ Partial Class OrdenFabricacionIsometrico
         Me.SplitContainer4.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer4.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer4.Size = New System.Drawing.Size(470, 300)
-        Me.SplitContainer4.SplitterDistance = 120
+        Me.SplitContainer4.SplitterDistance = 110
         Me.SplitContainer4.Name = "SplitContainer4"
         Me.SplitContainer4.TabIndex = 0
         '
         'TableLayoutPanel3
         '
-        Me.TableLayoutPanel3.ColumnCount = 2
+        Me.TableLayoutPanel3.ColumnCount = 3
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel3.Controls.Add(Me.ComboBox7, 0, 0)
-        Me.TableLayoutPanel3.Controls.Add(Me.ComboBox8, 1, 0)
-        Me.TableLayoutPanel3.Controls.Add(Me.Button14, 0, 1)
-        Me.TableLayoutPanel3.Controls.Add(Me.Button15, 1, 1)
-        Me.TableLayoutPanel3.Controls.Add(Me.Button33, 0, 2)
-        Me.TableLayoutPanel3.Controls.Add(Me.Button36, 1, 2)
-        Me.TableLayoutPanel3.RowCount = 3
+        Me.TableLayoutPanel3.Controls.Add(Me.Button16, 0, 0)
+        Me.TableLayoutPanel3.Controls.Add(Me.Button19, 1, 0)
+        Me.TableLayoutPanel3.Controls.Add(Me.ComboBox7, 2, 0)
+        Me.TableLayoutPanel3.Controls.Add(Me.Button17, 0, 1)
+        Me.TableLayoutPanel3.Controls.Add(Me.Button13, 1, 1)
+        Me.TableLayoutPanel3.Controls.Add(Me.ComboBox8, 2, 1)
+        Me.TableLayoutPanel3.Controls.Add(Me.Button14, 0, 2)
+        Me.TableLayoutPanel3.Controls.Add(Me.Button15, 1, 2)
+        Me.TableLayoutPanel3.RowCount = 4
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
+        Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel3.Name = "TableLayoutPanel3"
         Me.TableLayoutPanel3.TabIndex = 0
@@ -458,29 +461,29 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox8
         '
-        Me.ComboBox8.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox8.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox8.Name = "ComboBox8"
-        Me.ComboBox8.TabIndex = 0
+        Me.ComboBox8.TabIndex = 1
         '
         'ComboBox7
         '
-        Me.ComboBox7.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox7.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox7.Name = "ComboBox7"
-        Me.ComboBox7.TabIndex = 1
+        Me.ComboBox7.TabIndex = 2
         '
         'Button17
         '
         Me.Button17.Text = "Soldador 1"
         Me.Button17.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button17.Name = "Button17"
-        Me.Button17.TabIndex = 1
+        Me.Button17.TabIndex = 3
         '
         'Button16
         '
         Me.Button16.Text = "Tubero 1"
         Me.Button16.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button16.Name = "Button16"
-        Me.Button16.TabIndex = 2
+        Me.Button16.TabIndex = 4
         '
         'Button15
         '
@@ -488,7 +491,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button15.Enabled = False
         Me.Button15.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button15.Name = "Button15"
-        Me.Button15.TabIndex = 2
+        Me.Button15.TabIndex = 5
         '
         'Button14
         '
@@ -496,14 +499,14 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button14.Enabled = False
         Me.Button14.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button14.Name = "Button14"
-        Me.Button14.TabIndex = 3
+        Me.Button14.TabIndex = 6
         '
         'Button13
         '
         Me.Button13.Text = "Soldador 2"
         Me.Button13.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button13.Name = "Button13"
-        Me.Button13.TabIndex = 3
+        Me.Button13.TabIndex = 7
         '
         'SplitContainer6
         '
@@ -544,31 +547,31 @@ Partial Class OrdenFabricacionIsometrico
         '
         'TextBox4
         '
-        Me.TextBox4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox4.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.TabIndex = 0
         '
         'TextBox3
         '
-        Me.TextBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox3.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.TabIndex = 1
         '
         'TextBox2
         '
-        Me.TextBox2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.TabIndex = 2
         '
         'TextBox1
         '
-        Me.TextBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.TabIndex = 3
         '
         'TextBox69
         '
-        Me.TextBox69.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox69.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox69.Name = "TextBox69"
         Me.TextBox69.TabIndex = 4
         '
@@ -634,7 +637,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox9
         '
-        Me.ComboBox9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox9.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox9.Name = "ComboBox9"
         Me.ComboBox9.TabIndex = 0
         '
@@ -671,14 +674,14 @@ Partial Class OrdenFabricacionIsometrico
         'TextBox71
         '
         Me.TextBox71.Visible = False
-        Me.TextBox71.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox71.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox71.Name = "TextBox71"
         Me.TextBox71.TabIndex = 0
         '
         'TextBox70
         '
         Me.TextBox70.Visible = False
-        Me.TextBox70.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox70.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox70.Name = "TextBox70"
         Me.TextBox70.TabIndex = 1
         '
@@ -706,7 +709,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox11
         '
-        Me.ComboBox11.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox11.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox11.Name = "ComboBox11"
         Me.ComboBox11.TabIndex = 1
         '
@@ -720,7 +723,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox10
         '
-        Me.ComboBox10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox10.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox10.Name = "ComboBox10"
         Me.ComboBox10.TabIndex = 3
         '
@@ -825,9 +828,9 @@ Partial Class OrdenFabricacionIsometrico
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DateTimePicker1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.DateTimePicker1.TabIndex = 4
+        Me.DateTimePicker1.TabIndex = 0
         '
         'Button27
         '
@@ -841,7 +844,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button12.Text = "Orden completa: marcar"
         Me.Button12.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button12.Name = "Button12"
-        Me.Button12.TabIndex = 5
+        Me.Button12.TabIndex = 1
         '
         'SplitContainer10
         '
@@ -868,18 +871,19 @@ Partial Class OrdenFabricacionIsometrico
         Me.TableLayoutPanel8.Controls.Add(Me.TextBox5, 1, 2)
         Me.TableLayoutPanel8.Controls.Add(Me.ComboBox15, 0, 3)
         Me.TableLayoutPanel8.Controls.Add(Me.Button42, 1, 3)
-        Me.TableLayoutPanel8.RowCount = 4
+        Me.TableLayoutPanel8.RowCount = 5
         Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
+        Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel8.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel8.Name = "TableLayoutPanel8"
         Me.TableLayoutPanel8.TabIndex = 0
         '
         'TextBox5
         '
-        Me.TextBox5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox5.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.TabIndex = 0
         '
@@ -907,7 +911,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox12
         '
-        Me.ComboBox12.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox12.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox12.Name = "ComboBox12"
         Me.ComboBox12.TabIndex = 3
         '
@@ -938,7 +942,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button23.Text = "Añadir uniones a la orden"
         Me.Button23.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button23.Name = "Button23"
-        Me.Button23.TabIndex = 6
+        Me.Button23.TabIndex = 2
         '
         'DataGridView1
         '
@@ -966,27 +970,27 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button33.Enabled = False
         Me.Button33.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button33.Name = "Button33"
-        Me.Button33.TabIndex = 4
+        Me.Button33.TabIndex = 3
         '
         'Button35
         '
         Me.Button35.Text = "Material 2"
         Me.Button35.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button35.Name = "Button35"
-        Me.Button35.TabIndex = 7
+        Me.Button35.TabIndex = 4
         '
         'Button34
         '
         Me.Button34.Text = "Material 1"
         Me.Button34.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button34.Name = "Button34"
-        Me.Button34.TabIndex = 8
+        Me.Button34.TabIndex = 5
         '
         'ComboBox13
         '
-        Me.ComboBox13.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox13.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox13.Name = "ComboBox13"
-        Me.ComboBox13.TabIndex = 9
+        Me.ComboBox13.TabIndex = 6
         '
         'Button36
         '
@@ -994,7 +998,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button36.Enabled = False
         Me.Button36.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button36.Name = "Button36"
-        Me.Button36.TabIndex = 5
+        Me.Button36.TabIndex = 7
         '
         'Button37
         '
@@ -1006,7 +1010,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox14
         '
-        Me.ComboBox14.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox14.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox14.Name = "ComboBox14"
         Me.ComboBox14.TabIndex = 8
         '
@@ -1023,14 +1027,14 @@ Partial Class OrdenFabricacionIsometrico
         Me.Button39.Text = "Unión: marcar"
         Me.Button39.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button39.Name = "Button39"
-        Me.Button39.TabIndex = 10
+        Me.Button39.TabIndex = 8
         '
         'Button40
         '
         Me.Button40.Text = "Marcar uniones fabricadas"
         Me.Button40.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button40.Name = "Button40"
-        Me.Button40.TabIndex = 11
+        Me.Button40.TabIndex = 9
         '
         'Button42
         '
@@ -1049,7 +1053,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox15
         '
-        Me.ComboBox15.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox15.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox15.Name = "ComboBox15"
         Me.ComboBox15.TabIndex = 7
         '
@@ -1063,7 +1067,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'ComboBox16
         '
-        Me.ComboBox16.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ComboBox16.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ComboBox16.Name = "ComboBox16"
         Me.ComboBox16.TabIndex = 12
         '
@@ -1098,11 +1102,12 @@ Partial Class OrdenFabricacionIsometrico
         Me.TableLayoutPanel9.Controls.Add(Me.Button26, 1, 3)
         Me.TableLayoutPanel9.Controls.Add(Me.ComboBox10, 2, 3)
         Me.TableLayoutPanel9.Controls.Add(Me.ComboBox11, 3, 3)
-        Me.TableLayoutPanel9.RowCount = 4
+        Me.TableLayoutPanel9.RowCount = 5
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
+        Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel9.AutoScroll = True
         Me.TableLayoutPanel9.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel9.Name = "TableLayoutPanel9"
@@ -1130,7 +1135,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.Panel1.Controls.Add(Me.RadioButton2)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.TabIndex = 12
+        Me.Panel1.TabIndex = 10
         '
         'RadioButton2
         '
