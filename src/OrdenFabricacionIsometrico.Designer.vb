@@ -841,7 +841,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'Button12
         '
-        Me.Button12.Text = "Orden completa: marcar"
+        Me.Button12.Text = "Marcar orden completa"
         Me.Button12.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button12.Name = "Button12"
         Me.Button12.TabIndex = 1
@@ -1024,7 +1024,7 @@ Partial Class OrdenFabricacionIsometrico
         '
         'Button39
         '
-        Me.Button39.Text = "Unión: marcar"
+        Me.Button39.Text = "Marcar unión"
         Me.Button39.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button39.Name = "Button39"
         Me.Button39.TabIndex = 8
