@@ -1,6 +1,8 @@
 #!/bin/sh
 # Starts the servers NorlaLor needs on this machine, on 127.0.0.1: MariaDB (schema and seed of db/
-# loaded when the database is new) and OpenLDAP for the log-in (people of db/ldap.ldif). Run as root.
+# loaded when the database is new), OpenLDAP for the log-in (people of db/ldap.ldif), OpenSSH for the
+# SFTP of documents (port 222) and an SMTP server that keeps the mail it gets in /tmp/norlalor-mail/
+# (port 587, STARTTLS with a certificate this machine trusts, Mono included). Run as root.
 set -e
 cd "$(dirname "$0")"
 
@@ -20,4 +22,41 @@ if ! { [ -f $ldap/slapd.pid ] && kill -0 "$(cat $ldap/slapd.pid)" 2>/dev/null; }
     sed "s|LDAPDIR|$ldap|" db/slapd.conf > $ldap/slapd.conf
     slapadd -f $ldap/slapd.conf -l db/ldap.ldif 2>/dev/null
     slapd -f $ldap/slapd.conf -h ldap://127.0.0.1:389/
+fi
+
+sftp=/tmp/norlalor-sftp
+uploads=/var/www/html/portalSolvirel/uploads/darwing
+mkdir -p $uploads && chmod 777 $uploads
+for user in usuario_sftp usuario_subidas darwing sftpuser; do
+    id $user >/dev/null 2>&1 || useradd -M -d $uploads -s /usr/sbin/nologin $user
+done
+chpasswd <<EOF
+usuario_sftp:<SFTP_PASSWORD>
+usuario_subidas:<SFTP_PASSWORD>
+darwing:<SFTP_PASSWORD>
+sftpuser:PLACEHOLDER_PASSWORD
+EOF
+if ! { [ -f $sftp/sshd.pid ] && kill -0 "$(cat $sftp/sshd.pid)" 2>/dev/null; }; then
+    rm -rf $sftp && mkdir -p $sftp /run/sshd
+    ssh-keygen -q -t ed25519 -N '' -f $sftp/ssh_host_ed25519_key
+    sed "s|SFTPDIR|$sftp|" db/sshd_config > $sftp/sshd_config
+    /usr/sbin/sshd -f $sftp/sshd_config
+fi
+
+# The certificate goes into the system's CA store; update-ca-certificates then runs Mono's cert-sync
+# (hook of ca-certificates-mono).
+smtp=/tmp/norlalor-smtp
+mkdir -p $smtp /tmp/norlalor-mail
+if [ ! -f $smtp/cert.pem ]; then
+    openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=127.0.0.1 \
+        -addext subjectAltName=IP:127.0.0.1 -keyout $smtp/key.pem -out $smtp/cert.pem 2>/dev/null
+fi
+if ! cmp -s $smtp/cert.pem /usr/local/share/ca-certificates/norlalor-smtp.crt; then
+    cp $smtp/cert.pem /usr/local/share/ca-certificates/norlalor-smtp.crt
+    update-ca-certificates >/dev/null
+fi
+if ! { [ -f $smtp/smtp.pid ] && kill -0 "$(cat $smtp/smtp.pid)" 2>/dev/null; }; then
+    /usr/bin/python3 db/smtp.py $smtp/cert.pem $smtp/key.pem /tmp/norlalor-mail >$smtp/log 2>&1 &
+    echo $! > $smtp/smtp.pid
+    until grep -q ready $smtp/log; do kill -0 "$(cat $smtp/smtp.pid)"; sleep 0.2; done
 fi

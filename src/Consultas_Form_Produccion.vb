@@ -1218,7 +1218,7 @@ WHERE fecha_eliminacion IS NULL AND id_asunto= " & asunto
         ' until the server answers, and any SmtpException reaches the caller because nothing here
         ' catches it.
         smtp.Port = 587
-        smtp.Host = "mail.empresa.example"
+        smtp.Host = My.Settings.ServidorCorreo
         smtp.EnableSsl = True
         smtp.Send(correo)
     End Sub

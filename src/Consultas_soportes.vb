@@ -378,7 +378,7 @@ WHERE s.id_soporte_ingenieria = " & id_name
         cmdInsert.Parameters.AddWithValue("@id_empleado_upload", _auth_id)
         cmdInsert.ExecuteNonQuery()
         id_upload = c.ultimo_id("uploads")
-        Dim sf As New SftpClient("203.0.113.10", 222, "sftpuser", "<SFTP_PASSWORD>")
+        Dim sf As New SftpClient(My.Settings.ServidorSFTP, 222, "sftpuser", "PLACEHOLDER_PASSWORD")
         sf.Connect()
         sf.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
 

@@ -343,7 +343,7 @@ Partial Public Class Form_Produccion
             Dim id_Upload = c.ultimo_id("uploads")
 
             'PASO 2'
-            Dim cliente As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+            Dim cliente As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             cliente.Connect()
             cliente.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
 
@@ -421,7 +421,7 @@ Partial Public Class Form_Produccion
             End If
 
 
-            Dim cliente As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+            Dim cliente As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             cliente.Connect()
             Dim ficheros_carpeta As IEnumerable(Of Renci.SshNet.Sftp.ISftpFile)
             ficheros_carpeta = cliente.ListDirectory("/var/www/html/portalSolvirel/uploads/darwing/")

@@ -125,7 +125,7 @@ Partial Public Class HomologacionSoldador
                 ' example "57.pdf", and the viewer finds it by that number.
                 id_upload = conn.ultimo_id("uploads")
 
-                sftp = New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+                sftp = New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
                 sftp.Connect()
                 sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
 
@@ -229,7 +229,7 @@ Partial Public Class HomologacionSoldador
 
             Dim identificador As String = consultasDW.IdentificarRegistroporHash(consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, "#", 0))
 
-            Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+            Dim sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             sftp.Connect()
 
             Dim fileCollection As IEnumerable(Of ISftpFile) = sftp.ListDirectory("/var/www/html/portalSolvirel/uploads/darwing/", Nothing)
@@ -311,7 +311,7 @@ Partial Public Class HomologacionSoldador
 
             Dim identificador As String = consultasDW.IdentificarRegistroporHash(consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, "#", 0))
 
-            Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+            Dim sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             sftp.Connect()
 
             Dim fileCollection As IEnumerable(Of ISftpFile) = sftp.ListDirectory("/var/www/html/portalSolvirel/uploads/darwing/", Nothing)

@@ -355,7 +355,7 @@ WHERE dr.id_union = " & id_union & " GROUP BY t.id_ensayo"
 
                     Dim id_upload As Long = cnx.ultimo_id("uploads")
 
-                    Dim client As New SftpClient("203.0.113.10", 222, "usuario_subidas", "<SFTP_PASSWORD>")
+                    Dim client As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_subidas", "<SFTP_PASSWORD>")
                     client.Connect()
                     client.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
 
@@ -409,7 +409,7 @@ WHERE dr.id_union = " & id_union & " GROUP BY t.id_ensayo"
 
                 Dim id_upload As Long = cnx.ultimo_id("uploads")
 
-                Dim client As New SftpClient("203.0.113.10", 222, "darwing", "<SFTP_PASSWORD>")
+                Dim client As New SftpClient(My.Settings.ServidorSFTP, 222, "darwing", "<SFTP_PASSWORD>")
 
                 client.Connect()
                 client.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")

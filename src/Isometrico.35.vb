@@ -58,7 +58,7 @@ Partial Public Class Isometrico
         Servidor.Credentials = New System.Net.NetworkCredential(remitente, contraseña)
         ' Port SMTP, e.g. 587=TLS, 25=NoTLS, 465=SSL
         Servidor.Port = 587
-        Servidor.Host = "mail.empresa.example"
+        Servidor.Host = My.Settings.ServidorCorreo
         ' Enable TLS  
         Servidor.EnableSsl = True
 

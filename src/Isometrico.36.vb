@@ -95,7 +95,7 @@ Partial Public Class Isometrico
                     ' value.
                     timestamp = cnx.ultimo_id("uploads")
 
-                    Dim Sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+                    Dim Sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
                     Sftp.Connect()
 
                     Sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
@@ -212,7 +212,7 @@ Partial Public Class Isometrico
             ' This uploads id names the remote file and is stored in imagen below.
             Dim timestamp As Long = cnx.ultimo_id("uploads")
 
-            Dim Sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+            Dim Sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             Sftp.Connect()
 
             Sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")

@@ -319,7 +319,7 @@ Partial Public Class Isometrico
         End If
 
         Dim remoteDirectory As String = "/var/www/html/portalSolvirel/uploads/darwing/"
-        Dim sftp As New Renci.SshNet.SftpClient("203.0.113.10", 222, "sftpuser", "PLACEHOLDER_PASSWORD")
+        Dim sftp As New Renci.SshNet.SftpClient(My.Settings.ServidorSFTP, 222, "sftpuser", "PLACEHOLDER_PASSWORD")
         sftp.Connect()
         Dim files = sftp.ListDirectory(remoteDirectory)
         Dim destiny As IO.FileStream
