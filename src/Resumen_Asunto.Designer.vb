@@ -1877,18 +1877,19 @@ Partial Class Resumen_Asunto
         'Panel3
         '
         Me.Panel3.AutoScroll = True
-        Me.Panel3.Location = New System.Drawing.Point(8, 137)
+        Me.Panel3.Location = New System.Drawing.Point(8, 135)
         Me.Panel3.Name = "Panel3"
-        Me.Panel3.Size = New System.Drawing.Size(439, 192)
+        Me.Panel3.Size = New System.Drawing.Size(1330, 170)
         Me.Panel3.TabIndex = 24
         '
         'DataGridView4
         '
+        Me.DataGridView4.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
         Me.DataGridView4.AllowUserToAddRows = False
         Me.DataGridView4.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView4.Location = New System.Drawing.Point(453, 137)
+        Me.DataGridView4.Location = New System.Drawing.Point(8, 313)
         Me.DataGridView4.Name = "DataGridView4"
-        Me.DataGridView4.Size = New System.Drawing.Size(439, 192)
+        Me.DataGridView4.Size = New System.Drawing.Size(662, 413)
         Me.DataGridView4.TabIndex = 25
         '
         'ComboBox1
@@ -2040,44 +2041,44 @@ Partial Class Resumen_Asunto
         '
         'Chart5
         '
-        Me.Chart5.Location = New System.Drawing.Point(8, 533)
+        Me.Chart5.Location = New System.Drawing.Point(676, 591)
         Me.Chart5.Name = "Chart5"
-        Me.Chart5.Size = New System.Drawing.Size(439, 192)
+        Me.Chart5.Size = New System.Drawing.Size(328, 133)
         Me.Chart5.TabIndex = 31
         '
         'Chart6
         '
-        Me.Chart6.Location = New System.Drawing.Point(453, 533)
+        Me.Chart6.Location = New System.Drawing.Point(1010, 591)
         Me.Chart6.Name = "Chart6"
-        Me.Chart6.Size = New System.Drawing.Size(439, 192)
+        Me.Chart6.Size = New System.Drawing.Size(328, 133)
         Me.Chart6.TabIndex = 32
         '
         'Chart3
         '
-        Me.Chart3.Location = New System.Drawing.Point(453, 335)
+        Me.Chart3.Location = New System.Drawing.Point(676, 452)
         Me.Chart3.Name = "Chart3"
-        Me.Chart3.Size = New System.Drawing.Size(439, 192)
+        Me.Chart3.Size = New System.Drawing.Size(328, 133)
         Me.Chart3.TabIndex = 29
         '
         'Chart4
         '
-        Me.Chart4.Location = New System.Drawing.Point(898, 335)
+        Me.Chart4.Location = New System.Drawing.Point(1010, 452)
         Me.Chart4.Name = "Chart4"
-        Me.Chart4.Size = New System.Drawing.Size(439, 192)
+        Me.Chart4.Size = New System.Drawing.Size(328, 133)
         Me.Chart4.TabIndex = 30
         '
         'Chart2
         '
-        Me.Chart2.Location = New System.Drawing.Point(8, 335)
+        Me.Chart2.Location = New System.Drawing.Point(1010, 313)
         Me.Chart2.Name = "Chart2"
-        Me.Chart2.Size = New System.Drawing.Size(439, 192)
+        Me.Chart2.Size = New System.Drawing.Size(328, 133)
         Me.Chart2.TabIndex = 28
         '
         'Chart1
         '
-        Me.Chart1.Location = New System.Drawing.Point(898, 137)
+        Me.Chart1.Location = New System.Drawing.Point(676, 313)
         Me.Chart1.Name = "Chart1"
-        Me.Chart1.Size = New System.Drawing.Size(439, 192)
+        Me.Chart1.Size = New System.Drawing.Size(328, 133)
         Me.Chart1.TabIndex = 27
         '
         'Label17
@@ -3441,7 +3442,7 @@ Partial Class Resumen_Asunto
         '
         'Panel23
         '
-        Me.Panel23.Location = New System.Drawing.Point(846, 72)
+        Me.Panel23.Location = New System.Drawing.Point(876, 72)
         Me.Panel23.Name = "Panel23"
         Me.Panel23.Size = New System.Drawing.Size(110, 26)
         Me.Panel23.TabIndex = 24
@@ -3479,32 +3480,33 @@ Partial Class Resumen_Asunto
         '
         'TextBox57
         '
-        Me.TextBox57.Location = New System.Drawing.Point(8, 72)
+        Me.TextBox57.Location = New System.Drawing.Point(38, 72)
         Me.TextBox57.Name = "TextBox57"
         Me.TextBox57.Size = New System.Drawing.Size(100, 20)
         Me.TextBox57.TabIndex = 15
         '
         'TextBox58
         '
-        Me.TextBox58.Location = New System.Drawing.Point(151, 72)
+        Me.TextBox58.Location = New System.Drawing.Point(181, 72)
         Me.TextBox58.Name = "TextBox58"
         Me.TextBox58.Size = New System.Drawing.Size(100, 20)
         Me.TextBox58.TabIndex = 17
         '
         'TextBox59
         '
-        Me.TextBox59.Location = New System.Drawing.Point(322, 72)
+        Me.TextBox59.Location = New System.Drawing.Point(352, 72)
         Me.TextBox59.Name = "TextBox59"
         Me.TextBox59.Size = New System.Drawing.Size(100, 20)
         Me.TextBox59.TabIndex = 19
         '
         'DataGridView11
         '
+        Me.DataGridView11.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left, System.Windows.Forms.AnchorStyles)
         Me.DataGridView11.AllowUserToAddRows = False
         Me.DataGridView11.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView11.Location = New System.Drawing.Point(8, 106)
         Me.DataGridView11.Name = "DataGridView11"
-        Me.DataGridView11.Size = New System.Drawing.Size(439, 202)
+        Me.DataGridView11.Size = New System.Drawing.Size(662, 620)
         Me.DataGridView11.TabIndex = 25
         '
         'Button17
@@ -3698,7 +3700,7 @@ Partial Class Resumen_Asunto
         'Label58
         '
         Me.Label58.AutoSize = True
-        Me.Label58.Location = New System.Drawing.Point(428, 72)
+        Me.Label58.Location = New System.Drawing.Point(458, 72)
         Me.Label58.Name = "Label58"
         Me.Label58.Size = New System.Drawing.Size(94, 17)
         Me.Label58.TabIndex = 20
@@ -3707,7 +3709,7 @@ Partial Class Resumen_Asunto
         'Label57
         '
         Me.Label57.AutoSize = True
-        Me.Label57.Location = New System.Drawing.Point(257, 72)
+        Me.Label57.Location = New System.Drawing.Point(287, 72)
         Me.Label57.Name = "Label57"
         Me.Label57.Size = New System.Drawing.Size(59, 17)
         Me.Label57.TabIndex = 18
@@ -3716,7 +3718,7 @@ Partial Class Resumen_Asunto
         'Label56
         '
         Me.Label56.AutoSize = True
-        Me.Label56.Location = New System.Drawing.Point(114, 72)
+        Me.Label56.Location = New System.Drawing.Point(144, 72)
         Me.Label56.Name = "Label56"
         Me.Label56.Size = New System.Drawing.Size(31, 17)
         Me.Label56.TabIndex = 16
@@ -3725,7 +3727,7 @@ Partial Class Resumen_Asunto
         'Label55
         '
         Me.Label55.AutoSize = True
-        Me.Label55.Location = New System.Drawing.Point(1287, 40)
+        Me.Label55.Location = New System.Drawing.Point(8, 72)
         Me.Label55.Name = "Label55"
         Me.Label55.Size = New System.Drawing.Size(24, 17)
         Me.Label55.TabIndex = 14
@@ -3733,7 +3735,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox60
         '
-        Me.TextBox60.Location = New System.Drawing.Point(528, 72)
+        Me.TextBox60.Location = New System.Drawing.Point(558, 72)
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(100, 20)
         Me.TextBox60.TabIndex = 21
@@ -3767,58 +3769,58 @@ Partial Class Resumen_Asunto
         '
         'TextBox62
         '
-        Me.TextBox62.Location = New System.Drawing.Point(740, 72)
+        Me.TextBox62.Location = New System.Drawing.Point(770, 72)
         Me.TextBox62.Name = "TextBox62"
         Me.TextBox62.Size = New System.Drawing.Size(100, 20)
         Me.TextBox62.TabIndex = 23
         '
         'TextBox61
         '
-        Me.TextBox61.Location = New System.Drawing.Point(634, 72)
+        Me.TextBox61.Location = New System.Drawing.Point(664, 72)
         Me.TextBox61.Name = "TextBox61"
         Me.TextBox61.Size = New System.Drawing.Size(100, 20)
         Me.TextBox61.TabIndex = 22
         '
         'Chart11
         '
-        Me.Chart11.Location = New System.Drawing.Point(453, 106)
+        Me.Chart11.Location = New System.Drawing.Point(676, 106)
         Me.Chart11.Name = "Chart11"
-        Me.Chart11.Size = New System.Drawing.Size(439, 202)
+        Me.Chart11.Size = New System.Drawing.Size(328, 202)
         Me.Chart11.TabIndex = 26
         '
         'Chart16
         '
-        Me.Chart16.Location = New System.Drawing.Point(8, 522)
+        Me.Chart16.Location = New System.Drawing.Point(1010, 522)
         Me.Chart16.Name = "Chart16"
-        Me.Chart16.Size = New System.Drawing.Size(439, 202)
+        Me.Chart16.Size = New System.Drawing.Size(328, 202)
         Me.Chart16.TabIndex = 31
         '
         'Chart13
         '
-        Me.Chart13.Location = New System.Drawing.Point(8, 314)
+        Me.Chart13.Location = New System.Drawing.Point(676, 314)
         Me.Chart13.Name = "Chart13"
-        Me.Chart13.Size = New System.Drawing.Size(439, 202)
+        Me.Chart13.Size = New System.Drawing.Size(328, 202)
         Me.Chart13.TabIndex = 28
         '
         'Chart15
         '
-        Me.Chart15.Location = New System.Drawing.Point(898, 314)
+        Me.Chart15.Location = New System.Drawing.Point(676, 522)
         Me.Chart15.Name = "Chart15"
-        Me.Chart15.Size = New System.Drawing.Size(439, 202)
+        Me.Chart15.Size = New System.Drawing.Size(328, 202)
         Me.Chart15.TabIndex = 30
         '
         'Chart12
         '
-        Me.Chart12.Location = New System.Drawing.Point(898, 106)
+        Me.Chart12.Location = New System.Drawing.Point(1010, 106)
         Me.Chart12.Name = "Chart12"
-        Me.Chart12.Size = New System.Drawing.Size(439, 202)
+        Me.Chart12.Size = New System.Drawing.Size(328, 202)
         Me.Chart12.TabIndex = 27
         '
         'Chart14
         '
-        Me.Chart14.Location = New System.Drawing.Point(453, 314)
+        Me.Chart14.Location = New System.Drawing.Point(1010, 314)
         Me.Chart14.Name = "Chart14"
-        Me.Chart14.Size = New System.Drawing.Size(439, 202)
+        Me.Chart14.Size = New System.Drawing.Size(328, 202)
         Me.Chart14.TabIndex = 29
         '
         'Panel24
@@ -4316,7 +4318,6 @@ Partial Class Resumen_Asunto
         Me.TabPage12.Controls.Add(Me.DataGridView15)
         Me.TabPage12.Controls.Add(Me.DataGridView16)
         Me.TabPage12.Controls.Add(Me.DataGridView14)
-        Me.TabPage12.Controls.Add(Me.Label40)
         Me.TabPage12.Location = New System.Drawing.Point(4, 22)
         Me.TabPage12.Name = "TabPage12"
         Me.TabPage12.Padding = New System.Windows.Forms.Padding(3)
@@ -4328,7 +4329,7 @@ Partial Class Resumen_Asunto
         'Label75
         '
         Me.Label75.AutoSize = True
-        Me.Label75.Location = New System.Drawing.Point(1199, 8)
+        Me.Label75.Location = New System.Drawing.Point(8, 40)
         Me.Label75.Name = "Label75"
         Me.Label75.Size = New System.Drawing.Size(24, 17)
         Me.Label75.TabIndex = 7
@@ -4336,7 +4337,7 @@ Partial Class Resumen_Asunto
         '
         'ComboBox4
         '
-        Me.ComboBox4.Location = New System.Drawing.Point(8, 40)
+        Me.ComboBox4.Location = New System.Drawing.Point(38, 40)
         Me.ComboBox4.Name = "ComboBox4"
         Me.ComboBox4.Size = New System.Drawing.Size(180, 21)
         Me.ComboBox4.TabIndex = 8
@@ -4377,7 +4378,7 @@ Partial Class Resumen_Asunto
         '
         'Button27
         '
-        Me.Button27.Location = New System.Drawing.Point(452, 40)
+        Me.Button27.Location = New System.Drawing.Point(482, 40)
         Me.Button27.Name = "Button27"
         Me.Button27.Size = New System.Drawing.Size(167, 25)
         Me.Button27.TabIndex = 11
@@ -4468,7 +4469,7 @@ Partial Class Resumen_Asunto
         '
         'Button26
         '
-        Me.Button26.Location = New System.Drawing.Point(194, 40)
+        Me.Button26.Location = New System.Drawing.Point(224, 40)
         Me.Button26.Name = "Button26"
         Me.Button26.Size = New System.Drawing.Size(104, 25)
         Me.Button26.TabIndex = 9
@@ -4478,7 +4479,7 @@ Partial Class Resumen_Asunto
         'CheckBox3
         '
         Me.CheckBox3.AutoSize = True
-        Me.CheckBox3.Location = New System.Drawing.Point(304, 40)
+        Me.CheckBox3.Location = New System.Drawing.Point(334, 40)
         Me.CheckBox3.Name = "CheckBox3"
         Me.CheckBox3.Size = New System.Drawing.Size(142, 17)
         Me.CheckBox3.TabIndex = 10
@@ -4549,7 +4550,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox79
         '
-        Me.TextBox79.Location = New System.Drawing.Point(299, 102)
+        Me.TextBox79.Location = New System.Drawing.Point(371, 102)
         Me.TextBox79.Name = "TextBox79"
         Me.TextBox79.Size = New System.Drawing.Size(100, 20)
         Me.TextBox79.TabIndex = 33
@@ -4582,7 +4583,7 @@ Partial Class Resumen_Asunto
         'Label84
         '
         Me.Label84.AutoSize = True
-        Me.Label84.Location = New System.Drawing.Point(114, 102)
+        Me.Label84.Location = New System.Drawing.Point(186, 102)
         Me.Label84.Name = "Label84"
         Me.Label84.Size = New System.Drawing.Size(73, 17)
         Me.Label84.TabIndex = 31
@@ -4597,14 +4598,14 @@ Partial Class Resumen_Asunto
         '
         'TextBox83
         '
-        Me.TextBox83.Location = New System.Drawing.Point(8, 102)
+        Me.TextBox83.Location = New System.Drawing.Point(80, 102)
         Me.TextBox83.Name = "TextBox83"
         Me.TextBox83.Size = New System.Drawing.Size(100, 20)
         Me.TextBox83.TabIndex = 30
         '
         'TextBox84
         '
-        Me.TextBox84.Location = New System.Drawing.Point(193, 102)
+        Me.TextBox84.Location = New System.Drawing.Point(265, 102)
         Me.TextBox84.Name = "TextBox84"
         Me.TextBox84.Size = New System.Drawing.Size(100, 20)
         Me.TextBox84.TabIndex = 32
@@ -4612,7 +4613,7 @@ Partial Class Resumen_Asunto
         'Label83
         '
         Me.Label83.AutoSize = True
-        Me.Label83.Location = New System.Drawing.Point(1200, 71)
+        Me.Label83.Location = New System.Drawing.Point(8, 102)
         Me.Label83.Name = "Label83"
         Me.Label83.Size = New System.Drawing.Size(66, 17)
         Me.Label83.TabIndex = 29
@@ -4662,7 +4663,7 @@ Partial Class Resumen_Asunto
         'Label85
         '
         Me.Label85.AutoSize = True
-        Me.Label85.Location = New System.Drawing.Point(405, 102)
+        Me.Label85.Location = New System.Drawing.Point(477, 102)
         Me.Label85.Name = "Label85"
         Me.Label85.Size = New System.Drawing.Size(87, 17)
         Me.Label85.TabIndex = 34
@@ -4670,21 +4671,21 @@ Partial Class Resumen_Asunto
         '
         'TextBox85
         '
-        Me.TextBox85.Location = New System.Drawing.Point(498, 102)
+        Me.TextBox85.Location = New System.Drawing.Point(570, 102)
         Me.TextBox85.Name = "TextBox85"
         Me.TextBox85.Size = New System.Drawing.Size(100, 20)
         Me.TextBox85.TabIndex = 35
         '
         'TextBox86
         '
-        Me.TextBox86.Location = New System.Drawing.Point(604, 102)
+        Me.TextBox86.Location = New System.Drawing.Point(676, 102)
         Me.TextBox86.Name = "TextBox86"
         Me.TextBox86.Size = New System.Drawing.Size(100, 20)
         Me.TextBox86.TabIndex = 36
         '
         'TextBox87
         '
-        Me.TextBox87.Location = New System.Drawing.Point(710, 102)
+        Me.TextBox87.Location = New System.Drawing.Point(782, 102)
         Me.TextBox87.Name = "TextBox87"
         Me.TextBox87.Size = New System.Drawing.Size(100, 20)
         Me.TextBox87.TabIndex = 37
@@ -4692,7 +4693,7 @@ Partial Class Resumen_Asunto
         'Label86
         '
         Me.Label86.AutoSize = True
-        Me.Label86.Location = New System.Drawing.Point(816, 102)
+        Me.Label86.Location = New System.Drawing.Point(888, 102)
         Me.Label86.Name = "Label86"
         Me.Label86.Size = New System.Drawing.Size(20, 17)
         Me.Label86.TabIndex = 38
@@ -4701,7 +4702,7 @@ Partial Class Resumen_Asunto
         'Label87
         '
         Me.Label87.AutoSize = True
-        Me.Label87.Location = New System.Drawing.Point(842, 102)
+        Me.Label87.Location = New System.Drawing.Point(914, 102)
         Me.Label87.Name = "Label87"
         Me.Label87.Size = New System.Drawing.Size(20, 17)
         Me.Label87.TabIndex = 39
@@ -4709,7 +4710,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox88
         '
-        Me.TextBox88.Location = New System.Drawing.Point(898, 102)
+        Me.TextBox88.Location = New System.Drawing.Point(970, 102)
         Me.TextBox88.Name = "TextBox88"
         Me.TextBox88.Size = New System.Drawing.Size(100, 20)
         Me.TextBox88.TabIndex = 41
@@ -4717,7 +4718,7 @@ Partial Class Resumen_Asunto
         'Label88
         '
         Me.Label88.AutoSize = True
-        Me.Label88.Location = New System.Drawing.Point(868, 102)
+        Me.Label88.Location = New System.Drawing.Point(940, 102)
         Me.Label88.Name = "Label88"
         Me.Label88.Size = New System.Drawing.Size(24, 17)
         Me.Label88.TabIndex = 40
@@ -4725,7 +4726,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox89
         '
-        Me.TextBox89.Location = New System.Drawing.Point(1041, 102)
+        Me.TextBox89.Location = New System.Drawing.Point(1113, 102)
         Me.TextBox89.Name = "TextBox89"
         Me.TextBox89.Size = New System.Drawing.Size(100, 20)
         Me.TextBox89.TabIndex = 43
@@ -4733,7 +4734,7 @@ Partial Class Resumen_Asunto
         'Label89
         '
         Me.Label89.AutoSize = True
-        Me.Label89.Location = New System.Drawing.Point(1004, 102)
+        Me.Label89.Location = New System.Drawing.Point(1076, 102)
         Me.Label89.Name = "Label89"
         Me.Label89.Size = New System.Drawing.Size(31, 17)
         Me.Label89.TabIndex = 42
@@ -4741,14 +4742,14 @@ Partial Class Resumen_Asunto
         '
         'TextBox90
         '
-        Me.TextBox90.Location = New System.Drawing.Point(1219, 102)
+        Me.TextBox90.Location = New System.Drawing.Point(80, 128)
         Me.TextBox90.Name = "TextBox90"
         Me.TextBox90.Size = New System.Drawing.Size(100, 20)
         Me.TextBox90.TabIndex = 45
         '
         'TextBox91
         '
-        Me.TextBox91.Location = New System.Drawing.Point(8, 128)
+        Me.TextBox91.Location = New System.Drawing.Point(186, 128)
         Me.TextBox91.Name = "TextBox91"
         Me.TextBox91.Size = New System.Drawing.Size(100, 20)
         Me.TextBox91.TabIndex = 46
@@ -4756,7 +4757,7 @@ Partial Class Resumen_Asunto
         'Label90
         '
         Me.Label90.AutoSize = True
-        Me.Label90.Location = New System.Drawing.Point(1147, 102)
+        Me.Label90.Location = New System.Drawing.Point(8, 128)
         Me.Label90.Name = "Label90"
         Me.Label90.Size = New System.Drawing.Size(66, 17)
         Me.Label90.TabIndex = 44
@@ -5040,7 +5041,7 @@ Partial Class Resumen_Asunto
         '
         'Button28
         '
-        Me.Button28.Location = New System.Drawing.Point(625, 40)
+        Me.Button28.Location = New System.Drawing.Point(655, 40)
         Me.Button28.Name = "Button28"
         Me.Button28.Size = New System.Drawing.Size(167, 25)
         Me.Button28.TabIndex = 12
@@ -5058,7 +5059,7 @@ Partial Class Resumen_Asunto
         '
         'Button29
         '
-        Me.Button29.Location = New System.Drawing.Point(1077, 40)
+        Me.Button29.Location = New System.Drawing.Point(1107, 40)
         Me.Button29.Name = "Button29"
         Me.Button29.Size = New System.Drawing.Size(153, 25)
         Me.Button29.TabIndex = 15
@@ -5068,7 +5069,7 @@ Partial Class Resumen_Asunto
         'Label97
         '
         Me.Label97.AutoSize = True
-        Me.Label97.Location = New System.Drawing.Point(798, 40)
+        Me.Label97.Location = New System.Drawing.Point(828, 40)
         Me.Label97.Name = "Label97"
         Me.Label97.Size = New System.Drawing.Size(87, 17)
         Me.Label97.TabIndex = 13
@@ -5076,7 +5077,7 @@ Partial Class Resumen_Asunto
         '
         'ComboBox5
         '
-        Me.ComboBox5.Location = New System.Drawing.Point(891, 40)
+        Me.ComboBox5.Location = New System.Drawing.Point(921, 40)
         Me.ComboBox5.Name = "ComboBox5"
         Me.ComboBox5.Size = New System.Drawing.Size(180, 21)
         Me.ComboBox5.TabIndex = 14
@@ -5133,15 +5134,15 @@ Partial Class Resumen_Asunto
         Me.SplitContainer1.Panel2.Controls.Add(Me.DataGridView20)
         Me.SplitContainer1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.SplitContainer1.Orientation = System.Windows.Forms.Orientation.Horizontal
-        Me.SplitContainer1.Location = New System.Drawing.Point(8, 117)
+        Me.SplitContainer1.Location = New System.Drawing.Point(8, 115)
         Me.SplitContainer1.Name = "SplitContainer1"
-        Me.SplitContainer1.Size = New System.Drawing.Size(1330, 609)
-        Me.SplitContainer1.SplitterDistance = 304
+        Me.SplitContainer1.Size = New System.Drawing.Size(1330, 611)
+        Me.SplitContainer1.SplitterDistance = 305
         Me.SplitContainer1.TabIndex = 27
         '
         'Panel39
         '
-        Me.Panel39.Location = New System.Drawing.Point(8, 81)
+        Me.Panel39.Location = New System.Drawing.Point(356, 81)
         Me.Panel39.Name = "Panel39"
         Me.Panel39.Size = New System.Drawing.Size(110, 26)
         Me.Panel39.TabIndex = 23
@@ -5150,7 +5151,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel36.Controls.Add(Me.TextBox106)
         Me.Panel36.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel36.Location = New System.Drawing.Point(916, 47)
+        Me.Panel36.Location = New System.Drawing.Point(432, 47)
         Me.Panel36.Name = "Panel36"
         Me.Panel36.Size = New System.Drawing.Size(110, 28)
         Me.Panel36.TabIndex = 20
@@ -5164,21 +5165,21 @@ Partial Class Resumen_Asunto
         '
         'Panel40
         '
-        Me.Panel40.Location = New System.Drawing.Point(124, 81)
+        Me.Panel40.Location = New System.Drawing.Point(472, 81)
         Me.Panel40.Name = "Panel40"
         Me.Panel40.Size = New System.Drawing.Size(110, 26)
         Me.Panel40.TabIndex = 24
         '
         'Panel41
         '
-        Me.Panel41.Location = New System.Drawing.Point(240, 81)
+        Me.Panel41.Location = New System.Drawing.Point(588, 81)
         Me.Panel41.Name = "Panel41"
         Me.Panel41.Size = New System.Drawing.Size(110, 26)
         Me.Panel41.TabIndex = 25
         '
         'Panel33
         '
-        Me.Panel33.Location = New System.Drawing.Point(568, 47)
+        Me.Panel33.Location = New System.Drawing.Point(1012, 47)
         Me.Panel33.Name = "Panel33"
         Me.Panel33.Size = New System.Drawing.Size(110, 26)
         Me.Panel33.TabIndex = 17
@@ -5194,35 +5195,35 @@ Partial Class Resumen_Asunto
         '
         'Panel34
         '
-        Me.Panel34.Location = New System.Drawing.Point(684, 47)
+        Me.Panel34.Location = New System.Drawing.Point(1128, 47)
         Me.Panel34.Name = "Panel34"
         Me.Panel34.Size = New System.Drawing.Size(110, 26)
         Me.Panel34.TabIndex = 18
         '
         'Panel35
         '
-        Me.Panel35.Location = New System.Drawing.Point(800, 47)
+        Me.Panel35.Location = New System.Drawing.Point(8, 81)
         Me.Panel35.Name = "Panel35"
         Me.Panel35.Size = New System.Drawing.Size(110, 26)
         Me.Panel35.TabIndex = 19
         '
         'Panel32
         '
-        Me.Panel32.Location = New System.Drawing.Point(452, 47)
+        Me.Panel32.Location = New System.Drawing.Point(896, 47)
         Me.Panel32.Name = "Panel32"
         Me.Panel32.Size = New System.Drawing.Size(110, 26)
         Me.Panel32.TabIndex = 16
         '
         'Panel31
         '
-        Me.Panel31.Location = New System.Drawing.Point(336, 47)
+        Me.Panel31.Location = New System.Drawing.Point(780, 47)
         Me.Panel31.Name = "Panel31"
         Me.Panel31.Size = New System.Drawing.Size(110, 26)
         Me.Panel31.TabIndex = 15
         '
         'Button36
         '
-        Me.Button36.Location = New System.Drawing.Point(1050, 8)
+        Me.Button36.Location = New System.Drawing.Point(1217, 8)
         Me.Button36.Name = "Button36"
         Me.Button36.Size = New System.Drawing.Size(76, 25)
         Me.Button36.TabIndex = 9
@@ -5231,7 +5232,7 @@ Partial Class Resumen_Asunto
         '
         'Panel30
         '
-        Me.Panel30.Location = New System.Drawing.Point(220, 47)
+        Me.Panel30.Location = New System.Drawing.Point(664, 47)
         Me.Panel30.Name = "Panel30"
         Me.Panel30.Size = New System.Drawing.Size(110, 26)
         Me.Panel30.TabIndex = 14
@@ -5242,14 +5243,13 @@ Partial Class Resumen_Asunto
         Me.DataGridView18.AllowUserToAddRows = False
         Me.DataGridView18.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView18.Name = "DataGridView18"
-        Me.DataGridView18.Size = New System.Drawing.Size(1330, 304)
         Me.DataGridView18.TabIndex = 0
         '
         'Panel42
         '
         Me.Panel42.Controls.Add(Me.TextBox108)
         Me.Panel42.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel42.Location = New System.Drawing.Point(356, 81)
+        Me.Panel42.Location = New System.Drawing.Point(548, 47)
         Me.Panel42.Name = "Panel42"
         Me.Panel42.Size = New System.Drawing.Size(110, 28)
         Me.Panel42.TabIndex = 26
@@ -5267,7 +5267,7 @@ Partial Class Resumen_Asunto
         Me.DataGridView19.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView19.Location = New System.Drawing.Point(8, 8)
         Me.DataGridView19.Name = "DataGridView19"
-        Me.DataGridView19.Size = New System.Drawing.Size(654, 285)
+        Me.DataGridView19.Size = New System.Drawing.Size(654, 286)
         Me.DataGridView19.TabIndex = 0
         Me.DataGridView19.Visible = False
         '
@@ -5291,7 +5291,7 @@ Partial Class Resumen_Asunto
         '
         'Panel37
         '
-        Me.Panel37.Location = New System.Drawing.Point(1032, 47)
+        Me.Panel37.Location = New System.Drawing.Point(124, 81)
         Me.Panel37.Name = "Panel37"
         Me.Panel37.Size = New System.Drawing.Size(110, 26)
         Me.Panel37.TabIndex = 21
@@ -5306,14 +5306,14 @@ Partial Class Resumen_Asunto
         '
         'Panel38
         '
-        Me.Panel38.Location = New System.Drawing.Point(1148, 47)
+        Me.Panel38.Location = New System.Drawing.Point(240, 81)
         Me.Panel38.Name = "Panel38"
         Me.Panel38.Size = New System.Drawing.Size(110, 26)
         Me.Panel38.TabIndex = 22
         '
         'Button33
         '
-        Me.Button33.Location = New System.Drawing.Point(844, 8)
+        Me.Button33.Location = New System.Drawing.Point(1011, 8)
         Me.Button33.Name = "Button33"
         Me.Button33.Size = New System.Drawing.Size(118, 25)
         Me.Button33.TabIndex = 7
@@ -5326,41 +5326,41 @@ Partial Class Resumen_Asunto
         Me.DataGridView20.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView20.Location = New System.Drawing.Point(668, 8)
         Me.DataGridView20.Name = "DataGridView20"
-        Me.DataGridView20.Size = New System.Drawing.Size(654, 285)
+        Me.DataGridView20.Size = New System.Drawing.Size(654, 286)
         Me.DataGridView20.TabIndex = 1
         Me.DataGridView20.Visible = False
         '
         'TextBox107
         '
-        Me.TextBox107.Location = New System.Drawing.Point(1132, 8)
+        Me.TextBox107.Location = New System.Drawing.Point(8, 47)
         Me.TextBox107.Name = "TextBox107"
         Me.TextBox107.Size = New System.Drawing.Size(100, 20)
         Me.TextBox107.TabIndex = 10
         '
         'TextBox110
         '
-        Me.TextBox110.Location = New System.Drawing.Point(8, 47)
+        Me.TextBox110.Location = New System.Drawing.Point(220, 47)
         Me.TextBox110.Name = "TextBox110"
         Me.TextBox110.Size = New System.Drawing.Size(100, 20)
         Me.TextBox110.TabIndex = 12
         '
         'TextBox109
         '
-        Me.TextBox109.Location = New System.Drawing.Point(1238, 8)
+        Me.TextBox109.Location = New System.Drawing.Point(114, 47)
         Me.TextBox109.Name = "TextBox109"
         Me.TextBox109.Size = New System.Drawing.Size(100, 20)
         Me.TextBox109.TabIndex = 11
         '
         'TextBox111
         '
-        Me.TextBox111.Location = New System.Drawing.Point(114, 47)
+        Me.TextBox111.Location = New System.Drawing.Point(326, 47)
         Me.TextBox111.Name = "TextBox111"
         Me.TextBox111.Size = New System.Drawing.Size(100, 20)
         Me.TextBox111.TabIndex = 13
         '
         'Button34
         '
-        Me.Button34.Location = New System.Drawing.Point(968, 8)
+        Me.Button34.Location = New System.Drawing.Point(1135, 8)
         Me.Button34.Name = "Button34"
         Me.Button34.Size = New System.Drawing.Size(76, 25)
         Me.Button34.TabIndex = 8
@@ -5641,7 +5641,7 @@ Partial Class Resumen_Asunto
         '
         'Panel126
         '
-        Me.Panel126.Location = New System.Drawing.Point(1132, 8)
+        Me.Panel126.Location = New System.Drawing.Point(1042, 442)
         Me.Panel126.Name = "Panel126"
         Me.Panel126.Size = New System.Drawing.Size(110, 26)
         Me.Panel126.TabIndex = 11
@@ -5650,7 +5650,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel138.Controls.Add(Me.TextBox183)
         Me.Panel138.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel138.Location = New System.Drawing.Point(8, 40)
+        Me.Panel138.Location = New System.Drawing.Point(1132, 8)
         Me.Panel138.Name = "Panel138"
         Me.Panel138.Size = New System.Drawing.Size(110, 28)
         Me.Panel138.TabIndex = 12
@@ -5664,7 +5664,7 @@ Partial Class Resumen_Asunto
         '
         'Panel142
         '
-        Me.Panel142.Location = New System.Drawing.Point(124, 40)
+        Me.Panel142.Location = New System.Drawing.Point(1158, 442)
         Me.Panel142.Name = "Panel142"
         Me.Panel142.Size = New System.Drawing.Size(110, 26)
         Me.Panel142.TabIndex = 13
@@ -5673,7 +5673,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel133.Controls.Add(Me.TextBox180)
         Me.Panel133.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel133.Location = New System.Drawing.Point(240, 40)
+        Me.Panel133.Location = New System.Drawing.Point(8, 42)
         Me.Panel133.Name = "Panel133"
         Me.Panel133.Size = New System.Drawing.Size(110, 28)
         Me.Panel133.TabIndex = 14
@@ -5687,7 +5687,7 @@ Partial Class Resumen_Asunto
         '
         'Panel136
         '
-        Me.Panel136.Location = New System.Drawing.Point(356, 40)
+        Me.Panel136.Location = New System.Drawing.Point(8, 476)
         Me.Panel136.Name = "Panel136"
         Me.Panel136.Size = New System.Drawing.Size(110, 26)
         Me.Panel136.TabIndex = 15
@@ -5696,7 +5696,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel139.Controls.Add(Me.TextBox181)
         Me.Panel139.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel139.Location = New System.Drawing.Point(472, 40)
+        Me.Panel139.Location = New System.Drawing.Point(124, 42)
         Me.Panel139.Name = "Panel139"
         Me.Panel139.Size = New System.Drawing.Size(110, 28)
         Me.Panel139.TabIndex = 16
@@ -5710,7 +5710,7 @@ Partial Class Resumen_Asunto
         '
         'Panel140
         '
-        Me.Panel140.Location = New System.Drawing.Point(588, 40)
+        Me.Panel140.Location = New System.Drawing.Point(124, 476)
         Me.Panel140.Name = "Panel140"
         Me.Panel140.Size = New System.Drawing.Size(110, 26)
         Me.Panel140.TabIndex = 17
@@ -5719,7 +5719,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel141.Controls.Add(Me.TextBox182)
         Me.Panel141.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel141.Location = New System.Drawing.Point(704, 40)
+        Me.Panel141.Location = New System.Drawing.Point(240, 42)
         Me.Panel141.Name = "Panel141"
         Me.Panel141.Size = New System.Drawing.Size(110, 28)
         Me.Panel141.TabIndex = 18
@@ -5735,7 +5735,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel143.Controls.Add(Me.TextBox184)
         Me.Panel143.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel143.Location = New System.Drawing.Point(820, 40)
+        Me.Panel143.Location = New System.Drawing.Point(356, 42)
         Me.Panel143.Name = "Panel143"
         Me.Panel143.Size = New System.Drawing.Size(110, 28)
         Me.Panel143.TabIndex = 19
@@ -5749,21 +5749,21 @@ Partial Class Resumen_Asunto
         '
         'Panel144
         '
-        Me.Panel144.Location = New System.Drawing.Point(936, 40)
+        Me.Panel144.Location = New System.Drawing.Point(240, 476)
         Me.Panel144.Name = "Panel144"
         Me.Panel144.Size = New System.Drawing.Size(110, 26)
         Me.Panel144.TabIndex = 20
         '
         'Panel145
         '
-        Me.Panel145.Location = New System.Drawing.Point(1052, 40)
+        Me.Panel145.Location = New System.Drawing.Point(356, 476)
         Me.Panel145.Name = "Panel145"
         Me.Panel145.Size = New System.Drawing.Size(110, 26)
         Me.Panel145.TabIndex = 21
         '
         'Panel106
         '
-        Me.Panel106.Location = New System.Drawing.Point(1168, 40)
+        Me.Panel106.Location = New System.Drawing.Point(472, 476)
         Me.Panel106.Name = "Panel106"
         Me.Panel106.Size = New System.Drawing.Size(110, 26)
         Me.Panel106.TabIndex = 22
@@ -5772,7 +5772,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel107.Controls.Add(Me.TextBox169)
         Me.Panel107.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel107.Location = New System.Drawing.Point(8, 74)
+        Me.Panel107.Location = New System.Drawing.Point(472, 42)
         Me.Panel107.Name = "Panel107"
         Me.Panel107.Size = New System.Drawing.Size(110, 28)
         Me.Panel107.TabIndex = 23
@@ -5786,14 +5786,14 @@ Partial Class Resumen_Asunto
         '
         'Panel108
         '
-        Me.Panel108.Location = New System.Drawing.Point(124, 74)
+        Me.Panel108.Location = New System.Drawing.Point(588, 476)
         Me.Panel108.Name = "Panel108"
         Me.Panel108.Size = New System.Drawing.Size(110, 26)
         Me.Panel108.TabIndex = 24
         '
         'Panel121
         '
-        Me.Panel121.Location = New System.Drawing.Point(240, 74)
+        Me.Panel121.Location = New System.Drawing.Point(704, 476)
         Me.Panel121.Name = "Panel121"
         Me.Panel121.Size = New System.Drawing.Size(110, 26)
         Me.Panel121.TabIndex = 25
@@ -5802,7 +5802,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel127.Controls.Add(Me.TextBox172)
         Me.Panel127.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel127.Location = New System.Drawing.Point(356, 74)
+        Me.Panel127.Location = New System.Drawing.Point(588, 42)
         Me.Panel127.Name = "Panel127"
         Me.Panel127.Size = New System.Drawing.Size(110, 28)
         Me.Panel127.TabIndex = 26
@@ -5816,7 +5816,7 @@ Partial Class Resumen_Asunto
         '
         'Panel128
         '
-        Me.Panel128.Location = New System.Drawing.Point(472, 74)
+        Me.Panel128.Location = New System.Drawing.Point(820, 476)
         Me.Panel128.Name = "Panel128"
         Me.Panel128.Size = New System.Drawing.Size(110, 26)
         Me.Panel128.TabIndex = 27
@@ -5825,7 +5825,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel129.Controls.Add(Me.TextBox177)
         Me.Panel129.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel129.Location = New System.Drawing.Point(588, 74)
+        Me.Panel129.Location = New System.Drawing.Point(704, 42)
         Me.Panel129.Name = "Panel129"
         Me.Panel129.Size = New System.Drawing.Size(110, 28)
         Me.Panel129.TabIndex = 28
@@ -5839,21 +5839,21 @@ Partial Class Resumen_Asunto
         '
         'Panel130
         '
-        Me.Panel130.Location = New System.Drawing.Point(704, 74)
+        Me.Panel130.Location = New System.Drawing.Point(936, 476)
         Me.Panel130.Name = "Panel130"
         Me.Panel130.Size = New System.Drawing.Size(110, 26)
         Me.Panel130.TabIndex = 29
         '
         'Panel131
         '
-        Me.Panel131.Location = New System.Drawing.Point(820, 74)
+        Me.Panel131.Location = New System.Drawing.Point(1052, 476)
         Me.Panel131.Name = "Panel131"
         Me.Panel131.Size = New System.Drawing.Size(110, 26)
         Me.Panel131.TabIndex = 30
         '
         'Panel132
         '
-        Me.Panel132.Location = New System.Drawing.Point(936, 74)
+        Me.Panel132.Location = New System.Drawing.Point(1168, 476)
         Me.Panel132.Name = "Panel132"
         Me.Panel132.Size = New System.Drawing.Size(110, 26)
         Me.Panel132.TabIndex = 31
@@ -5862,7 +5862,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel134.Controls.Add(Me.TextBox178)
         Me.Panel134.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel134.Location = New System.Drawing.Point(1052, 74)
+        Me.Panel134.Location = New System.Drawing.Point(820, 42)
         Me.Panel134.Name = "Panel134"
         Me.Panel134.Size = New System.Drawing.Size(110, 28)
         Me.Panel134.TabIndex = 32
@@ -5876,7 +5876,7 @@ Partial Class Resumen_Asunto
         '
         'Panel135
         '
-        Me.Panel135.Location = New System.Drawing.Point(1168, 74)
+        Me.Panel135.Location = New System.Drawing.Point(8, 508)
         Me.Panel135.Name = "Panel135"
         Me.Panel135.Size = New System.Drawing.Size(110, 26)
         Me.Panel135.TabIndex = 33
@@ -5885,7 +5885,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel137.Controls.Add(Me.TextBox179)
         Me.Panel137.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel137.Location = New System.Drawing.Point(8, 108)
+        Me.Panel137.Location = New System.Drawing.Point(936, 42)
         Me.Panel137.Name = "Panel137"
         Me.Panel137.Size = New System.Drawing.Size(110, 28)
         Me.Panel137.TabIndex = 34
@@ -5899,7 +5899,7 @@ Partial Class Resumen_Asunto
         '
         'Panel105
         '
-        Me.Panel105.Location = New System.Drawing.Point(124, 108)
+        Me.Panel105.Location = New System.Drawing.Point(124, 508)
         Me.Panel105.Name = "Panel105"
         Me.Panel105.Size = New System.Drawing.Size(110, 26)
         Me.Panel105.TabIndex = 35
@@ -5908,7 +5908,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel122.Controls.Add(Me.TextBox176)
         Me.Panel122.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel122.Location = New System.Drawing.Point(240, 108)
+        Me.Panel122.Location = New System.Drawing.Point(1052, 42)
         Me.Panel122.Name = "Panel122"
         Me.Panel122.Size = New System.Drawing.Size(110, 28)
         Me.Panel122.TabIndex = 36
@@ -5922,21 +5922,21 @@ Partial Class Resumen_Asunto
         '
         'Panel123
         '
-        Me.Panel123.Location = New System.Drawing.Point(356, 108)
+        Me.Panel123.Location = New System.Drawing.Point(240, 508)
         Me.Panel123.Name = "Panel123"
         Me.Panel123.Size = New System.Drawing.Size(110, 26)
         Me.Panel123.TabIndex = 37
         '
         'Panel124
         '
-        Me.Panel124.Location = New System.Drawing.Point(472, 108)
+        Me.Panel124.Location = New System.Drawing.Point(356, 508)
         Me.Panel124.Name = "Panel124"
         Me.Panel124.Size = New System.Drawing.Size(110, 26)
         Me.Panel124.TabIndex = 38
         '
         'Panel125
         '
-        Me.Panel125.Location = New System.Drawing.Point(588, 108)
+        Me.Panel125.Location = New System.Drawing.Point(472, 508)
         Me.Panel125.Name = "Panel125"
         Me.Panel125.Size = New System.Drawing.Size(110, 26)
         Me.Panel125.TabIndex = 39
@@ -5945,7 +5945,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel109.Controls.Add(Me.TextBox170)
         Me.Panel109.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel109.Location = New System.Drawing.Point(704, 108)
+        Me.Panel109.Location = New System.Drawing.Point(1168, 42)
         Me.Panel109.Name = "Panel109"
         Me.Panel109.Size = New System.Drawing.Size(110, 28)
         Me.Panel109.TabIndex = 40
@@ -5959,7 +5959,7 @@ Partial Class Resumen_Asunto
         '
         'Panel110
         '
-        Me.Panel110.Location = New System.Drawing.Point(820, 108)
+        Me.Panel110.Location = New System.Drawing.Point(588, 508)
         Me.Panel110.Name = "Panel110"
         Me.Panel110.Size = New System.Drawing.Size(110, 26)
         Me.Panel110.TabIndex = 41
@@ -5968,7 +5968,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel111.Controls.Add(Me.TextBox171)
         Me.Panel111.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel111.Location = New System.Drawing.Point(936, 108)
+        Me.Panel111.Location = New System.Drawing.Point(8, 76)
         Me.Panel111.Name = "Panel111"
         Me.Panel111.Size = New System.Drawing.Size(110, 28)
         Me.Panel111.TabIndex = 42
@@ -5982,63 +5982,63 @@ Partial Class Resumen_Asunto
         '
         'Panel112
         '
-        Me.Panel112.Location = New System.Drawing.Point(1052, 108)
+        Me.Panel112.Location = New System.Drawing.Point(704, 508)
         Me.Panel112.Name = "Panel112"
         Me.Panel112.Size = New System.Drawing.Size(110, 26)
         Me.Panel112.TabIndex = 43
         '
         'Panel113
         '
-        Me.Panel113.Location = New System.Drawing.Point(1168, 108)
+        Me.Panel113.Location = New System.Drawing.Point(820, 508)
         Me.Panel113.Name = "Panel113"
         Me.Panel113.Size = New System.Drawing.Size(110, 26)
         Me.Panel113.TabIndex = 44
         '
         'Panel114
         '
-        Me.Panel114.Location = New System.Drawing.Point(8, 142)
+        Me.Panel114.Location = New System.Drawing.Point(936, 508)
         Me.Panel114.Name = "Panel114"
         Me.Panel114.Size = New System.Drawing.Size(110, 26)
         Me.Panel114.TabIndex = 45
         '
         'Panel115
         '
-        Me.Panel115.Location = New System.Drawing.Point(124, 142)
+        Me.Panel115.Location = New System.Drawing.Point(1052, 508)
         Me.Panel115.Name = "Panel115"
         Me.Panel115.Size = New System.Drawing.Size(110, 26)
         Me.Panel115.TabIndex = 46
         '
         'Panel117
         '
-        Me.Panel117.Location = New System.Drawing.Point(240, 142)
+        Me.Panel117.Location = New System.Drawing.Point(1168, 508)
         Me.Panel117.Name = "Panel117"
         Me.Panel117.Size = New System.Drawing.Size(110, 26)
         Me.Panel117.TabIndex = 47
         '
         'Panel118
         '
-        Me.Panel118.Location = New System.Drawing.Point(356, 142)
+        Me.Panel118.Location = New System.Drawing.Point(8, 540)
         Me.Panel118.Name = "Panel118"
         Me.Panel118.Size = New System.Drawing.Size(110, 26)
         Me.Panel118.TabIndex = 48
         '
         'Panel89
         '
-        Me.Panel89.Location = New System.Drawing.Point(472, 142)
+        Me.Panel89.Location = New System.Drawing.Point(124, 540)
         Me.Panel89.Name = "Panel89"
         Me.Panel89.Size = New System.Drawing.Size(110, 26)
         Me.Panel89.TabIndex = 49
         '
         'Panel102
         '
-        Me.Panel102.Location = New System.Drawing.Point(588, 142)
+        Me.Panel102.Location = New System.Drawing.Point(240, 540)
         Me.Panel102.Name = "Panel102"
         Me.Panel102.Size = New System.Drawing.Size(110, 26)
         Me.Panel102.TabIndex = 50
         '
         'Panel103
         '
-        Me.Panel103.Location = New System.Drawing.Point(704, 142)
+        Me.Panel103.Location = New System.Drawing.Point(356, 540)
         Me.Panel103.Name = "Panel103"
         Me.Panel103.Size = New System.Drawing.Size(110, 26)
         Me.Panel103.TabIndex = 51
@@ -6047,7 +6047,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel104.Controls.Add(Me.TextBox168)
         Me.Panel104.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel104.Location = New System.Drawing.Point(820, 142)
+        Me.Panel104.Location = New System.Drawing.Point(124, 76)
         Me.Panel104.Name = "Panel104"
         Me.Panel104.Size = New System.Drawing.Size(110, 28)
         Me.Panel104.TabIndex = 52
@@ -6063,7 +6063,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel99.Controls.Add(Me.TextBox162)
         Me.Panel99.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel99.Location = New System.Drawing.Point(936, 142)
+        Me.Panel99.Location = New System.Drawing.Point(240, 76)
         Me.Panel99.Name = "Panel99"
         Me.Panel99.Size = New System.Drawing.Size(110, 28)
         Me.Panel99.TabIndex = 53
@@ -6077,7 +6077,7 @@ Partial Class Resumen_Asunto
         '
         'Panel96
         '
-        Me.Panel96.Location = New System.Drawing.Point(1052, 142)
+        Me.Panel96.Location = New System.Drawing.Point(472, 540)
         Me.Panel96.Name = "Panel96"
         Me.Panel96.Size = New System.Drawing.Size(110, 26)
         Me.Panel96.TabIndex = 54
@@ -6086,7 +6086,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel100.Controls.Add(Me.TextBox163)
         Me.Panel100.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel100.Location = New System.Drawing.Point(1168, 142)
+        Me.Panel100.Location = New System.Drawing.Point(356, 76)
         Me.Panel100.Name = "Panel100"
         Me.Panel100.Size = New System.Drawing.Size(110, 28)
         Me.Panel100.TabIndex = 55
@@ -6100,7 +6100,7 @@ Partial Class Resumen_Asunto
         '
         'Panel93
         '
-        Me.Panel93.Location = New System.Drawing.Point(8, 176)
+        Me.Panel93.Location = New System.Drawing.Point(588, 540)
         Me.Panel93.Name = "Panel93"
         Me.Panel93.Size = New System.Drawing.Size(110, 26)
         Me.Panel93.TabIndex = 56
@@ -6109,7 +6109,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel101.Controls.Add(Me.TextBox164)
         Me.Panel101.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel101.Location = New System.Drawing.Point(124, 176)
+        Me.Panel101.Location = New System.Drawing.Point(472, 76)
         Me.Panel101.Name = "Panel101"
         Me.Panel101.Size = New System.Drawing.Size(110, 28)
         Me.Panel101.TabIndex = 57
@@ -6123,14 +6123,14 @@ Partial Class Resumen_Asunto
         '
         'Panel97
         '
-        Me.Panel97.Location = New System.Drawing.Point(240, 176)
+        Me.Panel97.Location = New System.Drawing.Point(704, 540)
         Me.Panel97.Name = "Panel97"
         Me.Panel97.Size = New System.Drawing.Size(110, 26)
         Me.Panel97.TabIndex = 58
         '
         'Panel90
         '
-        Me.Panel90.Location = New System.Drawing.Point(356, 176)
+        Me.Panel90.Location = New System.Drawing.Point(820, 540)
         Me.Panel90.Name = "Panel90"
         Me.Panel90.Size = New System.Drawing.Size(110, 26)
         Me.Panel90.TabIndex = 59
@@ -6139,7 +6139,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel98.Controls.Add(Me.TextBox165)
         Me.Panel98.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel98.Location = New System.Drawing.Point(472, 176)
+        Me.Panel98.Location = New System.Drawing.Point(588, 76)
         Me.Panel98.Name = "Panel98"
         Me.Panel98.Size = New System.Drawing.Size(110, 28)
         Me.Panel98.TabIndex = 60
@@ -6153,14 +6153,14 @@ Partial Class Resumen_Asunto
         '
         'Panel94
         '
-        Me.Panel94.Location = New System.Drawing.Point(588, 176)
+        Me.Panel94.Location = New System.Drawing.Point(936, 540)
         Me.Panel94.Name = "Panel94"
         Me.Panel94.Size = New System.Drawing.Size(110, 26)
         Me.Panel94.TabIndex = 61
         '
         'Panel91
         '
-        Me.Panel91.Location = New System.Drawing.Point(704, 176)
+        Me.Panel91.Location = New System.Drawing.Point(1052, 540)
         Me.Panel91.Name = "Panel91"
         Me.Panel91.Size = New System.Drawing.Size(110, 26)
         Me.Panel91.TabIndex = 62
@@ -6169,7 +6169,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel95.Controls.Add(Me.TextBox166)
         Me.Panel95.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel95.Location = New System.Drawing.Point(820, 176)
+        Me.Panel95.Location = New System.Drawing.Point(704, 76)
         Me.Panel95.Name = "Panel95"
         Me.Panel95.Size = New System.Drawing.Size(110, 28)
         Me.Panel95.TabIndex = 63
@@ -6185,7 +6185,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel92.Controls.Add(Me.TextBox167)
         Me.Panel92.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel92.Location = New System.Drawing.Point(936, 176)
+        Me.Panel92.Location = New System.Drawing.Point(820, 76)
         Me.Panel92.Name = "Panel92"
         Me.Panel92.Size = New System.Drawing.Size(110, 28)
         Me.Panel92.TabIndex = 64
@@ -6199,7 +6199,7 @@ Partial Class Resumen_Asunto
         '
         'Panel43
         '
-        Me.Panel43.Location = New System.Drawing.Point(1052, 176)
+        Me.Panel43.Location = New System.Drawing.Point(1168, 540)
         Me.Panel43.Name = "Panel43"
         Me.Panel43.Size = New System.Drawing.Size(110, 26)
         Me.Panel43.TabIndex = 65
@@ -6208,7 +6208,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel149.Controls.Add(Me.TextBox115)
         Me.Panel149.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel149.Location = New System.Drawing.Point(1168, 176)
+        Me.Panel149.Location = New System.Drawing.Point(936, 76)
         Me.Panel149.Name = "Panel149"
         Me.Panel149.Size = New System.Drawing.Size(110, 28)
         Me.Panel149.TabIndex = 66
@@ -6224,7 +6224,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel146.Controls.Add(Me.TextBox114)
         Me.Panel146.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel146.Location = New System.Drawing.Point(8, 210)
+        Me.Panel146.Location = New System.Drawing.Point(1052, 76)
         Me.Panel146.Name = "Panel146"
         Me.Panel146.Size = New System.Drawing.Size(110, 28)
         Me.Panel146.TabIndex = 67
@@ -6238,7 +6238,7 @@ Partial Class Resumen_Asunto
         '
         'Panel80
         '
-        Me.Panel80.Location = New System.Drawing.Point(124, 210)
+        Me.Panel80.Location = New System.Drawing.Point(8, 572)
         Me.Panel80.Name = "Panel80"
         Me.Panel80.Size = New System.Drawing.Size(110, 26)
         Me.Panel80.TabIndex = 68
@@ -6247,7 +6247,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel147.Controls.Add(Me.TextBox112)
         Me.Panel147.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel147.Location = New System.Drawing.Point(240, 210)
+        Me.Panel147.Location = New System.Drawing.Point(1168, 76)
         Me.Panel147.Name = "Panel147"
         Me.Panel147.Size = New System.Drawing.Size(110, 28)
         Me.Panel147.TabIndex = 69
@@ -6263,7 +6263,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel81.Controls.Add(Me.TextBox147)
         Me.Panel81.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel81.Location = New System.Drawing.Point(356, 210)
+        Me.Panel81.Location = New System.Drawing.Point(8, 110)
         Me.Panel81.Name = "Panel81"
         Me.Panel81.Size = New System.Drawing.Size(110, 28)
         Me.Panel81.TabIndex = 70
@@ -6279,7 +6279,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel148.Controls.Add(Me.TextBox113)
         Me.Panel148.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel148.Location = New System.Drawing.Point(472, 210)
+        Me.Panel148.Location = New System.Drawing.Point(124, 110)
         Me.Panel148.Name = "Panel148"
         Me.Panel148.Size = New System.Drawing.Size(110, 28)
         Me.Panel148.TabIndex = 71
@@ -6295,7 +6295,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel82.Controls.Add(Me.TextBox161)
         Me.Panel82.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel82.Location = New System.Drawing.Point(588, 210)
+        Me.Panel82.Location = New System.Drawing.Point(240, 110)
         Me.Panel82.Name = "Panel82"
         Me.Panel82.Size = New System.Drawing.Size(110, 28)
         Me.Panel82.TabIndex = 72
@@ -6309,14 +6309,14 @@ Partial Class Resumen_Asunto
         '
         'Panel83
         '
-        Me.Panel83.Location = New System.Drawing.Point(704, 210)
+        Me.Panel83.Location = New System.Drawing.Point(124, 572)
         Me.Panel83.Name = "Panel83"
         Me.Panel83.Size = New System.Drawing.Size(110, 26)
         Me.Panel83.TabIndex = 73
         '
         'Panel84
         '
-        Me.Panel84.Location = New System.Drawing.Point(820, 210)
+        Me.Panel84.Location = New System.Drawing.Point(240, 572)
         Me.Panel84.Name = "Panel84"
         Me.Panel84.Size = New System.Drawing.Size(110, 26)
         Me.Panel84.TabIndex = 74
@@ -6325,7 +6325,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel85.Controls.Add(Me.TextBox146)
         Me.Panel85.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel85.Location = New System.Drawing.Point(936, 210)
+        Me.Panel85.Location = New System.Drawing.Point(356, 110)
         Me.Panel85.Name = "Panel85"
         Me.Panel85.Size = New System.Drawing.Size(110, 28)
         Me.Panel85.TabIndex = 75
@@ -6341,7 +6341,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel86.Controls.Add(Me.TextBox145)
         Me.Panel86.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel86.Location = New System.Drawing.Point(1052, 210)
+        Me.Panel86.Location = New System.Drawing.Point(472, 110)
         Me.Panel86.Name = "Panel86"
         Me.Panel86.Size = New System.Drawing.Size(110, 28)
         Me.Panel86.TabIndex = 76
@@ -6357,7 +6357,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel87.Controls.Add(Me.TextBox160)
         Me.Panel87.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel87.Location = New System.Drawing.Point(1168, 210)
+        Me.Panel87.Location = New System.Drawing.Point(588, 110)
         Me.Panel87.Name = "Panel87"
         Me.Panel87.Size = New System.Drawing.Size(110, 28)
         Me.Panel87.TabIndex = 77
@@ -6373,7 +6373,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel88.Controls.Add(Me.TextBox159)
         Me.Panel88.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel88.Location = New System.Drawing.Point(8, 244)
+        Me.Panel88.Location = New System.Drawing.Point(704, 110)
         Me.Panel88.Name = "Panel88"
         Me.Panel88.Size = New System.Drawing.Size(110, 28)
         Me.Panel88.TabIndex = 78
@@ -6387,7 +6387,7 @@ Partial Class Resumen_Asunto
         '
         'Panel71
         '
-        Me.Panel71.Location = New System.Drawing.Point(124, 244)
+        Me.Panel71.Location = New System.Drawing.Point(356, 572)
         Me.Panel71.Name = "Panel71"
         Me.Panel71.Size = New System.Drawing.Size(110, 26)
         Me.Panel71.TabIndex = 79
@@ -6396,7 +6396,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel72.Controls.Add(Me.TextBox144)
         Me.Panel72.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel72.Location = New System.Drawing.Point(240, 244)
+        Me.Panel72.Location = New System.Drawing.Point(820, 110)
         Me.Panel72.Name = "Panel72"
         Me.Panel72.Size = New System.Drawing.Size(110, 28)
         Me.Panel72.TabIndex = 80
@@ -6412,7 +6412,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel73.Controls.Add(Me.TextBox158)
         Me.Panel73.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel73.Location = New System.Drawing.Point(356, 244)
+        Me.Panel73.Location = New System.Drawing.Point(936, 110)
         Me.Panel73.Name = "Panel73"
         Me.Panel73.Size = New System.Drawing.Size(110, 28)
         Me.Panel73.TabIndex = 81
@@ -6426,14 +6426,14 @@ Partial Class Resumen_Asunto
         '
         'Panel74
         '
-        Me.Panel74.Location = New System.Drawing.Point(472, 244)
+        Me.Panel74.Location = New System.Drawing.Point(472, 572)
         Me.Panel74.Name = "Panel74"
         Me.Panel74.Size = New System.Drawing.Size(110, 26)
         Me.Panel74.TabIndex = 82
         '
         'Panel75
         '
-        Me.Panel75.Location = New System.Drawing.Point(588, 244)
+        Me.Panel75.Location = New System.Drawing.Point(588, 572)
         Me.Panel75.Name = "Panel75"
         Me.Panel75.Size = New System.Drawing.Size(110, 26)
         Me.Panel75.TabIndex = 83
@@ -6442,7 +6442,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel76.Controls.Add(Me.TextBox143)
         Me.Panel76.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel76.Location = New System.Drawing.Point(704, 244)
+        Me.Panel76.Location = New System.Drawing.Point(1052, 110)
         Me.Panel76.Name = "Panel76"
         Me.Panel76.Size = New System.Drawing.Size(110, 28)
         Me.Panel76.TabIndex = 84
@@ -6458,7 +6458,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel77.Controls.Add(Me.TextBox142)
         Me.Panel77.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel77.Location = New System.Drawing.Point(820, 244)
+        Me.Panel77.Location = New System.Drawing.Point(1168, 110)
         Me.Panel77.Name = "Panel77"
         Me.Panel77.Size = New System.Drawing.Size(110, 28)
         Me.Panel77.TabIndex = 85
@@ -6474,7 +6474,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel78.Controls.Add(Me.TextBox157)
         Me.Panel78.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel78.Location = New System.Drawing.Point(936, 244)
+        Me.Panel78.Location = New System.Drawing.Point(8, 144)
         Me.Panel78.Name = "Panel78"
         Me.Panel78.Size = New System.Drawing.Size(110, 28)
         Me.Panel78.TabIndex = 86
@@ -6490,7 +6490,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel79.Controls.Add(Me.TextBox156)
         Me.Panel79.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel79.Location = New System.Drawing.Point(1052, 244)
+        Me.Panel79.Location = New System.Drawing.Point(124, 144)
         Me.Panel79.Name = "Panel79"
         Me.Panel79.Size = New System.Drawing.Size(110, 28)
         Me.Panel79.TabIndex = 87
@@ -6504,7 +6504,7 @@ Partial Class Resumen_Asunto
         '
         'Panel62
         '
-        Me.Panel62.Location = New System.Drawing.Point(1168, 244)
+        Me.Panel62.Location = New System.Drawing.Point(704, 572)
         Me.Panel62.Name = "Panel62"
         Me.Panel62.Size = New System.Drawing.Size(110, 26)
         Me.Panel62.TabIndex = 88
@@ -6513,7 +6513,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel63.Controls.Add(Me.TextBox141)
         Me.Panel63.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel63.Location = New System.Drawing.Point(8, 278)
+        Me.Panel63.Location = New System.Drawing.Point(240, 144)
         Me.Panel63.Name = "Panel63"
         Me.Panel63.Size = New System.Drawing.Size(110, 28)
         Me.Panel63.TabIndex = 89
@@ -6529,7 +6529,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel64.Controls.Add(Me.TextBox155)
         Me.Panel64.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel64.Location = New System.Drawing.Point(124, 278)
+        Me.Panel64.Location = New System.Drawing.Point(356, 144)
         Me.Panel64.Name = "Panel64"
         Me.Panel64.Size = New System.Drawing.Size(110, 28)
         Me.Panel64.TabIndex = 90
@@ -6543,14 +6543,14 @@ Partial Class Resumen_Asunto
         '
         'Panel65
         '
-        Me.Panel65.Location = New System.Drawing.Point(240, 278)
+        Me.Panel65.Location = New System.Drawing.Point(820, 572)
         Me.Panel65.Name = "Panel65"
         Me.Panel65.Size = New System.Drawing.Size(110, 26)
         Me.Panel65.TabIndex = 91
         '
         'Panel66
         '
-        Me.Panel66.Location = New System.Drawing.Point(356, 278)
+        Me.Panel66.Location = New System.Drawing.Point(936, 572)
         Me.Panel66.Name = "Panel66"
         Me.Panel66.Size = New System.Drawing.Size(110, 26)
         Me.Panel66.TabIndex = 92
@@ -6559,7 +6559,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel67.Controls.Add(Me.TextBox140)
         Me.Panel67.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel67.Location = New System.Drawing.Point(472, 278)
+        Me.Panel67.Location = New System.Drawing.Point(472, 144)
         Me.Panel67.Name = "Panel67"
         Me.Panel67.Size = New System.Drawing.Size(110, 28)
         Me.Panel67.TabIndex = 93
@@ -6575,7 +6575,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel68.Controls.Add(Me.TextBox139)
         Me.Panel68.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel68.Location = New System.Drawing.Point(588, 278)
+        Me.Panel68.Location = New System.Drawing.Point(588, 144)
         Me.Panel68.Name = "Panel68"
         Me.Panel68.Size = New System.Drawing.Size(110, 28)
         Me.Panel68.TabIndex = 94
@@ -6591,7 +6591,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel69.Controls.Add(Me.TextBox154)
         Me.Panel69.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel69.Location = New System.Drawing.Point(704, 278)
+        Me.Panel69.Location = New System.Drawing.Point(704, 144)
         Me.Panel69.Name = "Panel69"
         Me.Panel69.Size = New System.Drawing.Size(110, 28)
         Me.Panel69.TabIndex = 95
@@ -6607,7 +6607,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel70.Controls.Add(Me.TextBox153)
         Me.Panel70.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel70.Location = New System.Drawing.Point(820, 278)
+        Me.Panel70.Location = New System.Drawing.Point(820, 144)
         Me.Panel70.Name = "Panel70"
         Me.Panel70.Size = New System.Drawing.Size(110, 28)
         Me.Panel70.TabIndex = 96
@@ -6621,14 +6621,14 @@ Partial Class Resumen_Asunto
         '
         'Panel53
         '
-        Me.Panel53.Location = New System.Drawing.Point(936, 278)
+        Me.Panel53.Location = New System.Drawing.Point(1052, 572)
         Me.Panel53.Name = "Panel53"
         Me.Panel53.Size = New System.Drawing.Size(110, 26)
         Me.Panel53.TabIndex = 97
         '
         'Panel50
         '
-        Me.Panel50.Location = New System.Drawing.Point(1052, 278)
+        Me.Panel50.Location = New System.Drawing.Point(1168, 572)
         Me.Panel50.Name = "Panel50"
         Me.Panel50.Size = New System.Drawing.Size(110, 26)
         Me.Panel50.TabIndex = 98
@@ -6637,7 +6637,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel54.Controls.Add(Me.TextBox138)
         Me.Panel54.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel54.Location = New System.Drawing.Point(1168, 278)
+        Me.Panel54.Location = New System.Drawing.Point(936, 144)
         Me.Panel54.Name = "Panel54"
         Me.Panel54.Size = New System.Drawing.Size(110, 28)
         Me.Panel54.TabIndex = 99
@@ -6653,7 +6653,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel51.Controls.Add(Me.TextBox130)
         Me.Panel51.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel51.Location = New System.Drawing.Point(8, 312)
+        Me.Panel51.Location = New System.Drawing.Point(1052, 144)
         Me.Panel51.Name = "Panel51"
         Me.Panel51.Size = New System.Drawing.Size(110, 28)
         Me.Panel51.TabIndex = 100
@@ -6669,7 +6669,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel55.Controls.Add(Me.TextBox152)
         Me.Panel55.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel55.Location = New System.Drawing.Point(124, 312)
+        Me.Panel55.Location = New System.Drawing.Point(1168, 144)
         Me.Panel55.Name = "Panel55"
         Me.Panel55.Size = New System.Drawing.Size(110, 28)
         Me.Panel55.TabIndex = 101
@@ -6685,7 +6685,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel52.Controls.Add(Me.TextBox149)
         Me.Panel52.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel52.Location = New System.Drawing.Point(240, 312)
+        Me.Panel52.Location = New System.Drawing.Point(8, 178)
         Me.Panel52.Name = "Panel52"
         Me.Panel52.Size = New System.Drawing.Size(110, 28)
         Me.Panel52.TabIndex = 102
@@ -6699,28 +6699,28 @@ Partial Class Resumen_Asunto
         '
         'Panel56
         '
-        Me.Panel56.Location = New System.Drawing.Point(356, 312)
+        Me.Panel56.Location = New System.Drawing.Point(8, 604)
         Me.Panel56.Name = "Panel56"
         Me.Panel56.Size = New System.Drawing.Size(110, 26)
         Me.Panel56.TabIndex = 103
         '
         'Panel47
         '
-        Me.Panel47.Location = New System.Drawing.Point(472, 312)
+        Me.Panel47.Location = New System.Drawing.Point(124, 604)
         Me.Panel47.Name = "Panel47"
         Me.Panel47.Size = New System.Drawing.Size(110, 26)
         Me.Panel47.TabIndex = 104
         '
         'Panel57
         '
-        Me.Panel57.Location = New System.Drawing.Point(588, 312)
+        Me.Panel57.Location = New System.Drawing.Point(240, 604)
         Me.Panel57.Name = "Panel57"
         Me.Panel57.Size = New System.Drawing.Size(110, 26)
         Me.Panel57.TabIndex = 105
         '
         'Panel46
         '
-        Me.Panel46.Location = New System.Drawing.Point(704, 312)
+        Me.Panel46.Location = New System.Drawing.Point(356, 604)
         Me.Panel46.Name = "Panel46"
         Me.Panel46.Size = New System.Drawing.Size(110, 26)
         Me.Panel46.TabIndex = 106
@@ -6729,7 +6729,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel58.Controls.Add(Me.TextBox132)
         Me.Panel58.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel58.Location = New System.Drawing.Point(820, 312)
+        Me.Panel58.Location = New System.Drawing.Point(124, 178)
         Me.Panel58.Name = "Panel58"
         Me.Panel58.Size = New System.Drawing.Size(110, 28)
         Me.Panel58.TabIndex = 107
@@ -6745,7 +6745,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel48.Controls.Add(Me.TextBox123)
         Me.Panel48.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel48.Location = New System.Drawing.Point(936, 312)
+        Me.Panel48.Location = New System.Drawing.Point(240, 178)
         Me.Panel48.Name = "Panel48"
         Me.Panel48.Size = New System.Drawing.Size(110, 28)
         Me.Panel48.TabIndex = 108
@@ -6761,7 +6761,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel59.Controls.Add(Me.TextBox131)
         Me.Panel59.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel59.Location = New System.Drawing.Point(1052, 312)
+        Me.Panel59.Location = New System.Drawing.Point(356, 178)
         Me.Panel59.Name = "Panel59"
         Me.Panel59.Size = New System.Drawing.Size(110, 28)
         Me.Panel59.TabIndex = 109
@@ -6777,7 +6777,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel45.Controls.Add(Me.TextBox121)
         Me.Panel45.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel45.Location = New System.Drawing.Point(1168, 312)
+        Me.Panel45.Location = New System.Drawing.Point(472, 178)
         Me.Panel45.Name = "Panel45"
         Me.Panel45.Size = New System.Drawing.Size(110, 28)
         Me.Panel45.TabIndex = 110
@@ -6793,7 +6793,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel60.Controls.Add(Me.TextBox151)
         Me.Panel60.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel60.Location = New System.Drawing.Point(8, 346)
+        Me.Panel60.Location = New System.Drawing.Point(588, 178)
         Me.Panel60.Name = "Panel60"
         Me.Panel60.Size = New System.Drawing.Size(110, 28)
         Me.Panel60.TabIndex = 111
@@ -6809,7 +6809,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel49.Controls.Add(Me.TextBox148)
         Me.Panel49.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel49.Location = New System.Drawing.Point(124, 346)
+        Me.Panel49.Location = New System.Drawing.Point(704, 178)
         Me.Panel49.Name = "Panel49"
         Me.Panel49.Size = New System.Drawing.Size(110, 28)
         Me.Panel49.TabIndex = 112
@@ -6825,7 +6825,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel61.Controls.Add(Me.TextBox150)
         Me.Panel61.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel61.Location = New System.Drawing.Point(240, 346)
+        Me.Panel61.Location = New System.Drawing.Point(820, 178)
         Me.Panel61.Name = "Panel61"
         Me.Panel61.Size = New System.Drawing.Size(110, 28)
         Me.Panel61.TabIndex = 113
@@ -6841,7 +6841,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel44.Controls.Add(Me.TextBox122)
         Me.Panel44.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel44.Location = New System.Drawing.Point(356, 346)
+        Me.Panel44.Location = New System.Drawing.Point(936, 178)
         Me.Panel44.Name = "Panel44"
         Me.Panel44.Size = New System.Drawing.Size(110, 28)
         Me.Panel44.TabIndex = 114
@@ -6855,7 +6855,7 @@ Partial Class Resumen_Asunto
         '
         'Panel150
         '
-        Me.Panel150.Location = New System.Drawing.Point(472, 346)
+        Me.Panel150.Location = New System.Drawing.Point(472, 604)
         Me.Panel150.Name = "Panel150"
         Me.Panel150.Size = New System.Drawing.Size(110, 26)
         Me.Panel150.TabIndex = 115
@@ -6864,7 +6864,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel151.Controls.Add(Me.TextBox116)
         Me.Panel151.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel151.Location = New System.Drawing.Point(588, 346)
+        Me.Panel151.Location = New System.Drawing.Point(1052, 178)
         Me.Panel151.Name = "Panel151"
         Me.Panel151.Size = New System.Drawing.Size(110, 28)
         Me.Panel151.TabIndex = 116
@@ -6887,7 +6887,7 @@ Partial Class Resumen_Asunto
         '
         'Panel152
         '
-        Me.Panel152.Location = New System.Drawing.Point(704, 346)
+        Me.Panel152.Location = New System.Drawing.Point(588, 604)
         Me.Panel152.Name = "Panel152"
         Me.Panel152.Size = New System.Drawing.Size(110, 26)
         Me.Panel152.TabIndex = 117
@@ -6896,7 +6896,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel153.Controls.Add(Me.TextBox117)
         Me.Panel153.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel153.Location = New System.Drawing.Point(820, 346)
+        Me.Panel153.Location = New System.Drawing.Point(1168, 178)
         Me.Panel153.Name = "Panel153"
         Me.Panel153.Size = New System.Drawing.Size(110, 28)
         Me.Panel153.TabIndex = 118
@@ -6910,154 +6910,154 @@ Partial Class Resumen_Asunto
         '
         'TextBox186
         '
-        Me.TextBox186.Location = New System.Drawing.Point(936, 346)
+        Me.TextBox186.Location = New System.Drawing.Point(8, 212)
         Me.TextBox186.Name = "TextBox186"
         Me.TextBox186.Size = New System.Drawing.Size(100, 20)
         Me.TextBox186.TabIndex = 119
         '
         'TextBox185
         '
-        Me.TextBox185.Location = New System.Drawing.Point(1042, 346)
+        Me.TextBox185.Location = New System.Drawing.Point(114, 212)
         Me.TextBox185.Name = "TextBox185"
         Me.TextBox185.Size = New System.Drawing.Size(100, 20)
         Me.TextBox185.TabIndex = 120
         '
         'TextBox137
         '
-        Me.TextBox137.Location = New System.Drawing.Point(1148, 346)
+        Me.TextBox137.Location = New System.Drawing.Point(220, 212)
         Me.TextBox137.Name = "TextBox137"
         Me.TextBox137.Size = New System.Drawing.Size(100, 20)
         Me.TextBox137.TabIndex = 121
         '
         'TextBox136
         '
-        Me.TextBox136.Location = New System.Drawing.Point(8, 380)
+        Me.TextBox136.Location = New System.Drawing.Point(326, 212)
         Me.TextBox136.Name = "TextBox136"
         Me.TextBox136.Size = New System.Drawing.Size(100, 20)
         Me.TextBox136.TabIndex = 122
         '
         'TextBox135
         '
-        Me.TextBox135.Location = New System.Drawing.Point(114, 380)
+        Me.TextBox135.Location = New System.Drawing.Point(432, 212)
         Me.TextBox135.Name = "TextBox135"
         Me.TextBox135.Size = New System.Drawing.Size(100, 20)
         Me.TextBox135.TabIndex = 123
         '
         'TextBox134
         '
-        Me.TextBox134.Location = New System.Drawing.Point(220, 380)
+        Me.TextBox134.Location = New System.Drawing.Point(538, 212)
         Me.TextBox134.Name = "TextBox134"
         Me.TextBox134.Size = New System.Drawing.Size(100, 20)
         Me.TextBox134.TabIndex = 124
         '
         'TextBox133
         '
-        Me.TextBox133.Location = New System.Drawing.Point(326, 380)
+        Me.TextBox133.Location = New System.Drawing.Point(644, 212)
         Me.TextBox133.Name = "TextBox133"
         Me.TextBox133.Size = New System.Drawing.Size(100, 20)
         Me.TextBox133.TabIndex = 125
         '
         'TextBox129
         '
-        Me.TextBox129.Location = New System.Drawing.Point(432, 380)
+        Me.TextBox129.Location = New System.Drawing.Point(750, 212)
         Me.TextBox129.Name = "TextBox129"
         Me.TextBox129.Size = New System.Drawing.Size(100, 20)
         Me.TextBox129.TabIndex = 126
         '
         'TextBox128
         '
-        Me.TextBox128.Location = New System.Drawing.Point(538, 380)
+        Me.TextBox128.Location = New System.Drawing.Point(856, 212)
         Me.TextBox128.Name = "TextBox128"
         Me.TextBox128.Size = New System.Drawing.Size(100, 20)
         Me.TextBox128.TabIndex = 127
         '
         'TextBox127
         '
-        Me.TextBox127.Location = New System.Drawing.Point(644, 380)
+        Me.TextBox127.Location = New System.Drawing.Point(962, 212)
         Me.TextBox127.Name = "TextBox127"
         Me.TextBox127.Size = New System.Drawing.Size(100, 20)
         Me.TextBox127.TabIndex = 128
         '
         'TextBox126
         '
-        Me.TextBox126.Location = New System.Drawing.Point(750, 380)
+        Me.TextBox126.Location = New System.Drawing.Point(1068, 212)
         Me.TextBox126.Name = "TextBox126"
         Me.TextBox126.Size = New System.Drawing.Size(100, 20)
         Me.TextBox126.TabIndex = 129
         '
         'TextBox120
         '
-        Me.TextBox120.Location = New System.Drawing.Point(856, 380)
+        Me.TextBox120.Location = New System.Drawing.Point(1174, 212)
         Me.TextBox120.Name = "TextBox120"
         Me.TextBox120.Size = New System.Drawing.Size(100, 20)
         Me.TextBox120.TabIndex = 130
         '
         'TextBox125
         '
-        Me.TextBox125.Location = New System.Drawing.Point(962, 380)
+        Me.TextBox125.Location = New System.Drawing.Point(8, 238)
         Me.TextBox125.Name = "TextBox125"
         Me.TextBox125.Size = New System.Drawing.Size(100, 20)
         Me.TextBox125.TabIndex = 131
         '
         'TextBox119
         '
-        Me.TextBox119.Location = New System.Drawing.Point(1068, 380)
+        Me.TextBox119.Location = New System.Drawing.Point(114, 238)
         Me.TextBox119.Name = "TextBox119"
         Me.TextBox119.Size = New System.Drawing.Size(100, 20)
         Me.TextBox119.TabIndex = 132
         '
         'TextBox124
         '
-        Me.TextBox124.Location = New System.Drawing.Point(1174, 380)
+        Me.TextBox124.Location = New System.Drawing.Point(220, 238)
         Me.TextBox124.Name = "TextBox124"
         Me.TextBox124.Size = New System.Drawing.Size(100, 20)
         Me.TextBox124.TabIndex = 133
         '
         'TextBox118
         '
-        Me.TextBox118.Location = New System.Drawing.Point(8, 406)
+        Me.TextBox118.Location = New System.Drawing.Point(326, 238)
         Me.TextBox118.Name = "TextBox118"
         Me.TextBox118.Size = New System.Drawing.Size(100, 20)
         Me.TextBox118.TabIndex = 134
         '
         'TextBox191
         '
-        Me.TextBox191.Location = New System.Drawing.Point(114, 406)
+        Me.TextBox191.Location = New System.Drawing.Point(432, 238)
         Me.TextBox191.Name = "TextBox191"
         Me.TextBox191.Size = New System.Drawing.Size(100, 20)
         Me.TextBox191.TabIndex = 135
         '
         'TextBox192
         '
-        Me.TextBox192.Location = New System.Drawing.Point(220, 406)
+        Me.TextBox192.Location = New System.Drawing.Point(538, 238)
         Me.TextBox192.Name = "TextBox192"
         Me.TextBox192.Size = New System.Drawing.Size(100, 20)
         Me.TextBox192.TabIndex = 136
         '
         'TextBox188
         '
-        Me.TextBox188.Location = New System.Drawing.Point(326, 406)
+        Me.TextBox188.Location = New System.Drawing.Point(644, 238)
         Me.TextBox188.Name = "TextBox188"
         Me.TextBox188.Size = New System.Drawing.Size(100, 20)
         Me.TextBox188.TabIndex = 137
         '
         'TextBox190
         '
-        Me.TextBox190.Location = New System.Drawing.Point(432, 406)
+        Me.TextBox190.Location = New System.Drawing.Point(750, 238)
         Me.TextBox190.Name = "TextBox190"
         Me.TextBox190.Size = New System.Drawing.Size(100, 20)
         Me.TextBox190.TabIndex = 138
         '
         'TextBox187
         '
-        Me.TextBox187.Location = New System.Drawing.Point(538, 406)
+        Me.TextBox187.Location = New System.Drawing.Point(856, 238)
         Me.TextBox187.Name = "TextBox187"
         Me.TextBox187.Size = New System.Drawing.Size(100, 20)
         Me.TextBox187.TabIndex = 139
         '
         'TextBox189
         '
-        Me.TextBox189.Location = New System.Drawing.Point(644, 406)
+        Me.TextBox189.Location = New System.Drawing.Point(962, 238)
         Me.TextBox189.Name = "TextBox189"
         Me.TextBox189.Size = New System.Drawing.Size(100, 20)
         Me.TextBox189.TabIndex = 140
@@ -7083,7 +7083,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel116.Controls.Add(Me.TextBox173)
         Me.Panel116.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel116.Location = New System.Drawing.Point(750, 406)
+        Me.Panel116.Location = New System.Drawing.Point(1068, 238)
         Me.Panel116.Name = "Panel116"
         Me.Panel116.Size = New System.Drawing.Size(110, 28)
         Me.Panel116.TabIndex = 141
@@ -7099,7 +7099,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel119.Controls.Add(Me.TextBox174)
         Me.Panel119.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel119.Location = New System.Drawing.Point(866, 406)
+        Me.Panel119.Location = New System.Drawing.Point(1184, 238)
         Me.Panel119.Name = "Panel119"
         Me.Panel119.Size = New System.Drawing.Size(110, 28)
         Me.Panel119.TabIndex = 142
@@ -7115,7 +7115,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel120.Controls.Add(Me.TextBox175)
         Me.Panel120.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel120.Location = New System.Drawing.Point(982, 406)
+        Me.Panel120.Location = New System.Drawing.Point(8, 272)
         Me.Panel120.Name = "Panel120"
         Me.Panel120.Size = New System.Drawing.Size(110, 28)
         Me.Panel120.TabIndex = 143
@@ -7129,154 +7129,154 @@ Partial Class Resumen_Asunto
         '
         'TextBox198
         '
-        Me.TextBox198.Location = New System.Drawing.Point(1098, 406)
+        Me.TextBox198.Location = New System.Drawing.Point(124, 272)
         Me.TextBox198.Name = "TextBox198"
         Me.TextBox198.Size = New System.Drawing.Size(100, 20)
         Me.TextBox198.TabIndex = 144
         '
         'TextBox197
         '
-        Me.TextBox197.Location = New System.Drawing.Point(1204, 406)
+        Me.TextBox197.Location = New System.Drawing.Point(230, 272)
         Me.TextBox197.Name = "TextBox197"
         Me.TextBox197.Size = New System.Drawing.Size(100, 20)
         Me.TextBox197.TabIndex = 145
         '
         'TextBox196
         '
-        Me.TextBox196.Location = New System.Drawing.Point(8, 440)
+        Me.TextBox196.Location = New System.Drawing.Point(336, 272)
         Me.TextBox196.Name = "TextBox196"
         Me.TextBox196.Size = New System.Drawing.Size(100, 20)
         Me.TextBox196.TabIndex = 146
         '
         'TextBox195
         '
-        Me.TextBox195.Location = New System.Drawing.Point(114, 440)
+        Me.TextBox195.Location = New System.Drawing.Point(442, 272)
         Me.TextBox195.Name = "TextBox195"
         Me.TextBox195.Size = New System.Drawing.Size(100, 20)
         Me.TextBox195.TabIndex = 147
         '
         'TextBox194
         '
-        Me.TextBox194.Location = New System.Drawing.Point(220, 440)
+        Me.TextBox194.Location = New System.Drawing.Point(548, 272)
         Me.TextBox194.Name = "TextBox194"
         Me.TextBox194.Size = New System.Drawing.Size(100, 20)
         Me.TextBox194.TabIndex = 148
         '
         'TextBox209
         '
-        Me.TextBox209.Location = New System.Drawing.Point(326, 440)
+        Me.TextBox209.Location = New System.Drawing.Point(654, 272)
         Me.TextBox209.Name = "TextBox209"
         Me.TextBox209.Size = New System.Drawing.Size(100, 20)
         Me.TextBox209.TabIndex = 149
         '
         'TextBox212
         '
-        Me.TextBox212.Location = New System.Drawing.Point(432, 440)
+        Me.TextBox212.Location = New System.Drawing.Point(760, 272)
         Me.TextBox212.Name = "TextBox212"
         Me.TextBox212.Size = New System.Drawing.Size(100, 20)
         Me.TextBox212.TabIndex = 150
         '
         'TextBox215
         '
-        Me.TextBox215.Location = New System.Drawing.Point(538, 440)
+        Me.TextBox215.Location = New System.Drawing.Point(866, 272)
         Me.TextBox215.Name = "TextBox215"
         Me.TextBox215.Size = New System.Drawing.Size(100, 20)
         Me.TextBox215.TabIndex = 151
         '
         'TextBox208
         '
-        Me.TextBox208.Location = New System.Drawing.Point(644, 440)
+        Me.TextBox208.Location = New System.Drawing.Point(972, 272)
         Me.TextBox208.Name = "TextBox208"
         Me.TextBox208.Size = New System.Drawing.Size(100, 20)
         Me.TextBox208.TabIndex = 152
         '
         'TextBox211
         '
-        Me.TextBox211.Location = New System.Drawing.Point(750, 440)
+        Me.TextBox211.Location = New System.Drawing.Point(1078, 272)
         Me.TextBox211.Name = "TextBox211"
         Me.TextBox211.Size = New System.Drawing.Size(100, 20)
         Me.TextBox211.TabIndex = 153
         '
         'TextBox207
         '
-        Me.TextBox207.Location = New System.Drawing.Point(856, 440)
+        Me.TextBox207.Location = New System.Drawing.Point(1184, 272)
         Me.TextBox207.Name = "TextBox207"
         Me.TextBox207.Size = New System.Drawing.Size(100, 20)
         Me.TextBox207.TabIndex = 154
         '
         'TextBox214
         '
-        Me.TextBox214.Location = New System.Drawing.Point(962, 440)
+        Me.TextBox214.Location = New System.Drawing.Point(8, 306)
         Me.TextBox214.Name = "TextBox214"
         Me.TextBox214.Size = New System.Drawing.Size(100, 20)
         Me.TextBox214.TabIndex = 155
         '
         'TextBox210
         '
-        Me.TextBox210.Location = New System.Drawing.Point(1068, 440)
+        Me.TextBox210.Location = New System.Drawing.Point(114, 306)
         Me.TextBox210.Name = "TextBox210"
         Me.TextBox210.Size = New System.Drawing.Size(100, 20)
         Me.TextBox210.TabIndex = 156
         '
         'TextBox213
         '
-        Me.TextBox213.Location = New System.Drawing.Point(1174, 440)
+        Me.TextBox213.Location = New System.Drawing.Point(220, 306)
         Me.TextBox213.Name = "TextBox213"
         Me.TextBox213.Size = New System.Drawing.Size(100, 20)
         Me.TextBox213.TabIndex = 157
         '
         'TextBox206
         '
-        Me.TextBox206.Location = New System.Drawing.Point(8, 466)
+        Me.TextBox206.Location = New System.Drawing.Point(326, 306)
         Me.TextBox206.Name = "TextBox206"
         Me.TextBox206.Size = New System.Drawing.Size(100, 20)
         Me.TextBox206.TabIndex = 158
         '
         'TextBox202
         '
-        Me.TextBox202.Location = New System.Drawing.Point(114, 466)
+        Me.TextBox202.Location = New System.Drawing.Point(432, 306)
         Me.TextBox202.Name = "TextBox202"
         Me.TextBox202.Size = New System.Drawing.Size(100, 20)
         Me.TextBox202.TabIndex = 159
         '
         'TextBox203
         '
-        Me.TextBox203.Location = New System.Drawing.Point(220, 466)
+        Me.TextBox203.Location = New System.Drawing.Point(538, 306)
         Me.TextBox203.Name = "TextBox203"
         Me.TextBox203.Size = New System.Drawing.Size(100, 20)
         Me.TextBox203.TabIndex = 160
         '
         'TextBox204
         '
-        Me.TextBox204.Location = New System.Drawing.Point(326, 466)
+        Me.TextBox204.Location = New System.Drawing.Point(644, 306)
         Me.TextBox204.Name = "TextBox204"
         Me.TextBox204.Size = New System.Drawing.Size(100, 20)
         Me.TextBox204.TabIndex = 161
         '
         'TextBox199
         '
-        Me.TextBox199.Location = New System.Drawing.Point(432, 466)
+        Me.TextBox199.Location = New System.Drawing.Point(750, 306)
         Me.TextBox199.Name = "TextBox199"
         Me.TextBox199.Size = New System.Drawing.Size(100, 20)
         Me.TextBox199.TabIndex = 162
         '
         'TextBox205
         '
-        Me.TextBox205.Location = New System.Drawing.Point(538, 466)
+        Me.TextBox205.Location = New System.Drawing.Point(856, 306)
         Me.TextBox205.Name = "TextBox205"
         Me.TextBox205.Size = New System.Drawing.Size(100, 20)
         Me.TextBox205.TabIndex = 163
         '
         'TextBox200
         '
-        Me.TextBox200.Location = New System.Drawing.Point(644, 466)
+        Me.TextBox200.Location = New System.Drawing.Point(962, 306)
         Me.TextBox200.Name = "TextBox200"
         Me.TextBox200.Size = New System.Drawing.Size(100, 20)
         Me.TextBox200.TabIndex = 164
         '
         'TextBox201
         '
-        Me.TextBox201.Location = New System.Drawing.Point(750, 466)
+        Me.TextBox201.Location = New System.Drawing.Point(1068, 306)
         Me.TextBox201.Name = "TextBox201"
         Me.TextBox201.Size = New System.Drawing.Size(100, 20)
         Me.TextBox201.TabIndex = 165
@@ -7294,7 +7294,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel154.Controls.Add(Me.TextBox216)
         Me.Panel154.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel154.Location = New System.Drawing.Point(856, 466)
+        Me.Panel154.Location = New System.Drawing.Point(1174, 306)
         Me.Panel154.Name = "Panel154"
         Me.Panel154.Size = New System.Drawing.Size(110, 28)
         Me.Panel154.TabIndex = 166
@@ -7310,7 +7310,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel155.Controls.Add(Me.TextBox217)
         Me.Panel155.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel155.Location = New System.Drawing.Point(972, 466)
+        Me.Panel155.Location = New System.Drawing.Point(8, 340)
         Me.Panel155.Name = "Panel155"
         Me.Panel155.Size = New System.Drawing.Size(110, 28)
         Me.Panel155.TabIndex = 167
@@ -7326,7 +7326,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel156.Controls.Add(Me.TextBox218)
         Me.Panel156.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel156.Location = New System.Drawing.Point(1088, 466)
+        Me.Panel156.Location = New System.Drawing.Point(124, 340)
         Me.Panel156.Name = "Panel156"
         Me.Panel156.Size = New System.Drawing.Size(110, 28)
         Me.Panel156.TabIndex = 168
@@ -7342,7 +7342,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel157.Controls.Add(Me.TextBox219)
         Me.Panel157.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel157.Location = New System.Drawing.Point(1204, 466)
+        Me.Panel157.Location = New System.Drawing.Point(240, 340)
         Me.Panel157.Name = "Panel157"
         Me.Panel157.Size = New System.Drawing.Size(110, 28)
         Me.Panel157.TabIndex = 169
@@ -7358,7 +7358,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel158.Controls.Add(Me.TextBox220)
         Me.Panel158.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel158.Location = New System.Drawing.Point(8, 500)
+        Me.Panel158.Location = New System.Drawing.Point(356, 340)
         Me.Panel158.Name = "Panel158"
         Me.Panel158.Size = New System.Drawing.Size(110, 28)
         Me.Panel158.TabIndex = 170
@@ -7374,7 +7374,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel159.Controls.Add(Me.TextBox221)
         Me.Panel159.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel159.Location = New System.Drawing.Point(124, 500)
+        Me.Panel159.Location = New System.Drawing.Point(472, 340)
         Me.Panel159.Name = "Panel159"
         Me.Panel159.Size = New System.Drawing.Size(110, 28)
         Me.Panel159.TabIndex = 171
@@ -7390,7 +7390,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel160.Controls.Add(Me.TextBox222)
         Me.Panel160.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel160.Location = New System.Drawing.Point(240, 500)
+        Me.Panel160.Location = New System.Drawing.Point(588, 340)
         Me.Panel160.Name = "Panel160"
         Me.Panel160.Size = New System.Drawing.Size(110, 28)
         Me.Panel160.TabIndex = 172
@@ -7406,7 +7406,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel161.Controls.Add(Me.TextBox223)
         Me.Panel161.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel161.Location = New System.Drawing.Point(356, 500)
+        Me.Panel161.Location = New System.Drawing.Point(704, 340)
         Me.Panel161.Name = "Panel161"
         Me.Panel161.Size = New System.Drawing.Size(110, 28)
         Me.Panel161.TabIndex = 173
@@ -7422,7 +7422,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel162.Controls.Add(Me.TextBox224)
         Me.Panel162.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel162.Location = New System.Drawing.Point(472, 500)
+        Me.Panel162.Location = New System.Drawing.Point(820, 340)
         Me.Panel162.Name = "Panel162"
         Me.Panel162.Size = New System.Drawing.Size(110, 28)
         Me.Panel162.TabIndex = 174
@@ -7438,7 +7438,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel163.Controls.Add(Me.TextBox225)
         Me.Panel163.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel163.Location = New System.Drawing.Point(588, 500)
+        Me.Panel163.Location = New System.Drawing.Point(936, 340)
         Me.Panel163.Name = "Panel163"
         Me.Panel163.Size = New System.Drawing.Size(110, 28)
         Me.Panel163.TabIndex = 175
@@ -7454,7 +7454,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel164.Controls.Add(Me.TextBox226)
         Me.Panel164.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel164.Location = New System.Drawing.Point(704, 500)
+        Me.Panel164.Location = New System.Drawing.Point(1052, 340)
         Me.Panel164.Name = "Panel164"
         Me.Panel164.Size = New System.Drawing.Size(110, 28)
         Me.Panel164.TabIndex = 176
@@ -7470,7 +7470,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel165.Controls.Add(Me.TextBox227)
         Me.Panel165.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel165.Location = New System.Drawing.Point(820, 500)
+        Me.Panel165.Location = New System.Drawing.Point(1168, 340)
         Me.Panel165.Name = "Panel165"
         Me.Panel165.Size = New System.Drawing.Size(110, 28)
         Me.Panel165.TabIndex = 177
@@ -7486,7 +7486,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel166.Controls.Add(Me.TextBox228)
         Me.Panel166.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel166.Location = New System.Drawing.Point(936, 500)
+        Me.Panel166.Location = New System.Drawing.Point(8, 374)
         Me.Panel166.Name = "Panel166"
         Me.Panel166.Size = New System.Drawing.Size(110, 28)
         Me.Panel166.TabIndex = 178
@@ -7502,7 +7502,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel167.Controls.Add(Me.TextBox229)
         Me.Panel167.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel167.Location = New System.Drawing.Point(1052, 500)
+        Me.Panel167.Location = New System.Drawing.Point(124, 374)
         Me.Panel167.Name = "Panel167"
         Me.Panel167.Size = New System.Drawing.Size(110, 28)
         Me.Panel167.TabIndex = 179
@@ -7518,7 +7518,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel168.Controls.Add(Me.TextBox230)
         Me.Panel168.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel168.Location = New System.Drawing.Point(1168, 500)
+        Me.Panel168.Location = New System.Drawing.Point(240, 374)
         Me.Panel168.Name = "Panel168"
         Me.Panel168.Size = New System.Drawing.Size(110, 28)
         Me.Panel168.TabIndex = 180
@@ -7534,7 +7534,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel169.Controls.Add(Me.TextBox231)
         Me.Panel169.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel169.Location = New System.Drawing.Point(8, 534)
+        Me.Panel169.Location = New System.Drawing.Point(356, 374)
         Me.Panel169.Name = "Panel169"
         Me.Panel169.Size = New System.Drawing.Size(110, 28)
         Me.Panel169.TabIndex = 181
@@ -7550,7 +7550,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel170.Controls.Add(Me.TextBox232)
         Me.Panel170.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel170.Location = New System.Drawing.Point(124, 534)
+        Me.Panel170.Location = New System.Drawing.Point(472, 374)
         Me.Panel170.Name = "Panel170"
         Me.Panel170.Size = New System.Drawing.Size(110, 28)
         Me.Panel170.TabIndex = 182
@@ -7566,7 +7566,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel171.Controls.Add(Me.TextBox233)
         Me.Panel171.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel171.Location = New System.Drawing.Point(240, 534)
+        Me.Panel171.Location = New System.Drawing.Point(588, 374)
         Me.Panel171.Name = "Panel171"
         Me.Panel171.Size = New System.Drawing.Size(110, 28)
         Me.Panel171.TabIndex = 183
@@ -7582,7 +7582,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel172.Controls.Add(Me.TextBox234)
         Me.Panel172.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel172.Location = New System.Drawing.Point(356, 534)
+        Me.Panel172.Location = New System.Drawing.Point(704, 374)
         Me.Panel172.Name = "Panel172"
         Me.Panel172.Size = New System.Drawing.Size(110, 28)
         Me.Panel172.TabIndex = 184
@@ -7598,7 +7598,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel173.Controls.Add(Me.TextBox235)
         Me.Panel173.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel173.Location = New System.Drawing.Point(472, 534)
+        Me.Panel173.Location = New System.Drawing.Point(820, 374)
         Me.Panel173.Name = "Panel173"
         Me.Panel173.Size = New System.Drawing.Size(110, 28)
         Me.Panel173.TabIndex = 185
@@ -7614,7 +7614,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel174.Controls.Add(Me.TextBox236)
         Me.Panel174.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel174.Location = New System.Drawing.Point(588, 534)
+        Me.Panel174.Location = New System.Drawing.Point(936, 374)
         Me.Panel174.Name = "Panel174"
         Me.Panel174.Size = New System.Drawing.Size(110, 28)
         Me.Panel174.TabIndex = 186
@@ -7630,7 +7630,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel175.Controls.Add(Me.TextBox237)
         Me.Panel175.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel175.Location = New System.Drawing.Point(704, 534)
+        Me.Panel175.Location = New System.Drawing.Point(1052, 374)
         Me.Panel175.Name = "Panel175"
         Me.Panel175.Size = New System.Drawing.Size(110, 28)
         Me.Panel175.TabIndex = 187
@@ -7646,7 +7646,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel176.Controls.Add(Me.TextBox238)
         Me.Panel176.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel176.Location = New System.Drawing.Point(820, 534)
+        Me.Panel176.Location = New System.Drawing.Point(1168, 374)
         Me.Panel176.Name = "Panel176"
         Me.Panel176.Size = New System.Drawing.Size(110, 28)
         Me.Panel176.TabIndex = 188
@@ -7660,7 +7660,7 @@ Partial Class Resumen_Asunto
         '
         'Panel177
         '
-        Me.Panel177.Location = New System.Drawing.Point(936, 534)
+        Me.Panel177.Location = New System.Drawing.Point(704, 604)
         Me.Panel177.Name = "Panel177"
         Me.Panel177.Size = New System.Drawing.Size(110, 26)
         Me.Panel177.TabIndex = 189
@@ -7669,7 +7669,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel178.Controls.Add(Me.TextBox239)
         Me.Panel178.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel178.Location = New System.Drawing.Point(1052, 534)
+        Me.Panel178.Location = New System.Drawing.Point(8, 408)
         Me.Panel178.Name = "Panel178"
         Me.Panel178.Size = New System.Drawing.Size(110, 28)
         Me.Panel178.TabIndex = 190
@@ -7685,7 +7685,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel179.Controls.Add(Me.TextBox240)
         Me.Panel179.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel179.Location = New System.Drawing.Point(1168, 534)
+        Me.Panel179.Location = New System.Drawing.Point(124, 408)
         Me.Panel179.Name = "Panel179"
         Me.Panel179.Size = New System.Drawing.Size(110, 28)
         Me.Panel179.TabIndex = 191
@@ -7701,7 +7701,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel180.Controls.Add(Me.TextBox241)
         Me.Panel180.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel180.Location = New System.Drawing.Point(8, 568)
+        Me.Panel180.Location = New System.Drawing.Point(240, 408)
         Me.Panel180.Name = "Panel180"
         Me.Panel180.Size = New System.Drawing.Size(110, 28)
         Me.Panel180.TabIndex = 192
@@ -7717,7 +7717,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel181.Controls.Add(Me.TextBox242)
         Me.Panel181.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel181.Location = New System.Drawing.Point(124, 568)
+        Me.Panel181.Location = New System.Drawing.Point(356, 408)
         Me.Panel181.Name = "Panel181"
         Me.Panel181.Size = New System.Drawing.Size(110, 28)
         Me.Panel181.TabIndex = 193
@@ -7733,7 +7733,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel182.Controls.Add(Me.TextBox243)
         Me.Panel182.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel182.Location = New System.Drawing.Point(240, 568)
+        Me.Panel182.Location = New System.Drawing.Point(472, 408)
         Me.Panel182.Name = "Panel182"
         Me.Panel182.Size = New System.Drawing.Size(110, 28)
         Me.Panel182.TabIndex = 194
@@ -7749,7 +7749,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel183.Controls.Add(Me.TextBox244)
         Me.Panel183.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel183.Location = New System.Drawing.Point(356, 568)
+        Me.Panel183.Location = New System.Drawing.Point(588, 408)
         Me.Panel183.Name = "Panel183"
         Me.Panel183.Size = New System.Drawing.Size(110, 28)
         Me.Panel183.TabIndex = 195
@@ -7765,7 +7765,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel184.Controls.Add(Me.TextBox245)
         Me.Panel184.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel184.Location = New System.Drawing.Point(472, 568)
+        Me.Panel184.Location = New System.Drawing.Point(704, 408)
         Me.Panel184.Name = "Panel184"
         Me.Panel184.Size = New System.Drawing.Size(110, 28)
         Me.Panel184.TabIndex = 196
@@ -7781,7 +7781,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel185.Controls.Add(Me.TextBox246)
         Me.Panel185.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel185.Location = New System.Drawing.Point(588, 568)
+        Me.Panel185.Location = New System.Drawing.Point(820, 408)
         Me.Panel185.Name = "Panel185"
         Me.Panel185.Size = New System.Drawing.Size(110, 28)
         Me.Panel185.TabIndex = 197
@@ -7797,7 +7797,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel186.Controls.Add(Me.TextBox247)
         Me.Panel186.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel186.Location = New System.Drawing.Point(704, 568)
+        Me.Panel186.Location = New System.Drawing.Point(936, 408)
         Me.Panel186.Name = "Panel186"
         Me.Panel186.Size = New System.Drawing.Size(110, 28)
         Me.Panel186.TabIndex = 198
@@ -7813,7 +7813,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel187.Controls.Add(Me.TextBox248)
         Me.Panel187.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel187.Location = New System.Drawing.Point(820, 568)
+        Me.Panel187.Location = New System.Drawing.Point(1052, 408)
         Me.Panel187.Name = "Panel187"
         Me.Panel187.Size = New System.Drawing.Size(110, 28)
         Me.Panel187.TabIndex = 199
@@ -7829,7 +7829,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel188.Controls.Add(Me.TextBox249)
         Me.Panel188.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel188.Location = New System.Drawing.Point(936, 568)
+        Me.Panel188.Location = New System.Drawing.Point(1168, 408)
         Me.Panel188.Name = "Panel188"
         Me.Panel188.Size = New System.Drawing.Size(110, 28)
         Me.Panel188.TabIndex = 200
@@ -7845,7 +7845,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel189.Controls.Add(Me.TextBox254)
         Me.Panel189.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel189.Location = New System.Drawing.Point(1052, 568)
+        Me.Panel189.Location = New System.Drawing.Point(8, 442)
         Me.Panel189.Name = "Panel189"
         Me.Panel189.Size = New System.Drawing.Size(110, 28)
         Me.Panel189.TabIndex = 201
@@ -7861,7 +7861,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel190.Controls.Add(Me.TextBox250)
         Me.Panel190.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel190.Location = New System.Drawing.Point(1168, 568)
+        Me.Panel190.Location = New System.Drawing.Point(124, 442)
         Me.Panel190.Name = "Panel190"
         Me.Panel190.Size = New System.Drawing.Size(110, 28)
         Me.Panel190.TabIndex = 202
@@ -7877,7 +7877,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel191.Controls.Add(Me.TextBox251)
         Me.Panel191.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel191.Location = New System.Drawing.Point(8, 602)
+        Me.Panel191.Location = New System.Drawing.Point(240, 442)
         Me.Panel191.Name = "Panel191"
         Me.Panel191.Size = New System.Drawing.Size(110, 28)
         Me.Panel191.TabIndex = 203
@@ -7893,7 +7893,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel192.Controls.Add(Me.TextBox252)
         Me.Panel192.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel192.Location = New System.Drawing.Point(124, 602)
+        Me.Panel192.Location = New System.Drawing.Point(356, 442)
         Me.Panel192.Name = "Panel192"
         Me.Panel192.Size = New System.Drawing.Size(110, 28)
         Me.Panel192.TabIndex = 204
@@ -7909,7 +7909,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel193.Controls.Add(Me.TextBox253)
         Me.Panel193.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel193.Location = New System.Drawing.Point(240, 602)
+        Me.Panel193.Location = New System.Drawing.Point(472, 442)
         Me.Panel193.Name = "Panel193"
         Me.Panel193.Size = New System.Drawing.Size(110, 28)
         Me.Panel193.TabIndex = 205
@@ -7923,7 +7923,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox255
         '
-        Me.TextBox255.Location = New System.Drawing.Point(356, 602)
+        Me.TextBox255.Location = New System.Drawing.Point(588, 442)
         Me.TextBox255.Name = "TextBox255"
         Me.TextBox255.Size = New System.Drawing.Size(100, 20)
         Me.TextBox255.TabIndex = 206
@@ -7932,7 +7932,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel194.Controls.Add(Me.TextBox256)
         Me.Panel194.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel194.Location = New System.Drawing.Point(462, 602)
+        Me.Panel194.Location = New System.Drawing.Point(694, 442)
         Me.Panel194.Name = "Panel194"
         Me.Panel194.Size = New System.Drawing.Size(110, 28)
         Me.Panel194.TabIndex = 207
@@ -7948,7 +7948,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel195.Controls.Add(Me.TextBox257)
         Me.Panel195.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel195.Location = New System.Drawing.Point(578, 602)
+        Me.Panel195.Location = New System.Drawing.Point(810, 442)
         Me.Panel195.Name = "Panel195"
         Me.Panel195.Size = New System.Drawing.Size(110, 28)
         Me.Panel195.TabIndex = 208
@@ -7964,7 +7964,7 @@ Partial Class Resumen_Asunto
         '
         Me.Panel196.Controls.Add(Me.TextBox258)
         Me.Panel196.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel196.Location = New System.Drawing.Point(694, 602)
+        Me.Panel196.Location = New System.Drawing.Point(926, 442)
         Me.Panel196.Name = "Panel196"
         Me.Panel196.Size = New System.Drawing.Size(110, 28)
         Me.Panel196.TabIndex = 209
@@ -8043,6 +8043,7 @@ Partial Class Resumen_Asunto
         '
         Me.SplitContainer13.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer13.Name = "SplitContainer13"
+        Me.SplitContainer13.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer13.SplitterDistance = 110
         Me.SplitContainer13.TabIndex = 0
         '
@@ -8059,6 +8060,7 @@ Partial Class Resumen_Asunto
         '
         Me.SplitContainer10.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer10.Name = "SplitContainer10"
+        Me.SplitContainer10.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer10.SplitterDistance = 110
         Me.SplitContainer10.TabIndex = 0
         '
@@ -8075,6 +8077,7 @@ Partial Class Resumen_Asunto
         '
         Me.SplitContainer14.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer14.Name = "SplitContainer14"
+        Me.SplitContainer14.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer14.SplitterDistance = 110
         Me.SplitContainer14.TabIndex = 0
         '
@@ -8091,6 +8094,7 @@ Partial Class Resumen_Asunto
         '
         Me.SplitContainer11.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer11.Name = "SplitContainer11"
+        Me.SplitContainer11.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer11.SplitterDistance = 110
         Me.SplitContainer11.TabIndex = 0
         '
@@ -8109,6 +8113,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer12.Panel2.Controls.Add(Me.ComboBox9)
         Me.SplitContainer12.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer12.Name = "SplitContainer12"
+        Me.SplitContainer12.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer12.SplitterDistance = 110
         Me.SplitContainer12.TabIndex = 0
         '
@@ -8141,6 +8146,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer7.Panel2.Controls.Add(Me.ComboBox8)
         Me.SplitContainer7.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer7.Name = "SplitContainer7"
+        Me.SplitContainer7.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer7.SplitterDistance = 110
         Me.SplitContainer7.TabIndex = 0
         '
@@ -8173,6 +8179,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer6.Panel2.Controls.Add(Me.ComboBox7)
         Me.SplitContainer6.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer6.Name = "SplitContainer6"
+        Me.SplitContainer6.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer6.SplitterDistance = 110
         Me.SplitContainer6.TabIndex = 0
         '
@@ -8206,6 +8213,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer8.Panel2.Controls.Add(Me.DateTimePicker22)
         Me.SplitContainer8.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer8.Name = "SplitContainer8"
+        Me.SplitContainer8.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer8.SplitterDistance = 110
         Me.SplitContainer8.TabIndex = 0
         '
@@ -8239,6 +8247,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer5.Panel2.Controls.Add(Me.TextBox259)
         Me.SplitContainer5.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer5.Name = "SplitContainer5"
+        Me.SplitContainer5.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer5.SplitterDistance = 110
         Me.SplitContainer5.TabIndex = 0
         '
@@ -8271,6 +8280,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer9.Panel2.Controls.Add(Me.DateTimePicker21)
         Me.SplitContainer9.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer9.Name = "SplitContainer9"
+        Me.SplitContainer9.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer9.SplitterDistance = 110
         Me.SplitContainer9.TabIndex = 0
         '
@@ -8303,6 +8313,7 @@ Partial Class Resumen_Asunto
         Me.SplitContainer4.Panel1.Controls.Add(Me.Button44)
         Me.SplitContainer4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer4.Name = "SplitContainer4"
+        Me.SplitContainer4.Size = New System.Drawing.Size(278, 26)
         Me.SplitContainer4.SplitterDistance = 110
         Me.SplitContainer4.TabIndex = 0
         '
@@ -8328,7 +8339,6 @@ Partial Class Resumen_Asunto
         Me.DataGridView21.AllowUserToAddRows = False
         Me.DataGridView21.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView21.Name = "DataGridView21"
-        Me.DataGridView21.Size = New System.Drawing.Size(665, 614)
         Me.DataGridView21.TabIndex = 0
         '
         'Panel208
@@ -8337,23 +8347,22 @@ Partial Class Resumen_Asunto
         Me.Panel208.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel208.AutoScroll = True
         Me.Panel208.Name = "Panel208"
-        Me.Panel208.Size = New System.Drawing.Size(661, 614)
         Me.Panel208.TabIndex = 0
         '
         'SplitContainer15
         '
         Me.SplitContainer15.Panel1.Controls.Add(Me.Panel209)
-        Me.SplitContainer15.Panel1.Controls.Add(Me.Button45)
         Me.SplitContainer15.Panel1.Controls.Add(Me.Label101)
         Me.SplitContainer15.Panel1.Controls.Add(Me.TextBox260)
         Me.SplitContainer15.Panel1.Controls.Add(Me.Label103)
         Me.SplitContainer15.Panel1.Controls.Add(Me.TextBox261)
-        Me.SplitContainer15.Panel1.Controls.Add(Me.Label105)
-        Me.SplitContainer15.Panel1.Controls.Add(Me.TextBox263)
         Me.SplitContainer15.Panel1.Controls.Add(Me.Label104)
         Me.SplitContainer15.Panel1.Controls.Add(Me.TextBox262)
-        Me.SplitContainer15.Panel1.Controls.Add(Me.Button47)
+        Me.SplitContainer15.Panel1.Controls.Add(Me.Label105)
+        Me.SplitContainer15.Panel1.Controls.Add(Me.TextBox263)
+        Me.SplitContainer15.Panel1.Controls.Add(Me.Button45)
         Me.SplitContainer15.Panel1.Controls.Add(Me.Button46)
+        Me.SplitContainer15.Panel1.Controls.Add(Me.Button47)
         Me.SplitContainer15.Panel2.Controls.Add(Me.SplitContainer16)
         Me.SplitContainer15.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.SplitContainer15.Orientation = System.Windows.Forms.Orientation.Horizontal
@@ -8365,15 +8374,15 @@ Partial Class Resumen_Asunto
         '
         'SplitContainer16
         '
-        Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox11)
         Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox10)
-        Me.SplitContainer16.Panel1.Controls.Add(Me.DateTimePicker26)
-        Me.SplitContainer16.Panel1.Controls.Add(Me.DateTimePicker25)
+        Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox11)
         Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox13)
         Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox14)
         Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox15)
-        Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox18)
         Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox16)
+        Me.SplitContainer16.Panel1.Controls.Add(Me.ComboBox18)
+        Me.SplitContainer16.Panel1.Controls.Add(Me.DateTimePicker25)
+        Me.SplitContainer16.Panel1.Controls.Add(Me.DateTimePicker26)
         Me.SplitContainer16.Panel2.Controls.Add(Me.SplitContainer17)
         Me.SplitContainer16.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer16.Orientation = System.Windows.Forms.Orientation.Horizontal
@@ -8433,159 +8442,159 @@ Partial Class Resumen_Asunto
         '
         'Button45
         '
-        Me.Button45.Location = New System.Drawing.Point(125, 8)
+        Me.Button45.Location = New System.Drawing.Point(172, 40)
         Me.Button45.Name = "Button45"
         Me.Button45.Size = New System.Drawing.Size(75, 25)
-        Me.Button45.TabIndex = 1
+        Me.Button45.TabIndex = 9
         Me.Button45.Text = "Aceptar"
         Me.Button45.UseVisualStyleBackColor = True
         '
         'Label101
         '
         Me.Label101.AutoSize = True
-        Me.Label101.Location = New System.Drawing.Point(206, 8)
+        Me.Label101.Location = New System.Drawing.Point(125, 8)
         Me.Label101.Name = "Label101"
         Me.Label101.Size = New System.Drawing.Size(24, 17)
-        Me.Label101.TabIndex = 2
+        Me.Label101.TabIndex = 1
         Me.Label101.Text = "Hr"
         '
         'TextBox260
         '
-        Me.TextBox260.Location = New System.Drawing.Point(236, 8)
+        Me.TextBox260.Location = New System.Drawing.Point(155, 8)
         Me.TextBox260.Name = "TextBox260"
         Me.TextBox260.Size = New System.Drawing.Size(100, 20)
-        Me.TextBox260.TabIndex = 3
+        Me.TextBox260.TabIndex = 2
         '
         'Label103
         '
         Me.Label103.AutoSize = True
-        Me.Label103.Location = New System.Drawing.Point(342, 8)
+        Me.Label103.Location = New System.Drawing.Point(261, 8)
         Me.Label103.Name = "Label103"
         Me.Label103.Size = New System.Drawing.Size(31, 17)
-        Me.Label103.TabIndex = 4
+        Me.Label103.TabIndex = 3
         Me.Label103.Text = "Hcl"
         '
         'TextBox261
         '
-        Me.TextBox261.Location = New System.Drawing.Point(379, 8)
+        Me.TextBox261.Location = New System.Drawing.Point(298, 8)
         Me.TextBox261.Name = "TextBox261"
         Me.TextBox261.Size = New System.Drawing.Size(100, 20)
-        Me.TextBox261.TabIndex = 5
+        Me.TextBox261.TabIndex = 4
         '
         'ComboBox11
         '
-        Me.ComboBox11.Location = New System.Drawing.Point(8, 8)
+        Me.ComboBox11.Location = New System.Drawing.Point(194, 8)
         Me.ComboBox11.Name = "ComboBox11"
         Me.ComboBox11.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox11.TabIndex = 0
+        Me.ComboBox11.TabIndex = 1
         '
         'ComboBox10
         '
-        Me.ComboBox10.Location = New System.Drawing.Point(194, 8)
+        Me.ComboBox10.Location = New System.Drawing.Point(8, 8)
         Me.ComboBox10.Name = "ComboBox10"
         Me.ComboBox10.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox10.TabIndex = 1
+        Me.ComboBox10.TabIndex = 0
         '
         'Label105
         '
         Me.Label105.AutoSize = True
-        Me.Label105.Location = New System.Drawing.Point(485, 8)
+        Me.Label105.Location = New System.Drawing.Point(8, 40)
         Me.Label105.Name = "Label105"
         Me.Label105.Size = New System.Drawing.Size(52, 17)
-        Me.Label105.TabIndex = 6
+        Me.Label105.TabIndex = 7
         Me.Label105.Text = "Precio"
         '
         'TextBox263
         '
-        Me.TextBox263.Location = New System.Drawing.Point(8, 40)
+        Me.TextBox263.Location = New System.Drawing.Point(66, 40)
         Me.TextBox263.Name = "TextBox263"
         Me.TextBox263.Size = New System.Drawing.Size(100, 20)
-        Me.TextBox263.TabIndex = 7
+        Me.TextBox263.TabIndex = 8
         '
         'Label104
         '
         Me.Label104.AutoSize = True
-        Me.Label104.Location = New System.Drawing.Point(114, 40)
+        Me.Label104.Location = New System.Drawing.Point(404, 8)
         Me.Label104.Name = "Label104"
         Me.Label104.Size = New System.Drawing.Size(59, 17)
-        Me.Label104.TabIndex = 8
+        Me.Label104.TabIndex = 5
         Me.Label104.Text = "Importe"
         '
         'TextBox262
         '
-        Me.TextBox262.Location = New System.Drawing.Point(179, 40)
+        Me.TextBox262.Location = New System.Drawing.Point(469, 8)
         Me.TextBox262.Name = "TextBox262"
         Me.TextBox262.Size = New System.Drawing.Size(100, 20)
-        Me.TextBox262.TabIndex = 9
+        Me.TextBox262.TabIndex = 6
         '
         'Button47
         '
-        Me.Button47.Location = New System.Drawing.Point(285, 40)
+        Me.Button47.Location = New System.Drawing.Point(334, 40)
         Me.Button47.Name = "Button47"
         Me.Button47.Size = New System.Drawing.Size(76, 25)
-        Me.Button47.TabIndex = 10
+        Me.Button47.TabIndex = 11
         Me.Button47.Text = "Eliminar"
         Me.Button47.UseVisualStyleBackColor = True
         '
         'Button46
         '
-        Me.Button46.Location = New System.Drawing.Point(367, 40)
+        Me.Button46.Location = New System.Drawing.Point(253, 40)
         Me.Button46.Name = "Button46"
         Me.Button46.Size = New System.Drawing.Size(75, 25)
-        Me.Button46.TabIndex = 11
+        Me.Button46.TabIndex = 10
         Me.Button46.Text = "Nuevo"
         Me.Button46.UseVisualStyleBackColor = True
         '
         'DateTimePicker26
         '
         Me.DateTimePicker26.Format = System.Windows.Forms.DateTimePickerFormat.Short
-        Me.DateTimePicker26.Location = New System.Drawing.Point(380, 8)
+        Me.DateTimePicker26.Location = New System.Drawing.Point(300, 62)
         Me.DateTimePicker26.Name = "DateTimePicker26"
         Me.DateTimePicker26.Size = New System.Drawing.Size(100, 20)
-        Me.DateTimePicker26.TabIndex = 2
+        Me.DateTimePicker26.TabIndex = 8
         '
         'DateTimePicker25
         '
         Me.DateTimePicker25.Format = System.Windows.Forms.DateTimePickerFormat.Short
-        Me.DateTimePicker25.Location = New System.Drawing.Point(486, 8)
+        Me.DateTimePicker25.Location = New System.Drawing.Point(194, 62)
         Me.DateTimePicker25.Name = "DateTimePicker25"
         Me.DateTimePicker25.Size = New System.Drawing.Size(100, 20)
-        Me.DateTimePicker25.TabIndex = 3
+        Me.DateTimePicker25.TabIndex = 7
         '
         'ComboBox13
         '
-        Me.ComboBox13.Location = New System.Drawing.Point(8, 35)
+        Me.ComboBox13.Location = New System.Drawing.Point(380, 8)
         Me.ComboBox13.Name = "ComboBox13"
         Me.ComboBox13.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox13.TabIndex = 4
+        Me.ComboBox13.TabIndex = 2
         '
         'ComboBox14
         '
-        Me.ComboBox14.Location = New System.Drawing.Point(194, 35)
+        Me.ComboBox14.Location = New System.Drawing.Point(8, 35)
         Me.ComboBox14.Name = "ComboBox14"
         Me.ComboBox14.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox14.TabIndex = 5
+        Me.ComboBox14.TabIndex = 3
         '
         'ComboBox15
         '
-        Me.ComboBox15.Location = New System.Drawing.Point(380, 35)
+        Me.ComboBox15.Location = New System.Drawing.Point(194, 35)
         Me.ComboBox15.Name = "ComboBox15"
         Me.ComboBox15.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox15.TabIndex = 6
+        Me.ComboBox15.TabIndex = 4
         '
         'ComboBox18
         '
         Me.ComboBox18.Location = New System.Drawing.Point(8, 62)
         Me.ComboBox18.Name = "ComboBox18"
         Me.ComboBox18.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox18.TabIndex = 7
+        Me.ComboBox18.TabIndex = 6
         '
         'ComboBox16
         '
-        Me.ComboBox16.Location = New System.Drawing.Point(194, 62)
+        Me.ComboBox16.Location = New System.Drawing.Point(380, 35)
         Me.ComboBox16.Name = "ComboBox16"
         Me.ComboBox16.Size = New System.Drawing.Size(180, 21)
-        Me.ComboBox16.TabIndex = 8
+        Me.ComboBox16.TabIndex = 5
         '
         'Panel210
         '
@@ -8674,7 +8683,7 @@ Partial Class Resumen_Asunto
         Me.Panel213.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel213.Location = New System.Drawing.Point(685, 8)
         Me.Panel213.Name = "Panel213"
-        Me.Panel213.Size = New System.Drawing.Size(153, 26)
+        Me.Panel213.Size = New System.Drawing.Size(320, 26)
         Me.Panel213.TabIndex = 6
         '
         'RadioButton74
@@ -8866,10 +8875,11 @@ Partial Class Resumen_Asunto
         '
         Me.SplitContainer19.Panel1.Controls.Add(Me.DataGridView22)
         Me.SplitContainer19.Panel2.Controls.Add(Me.SplitContainer20)
-        Me.SplitContainer19.Location = New System.Drawing.Point(676, 42)
+        Me.SplitContainer19.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.SplitContainer19.Location = New System.Drawing.Point(8, 145)
         Me.SplitContainer19.Name = "SplitContainer19"
-        Me.SplitContainer19.Size = New System.Drawing.Size(662, 684)
-        Me.SplitContainer19.SplitterDistance = 331
+        Me.SplitContainer19.Size = New System.Drawing.Size(1330, 581)
+        Me.SplitContainer19.SplitterDistance = 665
         Me.SplitContainer19.TabIndex = 11
         '
         'SplitContainer20
@@ -8879,8 +8889,8 @@ Partial Class Resumen_Asunto
         Me.SplitContainer20.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer20.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer20.Name = "SplitContainer20"
-        Me.SplitContainer20.Size = New System.Drawing.Size(327, 684)
-        Me.SplitContainer20.SplitterDistance = 342
+        Me.SplitContainer20.Size = New System.Drawing.Size(661, 581)
+        Me.SplitContainer20.SplitterDistance = 290
         Me.SplitContainer20.TabIndex = 0
         '
         'TableLayoutPanel1
@@ -8918,9 +8928,9 @@ Partial Class Resumen_Asunto
         Me.TableLayoutPanel1.RowCount = 2
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(8, 42)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(8, 39)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(662, 684)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1330, 66)
         Me.TableLayoutPanel1.TabIndex = 10
         '
         'Button79
@@ -9081,7 +9091,6 @@ Partial Class Resumen_Asunto
         Me.DataGridView22.AllowUserToAddRows = False
         Me.DataGridView22.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView22.Name = "DataGridView22"
-        Me.DataGridView22.Size = New System.Drawing.Size(331, 684)
         Me.DataGridView22.TabIndex = 0
         '
         'DateTimePicker23
@@ -9119,8 +9128,8 @@ Partial Class Resumen_Asunto
         Me.SplitContainer21.Panel2.Controls.Add(Me.SplitContainer22)
         Me.SplitContainer21.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer21.Name = "SplitContainer21"
-        Me.SplitContainer21.Size = New System.Drawing.Size(327, 338)
-        Me.SplitContainer21.SplitterDistance = 163
+        Me.SplitContainer21.Size = New System.Drawing.Size(661, 287)
+        Me.SplitContainer21.SplitterDistance = 330
         Me.SplitContainer21.TabIndex = 0
         '
         'SplitContainer23
@@ -9128,8 +9137,8 @@ Partial Class Resumen_Asunto
         Me.SplitContainer23.Panel1.Controls.Add(Me.TableLayoutPanel2)
         Me.SplitContainer23.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer23.Name = "SplitContainer23"
-        Me.SplitContainer23.Size = New System.Drawing.Size(160, 165)
-        Me.SplitContainer23.SplitterDistance = 80
+        Me.SplitContainer23.Size = New System.Drawing.Size(327, 140)
+        Me.SplitContainer23.SplitterDistance = 163
         Me.SplitContainer23.TabIndex = 0
         '
         'DataGridView24
@@ -9138,7 +9147,6 @@ Partial Class Resumen_Asunto
         Me.DataGridView24.AllowUserToAddRows = False
         Me.DataGridView24.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView24.Name = "DataGridView24"
-        Me.DataGridView24.Size = New System.Drawing.Size(160, 169)
         Me.DataGridView24.TabIndex = 0
         '
         'SplitContainer22
@@ -9148,8 +9156,8 @@ Partial Class Resumen_Asunto
         Me.SplitContainer22.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer22.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer22.Name = "SplitContainer22"
-        Me.SplitContainer22.Size = New System.Drawing.Size(160, 338)
-        Me.SplitContainer22.SplitterDistance = 169
+        Me.SplitContainer22.Size = New System.Drawing.Size(327, 287)
+        Me.SplitContainer22.SplitterDistance = 143
         Me.SplitContainer22.TabIndex = 0
         '
         'TableLayoutPanel2
@@ -9172,7 +9180,6 @@ Partial Class Resumen_Asunto
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
-        Me.TableLayoutPanel2.Size = New System.Drawing.Size(80, 165)
         Me.TableLayoutPanel2.TabIndex = 0
         '
         'DataGridView23
@@ -9181,7 +9188,6 @@ Partial Class Resumen_Asunto
         Me.DataGridView23.AllowUserToAddRows = False
         Me.DataGridView23.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView23.Name = "DataGridView23"
-        Me.DataGridView23.Size = New System.Drawing.Size(327, 342)
         Me.DataGridView23.TabIndex = 0
         '
         'Label106
@@ -9240,7 +9246,6 @@ Partial Class Resumen_Asunto
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
         Me.TableLayoutPanel3.Name = "TableLayoutPanel3"
-        Me.TableLayoutPanel3.Size = New System.Drawing.Size(163, 338)
         Me.TableLayoutPanel3.TabIndex = 0
         '
         'Label116
@@ -9469,7 +9474,7 @@ Partial Class Resumen_Asunto
         '
         'Panel1
         '
-        Me.Panel1.Location = New System.Drawing.Point(1082, 8)
+        Me.Panel1.Location = New System.Drawing.Point(8, 111)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(110, 26)
         Me.Panel1.TabIndex = 12
@@ -9514,11 +9519,11 @@ Partial Class Resumen_Asunto
         'Label40
         '
         Me.Label40.AutoSize = True
-        Me.Label40.Location = New System.Drawing.Point(114, 128)
+        Me.Label40.Location = New System.Drawing.Point(8, 8)
         Me.Label40.Name = "Label40"
-        Me.Label40.Size = New System.Drawing.Size(20, 17)
-        Me.Label40.TabIndex = 50
-        Me.Label40.Text = ""
+        Me.Label40.Size = New System.Drawing.Size(24, 17)
+        Me.Label40.TabIndex = 0
+        Me.Label40.Text = "OT"
         '
         'Button53
         '
@@ -9564,6 +9569,7 @@ Partial Class Resumen_Asunto
         '
         'TabPage18
         '
+        Me.TabPage18.Controls.Add(Me.Label40)
         Me.TabPage18.Controls.Add(Me.cb_mot_not_nueva)
         Me.TabPage18.Controls.Add(Me.bt_mot_supervisor)
         Me.TabPage18.Controls.Add(Me.cb_mot_supervisor)
@@ -9584,74 +9590,74 @@ Partial Class Resumen_Asunto
         '
         'bt_mot_modificar
         '
-        Me.bt_mot_modificar.Location = New System.Drawing.Point(1040, 8)
+        Me.bt_mot_modificar.Location = New System.Drawing.Point(1070, 8)
         Me.bt_mot_modificar.Name = "bt_mot_modificar"
         Me.bt_mot_modificar.Size = New System.Drawing.Size(83, 25)
-        Me.bt_mot_modificar.TabIndex = 7
+        Me.bt_mot_modificar.TabIndex = 8
         Me.bt_mot_modificar.Text = "Modificar"
         Me.bt_mot_modificar.UseVisualStyleBackColor = True
         '
         'bt_mot_supervisor
         '
-        Me.bt_mot_supervisor.Location = New System.Drawing.Point(194, 8)
+        Me.bt_mot_supervisor.Location = New System.Drawing.Point(224, 8)
         Me.bt_mot_supervisor.Name = "bt_mot_supervisor"
         Me.bt_mot_supervisor.Size = New System.Drawing.Size(90, 25)
-        Me.bt_mot_supervisor.TabIndex = 1
+        Me.bt_mot_supervisor.TabIndex = 2
         Me.bt_mot_supervisor.Text = "Supervisor"
         Me.bt_mot_supervisor.UseVisualStyleBackColor = True
         '
         'cb_mot_supervisor
         '
-        Me.cb_mot_supervisor.Location = New System.Drawing.Point(290, 8)
+        Me.cb_mot_supervisor.Location = New System.Drawing.Point(320, 8)
         Me.cb_mot_supervisor.Name = "cb_mot_supervisor"
         Me.cb_mot_supervisor.Size = New System.Drawing.Size(180, 21)
-        Me.cb_mot_supervisor.TabIndex = 2
+        Me.cb_mot_supervisor.TabIndex = 3
         '
         'bt_mot_subasunto
         '
-        Me.bt_mot_subasunto.Location = New System.Drawing.Point(476, 8)
+        Me.bt_mot_subasunto.Location = New System.Drawing.Point(506, 8)
         Me.bt_mot_subasunto.Name = "bt_mot_subasunto"
         Me.bt_mot_subasunto.Size = New System.Drawing.Size(83, 25)
-        Me.bt_mot_subasunto.TabIndex = 3
+        Me.bt_mot_subasunto.TabIndex = 4
         Me.bt_mot_subasunto.Text = "Subasunto"
         Me.bt_mot_subasunto.UseVisualStyleBackColor = True
         '
         'cb_mot_subasunto
         '
-        Me.cb_mot_subasunto.Location = New System.Drawing.Point(565, 8)
+        Me.cb_mot_subasunto.Location = New System.Drawing.Point(595, 8)
         Me.cb_mot_subasunto.Name = "cb_mot_subasunto"
         Me.cb_mot_subasunto.Size = New System.Drawing.Size(180, 21)
-        Me.cb_mot_subasunto.TabIndex = 4
+        Me.cb_mot_subasunto.TabIndex = 5
         '
         'bt_mot_jefe_equipo
         '
-        Me.bt_mot_jefe_equipo.Location = New System.Drawing.Point(751, 8)
+        Me.bt_mot_jefe_equipo.Location = New System.Drawing.Point(781, 8)
         Me.bt_mot_jefe_equipo.Name = "bt_mot_jefe_equipo"
         Me.bt_mot_jefe_equipo.Size = New System.Drawing.Size(97, 25)
-        Me.bt_mot_jefe_equipo.TabIndex = 5
+        Me.bt_mot_jefe_equipo.TabIndex = 6
         Me.bt_mot_jefe_equipo.Text = "Jefe equipo"
         Me.bt_mot_jefe_equipo.UseVisualStyleBackColor = True
         '
         'cb_mot_jefe_equipo
         '
-        Me.cb_mot_jefe_equipo.Location = New System.Drawing.Point(854, 8)
+        Me.cb_mot_jefe_equipo.Location = New System.Drawing.Point(884, 8)
         Me.cb_mot_jefe_equipo.Name = "cb_mot_jefe_equipo"
         Me.cb_mot_jefe_equipo.Size = New System.Drawing.Size(180, 21)
-        Me.cb_mot_jefe_equipo.TabIndex = 6
+        Me.cb_mot_jefe_equipo.TabIndex = 7
         '
         'cb_mot_not_nueva
         '
-        Me.cb_mot_not_nueva.Location = New System.Drawing.Point(8, 8)
+        Me.cb_mot_not_nueva.Location = New System.Drawing.Point(38, 8)
         Me.cb_mot_not_nueva.Name = "cb_mot_not_nueva"
         Me.cb_mot_not_nueva.Size = New System.Drawing.Size(180, 21)
-        Me.cb_mot_not_nueva.TabIndex = 0
+        Me.cb_mot_not_nueva.TabIndex = 1
         '
         'Button58
         '
-        Me.Button58.Location = New System.Drawing.Point(1129, 8)
+        Me.Button58.Location = New System.Drawing.Point(1159, 8)
         Me.Button58.Name = "Button58"
         Me.Button58.Size = New System.Drawing.Size(76, 25)
-        Me.Button58.TabIndex = 8
+        Me.Button58.TabIndex = 9
         Me.Button58.Text = "Cancelar"
         Me.Button58.UseVisualStyleBackColor = True
         '
@@ -9663,7 +9669,7 @@ Partial Class Resumen_Asunto
         Me.dtg_lineas_modificar.Location = New System.Drawing.Point(8, 41)
         Me.dtg_lineas_modificar.Name = "dtg_lineas_modificar"
         Me.dtg_lineas_modificar.Size = New System.Drawing.Size(1330, 685)
-        Me.dtg_lineas_modificar.TabIndex = 9
+        Me.dtg_lineas_modificar.TabIndex = 10
         Me.dtg_lineas_modificar.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dtg_lineas_modificar.MultiSelect = True
         '
