@@ -30,7 +30,6 @@ Partial Public Class Form_Produccion
         TextBox8.Text = "30"
         AddHandler TextBox8.TextChanged, AddressOf Me.TextBox8_TextChanged
 
-        categoria_cliente.id_cliente_ = id_cliente
         Tipo_mo_solvirel.id_cliente_ = id_cliente
 
         formulario_documentacion_ot()

@@ -1,5 +1,5 @@
 Imports MySqlConnector
-Public Class categoria_cliente
+Public Class Tipo_mo_solvirel
     Dim cnx As New Conexion
     Private lect As MySqlDataReader
     Public _auth_id As String
