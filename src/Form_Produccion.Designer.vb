@@ -444,7 +444,7 @@ Partial Class Form_Produccion
         'CheckBox2
         '
         Me.CheckBox2.AutoSize = True
-        Me.CheckBox2.Location = New System.Drawing.Point(689, 948)
+        Me.CheckBox2.Location = New System.Drawing.Point(689, 965)
         Me.CheckBox2.Name = "CheckBox2"
         Me.CheckBox2.Size = New System.Drawing.Size(140, 17)
         Me.CheckBox2.TabIndex = 0
@@ -453,7 +453,7 @@ Partial Class Form_Produccion
         '
         'TextBox38
         '
-        Me.TextBox38.Location = New System.Drawing.Point(92, 140)
+        Me.TextBox38.Location = New System.Drawing.Point(92, 146)
         Me.TextBox38.Name = "TextBox38"
         Me.TextBox38.Size = New System.Drawing.Size(70, 20)
         Me.TextBox38.TabIndex = 0
@@ -462,7 +462,7 @@ Partial Class Form_Produccion
         '
         'TextBox39
         '
-        Me.TextBox39.Location = New System.Drawing.Point(244, 140)
+        Me.TextBox39.Location = New System.Drawing.Point(244, 146)
         Me.TextBox39.Name = "TextBox39"
         Me.TextBox39.Size = New System.Drawing.Size(95, 20)
         Me.TextBox39.TabIndex = 1
@@ -471,7 +471,7 @@ Partial Class Form_Produccion
         '
         'Label25
         '
-        Me.Label25.Location = New System.Drawing.Point(6, 143)
+        Me.Label25.Location = New System.Drawing.Point(6, 149)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(80, 13)
         Me.Label25.TabIndex = 2
@@ -481,7 +481,7 @@ Partial Class Form_Produccion
         '
         'TextBox29
         '
-        Me.TextBox29.Location = New System.Drawing.Point(92, 114)
+        Me.TextBox29.Location = New System.Drawing.Point(92, 120)
         Me.TextBox29.Name = "TextBox29"
         Me.TextBox29.Size = New System.Drawing.Size(70, 20)
         Me.TextBox29.TabIndex = 3
@@ -490,7 +490,7 @@ Partial Class Form_Produccion
         '
         'TextBox30
         '
-        Me.TextBox30.Location = New System.Drawing.Point(244, 114)
+        Me.TextBox30.Location = New System.Drawing.Point(244, 120)
         Me.TextBox30.Name = "TextBox30"
         Me.TextBox30.Size = New System.Drawing.Size(95, 20)
         Me.TextBox30.TabIndex = 4
@@ -499,7 +499,7 @@ Partial Class Form_Produccion
         '
         'Label22
         '
-        Me.Label22.Location = New System.Drawing.Point(6, 117)
+        Me.Label22.Location = New System.Drawing.Point(6, 123)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(80, 13)
         Me.Label22.TabIndex = 5
@@ -509,7 +509,7 @@ Partial Class Form_Produccion
         '
         'TextBox27
         '
-        Me.TextBox27.Location = New System.Drawing.Point(92, 88)
+        Me.TextBox27.Location = New System.Drawing.Point(92, 94)
         Me.TextBox27.Name = "TextBox27"
         Me.TextBox27.Size = New System.Drawing.Size(70, 20)
         Me.TextBox27.TabIndex = 6
@@ -518,7 +518,7 @@ Partial Class Form_Produccion
         '
         'TextBox28
         '
-        Me.TextBox28.Location = New System.Drawing.Point(244, 88)
+        Me.TextBox28.Location = New System.Drawing.Point(244, 94)
         Me.TextBox28.Name = "TextBox28"
         Me.TextBox28.Size = New System.Drawing.Size(95, 20)
         Me.TextBox28.TabIndex = 7
@@ -527,7 +527,7 @@ Partial Class Form_Produccion
         '
         'TextBox26
         '
-        Me.TextBox26.Location = New System.Drawing.Point(92, 244)
+        Me.TextBox26.Location = New System.Drawing.Point(92, 250)
         Me.TextBox26.Name = "TextBox26"
         Me.TextBox26.Size = New System.Drawing.Size(70, 20)
         Me.TextBox26.TabIndex = 8
@@ -536,7 +536,7 @@ Partial Class Form_Produccion
         '
         'TextBox25
         '
-        Me.TextBox25.Location = New System.Drawing.Point(244, 244)
+        Me.TextBox25.Location = New System.Drawing.Point(244, 250)
         Me.TextBox25.Name = "TextBox25"
         Me.TextBox25.Size = New System.Drawing.Size(95, 20)
         Me.TextBox25.TabIndex = 9
@@ -545,7 +545,7 @@ Partial Class Form_Produccion
         '
         'Label20
         '
-        Me.Label20.Location = New System.Drawing.Point(6, 247)
+        Me.Label20.Location = New System.Drawing.Point(6, 253)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(80, 13)
         Me.Label20.TabIndex = 10
@@ -553,7 +553,7 @@ Partial Class Form_Produccion
         '
         'TextBox31
         '
-        Me.TextBox31.Location = New System.Drawing.Point(168, 192)
+        Me.TextBox31.Location = New System.Drawing.Point(168, 198)
         Me.TextBox31.Name = "TextBox31"
         Me.TextBox31.Size = New System.Drawing.Size(70, 20)
         Me.TextBox31.TabIndex = 11
@@ -562,7 +562,7 @@ Partial Class Form_Produccion
         '
         'TextBox32
         '
-        Me.TextBox32.Location = New System.Drawing.Point(168, 218)
+        Me.TextBox32.Location = New System.Drawing.Point(168, 224)
         Me.TextBox32.Name = "TextBox32"
         Me.TextBox32.Size = New System.Drawing.Size(70, 20)
         Me.TextBox32.TabIndex = 12
@@ -571,7 +571,7 @@ Partial Class Form_Produccion
         '
         'TextBox43
         '
-        Me.TextBox43.Location = New System.Drawing.Point(92, 218)
+        Me.TextBox43.Location = New System.Drawing.Point(92, 224)
         Me.TextBox43.Name = "TextBox43"
         Me.TextBox43.Size = New System.Drawing.Size(70, 20)
         Me.TextBox43.TabIndex = 13
@@ -580,7 +580,7 @@ Partial Class Form_Produccion
         '
         'TextBox46
         '
-        Me.TextBox46.Location = New System.Drawing.Point(244, 218)
+        Me.TextBox46.Location = New System.Drawing.Point(244, 224)
         Me.TextBox46.Name = "TextBox46"
         Me.TextBox46.Size = New System.Drawing.Size(95, 20)
         Me.TextBox46.TabIndex = 14
@@ -589,7 +589,7 @@ Partial Class Form_Produccion
         '
         'Label28
         '
-        Me.Label28.Location = New System.Drawing.Point(6, 221)
+        Me.Label28.Location = New System.Drawing.Point(6, 227)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(80, 13)
         Me.Label28.TabIndex = 15
@@ -599,7 +599,7 @@ Partial Class Form_Produccion
         '
         'TextBox47
         '
-        Me.TextBox47.Location = New System.Drawing.Point(92, 192)
+        Me.TextBox47.Location = New System.Drawing.Point(92, 198)
         Me.TextBox47.Name = "TextBox47"
         Me.TextBox47.Size = New System.Drawing.Size(70, 20)
         Me.TextBox47.TabIndex = 16
@@ -608,7 +608,7 @@ Partial Class Form_Produccion
         '
         'TextBox48
         '
-        Me.TextBox48.Location = New System.Drawing.Point(244, 192)
+        Me.TextBox48.Location = New System.Drawing.Point(244, 198)
         Me.TextBox48.Name = "TextBox48"
         Me.TextBox48.Size = New System.Drawing.Size(95, 20)
         Me.TextBox48.TabIndex = 17
@@ -617,7 +617,7 @@ Partial Class Form_Produccion
         '
         'Label29
         '
-        Me.Label29.Location = New System.Drawing.Point(6, 195)
+        Me.Label29.Location = New System.Drawing.Point(6, 201)
         Me.Label29.Name = "Label29"
         Me.Label29.Size = New System.Drawing.Size(80, 13)
         Me.Label29.TabIndex = 18
@@ -627,7 +627,7 @@ Partial Class Form_Produccion
         '
         'Label27
         '
-        Me.Label27.Location = New System.Drawing.Point(168, 72)
+        Me.Label27.Location = New System.Drawing.Point(168, 75)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(70, 13)
         Me.Label27.TabIndex = 19
@@ -635,7 +635,7 @@ Partial Class Form_Produccion
         '
         'Label26
         '
-        Me.Label26.Location = New System.Drawing.Point(92, 72)
+        Me.Label26.Location = New System.Drawing.Point(92, 75)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(70, 13)
         Me.Label26.TabIndex = 20
@@ -643,7 +643,7 @@ Partial Class Form_Produccion
         '
         'Label21
         '
-        Me.Label21.Location = New System.Drawing.Point(6, 91)
+        Me.Label21.Location = New System.Drawing.Point(6, 97)
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(80, 13)
         Me.Label21.TabIndex = 21
@@ -653,7 +653,7 @@ Partial Class Form_Produccion
         '
         'Label30
         '
-        Me.Label30.Location = New System.Drawing.Point(244, 72)
+        Me.Label30.Location = New System.Drawing.Point(244, 75)
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(95, 13)
         Me.Label30.TabIndex = 22
@@ -662,7 +662,7 @@ Partial Class Form_Produccion
         'Label31
         '
         Me.Label31.AutoSize = True
-        Me.Label31.Location = New System.Drawing.Point(6, 273)
+        Me.Label31.Location = New System.Drawing.Point(6, 279)
         Me.Label31.Name = "Label31"
         Me.Label31.Size = New System.Drawing.Size(309, 13)
         Me.Label31.TabIndex = 23
@@ -705,16 +705,16 @@ Partial Class Form_Produccion
         Me.GroupBox1.Controls.Add(Me.TextBox71)
         Me.GroupBox1.Controls.Add(Me.TextBox70)
         Me.GroupBox1.Controls.Add(Me.TextBox72)
-        Me.GroupBox1.Location = New System.Drawing.Point(8, 617)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 626)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(345, 249)
+        Me.GroupBox1.Size = New System.Drawing.Size(345, 252)
         Me.GroupBox1.TabIndex = 1
         Me.GroupBox1.Text = "Estado de las OT (doble clic: actualizar)"
         Me.GroupBox1.TabStop = False
         '
         'TextBox49
         '
-        Me.TextBox49.Location = New System.Drawing.Point(168, 169)
+        Me.TextBox49.Location = New System.Drawing.Point(168, 172)
         Me.TextBox49.Name = "TextBox49"
         Me.TextBox49.Size = New System.Drawing.Size(70, 20)
         Me.TextBox49.TabIndex = 0
@@ -723,7 +723,7 @@ Partial Class Form_Produccion
         '
         'TextBox50
         '
-        Me.TextBox50.Location = New System.Drawing.Point(168, 195)
+        Me.TextBox50.Location = New System.Drawing.Point(168, 198)
         Me.TextBox50.Name = "TextBox50"
         Me.TextBox50.Size = New System.Drawing.Size(70, 20)
         Me.TextBox50.TabIndex = 1
@@ -732,7 +732,7 @@ Partial Class Form_Produccion
         '
         'TextBox51
         '
-        Me.TextBox51.Location = New System.Drawing.Point(92, 195)
+        Me.TextBox51.Location = New System.Drawing.Point(92, 198)
         Me.TextBox51.Name = "TextBox51"
         Me.TextBox51.Size = New System.Drawing.Size(70, 20)
         Me.TextBox51.TabIndex = 2
@@ -741,7 +741,7 @@ Partial Class Form_Produccion
         '
         'TextBox52
         '
-        Me.TextBox52.Location = New System.Drawing.Point(244, 195)
+        Me.TextBox52.Location = New System.Drawing.Point(244, 198)
         Me.TextBox52.Name = "TextBox52"
         Me.TextBox52.Size = New System.Drawing.Size(95, 20)
         Me.TextBox52.TabIndex = 3
@@ -750,7 +750,7 @@ Partial Class Form_Produccion
         '
         'Label34
         '
-        Me.Label34.Location = New System.Drawing.Point(6, 198)
+        Me.Label34.Location = New System.Drawing.Point(6, 201)
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(80, 13)
         Me.Label34.TabIndex = 4
@@ -760,7 +760,7 @@ Partial Class Form_Produccion
         '
         'TextBox53
         '
-        Me.TextBox53.Location = New System.Drawing.Point(92, 169)
+        Me.TextBox53.Location = New System.Drawing.Point(92, 172)
         Me.TextBox53.Name = "TextBox53"
         Me.TextBox53.Size = New System.Drawing.Size(70, 20)
         Me.TextBox53.TabIndex = 5
@@ -769,7 +769,7 @@ Partial Class Form_Produccion
         '
         'TextBox54
         '
-        Me.TextBox54.Location = New System.Drawing.Point(244, 169)
+        Me.TextBox54.Location = New System.Drawing.Point(244, 172)
         Me.TextBox54.Name = "TextBox54"
         Me.TextBox54.Size = New System.Drawing.Size(95, 20)
         Me.TextBox54.TabIndex = 6
@@ -778,7 +778,7 @@ Partial Class Form_Produccion
         '
         'Label35
         '
-        Me.Label35.Location = New System.Drawing.Point(6, 172)
+        Me.Label35.Location = New System.Drawing.Point(6, 175)
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(80, 13)
         Me.Label35.TabIndex = 7
@@ -804,7 +804,7 @@ Partial Class Form_Produccion
         '
         'TextBox55
         '
-        Me.TextBox55.Location = New System.Drawing.Point(168, 117)
+        Me.TextBox55.Location = New System.Drawing.Point(168, 120)
         Me.TextBox55.Name = "TextBox55"
         Me.TextBox55.Size = New System.Drawing.Size(70, 20)
         Me.TextBox55.TabIndex = 10
@@ -813,7 +813,7 @@ Partial Class Form_Produccion
         '
         'TextBox56
         '
-        Me.TextBox56.Location = New System.Drawing.Point(168, 143)
+        Me.TextBox56.Location = New System.Drawing.Point(168, 146)
         Me.TextBox56.Name = "TextBox56"
         Me.TextBox56.Size = New System.Drawing.Size(70, 20)
         Me.TextBox56.TabIndex = 11
@@ -822,7 +822,7 @@ Partial Class Form_Produccion
         '
         'TextBox57
         '
-        Me.TextBox57.Location = New System.Drawing.Point(168, 91)
+        Me.TextBox57.Location = New System.Drawing.Point(168, 94)
         Me.TextBox57.Name = "TextBox57"
         Me.TextBox57.Size = New System.Drawing.Size(70, 20)
         Me.TextBox57.TabIndex = 12
@@ -831,7 +831,7 @@ Partial Class Form_Produccion
         '
         'TextBox58
         '
-        Me.TextBox58.Location = New System.Drawing.Point(168, 65)
+        Me.TextBox58.Location = New System.Drawing.Point(168, 68)
         Me.TextBox58.Name = "TextBox58"
         Me.TextBox58.Size = New System.Drawing.Size(70, 20)
         Me.TextBox58.TabIndex = 13
@@ -840,7 +840,7 @@ Partial Class Form_Produccion
         '
         'TextBox59
         '
-        Me.TextBox59.Location = New System.Drawing.Point(168, 39)
+        Me.TextBox59.Location = New System.Drawing.Point(168, 42)
         Me.TextBox59.Name = "TextBox59"
         Me.TextBox59.Size = New System.Drawing.Size(70, 20)
         Me.TextBox59.TabIndex = 14
@@ -849,7 +849,7 @@ Partial Class Form_Produccion
         '
         'Label45
         '
-        Me.Label45.Location = New System.Drawing.Point(6, 146)
+        Me.Label45.Location = New System.Drawing.Point(6, 149)
         Me.Label45.Name = "Label45"
         Me.Label45.Size = New System.Drawing.Size(80, 13)
         Me.Label45.TabIndex = 15
@@ -859,7 +859,7 @@ Partial Class Form_Produccion
         '
         'TextBox60
         '
-        Me.TextBox60.Location = New System.Drawing.Point(92, 143)
+        Me.TextBox60.Location = New System.Drawing.Point(92, 146)
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(70, 20)
         Me.TextBox60.TabIndex = 16
@@ -868,7 +868,7 @@ Partial Class Form_Produccion
         '
         'TextBox61
         '
-        Me.TextBox61.Location = New System.Drawing.Point(244, 143)
+        Me.TextBox61.Location = New System.Drawing.Point(244, 146)
         Me.TextBox61.Name = "TextBox61"
         Me.TextBox61.Size = New System.Drawing.Size(95, 20)
         Me.TextBox61.TabIndex = 17
@@ -877,7 +877,7 @@ Partial Class Form_Produccion
         '
         'Label46
         '
-        Me.Label46.Location = New System.Drawing.Point(6, 120)
+        Me.Label46.Location = New System.Drawing.Point(6, 123)
         Me.Label46.Name = "Label46"
         Me.Label46.Size = New System.Drawing.Size(80, 13)
         Me.Label46.TabIndex = 18
@@ -887,7 +887,7 @@ Partial Class Form_Produccion
         '
         'TextBox62
         '
-        Me.TextBox62.Location = New System.Drawing.Point(92, 117)
+        Me.TextBox62.Location = New System.Drawing.Point(92, 120)
         Me.TextBox62.Name = "TextBox62"
         Me.TextBox62.Size = New System.Drawing.Size(70, 20)
         Me.TextBox62.TabIndex = 19
@@ -896,7 +896,7 @@ Partial Class Form_Produccion
         '
         'TextBox63
         '
-        Me.TextBox63.Location = New System.Drawing.Point(244, 117)
+        Me.TextBox63.Location = New System.Drawing.Point(244, 120)
         Me.TextBox63.Name = "TextBox63"
         Me.TextBox63.Size = New System.Drawing.Size(95, 20)
         Me.TextBox63.TabIndex = 20
@@ -905,7 +905,7 @@ Partial Class Form_Produccion
         '
         'Label47
         '
-        Me.Label47.Location = New System.Drawing.Point(6, 94)
+        Me.Label47.Location = New System.Drawing.Point(6, 97)
         Me.Label47.Name = "Label47"
         Me.Label47.Size = New System.Drawing.Size(80, 13)
         Me.Label47.TabIndex = 21
@@ -915,7 +915,7 @@ Partial Class Form_Produccion
         '
         'TextBox64
         '
-        Me.TextBox64.Location = New System.Drawing.Point(92, 91)
+        Me.TextBox64.Location = New System.Drawing.Point(92, 94)
         Me.TextBox64.Name = "TextBox64"
         Me.TextBox64.Size = New System.Drawing.Size(70, 20)
         Me.TextBox64.TabIndex = 22
@@ -924,7 +924,7 @@ Partial Class Form_Produccion
         '
         'TextBox65
         '
-        Me.TextBox65.Location = New System.Drawing.Point(244, 91)
+        Me.TextBox65.Location = New System.Drawing.Point(244, 94)
         Me.TextBox65.Name = "TextBox65"
         Me.TextBox65.Size = New System.Drawing.Size(95, 20)
         Me.TextBox65.TabIndex = 23
@@ -933,7 +933,7 @@ Partial Class Form_Produccion
         '
         'Label48
         '
-        Me.Label48.Location = New System.Drawing.Point(6, 68)
+        Me.Label48.Location = New System.Drawing.Point(6, 71)
         Me.Label48.Name = "Label48"
         Me.Label48.Size = New System.Drawing.Size(80, 13)
         Me.Label48.TabIndex = 24
@@ -943,7 +943,7 @@ Partial Class Form_Produccion
         '
         'TextBox66
         '
-        Me.TextBox66.Location = New System.Drawing.Point(92, 65)
+        Me.TextBox66.Location = New System.Drawing.Point(92, 68)
         Me.TextBox66.Name = "TextBox66"
         Me.TextBox66.Size = New System.Drawing.Size(70, 20)
         Me.TextBox66.TabIndex = 25
@@ -952,7 +952,7 @@ Partial Class Form_Produccion
         '
         'TextBox67
         '
-        Me.TextBox67.Location = New System.Drawing.Point(244, 65)
+        Me.TextBox67.Location = New System.Drawing.Point(244, 68)
         Me.TextBox67.Name = "TextBox67"
         Me.TextBox67.Size = New System.Drawing.Size(95, 20)
         Me.TextBox67.TabIndex = 26
@@ -961,7 +961,7 @@ Partial Class Form_Produccion
         '
         'Label49
         '
-        Me.Label49.Location = New System.Drawing.Point(6, 42)
+        Me.Label49.Location = New System.Drawing.Point(6, 45)
         Me.Label49.Name = "Label49"
         Me.Label49.Size = New System.Drawing.Size(80, 13)
         Me.Label49.TabIndex = 27
@@ -971,7 +971,7 @@ Partial Class Form_Produccion
         '
         'TextBox68
         '
-        Me.TextBox68.Location = New System.Drawing.Point(92, 39)
+        Me.TextBox68.Location = New System.Drawing.Point(92, 42)
         Me.TextBox68.Name = "TextBox68"
         Me.TextBox68.Size = New System.Drawing.Size(70, 20)
         Me.TextBox68.TabIndex = 28
@@ -980,7 +980,7 @@ Partial Class Form_Produccion
         '
         'TextBox69
         '
-        Me.TextBox69.Location = New System.Drawing.Point(244, 39)
+        Me.TextBox69.Location = New System.Drawing.Point(244, 42)
         Me.TextBox69.Name = "TextBox69"
         Me.TextBox69.Size = New System.Drawing.Size(95, 20)
         Me.TextBox69.TabIndex = 29
@@ -1018,7 +1018,7 @@ Partial Class Form_Produccion
         '
         'TextBox8
         '
-        Me.TextBox8.Location = New System.Drawing.Point(92, 43)
+        Me.TextBox8.Location = New System.Drawing.Point(92, 46)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(50, 20)
         Me.TextBox8.TabIndex = 24
@@ -1026,7 +1026,7 @@ Partial Class Form_Produccion
         'CheckBox7
         '
         Me.CheckBox7.AutoSize = True
-        Me.CheckBox7.Location = New System.Drawing.Point(742, 683)
+        Me.CheckBox7.Location = New System.Drawing.Point(742, 695)
         Me.CheckBox7.Name = "CheckBox7"
         Me.CheckBox7.Size = New System.Drawing.Size(63, 17)
         Me.CheckBox7.TabIndex = 3
@@ -1035,7 +1035,7 @@ Partial Class Form_Produccion
         '
         'TextBox70
         '
-        Me.TextBox70.Location = New System.Drawing.Point(168, 221)
+        Me.TextBox70.Location = New System.Drawing.Point(168, 224)
         Me.TextBox70.Name = "TextBox70"
         Me.TextBox70.Size = New System.Drawing.Size(70, 20)
         Me.TextBox70.TabIndex = 31
@@ -1044,7 +1044,7 @@ Partial Class Form_Produccion
         '
         'TextBox71
         '
-        Me.TextBox71.Location = New System.Drawing.Point(92, 221)
+        Me.TextBox71.Location = New System.Drawing.Point(92, 224)
         Me.TextBox71.Name = "TextBox71"
         Me.TextBox71.Size = New System.Drawing.Size(70, 20)
         Me.TextBox71.TabIndex = 32
@@ -1053,7 +1053,7 @@ Partial Class Form_Produccion
         '
         'TextBox72
         '
-        Me.TextBox72.Location = New System.Drawing.Point(244, 221)
+        Me.TextBox72.Location = New System.Drawing.Point(244, 224)
         Me.TextBox72.Name = "TextBox72"
         Me.TextBox72.Size = New System.Drawing.Size(95, 20)
         Me.TextBox72.TabIndex = 33
@@ -1062,7 +1062,7 @@ Partial Class Form_Produccion
         '
         'Label51
         '
-        Me.Label51.Location = New System.Drawing.Point(6, 224)
+        Me.Label51.Location = New System.Drawing.Point(6, 227)
         Me.Label51.Name = "Label51"
         Me.Label51.Size = New System.Drawing.Size(80, 13)
         Me.Label51.TabIndex = 34
@@ -1113,7 +1113,7 @@ Partial Class Form_Produccion
         '
         'Button52
         '
-        Me.Button52.Location = New System.Drawing.Point(6, 136)
+        Me.Button52.Location = New System.Drawing.Point(6, 139)
         Me.Button52.Name = "Button52"
         Me.Button52.Size = New System.Drawing.Size(150, 23)
         Me.Button52.TabIndex = 1
@@ -1132,7 +1132,7 @@ Partial Class Form_Produccion
         'Panel6
         '
         Me.Panel6.Controls.Add(Me.DataGridView9)
-        Me.Panel6.Location = New System.Drawing.Point(8, 1644)
+        Me.Panel6.Location = New System.Drawing.Point(8, 1645)
         Me.Panel6.Name = "Panel6"
         Me.Panel6.Size = New System.Drawing.Size(712, 312)
         Me.Panel6.TabIndex = 9
@@ -1150,7 +1150,7 @@ Partial Class Form_Produccion
         'CheckBox20
         '
         Me.CheckBox20.AutoSize = True
-        Me.CheckBox20.Location = New System.Drawing.Point(617, 683)
+        Me.CheckBox20.Location = New System.Drawing.Point(617, 695)
         Me.CheckBox20.Name = "CheckBox20"
         Me.CheckBox20.Size = New System.Drawing.Size(119, 17)
         Me.CheckBox20.TabIndex = 10
@@ -1266,9 +1266,9 @@ Partial Class Form_Produccion
         Me.Panel3.Controls.Add(Me.CheckBox18)
         Me.Panel3.Controls.Add(Me.CheckBox17)
         Me.Panel3.Controls.Add(Me.Button52)
-        Me.Panel3.Location = New System.Drawing.Point(384, 1081)
+        Me.Panel3.Location = New System.Drawing.Point(384, 1101)
         Me.Panel3.Name = "Panel3"
-        Me.Panel3.Size = New System.Drawing.Size(389, 167)
+        Me.Panel3.Size = New System.Drawing.Size(389, 170)
         Me.Panel3.TabIndex = 22
         Me.Panel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         '
@@ -1358,7 +1358,7 @@ Partial Class Form_Produccion
         'Label59
         '
         Me.Label59.AutoSize = True
-        Me.Label59.Location = New System.Drawing.Point(384, 1065)
+        Me.Label59.Location = New System.Drawing.Point(384, 1082)
         Me.Label59.Name = "Label59"
         Me.Label59.Size = New System.Drawing.Size(302, 13)
         Me.Label59.TabIndex = 23
@@ -1394,7 +1394,7 @@ Partial Class Form_Produccion
         '
         'Button20
         '
-        Me.Button20.Location = New System.Drawing.Point(8, 872)
+        Me.Button20.Location = New System.Drawing.Point(8, 884)
         Me.Button20.Name = "Button20"
         Me.Button20.Size = New System.Drawing.Size(150, 23)
         Me.Button20.TabIndex = 24
@@ -1528,7 +1528,7 @@ Partial Class Form_Produccion
         'CheckBox11
         '
         Me.CheckBox11.AutoSize = True
-        Me.CheckBox11.Location = New System.Drawing.Point(752, 581)
+        Me.CheckBox11.Location = New System.Drawing.Point(752, 590)
         Me.CheckBox11.Name = "CheckBox11"
         Me.CheckBox11.Size = New System.Drawing.Size(126, 17)
         Me.CheckBox11.TabIndex = 29
@@ -1537,7 +1537,7 @@ Partial Class Form_Produccion
         '
         'Label69
         '
-        Me.Label69.Location = New System.Drawing.Point(384, 581)
+        Me.Label69.Location = New System.Drawing.Point(384, 590)
         Me.Label69.Name = "Label69"
         Me.Label69.Size = New System.Drawing.Size(130, 13)
         Me.Label69.TabIndex = 30
@@ -1699,7 +1699,7 @@ Partial Class Form_Produccion
         '
         'TextBox6
         '
-        Me.TextBox6.Location = New System.Drawing.Point(500, 945)
+        Me.TextBox6.Location = New System.Drawing.Point(500, 962)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(40, 20)
         Me.TextBox6.TabIndex = 41
@@ -1708,7 +1708,7 @@ Partial Class Form_Produccion
         'ListBox1
         '
         Me.ListBox1.FormattingEnabled = True
-        Me.ListBox1.Location = New System.Drawing.Point(384, 974)
+        Me.ListBox1.Location = New System.Drawing.Point(384, 991)
         Me.ListBox1.Name = "ListBox1"
         Me.ListBox1.Size = New System.Drawing.Size(180, 82)
         Me.ListBox1.TabIndex = 42
@@ -1723,7 +1723,7 @@ Partial Class Form_Produccion
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Location = New System.Drawing.Point(485, 631)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(485, 640)
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker1.TabIndex = 44
@@ -1736,9 +1736,9 @@ Partial Class Form_Produccion
         Me.GroupBox13.Controls.Add(Me.DateTimePicker5)
         Me.GroupBox13.Controls.Add(Me.CheckBox12)
         Me.GroupBox13.Controls.Add(Me.Button26)
-        Me.GroupBox13.Location = New System.Drawing.Point(384, 864)
+        Me.GroupBox13.Location = New System.Drawing.Point(384, 879)
         Me.GroupBox13.Name = "GroupBox13"
-        Me.GroupBox13.Size = New System.Drawing.Size(359, 74)
+        Me.GroupBox13.Size = New System.Drawing.Size(359, 77)
         Me.GroupBox13.TabIndex = 45
         Me.GroupBox13.Text = "Hora firma permiso"
         Me.GroupBox13.TabStop = False
@@ -1775,7 +1775,7 @@ Partial Class Form_Produccion
         '
         'DateTimePicker5
         '
-        Me.DateTimePicker5.Location = New System.Drawing.Point(6, 43)
+        Me.DateTimePicker5.Location = New System.Drawing.Point(6, 46)
         Me.DateTimePicker5.Name = "DateTimePicker5"
         Me.DateTimePicker5.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker5.TabIndex = 3
@@ -1787,7 +1787,7 @@ Partial Class Form_Produccion
         'CheckBox12
         '
         Me.CheckBox12.AutoSize = True
-        Me.CheckBox12.Location = New System.Drawing.Point(112, 46)
+        Me.CheckBox12.Location = New System.Drawing.Point(112, 49)
         Me.CheckBox12.Name = "CheckBox12"
         Me.CheckBox12.Size = New System.Drawing.Size(126, 17)
         Me.CheckBox12.TabIndex = 4
@@ -1796,7 +1796,7 @@ Partial Class Form_Produccion
         '
         'Button26
         '
-        Me.Button26.Location = New System.Drawing.Point(244, 43)
+        Me.Button26.Location = New System.Drawing.Point(244, 46)
         Me.Button26.Name = "Button26"
         Me.Button26.Size = New System.Drawing.Size(109, 23)
         Me.Button26.TabIndex = 5
@@ -1814,7 +1814,7 @@ Partial Class Form_Produccion
         '
         'Button28
         '
-        Me.Button28.Location = New System.Drawing.Point(546, 945)
+        Me.Button28.Location = New System.Drawing.Point(546, 962)
         Me.Button28.Name = "Button28"
         Me.Button28.Size = New System.Drawing.Size(137, 23)
         Me.Button28.TabIndex = 46
@@ -1828,7 +1828,7 @@ Partial Class Form_Produccion
         Me.GroupBox14.Controls.Add(Me.Button18)
         Me.GroupBox14.Controls.Add(Me.Button27)
         Me.GroupBox14.Controls.Add(Me.Button19)
-        Me.GroupBox14.Location = New System.Drawing.Point(8, 901)
+        Me.GroupBox14.Location = New System.Drawing.Point(8, 913)
         Me.GroupBox14.Name = "GroupBox14"
         Me.GroupBox14.Size = New System.Drawing.Size(368, 109)
         Me.GroupBox14.TabIndex = 47
@@ -1863,7 +1863,7 @@ Partial Class Form_Produccion
         '
         'Label75
         '
-        Me.Label75.Location = New System.Drawing.Point(384, 634)
+        Me.Label75.Location = New System.Drawing.Point(384, 643)
         Me.Label75.Name = "Label75"
         Me.Label75.Size = New System.Drawing.Size(95, 13)
         Me.Label75.TabIndex = 49
@@ -1885,7 +1885,7 @@ Partial Class Form_Produccion
         Me.Panel5.Controls.Add(Me.DataGridView7)
         Me.Panel5.Location = New System.Drawing.Point(8, 1326)
         Me.Panel5.Name = "Panel5"
-        Me.Panel5.Size = New System.Drawing.Size(612, 310)
+        Me.Panel5.Size = New System.Drawing.Size(612, 313)
         Me.Panel5.TabIndex = 51
         Me.Panel5.Visible = False
         Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
@@ -1893,7 +1893,7 @@ Partial Class Form_Produccion
         '
         'DataGridView7
         '
-        Me.DataGridView7.Location = New System.Drawing.Point(6, 52)
+        Me.DataGridView7.Location = New System.Drawing.Point(6, 55)
         Me.DataGridView7.Name = "DataGridView7"
         Me.DataGridView7.Size = New System.Drawing.Size(600, 250)
         Me.DataGridView7.TabIndex = 0
@@ -1908,7 +1908,7 @@ Partial Class Form_Produccion
         '
         'Button31
         '
-        Me.Button31.Location = New System.Drawing.Point(62, 23)
+        Me.Button31.Location = New System.Drawing.Point(62, 26)
         Me.Button31.Name = "Button31"
         Me.Button31.Size = New System.Drawing.Size(88, 23)
         Me.Button31.TabIndex = 2
@@ -1917,7 +1917,7 @@ Partial Class Form_Produccion
         '
         'TextBox83
         '
-        Me.TextBox83.Location = New System.Drawing.Point(6, 23)
+        Me.TextBox83.Location = New System.Drawing.Point(6, 26)
         Me.TextBox83.Name = "TextBox83"
         Me.TextBox83.Size = New System.Drawing.Size(50, 20)
         Me.TextBox83.TabIndex = 3
@@ -1941,7 +1941,7 @@ Partial Class Form_Produccion
         '
         'Panel7
         '
-        Me.Panel7.Location = New System.Drawing.Point(726, 1644)
+        Me.Panel7.Location = New System.Drawing.Point(726, 1645)
         Me.Panel7.Name = "Panel7"
         Me.Panel7.Size = New System.Drawing.Size(500, 400)
         Me.Panel7.TabIndex = 54
@@ -2049,7 +2049,7 @@ Partial Class Form_Produccion
         '
         'TextBox92
         '
-        Me.TextBox92.Location = New System.Drawing.Point(92, 159)
+        Me.TextBox92.Location = New System.Drawing.Point(92, 168)
         Me.TextBox92.Name = "TextBox92"
         Me.TextBox92.Size = New System.Drawing.Size(80, 20)
         Me.TextBox92.TabIndex = 1
@@ -2058,7 +2058,7 @@ Partial Class Form_Produccion
         '
         'TextBox93
         '
-        Me.TextBox93.Location = New System.Drawing.Point(178, 185)
+        Me.TextBox93.Location = New System.Drawing.Point(178, 194)
         Me.TextBox93.Name = "TextBox93"
         Me.TextBox93.Size = New System.Drawing.Size(80, 20)
         Me.TextBox93.TabIndex = 2
@@ -2067,7 +2067,7 @@ Partial Class Form_Produccion
         '
         'TextBox89
         '
-        Me.TextBox89.Location = New System.Drawing.Point(92, 185)
+        Me.TextBox89.Location = New System.Drawing.Point(92, 194)
         Me.TextBox89.Name = "TextBox89"
         Me.TextBox89.Size = New System.Drawing.Size(80, 20)
         Me.TextBox89.TabIndex = 3
@@ -2077,7 +2077,7 @@ Partial Class Form_Produccion
         'Label83
         '
         Me.Label83.AutoSize = True
-        Me.Label83.Location = New System.Drawing.Point(6, 98)
+        Me.Label83.Location = New System.Drawing.Point(6, 101)
         Me.Label83.Name = "Label83"
         Me.Label83.Size = New System.Drawing.Size(288, 13)
         Me.Label83.TabIndex = 4
@@ -2085,7 +2085,7 @@ Partial Class Form_Produccion
         '
         'TextBox91
         '
-        Me.TextBox91.Location = New System.Drawing.Point(178, 159)
+        Me.TextBox91.Location = New System.Drawing.Point(178, 168)
         Me.TextBox91.Name = "TextBox91"
         Me.TextBox91.Size = New System.Drawing.Size(80, 20)
         Me.TextBox91.TabIndex = 5
@@ -2094,7 +2094,7 @@ Partial Class Form_Produccion
         '
         'Label79
         '
-        Me.Label79.Location = New System.Drawing.Point(6, 162)
+        Me.Label79.Location = New System.Drawing.Point(6, 171)
         Me.Label79.Name = "Label79"
         Me.Label79.Size = New System.Drawing.Size(80, 13)
         Me.Label79.TabIndex = 6
@@ -2102,7 +2102,7 @@ Partial Class Form_Produccion
         '
         'Label80
         '
-        Me.Label80.Location = New System.Drawing.Point(6, 188)
+        Me.Label80.Location = New System.Drawing.Point(6, 197)
         Me.Label80.Name = "Label80"
         Me.Label80.Size = New System.Drawing.Size(80, 13)
         Me.Label80.TabIndex = 7
@@ -2110,7 +2110,7 @@ Partial Class Form_Produccion
         '
         'TextBox87
         '
-        Me.TextBox87.Location = New System.Drawing.Point(92, 133)
+        Me.TextBox87.Location = New System.Drawing.Point(92, 142)
         Me.TextBox87.Name = "TextBox87"
         Me.TextBox87.Size = New System.Drawing.Size(80, 20)
         Me.TextBox87.TabIndex = 8
@@ -2119,7 +2119,7 @@ Partial Class Form_Produccion
         '
         'TextBox88
         '
-        Me.TextBox88.Location = New System.Drawing.Point(178, 133)
+        Me.TextBox88.Location = New System.Drawing.Point(178, 142)
         Me.TextBox88.Name = "TextBox88"
         Me.TextBox88.Size = New System.Drawing.Size(80, 20)
         Me.TextBox88.TabIndex = 9
@@ -2128,7 +2128,7 @@ Partial Class Form_Produccion
         '
         'Label78
         '
-        Me.Label78.Location = New System.Drawing.Point(6, 136)
+        Me.Label78.Location = New System.Drawing.Point(6, 145)
         Me.Label78.Name = "Label78"
         Me.Label78.Size = New System.Drawing.Size(80, 13)
         Me.Label78.TabIndex = 10
@@ -2214,7 +2214,7 @@ Partial Class Form_Produccion
         '
         'Label86
         '
-        Me.Label86.Location = New System.Drawing.Point(178, 117)
+        Me.Label86.Location = New System.Drawing.Point(178, 123)
         Me.Label86.Name = "Label86"
         Me.Label86.Size = New System.Drawing.Size(80, 13)
         Me.Label86.TabIndex = 14
@@ -2222,7 +2222,7 @@ Partial Class Form_Produccion
         '
         'Label85
         '
-        Me.Label85.Location = New System.Drawing.Point(92, 117)
+        Me.Label85.Location = New System.Drawing.Point(92, 123)
         Me.Label85.Name = "Label85"
         Me.Label85.Size = New System.Drawing.Size(80, 13)
         Me.Label85.TabIndex = 15
@@ -2312,7 +2312,7 @@ Partial Class Form_Produccion
         'CheckBox1
         '
         Me.CheckBox1.AutoSize = True
-        Me.CheckBox1.Location = New System.Drawing.Point(485, 660)
+        Me.CheckBox1.Location = New System.Drawing.Point(485, 669)
         Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.Size = New System.Drawing.Size(77, 17)
         Me.CheckBox1.TabIndex = 75
@@ -2322,7 +2322,7 @@ Partial Class Form_Produccion
         'CheckBox3
         '
         Me.CheckBox3.AutoSize = True
-        Me.CheckBox3.Location = New System.Drawing.Point(485, 683)
+        Me.CheckBox3.Location = New System.Drawing.Point(485, 695)
         Me.CheckBox3.Name = "CheckBox3"
         Me.CheckBox3.Size = New System.Drawing.Size(126, 17)
         Me.CheckBox3.TabIndex = 76
@@ -2332,7 +2332,7 @@ Partial Class Form_Produccion
         'CheckBox4
         '
         Me.CheckBox4.AutoSize = True
-        Me.CheckBox4.Location = New System.Drawing.Point(568, 660)
+        Me.CheckBox4.Location = New System.Drawing.Point(568, 669)
         Me.CheckBox4.Name = "CheckBox4"
         Me.CheckBox4.Size = New System.Drawing.Size(84, 17)
         Me.CheckBox4.TabIndex = 77
@@ -2342,7 +2342,7 @@ Partial Class Form_Produccion
         'CheckBox5
         '
         Me.CheckBox5.AutoSize = True
-        Me.CheckBox5.Location = New System.Drawing.Point(658, 660)
+        Me.CheckBox5.Location = New System.Drawing.Point(658, 669)
         Me.CheckBox5.Name = "CheckBox5"
         Me.CheckBox5.Size = New System.Drawing.Size(70, 17)
         Me.CheckBox5.TabIndex = 78
@@ -2351,7 +2351,7 @@ Partial Class Form_Produccion
         '
         'GroupBox8
         '
-        Me.GroupBox8.Location = New System.Drawing.Point(749, 864)
+        Me.GroupBox8.Location = New System.Drawing.Point(749, 879)
         Me.GroupBox8.Name = "GroupBox8"
         Me.GroupBox8.Size = New System.Drawing.Size(180, 75)
         Me.GroupBox8.TabIndex = 79
@@ -2361,14 +2361,14 @@ Partial Class Form_Produccion
         'ComboBox1
         '
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Location = New System.Drawing.Point(485, 604)
+        Me.ComboBox1.Location = New System.Drawing.Point(485, 613)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(250, 21)
         Me.ComboBox1.TabIndex = 80
         '
         'NumericUpDown5
         '
-        Me.NumericUpDown5.Location = New System.Drawing.Point(551, 729)
+        Me.NumericUpDown5.Location = New System.Drawing.Point(551, 744)
         Me.NumericUpDown5.Name = "NumericUpDown5"
         Me.NumericUpDown5.Size = New System.Drawing.Size(60, 20)
         Me.NumericUpDown5.TabIndex = 81
@@ -2378,7 +2378,7 @@ Partial Class Form_Produccion
         '
         'NumericUpDown6
         '
-        Me.NumericUpDown6.Location = New System.Drawing.Point(485, 729)
+        Me.NumericUpDown6.Location = New System.Drawing.Point(485, 744)
         Me.NumericUpDown6.Name = "NumericUpDown6"
         Me.NumericUpDown6.Size = New System.Drawing.Size(60, 20)
         Me.NumericUpDown6.TabIndex = 82
@@ -2388,7 +2388,7 @@ Partial Class Form_Produccion
         '
         'NumericUpDown3
         '
-        Me.NumericUpDown3.Location = New System.Drawing.Point(810, 703)
+        Me.NumericUpDown3.Location = New System.Drawing.Point(810, 718)
         Me.NumericUpDown3.Name = "NumericUpDown3"
         Me.NumericUpDown3.Size = New System.Drawing.Size(60, 20)
         Me.NumericUpDown3.TabIndex = 83
@@ -2399,7 +2399,7 @@ Partial Class Form_Produccion
         '
         'NumericUpDown4
         '
-        Me.NumericUpDown4.Location = New System.Drawing.Point(551, 703)
+        Me.NumericUpDown4.Location = New System.Drawing.Point(551, 718)
         Me.NumericUpDown4.Name = "NumericUpDown4"
         Me.NumericUpDown4.Size = New System.Drawing.Size(60, 20)
         Me.NumericUpDown4.TabIndex = 84
@@ -2410,7 +2410,7 @@ Partial Class Form_Produccion
         '
         'NumericUpDown2
         '
-        Me.NumericUpDown2.Location = New System.Drawing.Point(744, 703)
+        Me.NumericUpDown2.Location = New System.Drawing.Point(744, 718)
         Me.NumericUpDown2.Name = "NumericUpDown2"
         Me.NumericUpDown2.Size = New System.Drawing.Size(60, 20)
         Me.NumericUpDown2.TabIndex = 85
@@ -2421,7 +2421,7 @@ Partial Class Form_Produccion
         '
         'NumericUpDown1
         '
-        Me.NumericUpDown1.Location = New System.Drawing.Point(485, 703)
+        Me.NumericUpDown1.Location = New System.Drawing.Point(485, 718)
         Me.NumericUpDown1.Name = "NumericUpDown1"
         Me.NumericUpDown1.Size = New System.Drawing.Size(60, 20)
         Me.NumericUpDown1.TabIndex = 86
@@ -2433,7 +2433,7 @@ Partial Class Form_Produccion
         'ComboBox19
         '
         Me.ComboBox19.FormattingEnabled = True
-        Me.ComboBox19.Location = New System.Drawing.Point(500, 781)
+        Me.ComboBox19.Location = New System.Drawing.Point(500, 796)
         Me.ComboBox19.Name = "ComboBox19"
         Me.ComboBox19.Size = New System.Drawing.Size(200, 21)
         Me.ComboBox19.TabIndex = 87
@@ -2441,7 +2441,7 @@ Partial Class Form_Produccion
         'ComboBox20
         '
         Me.ComboBox20.FormattingEnabled = True
-        Me.ComboBox20.Location = New System.Drawing.Point(500, 808)
+        Me.ComboBox20.Location = New System.Drawing.Point(500, 823)
         Me.ComboBox20.Name = "ComboBox20"
         Me.ComboBox20.Size = New System.Drawing.Size(200, 21)
         Me.ComboBox20.TabIndex = 88
@@ -2450,7 +2450,7 @@ Partial Class Form_Produccion
         '
         Me.SplitContainer3.Panel1.Controls.Add(Me.SplitContainer5)
         Me.SplitContainer3.Panel2.Controls.Add(Me.SplitContainer4)
-        Me.SplitContainer3.Location = New System.Drawing.Point(8, 2156)
+        Me.SplitContainer3.Location = New System.Drawing.Point(8, 2157)
         Me.SplitContainer3.Name = "SplitContainer3"
         Me.SplitContainer3.Size = New System.Drawing.Size(1150, 450)
         Me.SplitContainer3.SplitterDistance = 300
@@ -2619,7 +2619,7 @@ Partial Class Form_Produccion
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(384, 945)
+        Me.Button2.Location = New System.Drawing.Point(384, 962)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(110, 23)
         Me.Button2.TabIndex = 90
@@ -2660,7 +2660,7 @@ Partial Class Form_Produccion
         '
         'Button54
         '
-        Me.Button54.Location = New System.Drawing.Point(645, 835)
+        Me.Button54.Location = New System.Drawing.Point(645, 850)
         Me.Button54.Name = "Button54"
         Me.Button54.Size = New System.Drawing.Size(60, 23)
         Me.Button54.TabIndex = 91
@@ -2670,7 +2670,7 @@ Partial Class Form_Produccion
         'CheckBox24
         '
         Me.CheckBox24.AutoSize = True
-        Me.CheckBox24.Location = New System.Drawing.Point(384, 838)
+        Me.CheckBox24.Location = New System.Drawing.Point(384, 853)
         Me.CheckBox24.Name = "CheckBox24"
         Me.CheckBox24.Size = New System.Drawing.Size(49, 17)
         Me.CheckBox24.TabIndex = 92
@@ -2680,7 +2680,7 @@ Partial Class Form_Produccion
         'ComboBox14
         '
         Me.ComboBox14.FormattingEnabled = True
-        Me.ComboBox14.Location = New System.Drawing.Point(439, 835)
+        Me.ComboBox14.Location = New System.Drawing.Point(439, 850)
         Me.ComboBox14.Name = "ComboBox14"
         Me.ComboBox14.Size = New System.Drawing.Size(200, 21)
         Me.ComboBox14.TabIndex = 93
@@ -2829,7 +2829,7 @@ Partial Class Form_Produccion
         'CheckBox26
         '
         Me.CheckBox26.AutoSize = True
-        Me.CheckBox26.Location = New System.Drawing.Point(741, 607)
+        Me.CheckBox26.Location = New System.Drawing.Point(741, 616)
         Me.CheckBox26.Name = "CheckBox26"
         Me.CheckBox26.Size = New System.Drawing.Size(168, 17)
         Me.CheckBox26.TabIndex = 94
@@ -2840,7 +2840,7 @@ Partial Class Form_Produccion
         '
         Me.SplitContainer1.Panel1.Controls.Add(Me.TextBox94)
         Me.SplitContainer1.Panel2.Controls.Add(Me.CheckBox15)
-        Me.SplitContainer1.Location = New System.Drawing.Point(8, 2050)
+        Me.SplitContainer1.Location = New System.Drawing.Point(8, 2051)
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.Size = New System.Drawing.Size(420, 100)
         Me.SplitContainer1.SplitterDistance = 312
@@ -2859,7 +2859,7 @@ Partial Class Form_Produccion
         '
         'Label9
         '
-        Me.Label9.Location = New System.Drawing.Point(384, 784)
+        Me.Label9.Location = New System.Drawing.Point(384, 799)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(110, 13)
         Me.Label9.TabIndex = 96
@@ -2894,7 +2894,7 @@ Partial Class Form_Produccion
         '
         'SplitContainer2
         '
-        Me.SplitContainer2.Location = New System.Drawing.Point(434, 2050)
+        Me.SplitContainer2.Location = New System.Drawing.Point(434, 2051)
         Me.SplitContainer2.Name = "SplitContainer2"
         Me.SplitContainer2.Size = New System.Drawing.Size(200, 100)
         Me.SplitContainer2.SplitterDistance = 95
@@ -2983,7 +2983,7 @@ Partial Class Form_Produccion
         'CheckBox6
         '
         Me.CheckBox6.AutoSize = True
-        Me.CheckBox6.Location = New System.Drawing.Point(384, 758)
+        Me.CheckBox6.Location = New System.Drawing.Point(384, 773)
         Me.CheckBox6.Name = "CheckBox6"
         Me.CheckBox6.Size = New System.Drawing.Size(147, 17)
         Me.CheckBox6.TabIndex = 106
@@ -2993,7 +2993,7 @@ Partial Class Form_Produccion
         'ListBox3
         '
         Me.ListBox3.FormattingEnabled = True
-        Me.ListBox3.Location = New System.Drawing.Point(756, 974)
+        Me.ListBox3.Location = New System.Drawing.Point(756, 991)
         Me.ListBox3.Name = "ListBox3"
         Me.ListBox3.Size = New System.Drawing.Size(180, 82)
         Me.ListBox3.TabIndex = 107
@@ -3001,14 +3001,14 @@ Partial Class Form_Produccion
         'ListBox2
         '
         Me.ListBox2.FormattingEnabled = True
-        Me.ListBox2.Location = New System.Drawing.Point(570, 974)
+        Me.ListBox2.Location = New System.Drawing.Point(570, 991)
         Me.ListBox2.Name = "ListBox2"
         Me.ListBox2.Size = New System.Drawing.Size(180, 82)
         Me.ListBox2.TabIndex = 108
         '
         'TextBox4
         '
-        Me.TextBox4.Location = New System.Drawing.Point(720, 755)
+        Me.TextBox4.Location = New System.Drawing.Point(720, 770)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(55, 20)
         Me.TextBox4.TabIndex = 109
@@ -3016,7 +3016,7 @@ Partial Class Form_Produccion
         '
         'TextBox5
         '
-        Me.TextBox5.Location = New System.Drawing.Point(598, 755)
+        Me.TextBox5.Location = New System.Drawing.Point(598, 770)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(55, 20)
         Me.TextBox5.TabIndex = 110
@@ -3024,7 +3024,7 @@ Partial Class Form_Produccion
         '
         'TextBox3
         '
-        Me.TextBox3.Location = New System.Drawing.Point(659, 755)
+        Me.TextBox3.Location = New System.Drawing.Point(659, 770)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(55, 20)
         Me.TextBox3.TabIndex = 111
@@ -3032,7 +3032,7 @@ Partial Class Form_Produccion
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(537, 755)
+        Me.TextBox2.Location = New System.Drawing.Point(537, 770)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(55, 20)
         Me.TextBox2.TabIndex = 112
@@ -3040,7 +3040,7 @@ Partial Class Form_Produccion
         '
         'TextBox36
         '
-        Me.TextBox36.Location = New System.Drawing.Point(741, 549)
+        Me.TextBox36.Location = New System.Drawing.Point(741, 558)
         Me.TextBox36.Name = "TextBox36"
         Me.TextBox36.Size = New System.Drawing.Size(60, 20)
         Me.TextBox36.TabIndex = 113
@@ -3048,7 +3048,7 @@ Partial Class Form_Produccion
         '
         'TextBox35
         '
-        Me.TextBox35.Location = New System.Drawing.Point(636, 578)
+        Me.TextBox35.Location = New System.Drawing.Point(636, 587)
         Me.TextBox35.Name = "TextBox35"
         Me.TextBox35.Size = New System.Drawing.Size(110, 20)
         Me.TextBox35.TabIndex = 114
@@ -3056,7 +3056,7 @@ Partial Class Form_Produccion
         '
         'TextBox34
         '
-        Me.TextBox34.Location = New System.Drawing.Point(520, 578)
+        Me.TextBox34.Location = New System.Drawing.Point(520, 587)
         Me.TextBox34.Name = "TextBox34"
         Me.TextBox34.Size = New System.Drawing.Size(110, 20)
         Me.TextBox34.TabIndex = 115
@@ -3072,7 +3072,7 @@ Partial Class Form_Produccion
         'ComboBox16
         '
         Me.ComboBox16.FormattingEnabled = True
-        Me.ComboBox16.Location = New System.Drawing.Point(485, 549)
+        Me.ComboBox16.Location = New System.Drawing.Point(485, 558)
         Me.ComboBox16.Name = "ComboBox16"
         Me.ComboBox16.Size = New System.Drawing.Size(250, 21)
         Me.ComboBox16.TabIndex = 117
@@ -3251,7 +3251,7 @@ Partial Class Form_Produccion
         '
         'Button7
         '
-        Me.Button7.Location = New System.Drawing.Point(192, 43)
+        Me.Button7.Location = New System.Drawing.Point(192, 46)
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(109, 23)
         Me.Button7.TabIndex = 0
@@ -3274,9 +3274,9 @@ Partial Class Form_Produccion
         Me.GroupBox3.Controls.Add(Me.RadioButton7)
         Me.GroupBox3.Controls.Add(Me.ComboBox2)
         Me.GroupBox3.Controls.Add(Me.Button7)
-        Me.GroupBox3.Location = New System.Drawing.Point(8, 1016)
+        Me.GroupBox3.Location = New System.Drawing.Point(8, 1028)
         Me.GroupBox3.Name = "GroupBox3"
-        Me.GroupBox3.Size = New System.Drawing.Size(307, 74)
+        Me.GroupBox3.Size = New System.Drawing.Size(307, 77)
         Me.GroupBox3.TabIndex = 138
         Me.GroupBox3.Text = "Parte Norravex"
         Me.GroupBox3.TabStop = False
@@ -3315,7 +3315,7 @@ Partial Class Form_Produccion
         'ComboBox2
         '
         Me.ComboBox2.FormattingEnabled = True
-        Me.ComboBox2.Location = New System.Drawing.Point(6, 43)
+        Me.ComboBox2.Location = New System.Drawing.Point(6, 46)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(180, 21)
         Me.ComboBox2.TabIndex = 4
@@ -3331,7 +3331,7 @@ Partial Class Form_Produccion
         Me.GroupBox4.Controls.Add(Me.TextBox77)
         Me.GroupBox4.Controls.Add(Me.Button30)
         Me.GroupBox4.Controls.Add(Me.Button29)
-        Me.GroupBox4.Location = New System.Drawing.Point(8, 1096)
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 1111)
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.Size = New System.Drawing.Size(370, 189)
         Me.GroupBox4.TabIndex = 139
@@ -3410,7 +3410,7 @@ Partial Class Form_Produccion
         Me.GroupBox5.Controls.Add(Me.TextBox93)
         Me.GroupBox5.Location = New System.Drawing.Point(384, 224)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New System.Drawing.Size(400, 213)
+        Me.GroupBox5.Size = New System.Drawing.Size(400, 222)
         Me.GroupBox5.TabIndex = 143
         Me.GroupBox5.Text = "Datos de la OT y horas del preciario"
         Me.GroupBox5.TabStop = False
@@ -3501,7 +3501,7 @@ Partial Class Form_Produccion
         Me.GroupBox11.Controls.Add(Me.Label14)
         Me.GroupBox11.Controls.Add(Me.TextBox18)
         Me.GroupBox11.Controls.Add(Me.TextBox10)
-        Me.GroupBox11.Location = New System.Drawing.Point(384, 443)
+        Me.GroupBox11.Location = New System.Drawing.Point(384, 452)
         Me.GroupBox11.Name = "GroupBox11"
         Me.GroupBox11.Size = New System.Drawing.Size(254, 100)
         Me.GroupBox11.TabIndex = 145
@@ -3621,14 +3621,14 @@ Partial Class Form_Produccion
         Me.GroupBox12.Controls.Add(Me.Label31)
         Me.GroupBox12.Location = New System.Drawing.Point(8, 320)
         Me.GroupBox12.Name = "GroupBox12"
-        Me.GroupBox12.Size = New System.Drawing.Size(345, 291)
+        Me.GroupBox12.Size = New System.Drawing.Size(345, 300)
         Me.GroupBox12.TabIndex = 146
         Me.GroupBox12.Text = "Resumen del asunto (doble clic: actualizar)"
         Me.GroupBox12.TabStop = False
         '
         'TextBox45
         '
-        Me.TextBox45.Location = New System.Drawing.Point(168, 140)
+        Me.TextBox45.Location = New System.Drawing.Point(168, 146)
         Me.TextBox45.Name = "TextBox45"
         Me.TextBox45.Size = New System.Drawing.Size(70, 20)
         Me.TextBox45.TabIndex = 28
@@ -3637,7 +3637,7 @@ Partial Class Form_Produccion
         '
         'TextBox44
         '
-        Me.TextBox44.Location = New System.Drawing.Point(168, 166)
+        Me.TextBox44.Location = New System.Drawing.Point(168, 172)
         Me.TextBox44.Name = "TextBox44"
         Me.TextBox44.Size = New System.Drawing.Size(70, 20)
         Me.TextBox44.TabIndex = 29
@@ -3646,7 +3646,7 @@ Partial Class Form_Produccion
         '
         'TextBox42
         '
-        Me.TextBox42.Location = New System.Drawing.Point(168, 114)
+        Me.TextBox42.Location = New System.Drawing.Point(168, 120)
         Me.TextBox42.Name = "TextBox42"
         Me.TextBox42.Size = New System.Drawing.Size(70, 20)
         Me.TextBox42.TabIndex = 30
@@ -3655,7 +3655,7 @@ Partial Class Form_Produccion
         '
         'TextBox41
         '
-        Me.TextBox41.Location = New System.Drawing.Point(168, 88)
+        Me.TextBox41.Location = New System.Drawing.Point(168, 94)
         Me.TextBox41.Name = "TextBox41"
         Me.TextBox41.Size = New System.Drawing.Size(70, 20)
         Me.TextBox41.TabIndex = 31
@@ -3664,7 +3664,7 @@ Partial Class Form_Produccion
         '
         'TextBox40
         '
-        Me.TextBox40.Location = New System.Drawing.Point(168, 244)
+        Me.TextBox40.Location = New System.Drawing.Point(168, 250)
         Me.TextBox40.Name = "TextBox40"
         Me.TextBox40.Size = New System.Drawing.Size(70, 20)
         Me.TextBox40.TabIndex = 32
@@ -3673,7 +3673,7 @@ Partial Class Form_Produccion
         '
         'Label23
         '
-        Me.Label23.Location = New System.Drawing.Point(6, 46)
+        Me.Label23.Location = New System.Drawing.Point(6, 49)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(80, 13)
         Me.Label23.TabIndex = 33
@@ -3681,7 +3681,7 @@ Partial Class Form_Produccion
         '
         'TextBox33
         '
-        Me.TextBox33.Location = New System.Drawing.Point(92, 166)
+        Me.TextBox33.Location = New System.Drawing.Point(92, 172)
         Me.TextBox33.Name = "TextBox33"
         Me.TextBox33.Size = New System.Drawing.Size(70, 20)
         Me.TextBox33.TabIndex = 34
@@ -3690,7 +3690,7 @@ Partial Class Form_Produccion
         '
         'TextBox37
         '
-        Me.TextBox37.Location = New System.Drawing.Point(244, 166)
+        Me.TextBox37.Location = New System.Drawing.Point(244, 172)
         Me.TextBox37.Name = "TextBox37"
         Me.TextBox37.Size = New System.Drawing.Size(95, 20)
         Me.TextBox37.TabIndex = 35
@@ -3699,7 +3699,7 @@ Partial Class Form_Produccion
         '
         'Label24
         '
-        Me.Label24.Location = New System.Drawing.Point(6, 169)
+        Me.Label24.Location = New System.Drawing.Point(6, 175)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(80, 13)
         Me.Label24.TabIndex = 36
@@ -3709,7 +3709,7 @@ Partial Class Form_Produccion
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(384, 607)
+        Me.Label3.Location = New System.Drawing.Point(384, 616)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(95, 13)
         Me.Label3.TabIndex = 147
@@ -3729,7 +3729,7 @@ Partial Class Form_Produccion
         '
         'Label33
         '
-        Me.Label33.Location = New System.Drawing.Point(384, 732)
+        Me.Label33.Location = New System.Drawing.Point(384, 747)
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(95, 13)
         Me.Label33.TabIndex = 149
@@ -3737,7 +3737,7 @@ Partial Class Form_Produccion
         '
         'Label56
         '
-        Me.Label56.Location = New System.Drawing.Point(384, 811)
+        Me.Label56.Location = New System.Drawing.Point(384, 826)
         Me.Label56.Name = "Label56"
         Me.Label56.Size = New System.Drawing.Size(110, 13)
         Me.Label56.TabIndex = 150
@@ -3745,7 +3745,7 @@ Partial Class Form_Produccion
         '
         'Label61
         '
-        Me.Label61.Location = New System.Drawing.Point(384, 552)
+        Me.Label61.Location = New System.Drawing.Point(384, 561)
         Me.Label61.Name = "Label61"
         Me.Label61.Size = New System.Drawing.Size(95, 13)
         Me.Label61.TabIndex = 151
@@ -3755,7 +3755,7 @@ Partial Class Form_Produccion
         '
         'Label65
         '
-        Me.Label65.Location = New System.Drawing.Point(643, 706)
+        Me.Label65.Location = New System.Drawing.Point(643, 721)
         Me.Label65.Name = "Label65"
         Me.Label65.Size = New System.Drawing.Size(95, 13)
         Me.Label65.TabIndex = 152
@@ -3763,7 +3763,7 @@ Partial Class Form_Produccion
         '
         'Label66
         '
-        Me.Label66.Location = New System.Drawing.Point(384, 706)
+        Me.Label66.Location = New System.Drawing.Point(384, 721)
         Me.Label66.Name = "Label66"
         Me.Label66.Size = New System.Drawing.Size(95, 13)
         Me.Label66.TabIndex = 153
@@ -3780,7 +3780,7 @@ Partial Class Form_Produccion
         '
         'Button3
         '
-        Me.Button3.Location = New System.Drawing.Point(807, 549)
+        Me.Button3.Location = New System.Drawing.Point(807, 558)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(102, 23)
         Me.Button3.TabIndex = 155
