@@ -262,7 +262,7 @@ Partial Class FormParteDiario
         Me.Panel70.Location = New System.Drawing.Point(1250, 4)
         Me.Panel70.Name = "Panel70"
         Me.Panel70.Size = New System.Drawing.Size(79, 27)
-        Me.Panel70.TabIndex = 0
+        Me.Panel70.TabIndex = 10
         '
         'Button50
         '
@@ -279,7 +279,7 @@ Partial Class FormParteDiario
         Me.Panel71.Location = New System.Drawing.Point(879, 70)
         Me.Panel71.Name = "Panel71"
         Me.Panel71.Size = New System.Drawing.Size(79, 27)
-        Me.Panel71.TabIndex = 1
+        Me.Panel71.TabIndex = 30
         Me.Panel71.Visible = False
         '
         'Button51
@@ -297,7 +297,7 @@ Partial Class FormParteDiario
         Me.Panel72.Location = New System.Drawing.Point(964, 70)
         Me.Panel72.Name = "Panel72"
         Me.Panel72.Size = New System.Drawing.Size(79, 27)
-        Me.Panel72.TabIndex = 2
+        Me.Panel72.TabIndex = 31
         Me.Panel72.Visible = False
         '
         'Button52
@@ -315,7 +315,7 @@ Partial Class FormParteDiario
         Me.Panel56.Location = New System.Drawing.Point(1165, 4)
         Me.Panel56.Name = "Panel56"
         Me.Panel56.Size = New System.Drawing.Size(79, 27)
-        Me.Panel56.TabIndex = 3
+        Me.Panel56.TabIndex = 9
         '
         'Button67
         '
@@ -333,7 +333,7 @@ Partial Class FormParteDiario
         Me.Panel36.Location = New System.Drawing.Point(1049, 70)
         Me.Panel36.Name = "Panel36"
         Me.Panel36.Size = New System.Drawing.Size(79, 27)
-        Me.Panel36.TabIndex = 4
+        Me.Panel36.TabIndex = 32
         Me.Panel36.Visible = False
         '
         'Button63
@@ -351,7 +351,7 @@ Partial Class FormParteDiario
         Me.Panel35.Location = New System.Drawing.Point(234, 37)
         Me.Panel35.Name = "Panel35"
         Me.Panel35.Size = New System.Drawing.Size(74, 27)
-        Me.Panel35.TabIndex = 5
+        Me.Panel35.TabIndex = 12
         '
         'Button86
         '
@@ -369,7 +369,7 @@ Partial Class FormParteDiario
         Me.Panel37.Location = New System.Drawing.Point(580, 37)
         Me.Panel37.Name = "Panel37"
         Me.Panel37.Size = New System.Drawing.Size(134, 27)
-        Me.Panel37.TabIndex = 6
+        Me.Panel37.TabIndex = 15
         '
         'Button79
         '
@@ -386,7 +386,7 @@ Partial Class FormParteDiario
         Me.Panel38.Location = New System.Drawing.Point(314, 37)
         Me.Panel38.Name = "Panel38"
         Me.Panel38.Size = New System.Drawing.Size(184, 25)
-        Me.Panel38.TabIndex = 7
+        Me.Panel38.TabIndex = 13
         '
         'ComboBox8
         '
@@ -401,7 +401,7 @@ Partial Class FormParteDiario
         Me.Button89.Location = New System.Drawing.Point(504, 37)
         Me.Button89.Name = "Button89"
         Me.Button89.Size = New System.Drawing.Size(70, 23)
-        Me.Button89.TabIndex = 8
+        Me.Button89.TabIndex = 14
         Me.Button89.Text = "Fijar"
         Me.Button89.UseVisualStyleBackColor = True
         Me.Button89.BackColor = System.Drawing.Color.SkyBlue
@@ -412,7 +412,7 @@ Partial Class FormParteDiario
         Me.Panel49.Location = New System.Drawing.Point(630, 4)
         Me.Panel49.Name = "Panel49"
         Me.Panel49.Size = New System.Drawing.Size(113, 27)
-        Me.Panel49.TabIndex = 9
+        Me.Panel49.TabIndex = 5
         '
         'Button77
         '
@@ -429,7 +429,7 @@ Partial Class FormParteDiario
         Me.Panel41.Location = New System.Drawing.Point(1057, 37)
         Me.Panel41.Name = "Panel41"
         Me.Panel41.Size = New System.Drawing.Size(127, 27)
-        Me.Panel41.TabIndex = 10
+        Me.Panel41.TabIndex = 19
         '
         'Button80
         '
@@ -446,7 +446,7 @@ Partial Class FormParteDiario
         Me.Panel42.Location = New System.Drawing.Point(1134, 70)
         Me.Panel42.Name = "Panel42"
         Me.Panel42.Size = New System.Drawing.Size(79, 27)
-        Me.Panel42.TabIndex = 11
+        Me.Panel42.TabIndex = 33
         Me.Panel42.Visible = False
         '
         'Button85
@@ -464,7 +464,7 @@ Partial Class FormParteDiario
         Me.Panel62.Location = New System.Drawing.Point(1219, 70)
         Me.Panel62.Name = "Panel62"
         Me.Panel62.Size = New System.Drawing.Size(79, 27)
-        Me.Panel62.TabIndex = 12
+        Me.Panel62.TabIndex = 34
         Me.Panel62.Visible = False
         '
         'Button83
@@ -482,7 +482,7 @@ Partial Class FormParteDiario
         Me.Panel61.Location = New System.Drawing.Point(1190, 37)
         Me.Panel61.Name = "Panel61"
         Me.Panel61.Size = New System.Drawing.Size(134, 27)
-        Me.Panel61.TabIndex = 13
+        Me.Panel61.TabIndex = 20
         '
         'Button81
         '
@@ -499,7 +499,7 @@ Partial Class FormParteDiario
         Me.Panel63.Location = New System.Drawing.Point(1025, 4)
         Me.Panel63.Name = "Panel63"
         Me.Panel63.Size = New System.Drawing.Size(134, 27)
-        Me.Panel63.TabIndex = 14
+        Me.Panel63.TabIndex = 8
         '
         'Button84
         '
@@ -516,7 +516,7 @@ Partial Class FormParteDiario
         Me.Panel50.Location = New System.Drawing.Point(749, 4)
         Me.Panel50.Name = "Panel50"
         Me.Panel50.Size = New System.Drawing.Size(144, 27)
-        Me.Panel50.TabIndex = 15
+        Me.Panel50.TabIndex = 6
         '
         'Button78
         '
@@ -533,7 +533,7 @@ Partial Class FormParteDiario
         Me.Panel51.Location = New System.Drawing.Point(899, 4)
         Me.Panel51.Name = "Panel51"
         Me.Panel51.Size = New System.Drawing.Size(120, 27)
-        Me.Panel51.TabIndex = 16
+        Me.Panel51.TabIndex = 7
         '
         'Button76
         '
@@ -550,7 +550,7 @@ Partial Class FormParteDiario
         Me.Panel43.Location = New System.Drawing.Point(144, 70)
         Me.Panel43.Name = "Panel43"
         Me.Panel43.Size = New System.Drawing.Size(134, 27)
-        Me.Panel43.TabIndex = 17
+        Me.Panel43.TabIndex = 22
         '
         'Button65
         '
@@ -568,7 +568,7 @@ Partial Class FormParteDiario
         Me.Panel52.Location = New System.Drawing.Point(1304, 70)
         Me.Panel52.Name = "Panel52"
         Me.Panel52.Size = New System.Drawing.Size(79, 27)
-        Me.Panel52.TabIndex = 18
+        Me.Panel52.TabIndex = 35
         Me.Panel52.Visible = False
         '
         'Button53
@@ -585,7 +585,7 @@ Partial Class FormParteDiario
         Me.TextBox101.Location = New System.Drawing.Point(564, 4)
         Me.TextBox101.Name = "TextBox101"
         Me.TextBox101.Size = New System.Drawing.Size(60, 20)
-        Me.TextBox101.TabIndex = 19
+        Me.TextBox101.TabIndex = 4
         Me.TextBox101.ReadOnly = True
         '
         'Panel53
@@ -594,7 +594,7 @@ Partial Class FormParteDiario
         Me.Panel53.Location = New System.Drawing.Point(794, 70)
         Me.Panel53.Name = "Panel53"
         Me.Panel53.Size = New System.Drawing.Size(79, 27)
-        Me.Panel53.TabIndex = 20
+        Me.Panel53.TabIndex = 29
         '
         'Button74
         '
@@ -612,7 +612,7 @@ Partial Class FormParteDiario
         Me.Panel45.Location = New System.Drawing.Point(966, 37)
         Me.Panel45.Name = "Panel45"
         Me.Panel45.Size = New System.Drawing.Size(85, 27)
-        Me.Panel45.TabIndex = 21
+        Me.Panel45.TabIndex = 18
         '
         'Button82
         '
@@ -629,7 +629,7 @@ Partial Class FormParteDiario
         Me.Panel54.Location = New System.Drawing.Point(284, 70)
         Me.Panel54.Name = "Panel54"
         Me.Panel54.Size = New System.Drawing.Size(79, 27)
-        Me.Panel54.TabIndex = 22
+        Me.Panel54.TabIndex = 23
         '
         'Button75
         '
@@ -647,7 +647,7 @@ Partial Class FormParteDiario
         Me.Panel55.Location = New System.Drawing.Point(624, 70)
         Me.Panel55.Name = "Panel55"
         Me.Panel55.Size = New System.Drawing.Size(79, 27)
-        Me.Panel55.TabIndex = 23
+        Me.Panel55.TabIndex = 27
         '
         'Button73
         '
@@ -665,7 +665,7 @@ Partial Class FormParteDiario
         Me.Panel47.Location = New System.Drawing.Point(1389, 70)
         Me.Panel47.Name = "Panel47"
         Me.Panel47.Size = New System.Drawing.Size(79, 27)
-        Me.Panel47.TabIndex = 24
+        Me.Panel47.TabIndex = 36
         Me.Panel47.Visible = False
         '
         'Button64
@@ -683,7 +683,7 @@ Partial Class FormParteDiario
         Me.Panel48.Location = New System.Drawing.Point(184, 4)
         Me.Panel48.Name = "Panel48"
         Me.Panel48.Size = New System.Drawing.Size(224, 24)
-        Me.Panel48.TabIndex = 25
+        Me.Panel48.TabIndex = 2
         '
         'TextBox95
         '
@@ -699,7 +699,7 @@ Partial Class FormParteDiario
         Me.Panel46.Location = New System.Drawing.Point(720, 37)
         Me.Panel46.Name = "Panel46"
         Me.Panel46.Size = New System.Drawing.Size(164, 25)
-        Me.Panel46.TabIndex = 26
+        Me.Panel46.TabIndex = 16
         '
         'ComboBox9
         '
@@ -714,7 +714,7 @@ Partial Class FormParteDiario
         Me.Button90.Location = New System.Drawing.Point(890, 37)
         Me.Button90.Name = "Button90"
         Me.Button90.Size = New System.Drawing.Size(70, 23)
-        Me.Button90.TabIndex = 27
+        Me.Button90.TabIndex = 17
         Me.Button90.Text = "Fijar"
         Me.Button90.UseVisualStyleBackColor = True
         Me.Button90.BackColor = System.Drawing.Color.SkyBlue
@@ -725,7 +725,7 @@ Partial Class FormParteDiario
         Me.Panel57.Location = New System.Drawing.Point(539, 70)
         Me.Panel57.Name = "Panel57"
         Me.Panel57.Size = New System.Drawing.Size(79, 27)
-        Me.Panel57.TabIndex = 28
+        Me.Panel57.TabIndex = 26
         '
         'Button70
         '
@@ -743,7 +743,7 @@ Partial Class FormParteDiario
         Me.Panel58.Location = New System.Drawing.Point(709, 70)
         Me.Panel58.Name = "Panel58"
         Me.Panel58.Size = New System.Drawing.Size(79, 27)
-        Me.Panel58.TabIndex = 29
+        Me.Panel58.TabIndex = 28
         '
         'Button71
         '
@@ -761,7 +761,7 @@ Partial Class FormParteDiario
         Me.Panel59.Location = New System.Drawing.Point(454, 70)
         Me.Panel59.Name = "Panel59"
         Me.Panel59.Size = New System.Drawing.Size(79, 27)
-        Me.Panel59.TabIndex = 30
+        Me.Panel59.TabIndex = 25
         '
         'Button69
         '
@@ -779,15 +779,15 @@ Partial Class FormParteDiario
         Me.Panel39.Location = New System.Drawing.Point(4, 4)
         Me.Panel39.Name = "Panel39"
         Me.Panel39.Size = New System.Drawing.Size(104, 24)
-        Me.Panel39.TabIndex = 31
+        Me.Panel39.TabIndex = 0
         '
         'DateTimePicker6
         '
+        Me.DateTimePicker6.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePicker6.Location = New System.Drawing.Point(2, 2)
         Me.DateTimePicker6.Name = "DateTimePicker6"
         Me.DateTimePicker6.Size = New System.Drawing.Size(100, 20)
         Me.DateTimePicker6.TabIndex = 0
-        Me.DateTimePicker6.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Panel60
         '
@@ -795,7 +795,7 @@ Partial Class FormParteDiario
         Me.Panel60.Location = New System.Drawing.Point(369, 70)
         Me.Panel60.Name = "Panel60"
         Me.Panel60.Size = New System.Drawing.Size(79, 27)
-        Me.Panel60.TabIndex = 32
+        Me.Panel60.TabIndex = 24
         '
         'Button68
         '
@@ -813,7 +813,7 @@ Partial Class FormParteDiario
         Me.Panel40.Location = New System.Drawing.Point(114, 4)
         Me.Panel40.Name = "Panel40"
         Me.Panel40.Size = New System.Drawing.Size(64, 24)
-        Me.Panel40.TabIndex = 33
+        Me.Panel40.TabIndex = 1
         '
         'TextBox94
         '
@@ -829,7 +829,7 @@ Partial Class FormParteDiario
         Me.Panel34.Location = New System.Drawing.Point(1474, 70)
         Me.Panel34.Name = "Panel34"
         Me.Panel34.Size = New System.Drawing.Size(79, 27)
-        Me.Panel34.TabIndex = 34
+        Me.Panel34.TabIndex = 37
         Me.Panel34.Visible = False
         '
         'Button62
@@ -847,7 +847,7 @@ Partial Class FormParteDiario
         Me.Panel9.Location = New System.Drawing.Point(4, 70)
         Me.Panel9.Name = "Panel9"
         Me.Panel9.Size = New System.Drawing.Size(134, 27)
-        Me.Panel9.TabIndex = 35
+        Me.Panel9.TabIndex = 21
         '
         'Button57
         '
@@ -865,7 +865,7 @@ Partial Class FormParteDiario
         Me.Panel64.Location = New System.Drawing.Point(414, 4)
         Me.Panel64.Name = "Panel64"
         Me.Panel64.Size = New System.Drawing.Size(144, 27)
-        Me.Panel64.TabIndex = 36
+        Me.Panel64.TabIndex = 3
         '
         'Button66
         '
@@ -928,7 +928,7 @@ Partial Class FormParteDiario
         Me.Button49.Location = New System.Drawing.Point(89, 4)
         Me.Button49.Name = "Button49"
         Me.Button49.Size = New System.Drawing.Size(75, 23)
-        Me.Button49.TabIndex = 0
+        Me.Button49.TabIndex = 1
         Me.Button49.Text = "Aplicar"
         Me.Button49.UseVisualStyleBackColor = True
         '
@@ -938,7 +938,7 @@ Partial Class FormParteDiario
         Me.Panel74.Location = New System.Drawing.Point(264, 310)
         Me.Panel74.Name = "Panel74"
         Me.Panel74.Size = New System.Drawing.Size(184, 25)
-        Me.Panel74.TabIndex = 0
+        Me.Panel74.TabIndex = 23
         '
         'ComboBox15
         '
@@ -954,7 +954,7 @@ Partial Class FormParteDiario
         Me.Panel75.Location = New System.Drawing.Point(134, 310)
         Me.Panel75.Name = "Panel75"
         Me.Panel75.Size = New System.Drawing.Size(124, 27)
-        Me.Panel75.TabIndex = 1
+        Me.Panel75.TabIndex = 22
         '
         'Button55
         '
@@ -972,7 +972,7 @@ Partial Class FormParteDiario
         Me.Panel76.Location = New System.Drawing.Point(4, 310)
         Me.Panel76.Name = "Panel76"
         Me.Panel76.Size = New System.Drawing.Size(124, 21)
-        Me.Panel76.TabIndex = 2
+        Me.Panel76.TabIndex = 21
         '
         'CheckBox25
         '
@@ -989,7 +989,7 @@ Partial Class FormParteDiario
         Me.Panel11.Location = New System.Drawing.Point(4, 4)
         Me.Panel11.Name = "Panel11"
         Me.Panel11.Size = New System.Drawing.Size(79, 27)
-        Me.Panel11.TabIndex = 1
+        Me.Panel11.TabIndex = 0
         '
         'Button48
         '
@@ -1006,7 +1006,7 @@ Partial Class FormParteDiario
         Me.Panel10.Location = New System.Drawing.Point(4, 4)
         Me.Panel10.Name = "Panel10"
         Me.Panel10.Size = New System.Drawing.Size(124, 21)
-        Me.Panel10.TabIndex = 3
+        Me.Panel10.TabIndex = 0
         '
         'CheckBox23
         '
@@ -1023,7 +1023,7 @@ Partial Class FormParteDiario
         Me.Panel29.Location = New System.Drawing.Point(4, 184)
         Me.Panel29.Name = "Panel29"
         Me.Panel29.Size = New System.Drawing.Size(124, 21)
-        Me.Panel29.TabIndex = 4
+        Me.Panel29.TabIndex = 12
         '
         'CheckBox20
         '
@@ -1040,7 +1040,7 @@ Partial Class FormParteDiario
         Me.Panel30.Location = New System.Drawing.Point(134, 124)
         Me.Panel30.Name = "Panel30"
         Me.Panel30.Size = New System.Drawing.Size(64, 24)
-        Me.Panel30.TabIndex = 5
+        Me.Panel30.TabIndex = 9
         '
         'TextBox109
         '
@@ -1055,7 +1055,7 @@ Partial Class FormParteDiario
         Me.Panel22.Location = New System.Drawing.Point(134, 94)
         Me.Panel22.Name = "Panel22"
         Me.Panel22.Size = New System.Drawing.Size(64, 24)
-        Me.Panel22.TabIndex = 6
+        Me.Panel22.TabIndex = 7
         '
         'TextBox108
         '
@@ -1070,7 +1070,7 @@ Partial Class FormParteDiario
         Me.Panel31.Location = New System.Drawing.Point(4, 154)
         Me.Panel31.Name = "Panel31"
         Me.Panel31.Size = New System.Drawing.Size(124, 21)
-        Me.Panel31.TabIndex = 7
+        Me.Panel31.TabIndex = 10
         '
         'CheckBox19
         '
@@ -1087,7 +1087,7 @@ Partial Class FormParteDiario
         Me.Panel32.Location = New System.Drawing.Point(264, 277)
         Me.Panel32.Name = "Panel32"
         Me.Panel32.Size = New System.Drawing.Size(184, 25)
-        Me.Panel32.TabIndex = 8
+        Me.Panel32.TabIndex = 20
         '
         'ComboBox11
         '
@@ -1103,7 +1103,7 @@ Partial Class FormParteDiario
         Me.Panel18.Location = New System.Drawing.Point(134, 34)
         Me.Panel18.Name = "Panel18"
         Me.Panel18.Size = New System.Drawing.Size(64, 24)
-        Me.Panel18.TabIndex = 9
+        Me.Panel18.TabIndex = 3
         '
         'TextBox99
         '
@@ -1118,7 +1118,7 @@ Partial Class FormParteDiario
         Me.Panel33.Location = New System.Drawing.Point(134, 277)
         Me.Panel33.Name = "Panel33"
         Me.Panel33.Size = New System.Drawing.Size(124, 27)
-        Me.Panel33.TabIndex = 10
+        Me.Panel33.TabIndex = 19
         '
         'Button61
         '
@@ -1136,7 +1136,7 @@ Partial Class FormParteDiario
         Me.Panel23.Location = New System.Drawing.Point(134, 64)
         Me.Panel23.Name = "Panel23"
         Me.Panel23.Size = New System.Drawing.Size(64, 24)
-        Me.Panel23.TabIndex = 11
+        Me.Panel23.TabIndex = 5
         '
         'TextBox100
         '
@@ -1151,7 +1151,7 @@ Partial Class FormParteDiario
         Me.Panel14.Location = New System.Drawing.Point(4, 34)
         Me.Panel14.Name = "Panel14"
         Me.Panel14.Size = New System.Drawing.Size(124, 21)
-        Me.Panel14.TabIndex = 12
+        Me.Panel14.TabIndex = 2
         '
         'CheckBox15
         '
@@ -1168,7 +1168,7 @@ Partial Class FormParteDiario
         Me.Panel26.Location = New System.Drawing.Point(4, 94)
         Me.Panel26.Name = "Panel26"
         Me.Panel26.Size = New System.Drawing.Size(124, 21)
-        Me.Panel26.TabIndex = 13
+        Me.Panel26.TabIndex = 6
         '
         'CheckBox17
         '
@@ -1185,7 +1185,7 @@ Partial Class FormParteDiario
         Me.Panel27.Location = New System.Drawing.Point(4, 277)
         Me.Panel27.Name = "Panel27"
         Me.Panel27.Size = New System.Drawing.Size(124, 21)
-        Me.Panel27.TabIndex = 14
+        Me.Panel27.TabIndex = 18
         '
         'CheckBox22
         '
@@ -1202,7 +1202,7 @@ Partial Class FormParteDiario
         Me.Panel15.Location = New System.Drawing.Point(134, 4)
         Me.Panel15.Name = "Panel15"
         Me.Panel15.Size = New System.Drawing.Size(64, 24)
-        Me.Panel15.TabIndex = 15
+        Me.Panel15.TabIndex = 1
         '
         'TextBox97
         '
@@ -1217,7 +1217,7 @@ Partial Class FormParteDiario
         Me.Panel24.Location = New System.Drawing.Point(4, 124)
         Me.Panel24.Name = "Panel24"
         Me.Panel24.Size = New System.Drawing.Size(124, 21)
-        Me.Panel24.TabIndex = 16
+        Me.Panel24.TabIndex = 8
         '
         'CheckBox18
         '
@@ -1234,7 +1234,7 @@ Partial Class FormParteDiario
         Me.Panel21.Location = New System.Drawing.Point(4, 244)
         Me.Panel21.Name = "Panel21"
         Me.Panel21.Size = New System.Drawing.Size(124, 27)
-        Me.Panel21.TabIndex = 17
+        Me.Panel21.TabIndex = 16
         '
         'Button59
         '
@@ -1252,7 +1252,7 @@ Partial Class FormParteDiario
         Me.Panel25.Location = New System.Drawing.Point(134, 184)
         Me.Panel25.Name = "Panel25"
         Me.Panel25.Size = New System.Drawing.Size(64, 24)
-        Me.Panel25.TabIndex = 18
+        Me.Panel25.TabIndex = 13
         '
         'TextBox112
         '
@@ -1267,7 +1267,7 @@ Partial Class FormParteDiario
         Me.Panel20.Location = New System.Drawing.Point(134, 244)
         Me.Panel20.Name = "Panel20"
         Me.Panel20.Size = New System.Drawing.Size(184, 25)
-        Me.Panel20.TabIndex = 19
+        Me.Panel20.TabIndex = 17
         '
         'ComboBox10
         '
@@ -1283,7 +1283,7 @@ Partial Class FormParteDiario
         Me.Panel19.Location = New System.Drawing.Point(4, 64)
         Me.Panel19.Name = "Panel19"
         Me.Panel19.Size = New System.Drawing.Size(124, 21)
-        Me.Panel19.TabIndex = 20
+        Me.Panel19.TabIndex = 4
         '
         'CheckBox16
         '
@@ -1300,7 +1300,7 @@ Partial Class FormParteDiario
         Me.Panel28.Location = New System.Drawing.Point(134, 154)
         Me.Panel28.Name = "Panel28"
         Me.Panel28.Size = New System.Drawing.Size(64, 24)
-        Me.Panel28.TabIndex = 21
+        Me.Panel28.TabIndex = 11
         '
         'TextBox98
         '
@@ -1315,7 +1315,7 @@ Partial Class FormParteDiario
         Me.Panel16.Location = New System.Drawing.Point(4, 214)
         Me.Panel16.Name = "Panel16"
         Me.Panel16.Size = New System.Drawing.Size(124, 21)
-        Me.Panel16.TabIndex = 22
+        Me.Panel16.TabIndex = 14
         '
         'CheckBox21
         '
@@ -1332,7 +1332,7 @@ Partial Class FormParteDiario
         Me.Panel17.Location = New System.Drawing.Point(134, 214)
         Me.Panel17.Name = "Panel17"
         Me.Panel17.Size = New System.Drawing.Size(64, 24)
-        Me.Panel17.TabIndex = 23
+        Me.Panel17.TabIndex = 15
         '
         'TextBox111
         '
@@ -1355,7 +1355,7 @@ Partial Class FormParteDiario
         Me.Panel1.Location = New System.Drawing.Point(4, 37)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(224, 25)
-        Me.Panel1.TabIndex = 37
+        Me.Panel1.TabIndex = 11
         '
         'TextBox1
         '
