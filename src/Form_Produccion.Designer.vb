@@ -3797,6 +3797,12 @@ Partial Class Form_Produccion
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1370, 840)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.Panel7)
+        Me.Controls.Add(Me.SplitContainer1)
+        Me.Controls.Add(Me.SplitContainer3)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.GroupBox12)
@@ -3945,13 +3951,7 @@ Partial Class Form_Produccion
         Me.Controls.Add(Me.Button36)
         Me.Controls.Add(Me.Panel8)
         Me.Controls.Add(Me.PictureBox4)
-        Me.Controls.Add(Me.Panel5)
-        Me.Controls.Add(Me.Panel4)
-        Me.Controls.Add(Me.Panel6)
-        Me.Controls.Add(Me.Panel7)
-        Me.Controls.Add(Me.SplitContainer1)
         Me.Controls.Add(Me.SplitContainer2)
-        Me.Controls.Add(Me.SplitContainer3)
         Me.Controls.Add(Me.ComboBox7)
         Me.AutoScroll = True
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
