@@ -61,7 +61,7 @@ Partial Class Cybenor
         Me.SplitContainer1.Panel2.Controls.Add(Me.TLP_nombres)
         Me.SplitContainer1.Panel2.Controls.Add(Me.TLP_horas)
         Me.SplitContainer1.Panel2.Controls.Add(Me.TLP_observaciones)
-        Me.SplitContainer1.Size = New System.Drawing.Size(1300, 700)
+        Me.SplitContainer1.Size = New System.Drawing.Size(1150, 650)
         Me.SplitContainer1.SplitterDistance = 275
         Me.SplitContainer1.TabIndex = 0
         '
@@ -280,7 +280,7 @@ Partial Class Cybenor
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1300, 700)
+        Me.ClientSize = New System.Drawing.Size(1150, 650)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.Panel3)
         Me.Controls.Add(Me.SplitContainer1)
