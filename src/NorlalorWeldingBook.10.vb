@@ -555,4 +555,281 @@ Partial Public Class NorlalorWeldingBook
         MsgBox("La remesa ya está disponible en mis documentos con el nombre remesa_calidad_" + Txt_Remesa_laboratorio + ".xlsx")
     End Sub
 
+    ''' <summary>
+    ''' Upload, viewer and download buttons for one document type. The buttons are named
+    ''' "btndoc_/btnvisor_/btndown_" plus the type, like the designer's btndoc_1, so the handlers
+    ''' read the type from the part after the first underscore.
+    ''' </summary>
+    Private Function botonera_Pdf(ByVal id_tabla_documentacion As Integer) As TableLayoutPanel
+        Dim tlp_pdf_ As New TableLayoutPanel
+        tlp_pdf_.Name = "tlp_pdf"
+
+        Dim btn_doc_upload As New Button
+        btn_doc_upload.Name = "btndoc_" & id_tabla_documentacion
+        btn_doc_upload.Text = ""
+        btn_doc_upload.BackgroundImage = My.Resources.boton_up1
+        btn_doc_upload.TextImageRelation = TextImageRelation.Overlay
+        btn_doc_upload.BackgroundImageLayout = ImageLayout.Zoom
+        btn_doc_upload.TextAlign = ContentAlignment.MiddleCenter
+        btn_doc_upload.ImageAlign = ContentAlignment.MiddleCenter
+        btn_doc_upload.FlatStyle = FlatStyle.Standard
+        btn_doc_upload.Dock = DockStyle.Fill
+        btn_doc_upload.Margin = New System.Windows.Forms.Padding(1)
+        AddHandler btn_doc_upload.Click, AddressOf Button_SubirDocumentacion
+
+        Dim btn_doc_visor As New Button
+        btn_doc_visor.Name = "btnvisor_" & id_tabla_documentacion
+        btn_doc_visor.Text = "Pdf"
+        btn_doc_visor.TextAlign = ContentAlignment.MiddleCenter
+        btn_doc_visor.Dock = DockStyle.Fill
+        btn_doc_visor.Margin = New System.Windows.Forms.Padding(1)
+        AddHandler btn_doc_visor.Click, AddressOf visor_de_documentos
+
+        Dim btn_doc_download As New Button
+        btn_doc_download.Name = "btndown_" & id_tabla_documentacion
+        btn_doc_download.Text = ""
+        btn_doc_download.BackgroundImage = My.Resources.boton_down
+        btn_doc_download.TextImageRelation = TextImageRelation.Overlay
+        btn_doc_download.BackgroundImageLayout = ImageLayout.Zoom
+        btn_doc_download.TextAlign = ContentAlignment.MiddleCenter
+        btn_doc_download.ImageAlign = ContentAlignment.MiddleCenter
+        btn_doc_download.FlatStyle = FlatStyle.Standard
+        btn_doc_download.Dock = DockStyle.Fill
+        btn_doc_download.Margin = New System.Windows.Forms.Padding(1)
+        AddHandler btn_doc_download.Click, AddressOf Button_DescargarDocumentacion
+
+        tlp_pdf_.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 30))
+        tlp_pdf_.Controls.Add(btn_doc_upload, 0, 0)
+        tlp_pdf_.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 40))
+        tlp_pdf_.Controls.Add(btn_doc_visor, 1, 0)
+        tlp_pdf_.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 30))
+        tlp_pdf_.Controls.Add(btn_doc_download, 2, 0)
+        Return tlp_pdf_
+    End Function
+
+    ''' <summary>
+    ''' The record a document type is attached to: 1 the isometric in TextBox4, 2 the report chosen
+    ''' in the reports combo, 7 the heat chosen in the heats combo.
+    ''' </summary>
+    Private Function registro_documento(ByVal id_doc As Integer) As Integer
+        Dim id_doc_bd As Integer
+        If (id_doc = 1) Then
+            id_doc_bd = Val(TextBox4.Text)
+        ElseIf (id_doc = 2) Then
+            id_doc_bd = Id_Informe_laboratorio
+        ElseIf (id_doc = 7) Then
+            id_doc_bd = Id_colada
+        End If
+        Return id_doc_bd
+    End Function
+
+    Private Sub Button_SubirDocumentacion(sender As Button, e As EventArgs)
+        Dim conn As New Conexion
+        If (Not conn.isOpen()) Then
+            conn.abrirConexion()
+        End If
+
+        Dim sSQL As String
+        ' The button name carries the document type after the first underscore, e.g. "btndoc_1".
+        Dim id_doc As Integer = sender.Name.Split("_")(1)
+        Dim nombre_tabla_bd As String
+        Dim id_doc_bd As Integer = registro_documento(id_doc)
+        Dim id_upload As Long
+
+        Dim consultasDW As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
+        DatosTablaDocumentos = consultasDW.DatosDocumentacion(id_doc)
+
+        Dim id_tipo_fichero As Integer
+        For Each row In DatosTablaDocumentos.Rows
+            nombre_tabla_bd = row("tabla")
+            id_tipo_fichero = row("id_tipo_fichero")
+        Next
+
+        If (OpenFileDialog1.ShowDialog() = DialogResult.Cancel) Then Exit Sub
+        Dim rutaArchivo As String = OpenFileDialog1.FileName
+        Dim nombre_arch As String = System.IO.Path.GetFileName(rutaArchivo)
+        Dim nombre As String = nombre_arch.Split(".")(0)
+        Dim exten As String = rutaArchivo.Split(".")(rutaArchivo.Split(".").Count() - 1)
+
+        Dim sftp As SftpClient
+        Dim Arch As System.IO.FileStream
+        Dim fh_upload As String = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
+        ' The content hash is what detects the same file already filed under another record.
+        Dim hash_doc As String = CreateMD5Sum(rutaArchivo)
+        Dim id_doc_act_2 As Integer = consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, hash_doc, 0)
+
+        If (id_doc_act_2 <> -1) Then
+            Dim asunto As String = consultasDW.IdentificarRegistroporHash(id_doc_act_2)
+            If (MsgBox("El documento ya está subido, como adjunto de " & asunto & ", ¿desea eliminarlo y asignarlo al registro actual?", vbYesNoCancel) <> vbYes) Then
+                Exit Sub
+            End If
+            sSQL = "UPDATE gstpr_gestor_documental SET fecha_eliminar = Now(), empleado_eliminar = @empleado WHERE id_gestor_documentacion = @id_gestor"
+            Using cmd As New MySqlCommand(sSQL, conn.conexion)
+                cmd.Parameters.AddWithValue("@empleado", _auth_id)
+                cmd.Parameters.AddWithValue("@id_gestor", id_doc_act_2)
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
+
+        conn.mytrans = conn.conexion.BeginTransaction()
+        Try
+            ' The current document of this record and type is marked historic before the new one
+            ' is inserted.
+            Dim id_doc_emp As Integer = consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, "#", 0)
+            If (id_doc_emp <> -1) Then
+                sSQL = "UPDATE gstpr_gestor_documental SET fecha_historico = Now() WHERE id_tabla = @id_tabla AND id_elemento_general = @id_documento AND fecha_eliminar IS NULL"
+                Using cmd As New MySqlCommand(sSQL, conn.conexion, conn.mytrans)
+                    cmd.Parameters.AddWithValue("@id_tabla", id_doc_bd)
+                    cmd.Parameters.AddWithValue("@id_documento", id_doc)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End If
+
+            Dim tam_bytes As String = getTamFile(rutaArchivo).Replace(",", ".")
+            sSQL = "INSERT INTO uploads (nombre_fichero, extension, id_estado, id_empleado_upload, id_tipo_fichero, fh_upload, tam_bytes, hash) VALUES (@nombre, @exten, 3, @empleado, @tipo, @fh, @tam, @hash)"
+            Using cmd As New MySqlCommand(sSQL, conn.conexion, conn.mytrans)
+                cmd.Parameters.AddWithValue("@nombre", nombre)
+                cmd.Parameters.AddWithValue("@exten", exten)
+                cmd.Parameters.AddWithValue("@empleado", _auth_id)
+                cmd.Parameters.AddWithValue("@tipo", id_tipo_fichero)
+                cmd.Parameters.AddWithValue("@fh", fh_upload)
+                cmd.Parameters.AddWithValue("@tam", tam_bytes)
+                cmd.Parameters.AddWithValue("@hash", hash_doc)
+                cmd.ExecuteNonQuery()
+            End Using
+            ' The remote file is named from this id, for example "57.pdf".
+            id_upload = conn.ultimo_id("uploads")
+
+            sftp = New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+            sftp.Connect()
+            sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
+            Arch = New System.IO.FileStream(rutaArchivo, System.IO.FileMode.Open)
+            sftp.BufferSize = 4 * 1024
+            sftp.UploadFile(Arch, id_upload & "." & exten)
+            Arch.Close()
+            sftp.Disconnect()
+
+            ' id_elemento_general carries the document type, which is what ExisteDocumentoEnGestor
+            ' and IdentificarRegistroporHash look the document up by.
+            sSQL = "INSERT gstpr_gestor_documental (tabla, id_tabla, id_documento, id_elemento_general, id_upload, hash_doc, empleado_crear, fecha_crear) VALUES (@tabla, @id_tabla, @id_documento, @id_documento, @id_upload, @hash, @empleado, Now())"
+            Using cmd As New MySqlCommand(sSQL, conn.conexion, conn.mytrans)
+                cmd.Parameters.AddWithValue("@tabla", nombre_tabla_bd)
+                cmd.Parameters.AddWithValue("@id_tabla", id_doc_bd)
+                cmd.Parameters.AddWithValue("@id_documento", id_doc)
+                cmd.Parameters.AddWithValue("@id_upload", id_upload)
+                cmd.Parameters.AddWithValue("@hash", hash_doc)
+                cmd.Parameters.AddWithValue("@empleado", _auth_id)
+                cmd.ExecuteNonQuery()
+            End Using
+            ' Commit only after the file is on the server, so a committed row always has a file.
+            conn.mytrans.Commit()
+            conn.cerrarConexion()
+
+            MsgBox("Documento subido")
+        Catch ex As Exception
+            MsgBox(ex.Message(), vbExclamation, Me.Text)
+            conn.mytrans.Rollback()
+            conn.cerrarConexion()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Returns the hash as 32 uppercase hex digits without dashes.
+    ''' </summary>
+    Private Function CreateMD5Sum(ByVal MiArchivo As String) As String
+        Using MD5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create
+            Using stream As System.IO.FileStream = System.IO.File.OpenRead(MiArchivo)
+                Dim hash As Byte() = MD5.ComputeHash(stream)
+                Return BitConverter.ToString(hash).Replace("-", String.Empty)
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Returns the length in bytes as a whole number, or an empty string if the file is missing.
+    ''' </summary>
+    Private Function getTamFile(ByVal path As String) As String
+        Dim fi As New System.IO.FileInfo(path)
+        If fi.Exists Then
+            Return (Math.Round(CDec(fi.Length), 0).ToString())
+        Else
+            Return String.Empty
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Copies the current document of the type and record from the server to C:\temporal under a
+    ''' readable name and returns that path, or Nothing when there is no document.
+    ''' </summary>
+    Private Function descargar_documento(ByVal id_doc As Integer) As String
+        Dim ruta As String = Nothing
+        Dim id_doc_bd As Integer = registro_documento(id_doc)
+        Dim consultasDW As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
+
+        Dim id_doc_emp As Integer = consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, "#", 1)
+        If (id_doc_emp <> -1) Then
+            Dim identificador As String = consultasDW.IdentificarRegistroporHash(consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, "#", 0))
+            If Not System.IO.Directory.Exists("C:\temporal") Then
+                System.IO.Directory.CreateDirectory("C:\temporal")
+            End If
+
+            Dim sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+            sftp.Connect()
+            Dim fileCollection As IEnumerable(Of Renci.SshNet.Sftp.ISftpFile) = sftp.ListDirectory("/var/www/html/portalSolvirel/uploads/darwing/", Nothing)
+            For Each entry In fileCollection
+                ' The remote file is named "<id_upload>.<extension>".
+                If Not entry.IsDirectory And entry.Name.Split(".")(0) = id_doc_emp.ToString Then
+                    Dim nombre_descarga As String = asunto_.Replace("/", "_") & "_" & identificador.Replace("/", "_") & "." & entry.Name.Split(".")(entry.Name.Split(".").Count() - 1)
+                    ruta = System.IO.Path.Combine("C:\temporal", nombre_descarga)
+                    Using fileStream As System.IO.Stream = System.IO.File.Create(ruta)
+                        sftp.DownloadFile(entry.FullName, fileStream, Nothing)
+                    End Using
+                End If
+            Next
+            sftp.Disconnect()
+        End If
+        Return ruta
+    End Function
+
+    ''' <summary>
+    ''' Shows the current document of the type in a viewer embedded in SplitContainer30.Panel2. The
+    ''' viewer sits in a form, like ParDeApriete, because the code that empties that panel closes
+    ''' every control in it as a Form.
+    ''' </summary>
+    Private Sub visor_de_documentos(sender As Button, e As EventArgs)
+        Dim id_doc As Integer = sender.Name.Split("_")(1)
+        Dim ruta As String = descargar_documento(id_doc)
+        If IsNothing(ruta) Then
+            MsgBox("No hay documento para mostrar")
+            Exit Sub
+        End If
+
+        SplitContainer30.Panel2Collapsed = False
+        For Each CheckControl As Form In SplitContainer30.Panel2.Controls
+            CheckControl.Close()
+        Next
+
+        Dim visor As New Form
+        visor.Name = "visor_pdf"
+        visor.TopLevel = False
+        visor.FormBorderStyle = FormBorderStyle.None
+        Dim AxAcroPDF1 As New AxAcroPDF
+        AxAcroPDF1.Dock = DockStyle.Fill
+        visor.Controls.Add(AxAcroPDF1)
+        visor.Show()
+        visor.Dock = DockStyle.Fill
+        SplitContainer30.Panel2.Controls.Add(visor)
+        AxAcroPDF1.src = ruta
+    End Sub
+
+    Private Sub Button_DescargarDocumentacion(sender As Button, e As EventArgs)
+        Dim id_doc As Integer = sender.Name.Split("_")(1)
+        Dim ruta As String = descargar_documento(id_doc)
+        If IsNothing(ruta) Then
+            MsgBox("No hay documento para descargar")
+        Else
+            MsgBox("Documento descargado: " & ruta)
+        End If
+    End Sub
+
 End Class

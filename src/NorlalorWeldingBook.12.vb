@@ -237,6 +237,39 @@ Partial Public Class NorlalorWeldingBook
         Next
     End Sub
 
+    ''' <summary>
+    ''' Ctrl+B filters the employee combo by every space-separated word typed, always from the
+    ''' full list loaded for that combo by the background workers.
+    ''' </summary>
+    Private Sub ComboBox_KeyDown_buscar(sender As Object, e As KeyEventArgs)
+        RemoveHandler (DirectCast(sender, Global.System.Windows.Forms.ComboBox)).SelectedIndexChanged, AddressOf combobox_guardar_produccion_Click
+        If e.KeyData = (Keys.B Or Keys.Control) Then
+            Dim todos As DataTable
+            If sender.Name = "cb1_produccion_tubero" Then
+                todos = todosEmpleados1
+            ElseIf sender.Name = "cb1_produccion_soldador1" Then
+                todos = todosEmpleados2
+            Else
+                todos = todosEmpleados3
+            End If
+            Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
+            Dim where As String = ""
+            For i As Integer = 0 To palabras - 1
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
+                If i = 0 Then
+                    where = "nombre like '%" & palabra & "%'"
+                Else
+                    where += " and nombre like '%" & palabra & "%'"
+                End If
+            Next
+            Dim consultas As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
+            sender.DataSource = consultas.seleccionarDentroTabla(where, todos)
+            sender.DisplayMember = "nombre"
+            sender.ValueMember = "codigo"
+        End If
+        AddHandler (DirectCast(sender, Global.System.Windows.Forms.ComboBox)).SelectedIndexChanged, AddressOf combobox_guardar_produccion_Click
+    End Sub
+
 
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         ' Removal runs from the last index down because each Remove shifts the later controls to
