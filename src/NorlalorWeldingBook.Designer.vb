@@ -299,8 +299,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer30.Name = "SplitContainer30"
         Me.SplitContainer30.Panel1.Controls.Add(Me.SplitContainer2)
         Me.SplitContainer30.Panel2Collapsed = True
-        Me.SplitContainer30.Size = New System.Drawing.Size(1584, 961)
-        Me.SplitContainer30.SplitterDistance = 1000
+        Me.SplitContainer30.Size = New System.Drawing.Size(1350, 820)
+        Me.SplitContainer30.SplitterDistance = 850
         Me.SplitContainer30.TabIndex = 0
         '
         'SplitContainer2
@@ -312,8 +312,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer2.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer2.Panel1.Controls.Add(Me.TableLayoutPanel1)
         Me.SplitContainer2.Panel2.Controls.Add(Me.SplitContainer1)
-        Me.SplitContainer2.Size = New System.Drawing.Size(1584, 961)
-        Me.SplitContainer2.SplitterDistance = 64
+        Me.SplitContainer2.Size = New System.Drawing.Size(1350, 820)
+        Me.SplitContainer2.SplitterDistance = 62
         Me.SplitContainer2.TabIndex = 0
         '
         'TableLayoutPanel1
@@ -360,7 +360,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1584, 64)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1350, 62)
         Me.TableLayoutPanel1.TabIndex = 0
         '
         'SplitContainer6
@@ -373,8 +373,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer6.Panel1MinSize = 10
         Me.SplitContainer6.Panel2.Controls.Add(Me.Button108)
         Me.SplitContainer6.Panel2MinSize = 10
-        Me.SplitContainer6.Size = New System.Drawing.Size(82, 58)
-        Me.SplitContainer6.SplitterDistance = 34
+        Me.SplitContainer6.Size = New System.Drawing.Size(69, 56)
+        Me.SplitContainer6.SplitterDistance = 28
         Me.SplitContainer6.TabIndex = 0
         '
         'Button1
@@ -407,8 +407,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer7.Panel1MinSize = 10
         Me.SplitContainer7.Panel2.Controls.Add(Me.Button21)
         Me.SplitContainer7.Panel2MinSize = 10
-        Me.SplitContainer7.Size = New System.Drawing.Size(82, 58)
-        Me.SplitContainer7.SplitterDistance = 34
+        Me.SplitContainer7.Size = New System.Drawing.Size(69, 56)
+        Me.SplitContainer7.SplitterDistance = 28
         Me.SplitContainer7.TabIndex = 1
         '
         'Button5
@@ -441,8 +441,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer8.Panel1MinSize = 10
         Me.SplitContainer8.Panel2.Controls.Add(Me.Button22)
         Me.SplitContainer8.Panel2MinSize = 10
-        Me.SplitContainer8.Size = New System.Drawing.Size(82, 58)
-        Me.SplitContainer8.SplitterDistance = 34
+        Me.SplitContainer8.Size = New System.Drawing.Size(69, 56)
+        Me.SplitContainer8.SplitterDistance = 28
         Me.SplitContainer8.TabIndex = 2
         '
         'Button9
@@ -475,8 +475,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer9.Panel1MinSize = 10
         Me.SplitContainer9.Panel2.Controls.Add(Me.Button23)
         Me.SplitContainer9.Panel2MinSize = 10
-        Me.SplitContainer9.Size = New System.Drawing.Size(82, 58)
-        Me.SplitContainer9.SplitterDistance = 34
+        Me.SplitContainer9.Size = New System.Drawing.Size(69, 56)
+        Me.SplitContainer9.SplitterDistance = 28
         Me.SplitContainer9.TabIndex = 3
         '
         'Button13
@@ -509,8 +509,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer10.Panel1MinSize = 10
         Me.SplitContainer10.Panel2.Controls.Add(Me.Button24)
         Me.SplitContainer10.Panel2MinSize = 10
-        Me.SplitContainer10.Size = New System.Drawing.Size(82, 58)
-        Me.SplitContainer10.SplitterDistance = 34
+        Me.SplitContainer10.Size = New System.Drawing.Size(69, 56)
+        Me.SplitContainer10.SplitterDistance = 28
         Me.SplitContainer10.TabIndex = 4
         '
         'Button17
@@ -672,8 +672,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.Panel1.Controls.Add(Me.SplitContainer3)
         Me.SplitContainer1.Panel2.Controls.Add(Me.SplitContainer4)
-        Me.SplitContainer1.Size = New System.Drawing.Size(1584, 893)
-        Me.SplitContainer1.SplitterDistance = 400
+        Me.SplitContainer1.Size = New System.Drawing.Size(1350, 754)
+        Me.SplitContainer1.SplitterDistance = 340
         Me.SplitContainer1.TabIndex = 0
         '
         'SplitContainer3
@@ -685,8 +685,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer3.Panel1.Controls.Add(Me.SplitContainer5)
         Me.SplitContainer3.Panel2.Controls.Add(Me.TableLayoutPanel2)
         Me.SplitContainer3.Panel2.Controls.Add(Me.TableLayoutPanel11)
-        Me.SplitContainer3.Size = New System.Drawing.Size(400, 893)
-        Me.SplitContainer3.SplitterDistance = 120
+        Me.SplitContainer3.Size = New System.Drawing.Size(340, 754)
+        Me.SplitContainer3.SplitterDistance = 100
         Me.SplitContainer3.TabIndex = 0
         '
         'SplitContainer5
@@ -696,8 +696,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer5.Name = "SplitContainer5"
         Me.SplitContainer5.Panel1.Controls.Add(Me.TableLayoutPanel3)
         Me.SplitContainer5.Panel2.Controls.Add(Me.TableLayoutPanel4)
-        Me.SplitContainer5.Size = New System.Drawing.Size(400, 120)
-        Me.SplitContainer5.SplitterDistance = 190
+        Me.SplitContainer5.Size = New System.Drawing.Size(340, 100)
+        Me.SplitContainer5.SplitterDistance = 160
         Me.SplitContainer5.TabIndex = 0
         '
         'TableLayoutPanel3
@@ -716,7 +716,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
-        Me.TableLayoutPanel3.Size = New System.Drawing.Size(190, 120)
+        Me.TableLayoutPanel3.Size = New System.Drawing.Size(160, 100)
         Me.TableLayoutPanel3.TabIndex = 0
         '
         'TextBox1
@@ -770,7 +770,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel4.RowCount = 2
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel4.Size = New System.Drawing.Size(206, 120)
+        Me.TableLayoutPanel4.Size = New System.Drawing.Size(176, 100)
         Me.TableLayoutPanel4.TabIndex = 0
         '
         'DateTimePicker4
@@ -816,7 +816,7 @@ Partial Class NorlalorWeldingBook
         '
         Me.TableLayoutPanel2.AutoScroll = True
         Me.TableLayoutPanel2.ColumnCount = 2
-        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 190.0!))
+        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 165.0!))
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel2.Controls.Add(Me.SplitContainer14, 0, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.TextBox5, 1, 0)
@@ -861,7 +861,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel2.Location = New System.Drawing.Point(0, 0)
         Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
-        Me.TableLayoutPanel2.RowCount = 20
+        Me.TableLayoutPanel2.RowCount = 21
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle())
@@ -882,7 +882,8 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle())
-        Me.TableLayoutPanel2.Size = New System.Drawing.Size(400, 699)
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel2.Size = New System.Drawing.Size(340, 586)
         Me.TableLayoutPanel2.TabIndex = 0
         '
         'SplitContainer14
@@ -892,8 +893,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer14.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer14.Name = "SplitContainer14"
         Me.SplitContainer14.Panel1Collapsed = True
-        Me.SplitContainer14.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer14.SplitterDistance = 28
+        Me.SplitContainer14.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer14.SplitterDistance = 26
         Me.SplitContainer14.TabIndex = 0
         '
         'TextBox5
@@ -911,8 +912,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer15.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer15.Name = "SplitContainer15"
         Me.SplitContainer15.Panel1.Controls.Add(Me.Button26)
-        Me.SplitContainer15.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer15.SplitterDistance = 28
+        Me.SplitContainer15.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer15.SplitterDistance = 26
         Me.SplitContainer15.TabIndex = 2
         '
         'Button26
@@ -941,8 +942,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer16.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer16.Name = "SplitContainer16"
         Me.SplitContainer16.Panel1.Controls.Add(Me.Button28)
-        Me.SplitContainer16.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer16.SplitterDistance = 28
+        Me.SplitContainer16.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer16.SplitterDistance = 26
         Me.SplitContainer16.TabIndex = 4
         '
         'Button28
@@ -971,8 +972,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer17.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer17.Name = "SplitContainer17"
         Me.SplitContainer17.Panel1.Controls.Add(Me.Button30)
-        Me.SplitContainer17.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer17.SplitterDistance = 28
+        Me.SplitContainer17.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer17.SplitterDistance = 26
         Me.SplitContainer17.TabIndex = 6
         '
         'Button30
@@ -1001,8 +1002,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer18.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer18.Name = "SplitContainer18"
         Me.SplitContainer18.Panel1.Controls.Add(Me.Button3)
-        Me.SplitContainer18.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer18.SplitterDistance = 28
+        Me.SplitContainer18.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer18.SplitterDistance = 26
         Me.SplitContainer18.TabIndex = 8
         '
         'Button3
@@ -1031,8 +1032,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer19.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer19.Name = "SplitContainer19"
         Me.SplitContainer19.Panel1.Controls.Add(Me.Button31)
-        Me.SplitContainer19.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer19.SplitterDistance = 28
+        Me.SplitContainer19.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer19.SplitterDistance = 26
         Me.SplitContainer19.TabIndex = 10
         '
         'Button31
@@ -1061,8 +1062,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer20.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer20.Name = "SplitContainer20"
         Me.SplitContainer20.Panel1.Controls.Add(Me.Button32)
-        Me.SplitContainer20.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer20.SplitterDistance = 28
+        Me.SplitContainer20.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer20.SplitterDistance = 26
         Me.SplitContainer20.TabIndex = 12
         '
         'Button32
@@ -1091,8 +1092,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer21.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer21.Name = "SplitContainer21"
         Me.SplitContainer21.Panel1.Controls.Add(Me.Button33)
-        Me.SplitContainer21.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer21.SplitterDistance = 28
+        Me.SplitContainer21.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer21.SplitterDistance = 26
         Me.SplitContainer21.TabIndex = 14
         '
         'Button33
@@ -1121,8 +1122,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer22.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer22.Name = "SplitContainer22"
         Me.SplitContainer22.Panel1Collapsed = True
-        Me.SplitContainer22.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer22.SplitterDistance = 28
+        Me.SplitContainer22.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer22.SplitterDistance = 26
         Me.SplitContainer22.TabIndex = 16
         '
         'DateTimePicker3
@@ -1140,8 +1141,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer23.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer23.Name = "SplitContainer23"
         Me.SplitContainer23.Panel1.Controls.Add(Me.Button36)
-        Me.SplitContainer23.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer23.SplitterDistance = 28
+        Me.SplitContainer23.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer23.SplitterDistance = 26
         Me.SplitContainer23.TabIndex = 18
         '
         'Button36
@@ -1170,8 +1171,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer24.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer24.Name = "SplitContainer24"
         Me.SplitContainer24.Panel1.Controls.Add(Me.Button39)
-        Me.SplitContainer24.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer24.SplitterDistance = 28
+        Me.SplitContainer24.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer24.SplitterDistance = 26
         Me.SplitContainer24.TabIndex = 20
         '
         'Button39
@@ -1200,8 +1201,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer25.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer25.Name = "SplitContainer25"
         Me.SplitContainer25.Panel1.Controls.Add(Me.Button40)
-        Me.SplitContainer25.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer25.SplitterDistance = 28
+        Me.SplitContainer25.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer25.SplitterDistance = 26
         Me.SplitContainer25.TabIndex = 22
         '
         'Button40
@@ -1230,8 +1231,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer26.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer26.Name = "SplitContainer26"
         Me.SplitContainer26.Panel1Collapsed = True
-        Me.SplitContainer26.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer26.SplitterDistance = 28
+        Me.SplitContainer26.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer26.SplitterDistance = 26
         Me.SplitContainer26.TabIndex = 24
         '
         'TextBox7
@@ -1249,8 +1250,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer27.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer27.Name = "SplitContainer27"
         Me.SplitContainer27.Panel1Collapsed = True
-        Me.SplitContainer27.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer27.SplitterDistance = 28
+        Me.SplitContainer27.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer27.SplitterDistance = 26
         Me.SplitContainer27.TabIndex = 26
         '
         'TextBox9
@@ -1268,8 +1269,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer28.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer28.Name = "SplitContainer28"
         Me.SplitContainer28.Panel1Collapsed = True
-        Me.SplitContainer28.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer28.SplitterDistance = 28
+        Me.SplitContainer28.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer28.SplitterDistance = 26
         Me.SplitContainer28.TabIndex = 28
         '
         'TextBox8
@@ -1287,8 +1288,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer29.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer29.Name = "SplitContainer29"
         Me.SplitContainer29.Panel1Collapsed = True
-        Me.SplitContainer29.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer29.SplitterDistance = 28
+        Me.SplitContainer29.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer29.SplitterDistance = 26
         Me.SplitContainer29.TabIndex = 30
         '
         'TextBox6
@@ -1306,8 +1307,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer31.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer31.Name = "SplitContainer31"
         Me.SplitContainer31.Panel1.Controls.Add(Me.Button4)
-        Me.SplitContainer31.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer31.SplitterDistance = 28
+        Me.SplitContainer31.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer31.SplitterDistance = 26
         Me.SplitContainer31.TabIndex = 32
         '
         'Button4
@@ -1336,8 +1337,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer32.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer32.Name = "SplitContainer32"
         Me.SplitContainer32.Panel1.Controls.Add(Me.Button6)
-        Me.SplitContainer32.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer32.SplitterDistance = 28
+        Me.SplitContainer32.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer32.SplitterDistance = 26
         Me.SplitContainer32.TabIndex = 34
         '
         'Button6
@@ -1366,8 +1367,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer33.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer33.Name = "SplitContainer33"
         Me.SplitContainer33.Panel1.Controls.Add(Me.Button25)
-        Me.SplitContainer33.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer33.SplitterDistance = 28
+        Me.SplitContainer33.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer33.SplitterDistance = 26
         Me.SplitContainer33.TabIndex = 36
         '
         'Button25
@@ -1396,8 +1397,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer34.Location = New System.Drawing.Point(3, 3)
         Me.SplitContainer34.Name = "SplitContainer34"
         Me.SplitContainer34.Panel1.Controls.Add(Me.Button34)
-        Me.SplitContainer34.Size = New System.Drawing.Size(184, 26)
-        Me.SplitContainer34.SplitterDistance = 28
+        Me.SplitContainer34.Size = New System.Drawing.Size(159, 26)
+        Me.SplitContainer34.SplitterDistance = 26
         Me.SplitContainer34.TabIndex = 38
         '
         'Button34
@@ -1430,7 +1431,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel11.RowCount = 2
         Me.TableLayoutPanel11.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel11.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel11.Size = New System.Drawing.Size(400, 70)
+        Me.TableLayoutPanel11.Size = New System.Drawing.Size(340, 64)
         Me.TableLayoutPanel11.TabIndex = 1
         '
         'SplitContainer4
@@ -1441,8 +1442,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer4.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer4.Panel1.Controls.Add(Me.SplitContainer11)
         Me.SplitContainer4.Panel2.Controls.Add(Me.SplitContainer12)
-        Me.SplitContainer4.Size = New System.Drawing.Size(1180, 893)
-        Me.SplitContainer4.SplitterDistance = 380
+        Me.SplitContainer4.Size = New System.Drawing.Size(1006, 754)
+        Me.SplitContainer4.SplitterDistance = 320
         Me.SplitContainer4.TabIndex = 0
         '
         'SplitContainer11
@@ -1452,8 +1453,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer11.Name = "SplitContainer11"
         Me.SplitContainer11.Panel1.Controls.Add(Me.TableLayoutPanel7)
         Me.SplitContainer11.Panel2.Controls.Add(Me.SplitContainer13)
-        Me.SplitContainer11.Size = New System.Drawing.Size(1180, 380)
-        Me.SplitContainer11.SplitterDistance = 860
+        Me.SplitContainer11.Size = New System.Drawing.Size(1006, 320)
+        Me.SplitContainer11.SplitterDistance = 716
         Me.SplitContainer11.TabIndex = 0
         '
         'TableLayoutPanel7
@@ -1466,7 +1467,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel7.RowCount = 2
         Me.TableLayoutPanel7.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel7.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel7.Size = New System.Drawing.Size(860, 380)
+        Me.TableLayoutPanel7.Size = New System.Drawing.Size(716, 320)
         Me.TableLayoutPanel7.TabIndex = 0
         '
         'SplitContainer13
@@ -1477,8 +1478,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer13.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer13.Panel1.Controls.Add(Me.TableLayoutPanel10)
         Me.SplitContainer13.Panel2.Controls.Add(Me.TableLayoutPanel6)
-        Me.SplitContainer13.Size = New System.Drawing.Size(316, 380)
-        Me.SplitContainer13.SplitterDistance = 180
+        Me.SplitContainer13.Size = New System.Drawing.Size(286, 320)
+        Me.SplitContainer13.SplitterDistance = 150
         Me.SplitContainer13.TabIndex = 0
         '
         'TableLayoutPanel10
@@ -1499,7 +1500,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.33!))
         Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.33!))
         Me.TableLayoutPanel10.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 33.33!))
-        Me.TableLayoutPanel10.Size = New System.Drawing.Size(316, 180)
+        Me.TableLayoutPanel10.Size = New System.Drawing.Size(286, 150)
         Me.TableLayoutPanel10.TabIndex = 0
         '
         'Label21
@@ -1576,7 +1577,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.TableLayoutPanel6.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
-        Me.TableLayoutPanel6.Size = New System.Drawing.Size(316, 196)
+        Me.TableLayoutPanel6.Size = New System.Drawing.Size(286, 166)
         Me.TableLayoutPanel6.TabIndex = 0
         '
         'Label18
@@ -1652,8 +1653,8 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer12.Panel1.Controls.Add(Me.TableLayoutPanel8)
         Me.SplitContainer12.Panel2.Controls.Add(Me.TableLayoutPanel9)
         Me.SplitContainer12.Panel2.Controls.Add(Me.TableLayoutPanel5)
-        Me.SplitContainer12.Size = New System.Drawing.Size(1180, 509)
-        Me.SplitContainer12.SplitterDistance = 220
+        Me.SplitContainer12.Size = New System.Drawing.Size(1006, 430)
+        Me.SplitContainer12.SplitterDistance = 190
         Me.SplitContainer12.TabIndex = 0
         '
         'TableLayoutPanel8
@@ -1665,9 +1666,9 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel8.Location = New System.Drawing.Point(0, 0)
         Me.TableLayoutPanel8.Name = "TableLayoutPanel8"
         Me.TableLayoutPanel8.RowCount = 2
-        Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 130.0!))
+        Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 120.0!))
         Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel8.Size = New System.Drawing.Size(220, 509)
+        Me.TableLayoutPanel8.Size = New System.Drawing.Size(190, 430)
         Me.TableLayoutPanel8.TabIndex = 0
         '
         'TableLayoutPanel12
@@ -1682,7 +1683,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel12.RowCount = 2
         Me.TableLayoutPanel12.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel12.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 32.0!))
-        Me.TableLayoutPanel12.Size = New System.Drawing.Size(214, 124)
+        Me.TableLayoutPanel12.Size = New System.Drawing.Size(184, 114)
         Me.TableLayoutPanel12.TabIndex = 0
         Me.TableLayoutPanel12.Visible = False
         '
@@ -1694,7 +1695,7 @@ Partial Class NorlalorWeldingBook
         Me.GroupBox10.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GroupBox10.Location = New System.Drawing.Point(3, 3)
         Me.GroupBox10.Name = "GroupBox10"
-        Me.GroupBox10.Size = New System.Drawing.Size(208, 86)
+        Me.GroupBox10.Size = New System.Drawing.Size(178, 80)
         Me.GroupBox10.TabIndex = 0
         Me.GroupBox10.Text = "Zona de trabajo"
         '
@@ -1749,7 +1750,7 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel9.RowCount = 2
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel9.Size = New System.Drawing.Size(656, 509)
+        Me.TableLayoutPanel9.Size = New System.Drawing.Size(372, 430)
         Me.TableLayoutPanel9.TabIndex = 0
         '
         'TableLayoutPanel5
@@ -1763,14 +1764,14 @@ Partial Class NorlalorWeldingBook
         Me.TableLayoutPanel5.RowCount = 2
         Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel5.Size = New System.Drawing.Size(520, 509)
+        Me.TableLayoutPanel5.Size = New System.Drawing.Size(440, 430)
         Me.TableLayoutPanel5.TabIndex = 1
         '
         'NorlalorWeldingBook
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1584, 961)
+        Me.ClientSize = New System.Drawing.Size(1350, 820)
         Me.Controls.Add(Me.SplitContainer30)
         Me.Name = "NorlalorWeldingBook"
         Me.Text = "Welding Book"
