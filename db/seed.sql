@@ -6,3 +6,24 @@ INSERT INTO gstpr_permisos_empleado (usuario, permiso) VALUES (1, 'accesos_datos
 INSERT INTO asuntos (id_asunto, asunto, estado_asunto_libro) VALUES (1, 'OBRA-PRUEBA', 'Abierto'), (2, 'OBRA-AJENA', 'Abierto');
 INSERT INTO gstpr_prod_contrato_cliente (id_asunto, id_cliente, obra_generica, contrato) VALUES (1, 1, 1, 'C-0001'), (2, 1, 1, 'C-0002');
 INSERT INTO gstpr_permisos_asunto (usuario, delegacion, asunto) VALUES (1, 0, 1);
+
+-- NorlalorWeldingBook and ParDeApriete: one isometric of project 1 with three joints (the third
+-- flanged, joint type 15, the type ParDeApriete lists), the test types its quality buttons and grid
+-- read (11 = Par de apriete), a work zone and a material, and the document types 1 (isometric),
+-- 2 (laboratory report) and 7 (heat) its upload, viewer and download buttons look up.
+INSERT INTO gstpr_calidad_documentacion (id_tabla_documentacion, tabla, campo_id, campo_nombre, id_tipo_fichero) VALUES
+  (1, 'gstpr_iso_isometricos', 'id_isometrico', 'cod_isometrico', 1), (2, 'gstpr_iso_informe', 'id_informe', 'informe', 1),
+  (7, 'gstpr_calidad_coladas', 'id_colada', 'colada', 1);
+INSERT INTO gstpr_calidad_tipos_ensayos (id_ensayo, nombre_ensayo, mostrar_siempre, orden) VALUES
+  (1, 'RxATT', 1, 1), (2, 'L.P. Final', 1, 2), (3, 'US', 1, 3), (4, 'P.M.', 1, 4), (5, 'Trat. Term.', 0, 5), (6, 'Durezas', 0, 6),
+  (7, 'I.P.M.', 0, 7), (8, 'Ferrita', 0, 8), (9, 'Ens. de Fugas', 0, 9), (10, 'Prueba Hidraulica', 0, 10), (11, 'Par de apriete', 1, 11),
+  (12, 'Prueba Neumatica', 0, 12), (13, 'Espesores', 0, 13), (14, 'Rech.', 0, 14), (15, 'RxDTT', 0, 15), (16, 'Visual', 0, 16),
+  (17, 'L.P. Bisel', 0, 17), (18, 'L.P. Raiz', 0, 18);
+INSERT INTO gstpr_iso_zonas_trabajo (id_zona_trabajo, zona_trabajo) VALUES (1, 'Taller');
+INSERT IGNORE INTO gstpr_iso_material (id_material, id_material_end, material) VALUES (1, 1, 'Acero al carbono');
+INSERT IGNORE INTO gstpr_iso_isometricos (id_isometrico, cod_isometrico, id_asunto, id_diametro, fecha_creacion) VALUES
+  (501, 'ISO-001', 1, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (501, 0, '2026-01-12 08:00:00', 'Emisión inicial');
+INSERT IGNORE INTO gstpr_iso_union (id_union, cod_union, id_isometrico, id_tipo_union, id_diametro, id_material, id_zona_trabajo, fecha_creacion) VALUES
+  (501, '1', 501, 1, 1, 1, 1, '2026-01-12 08:00:00'), (502, '2', 501, 1, 1, 1, 1, '2026-01-12 08:00:00'),
+  (503, '3', 501, 15, 2, 1, 1, '2026-01-12 08:00:00');

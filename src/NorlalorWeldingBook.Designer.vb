@@ -298,9 +298,9 @@ Partial Class NorlalorWeldingBook
         Me.SplitContainer30.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer30.Name = "SplitContainer30"
         Me.SplitContainer30.Panel1.Controls.Add(Me.SplitContainer2)
-        Me.SplitContainer30.Panel2Collapsed = True
         Me.SplitContainer30.Size = New System.Drawing.Size(1350, 820)
-        Me.SplitContainer30.SplitterDistance = 850
+        Me.SplitContainer30.SplitterDistance = 800
+        Me.SplitContainer30.Panel2Collapsed = True
         Me.SplitContainer30.TabIndex = 0
         '
         'SplitContainer2
@@ -1702,7 +1702,7 @@ Partial Class NorlalorWeldingBook
         'rb_1
         '
         Me.rb_1.AutoSize = True
-        Me.rb_1.Location = New System.Drawing.Point(10, 18)
+        Me.rb_1.Location = New System.Drawing.Point(10, 16)
         Me.rb_1.Name = "rb_1"
         Me.rb_1.Size = New System.Drawing.Size(60, 17)
         Me.rb_1.TabIndex = 0
@@ -1712,7 +1712,7 @@ Partial Class NorlalorWeldingBook
         'rb_3
         '
         Me.rb_3.AutoSize = True
-        Me.rb_3.Location = New System.Drawing.Point(10, 40)
+        Me.rb_3.Location = New System.Drawing.Point(10, 36)
         Me.rb_3.Name = "rb_3"
         Me.rb_3.Size = New System.Drawing.Size(60, 17)
         Me.rb_3.TabIndex = 1
@@ -1722,7 +1722,7 @@ Partial Class NorlalorWeldingBook
         'rb_4
         '
         Me.rb_4.AutoSize = True
-        Me.rb_4.Location = New System.Drawing.Point(10, 62)
+        Me.rb_4.Location = New System.Drawing.Point(10, 56)
         Me.rb_4.Name = "rb_4"
         Me.rb_4.Size = New System.Drawing.Size(60, 17)
         Me.rb_4.TabIndex = 2
