@@ -700,7 +700,7 @@ Partial Public Class NorlalorWeldingBook
             ' The remote file is named from this id, for example "57.pdf".
             id_upload = conn.ultimo_id("uploads")
 
-            sftp = New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+            sftp = New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             sftp.Connect()
             sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/darwing/")
             Arch = New System.IO.FileStream(rutaArchivo, System.IO.FileMode.Open)
@@ -773,7 +773,7 @@ Partial Public Class NorlalorWeldingBook
                 System.IO.Directory.CreateDirectory("C:\temporal")
             End If
 
-            Dim sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "SFTP_PASSWORD_PLACEHOLDER")
+            Dim sftp As New SftpClient(My.Settings.ServidorSFTP, 222, "usuario_sftp", "<SFTP_PASSWORD>")
             sftp.Connect()
             Dim fileCollection As IEnumerable(Of Renci.SshNet.Sftp.ISftpFile) = sftp.ListDirectory("/var/www/html/portalSolvirel/uploads/darwing/", Nothing)
             For Each entry In fileCollection
