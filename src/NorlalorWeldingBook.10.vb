@@ -805,8 +805,9 @@ Partial Public Class NorlalorWeldingBook
         End If
 
         SplitContainer30.Panel2Collapsed = False
-        For Each CheckControl As Form In SplitContainer30.Panel2.Controls
-            CheckControl.Close()
+        ' Backwards, because closing a form takes it out of the panel.
+        For i As Integer = SplitContainer30.Panel2.Controls.Count - 1 To 0 Step -1
+            DirectCast(SplitContainer30.Panel2.Controls(i), Form).Close()
         Next
 
         Dim visor As New Form
