@@ -166,7 +166,7 @@ Partial Public Class HomologacionSoldador
     ''' <summary>
     ''' Returns the hash as 32 uppercase hex digits without dashes.
     ''' </summary>
-    Private Function CreateMD5Sum(ByVal MiArchivo As String) As String
+    Friend Shared Function CreateMD5Sum(ByVal MiArchivo As String) As String
         Using MD5 As MD5 = System.Security.Cryptography.MD5.Create
             Using stream As FileStream = File.OpenRead(MiArchivo)
                 Dim hash As Byte() = MD5.ComputeHash(stream)
@@ -179,7 +179,7 @@ Partial Public Class HomologacionSoldador
     ''' Returns the length in bytes as a whole number, for example "20480". Returns an empty string
     ''' if the file is missing.
     ''' </summary>
-    Public Function getTamFile(ByVal path As String) As String
+    Public Shared Function getTamFile(ByVal path As String) As String
         Dim fi As New FileInfo(path)
         If fi.Exists Then
             Return (Math.Round(CDec(fi.Length), 0).ToString())

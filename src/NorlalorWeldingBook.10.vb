@@ -655,7 +655,7 @@ Partial Public Class NorlalorWeldingBook
         Dim Arch As System.IO.FileStream
         Dim fh_upload As String = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
         ' The content hash is what detects the same file already filed under another record.
-        Dim hash_doc As String = CreateMD5Sum(rutaArchivo)
+        Dim hash_doc As String = HomologacionSoldador.CreateMD5Sum(rutaArchivo)
         Dim id_doc_act_2 As Integer = consultasDW.ExisteDocumentoEnGestor(id_doc_bd, id_doc, hash_doc, 0)
 
         If (id_doc_act_2 <> -1) Then
@@ -685,7 +685,7 @@ Partial Public Class NorlalorWeldingBook
                 End Using
             End If
 
-            Dim tam_bytes As String = getTamFile(rutaArchivo).Replace(",", ".")
+            Dim tam_bytes As String = HomologacionSoldador.getTamFile(rutaArchivo).Replace(",", ".")
             sSQL = "INSERT INTO uploads (nombre_fichero, extension, id_estado, id_empleado_upload, id_tipo_fichero, fh_upload, tam_bytes, hash) VALUES (@nombre, @exten, 3, @empleado, @tipo, @fh, @tam, @hash)"
             Using cmd As New MySqlCommand(sSQL, conn.conexion, conn.mytrans)
                 cmd.Parameters.AddWithValue("@nombre", nombre)
@@ -732,30 +732,6 @@ Partial Public Class NorlalorWeldingBook
             conn.cerrarConexion()
         End Try
     End Sub
-
-    ''' <summary>
-    ''' Returns the hash as 32 uppercase hex digits without dashes.
-    ''' </summary>
-    Private Function CreateMD5Sum(ByVal MiArchivo As String) As String
-        Using MD5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create
-            Using stream As System.IO.FileStream = System.IO.File.OpenRead(MiArchivo)
-                Dim hash As Byte() = MD5.ComputeHash(stream)
-                Return BitConverter.ToString(hash).Replace("-", String.Empty)
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>
-    ''' Returns the length in bytes as a whole number, or an empty string if the file is missing.
-    ''' </summary>
-    Private Function getTamFile(ByVal path As String) As String
-        Dim fi As New System.IO.FileInfo(path)
-        If fi.Exists Then
-            Return (Math.Round(CDec(fi.Length), 0).ToString())
-        Else
-            Return String.Empty
-        End If
-    End Function
 
     ''' <summary>
     ''' Copies the current document of the type and record from the server to C:\temporal under a
