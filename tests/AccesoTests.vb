@@ -7,13 +7,13 @@ Imports Xunit
 ''' </summary>
 Public Class AccesoTests
 
-    Private Shared Function Control(f As Form, nombre As String) As Control
+    Friend Shared Function Control(f As Form, nombre As String) As Control
         Return f.Controls.Find(nombre, True)(0)
     End Function
 
     ' Types user and password into a shown start form and clicks ENTRAR. A MsgBox that opens is
     ' closed and its text returned.
-    Private Shared Function Entrar(f As Formulario_Acceso, usuario As String, contraseña As String) As String
+    Friend Shared Function Entrar(f As Formulario_Acceso, usuario As String, contraseña As String) As String
         f.Show()
         Control(f, "TextBox1").Text = usuario
         Control(f, "TextBox2").Text = contraseña
@@ -34,7 +34,7 @@ Public Class AccesoTests
         Return mensaje
     End Function
 
-    Private Shared Function Escalar(sql As String) As Object
+    Friend Shared Function Escalar(sql As String) As Object
         Dim c As New Conexion
         Dim valor = New MySqlCommand(sql, c.conexion).ExecuteScalar()
         c.cerrarConexion()

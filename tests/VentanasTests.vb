@@ -1,0 +1,104 @@
+Imports Xunit
+
+' Windows Forms under Mono takes one window thread at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Each window opened from the start form's Abrir box as a user does it: logged in as the seed user
+''' with the seed project OBRA-PRUEBA chosen. Each test reads a value the window's Load filled from
+''' db/seed.sql.
+''' </summary>
+Public Class VentanasTests
+
+    ' Logs in, clicks the start form's button and returns the window it opened.
+    Private Shared Function Abrir(Of T As Form)(boton As String) As T
+        ' Background workers hand their results back through the window's message loop, as in the program.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Dim acceso As New Formulario_Acceso
+        AccesoTests.Entrar(acceso, "tecnico", "norlalor")
+        CType(AccesoTests.Control(acceso, boton), Button).PerformClick()
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ' Lets the window's background workers hand their results back to it.
+    Private Shared Sub Esperar(hecho As Func(Of Boolean))
+        Dim limite = Now.AddSeconds(30)
+        While Not hecho() AndAlso Now < limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    Private Shared Function Texto(f As Form, nombre As String) As String
+        Return AccesoTests.Control(f, nombre).Text
+    End Function
+
+    Private Shared Sub Cerrar()
+        For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Close()
+        Next
+        Application.DoEvents()
+    End Sub
+
+    ' Closing the window writes the end of the session into the access row the log-in wrote.
+    Private Shared Sub Cierra_la_sesion(v As Form)
+        Dim id_acceso = Application.OpenForms.OfType(Of Formulario_Acceso)().Last().id_acceso
+        v.Close()
+        Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_salida FROM gstpr_acceso WHERE id_acceso = " & id_acceso))
+    End Sub
+
+    <Fact>
+    Public Sub Welding_Book_lista_los_isometricos_del_asunto()
+        Dim v = Abrir(Of NorlalorWeldingBook)("Button2")
+        Dim celdas = From g In Todos(v).OfType(Of DataGridView)()
+                     From r In g.Rows.Cast(Of DataGridViewRow)() From c In r.Cells.Cast(Of DataGridViewCell)()
+                     Select CStr(If(c.Value, "").ToString())
+        Assert.Contains("ISO-001", celdas)
+        Assert.Equal("OBRA-PRUEBA", Texto(v, "Button2"))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Isometricos_elige_el_asunto_y_al_cerrar_cierra_la_sesion()
+        Dim v = Abrir(Of Isometrico)("Button3")
+        Assert.Equal("OBRA-PRUEBA", Texto(v, "ComboBox23"))
+        Cierra_la_sesion(v)
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Produccion_marca_el_asunto_y_al_cerrar_cierra_la_sesion()
+        Dim v = Abrir(Of Form_Produccion)("Button4")
+        Dim asunto = Todos(AccesoTests.Control(v, "Panel1")).OfType(Of RadioButton)().Single(Function(r) r.Checked)
+        Assert.Equal("OBRA-PRUEBA", asunto.Text)
+        Cierra_la_sesion(v)
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Ordenes_de_fabricacion_lista_los_isometricos_del_asunto()
+        Dim v = Abrir(Of OrdenFabricacionIsometrico)("Button5")
+        Assert.Equal("ISO-001", Texto(v, "ComboBox1"))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Control_de_materiales_elige_la_delegacion_del_asunto()
+        Dim v = Abrir(Of ControlMateriales)("Button6")
+        Esperar(Function() Texto(v, "ComboBox6") <> "")
+        Assert.Equal("Central", Texto(v, "ComboBox6"))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Homologacion_elige_la_delegacion()
+        Dim v = Abrir(Of HomologacionSoldador)("Button7")
+        Esperar(Function() Texto(v, "ComboBox1") <> "")
+        Assert.Equal("Central", Texto(v, "ComboBox1"))
+        Cerrar()
+    End Sub
+
+    Private Shared Function Todos(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(h) {h}.Concat(Todos(h)))
+    End Function
+End Class
