@@ -590,7 +590,7 @@ Partial Class NOT_Cliente
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(95, 25)
         Me.Button1.TabIndex = 3
-        Me.Button1.Text = "(sin uso)"
+        Me.Button1.Text = ""
         Me.Button1.UseVisualStyleBackColor = True
         '
         'TabControl1
@@ -1148,7 +1148,8 @@ Partial Class NOT_Cliente
         Me.Label45.Name = "Label45"
         Me.Label45.Size = New System.Drawing.Size(50, 13)
         Me.Label45.TabIndex = 11
-        Me.Label45.Text = "(sin uso)"
+        Me.Label45.Enabled = False
+        Me.Label45.Text = ""
         '
         'ComboBox5
         '
@@ -1166,7 +1167,8 @@ Partial Class NOT_Cliente
         Me.Label46.Name = "Label46"
         Me.Label46.Size = New System.Drawing.Size(50, 13)
         Me.Label46.TabIndex = 13
-        Me.Label46.Text = "(sin uso)"
+        Me.Label46.Enabled = False
+        Me.Label46.Text = ""
         '
         'ComboBox14
         '
@@ -1677,7 +1679,8 @@ Partial Class NOT_Cliente
         Me.Button17.Name = "Button17"
         Me.Button17.Size = New System.Drawing.Size(90, 24)
         Me.Button17.TabIndex = 0
-        Me.Button17.Text = "(sin uso)"
+        Me.Button17.Enabled = False
+        Me.Button17.Text = ""
         Me.Button17.UseVisualStyleBackColor = True
         '
         'ComboBox15

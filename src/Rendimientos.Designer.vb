@@ -233,7 +233,8 @@ Partial Class Rendimientos
         Me.Button7.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button7.Name = "Button7"
         Me.Button7.TabIndex = 0
-        Me.Button7.Text = "Sin acción"
+        Me.Button7.Enabled = False
+        Me.Button7.Text = ""
         Me.Button7.UseVisualStyleBackColor = True
         '
         'Button1
@@ -241,7 +242,8 @@ Partial Class Rendimientos
         Me.Button1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button1.Name = "Button1"
         Me.Button1.TabIndex = 1
-        Me.Button1.Text = "Sin acción"
+        Me.Button1.Enabled = False
+        Me.Button1.Text = ""
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
@@ -289,7 +291,8 @@ Partial Class Rendimientos
         Me.Button8.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button8.Name = "Button8"
         Me.Button8.TabIndex = 0
-        Me.Button8.Text = "Sin acción"
+        Me.Button8.Enabled = False
+        Me.Button8.Text = ""
         Me.Button8.UseVisualStyleBackColor = True
         '
         'Button9
@@ -297,7 +300,8 @@ Partial Class Rendimientos
         Me.Button9.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button9.Name = "Button9"
         Me.Button9.TabIndex = 1
-        Me.Button9.Text = "Sin acción"
+        Me.Button9.Enabled = False
+        Me.Button9.Text = ""
         Me.Button9.UseVisualStyleBackColor = True
         '
         'Button10
@@ -305,7 +309,8 @@ Partial Class Rendimientos
         Me.Button10.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button10.Name = "Button10"
         Me.Button10.TabIndex = 2
-        Me.Button10.Text = "Sin acción"
+        Me.Button10.Enabled = False
+        Me.Button10.Text = ""
         Me.Button10.UseVisualStyleBackColor = True
         '
         'Button11
@@ -314,7 +319,8 @@ Partial Class Rendimientos
         Me.Button11.Name = "Button11"
         Me.Button11.Size = New System.Drawing.Size(90, 25)
         Me.Button11.TabIndex = 2
-        Me.Button11.Text = "Sin acción"
+        Me.Button11.Enabled = False
+        Me.Button11.Text = ""
         Me.Button11.UseVisualStyleBackColor = True
         '
         'Button13
@@ -322,7 +328,8 @@ Partial Class Rendimientos
         Me.Button13.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button13.Name = "Button13"
         Me.Button13.TabIndex = 3
-        Me.Button13.Text = "Sin acción"
+        Me.Button13.Enabled = False
+        Me.Button13.Text = ""
         Me.Button13.UseVisualStyleBackColor = True
         '
         'Button14
@@ -370,7 +377,8 @@ Partial Class Rendimientos
         Me.Button19.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button19.Name = "Button19"
         Me.Button19.TabIndex = 4
-        Me.Button19.Text = "Sin acción"
+        Me.Button19.Enabled = False
+        Me.Button19.Text = ""
         Me.Button19.UseVisualStyleBackColor = True
         '
         'Button20
@@ -378,7 +386,8 @@ Partial Class Rendimientos
         Me.Button20.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button20.Name = "Button20"
         Me.Button20.TabIndex = 5
-        Me.Button20.Text = "Sin acción"
+        Me.Button20.Enabled = False
+        Me.Button20.Text = ""
         Me.Button20.UseVisualStyleBackColor = True
         '
         'Button21
@@ -386,7 +395,8 @@ Partial Class Rendimientos
         Me.Button21.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button21.Name = "Button21"
         Me.Button21.TabIndex = 6
-        Me.Button21.Text = "Sin acción"
+        Me.Button21.Enabled = False
+        Me.Button21.Text = ""
         Me.Button21.UseVisualStyleBackColor = True
         '
         'Button22
@@ -394,7 +404,8 @@ Partial Class Rendimientos
         Me.Button22.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button22.Name = "Button22"
         Me.Button22.TabIndex = 7
-        Me.Button22.Text = "Sin acción"
+        Me.Button22.Enabled = False
+        Me.Button22.Text = ""
         Me.Button22.UseVisualStyleBackColor = True
         '
         'Button23
@@ -402,7 +413,8 @@ Partial Class Rendimientos
         Me.Button23.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button23.Name = "Button23"
         Me.Button23.TabIndex = 8
-        Me.Button23.Text = "Sin acción"
+        Me.Button23.Enabled = False
+        Me.Button23.Text = ""
         Me.Button23.UseVisualStyleBackColor = True
         '
         'Button25
@@ -410,7 +422,8 @@ Partial Class Rendimientos
         Me.Button25.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button25.Name = "Button25"
         Me.Button25.TabIndex = 9
-        Me.Button25.Text = "Sin acción"
+        Me.Button25.Enabled = False
+        Me.Button25.Text = ""
         Me.Button25.UseVisualStyleBackColor = True
         '
         'Button26
@@ -527,7 +540,8 @@ Partial Class Rendimientos
         Me.Button63.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button63.Name = "Button63"
         Me.Button63.TabIndex = 0
-        Me.Button63.Text = "Sin acción"
+        Me.Button63.Enabled = False
+        Me.Button63.Text = ""
         Me.Button63.UseVisualStyleBackColor = True
         '
         'Button64
@@ -535,7 +549,8 @@ Partial Class Rendimientos
         Me.Button64.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button64.Name = "Button64"
         Me.Button64.TabIndex = 1
-        Me.Button64.Text = "Sin acción"
+        Me.Button64.Enabled = False
+        Me.Button64.Text = ""
         Me.Button64.UseVisualStyleBackColor = True
         '
         'Button65
@@ -543,7 +558,8 @@ Partial Class Rendimientos
         Me.Button65.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button65.Name = "Button65"
         Me.Button65.TabIndex = 2
-        Me.Button65.Text = "Sin acción"
+        Me.Button65.Enabled = False
+        Me.Button65.Text = ""
         Me.Button65.UseVisualStyleBackColor = True
         '
         'Button66
@@ -551,7 +567,8 @@ Partial Class Rendimientos
         Me.Button66.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button66.Name = "Button66"
         Me.Button66.TabIndex = 3
-        Me.Button66.Text = "Sin acción"
+        Me.Button66.Enabled = False
+        Me.Button66.Text = ""
         Me.Button66.UseVisualStyleBackColor = True
         '
         'Button67
@@ -559,7 +576,8 @@ Partial Class Rendimientos
         Me.Button67.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button67.Name = "Button67"
         Me.Button67.TabIndex = 4
-        Me.Button67.Text = "Sin acción"
+        Me.Button67.Enabled = False
+        Me.Button67.Text = ""
         Me.Button67.UseVisualStyleBackColor = True
         '
         'TextBox43
@@ -597,7 +615,8 @@ Partial Class Rendimientos
         Me.Button61.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button61.Name = "Button61"
         Me.Button61.TabIndex = 10
-        Me.Button61.Text = "Sin acción"
+        Me.Button61.Enabled = False
+        Me.Button61.Text = ""
         Me.Button61.UseVisualStyleBackColor = True
         '
         'Button62
@@ -605,7 +624,8 @@ Partial Class Rendimientos
         Me.Button62.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button62.Name = "Button62"
         Me.Button62.TabIndex = 11
-        Me.Button62.Text = "Sin acción"
+        Me.Button62.Enabled = False
+        Me.Button62.Text = ""
         Me.Button62.UseVisualStyleBackColor = True
         '
         'Button68
@@ -613,7 +633,8 @@ Partial Class Rendimientos
         Me.Button68.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button68.Name = "Button68"
         Me.Button68.TabIndex = 12
-        Me.Button68.Text = "Sin acción"
+        Me.Button68.Enabled = False
+        Me.Button68.Text = ""
         Me.Button68.UseVisualStyleBackColor = True
         '
         'Button69
@@ -621,7 +642,8 @@ Partial Class Rendimientos
         Me.Button69.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button69.Name = "Button69"
         Me.Button69.TabIndex = 13
-        Me.Button69.Text = "Sin acción"
+        Me.Button69.Enabled = False
+        Me.Button69.Text = ""
         Me.Button69.UseVisualStyleBackColor = True
         '
         'Button70
@@ -629,7 +651,8 @@ Partial Class Rendimientos
         Me.Button70.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button70.Name = "Button70"
         Me.Button70.TabIndex = 14
-        Me.Button70.Text = "Sin acción"
+        Me.Button70.Enabled = False
+        Me.Button70.Text = ""
         Me.Button70.UseVisualStyleBackColor = True
         '
         'TextBox21
@@ -775,7 +798,8 @@ Partial Class Rendimientos
         Me.Button31.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button31.Name = "Button31"
         Me.Button31.TabIndex = 10
-        Me.Button31.Text = "Sin acción"
+        Me.Button31.Enabled = False
+        Me.Button31.Text = ""
         Me.Button31.UseVisualStyleBackColor = True
         '
         'Button32
@@ -783,7 +807,8 @@ Partial Class Rendimientos
         Me.Button32.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button32.Name = "Button32"
         Me.Button32.TabIndex = 11
-        Me.Button32.Text = "Sin acción"
+        Me.Button32.Enabled = False
+        Me.Button32.Text = ""
         Me.Button32.UseVisualStyleBackColor = True
         '
         'Button40
@@ -791,7 +816,8 @@ Partial Class Rendimientos
         Me.Button40.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button40.Name = "Button40"
         Me.Button40.TabIndex = 12
-        Me.Button40.Text = "Sin acción"
+        Me.Button40.Enabled = False
+        Me.Button40.Text = ""
         Me.Button40.UseVisualStyleBackColor = True
         '
         'Button39
@@ -799,7 +825,8 @@ Partial Class Rendimientos
         Me.Button39.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button39.Name = "Button39"
         Me.Button39.TabIndex = 13
-        Me.Button39.Text = "Sin acción"
+        Me.Button39.Enabled = False
+        Me.Button39.Text = ""
         Me.Button39.UseVisualStyleBackColor = True
         '
         'Button38
@@ -807,7 +834,8 @@ Partial Class Rendimientos
         Me.Button38.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button38.Name = "Button38"
         Me.Button38.TabIndex = 14
-        Me.Button38.Text = "Sin acción"
+        Me.Button38.Enabled = False
+        Me.Button38.Text = ""
         Me.Button38.UseVisualStyleBackColor = True
         '
         'Button45
@@ -815,7 +843,8 @@ Partial Class Rendimientos
         Me.Button45.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button45.Name = "Button45"
         Me.Button45.TabIndex = 15
-        Me.Button45.Text = "Sin acción"
+        Me.Button45.Enabled = False
+        Me.Button45.Text = ""
         Me.Button45.UseVisualStyleBackColor = True
         '
         'Button43
@@ -823,7 +852,8 @@ Partial Class Rendimientos
         Me.Button43.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button43.Name = "Button43"
         Me.Button43.TabIndex = 16
-        Me.Button43.Text = "Sin acción"
+        Me.Button43.Enabled = False
+        Me.Button43.Text = ""
         Me.Button43.UseVisualStyleBackColor = True
         '
         'Button42
@@ -831,7 +861,8 @@ Partial Class Rendimientos
         Me.Button42.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button42.Name = "Button42"
         Me.Button42.TabIndex = 17
-        Me.Button42.Text = "Sin acción"
+        Me.Button42.Enabled = False
+        Me.Button42.Text = ""
         Me.Button42.UseVisualStyleBackColor = True
         '
         'Button41
@@ -839,7 +870,8 @@ Partial Class Rendimientos
         Me.Button41.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button41.Name = "Button41"
         Me.Button41.TabIndex = 18
-        Me.Button41.Text = "Sin acción"
+        Me.Button41.Enabled = False
+        Me.Button41.Text = ""
         Me.Button41.UseVisualStyleBackColor = True
         '
         'Button36
@@ -847,7 +879,8 @@ Partial Class Rendimientos
         Me.Button36.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button36.Name = "Button36"
         Me.Button36.TabIndex = 19
-        Me.Button36.Text = "Sin acción"
+        Me.Button36.Enabled = False
+        Me.Button36.Text = ""
         Me.Button36.UseVisualStyleBackColor = True
         '
         'Button35
@@ -855,7 +888,8 @@ Partial Class Rendimientos
         Me.Button35.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button35.Name = "Button35"
         Me.Button35.TabIndex = 20
-        Me.Button35.Text = "Sin acción"
+        Me.Button35.Enabled = False
+        Me.Button35.Text = ""
         Me.Button35.UseVisualStyleBackColor = True
         '
         'Button34
@@ -863,7 +897,8 @@ Partial Class Rendimientos
         Me.Button34.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button34.Name = "Button34"
         Me.Button34.TabIndex = 21
-        Me.Button34.Text = "Sin acción"
+        Me.Button34.Enabled = False
+        Me.Button34.Text = ""
         Me.Button34.UseVisualStyleBackColor = True
         '
         'Button33
@@ -871,7 +906,8 @@ Partial Class Rendimientos
         Me.Button33.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button33.Name = "Button33"
         Me.Button33.TabIndex = 22
-        Me.Button33.Text = "Sin acción"
+        Me.Button33.Enabled = False
+        Me.Button33.Text = ""
         Me.Button33.UseVisualStyleBackColor = True
         '
         'TextBox1
@@ -1067,7 +1103,8 @@ Partial Class Rendimientos
         Me.Button37.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button37.Name = "Button37"
         Me.Button37.TabIndex = 23
-        Me.Button37.Text = "Sin acción"
+        Me.Button37.Enabled = False
+        Me.Button37.Text = ""
         Me.Button37.UseVisualStyleBackColor = True
         '
         'Button24
@@ -1075,7 +1112,8 @@ Partial Class Rendimientos
         Me.Button24.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button24.Name = "Button24"
         Me.Button24.TabIndex = 24
-        Me.Button24.Text = "Sin acción"
+        Me.Button24.Enabled = False
+        Me.Button24.Text = ""
         Me.Button24.UseVisualStyleBackColor = True
         '
         'Button12
@@ -1083,7 +1121,8 @@ Partial Class Rendimientos
         Me.Button12.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button12.Name = "Button12"
         Me.Button12.TabIndex = 25
-        Me.Button12.Text = "Sin acción"
+        Me.Button12.Enabled = False
+        Me.Button12.Text = ""
         Me.Button12.UseVisualStyleBackColor = True
         '
         'TextBox18
@@ -1172,7 +1211,8 @@ Partial Class Rendimientos
         Me.Button46.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button46.Name = "Button46"
         Me.Button46.TabIndex = 26
-        Me.Button46.Text = "Sin acción"
+        Me.Button46.Enabled = False
+        Me.Button46.Text = ""
         Me.Button46.UseVisualStyleBackColor = True
         '
         'Button44

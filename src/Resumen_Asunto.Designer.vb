@@ -9010,7 +9010,8 @@ Partial Class Resumen_Asunto
         Me.Button67.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button67.Name = "Button67"
         Me.Button67.TabIndex = 18
-        Me.Button67.Text = "Sin acción"
+        Me.Button67.Enabled = False
+        Me.Button67.Text = ""
         Me.Button67.UseVisualStyleBackColor = True
         '
         'Button66
@@ -9050,7 +9051,8 @@ Partial Class Resumen_Asunto
         Me.Button57.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Button57.Name = "Button57"
         Me.Button57.TabIndex = 17
-        Me.Button57.Text = "Sin acción"
+        Me.Button57.Enabled = False
+        Me.Button57.Text = ""
         Me.Button57.UseVisualStyleBackColor = True
         '
         'Button56

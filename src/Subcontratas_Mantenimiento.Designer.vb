@@ -1405,7 +1405,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.Label76.Name = "Label76"
         Me.Label76.Size = New System.Drawing.Size(50, 13)
         Me.Label76.TabIndex = 9
-        Me.Label76.Text = "(sin uso)"
+        Me.Label76.Enabled = False
+        Me.Label76.Text = ""
         '
         'ComboBox22
         '
@@ -1423,7 +1424,8 @@ Partial Class Subcontratas_Mantenimiento
         Me.Label74.Name = "Label74"
         Me.Label74.Size = New System.Drawing.Size(50, 13)
         Me.Label74.TabIndex = 11
-        Me.Label74.Text = "(sin uso)"
+        Me.Label74.Enabled = False
+        Me.Label74.Text = ""
         '
         'ComboBox20
         '
@@ -1441,7 +1443,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button11.Name = "Button11"
         Me.Button11.Size = New System.Drawing.Size(70, 23)
         Me.Button11.TabIndex = 13
-        Me.Button11.Text = "(sin uso)"
+        Me.Button11.Text = ""
         Me.Button11.UseVisualStyleBackColor = True
         '
         'Button12
@@ -1451,7 +1453,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button12.Name = "Button12"
         Me.Button12.Size = New System.Drawing.Size(70, 23)
         Me.Button12.TabIndex = 14
-        Me.Button12.Text = "(sin uso)"
+        Me.Button12.Text = ""
         Me.Button12.UseVisualStyleBackColor = True
         '
         'SplitContainer2
@@ -1565,7 +1567,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button14.Name = "Button14"
         Me.Button14.Size = New System.Drawing.Size(100, 28)
         Me.Button14.TabIndex = 0
-        Me.Button14.Text = "(sin uso)"
+        Me.Button14.Text = ""
         Me.Button14.UseVisualStyleBackColor = True
         '
         'Button19
@@ -1576,7 +1578,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button19.Name = "Button19"
         Me.Button19.Size = New System.Drawing.Size(100, 28)
         Me.Button19.TabIndex = 0
-        Me.Button19.Text = "(sin uso)"
+        Me.Button19.Text = ""
         Me.Button19.UseVisualStyleBackColor = True
         '
         'SplitContainer8
@@ -1616,7 +1618,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button21.Name = "Button21"
         Me.Button21.Size = New System.Drawing.Size(100, 28)
         Me.Button21.TabIndex = 0
-        Me.Button21.Text = "(sin uso)"
+        Me.Button21.Text = ""
         Me.Button21.UseVisualStyleBackColor = True
         '
         'SplitContainer12
@@ -1665,7 +1667,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button25.Name = "Button25"
         Me.Button25.Size = New System.Drawing.Size(100, 28)
         Me.Button25.TabIndex = 0
-        Me.Button25.Text = "(sin uso)"
+        Me.Button25.Text = ""
         Me.Button25.UseVisualStyleBackColor = True
         '
         'SplitContainer15
@@ -1746,7 +1748,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button13.Name = "Button13"
         Me.Button13.Size = New System.Drawing.Size(100, 28)
         Me.Button13.TabIndex = 0
-        Me.Button13.Text = "(sin uso)"
+        Me.Button13.Text = ""
         Me.Button13.UseVisualStyleBackColor = True
         '
         'Button17
@@ -1816,7 +1818,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.Button24.Name = "Button24"
         Me.Button24.Size = New System.Drawing.Size(65, 28)
         Me.Button24.TabIndex = 8
-        Me.Button24.Text = "(sin uso)"
+        Me.Button24.Text = ""
         Me.Button24.UseVisualStyleBackColor = True
         '
         'SplitContainer11
