@@ -798,6 +798,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_union` (
   `empleado_anular` INT,
   `empleado_crear` INT,
   `empleado_modificar` INT,
+  `fecha_anula` DATETIME,
   `fecha_anular` DATETIME,
   `fecha_creacion` DATETIME,
   `fecha_eliminar` DATETIME,

@@ -1407,8 +1407,6 @@ Partial Class Isometrico
         CType(Me.DataGridView3, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView4, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView2, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.Chart2, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.Chart1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView6, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView5, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.DataGridView8, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1462,7 +1460,7 @@ Partial Class Isometrico
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TabControl1.Location = New System.Drawing.Point(4, 41)
         Me.TabControl1.Name = "TabControl1"
-        Me.TabControl1.Size = New System.Drawing.Size(1576, 855)
+        Me.TabControl1.Size = New System.Drawing.Size(1532, 855)
         Me.TabControl1.SelectedIndex = 0
         Me.TabControl1.TabIndex = 11
         '
@@ -1478,7 +1476,7 @@ Partial Class Isometrico
         Me.TabPage2.AutoScroll = True
         Me.TabPage2.Name = "TabPage2"
         Me.TabPage2.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage2.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage2.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage2.TabIndex = 1
         Me.TabPage2.Text = "Producción"
         Me.TabPage2.UseVisualStyleBackColor = True
@@ -1490,7 +1488,7 @@ Partial Class Isometrico
         Me.TabPage3.AutoScroll = True
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage3.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage3.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage3.TabIndex = 2
         Me.TabPage3.Text = "Remesas e informes"
         Me.TabPage3.UseVisualStyleBackColor = True
@@ -1498,7 +1496,7 @@ Partial Class Isometrico
         'ComboBox1
         '
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Location = New System.Drawing.Point(559, 8)
+        Me.ComboBox1.Location = New System.Drawing.Point(582, 8)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox1.TabIndex = 5
@@ -1506,7 +1504,7 @@ Partial Class Isometrico
         'ComboBox2
         '
         Me.ComboBox2.FormattingEnabled = True
-        Me.ComboBox2.Location = New System.Drawing.Point(72, 20)
+        Me.ComboBox2.Location = New System.Drawing.Point(80, 20)
         Me.ComboBox2.Name = "ComboBox2"
         Me.ComboBox2.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox2.TabIndex = 1
@@ -1514,7 +1512,7 @@ Partial Class Isometrico
         'ComboBox3
         '
         Me.ComboBox3.FormattingEnabled = True
-        Me.ComboBox3.Location = New System.Drawing.Point(315, 20)
+        Me.ComboBox3.Location = New System.Drawing.Point(331, 20)
         Me.ComboBox3.Name = "ComboBox3"
         Me.ComboBox3.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox3.TabIndex = 3
@@ -1522,7 +1520,7 @@ Partial Class Isometrico
         'ComboBox4
         '
         Me.ComboBox4.FormattingEnabled = True
-        Me.ComboBox4.Location = New System.Drawing.Point(552, 20)
+        Me.ComboBox4.Location = New System.Drawing.Point(574, 20)
         Me.ComboBox4.Name = "ComboBox4"
         Me.ComboBox4.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox4.TabIndex = 5
@@ -1530,7 +1528,7 @@ Partial Class Isometrico
         'ComboBox5
         '
         Me.ComboBox5.FormattingEnabled = True
-        Me.ComboBox5.Location = New System.Drawing.Point(789, 20)
+        Me.ComboBox5.Location = New System.Drawing.Point(817, 20)
         Me.ComboBox5.Name = "ComboBox5"
         Me.ComboBox5.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox5.TabIndex = 7
@@ -1538,7 +1536,7 @@ Partial Class Isometrico
         'ComboBox6
         '
         Me.ComboBox6.FormattingEnabled = True
-        Me.ComboBox6.Location = New System.Drawing.Point(1013, 20)
+        Me.ComboBox6.Location = New System.Drawing.Point(1046, 20)
         Me.ComboBox6.Name = "ComboBox6"
         Me.ComboBox6.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox6.TabIndex = 9
@@ -1546,7 +1544,7 @@ Partial Class Isometrico
         'ComboBox7
         '
         Me.ComboBox7.FormattingEnabled = True
-        Me.ComboBox7.Location = New System.Drawing.Point(1243, 20)
+        Me.ComboBox7.Location = New System.Drawing.Point(1282, 20)
         Me.ComboBox7.Name = "ComboBox7"
         Me.ComboBox7.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox7.TabIndex = 11
@@ -1554,9 +1552,9 @@ Partial Class Isometrico
         'Label1
         '
         Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(482, 11)
+        Me.Label1.Location = New System.Drawing.Point(495, 11)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(71, 13)
+        Me.Label1.Size = New System.Drawing.Size(81, 13)
         Me.Label1.TabIndex = 4
         Me.Label1.Text = "Isométrico"
         '
@@ -1565,16 +1563,16 @@ Partial Class Isometrico
         Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(8, 23)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(58, 13)
+        Me.Label2.Size = New System.Drawing.Size(66, 13)
         Me.Label2.TabIndex = 0
         Me.Label2.Text = "Diámetro"
         '
         'Label3
         '
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(258, 23)
+        Me.Label3.Location = New System.Drawing.Point(266, 23)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(51, 13)
+        Me.Label3.Size = New System.Drawing.Size(59, 13)
         Me.Label3.TabIndex = 2
         Me.Label3.Text = "Sistema"
         Me.Label3.ForeColor = System.Drawing.Color.Blue
@@ -1582,9 +1580,9 @@ Partial Class Isometrico
         'Label4
         '
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(501, 23)
+        Me.Label4.Location = New System.Drawing.Point(517, 23)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(45, 13)
+        Me.Label4.Size = New System.Drawing.Size(51, 13)
         Me.Label4.TabIndex = 4
         Me.Label4.Text = "Módulo"
         Me.Label4.ForeColor = System.Drawing.Color.Blue
@@ -1592,9 +1590,9 @@ Partial Class Isometrico
         'Label5
         '
         Me.Label5.AutoSize = True
-        Me.Label5.Location = New System.Drawing.Point(738, 23)
+        Me.Label5.Location = New System.Drawing.Point(760, 23)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(45, 13)
+        Me.Label5.Size = New System.Drawing.Size(51, 13)
         Me.Label5.TabIndex = 6
         Me.Label5.Text = "Unidad"
         Me.Label5.ForeColor = System.Drawing.Color.Blue
@@ -1602,9 +1600,9 @@ Partial Class Isometrico
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(975, 23)
+        Me.Label6.Location = New System.Drawing.Point(1003, 23)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(32, 13)
+        Me.Label6.Size = New System.Drawing.Size(37, 13)
         Me.Label6.TabIndex = 8
         Me.Label6.Text = "Hoja"
         Me.Label6.ForeColor = System.Drawing.Color.Blue
@@ -1612,9 +1610,9 @@ Partial Class Isometrico
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.Location = New System.Drawing.Point(1199, 23)
+        Me.Label7.Location = New System.Drawing.Point(1232, 23)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(38, 13)
+        Me.Label7.Size = New System.Drawing.Size(44, 13)
         Me.Label7.TabIndex = 10
         Me.Label7.Text = "Línea"
         Me.Label7.ForeColor = System.Drawing.Color.Blue
@@ -1622,7 +1620,7 @@ Partial Class Isometrico
         'Label8
         '
         Me.Label8.AutoSize = True
-        Me.Label8.Location = New System.Drawing.Point(1429, 20)
+        Me.Label8.Location = New System.Drawing.Point(1468, 20)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(10, 13)
         Me.Label8.TabIndex = 12
@@ -1632,38 +1630,38 @@ Partial Class Isometrico
         '
         Me.TabPage1.Controls.Add(Me.GroupBox13)
         Me.TabPage1.Controls.Add(Me.GroupBox5)
-        Me.TabPage1.Controls.Add(Me.GroupBox4)
         Me.TabPage1.Controls.Add(Me.Button8)
         Me.TabPage1.Controls.Add(Me.Button51)
         Me.TabPage1.Controls.Add(Me.Button2)
+        Me.TabPage1.Controls.Add(Me.DataGridView1)
+        Me.TabPage1.Controls.Add(Me.GroupBox4)
         Me.TabPage1.Controls.Add(Me.GroupBox1)
         Me.TabPage1.Controls.Add(Me.GroupBox2)
         Me.TabPage1.Controls.Add(Me.GroupBox8)
         Me.TabPage1.Controls.Add(Me.GroupBox12)
         Me.TabPage1.Controls.Add(Me.GroupBox43)
-        Me.TabPage1.Controls.Add(Me.DataGridView1)
         Me.TabPage1.AutoScroll = True
         Me.TabPage1.Name = "TabPage1"
         Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage1.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage1.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage1.TabIndex = 0
         Me.TabPage1.Text = "Isométrico y uniones"
         Me.TabPage1.UseVisualStyleBackColor = True
         '
         'Button3
         '
-        Me.Button3.Location = New System.Drawing.Point(722, 78)
+        Me.Button3.Location = New System.Drawing.Point(783, 78)
         Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(143, 25)
+        Me.Button3.Size = New System.Drawing.Size(160, 25)
         Me.Button3.TabIndex = 31
         Me.Button3.Text = "Eliminar isométrico"
         Me.Button3.UseVisualStyleBackColor = True
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(289, 78)
+        Me.Button1.Location = New System.Drawing.Point(305, 78)
         Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(124, 25)
+        Me.Button1.Size = New System.Drawing.Size(138, 25)
         Me.Button1.TabIndex = 28
         Me.Button1.Text = "Crear isométrico"
         Me.Button1.UseVisualStyleBackColor = True
@@ -1677,10 +1675,10 @@ Partial Class Isometrico
         Me.GroupBox2.Controls.Add(Me.Label16)
         Me.GroupBox2.Controls.Add(Me.DateTimePicker1)
         Me.GroupBox2.Controls.Add(Me.DateTimePicker2)
-        Me.GroupBox2.Location = New System.Drawing.Point(8, 593)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 1039)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(760, 48)
-        Me.GroupBox2.TabIndex = 7
+        Me.GroupBox2.Size = New System.Drawing.Size(760, 76)
+        Me.GroupBox2.TabIndex = 8
         Me.GroupBox2.Text = "Datos"
         '
         'GroupBox1
@@ -1697,16 +1695,16 @@ Partial Class Isometrico
         Me.GroupBox1.Controls.Add(Me.ComboBox9)
         Me.GroupBox1.Controls.Add(Me.Label10)
         Me.GroupBox1.Controls.Add(Me.ComboBox8)
-        Me.GroupBox1.Location = New System.Drawing.Point(414, 507)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 953)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(760, 78)
-        Me.GroupBox1.TabIndex = 6
+        Me.GroupBox1.TabIndex = 7
         Me.GroupBox1.Text = "Datos"
         '
         'ComboBox13
         '
         Me.ComboBox13.FormattingEnabled = True
-        Me.ComboBox13.Location = New System.Drawing.Point(59, 20)
+        Me.ComboBox13.Location = New System.Drawing.Point(65, 20)
         Me.ComboBox13.Name = "ComboBox13"
         Me.ComboBox13.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox13.TabIndex = 1
@@ -1714,7 +1712,7 @@ Partial Class Isometrico
         'ComboBox12
         '
         Me.ComboBox12.FormattingEnabled = True
-        Me.ComboBox12.Location = New System.Drawing.Point(296, 20)
+        Me.ComboBox12.Location = New System.Drawing.Point(308, 20)
         Me.ComboBox12.Name = "ComboBox12"
         Me.ComboBox12.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox12.TabIndex = 3
@@ -1722,7 +1720,7 @@ Partial Class Isometrico
         'ComboBox11
         '
         Me.ComboBox11.FormattingEnabled = True
-        Me.ComboBox11.Location = New System.Drawing.Point(533, 20)
+        Me.ComboBox11.Location = New System.Drawing.Point(551, 20)
         Me.ComboBox11.Name = "ComboBox11"
         Me.ComboBox11.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox11.TabIndex = 5
@@ -1730,7 +1728,7 @@ Partial Class Isometrico
         'ComboBox10
         '
         Me.ComboBox10.FormattingEnabled = True
-        Me.ComboBox10.Location = New System.Drawing.Point(59, 49)
+        Me.ComboBox10.Location = New System.Drawing.Point(65, 49)
         Me.ComboBox10.Name = "ComboBox10"
         Me.ComboBox10.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox10.TabIndex = 7
@@ -1738,7 +1736,7 @@ Partial Class Isometrico
         'ComboBox9
         '
         Me.ComboBox9.FormattingEnabled = True
-        Me.ComboBox9.Location = New System.Drawing.Point(296, 49)
+        Me.ComboBox9.Location = New System.Drawing.Point(308, 49)
         Me.ComboBox9.Name = "ComboBox9"
         Me.ComboBox9.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox9.TabIndex = 9
@@ -1746,7 +1744,7 @@ Partial Class Isometrico
         'ComboBox8
         '
         Me.ComboBox8.FormattingEnabled = True
-        Me.ComboBox8.Location = New System.Drawing.Point(533, 49)
+        Me.ComboBox8.Location = New System.Drawing.Point(551, 49)
         Me.ComboBox8.Name = "ComboBox8"
         Me.ComboBox8.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox8.TabIndex = 11
@@ -1756,25 +1754,25 @@ Partial Class Isometrico
         Me.Label15.AutoSize = True
         Me.Label15.Location = New System.Drawing.Point(8, 23)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(45, 13)
+        Me.Label15.Size = New System.Drawing.Size(51, 13)
         Me.Label15.TabIndex = 0
         Me.Label15.Text = "Dato 6"
         '
         'Label14
         '
         Me.Label14.AutoSize = True
-        Me.Label14.Location = New System.Drawing.Point(245, 23)
+        Me.Label14.Location = New System.Drawing.Point(251, 23)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(45, 13)
+        Me.Label14.Size = New System.Drawing.Size(51, 13)
         Me.Label14.TabIndex = 2
         Me.Label14.Text = "Dato 5"
         '
         'Label13
         '
         Me.Label13.AutoSize = True
-        Me.Label13.Location = New System.Drawing.Point(482, 23)
+        Me.Label13.Location = New System.Drawing.Point(494, 23)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(45, 13)
+        Me.Label13.Size = New System.Drawing.Size(51, 13)
         Me.Label13.TabIndex = 4
         Me.Label13.Text = "Dato 4"
         '
@@ -1783,31 +1781,31 @@ Partial Class Isometrico
         Me.Label12.AutoSize = True
         Me.Label12.Location = New System.Drawing.Point(8, 52)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(45, 13)
+        Me.Label12.Size = New System.Drawing.Size(51, 13)
         Me.Label12.TabIndex = 6
         Me.Label12.Text = "Dato 3"
         '
         'Label11
         '
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(245, 52)
+        Me.Label11.Location = New System.Drawing.Point(251, 52)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(45, 13)
+        Me.Label11.Size = New System.Drawing.Size(51, 13)
         Me.Label11.TabIndex = 8
         Me.Label11.Text = "Dato 2"
         '
         'Label10
         '
         Me.Label10.AutoSize = True
-        Me.Label10.Location = New System.Drawing.Point(482, 52)
+        Me.Label10.Location = New System.Drawing.Point(494, 52)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(45, 13)
+        Me.Label10.Size = New System.Drawing.Size(51, 13)
         Me.Label10.TabIndex = 10
         Me.Label10.Text = "Dato 1"
         '
         'TextBox3
         '
-        Me.TextBox3.Location = New System.Drawing.Point(65, 20)
+        Me.TextBox3.Location = New System.Drawing.Point(73, 20)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(110, 20)
         Me.TextBox3.TabIndex = 1
@@ -1817,13 +1815,13 @@ Partial Class Isometrico
         Me.Label17.AutoSize = True
         Me.Label17.Location = New System.Drawing.Point(8, 23)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(51, 13)
+        Me.Label17.Size = New System.Drawing.Size(59, 13)
         Me.Label17.TabIndex = 0
         Me.Label17.Text = "Texto 2"
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(248, 20)
+        Me.TextBox2.Location = New System.Drawing.Point(264, 20)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(110, 20)
         Me.TextBox2.TabIndex = 3
@@ -1831,39 +1829,39 @@ Partial Class Isometrico
         'Label9
         '
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(191, 23)
+        Me.Label9.Location = New System.Drawing.Point(199, 23)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(51, 13)
+        Me.Label9.Size = New System.Drawing.Size(59, 13)
         Me.Label9.TabIndex = 2
         Me.Label9.Text = "Texto 1"
         '
         'Label16
         '
         Me.Label16.AutoSize = True
-        Me.Label16.Location = New System.Drawing.Point(374, 23)
+        Me.Label16.Location = New System.Drawing.Point(390, 23)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(38, 13)
+        Me.Label16.Size = New System.Drawing.Size(44, 13)
         Me.Label16.TabIndex = 4
         Me.Label16.Text = "Fecha"
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Location = New System.Drawing.Point(418, 20)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(440, 20)
         Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.DateTimePicker1.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker1.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker1.TabIndex = 5
         '
         'DateTimePicker2
         '
-        Me.DateTimePicker2.Location = New System.Drawing.Point(564, 20)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(8, 48)
         Me.DateTimePicker2.Name = "DateTimePicker2"
-        Me.DateTimePicker2.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker2.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker2.TabIndex = 6
         '
         'Label25
         '
         Me.Label25.AutoSize = True
-        Me.Label25.Location = New System.Drawing.Point(263, 78)
+        Me.Label25.Location = New System.Drawing.Point(279, 78)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(10, 13)
         Me.Label25.TabIndex = 27
@@ -1874,13 +1872,13 @@ Partial Class Isometrico
         Me.Label24.AutoSize = True
         Me.Label24.Location = New System.Drawing.Point(8, 81)
         Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(123, 13)
+        Me.Label24.Size = New System.Drawing.Size(139, 13)
         Me.Label24.TabIndex = 25
         Me.Label24.Text = "Siguiente revisión"
         '
         'TextBox4
         '
-        Me.TextBox4.Location = New System.Drawing.Point(137, 78)
+        Me.TextBox4.Location = New System.Drawing.Point(153, 78)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(110, 20)
         Me.TextBox4.TabIndex = 26
@@ -1888,15 +1886,15 @@ Partial Class Isometrico
         'Label26
         '
         Me.Label26.AutoSize = True
-        Me.Label26.Location = New System.Drawing.Point(946, 52)
+        Me.Label26.Location = New System.Drawing.Point(8, 81)
         Me.Label26.Name = "Label26"
-        Me.Label26.Size = New System.Drawing.Size(116, 13)
+        Me.Label26.Size = New System.Drawing.Size(132, 13)
         Me.Label26.TabIndex = 20
         Me.Label26.Text = "Nº uniones nuevas"
         '
         'TextBox5
         '
-        Me.TextBox5.Location = New System.Drawing.Point(1068, 49)
+        Me.TextBox5.Location = New System.Drawing.Point(146, 78)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(110, 20)
         Me.TextBox5.TabIndex = 21
@@ -1905,34 +1903,34 @@ Partial Class Isometrico
         '
         Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView1.Location = New System.Drawing.Point(8, 743)
+        Me.DataGridView1.Location = New System.Drawing.Point(8, 279)
         Me.DataGridView1.Name = "DataGridView1"
-        Me.DataGridView1.Size = New System.Drawing.Size(1530, 380)
-        Me.DataGridView1.TabIndex = 11
+        Me.DataGridView1.Size = New System.Drawing.Size(1490, 380)
+        Me.DataGridView1.TabIndex = 5
         '
         'Button9
         '
-        Me.Button9.Location = New System.Drawing.Point(8, 82)
+        Me.Button9.Location = New System.Drawing.Point(566, 78)
         Me.Button9.Name = "Button9"
-        Me.Button9.Size = New System.Drawing.Size(98, 25)
+        Me.Button9.Size = New System.Drawing.Size(109, 25)
         Me.Button9.TabIndex = 24
         Me.Button9.Text = "Quitar filas"
         Me.Button9.UseVisualStyleBackColor = True
         '
         'Button10
         '
-        Me.Button10.Location = New System.Drawing.Point(1194, 49)
+        Me.Button10.Location = New System.Drawing.Point(272, 78)
         Me.Button10.Name = "Button10"
-        Me.Button10.Size = New System.Drawing.Size(124, 25)
+        Me.Button10.Size = New System.Drawing.Size(138, 25)
         Me.Button10.TabIndex = 22
         Me.Button10.Text = "Copiar atributos"
         Me.Button10.UseVisualStyleBackColor = True
         '
         'Button11
         '
-        Me.Button11.Location = New System.Drawing.Point(1334, 49)
+        Me.Button11.Location = New System.Drawing.Point(426, 78)
         Me.Button11.Name = "Button11"
-        Me.Button11.Size = New System.Drawing.Size(111, 25)
+        Me.Button11.Size = New System.Drawing.Size(124, 25)
         Me.Button11.TabIndex = 23
         Me.Button11.Text = "Duplicar unión"
         Me.Button11.UseVisualStyleBackColor = True
@@ -1943,7 +1941,7 @@ Partial Class Isometrico
         Me.TabPage4.AutoScroll = True
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage4.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage4.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage4.TabIndex = 3
         Me.TabPage4.Text = "Fechas"
         Me.TabPage4.UseVisualStyleBackColor = True
@@ -1958,36 +1956,36 @@ Partial Class Isometrico
         Me.GroupBox3.Controls.Add(Me.DateTimePicker5)
         Me.GroupBox3.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox3.Name = "GroupBox3"
-        Me.GroupBox3.Size = New System.Drawing.Size(500, 76)
+        Me.GroupBox3.Size = New System.Drawing.Size(500, 104)
         Me.GroupBox3.TabIndex = 0
         Me.GroupBox3.Text = "Fechas"
         '
         'DateTimePicker5
         '
-        Me.DateTimePicker5.Location = New System.Drawing.Point(97, 48)
+        Me.DateTimePicker5.Location = New System.Drawing.Point(8, 76)
         Me.DateTimePicker5.Name = "DateTimePicker5"
-        Me.DateTimePicker5.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker5.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker5.TabIndex = 5
         '
         'DateTimePicker4
         '
-        Me.DateTimePicker4.Location = New System.Drawing.Point(332, 20)
+        Me.DateTimePicker4.Location = New System.Drawing.Point(8, 48)
         Me.DateTimePicker4.Name = "DateTimePicker4"
-        Me.DateTimePicker4.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker4.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker4.TabIndex = 3
         '
         'DateTimePicker3
         '
-        Me.DateTimePicker3.Location = New System.Drawing.Point(97, 20)
+        Me.DateTimePicker3.Location = New System.Drawing.Point(105, 20)
         Me.DateTimePicker3.Name = "DateTimePicker3"
-        Me.DateTimePicker3.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker3.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker3.TabIndex = 1
         '
         'CheckBox3
         '
-        Me.CheckBox3.Location = New System.Drawing.Point(8, 48)
+        Me.CheckBox3.Location = New System.Drawing.Point(244, 48)
         Me.CheckBox3.Name = "CheckBox3"
-        Me.CheckBox3.Size = New System.Drawing.Size(73, 17)
+        Me.CheckBox3.Size = New System.Drawing.Size(81, 17)
         Me.CheckBox3.TabIndex = 4
         Me.CheckBox3.Text = "Fecha 3"
         Me.CheckBox3.UseVisualStyleBackColor = True
@@ -1995,9 +1993,9 @@ Partial Class Isometrico
         '
         'CheckBox2
         '
-        Me.CheckBox2.Location = New System.Drawing.Point(243, 20)
+        Me.CheckBox2.Location = New System.Drawing.Point(341, 20)
         Me.CheckBox2.Name = "CheckBox2"
-        Me.CheckBox2.Size = New System.Drawing.Size(73, 17)
+        Me.CheckBox2.Size = New System.Drawing.Size(81, 17)
         Me.CheckBox2.TabIndex = 2
         Me.CheckBox2.Text = "Fecha 2"
         Me.CheckBox2.UseVisualStyleBackColor = True
@@ -2007,7 +2005,7 @@ Partial Class Isometrico
         '
         Me.CheckBox1.Location = New System.Drawing.Point(8, 20)
         Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(73, 17)
+        Me.CheckBox1.Size = New System.Drawing.Size(81, 17)
         Me.CheckBox1.TabIndex = 0
         Me.CheckBox1.Text = "Fecha 1"
         Me.CheckBox1.UseVisualStyleBackColor = True
@@ -2019,7 +2017,7 @@ Partial Class Isometrico
         Me.TabControl4.Controls.Add(Me.TabPage11)
         Me.TabControl4.Location = New System.Drawing.Point(8, 8)
         Me.TabControl4.Name = "TabControl4"
-        Me.TabControl4.Size = New System.Drawing.Size(1540, 250)
+        Me.TabControl4.Size = New System.Drawing.Size(1496, 200)
         Me.TabControl4.SelectedIndex = 0
         Me.TabControl4.TabIndex = 0
         '
@@ -2041,16 +2039,16 @@ Partial Class Isometrico
         Me.TabPage19.AutoScroll = True
         Me.TabPage19.Name = "TabPage19"
         Me.TabPage19.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage19.Size = New System.Drawing.Size(1532, 224)
+        Me.TabPage19.Size = New System.Drawing.Size(1488, 174)
         Me.TabPage19.TabIndex = 0
         Me.TabPage19.Text = "Remesa"
         Me.TabPage19.UseVisualStyleBackColor = True
         '
         'Button14
         '
-        Me.Button14.Location = New System.Drawing.Point(598, 41)
+        Me.Button14.Location = New System.Drawing.Point(609, 41)
         Me.Button14.Name = "Button14"
-        Me.Button14.Size = New System.Drawing.Size(111, 25)
+        Me.Button14.Size = New System.Drawing.Size(124, 25)
         Me.Button14.TabIndex = 11
         Me.Button14.Text = "Remesa a Excel"
         Me.Button14.UseVisualStyleBackColor = True
@@ -2058,17 +2056,17 @@ Partial Class Isometrico
         'Label32
         '
         Me.Label32.AutoSize = True
-        Me.Label32.Location = New System.Drawing.Point(654, 11)
+        Me.Label32.Location = New System.Drawing.Point(685, 11)
         Me.Label32.Name = "Label32"
-        Me.Label32.Size = New System.Drawing.Size(77, 13)
+        Me.Label32.Size = New System.Drawing.Size(88, 13)
         Me.Label32.TabIndex = 5
         Me.Label32.Text = "Fecha aviso"
         '
         'DateTimePicker9
         '
-        Me.DateTimePicker9.Location = New System.Drawing.Point(737, 8)
+        Me.DateTimePicker9.Location = New System.Drawing.Point(779, 8)
         Me.DateTimePicker9.Name = "DateTimePicker9"
-        Me.DateTimePicker9.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker9.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker9.TabIndex = 6
         '
         'Label29
@@ -2076,47 +2074,47 @@ Partial Class Isometrico
         Me.Label29.AutoSize = True
         Me.Label29.Location = New System.Drawing.Point(8, 11)
         Me.Label29.Name = "Label29"
-        Me.Label29.Size = New System.Drawing.Size(45, 13)
+        Me.Label29.Size = New System.Drawing.Size(51, 13)
         Me.Label29.TabIndex = 0
         Me.Label29.Text = "Remesa"
         '
         'ComboBox22
         '
         Me.ComboBox22.FormattingEnabled = True
-        Me.ComboBox22.Location = New System.Drawing.Point(59, 8)
+        Me.ComboBox22.Location = New System.Drawing.Point(65, 8)
         Me.ComboBox22.Name = "ComboBox22"
         Me.ComboBox22.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox22.TabIndex = 1
         '
         'DateTimePicker7
         '
-        Me.DateTimePicker7.Location = New System.Drawing.Point(973, 8)
+        Me.DateTimePicker7.Location = New System.Drawing.Point(1116, 8)
         Me.DateTimePicker7.Name = "DateTimePicker7"
-        Me.DateTimePicker7.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker7.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker7.TabIndex = 8
         '
         'Label30
         '
         Me.Label30.AutoSize = True
-        Me.Label30.Location = New System.Drawing.Point(883, 11)
+        Me.Label30.Location = New System.Drawing.Point(1015, 11)
         Me.Label30.Name = "Label30"
-        Me.Label30.Size = New System.Drawing.Size(84, 13)
+        Me.Label30.Size = New System.Drawing.Size(95, 13)
         Me.Label30.TabIndex = 7
         Me.Label30.Text = "Fecha ensayo"
         '
         'Label31
         '
         Me.Label31.AutoSize = True
-        Me.Label31.Location = New System.Drawing.Point(385, 11)
+        Me.Label31.Location = New System.Drawing.Point(405, 11)
         Me.Label31.Name = "Label31"
-        Me.Label31.Size = New System.Drawing.Size(77, 13)
+        Me.Label31.Size = New System.Drawing.Size(88, 13)
         Me.Label31.TabIndex = 3
         Me.Label31.Text = "Laboratorio"
         '
         'ComboBox21
         '
         Me.ComboBox21.FormattingEnabled = True
-        Me.ComboBox21.Location = New System.Drawing.Point(468, 8)
+        Me.ComboBox21.Location = New System.Drawing.Point(499, 8)
         Me.ComboBox21.Name = "ComboBox21"
         Me.ComboBox21.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox21.TabIndex = 4
@@ -2124,7 +2122,7 @@ Partial Class Isometrico
         'Label73
         '
         Me.Label73.AutoSize = True
-        Me.Label73.Location = New System.Drawing.Point(725, 41)
+        Me.Label73.Location = New System.Drawing.Point(749, 41)
         Me.Label73.Name = "Label73"
         Me.Label73.Size = New System.Drawing.Size(10, 13)
         Me.Label73.TabIndex = 12
@@ -2133,7 +2131,7 @@ Partial Class Isometrico
         'ComboBox62
         '
         Me.ComboBox62.FormattingEnabled = True
-        Me.ComboBox62.Location = New System.Drawing.Point(85, 20)
+        Me.ComboBox62.Location = New System.Drawing.Point(95, 20)
         Me.ComboBox62.Name = "ComboBox62"
         Me.ComboBox62.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox62.TabIndex = 1
@@ -2143,14 +2141,14 @@ Partial Class Isometrico
         Me.Label72.AutoSize = True
         Me.Label72.Location = New System.Drawing.Point(8, 23)
         Me.Label72.Name = "Label72"
-        Me.Label72.Size = New System.Drawing.Size(64, 13)
+        Me.Label72.Size = New System.Drawing.Size(73, 13)
         Me.Label72.TabIndex = 0
         Me.Label72.Text = "Armador 1"
         '
         'ComboBox61
         '
         Me.ComboBox61.FormattingEnabled = True
-        Me.ComboBox61.Location = New System.Drawing.Point(78, 20)
+        Me.ComboBox61.Location = New System.Drawing.Point(87, 20)
         Me.ComboBox61.Name = "ComboBox61"
         Me.ComboBox61.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox61.TabIndex = 1
@@ -2159,7 +2157,7 @@ Partial Class Isometrico
         '
         Me.Button31.Location = New System.Drawing.Point(1280, 8)
         Me.Button31.Name = "Button31"
-        Me.Button31.Size = New System.Drawing.Size(137, 25)
+        Me.Button31.Size = New System.Drawing.Size(153, 25)
         Me.Button31.TabIndex = 2
         Me.Button31.Text = "Guardar producción"
         Me.Button31.UseVisualStyleBackColor = True
@@ -2180,16 +2178,16 @@ Partial Class Isometrico
         'Label38
         '
         Me.Label38.AutoSize = True
-        Me.Label38.Location = New System.Drawing.Point(851, 11)
+        Me.Label38.Location = New System.Drawing.Point(874, 11)
         Me.Label38.Name = "Label38"
-        Me.Label38.Size = New System.Drawing.Size(58, 13)
+        Me.Label38.Size = New System.Drawing.Size(66, 13)
         Me.Label38.TabIndex = 7
         Me.Label38.Text = "Circuito"
         '
         'ComboBox26
         '
         Me.ComboBox26.FormattingEnabled = True
-        Me.ComboBox26.Location = New System.Drawing.Point(915, 8)
+        Me.ComboBox26.Location = New System.Drawing.Point(946, 8)
         Me.ComboBox26.Name = "ComboBox26"
         Me.ComboBox26.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox26.TabIndex = 8
@@ -2228,34 +2226,34 @@ Partial Class Isometrico
         Me.GroupBox4.Controls.Add(Me.TextBox40)
         Me.GroupBox4.Controls.Add(Me.TextBox41)
         Me.GroupBox4.Controls.Add(Me.DataGridView20)
-        Me.GroupBox4.Location = New System.Drawing.Point(8, 250)
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 667)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(1530, 249)
-        Me.GroupBox4.TabIndex = 2
+        Me.GroupBox4.Size = New System.Drawing.Size(1490, 278)
+        Me.GroupBox4.TabIndex = 6
         Me.GroupBox4.Text = "Spools"
         '
         'DataGridView20
         '
         Me.DataGridView20.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView20.Location = New System.Drawing.Point(591, 81)
+        Me.DataGridView20.Location = New System.Drawing.Point(8, 110)
         Me.DataGridView20.Name = "DataGridView20"
         Me.DataGridView20.Size = New System.Drawing.Size(700, 160)
         Me.DataGridView20.TabIndex = 31
         '
         'Button47
         '
-        Me.Button47.Location = New System.Drawing.Point(1348, 20)
+        Me.Button47.Location = New System.Drawing.Point(244, 49)
         Me.Button47.Name = "Button47"
-        Me.Button47.Size = New System.Drawing.Size(91, 25)
+        Me.Button47.Size = New System.Drawing.Size(102, 25)
         Me.Button47.TabIndex = 11
         Me.Button47.Text = "Crear spool"
         Me.Button47.UseVisualStyleBackColor = True
         '
         'DateTimePicker24
         '
-        Me.DateTimePicker24.Location = New System.Drawing.Point(98, 49)
+        Me.DateTimePicker24.Location = New System.Drawing.Point(109, 49)
         Me.DateTimePicker24.Name = "DateTimePicker24"
-        Me.DateTimePicker24.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker24.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker24.TabIndex = 5
         '
         'Label42
@@ -2263,24 +2261,24 @@ Partial Class Isometrico
         Me.Label42.AutoSize = True
         Me.Label42.Location = New System.Drawing.Point(8, 52)
         Me.Label42.Name = "Label42"
-        Me.Label42.Size = New System.Drawing.Size(84, 13)
+        Me.Label42.Size = New System.Drawing.Size(95, 13)
         Me.Label42.TabIndex = 4
         Me.Label42.Text = "Fecha armado"
         '
         'Button50
         '
-        Me.Button50.Location = New System.Drawing.Point(250, 49)
+        Me.Button50.Location = New System.Drawing.Point(352, 49)
         Me.Button50.Name = "Button50"
-        Me.Button50.Size = New System.Drawing.Size(124, 25)
+        Me.Button50.Size = New System.Drawing.Size(138, 25)
         Me.Button50.TabIndex = 6
         Me.Button50.Text = "Añadir soldadura"
         Me.Button50.UseVisualStyleBackColor = True
         '
         'Button30
         '
-        Me.Button30.Location = New System.Drawing.Point(244, 49)
+        Me.Button30.Location = New System.Drawing.Point(345, 49)
         Me.Button30.Name = "Button30"
-        Me.Button30.Size = New System.Drawing.Size(104, 25)
+        Me.Button30.Size = New System.Drawing.Size(116, 25)
         Me.Button30.TabIndex = 6
         Me.Button30.Text = "Añadir armado"
         Me.Button30.UseVisualStyleBackColor = True
@@ -2290,31 +2288,31 @@ Partial Class Isometrico
         Me.Label78.AutoSize = True
         Me.Label78.Location = New System.Drawing.Point(8, 52)
         Me.Label78.Name = "Label78"
-        Me.Label78.Size = New System.Drawing.Size(90, 13)
+        Me.Label78.Size = New System.Drawing.Size(102, 13)
         Me.Label78.TabIndex = 4
         Me.Label78.Text = "Fecha soldado"
         '
         'ComboBox28
         '
         Me.ComboBox28.FormattingEnabled = True
-        Me.ComboBox28.Location = New System.Drawing.Point(348, 20)
+        Me.ComboBox28.Location = New System.Drawing.Point(368, 20)
         Me.ComboBox28.Name = "ComboBox28"
         Me.ComboBox28.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox28.TabIndex = 3
         '
         'DateTimePicker25
         '
-        Me.DateTimePicker25.Location = New System.Drawing.Point(104, 49)
+        Me.DateTimePicker25.Location = New System.Drawing.Point(116, 49)
         Me.DateTimePicker25.Name = "DateTimePicker25"
-        Me.DateTimePicker25.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker25.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker25.TabIndex = 5
         '
         'Label77
         '
         Me.Label77.AutoSize = True
-        Me.Label77.Location = New System.Drawing.Point(271, 23)
+        Me.Label77.Location = New System.Drawing.Point(281, 23)
         Me.Label77.Name = "Label77"
-        Me.Label77.Size = New System.Drawing.Size(71, 13)
+        Me.Label77.Size = New System.Drawing.Size(81, 13)
         Me.Label77.TabIndex = 2
         Me.Label77.Text = "Soldador 2"
         '
@@ -2323,14 +2321,14 @@ Partial Class Isometrico
         Me.Label75.AutoSize = True
         Me.Label75.Location = New System.Drawing.Point(8, 23)
         Me.Label75.Name = "Label75"
-        Me.Label75.Size = New System.Drawing.Size(71, 13)
+        Me.Label75.Size = New System.Drawing.Size(81, 13)
         Me.Label75.TabIndex = 0
         Me.Label75.Text = "Soldador 1"
         '
         'ComboBox27
         '
         Me.ComboBox27.FormattingEnabled = True
-        Me.ComboBox27.Location = New System.Drawing.Point(334, 20)
+        Me.ComboBox27.Location = New System.Drawing.Point(352, 20)
         Me.ComboBox27.Name = "ComboBox27"
         Me.ComboBox27.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox27.TabIndex = 3
@@ -2338,9 +2336,9 @@ Partial Class Isometrico
         'Label74
         '
         Me.Label74.AutoSize = True
-        Me.Label74.Location = New System.Drawing.Point(264, 23)
+        Me.Label74.Location = New System.Drawing.Point(273, 23)
         Me.Label74.Name = "Label74"
-        Me.Label74.Size = New System.Drawing.Size(64, 13)
+        Me.Label74.Size = New System.Drawing.Size(73, 13)
         Me.Label74.TabIndex = 2
         Me.Label74.Text = "Armador 2"
         '
@@ -2349,50 +2347,50 @@ Partial Class Isometrico
         Me.Label19.AutoSize = True
         Me.Label19.Location = New System.Drawing.Point(8, 23)
         Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(58, 13)
+        Me.Label19.Size = New System.Drawing.Size(66, 13)
         Me.Label19.TabIndex = 0
         Me.Label19.Text = "Diámetro"
         '
         'Label20
         '
         Me.Label20.AutoSize = True
-        Me.Label20.Location = New System.Drawing.Point(258, 23)
+        Me.Label20.Location = New System.Drawing.Point(266, 23)
         Me.Label20.Name = "Label20"
-        Me.Label20.Size = New System.Drawing.Size(71, 13)
+        Me.Label20.Size = New System.Drawing.Size(81, 13)
         Me.Label20.TabIndex = 2
         Me.Label20.Text = "Tipo unión"
         '
         'Label21
         '
         Me.Label21.AutoSize = True
-        Me.Label21.Location = New System.Drawing.Point(521, 23)
+        Me.Label21.Location = New System.Drawing.Point(539, 23)
         Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(58, 13)
+        Me.Label21.Size = New System.Drawing.Size(66, 13)
         Me.Label21.TabIndex = 4
         Me.Label21.Text = "Schedule"
         '
         'Label22
         '
         Me.Label22.AutoSize = True
-        Me.Label22.Location = New System.Drawing.Point(771, 23)
+        Me.Label22.Location = New System.Drawing.Point(797, 23)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(45, 13)
+        Me.Label22.Size = New System.Drawing.Size(51, 13)
         Me.Label22.TabIndex = 6
         Me.Label22.Text = "Rating"
         '
         'Label23
         '
         Me.Label23.AutoSize = True
-        Me.Label23.Location = New System.Drawing.Point(1008, 23)
+        Me.Label23.Location = New System.Drawing.Point(1040, 23)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(84, 13)
+        Me.Label23.Size = New System.Drawing.Size(95, 13)
         Me.Label23.TabIndex = 8
         Me.Label23.Text = "Zona trabajo"
         '
         'ComboBox15
         '
         Me.ComboBox15.FormattingEnabled = True
-        Me.ComboBox15.Location = New System.Drawing.Point(822, 20)
+        Me.ComboBox15.Location = New System.Drawing.Point(854, 20)
         Me.ComboBox15.Name = "ComboBox15"
         Me.ComboBox15.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox15.TabIndex = 7
@@ -2400,7 +2398,7 @@ Partial Class Isometrico
         'ComboBox16
         '
         Me.ComboBox16.FormattingEnabled = True
-        Me.ComboBox16.Location = New System.Drawing.Point(585, 20)
+        Me.ComboBox16.Location = New System.Drawing.Point(611, 20)
         Me.ComboBox16.Name = "ComboBox16"
         Me.ComboBox16.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox16.TabIndex = 5
@@ -2408,7 +2406,7 @@ Partial Class Isometrico
         'ComboBox17
         '
         Me.ComboBox17.FormattingEnabled = True
-        Me.ComboBox17.Location = New System.Drawing.Point(1098, 20)
+        Me.ComboBox17.Location = New System.Drawing.Point(1141, 20)
         Me.ComboBox17.Name = "ComboBox17"
         Me.ComboBox17.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox17.TabIndex = 9
@@ -2416,7 +2414,7 @@ Partial Class Isometrico
         'ComboBox18
         '
         Me.ComboBox18.FormattingEnabled = True
-        Me.ComboBox18.Location = New System.Drawing.Point(335, 20)
+        Me.ComboBox18.Location = New System.Drawing.Point(353, 20)
         Me.ComboBox18.Name = "ComboBox18"
         Me.ComboBox18.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox18.TabIndex = 3
@@ -2424,7 +2422,7 @@ Partial Class Isometrico
         'ComboBox19
         '
         Me.ComboBox19.FormattingEnabled = True
-        Me.ComboBox19.Location = New System.Drawing.Point(72, 20)
+        Me.ComboBox19.Location = New System.Drawing.Point(80, 20)
         Me.ComboBox19.Name = "ComboBox19"
         Me.ComboBox19.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox19.TabIndex = 1
@@ -2432,40 +2430,40 @@ Partial Class Isometrico
         'Label18
         '
         Me.Label18.AutoSize = True
-        Me.Label18.Location = New System.Drawing.Point(488, 52)
+        Me.Label18.Location = New System.Drawing.Point(760, 52)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(123, 13)
+        Me.Label18.Size = New System.Drawing.Size(139, 13)
         Me.Label18.TabIndex = 16
         Me.Label18.Text = "Pulg. equivalentes"
         '
         'TextBox6
         '
-        Me.TextBox6.Location = New System.Drawing.Point(617, 49)
+        Me.TextBox6.Location = New System.Drawing.Point(905, 49)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(110, 20)
         Me.TextBox6.TabIndex = 17
         '
         'DateTimePicker26
         '
-        Me.DateTimePicker26.Location = New System.Drawing.Point(1145, 8)
+        Me.DateTimePicker26.Location = New System.Drawing.Point(1182, 8)
         Me.DateTimePicker26.Name = "DateTimePicker26"
-        Me.DateTimePicker26.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker26.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker26.TabIndex = 10
         '
         'Label79
         '
         Me.Label79.AutoSize = True
-        Me.Label79.Location = New System.Drawing.Point(1101, 11)
+        Me.Label79.Location = New System.Drawing.Point(1132, 11)
         Me.Label79.Name = "Label79"
-        Me.Label79.Size = New System.Drawing.Size(38, 13)
+        Me.Label79.Size = New System.Drawing.Size(44, 13)
         Me.Label79.TabIndex = 9
         Me.Label79.Text = "Fecha"
         '
         'Button5
         '
-        Me.Button5.Location = New System.Drawing.Point(595, 78)
+        Me.Button5.Location = New System.Drawing.Point(643, 78)
         Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(111, 25)
+        Me.Button5.Size = New System.Drawing.Size(124, 25)
         Me.Button5.TabIndex = 30
         Me.Button5.Text = "Nueva revisión"
         Me.Button5.UseVisualStyleBackColor = True
@@ -2503,16 +2501,16 @@ Partial Class Isometrico
         Me.GroupBox5.Controls.Add(Me.TextBox9)
         Me.GroupBox5.Location = New System.Drawing.Point(8, 127)
         Me.GroupBox5.Name = "GroupBox5"
-        Me.GroupBox5.Size = New System.Drawing.Size(1530, 115)
+        Me.GroupBox5.Size = New System.Drawing.Size(1490, 111)
         Me.GroupBox5.TabIndex = 1
         Me.GroupBox5.Text = "Uniones nuevas"
         '
         'Button8
         '
-        Me.Button8.Location = New System.Drawing.Point(8, 507)
+        Me.Button8.Location = New System.Drawing.Point(8, 246)
         Me.Button8.Name = "Button8"
-        Me.Button8.Size = New System.Drawing.Size(117, 25)
-        Me.Button8.TabIndex = 3
+        Me.Button8.Size = New System.Drawing.Size(131, 25)
+        Me.Button8.TabIndex = 2
         Me.Button8.Text = "Guardar uniones"
         Me.Button8.UseVisualStyleBackColor = True
         '
@@ -2521,10 +2519,10 @@ Partial Class Isometrico
         Me.GroupBox8.Controls.Add(Me.Label86)
         Me.GroupBox8.Controls.Add(Me.TextBox11)
         Me.GroupBox8.Controls.Add(Me.Label85)
-        Me.GroupBox8.Location = New System.Drawing.Point(784, 593)
+        Me.GroupBox8.Location = New System.Drawing.Point(784, 1039)
         Me.GroupBox8.Name = "GroupBox8"
         Me.GroupBox8.Size = New System.Drawing.Size(500, 48)
-        Me.GroupBox8.TabIndex = 8
+        Me.GroupBox8.TabIndex = 9
         Me.GroupBox8.Text = "Spool"
         '
         'Label86
@@ -2532,13 +2530,13 @@ Partial Class Isometrico
         Me.Label86.AutoSize = True
         Me.Label86.Location = New System.Drawing.Point(8, 23)
         Me.Label86.Name = "Label86"
-        Me.Label86.Size = New System.Drawing.Size(38, 13)
+        Me.Label86.Size = New System.Drawing.Size(44, 13)
         Me.Label86.TabIndex = 0
         Me.Label86.Text = "Valor"
         '
         'TextBox11
         '
-        Me.TextBox11.Location = New System.Drawing.Point(52, 20)
+        Me.TextBox11.Location = New System.Drawing.Point(58, 20)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(110, 20)
         Me.TextBox11.TabIndex = 1
@@ -2546,7 +2544,7 @@ Partial Class Isometrico
         'Label85
         '
         Me.Label85.AutoSize = True
-        Me.Label85.Location = New System.Drawing.Point(178, 20)
+        Me.Label85.Location = New System.Drawing.Point(184, 20)
         Me.Label85.Name = "Label85"
         Me.Label85.Size = New System.Drawing.Size(10, 13)
         Me.Label85.TabIndex = 2
@@ -2554,25 +2552,25 @@ Partial Class Isometrico
         '
         'Button51
         '
-        Me.Button51.Location = New System.Drawing.Point(141, 507)
+        Me.Button51.Location = New System.Drawing.Point(155, 246)
         Me.Button51.Name = "Button51"
-        Me.Button51.Size = New System.Drawing.Size(124, 25)
-        Me.Button51.TabIndex = 4
+        Me.Button51.Size = New System.Drawing.Size(138, 25)
+        Me.Button51.TabIndex = 3
         Me.Button51.Text = "Eliminar uniones"
         Me.Button51.UseVisualStyleBackColor = True
         '
         'Label97
         '
         Me.Label97.AutoSize = True
-        Me.Label97.Location = New System.Drawing.Point(258, 52)
+        Me.Label97.Location = New System.Drawing.Point(524, 52)
         Me.Label97.Name = "Label97"
-        Me.Label97.Size = New System.Drawing.Size(38, 13)
+        Me.Label97.Size = New System.Drawing.Size(44, 13)
         Me.Label97.TabIndex = 14
         Me.Label97.Text = "Spool"
         '
         'Button52
         '
-        Me.Button52.Location = New System.Drawing.Point(745, 8)
+        Me.Button52.Location = New System.Drawing.Point(768, 8)
         Me.Button52.Name = "Button52"
         Me.Button52.Size = New System.Drawing.Size(90, 25)
         Me.Button52.TabIndex = 6
@@ -2585,10 +2583,10 @@ Partial Class Isometrico
         Me.GroupBox12.Controls.Add(Me.TextBox17)
         Me.GroupBox12.Controls.Add(Me.Label102)
         Me.GroupBox12.Controls.Add(Me.TextBox18)
-        Me.GroupBox12.Location = New System.Drawing.Point(8, 649)
+        Me.GroupBox12.Location = New System.Drawing.Point(8, 1123)
         Me.GroupBox12.Name = "GroupBox12"
         Me.GroupBox12.Size = New System.Drawing.Size(500, 48)
-        Me.GroupBox12.TabIndex = 9
+        Me.GroupBox12.TabIndex = 10
         Me.GroupBox12.Text = "Valores"
         '
         'Label101
@@ -2596,13 +2594,13 @@ Partial Class Isometrico
         Me.Label101.AutoSize = True
         Me.Label101.Location = New System.Drawing.Point(8, 23)
         Me.Label101.Name = "Label101"
-        Me.Label101.Size = New System.Drawing.Size(51, 13)
+        Me.Label101.Size = New System.Drawing.Size(59, 13)
         Me.Label101.TabIndex = 0
         Me.Label101.Text = "Valor 1"
         '
         'TextBox17
         '
-        Me.TextBox17.Location = New System.Drawing.Point(65, 20)
+        Me.TextBox17.Location = New System.Drawing.Point(73, 20)
         Me.TextBox17.Name = "TextBox17"
         Me.TextBox17.Size = New System.Drawing.Size(110, 20)
         Me.TextBox17.TabIndex = 1
@@ -2610,15 +2608,15 @@ Partial Class Isometrico
         'Label102
         '
         Me.Label102.AutoSize = True
-        Me.Label102.Location = New System.Drawing.Point(191, 23)
+        Me.Label102.Location = New System.Drawing.Point(199, 23)
         Me.Label102.Name = "Label102"
-        Me.Label102.Size = New System.Drawing.Size(51, 13)
+        Me.Label102.Size = New System.Drawing.Size(59, 13)
         Me.Label102.TabIndex = 2
         Me.Label102.Text = "Valor 2"
         '
         'TextBox18
         '
-        Me.TextBox18.Location = New System.Drawing.Point(248, 20)
+        Me.TextBox18.Location = New System.Drawing.Point(264, 20)
         Me.TextBox18.Name = "TextBox18"
         Me.TextBox18.Size = New System.Drawing.Size(110, 20)
         Me.TextBox18.TabIndex = 3
@@ -2659,15 +2657,15 @@ Partial Class Isometrico
         Me.GroupBox13.Controls.Add(Me.Button3)
         Me.GroupBox13.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox13.Name = "GroupBox13"
-        Me.GroupBox13.Size = New System.Drawing.Size(1530, 111)
+        Me.GroupBox13.Size = New System.Drawing.Size(1490, 111)
         Me.GroupBox13.TabIndex = 0
         Me.GroupBox13.Text = "Isométrico"
         '
         'Button54
         '
-        Me.Button54.Location = New System.Drawing.Point(429, 78)
+        Me.Button54.Location = New System.Drawing.Point(459, 78)
         Me.Button54.Name = "Button54"
-        Me.Button54.Size = New System.Drawing.Size(150, 25)
+        Me.Button54.Size = New System.Drawing.Size(168, 25)
         Me.Button54.TabIndex = 29
         Me.Button54.Text = "Modificar isométrico"
         Me.Button54.UseVisualStyleBackColor = True
@@ -2677,7 +2675,7 @@ Partial Class Isometrico
         Me.Label105.AutoSize = True
         Me.Label105.Location = New System.Drawing.Point(8, 52)
         Me.Label105.Name = "Label105"
-        Me.Label105.Size = New System.Drawing.Size(97, 13)
+        Me.Label105.Size = New System.Drawing.Size(110, 13)
         Me.Label105.TabIndex = 13
         Me.Label105.Text = "Especificación"
         Me.Label105.ForeColor = System.Drawing.Color.Blue
@@ -2685,7 +2683,7 @@ Partial Class Isometrico
         'ComboBox57
         '
         Me.ComboBox57.FormattingEnabled = True
-        Me.ComboBox57.Location = New System.Drawing.Point(111, 49)
+        Me.ComboBox57.Location = New System.Drawing.Point(124, 49)
         Me.ComboBox57.Name = "ComboBox57"
         Me.ComboBox57.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox57.TabIndex = 14
@@ -2693,9 +2691,9 @@ Partial Class Isometrico
         'Label106
         '
         Me.Label106.AutoSize = True
-        Me.Label106.Location = New System.Drawing.Point(297, 52)
+        Me.Label106.Location = New System.Drawing.Point(310, 52)
         Me.Label106.Name = "Label106"
-        Me.Label106.Size = New System.Drawing.Size(64, 13)
+        Me.Label106.Size = New System.Drawing.Size(73, 13)
         Me.Label106.TabIndex = 15
         Me.Label106.Text = "Categoría"
         Me.Label106.ForeColor = System.Drawing.Color.Blue
@@ -2703,7 +2701,7 @@ Partial Class Isometrico
         'ComboBox58
         '
         Me.ComboBox58.FormattingEnabled = True
-        Me.ComboBox58.Location = New System.Drawing.Point(367, 49)
+        Me.ComboBox58.Location = New System.Drawing.Point(389, 49)
         Me.ComboBox58.Name = "ComboBox58"
         Me.ComboBox58.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox58.TabIndex = 16
@@ -2730,7 +2728,7 @@ Partial Class Isometrico
         Me.GroupBox11.Controls.Add(Me.Button6)
         Me.GroupBox11.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox11.Name = "GroupBox11"
-        Me.GroupBox11.Size = New System.Drawing.Size(1000, 119)
+        Me.GroupBox11.Size = New System.Drawing.Size(1000, 115)
         Me.GroupBox11.TabIndex = 0
         Me.GroupBox11.Text = "Informe"
         '
@@ -2739,15 +2737,15 @@ Partial Class Isometrico
         Me.Label99.AutoSize = True
         Me.Label99.Location = New System.Drawing.Point(8, 23)
         Me.Label99.Name = "Label99"
-        Me.Label99.Size = New System.Drawing.Size(51, 13)
+        Me.Label99.Size = New System.Drawing.Size(59, 13)
         Me.Label99.TabIndex = 0
         Me.Label99.Text = "Informe"
         '
         'Button53
         '
-        Me.Button53.Location = New System.Drawing.Point(660, 53)
+        Me.Button53.Location = New System.Drawing.Point(192, 82)
         Me.Button53.Name = "Button53"
-        Me.Button53.Size = New System.Drawing.Size(104, 25)
+        Me.Button53.Size = New System.Drawing.Size(116, 25)
         Me.Button53.TabIndex = 12
         Me.Button53.Text = "Crear informe"
         Me.Button53.UseVisualStyleBackColor = True
@@ -2755,23 +2753,23 @@ Partial Class Isometrico
         'Label100
         '
         Me.Label100.AutoSize = True
-        Me.Label100.Location = New System.Drawing.Point(670, 23)
+        Me.Label100.Location = New System.Drawing.Point(8, 56)
         Me.Label100.Name = "Label100"
-        Me.Label100.Size = New System.Drawing.Size(90, 13)
+        Me.Label100.Size = New System.Drawing.Size(102, 13)
         Me.Label100.TabIndex = 5
         Me.Label100.Text = "Fecha informe"
         '
         'DateTimePicker6
         '
-        Me.DateTimePicker6.Location = New System.Drawing.Point(766, 20)
+        Me.DateTimePicker6.Location = New System.Drawing.Point(116, 53)
         Me.DateTimePicker6.Name = "DateTimePicker6"
-        Me.DateTimePicker6.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker6.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker6.TabIndex = 6
         '
         'ComboBox54
         '
         Me.ComboBox54.FormattingEnabled = True
-        Me.ComboBox54.Location = New System.Drawing.Point(65, 20)
+        Me.ComboBox54.Location = New System.Drawing.Point(73, 20)
         Me.ComboBox54.Name = "ComboBox54"
         Me.ComboBox54.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox54.TabIndex = 1
@@ -2779,9 +2777,9 @@ Partial Class Isometrico
         'Label103
         '
         Me.Label103.AutoSize = True
-        Me.Label103.Location = New System.Drawing.Point(553, 52)
+        Me.Label103.Location = New System.Drawing.Point(575, 52)
         Me.Label103.Name = "Label103"
-        Me.Label103.Size = New System.Drawing.Size(58, 13)
+        Me.Label103.Size = New System.Drawing.Size(66, 13)
         Me.Label103.TabIndex = 17
         Me.Label103.Text = "Servicio"
         Me.Label103.ForeColor = System.Drawing.Color.Blue
@@ -2789,7 +2787,7 @@ Partial Class Isometrico
         'ComboBox55
         '
         Me.ComboBox55.FormattingEnabled = True
-        Me.ComboBox55.Location = New System.Drawing.Point(617, 49)
+        Me.ComboBox55.Location = New System.Drawing.Point(647, 49)
         Me.ComboBox55.Name = "ComboBox55"
         Me.ComboBox55.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox55.TabIndex = 18
@@ -2797,9 +2795,9 @@ Partial Class Isometrico
         'Label104
         '
         Me.Label104.AutoSize = True
-        Me.Label104.Location = New System.Drawing.Point(803, 52)
+        Me.Label104.Location = New System.Drawing.Point(833, 52)
         Me.Label104.Name = "Label104"
-        Me.Label104.Size = New System.Drawing.Size(58, 13)
+        Me.Label104.Size = New System.Drawing.Size(66, 13)
         Me.Label104.TabIndex = 19
         Me.Label104.Text = "Material"
         Me.Label104.ForeColor = System.Drawing.Color.Blue
@@ -2807,7 +2805,7 @@ Partial Class Isometrico
         'ComboBox56
         '
         Me.ComboBox56.FormattingEnabled = True
-        Me.ComboBox56.Location = New System.Drawing.Point(867, 49)
+        Me.ComboBox56.Location = New System.Drawing.Point(905, 49)
         Me.ComboBox56.Name = "ComboBox56"
         Me.ComboBox56.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox56.TabIndex = 20
@@ -2815,24 +2813,24 @@ Partial Class Isometrico
         'Label108
         '
         Me.Label108.AutoSize = True
-        Me.Label108.Location = New System.Drawing.Point(1053, 52)
+        Me.Label108.Location = New System.Drawing.Point(1091, 52)
         Me.Label108.Name = "Label108"
-        Me.Label108.Size = New System.Drawing.Size(45, 13)
+        Me.Label108.Size = New System.Drawing.Size(51, 13)
         Me.Label108.TabIndex = 21
         Me.Label108.Text = "Código"
         '
         'TextBox19
         '
-        Me.TextBox19.Location = New System.Drawing.Point(1104, 49)
+        Me.TextBox19.Location = New System.Drawing.Point(1148, 49)
         Me.TextBox19.Name = "TextBox19"
         Me.TextBox19.Size = New System.Drawing.Size(110, 20)
         Me.TextBox19.TabIndex = 22
         '
         'Button55
         '
-        Me.Button55.Location = New System.Drawing.Point(485, 20)
+        Me.Button55.Location = New System.Drawing.Point(517, 20)
         Me.Button55.Name = "Button55"
-        Me.Button55.Size = New System.Drawing.Size(169, 25)
+        Me.Button55.Size = New System.Drawing.Size(189, 25)
         Me.Button55.TabIndex = 4
         Me.Button55.Text = "Resultados de la remesa"
         Me.Button55.UseVisualStyleBackColor = True
@@ -2841,7 +2839,7 @@ Partial Class Isometrico
         '
         Me.Button49.Location = New System.Drawing.Point(484, 41)
         Me.Button49.Name = "Button49"
-        Me.Button49.Size = New System.Drawing.Size(98, 25)
+        Me.Button49.Size = New System.Drawing.Size(109, 25)
         Me.Button49.TabIndex = 10
         Me.Button49.Text = "Crear remesa"
         Me.Button49.UseVisualStyleBackColor = True
@@ -2860,9 +2858,9 @@ Partial Class Isometrico
         '
         'RadioButton4
         '
-        Me.RadioButton4.Location = New System.Drawing.Point(243, 20)
+        Me.RadioButton4.Location = New System.Drawing.Point(261, 20)
         Me.RadioButton4.Name = "RadioButton4"
-        Me.RadioButton4.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton4.Size = New System.Drawing.Size(81, 17)
         Me.RadioButton4.TabIndex = 3
         Me.RadioButton4.Text = "Urgente"
         Me.RadioButton4.UseVisualStyleBackColor = True
@@ -2870,9 +2868,9 @@ Partial Class Isometrico
         '
         'RadioButton3
         '
-        Me.RadioButton3.Location = New System.Drawing.Point(167, 20)
+        Me.RadioButton3.Location = New System.Drawing.Point(179, 20)
         Me.RadioButton3.Name = "RadioButton3"
-        Me.RadioButton3.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton3.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton3.TabIndex = 2
         Me.RadioButton3.Text = "Noche"
         Me.RadioButton3.UseVisualStyleBackColor = True
@@ -2880,9 +2878,9 @@ Partial Class Isometrico
         '
         'RadioButton2
         '
-        Me.RadioButton2.Location = New System.Drawing.Point(91, 20)
+        Me.RadioButton2.Location = New System.Drawing.Point(97, 20)
         Me.RadioButton2.Name = "RadioButton2"
-        Me.RadioButton2.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton2.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton2.TabIndex = 1
         Me.RadioButton2.Text = "Tarde"
         Me.RadioButton2.UseVisualStyleBackColor = True
@@ -2892,7 +2890,7 @@ Partial Class Isometrico
         '
         Me.RadioButton1.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton1.Name = "RadioButton1"
-        Me.RadioButton1.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton1.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton1.TabIndex = 0
         Me.RadioButton1.Text = "Mañana"
         Me.RadioButton1.UseVisualStyleBackColor = True
@@ -2900,16 +2898,16 @@ Partial Class Isometrico
         '
         'Button56
         '
-        Me.Button56.Location = New System.Drawing.Point(245, 8)
+        Me.Button56.Location = New System.Drawing.Point(251, 8)
         Me.Button56.Name = "Button56"
-        Me.Button56.Size = New System.Drawing.Size(124, 25)
+        Me.Button56.Size = New System.Drawing.Size(138, 25)
         Me.Button56.TabIndex = 2
         Me.Button56.Text = "Recargar remesas"
         Me.Button56.UseVisualStyleBackColor = True
         '
         'TextBox20
         '
-        Me.TextBox20.Location = New System.Drawing.Point(367, 53)
+        Me.TextBox20.Location = New System.Drawing.Point(733, 53)
         Me.TextBox20.Name = "TextBox20"
         Me.TextBox20.Size = New System.Drawing.Size(110, 20)
         Me.TextBox20.TabIndex = 10
@@ -2917,44 +2915,44 @@ Partial Class Isometrico
         'Label110
         '
         Me.Label110.AutoSize = True
-        Me.Label110.Location = New System.Drawing.Point(277, 56)
+        Me.Label110.Location = New System.Drawing.Point(632, 56)
         Me.Label110.Name = "Label110"
-        Me.Label110.Size = New System.Drawing.Size(84, 13)
+        Me.Label110.Size = New System.Drawing.Size(95, 13)
         Me.Label110.TabIndex = 9
         Me.Label110.Text = "Nº documento"
         '
         'Label109
         '
         Me.Label109.AutoSize = True
-        Me.Label109.Location = New System.Drawing.Point(8, 89)
+        Me.Label109.Location = New System.Drawing.Point(324, 85)
         Me.Label109.Name = "Label109"
-        Me.Label109.Size = New System.Drawing.Size(51, 13)
+        Me.Label109.Size = New System.Drawing.Size(59, 13)
         Me.Label109.TabIndex = 13
         Me.Label109.Text = "Carpeta"
         '
         'Button60
         '
-        Me.Button60.Location = New System.Drawing.Point(371, 86)
+        Me.Button60.Location = New System.Drawing.Point(707, 82)
         Me.Button60.Name = "Button60"
-        Me.Button60.Size = New System.Drawing.Size(111, 25)
+        Me.Button60.Size = New System.Drawing.Size(124, 25)
         Me.Button60.TabIndex = 16
         Me.Button60.Text = "Buscar carpeta"
         Me.Button60.UseVisualStyleBackColor = True
         '
         'Button59
         '
-        Me.Button59.Location = New System.Drawing.Point(251, 86)
+        Me.Button59.Location = New System.Drawing.Point(575, 82)
         Me.Button59.Name = "Button59"
-        Me.Button59.Size = New System.Drawing.Size(104, 25)
+        Me.Button59.Size = New System.Drawing.Size(116, 25)
         Me.Button59.TabIndex = 15
         Me.Button59.Text = "Crear carpeta"
         Me.Button59.UseVisualStyleBackColor = True
         '
         'Button58
         '
-        Me.Button58.Location = New System.Drawing.Point(251, 20)
+        Me.Button58.Location = New System.Drawing.Point(259, 20)
         Me.Button58.Name = "Button58"
-        Me.Button58.Size = New System.Drawing.Size(111, 25)
+        Me.Button58.Size = New System.Drawing.Size(124, 25)
         Me.Button58.TabIndex = 2
         Me.Button58.Text = "Buscar informe"
         Me.Button58.UseVisualStyleBackColor = True
@@ -2962,7 +2960,7 @@ Partial Class Isometrico
         'ComboBox14
         '
         Me.ComboBox14.FormattingEnabled = True
-        Me.ComboBox14.Location = New System.Drawing.Point(65, 86)
+        Me.ComboBox14.Location = New System.Drawing.Point(389, 82)
         Me.ComboBox14.Name = "ComboBox14"
         Me.ComboBox14.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox14.TabIndex = 14
@@ -2970,25 +2968,25 @@ Partial Class Isometrico
         'Label44
         '
         Me.Label44.AutoSize = True
-        Me.Label44.Location = New System.Drawing.Point(8, 56)
+        Me.Label44.Location = New System.Drawing.Point(352, 56)
         Me.Label44.Name = "Label44"
-        Me.Label44.Size = New System.Drawing.Size(77, 13)
+        Me.Label44.Size = New System.Drawing.Size(88, 13)
         Me.Label44.TabIndex = 7
         Me.Label44.Text = "Laboratorio"
         '
         'ComboBox29
         '
         Me.ComboBox29.FormattingEnabled = True
-        Me.ComboBox29.Location = New System.Drawing.Point(91, 53)
+        Me.ComboBox29.Location = New System.Drawing.Point(446, 53)
         Me.ComboBox29.Name = "ComboBox29"
         Me.ComboBox29.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox29.TabIndex = 8
         '
         'Button6
         '
-        Me.Button6.Location = New System.Drawing.Point(498, 86)
+        Me.Button6.Location = New System.Drawing.Point(847, 82)
         Me.Button6.Name = "Button6"
-        Me.Button6.Size = New System.Drawing.Size(124, 25)
+        Me.Button6.Size = New System.Drawing.Size(138, 25)
         Me.Button6.TabIndex = 17
         Me.Button6.Text = "Carpeta completa"
         Me.Button6.UseVisualStyleBackColor = True
@@ -2998,14 +2996,14 @@ Partial Class Isometrico
         Me.Label34.AutoSize = True
         Me.Label34.Location = New System.Drawing.Point(8, 11)
         Me.Label34.Name = "Label34"
-        Me.Label34.Size = New System.Drawing.Size(58, 13)
+        Me.Label34.Size = New System.Drawing.Size(66, 13)
         Me.Label34.TabIndex = 0
         Me.Label34.Text = "Proyecto"
         '
         'ComboBox23
         '
         Me.ComboBox23.FormattingEnabled = True
-        Me.ComboBox23.Location = New System.Drawing.Point(72, 8)
+        Me.ComboBox23.Location = New System.Drawing.Point(80, 8)
         Me.ComboBox23.Name = "ComboBox23"
         Me.ComboBox23.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox23.TabIndex = 1
@@ -3013,25 +3011,25 @@ Partial Class Isometrico
         'Label35
         '
         Me.Label35.AutoSize = True
-        Me.Label35.Location = New System.Drawing.Point(258, 11)
+        Me.Label35.Location = New System.Drawing.Point(266, 11)
         Me.Label35.Name = "Label35"
-        Me.Label35.Size = New System.Drawing.Size(32, 13)
+        Me.Label35.Size = New System.Drawing.Size(37, 13)
         Me.Label35.TabIndex = 2
         Me.Label35.Text = "Obra"
         '
         'ComboBox30
         '
         Me.ComboBox30.FormattingEnabled = True
-        Me.ComboBox30.Location = New System.Drawing.Point(296, 8)
+        Me.ComboBox30.Location = New System.Drawing.Point(309, 8)
         Me.ComboBox30.Name = "ComboBox30"
         Me.ComboBox30.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox30.TabIndex = 3
         '
         'Button16
         '
-        Me.Button16.Location = New System.Drawing.Point(520, 49)
+        Me.Button16.Location = New System.Drawing.Point(538, 49)
         Me.Button16.Name = "Button16"
-        Me.Button16.Size = New System.Drawing.Size(117, 25)
+        Me.Button16.Size = New System.Drawing.Size(131, 25)
         Me.Button16.TabIndex = 8
         Me.Button16.Text = "Asignar coladas"
         Me.Button16.UseVisualStyleBackColor = True
@@ -3041,7 +3039,7 @@ Partial Class Isometrico
         Me.Label46.AutoSize = True
         Me.Label46.Location = New System.Drawing.Point(8, 23)
         Me.Label46.Name = "Label46"
-        Me.Label46.Size = New System.Drawing.Size(58, 13)
+        Me.Label46.Size = New System.Drawing.Size(66, 13)
         Me.Label46.TabIndex = 0
         Me.Label46.Text = "Colada 1"
         Me.Label46.ForeColor = System.Drawing.Color.Blue
@@ -3049,7 +3047,7 @@ Partial Class Isometrico
         'ComboBox33
         '
         Me.ComboBox33.FormattingEnabled = True
-        Me.ComboBox33.Location = New System.Drawing.Point(72, 20)
+        Me.ComboBox33.Location = New System.Drawing.Point(80, 20)
         Me.ComboBox33.Name = "ComboBox33"
         Me.ComboBox33.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox33.TabIndex = 1
@@ -3057,9 +3055,9 @@ Partial Class Isometrico
         'Label41
         '
         Me.Label41.AutoSize = True
-        Me.Label41.Location = New System.Drawing.Point(258, 23)
+        Me.Label41.Location = New System.Drawing.Point(266, 23)
         Me.Label41.Name = "Label41"
-        Me.Label41.Size = New System.Drawing.Size(58, 13)
+        Me.Label41.Size = New System.Drawing.Size(66, 13)
         Me.Label41.TabIndex = 2
         Me.Label41.Text = "Colada 2"
         Me.Label41.ForeColor = System.Drawing.Color.Blue
@@ -3067,7 +3065,7 @@ Partial Class Isometrico
         'ComboBox31
         '
         Me.ComboBox31.FormattingEnabled = True
-        Me.ComboBox31.Location = New System.Drawing.Point(322, 20)
+        Me.ComboBox31.Location = New System.Drawing.Point(338, 20)
         Me.ComboBox31.Name = "ComboBox31"
         Me.ComboBox31.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox31.TabIndex = 3
@@ -3077,7 +3075,7 @@ Partial Class Isometrico
         Me.Label45.AutoSize = True
         Me.Label45.Location = New System.Drawing.Point(8, 52)
         Me.Label45.Name = "Label45"
-        Me.Label45.Size = New System.Drawing.Size(103, 13)
+        Me.Label45.Size = New System.Drawing.Size(117, 13)
         Me.Label45.TabIndex = 4
         Me.Label45.Text = "Material aporte"
         Me.Label45.ForeColor = System.Drawing.Color.Blue
@@ -3085,7 +3083,7 @@ Partial Class Isometrico
         'ComboBox32
         '
         Me.ComboBox32.FormattingEnabled = True
-        Me.ComboBox32.Location = New System.Drawing.Point(117, 49)
+        Me.ComboBox32.Location = New System.Drawing.Point(131, 49)
         Me.ComboBox32.Name = "ComboBox32"
         Me.ComboBox32.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox32.TabIndex = 5
@@ -3093,9 +3091,9 @@ Partial Class Isometrico
         'Label49
         '
         Me.Label49.AutoSize = True
-        Me.Label49.Location = New System.Drawing.Point(303, 52)
+        Me.Label49.Location = New System.Drawing.Point(317, 52)
         Me.Label49.Name = "Label49"
-        Me.Label49.Size = New System.Drawing.Size(25, 13)
+        Me.Label49.Size = New System.Drawing.Size(29, 13)
         Me.Label49.TabIndex = 6
         Me.Label49.Text = "WPS"
         Me.Label49.ForeColor = System.Drawing.Color.Blue
@@ -3103,7 +3101,7 @@ Partial Class Isometrico
         'ComboBox34
         '
         Me.ComboBox34.FormattingEnabled = True
-        Me.ComboBox34.Location = New System.Drawing.Point(334, 49)
+        Me.ComboBox34.Location = New System.Drawing.Point(352, 49)
         Me.ComboBox34.Name = "ComboBox34"
         Me.ComboBox34.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox34.TabIndex = 7
@@ -3140,7 +3138,7 @@ Partial Class Isometrico
         'Label61
         '
         Me.Label61.AutoSize = True
-        Me.Label61.Location = New System.Drawing.Point(190, 82)
+        Me.Label61.Location = New System.Drawing.Point(216, 82)
         Me.Label61.Name = "Label61"
         Me.Label61.Size = New System.Drawing.Size(10, 13)
         Me.Label61.TabIndex = 20
@@ -3149,7 +3147,7 @@ Partial Class Isometrico
         'Label60
         '
         Me.Label60.AutoSize = True
-        Me.Label60.Location = New System.Drawing.Point(164, 82)
+        Me.Label60.Location = New System.Drawing.Point(190, 82)
         Me.Label60.Name = "Label60"
         Me.Label60.Size = New System.Drawing.Size(10, 13)
         Me.Label60.TabIndex = 19
@@ -3158,7 +3156,7 @@ Partial Class Isometrico
         'Label59
         '
         Me.Label59.AutoSize = True
-        Me.Label59.Location = New System.Drawing.Point(138, 82)
+        Me.Label59.Location = New System.Drawing.Point(164, 82)
         Me.Label59.Name = "Label59"
         Me.Label59.Size = New System.Drawing.Size(10, 13)
         Me.Label59.TabIndex = 18
@@ -3167,7 +3165,7 @@ Partial Class Isometrico
         'Label58
         '
         Me.Label58.AutoSize = True
-        Me.Label58.Location = New System.Drawing.Point(112, 82)
+        Me.Label58.Location = New System.Drawing.Point(138, 82)
         Me.Label58.Name = "Label58"
         Me.Label58.Size = New System.Drawing.Size(10, 13)
         Me.Label58.TabIndex = 17
@@ -3176,7 +3174,7 @@ Partial Class Isometrico
         'Label57
         '
         Me.Label57.AutoSize = True
-        Me.Label57.Location = New System.Drawing.Point(86, 82)
+        Me.Label57.Location = New System.Drawing.Point(112, 82)
         Me.Label57.Name = "Label57"
         Me.Label57.Size = New System.Drawing.Size(10, 13)
         Me.Label57.TabIndex = 16
@@ -3185,7 +3183,7 @@ Partial Class Isometrico
         'Label56
         '
         Me.Label56.AutoSize = True
-        Me.Label56.Location = New System.Drawing.Point(60, 82)
+        Me.Label56.Location = New System.Drawing.Point(86, 82)
         Me.Label56.Name = "Label56"
         Me.Label56.Size = New System.Drawing.Size(10, 13)
         Me.Label56.TabIndex = 15
@@ -3194,7 +3192,7 @@ Partial Class Isometrico
         'Label55
         '
         Me.Label55.AutoSize = True
-        Me.Label55.Location = New System.Drawing.Point(34, 82)
+        Me.Label55.Location = New System.Drawing.Point(60, 82)
         Me.Label55.Name = "Label55"
         Me.Label55.Size = New System.Drawing.Size(10, 13)
         Me.Label55.TabIndex = 14
@@ -3203,7 +3201,7 @@ Partial Class Isometrico
         'Label54
         '
         Me.Label54.AutoSize = True
-        Me.Label54.Location = New System.Drawing.Point(8, 82)
+        Me.Label54.Location = New System.Drawing.Point(34, 82)
         Me.Label54.Name = "Label54"
         Me.Label54.Size = New System.Drawing.Size(10, 13)
         Me.Label54.TabIndex = 13
@@ -3212,7 +3210,7 @@ Partial Class Isometrico
         'Label53
         '
         Me.Label53.AutoSize = True
-        Me.Label53.Location = New System.Drawing.Point(731, 49)
+        Me.Label53.Location = New System.Drawing.Point(8, 82)
         Me.Label53.Name = "Label53"
         Me.Label53.Size = New System.Drawing.Size(10, 13)
         Me.Label53.TabIndex = 12
@@ -3221,7 +3219,7 @@ Partial Class Isometrico
         'Label52
         '
         Me.Label52.AutoSize = True
-        Me.Label52.Location = New System.Drawing.Point(705, 49)
+        Me.Label52.Location = New System.Drawing.Point(737, 49)
         Me.Label52.Name = "Label52"
         Me.Label52.Size = New System.Drawing.Size(10, 13)
         Me.Label52.TabIndex = 11
@@ -3230,7 +3228,7 @@ Partial Class Isometrico
         'Label51
         '
         Me.Label51.AutoSize = True
-        Me.Label51.Location = New System.Drawing.Point(679, 49)
+        Me.Label51.Location = New System.Drawing.Point(711, 49)
         Me.Label51.Name = "Label51"
         Me.Label51.Size = New System.Drawing.Size(10, 13)
         Me.Label51.TabIndex = 10
@@ -3239,7 +3237,7 @@ Partial Class Isometrico
         'Label50
         '
         Me.Label50.AutoSize = True
-        Me.Label50.Location = New System.Drawing.Point(653, 49)
+        Me.Label50.Location = New System.Drawing.Point(685, 49)
         Me.Label50.Name = "Label50"
         Me.Label50.Size = New System.Drawing.Size(10, 13)
         Me.Label50.TabIndex = 9
@@ -3281,7 +3279,7 @@ Partial Class Isometrico
         Me.TabPage5.AutoScroll = True
         Me.TabPage5.Name = "TabPage5"
         Me.TabPage5.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage5.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage5.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage5.TabIndex = 4
         Me.TabPage5.Text = "Circuitos"
         Me.TabPage5.UseVisualStyleBackColor = True
@@ -3289,34 +3287,34 @@ Partial Class Isometrico
         'Label65
         '
         Me.Label65.AutoSize = True
-        Me.Label65.Location = New System.Drawing.Point(849, 44)
+        Me.Label65.Location = New System.Drawing.Point(1159, 44)
         Me.Label65.Name = "Label65"
-        Me.Label65.Size = New System.Drawing.Size(38, 13)
+        Me.Label65.Size = New System.Drawing.Size(44, 13)
         Me.Label65.TabIndex = 15
         Me.Label65.Text = "Línea"
         '
         'ComboBox37
         '
         Me.ComboBox37.FormattingEnabled = True
-        Me.ComboBox37.Location = New System.Drawing.Point(893, 41)
+        Me.ComboBox37.Location = New System.Drawing.Point(1209, 41)
         Me.ComboBox37.Name = "ComboBox37"
         Me.ComboBox37.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox37.TabIndex = 16
         '
         'Button17
         '
-        Me.Button17.Location = New System.Drawing.Point(1342, 41)
+        Me.Button17.Location = New System.Drawing.Point(281, 94)
         Me.Button17.Name = "Button17"
-        Me.Button17.Size = New System.Drawing.Size(130, 25)
+        Me.Button17.Size = New System.Drawing.Size(146, 25)
         Me.Button17.TabIndex = 19
         Me.Button17.Text = "Meter en circuito"
         Me.Button17.UseVisualStyleBackColor = True
         '
         'Button18
         '
-        Me.Button18.Location = New System.Drawing.Point(972, 8)
+        Me.Button18.Location = New System.Drawing.Point(1119, 8)
         Me.Button18.Name = "Button18"
-        Me.Button18.Size = New System.Drawing.Size(111, 25)
+        Me.Button18.Size = New System.Drawing.Size(124, 25)
         Me.Button18.TabIndex = 8
         Me.Button18.Text = "Crear circuito"
         Me.Button18.UseVisualStyleBackColor = True
@@ -3326,14 +3324,14 @@ Partial Class Isometrico
         Me.Label62.AutoSize = True
         Me.Label62.Location = New System.Drawing.Point(8, 11)
         Me.Label62.Name = "Label62"
-        Me.Label62.Size = New System.Drawing.Size(58, 13)
+        Me.Label62.Size = New System.Drawing.Size(66, 13)
         Me.Label62.TabIndex = 0
         Me.Label62.Text = "Circuito"
         '
         'ComboBox35
         '
         Me.ComboBox35.FormattingEnabled = True
-        Me.ComboBox35.Location = New System.Drawing.Point(72, 8)
+        Me.ComboBox35.Location = New System.Drawing.Point(80, 8)
         Me.ComboBox35.Name = "ComboBox35"
         Me.ComboBox35.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox35.TabIndex = 1
@@ -3341,9 +3339,9 @@ Partial Class Isometrico
         'Label64
         '
         Me.Label64.AutoSize = True
-        Me.Label64.Location = New System.Drawing.Point(553, 11)
+        Me.Label64.Location = New System.Drawing.Point(591, 11)
         Me.Label64.Name = "Label64"
-        Me.Label64.Size = New System.Drawing.Size(84, 13)
+        Me.Label64.Size = New System.Drawing.Size(95, 13)
         Me.Label64.TabIndex = 4
         Me.Label64.Text = "Fecha límite"
         '
@@ -3381,7 +3379,7 @@ Partial Class Isometrico
         Me.TabPage6.AutoScroll = True
         Me.TabPage6.Name = "TabPage6"
         Me.TabPage6.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage6.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage6.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage6.TabIndex = 5
         Me.TabPage6.Text = "Porcentajes END"
         Me.TabPage6.UseVisualStyleBackColor = True
@@ -3391,14 +3389,14 @@ Partial Class Isometrico
         Me.Label67.AutoSize = True
         Me.Label67.Location = New System.Drawing.Point(8, 11)
         Me.Label67.Name = "Label67"
-        Me.Label67.Size = New System.Drawing.Size(38, 13)
+        Me.Label67.Size = New System.Drawing.Size(44, 13)
         Me.Label67.TabIndex = 0
         Me.Label67.Text = "Línea"
         '
         'ComboBox39
         '
         Me.ComboBox39.FormattingEnabled = True
-        Me.ComboBox39.Location = New System.Drawing.Point(52, 8)
+        Me.ComboBox39.Location = New System.Drawing.Point(58, 8)
         Me.ComboBox39.Name = "ComboBox39"
         Me.ComboBox39.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox39.TabIndex = 1
@@ -3418,13 +3416,13 @@ Partial Class Isometrico
         Me.GroupBox20.Controls.Add(Me.RadioButton32_17)
         Me.GroupBox20.Location = New System.Drawing.Point(8, 61)
         Me.GroupBox20.Name = "GroupBox20"
-        Me.GroupBox20.Size = New System.Drawing.Size(1530, 45)
+        Me.GroupBox20.Size = New System.Drawing.Size(1490, 45)
         Me.GroupBox20.TabIndex = 3
         Me.GroupBox20.Text = "Ensayo"
         '
         'Button20
         '
-        Me.Button20.Location = New System.Drawing.Point(681, 114)
+        Me.Button20.Location = New System.Drawing.Point(750, 114)
         Me.Button20.Name = "Button20"
         Me.Button20.Size = New System.Drawing.Size(90, 25)
         Me.Button20.TabIndex = 9
@@ -3435,16 +3433,16 @@ Partial Class Isometrico
         '
         Me.Button19.Location = New System.Drawing.Point(8, 114)
         Me.Button19.Name = "Button19"
-        Me.Button19.Size = New System.Drawing.Size(143, 25)
+        Me.Button19.Size = New System.Drawing.Size(160, 25)
         Me.Button19.TabIndex = 4
         Me.Button19.Text = "Guardar porcentajes"
         Me.Button19.UseVisualStyleBackColor = True
         '
         'Button21
         '
-        Me.Button21.Location = New System.Drawing.Point(874, 94)
+        Me.Button21.Location = New System.Drawing.Point(1347, 94)
         Me.Button21.Name = "Button21"
-        Me.Button21.Size = New System.Drawing.Size(124, 25)
+        Me.Button21.Size = New System.Drawing.Size(138, 25)
         Me.Button21.TabIndex = 26
         Me.Button21.Text = "Mover a circuito"
         Me.Button21.UseVisualStyleBackColor = True
@@ -3452,16 +3450,16 @@ Partial Class Isometrico
         'Label147
         '
         Me.Label147.AutoSize = True
-        Me.Label147.Location = New System.Drawing.Point(1258, 11)
+        Me.Label147.Location = New System.Drawing.Point(8, 44)
         Me.Label147.Name = "Label147"
-        Me.Label147.Size = New System.Drawing.Size(90, 13)
+        Me.Label147.Size = New System.Drawing.Size(102, 13)
         Me.Label147.TabIndex = 10
         Me.Label147.Text = "Subcircuito 1"
         '
         'ComboBox41
         '
         Me.ComboBox41.FormattingEnabled = True
-        Me.ComboBox41.Location = New System.Drawing.Point(1354, 8)
+        Me.ComboBox41.Location = New System.Drawing.Point(116, 41)
         Me.ComboBox41.Name = "ComboBox41"
         Me.ComboBox41.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox41.TabIndex = 11
@@ -3469,25 +3467,25 @@ Partial Class Isometrico
         'Label146
         '
         Me.Label146.AutoSize = True
-        Me.Label146.Location = New System.Drawing.Point(8, 41)
+        Me.Label146.Location = New System.Drawing.Point(302, 41)
         Me.Label146.Name = "Label146"
-        Me.Label146.Size = New System.Drawing.Size(123, 13)
+        Me.Label146.Size = New System.Drawing.Size(139, 13)
         Me.Label146.TabIndex = 12
         Me.Label146.Text = "Añadir subcircuito"
         '
         'ComboBox40
         '
         Me.ComboBox40.FormattingEnabled = True
-        Me.ComboBox40.Location = New System.Drawing.Point(147, 41)
+        Me.ComboBox40.Location = New System.Drawing.Point(457, 41)
         Me.ComboBox40.Name = "ComboBox40"
         Me.ComboBox40.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox40.TabIndex = 13
         '
         'RadioButton29_0
         '
-        Me.RadioButton29_0.Location = New System.Drawing.Point(258, 8)
+        Me.RadioButton29_0.Location = New System.Drawing.Point(266, 8)
         Me.RadioButton29_0.Name = "RadioButton29_0"
-        Me.RadioButton29_0.Size = New System.Drawing.Size(138, 17)
+        Me.RadioButton29_0.Size = New System.Drawing.Size(154, 17)
         Me.RadioButton29_0.TabIndex = 2
         Me.RadioButton29_0.Text = "Prueba hidráulica"
         Me.RadioButton29_0.UseVisualStyleBackColor = True
@@ -3495,9 +3493,9 @@ Partial Class Isometrico
         '
         'RadioButton30_1
         '
-        Me.RadioButton30_1.Location = New System.Drawing.Point(412, 8)
+        Me.RadioButton30_1.Location = New System.Drawing.Point(436, 8)
         Me.RadioButton30_1.Name = "RadioButton30_1"
-        Me.RadioButton30_1.Size = New System.Drawing.Size(125, 17)
+        Me.RadioButton30_1.Size = New System.Drawing.Size(139, 17)
         Me.RadioButton30_1.TabIndex = 3
         Me.RadioButton30_1.Text = "Dosier mecánico"
         Me.RadioButton30_1.UseVisualStyleBackColor = True
@@ -3524,7 +3522,7 @@ Partial Class Isometrico
         Me.GroupBox23.Controls.Add(Me.GroupBox36_15)
         Me.GroupBox23.Location = New System.Drawing.Point(8, 147)
         Me.GroupBox23.Name = "GroupBox23"
-        Me.GroupBox23.Size = New System.Drawing.Size(1530, 232)
+        Me.GroupBox23.Size = New System.Drawing.Size(1490, 232)
         Me.GroupBox23.TabIndex = 10
         Me.GroupBox23.Text = "Porcentaje por tipo de unión (AC / Aleado / Inox)"
         '
@@ -3629,7 +3627,7 @@ Partial Class Isometrico
         Me.GroupBox33_12.Controls.Add(Me.AC_11)
         Me.GroupBox33_12.Controls.Add(Me.Aleado_11)
         Me.GroupBox33_12.Controls.Add(Me.Inox_11)
-        Me.GroupBox33_12.Location = New System.Drawing.Point(1319, 20)
+        Me.GroupBox33_12.Location = New System.Drawing.Point(1335, 20)
         Me.GroupBox33_12.Name = "GroupBox33_12"
         Me.GroupBox33_12.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox33_12.TabIndex = 13
@@ -3661,7 +3659,7 @@ Partial Class Isometrico
         Me.GroupBox32_11.Controls.Add(Me.AC_10)
         Me.GroupBox32_11.Controls.Add(Me.Aleado_10)
         Me.GroupBox32_11.Controls.Add(Me.Inox_10)
-        Me.GroupBox32_11.Location = New System.Drawing.Point(1207, 20)
+        Me.GroupBox32_11.Location = New System.Drawing.Point(1223, 20)
         Me.GroupBox32_11.Name = "GroupBox32_11"
         Me.GroupBox32_11.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox32_11.TabIndex = 12
@@ -3693,7 +3691,7 @@ Partial Class Isometrico
         Me.GroupBox31_09.Controls.Add(Me.AC_9)
         Me.GroupBox31_09.Controls.Add(Me.Aleado_9)
         Me.GroupBox31_09.Controls.Add(Me.Inox_9)
-        Me.GroupBox31_09.Location = New System.Drawing.Point(1095, 20)
+        Me.GroupBox31_09.Location = New System.Drawing.Point(1111, 20)
         Me.GroupBox31_09.Name = "GroupBox31_09"
         Me.GroupBox31_09.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox31_09.TabIndex = 11
@@ -3725,7 +3723,7 @@ Partial Class Isometrico
         Me.GroupBox30_08.Controls.Add(Me.AC_8)
         Me.GroupBox30_08.Controls.Add(Me.Aleado_8)
         Me.GroupBox30_08.Controls.Add(Me.Inox_8)
-        Me.GroupBox30_08.Location = New System.Drawing.Point(983, 20)
+        Me.GroupBox30_08.Location = New System.Drawing.Point(999, 20)
         Me.GroupBox30_08.Name = "GroupBox30_08"
         Me.GroupBox30_08.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox30_08.TabIndex = 10
@@ -3757,7 +3755,7 @@ Partial Class Isometrico
         Me.GroupBox29_07.Controls.Add(Me.AC_7)
         Me.GroupBox29_07.Controls.Add(Me.Aleado_7)
         Me.GroupBox29_07.Controls.Add(Me.Inox_7)
-        Me.GroupBox29_07.Location = New System.Drawing.Point(871, 20)
+        Me.GroupBox29_07.Location = New System.Drawing.Point(887, 20)
         Me.GroupBox29_07.Name = "GroupBox29_07"
         Me.GroupBox29_07.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox29_07.TabIndex = 9
@@ -3789,7 +3787,7 @@ Partial Class Isometrico
         Me.GroupBox28_06.Controls.Add(Me.AC_6)
         Me.GroupBox28_06.Controls.Add(Me.Aleado_6)
         Me.GroupBox28_06.Controls.Add(Me.Inox_6)
-        Me.GroupBox28_06.Location = New System.Drawing.Point(759, 20)
+        Me.GroupBox28_06.Location = New System.Drawing.Point(775, 20)
         Me.GroupBox28_06.Name = "GroupBox28_06"
         Me.GroupBox28_06.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox28_06.TabIndex = 8
@@ -3821,7 +3819,7 @@ Partial Class Isometrico
         Me.GroupBox27_05.Controls.Add(Me.AC_5)
         Me.GroupBox27_05.Controls.Add(Me.Aleado_5)
         Me.GroupBox27_05.Controls.Add(Me.Inox_5)
-        Me.GroupBox27_05.Location = New System.Drawing.Point(647, 20)
+        Me.GroupBox27_05.Location = New System.Drawing.Point(663, 20)
         Me.GroupBox27_05.Name = "GroupBox27_05"
         Me.GroupBox27_05.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox27_05.TabIndex = 7
@@ -3853,7 +3851,7 @@ Partial Class Isometrico
         Me.GroupBox26_04.Controls.Add(Me.AC_4)
         Me.GroupBox26_04.Controls.Add(Me.Aleado_4)
         Me.GroupBox26_04.Controls.Add(Me.Inox_4)
-        Me.GroupBox26_04.Location = New System.Drawing.Point(535, 20)
+        Me.GroupBox26_04.Location = New System.Drawing.Point(551, 20)
         Me.GroupBox26_04.Name = "GroupBox26_04"
         Me.GroupBox26_04.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox26_04.TabIndex = 6
@@ -3885,7 +3883,7 @@ Partial Class Isometrico
         Me.GroupBox25_03.Controls.Add(Me.AC_3)
         Me.GroupBox25_03.Controls.Add(Me.Aleado_3)
         Me.GroupBox25_03.Controls.Add(Me.Inox_3)
-        Me.GroupBox25_03.Location = New System.Drawing.Point(423, 20)
+        Me.GroupBox25_03.Location = New System.Drawing.Point(439, 20)
         Me.GroupBox25_03.Name = "GroupBox25_03"
         Me.GroupBox25_03.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox25_03.TabIndex = 5
@@ -3917,7 +3915,7 @@ Partial Class Isometrico
         Me.GroupBox24_02.Controls.Add(Me.AC_2)
         Me.GroupBox24_02.Controls.Add(Me.Aleado_2)
         Me.GroupBox24_02.Controls.Add(Me.Inox_2)
-        Me.GroupBox24_02.Location = New System.Drawing.Point(311, 20)
+        Me.GroupBox24_02.Location = New System.Drawing.Point(327, 20)
         Me.GroupBox24_02.Name = "GroupBox24_02"
         Me.GroupBox24_02.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox24_02.TabIndex = 4
@@ -3949,7 +3947,7 @@ Partial Class Isometrico
         Me.Label68.AutoSize = True
         Me.Label68.Location = New System.Drawing.Point(8, 20)
         Me.Label68.Name = "Label68"
-        Me.Label68.Size = New System.Drawing.Size(123, 13)
+        Me.Label68.Size = New System.Drawing.Size(139, 13)
         Me.Label68.TabIndex = 0
         Me.Label68.Text = "AC / Aleado / Inox"
         '
@@ -3958,7 +3956,7 @@ Partial Class Isometrico
         Me.GroupBox22_01.Controls.Add(Me.AC_1)
         Me.GroupBox22_01.Controls.Add(Me.Aleado_1)
         Me.GroupBox22_01.Controls.Add(Me.Inox_1)
-        Me.GroupBox22_01.Location = New System.Drawing.Point(199, 20)
+        Me.GroupBox22_01.Location = New System.Drawing.Point(215, 20)
         Me.GroupBox22_01.Name = "GroupBox22_01"
         Me.GroupBox22_01.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox22_01.TabIndex = 3
@@ -3988,7 +3986,7 @@ Partial Class Isometrico
         'Label137
         '
         Me.Label137.AutoSize = True
-        Me.Label137.Location = New System.Drawing.Point(147, 20)
+        Me.Label137.Location = New System.Drawing.Point(163, 20)
         Me.Label137.Name = "Label137"
         Me.Label137.Size = New System.Drawing.Size(10, 13)
         Me.Label137.TabIndex = 1
@@ -3997,7 +3995,7 @@ Partial Class Isometrico
         'Label148
         '
         Me.Label148.AutoSize = True
-        Me.Label148.Location = New System.Drawing.Point(173, 20)
+        Me.Label148.Location = New System.Drawing.Point(189, 20)
         Me.Label148.Name = "Label148"
         Me.Label148.Size = New System.Drawing.Size(10, 13)
         Me.Label148.TabIndex = 2
@@ -4024,7 +4022,7 @@ Partial Class Isometrico
         Me.GroupBox37.Controls.Add(Me.GroupBox38_15)
         Me.GroupBox37.Location = New System.Drawing.Point(8, 387)
         Me.GroupBox37.Name = "GroupBox37"
-        Me.GroupBox37.Size = New System.Drawing.Size(1530, 232)
+        Me.GroupBox37.Size = New System.Drawing.Size(1490, 232)
         Me.GroupBox37.TabIndex = 11
         Me.GroupBox37.Text = "Requeridas / total"
         '
@@ -4129,7 +4127,7 @@ Partial Class Isometrico
         Me.GroupBox41_12.Controls.Add(Me.tb_AC_11)
         Me.GroupBox41_12.Controls.Add(Me.tb_Aleado_11)
         Me.GroupBox41_12.Controls.Add(Me.tb_Inox_11)
-        Me.GroupBox41_12.Location = New System.Drawing.Point(1319, 20)
+        Me.GroupBox41_12.Location = New System.Drawing.Point(1335, 20)
         Me.GroupBox41_12.Name = "GroupBox41_12"
         Me.GroupBox41_12.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox41_12.TabIndex = 13
@@ -4161,7 +4159,7 @@ Partial Class Isometrico
         Me.GroupBox42_11.Controls.Add(Me.tb_AC_10)
         Me.GroupBox42_11.Controls.Add(Me.tb_Aleado_10)
         Me.GroupBox42_11.Controls.Add(Me.tb_Inox_10)
-        Me.GroupBox42_11.Location = New System.Drawing.Point(1207, 20)
+        Me.GroupBox42_11.Location = New System.Drawing.Point(1223, 20)
         Me.GroupBox42_11.Name = "GroupBox42_11"
         Me.GroupBox42_11.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox42_11.TabIndex = 12
@@ -4193,7 +4191,7 @@ Partial Class Isometrico
         Me.GroupBox43_09.Controls.Add(Me.tb_AC_9)
         Me.GroupBox43_09.Controls.Add(Me.tb_Aleado_9)
         Me.GroupBox43_09.Controls.Add(Me.tb_Inox_9)
-        Me.GroupBox43_09.Location = New System.Drawing.Point(1095, 20)
+        Me.GroupBox43_09.Location = New System.Drawing.Point(1111, 20)
         Me.GroupBox43_09.Name = "GroupBox43_09"
         Me.GroupBox43_09.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox43_09.TabIndex = 11
@@ -4225,7 +4223,7 @@ Partial Class Isometrico
         Me.GroupBox44_08.Controls.Add(Me.tb_AC_8)
         Me.GroupBox44_08.Controls.Add(Me.tb_Aleado_8)
         Me.GroupBox44_08.Controls.Add(Me.tb_Inox_8)
-        Me.GroupBox44_08.Location = New System.Drawing.Point(983, 20)
+        Me.GroupBox44_08.Location = New System.Drawing.Point(999, 20)
         Me.GroupBox44_08.Name = "GroupBox44_08"
         Me.GroupBox44_08.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox44_08.TabIndex = 10
@@ -4257,7 +4255,7 @@ Partial Class Isometrico
         Me.GroupBox45_07.Controls.Add(Me.tb_AC_7)
         Me.GroupBox45_07.Controls.Add(Me.tb_Aleado_7)
         Me.GroupBox45_07.Controls.Add(Me.tb_Inox_7)
-        Me.GroupBox45_07.Location = New System.Drawing.Point(871, 20)
+        Me.GroupBox45_07.Location = New System.Drawing.Point(887, 20)
         Me.GroupBox45_07.Name = "GroupBox45_07"
         Me.GroupBox45_07.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox45_07.TabIndex = 9
@@ -4289,7 +4287,7 @@ Partial Class Isometrico
         Me.GroupBox46_06.Controls.Add(Me.tb_AC_6)
         Me.GroupBox46_06.Controls.Add(Me.tb_Aleado_6)
         Me.GroupBox46_06.Controls.Add(Me.tb_Inox_6)
-        Me.GroupBox46_06.Location = New System.Drawing.Point(759, 20)
+        Me.GroupBox46_06.Location = New System.Drawing.Point(775, 20)
         Me.GroupBox46_06.Name = "GroupBox46_06"
         Me.GroupBox46_06.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox46_06.TabIndex = 8
@@ -4321,7 +4319,7 @@ Partial Class Isometrico
         Me.GroupBox47_05.Controls.Add(Me.tb_AC_5)
         Me.GroupBox47_05.Controls.Add(Me.tb_Aleado_5)
         Me.GroupBox47_05.Controls.Add(Me.tb_Inox_5)
-        Me.GroupBox47_05.Location = New System.Drawing.Point(647, 20)
+        Me.GroupBox47_05.Location = New System.Drawing.Point(663, 20)
         Me.GroupBox47_05.Name = "GroupBox47_05"
         Me.GroupBox47_05.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox47_05.TabIndex = 7
@@ -4353,7 +4351,7 @@ Partial Class Isometrico
         Me.GroupBox48_04.Controls.Add(Me.tb_AC_4)
         Me.GroupBox48_04.Controls.Add(Me.tb_Aleado_4)
         Me.GroupBox48_04.Controls.Add(Me.tb_Inox_4)
-        Me.GroupBox48_04.Location = New System.Drawing.Point(535, 20)
+        Me.GroupBox48_04.Location = New System.Drawing.Point(551, 20)
         Me.GroupBox48_04.Name = "GroupBox48_04"
         Me.GroupBox48_04.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox48_04.TabIndex = 6
@@ -4385,7 +4383,7 @@ Partial Class Isometrico
         Me.GroupBox49_03.Controls.Add(Me.tb_AC_3)
         Me.GroupBox49_03.Controls.Add(Me.tb_Aleado_3)
         Me.GroupBox49_03.Controls.Add(Me.tb_Inox_3)
-        Me.GroupBox49_03.Location = New System.Drawing.Point(423, 20)
+        Me.GroupBox49_03.Location = New System.Drawing.Point(439, 20)
         Me.GroupBox49_03.Name = "GroupBox49_03"
         Me.GroupBox49_03.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox49_03.TabIndex = 5
@@ -4417,7 +4415,7 @@ Partial Class Isometrico
         Me.GroupBox50_02.Controls.Add(Me.tb_AC_2)
         Me.GroupBox50_02.Controls.Add(Me.tb_Aleado_2)
         Me.GroupBox50_02.Controls.Add(Me.tb_Inox_2)
-        Me.GroupBox50_02.Location = New System.Drawing.Point(311, 20)
+        Me.GroupBox50_02.Location = New System.Drawing.Point(327, 20)
         Me.GroupBox50_02.Name = "GroupBox50_02"
         Me.GroupBox50_02.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox50_02.TabIndex = 4
@@ -4449,7 +4447,7 @@ Partial Class Isometrico
         Me.Label69.AutoSize = True
         Me.Label69.Location = New System.Drawing.Point(8, 20)
         Me.Label69.Name = "Label69"
-        Me.Label69.Size = New System.Drawing.Size(123, 13)
+        Me.Label69.Size = New System.Drawing.Size(139, 13)
         Me.Label69.TabIndex = 0
         Me.Label69.Text = "AC / Aleado / Inox"
         '
@@ -4458,7 +4456,7 @@ Partial Class Isometrico
         Me.GroupBox51_01.Controls.Add(Me.tb_AC_1)
         Me.GroupBox51_01.Controls.Add(Me.tb_Aleado_1)
         Me.GroupBox51_01.Controls.Add(Me.tb_Inox_1)
-        Me.GroupBox51_01.Location = New System.Drawing.Point(199, 20)
+        Me.GroupBox51_01.Location = New System.Drawing.Point(215, 20)
         Me.GroupBox51_01.Name = "GroupBox51_01"
         Me.GroupBox51_01.Size = New System.Drawing.Size(96, 98)
         Me.GroupBox51_01.TabIndex = 3
@@ -4488,7 +4486,7 @@ Partial Class Isometrico
         'Label120
         '
         Me.Label120.AutoSize = True
-        Me.Label120.Location = New System.Drawing.Point(147, 20)
+        Me.Label120.Location = New System.Drawing.Point(163, 20)
         Me.Label120.Name = "Label120"
         Me.Label120.Size = New System.Drawing.Size(10, 13)
         Me.Label120.TabIndex = 1
@@ -4497,7 +4495,7 @@ Partial Class Isometrico
         'Label121
         '
         Me.Label121.AutoSize = True
-        Me.Label121.Location = New System.Drawing.Point(173, 20)
+        Me.Label121.Location = New System.Drawing.Point(189, 20)
         Me.Label121.Name = "Label121"
         Me.Label121.Size = New System.Drawing.Size(10, 13)
         Me.Label121.TabIndex = 2
@@ -4506,34 +4504,34 @@ Partial Class Isometrico
         'Label107
         '
         Me.Label107.AutoSize = True
-        Me.Label107.Location = New System.Drawing.Point(1284, 23)
+        Me.Label107.Location = New System.Drawing.Point(8, 52)
         Me.Label107.Name = "Label107"
-        Me.Label107.Size = New System.Drawing.Size(58, 13)
+        Me.Label107.Size = New System.Drawing.Size(66, 13)
         Me.Label107.TabIndex = 10
         Me.Label107.Text = "Material"
         '
         'ComboBox59
         '
         Me.ComboBox59.FormattingEnabled = True
-        Me.ComboBox59.Location = New System.Drawing.Point(1348, 20)
+        Me.ComboBox59.Location = New System.Drawing.Point(80, 49)
         Me.ComboBox59.Name = "ComboBox59"
         Me.ComboBox59.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox59.TabIndex = 11
         '
         'Button22
         '
-        Me.Button22.Location = New System.Drawing.Point(167, 114)
+        Me.Button22.Location = New System.Drawing.Point(184, 114)
         Me.Button22.Name = "Button22"
-        Me.Button22.Size = New System.Drawing.Size(111, 25)
+        Me.Button22.Size = New System.Drawing.Size(124, 25)
         Me.Button22.TabIndex = 5
         Me.Button22.Text = "Marcar ensayos"
         Me.Button22.UseVisualStyleBackColor = True
         '
         'RadioButton38_4
         '
-        Me.RadioButton38_4.Location = New System.Drawing.Point(296, 20)
+        Me.RadioButton38_4.Location = New System.Drawing.Point(320, 20)
         Me.RadioButton38_4.Name = "RadioButton38_4"
-        Me.RadioButton38_4.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton38_4.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton38_4.TabIndex = 3
         Me.RadioButton38_4.Text = "Ensayo 4"
         Me.RadioButton38_4.UseVisualStyleBackColor = True
@@ -4541,9 +4539,9 @@ Partial Class Isometrico
         '
         'RadioButton37_6
         '
-        Me.RadioButton37_6.Location = New System.Drawing.Point(488, 20)
+        Me.RadioButton37_6.Location = New System.Drawing.Point(528, 20)
         Me.RadioButton37_6.Name = "RadioButton37_6"
-        Me.RadioButton37_6.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton37_6.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton37_6.TabIndex = 5
         Me.RadioButton37_6.Text = "Ensayo 6"
         Me.RadioButton37_6.UseVisualStyleBackColor = True
@@ -4551,9 +4549,9 @@ Partial Class Isometrico
         '
         'RadioButton36_2
         '
-        Me.RadioButton36_2.Location = New System.Drawing.Point(104, 20)
+        Me.RadioButton36_2.Location = New System.Drawing.Point(112, 20)
         Me.RadioButton36_2.Name = "RadioButton36_2"
-        Me.RadioButton36_2.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton36_2.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton36_2.TabIndex = 1
         Me.RadioButton36_2.Text = "Ensayo 2"
         Me.RadioButton36_2.UseVisualStyleBackColor = True
@@ -4561,9 +4559,9 @@ Partial Class Isometrico
         '
         'RadioButton35_15
         '
-        Me.RadioButton35_15.Location = New System.Drawing.Point(776, 20)
+        Me.RadioButton35_15.Location = New System.Drawing.Point(840, 20)
         Me.RadioButton35_15.Name = "RadioButton35_15"
-        Me.RadioButton35_15.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton35_15.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton35_15.TabIndex = 8
         Me.RadioButton35_15.Text = "Ensayo 15"
         Me.RadioButton35_15.UseVisualStyleBackColor = True
@@ -4571,9 +4569,9 @@ Partial Class Isometrico
         '
         'RadioButton34_5
         '
-        Me.RadioButton34_5.Location = New System.Drawing.Point(392, 20)
+        Me.RadioButton34_5.Location = New System.Drawing.Point(424, 20)
         Me.RadioButton34_5.Name = "RadioButton34_5"
-        Me.RadioButton34_5.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton34_5.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton34_5.TabIndex = 4
         Me.RadioButton34_5.Text = "Ensayo 5"
         Me.RadioButton34_5.UseVisualStyleBackColor = True
@@ -4583,7 +4581,7 @@ Partial Class Isometrico
         '
         Me.RadioButton33_1.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton33_1.Name = "RadioButton33_1"
-        Me.RadioButton33_1.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton33_1.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton33_1.TabIndex = 0
         Me.RadioButton33_1.Text = "Ensayo 1"
         Me.RadioButton33_1.UseVisualStyleBackColor = True
@@ -4591,9 +4589,9 @@ Partial Class Isometrico
         '
         'RadioButton32_17
         '
-        Me.RadioButton32_17.Location = New System.Drawing.Point(980, 20)
+        Me.RadioButton32_17.Location = New System.Drawing.Point(1062, 20)
         Me.RadioButton32_17.Name = "RadioButton32_17"
-        Me.RadioButton32_17.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton32_17.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton32_17.TabIndex = 10
         Me.RadioButton32_17.Text = "Ensayo 17"
         Me.RadioButton32_17.UseVisualStyleBackColor = True
@@ -4601,9 +4599,9 @@ Partial Class Isometrico
         '
         'RadioButton31_16
         '
-        Me.RadioButton31_16.Location = New System.Drawing.Point(878, 20)
+        Me.RadioButton31_16.Location = New System.Drawing.Point(951, 20)
         Me.RadioButton31_16.Name = "RadioButton31_16"
-        Me.RadioButton31_16.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton31_16.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton31_16.TabIndex = 9
         Me.RadioButton31_16.Text = "Ensayo 16"
         Me.RadioButton31_16.UseVisualStyleBackColor = True
@@ -4611,9 +4609,9 @@ Partial Class Isometrico
         '
         'RadioButton42_8
         '
-        Me.RadioButton42_8.Location = New System.Drawing.Point(680, 20)
+        Me.RadioButton42_8.Location = New System.Drawing.Point(736, 20)
         Me.RadioButton42_8.Name = "RadioButton42_8"
-        Me.RadioButton42_8.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton42_8.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton42_8.TabIndex = 7
         Me.RadioButton42_8.Text = "Ensayo 8"
         Me.RadioButton42_8.UseVisualStyleBackColor = True
@@ -4621,9 +4619,9 @@ Partial Class Isometrico
         '
         'RadioButton41_7
         '
-        Me.RadioButton41_7.Location = New System.Drawing.Point(584, 20)
+        Me.RadioButton41_7.Location = New System.Drawing.Point(632, 20)
         Me.RadioButton41_7.Name = "RadioButton41_7"
-        Me.RadioButton41_7.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton41_7.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton41_7.TabIndex = 6
         Me.RadioButton41_7.Text = "Ensayo 7"
         Me.RadioButton41_7.UseVisualStyleBackColor = True
@@ -4631,9 +4629,9 @@ Partial Class Isometrico
         '
         'RadioButton40_3
         '
-        Me.RadioButton40_3.Location = New System.Drawing.Point(200, 20)
+        Me.RadioButton40_3.Location = New System.Drawing.Point(216, 20)
         Me.RadioButton40_3.Name = "RadioButton40_3"
-        Me.RadioButton40_3.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton40_3.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton40_3.TabIndex = 2
         Me.RadioButton40_3.Text = "Ensayo 3"
         Me.RadioButton40_3.UseVisualStyleBackColor = True
@@ -4657,7 +4655,7 @@ Partial Class Isometrico
         Me.GroupBox21.Controls.Add(Me.GroupBox22)
         Me.GroupBox21.Location = New System.Drawing.Point(8, 627)
         Me.GroupBox21.Name = "GroupBox21"
-        Me.GroupBox21.Size = New System.Drawing.Size(1530, 232)
+        Me.GroupBox21.Size = New System.Drawing.Size(1490, 232)
         Me.GroupBox21.TabIndex = 12
         Me.GroupBox21.Text = "Marcadas / realizadas"
         '
@@ -5082,7 +5080,7 @@ Partial Class Isometrico
         Me.Label27.AutoSize = True
         Me.Label27.Location = New System.Drawing.Point(8, 867)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(123, 13)
+        Me.Label27.Size = New System.Drawing.Size(139, 13)
         Me.Label27.TabIndex = 13
         Me.Label27.Text = "AC / Aleado / Inox"
         '
@@ -5121,7 +5119,7 @@ Partial Class Isometrico
         'Label37
         '
         Me.Label37.AutoSize = True
-        Me.Label37.Location = New System.Drawing.Point(147, 867)
+        Me.Label37.Location = New System.Drawing.Point(163, 867)
         Me.Label37.Name = "Label37"
         Me.Label37.Size = New System.Drawing.Size(10, 13)
         Me.Label37.TabIndex = 14
@@ -5130,7 +5128,7 @@ Partial Class Isometrico
         'Label70
         '
         Me.Label70.AutoSize = True
-        Me.Label70.Location = New System.Drawing.Point(1090, 94)
+        Me.Label70.Location = New System.Drawing.Point(90, 127)
         Me.Label70.Name = "Label70"
         Me.Label70.Size = New System.Drawing.Size(10, 13)
         Me.Label70.TabIndex = 28
@@ -5138,9 +5136,9 @@ Partial Class Isometrico
         '
         'Button13
         '
-        Me.Button13.Location = New System.Drawing.Point(1099, 8)
+        Me.Button13.Location = New System.Drawing.Point(1259, 8)
         Me.Button13.Name = "Button13"
-        Me.Button13.Size = New System.Drawing.Size(143, 25)
+        Me.Button13.Size = New System.Drawing.Size(160, 25)
         Me.Button13.TabIndex = 9
         Me.Button13.Text = "Actualizar circuito"
         Me.Button13.UseVisualStyleBackColor = True
@@ -5148,16 +5146,16 @@ Partial Class Isometrico
         'Label63
         '
         Me.Label63.AutoSize = True
-        Me.Label63.Location = New System.Drawing.Point(1079, 44)
+        Me.Label63.Location = New System.Drawing.Point(8, 97)
         Me.Label63.Name = "Label63"
-        Me.Label63.Size = New System.Drawing.Size(71, 13)
+        Me.Label63.Size = New System.Drawing.Size(81, 13)
         Me.Label63.TabIndex = 17
         Me.Label63.Text = "Isométrico"
         '
         'ComboBox36
         '
         Me.ComboBox36.FormattingEnabled = True
-        Me.ComboBox36.Location = New System.Drawing.Point(1156, 41)
+        Me.ComboBox36.Location = New System.Drawing.Point(95, 94)
         Me.ComboBox36.Name = "ComboBox36"
         Me.ComboBox36.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox36.TabIndex = 18
@@ -5165,15 +5163,15 @@ Partial Class Isometrico
         'Label71
         '
         Me.Label71.AutoSize = True
-        Me.Label71.Location = New System.Drawing.Point(789, 11)
+        Me.Label71.Location = New System.Drawing.Point(928, 11)
         Me.Label71.Name = "Label71"
-        Me.Label71.Size = New System.Drawing.Size(51, 13)
+        Me.Label71.Size = New System.Drawing.Size(59, 13)
         Me.Label71.TabIndex = 6
         Me.Label71.Text = "Presión"
         '
         'TextBox42
         '
-        Me.TextBox42.Location = New System.Drawing.Point(846, 8)
+        Me.TextBox42.Location = New System.Drawing.Point(993, 8)
         Me.TextBox42.Name = "TextBox42"
         Me.TextBox42.Size = New System.Drawing.Size(110, 20)
         Me.TextBox42.TabIndex = 7
@@ -5181,16 +5179,16 @@ Partial Class Isometrico
         'Label122
         '
         Me.Label122.AutoSize = True
-        Me.Label122.Location = New System.Drawing.Point(8, 52)
+        Me.Label122.Location = New System.Drawing.Point(266, 52)
         Me.Label122.Name = "Label122"
-        Me.Label122.Size = New System.Drawing.Size(58, 13)
+        Me.Label122.Size = New System.Drawing.Size(66, 13)
         Me.Label122.TabIndex = 12
         Me.Label122.Text = "Circuito"
         '
         'ComboBox20
         '
         Me.ComboBox20.FormattingEnabled = True
-        Me.ComboBox20.Location = New System.Drawing.Point(72, 49)
+        Me.ComboBox20.Location = New System.Drawing.Point(338, 49)
         Me.ComboBox20.Name = "ComboBox20"
         Me.ComboBox20.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox20.TabIndex = 13
@@ -5200,7 +5198,7 @@ Partial Class Isometrico
         Me.DataGridView3.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewComboBoxColumn47, Me.DataGridViewComboBoxColumn66, Me.Column1, Me.Column14, Me.DataGridViewComboBoxColumn67, Me.Column2, Me.Column26})
         Me.DataGridView3.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView3.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView3.Location = New System.Drawing.Point(8, 127)
+        Me.DataGridView3.Location = New System.Drawing.Point(116, 127)
         Me.DataGridView3.Name = "DataGridView3"
         Me.DataGridView3.Size = New System.Drawing.Size(520, 300)
         Me.DataGridView3.TabIndex = 29
@@ -5208,7 +5206,7 @@ Partial Class Isometrico
         'Label135
         '
         Me.Label135.AutoSize = True
-        Me.Label135.Location = New System.Drawing.Point(433, 867)
+        Me.Label135.Location = New System.Drawing.Point(449, 867)
         Me.Label135.Name = "Label135"
         Me.Label135.Size = New System.Drawing.Size(10, 13)
         Me.Label135.TabIndex = 25
@@ -5217,7 +5215,7 @@ Partial Class Isometrico
         'Label134
         '
         Me.Label134.AutoSize = True
-        Me.Label134.Location = New System.Drawing.Point(407, 867)
+        Me.Label134.Location = New System.Drawing.Point(423, 867)
         Me.Label134.Name = "Label134"
         Me.Label134.Size = New System.Drawing.Size(10, 13)
         Me.Label134.TabIndex = 24
@@ -5226,7 +5224,7 @@ Partial Class Isometrico
         'Label133
         '
         Me.Label133.AutoSize = True
-        Me.Label133.Location = New System.Drawing.Point(381, 867)
+        Me.Label133.Location = New System.Drawing.Point(397, 867)
         Me.Label133.Name = "Label133"
         Me.Label133.Size = New System.Drawing.Size(10, 13)
         Me.Label133.TabIndex = 23
@@ -5235,7 +5233,7 @@ Partial Class Isometrico
         'Label132
         '
         Me.Label132.AutoSize = True
-        Me.Label132.Location = New System.Drawing.Point(355, 867)
+        Me.Label132.Location = New System.Drawing.Point(371, 867)
         Me.Label132.Name = "Label132"
         Me.Label132.Size = New System.Drawing.Size(10, 13)
         Me.Label132.TabIndex = 22
@@ -5244,7 +5242,7 @@ Partial Class Isometrico
         'Label131
         '
         Me.Label131.AutoSize = True
-        Me.Label131.Location = New System.Drawing.Point(329, 867)
+        Me.Label131.Location = New System.Drawing.Point(345, 867)
         Me.Label131.Name = "Label131"
         Me.Label131.Size = New System.Drawing.Size(10, 13)
         Me.Label131.TabIndex = 21
@@ -5253,7 +5251,7 @@ Partial Class Isometrico
         'Label130
         '
         Me.Label130.AutoSize = True
-        Me.Label130.Location = New System.Drawing.Point(303, 867)
+        Me.Label130.Location = New System.Drawing.Point(319, 867)
         Me.Label130.Name = "Label130"
         Me.Label130.Size = New System.Drawing.Size(10, 13)
         Me.Label130.TabIndex = 20
@@ -5262,7 +5260,7 @@ Partial Class Isometrico
         'Label129
         '
         Me.Label129.AutoSize = True
-        Me.Label129.Location = New System.Drawing.Point(277, 867)
+        Me.Label129.Location = New System.Drawing.Point(293, 867)
         Me.Label129.Name = "Label129"
         Me.Label129.Size = New System.Drawing.Size(10, 13)
         Me.Label129.TabIndex = 19
@@ -5271,7 +5269,7 @@ Partial Class Isometrico
         'Label128
         '
         Me.Label128.AutoSize = True
-        Me.Label128.Location = New System.Drawing.Point(251, 867)
+        Me.Label128.Location = New System.Drawing.Point(267, 867)
         Me.Label128.Name = "Label128"
         Me.Label128.Size = New System.Drawing.Size(10, 13)
         Me.Label128.TabIndex = 18
@@ -5280,7 +5278,7 @@ Partial Class Isometrico
         'Label127
         '
         Me.Label127.AutoSize = True
-        Me.Label127.Location = New System.Drawing.Point(225, 867)
+        Me.Label127.Location = New System.Drawing.Point(241, 867)
         Me.Label127.Name = "Label127"
         Me.Label127.Size = New System.Drawing.Size(10, 13)
         Me.Label127.TabIndex = 17
@@ -5289,7 +5287,7 @@ Partial Class Isometrico
         'Label126
         '
         Me.Label126.AutoSize = True
-        Me.Label126.Location = New System.Drawing.Point(199, 867)
+        Me.Label126.Location = New System.Drawing.Point(215, 867)
         Me.Label126.Name = "Label126"
         Me.Label126.Size = New System.Drawing.Size(10, 13)
         Me.Label126.TabIndex = 16
@@ -5298,7 +5296,7 @@ Partial Class Isometrico
         'Label125
         '
         Me.Label125.AutoSize = True
-        Me.Label125.Location = New System.Drawing.Point(173, 867)
+        Me.Label125.Location = New System.Drawing.Point(189, 867)
         Me.Label125.Name = "Label125"
         Me.Label125.Size = New System.Drawing.Size(10, 13)
         Me.Label125.TabIndex = 15
@@ -5307,7 +5305,7 @@ Partial Class Isometrico
         'Label136
         '
         Me.Label136.AutoSize = True
-        Me.Label136.Location = New System.Drawing.Point(459, 867)
+        Me.Label136.Location = New System.Drawing.Point(475, 867)
         Me.Label136.Name = "Label136"
         Me.Label136.Size = New System.Drawing.Size(10, 13)
         Me.Label136.TabIndex = 26
@@ -5316,7 +5314,7 @@ Partial Class Isometrico
         'Label138
         '
         Me.Label138.AutoSize = True
-        Me.Label138.Location = New System.Drawing.Point(485, 867)
+        Me.Label138.Location = New System.Drawing.Point(501, 867)
         Me.Label138.Name = "Label138"
         Me.Label138.Size = New System.Drawing.Size(10, 13)
         Me.Label138.TabIndex = 27
@@ -5324,9 +5322,9 @@ Partial Class Isometrico
         '
         'Button23
         '
-        Me.Button23.Location = New System.Drawing.Point(294, 114)
+        Me.Button23.Location = New System.Drawing.Point(324, 114)
         Me.Button23.Name = "Button23"
-        Me.Button23.Size = New System.Drawing.Size(104, 25)
+        Me.Button23.Size = New System.Drawing.Size(116, 25)
         Me.Button23.TabIndex = 6
         Me.Button23.Text = "Marcar a mano"
         Me.Button23.UseVisualStyleBackColor = True
@@ -5398,7 +5396,7 @@ Partial Class Isometrico
         '
         'Button33
         '
-        Me.Button33.Location = New System.Drawing.Point(469, 8)
+        Me.Button33.Location = New System.Drawing.Point(486, 8)
         Me.Button33.Name = "Button33"
         Me.Button33.Size = New System.Drawing.Size(90, 25)
         Me.Button33.TabIndex = 2
@@ -5407,18 +5405,18 @@ Partial Class Isometrico
         '
         'Button12
         '
-        Me.Button12.Location = New System.Drawing.Point(378, 20)
+        Me.Button12.Location = New System.Drawing.Point(399, 20)
         Me.Button12.Name = "Button12"
-        Me.Button12.Size = New System.Drawing.Size(91, 25)
+        Me.Button12.Size = New System.Drawing.Size(102, 25)
         Me.Button12.TabIndex = 3
         Me.Button12.Text = "Ver informe"
         Me.Button12.UseVisualStyleBackColor = True
         '
         'CheckBox4
         '
-        Me.CheckBox4.Location = New System.Drawing.Point(493, 53)
+        Me.CheckBox4.Location = New System.Drawing.Point(8, 82)
         Me.CheckBox4.Name = "CheckBox4"
-        Me.CheckBox4.Size = New System.Drawing.Size(151, 17)
+        Me.CheckBox4.Size = New System.Drawing.Size(168, 17)
         Me.CheckBox4.TabIndex = 11
         Me.CheckBox4.Text = "Informe provisional"
         Me.CheckBox4.UseVisualStyleBackColor = True
@@ -5429,6 +5427,7 @@ Partial Class Isometrico
         Me.TabPage9.Controls.Add(Me.GroupBox19)
         Me.TabPage9.Controls.Add(Me.GroupBox45)
         Me.TabPage9.Controls.Add(Me.Button27)
+        Me.TabPage9.Controls.Add(Me.DataGridView2)
         Me.TabPage9.Controls.Add(Me.GroupBox9)
         Me.TabPage9.Controls.Add(Me.Panel9)
         Me.TabPage9.Controls.Add(Me.Panel10)
@@ -5450,7 +5449,6 @@ Partial Class Isometrico
         Me.TabPage9.Controls.Add(Me.Label96)
         Me.TabPage9.Controls.Add(Me.Label98)
         Me.TabPage9.Controls.Add(Me.Panel8)
-        Me.TabPage9.Controls.Add(Me.DataGridView2)
         Me.TabPage9.Controls.Add(Me.DataGridView4)
         Me.TabPage9.Controls.Add(Me.DataGridView5)
         Me.TabPage9.Controls.Add(Me.DataGridView6)
@@ -5500,7 +5498,7 @@ Partial Class Isometrico
         Me.TabPage9.AutoScroll = True
         Me.TabPage9.Name = "TabPage9"
         Me.TabPage9.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage9.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage9.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage9.TabIndex = 6
         Me.TabPage9.Text = "Resumen"
         Me.TabPage9.UseVisualStyleBackColor = True
@@ -5509,67 +5507,67 @@ Partial Class Isometrico
         '
         Me.Button27.Location = New System.Drawing.Point(860, 8)
         Me.Button27.Name = "Button27"
-        Me.Button27.Size = New System.Drawing.Size(98, 25)
+        Me.Button27.Size = New System.Drawing.Size(109, 25)
         Me.Button27.TabIndex = 2
         Me.Button27.Text = "Welding Book"
         Me.Button27.UseVisualStyleBackColor = True
         '
         'RadioButton19
         '
-        Me.RadioButton19.Location = New System.Drawing.Point(1112, 61)
+        Me.RadioButton19.Location = New System.Drawing.Point(284, 332)
         Me.RadioButton19.Name = "RadioButton19"
-        Me.RadioButton19.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton19.TabIndex = 8
+        Me.RadioButton19.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton19.TabIndex = 9
         Me.RadioButton19.Text = "Opción"
         Me.RadioButton19.UseVisualStyleBackColor = True
         Me.RadioButton19.AutoSize = True
         '
         'RadioButton20
         '
-        Me.RadioButton20.Location = New System.Drawing.Point(1195, 61)
+        Me.RadioButton20.Location = New System.Drawing.Point(373, 332)
         Me.RadioButton20.Name = "RadioButton20"
-        Me.RadioButton20.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton20.TabIndex = 9
+        Me.RadioButton20.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton20.TabIndex = 10
         Me.RadioButton20.Text = "Opción"
         Me.RadioButton20.UseVisualStyleBackColor = True
         Me.RadioButton20.AutoSize = True
         '
         'RadioButton22
         '
-        Me.RadioButton22.Location = New System.Drawing.Point(1361, 61)
+        Me.RadioButton22.Location = New System.Drawing.Point(551, 332)
         Me.RadioButton22.Name = "RadioButton22"
-        Me.RadioButton22.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton22.TabIndex = 11
+        Me.RadioButton22.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton22.TabIndex = 12
         Me.RadioButton22.Text = "Opción"
         Me.RadioButton22.UseVisualStyleBackColor = True
         Me.RadioButton22.AutoSize = True
         '
         'RadioButton21
         '
-        Me.RadioButton21.Location = New System.Drawing.Point(1278, 61)
+        Me.RadioButton21.Location = New System.Drawing.Point(462, 332)
         Me.RadioButton21.Name = "RadioButton21"
-        Me.RadioButton21.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton21.TabIndex = 10
+        Me.RadioButton21.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton21.TabIndex = 11
         Me.RadioButton21.Text = "Opción"
         Me.RadioButton21.UseVisualStyleBackColor = True
         Me.RadioButton21.AutoSize = True
         '
         'RadioButton24
         '
-        Me.RadioButton24.Location = New System.Drawing.Point(8, 127)
+        Me.RadioButton24.Location = New System.Drawing.Point(729, 332)
         Me.RadioButton24.Name = "RadioButton24"
-        Me.RadioButton24.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton24.TabIndex = 13
+        Me.RadioButton24.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton24.TabIndex = 14
         Me.RadioButton24.Text = "Opción"
         Me.RadioButton24.UseVisualStyleBackColor = True
         Me.RadioButton24.AutoSize = True
         '
         'RadioButton23
         '
-        Me.RadioButton23.Location = New System.Drawing.Point(1444, 61)
+        Me.RadioButton23.Location = New System.Drawing.Point(640, 332)
         Me.RadioButton23.Name = "RadioButton23"
-        Me.RadioButton23.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton23.TabIndex = 12
+        Me.RadioButton23.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton23.TabIndex = 13
         Me.RadioButton23.Text = "Opción"
         Me.RadioButton23.UseVisualStyleBackColor = True
         Me.RadioButton23.AutoSize = True
@@ -5601,29 +5599,29 @@ Partial Class Isometrico
         '
         'RadioButton26
         '
-        Me.RadioButton26.Location = New System.Drawing.Point(174, 127)
+        Me.RadioButton26.Location = New System.Drawing.Point(907, 332)
         Me.RadioButton26.Name = "RadioButton26"
-        Me.RadioButton26.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton26.TabIndex = 15
+        Me.RadioButton26.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton26.TabIndex = 16
         Me.RadioButton26.Text = "Opción"
         Me.RadioButton26.UseVisualStyleBackColor = True
         Me.RadioButton26.AutoSize = True
         '
         'RadioButton25
         '
-        Me.RadioButton25.Location = New System.Drawing.Point(91, 127)
+        Me.RadioButton25.Location = New System.Drawing.Point(818, 332)
         Me.RadioButton25.Name = "RadioButton25"
-        Me.RadioButton25.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton25.TabIndex = 14
+        Me.RadioButton25.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton25.TabIndex = 15
         Me.RadioButton25.Text = "Opción"
         Me.RadioButton25.UseVisualStyleBackColor = True
         Me.RadioButton25.AutoSize = True
         '
         'RB_asunto
         '
-        Me.RB_asunto.Location = New System.Drawing.Point(213, 20)
+        Me.RB_asunto.Location = New System.Drawing.Point(231, 20)
         Me.RB_asunto.Name = "RB_asunto"
-        Me.RB_asunto.Size = New System.Drawing.Size(67, 17)
+        Me.RB_asunto.Size = New System.Drawing.Size(73, 17)
         Me.RB_asunto.TabIndex = 2
         Me.RB_asunto.Text = "Asunto"
         Me.RB_asunto.UseVisualStyleBackColor = True
@@ -5631,9 +5629,9 @@ Partial Class Isometrico
         '
         'RB_circuito
         '
-        Me.RB_circuito.Location = New System.Drawing.Point(117, 20)
+        Me.RB_circuito.Location = New System.Drawing.Point(127, 20)
         Me.RB_circuito.Name = "RB_circuito"
-        Me.RB_circuito.Size = New System.Drawing.Size(80, 17)
+        Me.RB_circuito.Size = New System.Drawing.Size(88, 17)
         Me.RB_circuito.TabIndex = 1
         Me.RB_circuito.Text = "Circuito"
         Me.RB_circuito.UseVisualStyleBackColor = True
@@ -5643,7 +5641,7 @@ Partial Class Isometrico
         '
         Me.RB_isometrico.Location = New System.Drawing.Point(8, 20)
         Me.RB_isometrico.Name = "RB_isometrico"
-        Me.RB_isometrico.Size = New System.Drawing.Size(93, 17)
+        Me.RB_isometrico.Size = New System.Drawing.Size(103, 17)
         Me.RB_isometrico.TabIndex = 0
         Me.RB_isometrico.Text = "Isometrico"
         Me.RB_isometrico.UseVisualStyleBackColor = True
@@ -5653,9 +5651,9 @@ Partial Class Isometrico
         '
         Me.TabControl2.Controls.Add(Me.TabPage7)
         Me.TabControl2.Controls.Add(Me.TabPage8)
-        Me.TabControl2.Location = New System.Drawing.Point(8, 266)
+        Me.TabControl2.Location = New System.Drawing.Point(8, 216)
         Me.TabControl2.Name = "TabControl2"
-        Me.TabControl2.Size = New System.Drawing.Size(1540, 470)
+        Me.TabControl2.Size = New System.Drawing.Size(1496, 470)
         Me.TabControl2.SelectedIndex = 0
         Me.TabControl2.TabIndex = 1
         '
@@ -5680,16 +5678,16 @@ Partial Class Isometrico
         Me.TabPage7.AutoScroll = True
         Me.TabPage7.Name = "TabPage7"
         Me.TabPage7.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage7.Size = New System.Drawing.Size(1532, 444)
+        Me.TabPage7.Size = New System.Drawing.Size(1488, 444)
         Me.TabPage7.TabIndex = 0
         Me.TabPage7.Text = "Preparar remesa"
         Me.TabPage7.UseVisualStyleBackColor = True
         '
         'Button24
         '
-        Me.Button24.Location = New System.Drawing.Point(575, 8)
+        Me.Button24.Location = New System.Drawing.Point(592, 8)
         Me.Button24.Name = "Button24"
-        Me.Button24.Size = New System.Drawing.Size(143, 25)
+        Me.Button24.Size = New System.Drawing.Size(160, 25)
         Me.Button24.TabIndex = 3
         Me.Button24.Text = "Pasar a laboratorio"
         Me.Button24.UseVisualStyleBackColor = True
@@ -5717,7 +5715,7 @@ Partial Class Isometrico
         Me.Label153.AutoSize = True
         Me.Label153.Location = New System.Drawing.Point(8, 8)
         Me.Label153.Name = "Label153"
-        Me.Label153.Size = New System.Drawing.Size(129, 13)
+        Me.Label153.Size = New System.Drawing.Size(146, 13)
         Me.Label153.TabIndex = 0
         Me.Label153.Text = "Desglose Isometrico"
         '
@@ -5832,7 +5830,7 @@ Partial Class Isometrico
         Me.TabPage8.AutoScroll = True
         Me.TabPage8.Name = "TabPage8"
         Me.TabPage8.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage8.Size = New System.Drawing.Size(1532, 444)
+        Me.TabPage8.Size = New System.Drawing.Size(1488, 444)
         Me.TabPage8.TabIndex = 1
         Me.TabPage8.Text = "Resultados"
         Me.TabPage8.UseVisualStyleBackColor = True
@@ -5840,25 +5838,25 @@ Partial Class Isometrico
         'Label36
         '
         Me.Label36.AutoSize = True
-        Me.Label36.Location = New System.Drawing.Point(382, 8)
+        Me.Label36.Location = New System.Drawing.Point(401, 8)
         Me.Label36.Name = "Label36"
-        Me.Label36.Size = New System.Drawing.Size(103, 13)
+        Me.Label36.Size = New System.Drawing.Size(117, 13)
         Me.Label36.TabIndex = 3
         Me.Label36.Text = "Informe destino"
         '
         'ComboBox65
         '
         Me.ComboBox65.FormattingEnabled = True
-        Me.ComboBox65.Location = New System.Drawing.Point(501, 8)
+        Me.ComboBox65.Location = New System.Drawing.Point(534, 8)
         Me.ComboBox65.Name = "ComboBox65"
         Me.ComboBox65.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox65.TabIndex = 4
         '
         'Button25
         '
-        Me.Button25.Location = New System.Drawing.Point(687, 8)
+        Me.Button25.Location = New System.Drawing.Point(720, 8)
         Me.Button25.Name = "Button25"
-        Me.Button25.Size = New System.Drawing.Size(117, 25)
+        Me.Button25.Size = New System.Drawing.Size(131, 25)
         Me.Button25.TabIndex = 5
         Me.Button25.Text = "Mover a informe"
         Me.Button25.UseVisualStyleBackColor = True
@@ -5868,14 +5866,14 @@ Partial Class Isometrico
         Me.Label28.AutoSize = True
         Me.Label28.Location = New System.Drawing.Point(8, 8)
         Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(45, 13)
+        Me.Label28.Size = New System.Drawing.Size(51, 13)
         Me.Label28.TabIndex = 0
         Me.Label28.Text = "Remesa"
         '
         'ComboBox64
         '
         Me.ComboBox64.FormattingEnabled = True
-        Me.ComboBox64.Location = New System.Drawing.Point(69, 8)
+        Me.ComboBox64.Location = New System.Drawing.Point(75, 8)
         Me.ComboBox64.Name = "ComboBox64"
         Me.ComboBox64.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox64.TabIndex = 1
@@ -5883,7 +5881,7 @@ Partial Class Isometrico
         'Label165
         '
         Me.Label165.AutoSize = True
-        Me.Label165.Location = New System.Drawing.Point(112, 41)
+        Me.Label165.Location = New System.Drawing.Point(205, 41)
         Me.Label165.Name = "Label165"
         Me.Label165.Size = New System.Drawing.Size(10, 13)
         Me.Label165.TabIndex = 14
@@ -5892,7 +5890,7 @@ Partial Class Isometrico
         'Label164
         '
         Me.Label164.AutoSize = True
-        Me.Label164.Location = New System.Drawing.Point(86, 41)
+        Me.Label164.Location = New System.Drawing.Point(179, 41)
         Me.Label164.Name = "Label164"
         Me.Label164.Size = New System.Drawing.Size(10, 13)
         Me.Label164.TabIndex = 13
@@ -5901,7 +5899,7 @@ Partial Class Isometrico
         'Label163
         '
         Me.Label163.AutoSize = True
-        Me.Label163.Location = New System.Drawing.Point(60, 41)
+        Me.Label163.Location = New System.Drawing.Point(153, 41)
         Me.Label163.Name = "Label163"
         Me.Label163.Size = New System.Drawing.Size(10, 13)
         Me.Label163.TabIndex = 12
@@ -5910,9 +5908,9 @@ Partial Class Isometrico
         'Label159
         '
         Me.Label159.AutoSize = True
-        Me.Label159.Location = New System.Drawing.Point(1145, 8)
+        Me.Label159.Location = New System.Drawing.Point(8, 41)
         Me.Label159.Name = "Label159"
-        Me.Label159.Size = New System.Drawing.Size(45, 13)
+        Me.Label159.Size = New System.Drawing.Size(51, 13)
         Me.Label159.TabIndex = 8
         Me.Label159.Text = "Todo A"
         '
@@ -5928,7 +5926,7 @@ Partial Class Isometrico
         'Label162
         '
         Me.Label162.AutoSize = True
-        Me.Label162.Location = New System.Drawing.Point(34, 41)
+        Me.Label162.Location = New System.Drawing.Point(127, 41)
         Me.Label162.Name = "Label162"
         Me.Label162.Size = New System.Drawing.Size(10, 13)
         Me.Label162.TabIndex = 11
@@ -5937,7 +5935,7 @@ Partial Class Isometrico
         'Label161
         '
         Me.Label161.AutoSize = True
-        Me.Label161.Location = New System.Drawing.Point(8, 41)
+        Me.Label161.Location = New System.Drawing.Point(101, 41)
         Me.Label161.Name = "Label161"
         Me.Label161.Size = New System.Drawing.Size(10, 13)
         Me.Label161.TabIndex = 10
@@ -5946,7 +5944,7 @@ Partial Class Isometrico
         'Label158
         '
         Me.Label158.AutoSize = True
-        Me.Label158.Location = New System.Drawing.Point(1206, 8)
+        Me.Label158.Location = New System.Drawing.Point(75, 41)
         Me.Label158.Name = "Label158"
         Me.Label158.Size = New System.Drawing.Size(10, 13)
         Me.Label158.TabIndex = 9
@@ -5954,18 +5952,18 @@ Partial Class Isometrico
         '
         'Button26
         '
-        Me.Button26.Location = New System.Drawing.Point(255, 8)
+        Me.Button26.Location = New System.Drawing.Point(261, 8)
         Me.Button26.Name = "Button26"
-        Me.Button26.Size = New System.Drawing.Size(111, 25)
+        Me.Button26.Size = New System.Drawing.Size(124, 25)
         Me.Button26.TabIndex = 2
         Me.Button26.Text = "Mover a remesa"
         Me.Button26.UseVisualStyleBackColor = True
         '
         'Button28
         '
-        Me.Button28.Location = New System.Drawing.Point(820, 8)
+        Me.Button28.Location = New System.Drawing.Point(867, 8)
         Me.Button28.Name = "Button28"
-        Me.Button28.Size = New System.Drawing.Size(143, 25)
+        Me.Button28.Size = New System.Drawing.Size(160, 25)
         Me.Button28.TabIndex = 6
         Me.Button28.Text = "Guardar rechazos RX"
         Me.Button28.UseVisualStyleBackColor = True
@@ -5974,7 +5972,7 @@ Partial Class Isometrico
         '
         Me.GroupBox6.Controls.Add(Me.RadioButton5)
         Me.GroupBox6.Controls.Add(Me.RadioButton6)
-        Me.GroupBox6.Location = New System.Drawing.Point(333, 41)
+        Me.GroupBox6.Location = New System.Drawing.Point(643, 41)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(500, 45)
         Me.GroupBox6.TabIndex = 14
@@ -5982,9 +5980,9 @@ Partial Class Isometrico
         '
         'RadioButton6
         '
-        Me.RadioButton6.Location = New System.Drawing.Point(58, 20)
+        Me.RadioButton6.Location = New System.Drawing.Point(61, 20)
         Me.RadioButton6.Name = "RadioButton6"
-        Me.RadioButton6.Size = New System.Drawing.Size(47, 17)
+        Me.RadioButton6.Size = New System.Drawing.Size(51, 17)
         Me.RadioButton6.TabIndex = 1
         Me.RadioButton6.Text = "N/A"
         Me.RadioButton6.UseVisualStyleBackColor = True
@@ -5994,7 +5992,7 @@ Partial Class Isometrico
         '
         Me.RadioButton5.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton5.Name = "RadioButton5"
-        Me.RadioButton5.Size = New System.Drawing.Size(34, 17)
+        Me.RadioButton5.Size = New System.Drawing.Size(37, 17)
         Me.RadioButton5.TabIndex = 0
         Me.RadioButton5.Text = "A"
         Me.RadioButton5.UseVisualStyleBackColor = True
@@ -6033,16 +6031,16 @@ Partial Class Isometrico
         'Label33
         '
         Me.Label33.AutoSize = True
-        Me.Label33.Location = New System.Drawing.Point(8, 97)
+        Me.Label33.Location = New System.Drawing.Point(443, 97)
         Me.Label33.Name = "Label33"
-        Me.Label33.Size = New System.Drawing.Size(110, 13)
+        Me.Label33.Size = New System.Drawing.Size(124, 13)
         Me.Label33.TabIndex = 20
         Me.Label33.Text = "Circuito destino"
         '
         'ComboBox38
         '
         Me.ComboBox38.FormattingEnabled = True
-        Me.ComboBox38.Location = New System.Drawing.Point(124, 94)
+        Me.ComboBox38.Location = New System.Drawing.Point(573, 94)
         Me.ComboBox38.Name = "ComboBox38"
         Me.ComboBox38.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox38.TabIndex = 21
@@ -6084,9 +6082,9 @@ Partial Class Isometrico
         '
         'Button4
         '
-        Me.Button4.Location = New System.Drawing.Point(554, 114)
+        Me.Button4.Location = New System.Drawing.Point(610, 114)
         Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(111, 25)
+        Me.Button4.Size = New System.Drawing.Size(124, 25)
         Me.Button4.TabIndex = 8
         Me.Button4.Text = "Desmarcar todo"
         Me.Button4.UseVisualStyleBackColor = True
@@ -6094,10 +6092,10 @@ Partial Class Isometrico
         'TabPage10
         '
         Me.TabPage10.Controls.Add(Me.Label40)
-        Me.TabPage10.Controls.Add(Me.RichTextBox1)
         Me.TabPage10.Controls.Add(Me.Label47)
-        Me.TabPage10.Controls.Add(Me.RichTextBox2)
         Me.TabPage10.Controls.Add(Me.Label48)
+        Me.TabPage10.Controls.Add(Me.RichTextBox1)
+        Me.TabPage10.Controls.Add(Me.RichTextBox2)
         Me.TabPage10.Controls.Add(Me.RichTextBox3)
         Me.TabPage10.Controls.Add(Me.RichTextBox4)
         Me.TabPage10.Controls.Add(Me.RichTextBox5)
@@ -6114,7 +6112,7 @@ Partial Class Isometrico
         Me.TabPage10.AutoScroll = True
         Me.TabPage10.Name = "TabPage10"
         Me.TabPage10.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage10.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage10.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage10.TabIndex = 7
         Me.TabPage10.Text = "Historial de ensayos"
         Me.TabPage10.UseVisualStyleBackColor = True
@@ -6124,118 +6122,118 @@ Partial Class Isometrico
         '
         'RichTextBox1
         '
-        Me.RichTextBox1.Location = New System.Drawing.Point(153, 8)
+        Me.RichTextBox1.Location = New System.Drawing.Point(558, 8)
         Me.RichTextBox1.Name = "RichTextBox1"
         Me.RichTextBox1.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox1.TabIndex = 1
+        Me.RichTextBox1.TabIndex = 3
         '
         'RichTextBox12
         '
-        Me.RichTextBox12.Location = New System.Drawing.Point(8, 114)
+        Me.RichTextBox12.Location = New System.Drawing.Point(244, 114)
         Me.RichTextBox12.Name = "RichTextBox12"
         Me.RichTextBox12.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox12.TabIndex = 14
         '
         'RichTextBox11
         '
-        Me.RichTextBox11.Location = New System.Drawing.Point(1188, 61)
+        Me.RichTextBox11.Location = New System.Drawing.Point(8, 114)
         Me.RichTextBox11.Name = "RichTextBox11"
         Me.RichTextBox11.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox11.TabIndex = 13
         '
         'RichTextBox10
         '
-        Me.RichTextBox10.Location = New System.Drawing.Point(952, 61)
+        Me.RichTextBox10.Location = New System.Drawing.Point(1188, 61)
         Me.RichTextBox10.Name = "RichTextBox10"
         Me.RichTextBox10.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox10.TabIndex = 12
         '
         'RichTextBox9
         '
-        Me.RichTextBox9.Location = New System.Drawing.Point(716, 61)
+        Me.RichTextBox9.Location = New System.Drawing.Point(952, 61)
         Me.RichTextBox9.Name = "RichTextBox9"
         Me.RichTextBox9.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox9.TabIndex = 11
         '
         'RichTextBox8
         '
-        Me.RichTextBox8.Location = New System.Drawing.Point(480, 61)
+        Me.RichTextBox8.Location = New System.Drawing.Point(716, 61)
         Me.RichTextBox8.Name = "RichTextBox8"
         Me.RichTextBox8.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox8.TabIndex = 10
         '
         'RichTextBox7
         '
-        Me.RichTextBox7.Location = New System.Drawing.Point(244, 61)
+        Me.RichTextBox7.Location = New System.Drawing.Point(480, 61)
         Me.RichTextBox7.Name = "RichTextBox7"
         Me.RichTextBox7.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox7.TabIndex = 9
         '
         'RichTextBox6
         '
-        Me.RichTextBox6.Location = New System.Drawing.Point(8, 61)
+        Me.RichTextBox6.Location = New System.Drawing.Point(244, 61)
         Me.RichTextBox6.Name = "RichTextBox6"
         Me.RichTextBox6.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox6.TabIndex = 8
         '
         'RichTextBox5
         '
-        Me.RichTextBox5.Location = New System.Drawing.Point(1149, 8)
+        Me.RichTextBox5.Location = New System.Drawing.Point(8, 61)
         Me.RichTextBox5.Name = "RichTextBox5"
         Me.RichTextBox5.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox5.TabIndex = 7
         '
         'RichTextBox4
         '
-        Me.RichTextBox4.Location = New System.Drawing.Point(913, 8)
+        Me.RichTextBox4.Location = New System.Drawing.Point(1266, 8)
         Me.RichTextBox4.Name = "RichTextBox4"
         Me.RichTextBox4.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox4.TabIndex = 6
         '
         'RichTextBox3
         '
-        Me.RichTextBox3.Location = New System.Drawing.Point(677, 8)
+        Me.RichTextBox3.Location = New System.Drawing.Point(1030, 8)
         Me.RichTextBox3.Name = "RichTextBox3"
         Me.RichTextBox3.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox3.TabIndex = 5
         '
         'RichTextBox2
         '
-        Me.RichTextBox2.Location = New System.Drawing.Point(415, 8)
+        Me.RichTextBox2.Location = New System.Drawing.Point(794, 8)
         Me.RichTextBox2.Name = "RichTextBox2"
         Me.RichTextBox2.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox2.TabIndex = 3
+        Me.RichTextBox2.TabIndex = 4
         '
         'Label40
         '
         Me.Label40.AutoSize = True
         Me.Label40.Location = New System.Drawing.Point(8, 8)
         Me.Label40.Name = "Label40"
-        Me.Label40.Size = New System.Drawing.Size(129, 13)
+        Me.Label40.Size = New System.Drawing.Size(482, 13)
         Me.Label40.TabIndex = 0
-        Me.Label40.Text = "Ensayos de la unión"
+        Me.Label40.Text = "Remesa e informe de cada ensayo de la unión (por orden de ensayo)"
         '
         'Label47
         '
         Me.Label47.AutoSize = True
-        Me.Label47.Location = New System.Drawing.Point(389, 8)
+        Me.Label47.Location = New System.Drawing.Point(506, 8)
         Me.Label47.Name = "Label47"
         Me.Label47.Size = New System.Drawing.Size(10, 13)
-        Me.Label47.TabIndex = 2
+        Me.Label47.TabIndex = 1
         Me.Label47.Text = ""
         '
         'Label48
         '
         Me.Label48.AutoSize = True
-        Me.Label48.Location = New System.Drawing.Point(651, 8)
+        Me.Label48.Location = New System.Drawing.Point(532, 8)
         Me.Label48.Name = "Label48"
         Me.Label48.Size = New System.Drawing.Size(10, 13)
-        Me.Label48.TabIndex = 4
+        Me.Label48.TabIndex = 2
         Me.Label48.Text = ""
         '
         'Button7
         '
-        Me.Button7.Location = New System.Drawing.Point(244, 114)
+        Me.Button7.Location = New System.Drawing.Point(480, 114)
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(90, 25)
         Me.Button7.TabIndex = 15
@@ -6249,7 +6247,7 @@ Partial Class Isometrico
         Me.TabPage11.AutoScroll = True
         Me.TabPage11.Name = "TabPage11"
         Me.TabPage11.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage11.Size = New System.Drawing.Size(1532, 224)
+        Me.TabPage11.Size = New System.Drawing.Size(1488, 174)
         Me.TabPage11.TabIndex = 1
         Me.TabPage11.Text = "Informes"
         Me.TabPage11.UseVisualStyleBackColor = True
@@ -6261,7 +6259,7 @@ Partial Class Isometrico
         Me.GroupBox7.Controls.Add(Me.Button29)
         Me.GroupBox7.Controls.Add(Me.Button32)
         Me.GroupBox7.Controls.Add(Me.Button38)
-        Me.GroupBox7.Location = New System.Drawing.Point(8, 135)
+        Me.GroupBox7.Location = New System.Drawing.Point(8, 131)
         Me.GroupBox7.Name = "GroupBox7"
         Me.GroupBox7.Size = New System.Drawing.Size(520, 171)
         Me.GroupBox7.TabIndex = 1
@@ -6276,18 +6274,18 @@ Partial Class Isometrico
         '
         'Button32
         '
-        Me.Button32.Location = New System.Drawing.Point(220, 138)
+        Me.Button32.Location = New System.Drawing.Point(230, 138)
         Me.Button32.Name = "Button32"
-        Me.Button32.Size = New System.Drawing.Size(90, 25)
+        Me.Button32.Size = New System.Drawing.Size(95, 25)
         Me.Button32.TabIndex = 3
         Me.Button32.Text = "Subir PDFs"
         Me.Button32.UseVisualStyleBackColor = True
         '
         'Button29
         '
-        Me.Button29.Location = New System.Drawing.Point(114, 138)
+        Me.Button29.Location = New System.Drawing.Point(119, 138)
         Me.Button29.Name = "Button29"
-        Me.Button29.Size = New System.Drawing.Size(90, 25)
+        Me.Button29.Size = New System.Drawing.Size(95, 25)
         Me.Button29.TabIndex = 2
         Me.Button29.Text = "Quitar PDF"
         Me.Button29.UseVisualStyleBackColor = True
@@ -6296,7 +6294,7 @@ Partial Class Isometrico
         '
         Me.Button15.Location = New System.Drawing.Point(8, 138)
         Me.Button15.Name = "Button15"
-        Me.Button15.Size = New System.Drawing.Size(90, 25)
+        Me.Button15.Size = New System.Drawing.Size(95, 25)
         Me.Button15.TabIndex = 1
         Me.Button15.Text = "Añadir PDF"
         Me.Button15.UseVisualStyleBackColor = True
@@ -6308,9 +6306,9 @@ Partial Class Isometrico
         '
         'Button34
         '
-        Me.Button34.Location = New System.Drawing.Point(979, 8)
+        Me.Button34.Location = New System.Drawing.Point(1043, 8)
         Me.Button34.Name = "Button34"
-        Me.Button34.Size = New System.Drawing.Size(150, 25)
+        Me.Button34.Size = New System.Drawing.Size(168, 25)
         Me.Button34.TabIndex = 7
         Me.Button34.Text = "Ver todas las líneas"
         Me.Button34.UseVisualStyleBackColor = True
@@ -6319,7 +6317,7 @@ Partial Class Isometrico
         '
         Me.RadioButton7.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton7.Name = "RadioButton7"
-        Me.RadioButton7.Size = New System.Drawing.Size(41, 17)
+        Me.RadioButton7.Size = New System.Drawing.Size(44, 17)
         Me.RadioButton7.TabIndex = 0
         Me.RadioButton7.Text = "FW"
         Me.RadioButton7.UseVisualStyleBackColor = True
@@ -6327,9 +6325,9 @@ Partial Class Isometrico
         '
         'RadioButton8
         '
-        Me.RadioButton8.Location = New System.Drawing.Point(65, 20)
+        Me.RadioButton8.Location = New System.Drawing.Point(68, 20)
         Me.RadioButton8.Name = "RadioButton8"
-        Me.RadioButton8.Size = New System.Drawing.Size(41, 17)
+        Me.RadioButton8.Size = New System.Drawing.Size(44, 17)
         Me.RadioButton8.TabIndex = 1
         Me.RadioButton8.Text = "WS"
         Me.RadioButton8.UseVisualStyleBackColor = True
@@ -6337,9 +6335,9 @@ Partial Class Isometrico
         '
         'RadioButton9
         '
-        Me.RadioButton9.Location = New System.Drawing.Point(122, 20)
+        Me.RadioButton9.Location = New System.Drawing.Point(128, 20)
         Me.RadioButton9.Name = "RadioButton9"
-        Me.RadioButton9.Size = New System.Drawing.Size(41, 17)
+        Me.RadioButton9.Size = New System.Drawing.Size(44, 17)
         Me.RadioButton9.TabIndex = 2
         Me.RadioButton9.Text = "GW"
         Me.RadioButton9.UseVisualStyleBackColor = True
@@ -6350,7 +6348,7 @@ Partial Class Isometrico
         Me.GroupBox10.Controls.Add(Me.RadioButton7)
         Me.GroupBox10.Controls.Add(Me.RadioButton8)
         Me.GroupBox10.Controls.Add(Me.RadioButton9)
-        Me.GroupBox10.Location = New System.Drawing.Point(153, 8)
+        Me.GroupBox10.Location = New System.Drawing.Point(170, 8)
         Me.GroupBox10.Name = "GroupBox10"
         Me.GroupBox10.Size = New System.Drawing.Size(300, 45)
         Me.GroupBox10.TabIndex = 1
@@ -6358,9 +6356,9 @@ Partial Class Isometrico
         '
         'CheckBox39
         '
-        Me.CheckBox39.Location = New System.Drawing.Point(1014, 94)
+        Me.CheckBox39.Location = New System.Drawing.Point(8, 127)
         Me.CheckBox39.Name = "CheckBox39"
-        Me.CheckBox39.Size = New System.Drawing.Size(60, 17)
+        Me.CheckBox39.Size = New System.Drawing.Size(66, 17)
         Me.CheckBox39.TabIndex = 27
         Me.CheckBox39.Text = "Todos"
         Me.CheckBox39.UseVisualStyleBackColor = True
@@ -6369,16 +6367,16 @@ Partial Class Isometrico
         'Label66
         '
         Me.Label66.AutoSize = True
-        Me.Label66.Location = New System.Drawing.Point(310, 97)
+        Me.Label66.Location = New System.Drawing.Point(759, 97)
         Me.Label66.Name = "Label66"
-        Me.Label66.Size = New System.Drawing.Size(90, 13)
+        Me.Label66.Size = New System.Drawing.Size(102, 13)
         Me.Label66.TabIndex = 22
         Me.Label66.Text = "Subcircuito 1"
         '
         'ComboBox24
         '
         Me.ComboBox24.FormattingEnabled = True
-        Me.ComboBox24.Location = New System.Drawing.Point(406, 94)
+        Me.ComboBox24.Location = New System.Drawing.Point(867, 94)
         Me.ComboBox24.Name = "ComboBox24"
         Me.ComboBox24.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox24.TabIndex = 23
@@ -6386,16 +6384,16 @@ Partial Class Isometrico
         'Label87
         '
         Me.Label87.AutoSize = True
-        Me.Label87.Location = New System.Drawing.Point(592, 97)
+        Me.Label87.Location = New System.Drawing.Point(1053, 97)
         Me.Label87.Name = "Label87"
-        Me.Label87.Size = New System.Drawing.Size(90, 13)
+        Me.Label87.Size = New System.Drawing.Size(102, 13)
         Me.Label87.TabIndex = 24
         Me.Label87.Text = "Subcircuito 2"
         '
         'ComboBox25
         '
         Me.ComboBox25.FormattingEnabled = True
-        Me.ComboBox25.Location = New System.Drawing.Point(688, 94)
+        Me.ComboBox25.Location = New System.Drawing.Point(1161, 94)
         Me.ComboBox25.Name = "ComboBox25"
         Me.ComboBox25.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox25.TabIndex = 25
@@ -6403,154 +6401,154 @@ Partial Class Isometrico
         'GroupBox17
         '
         Me.GroupBox17.Controls.Add(Me.Label88)
-        Me.GroupBox17.Controls.Add(Me.RichTextBox13)
-        Me.GroupBox17.Controls.Add(Me.Label89)
-        Me.GroupBox17.Controls.Add(Me.RichTextBox14)
-        Me.GroupBox17.Controls.Add(Me.Label111)
-        Me.GroupBox17.Controls.Add(Me.RichTextBox23)
-        Me.GroupBox17.Controls.Add(Me.Label112)
         Me.GroupBox17.Controls.Add(Me.RichTextBox24)
+        Me.GroupBox17.Controls.Add(Me.Label89)
+        Me.GroupBox17.Controls.Add(Me.RichTextBox23)
+        Me.GroupBox17.Controls.Add(Me.Label111)
+        Me.GroupBox17.Controls.Add(Me.RichTextBox14)
+        Me.GroupBox17.Controls.Add(Me.Label112)
+        Me.GroupBox17.Controls.Add(Me.RichTextBox13)
         Me.GroupBox17.Controls.Add(Me.Label90)
-        Me.GroupBox17.Controls.Add(Me.RichTextBox15)
-        Me.GroupBox17.Controls.Add(Me.Label91)
-        Me.GroupBox17.Controls.Add(Me.RichTextBox16)
-        Me.GroupBox17.Controls.Add(Me.Label92)
-        Me.GroupBox17.Controls.Add(Me.RichTextBox17)
-        Me.GroupBox17.Controls.Add(Me.Label93)
         Me.GroupBox17.Controls.Add(Me.RichTextBox18)
+        Me.GroupBox17.Controls.Add(Me.Label91)
+        Me.GroupBox17.Controls.Add(Me.RichTextBox17)
+        Me.GroupBox17.Controls.Add(Me.Label92)
+        Me.GroupBox17.Controls.Add(Me.RichTextBox16)
+        Me.GroupBox17.Controls.Add(Me.Label93)
+        Me.GroupBox17.Controls.Add(Me.RichTextBox15)
         Me.GroupBox17.Location = New System.Drawing.Point(8, 98)
         Me.GroupBox17.Name = "GroupBox17"
-        Me.GroupBox17.Size = New System.Drawing.Size(1530, 126)
+        Me.GroupBox17.Size = New System.Drawing.Size(1490, 126)
         Me.GroupBox17.TabIndex = 3
         Me.GroupBox17.Text = "Datos de la unión"
         '
         'RichTextBox13
         '
-        Me.RichTextBox13.Location = New System.Drawing.Point(34, 20)
+        Me.RichTextBox13.Location = New System.Drawing.Point(1047, 20)
         Me.RichTextBox13.Name = "RichTextBox13"
         Me.RichTextBox13.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox13.TabIndex = 1
+        Me.RichTextBox13.TabIndex = 7
         '
         'RichTextBox14
         '
-        Me.RichTextBox14.Location = New System.Drawing.Point(296, 20)
+        Me.RichTextBox14.Location = New System.Drawing.Point(703, 20)
         Me.RichTextBox14.Name = "RichTextBox14"
         Me.RichTextBox14.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox14.TabIndex = 3
+        Me.RichTextBox14.TabIndex = 5
         '
         'Label88
         '
         Me.Label88.AutoSize = True
-        Me.Label88.Location = New System.Drawing.Point(8, 20)
+        Me.Label88.Location = New System.Drawing.Point(8, 23)
         Me.Label88.Name = "Label88"
-        Me.Label88.Size = New System.Drawing.Size(10, 13)
+        Me.Label88.Size = New System.Drawing.Size(51, 13)
         Me.Label88.TabIndex = 0
-        Me.Label88.Text = ""
+        Me.Label88.Text = "Armado"
         '
         'Label89
         '
         Me.Label89.AutoSize = True
-        Me.Label89.Location = New System.Drawing.Point(270, 20)
+        Me.Label89.Location = New System.Drawing.Point(301, 23)
         Me.Label89.Name = "Label89"
-        Me.Label89.Size = New System.Drawing.Size(10, 13)
+        Me.Label89.Size = New System.Drawing.Size(95, 13)
         Me.Label89.TabIndex = 2
-        Me.Label89.Text = ""
+        Me.Label89.Text = "Fecha armado"
         '
         'RichTextBox23
         '
-        Me.RichTextBox23.Location = New System.Drawing.Point(558, 20)
+        Me.RichTextBox23.Location = New System.Drawing.Point(402, 20)
         Me.RichTextBox23.Name = "RichTextBox23"
         Me.RichTextBox23.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox23.TabIndex = 5
+        Me.RichTextBox23.TabIndex = 3
         '
         'RichTextBox24
         '
-        Me.RichTextBox24.Location = New System.Drawing.Point(820, 20)
+        Me.RichTextBox24.Location = New System.Drawing.Point(65, 20)
         Me.RichTextBox24.Name = "RichTextBox24"
         Me.RichTextBox24.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox24.TabIndex = 7
+        Me.RichTextBox24.TabIndex = 1
         '
         'Label111
         '
         Me.Label111.AutoSize = True
-        Me.Label111.Location = New System.Drawing.Point(532, 20)
+        Me.Label111.Location = New System.Drawing.Point(638, 23)
         Me.Label111.Name = "Label111"
-        Me.Label111.Size = New System.Drawing.Size(10, 13)
+        Me.Label111.Size = New System.Drawing.Size(59, 13)
         Me.Label111.TabIndex = 4
-        Me.Label111.Text = ""
+        Me.Label111.Text = "Soldado"
         '
         'Label112
         '
         Me.Label112.AutoSize = True
-        Me.Label112.Location = New System.Drawing.Point(794, 20)
+        Me.Label112.Location = New System.Drawing.Point(939, 23)
         Me.Label112.Name = "Label112"
-        Me.Label112.Size = New System.Drawing.Size(10, 13)
+        Me.Label112.Size = New System.Drawing.Size(102, 13)
         Me.Label112.TabIndex = 6
-        Me.Label112.Text = ""
+        Me.Label112.Text = "Fecha soldado"
         '
         'RichTextBox15
         '
-        Me.RichTextBox15.Location = New System.Drawing.Point(1082, 20)
+        Me.RichTextBox15.Location = New System.Drawing.Point(1018, 73)
         Me.RichTextBox15.Name = "RichTextBox15"
         Me.RichTextBox15.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox15.TabIndex = 9
+        Me.RichTextBox15.TabIndex = 15
         '
         'RichTextBox16
         '
-        Me.RichTextBox16.Location = New System.Drawing.Point(8, 73)
+        Me.RichTextBox16.Location = New System.Drawing.Point(747, 73)
         Me.RichTextBox16.Name = "RichTextBox16"
         Me.RichTextBox16.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox16.TabIndex = 11
+        Me.RichTextBox16.TabIndex = 13
         '
         'Label90
         '
         Me.Label90.AutoSize = True
-        Me.Label90.Location = New System.Drawing.Point(1056, 20)
+        Me.Label90.Location = New System.Drawing.Point(8, 76)
         Me.Label90.Name = "Label90"
-        Me.Label90.Size = New System.Drawing.Size(10, 13)
+        Me.Label90.Size = New System.Drawing.Size(66, 13)
         Me.Label90.TabIndex = 8
-        Me.Label90.Text = ""
+        Me.Label90.Text = "Colada 1"
         '
         'Label91
         '
         Me.Label91.AutoSize = True
-        Me.Label91.Location = New System.Drawing.Point(1318, 20)
+        Me.Label91.Location = New System.Drawing.Point(316, 76)
         Me.Label91.Name = "Label91"
-        Me.Label91.Size = New System.Drawing.Size(10, 13)
+        Me.Label91.Size = New System.Drawing.Size(66, 13)
         Me.Label91.TabIndex = 10
-        Me.Label91.Text = ""
+        Me.Label91.Text = "Colada 2"
         '
         'RichTextBox17
         '
-        Me.RichTextBox17.Location = New System.Drawing.Point(270, 73)
+        Me.RichTextBox17.Location = New System.Drawing.Point(388, 73)
         Me.RichTextBox17.Name = "RichTextBox17"
         Me.RichTextBox17.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox17.TabIndex = 13
+        Me.RichTextBox17.TabIndex = 11
         '
         'RichTextBox18
         '
-        Me.RichTextBox18.Location = New System.Drawing.Point(532, 73)
+        Me.RichTextBox18.Location = New System.Drawing.Point(80, 73)
         Me.RichTextBox18.Name = "RichTextBox18"
         Me.RichTextBox18.Size = New System.Drawing.Size(220, 45)
-        Me.RichTextBox18.TabIndex = 15
+        Me.RichTextBox18.TabIndex = 9
         '
         'Label92
         '
         Me.Label92.AutoSize = True
-        Me.Label92.Location = New System.Drawing.Point(244, 73)
+        Me.Label92.Location = New System.Drawing.Point(624, 76)
         Me.Label92.Name = "Label92"
-        Me.Label92.Size = New System.Drawing.Size(10, 13)
+        Me.Label92.Size = New System.Drawing.Size(117, 13)
         Me.Label92.TabIndex = 12
-        Me.Label92.Text = ""
+        Me.Label92.Text = "Material aporte"
         '
         'Label93
         '
         Me.Label93.AutoSize = True
-        Me.Label93.Location = New System.Drawing.Point(506, 73)
+        Me.Label93.Location = New System.Drawing.Point(983, 76)
         Me.Label93.Name = "Label93"
-        Me.Label93.Size = New System.Drawing.Size(10, 13)
+        Me.Label93.Size = New System.Drawing.Size(29, 13)
         Me.Label93.TabIndex = 14
-        Me.Label93.Text = ""
+        Me.Label93.Text = "WPS"
         '
         'BackgroundWorker2
         '
@@ -6561,28 +6559,28 @@ Partial Class Isometrico
         Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel5.Location = New System.Drawing.Point(8, 551)
         Me.Panel5.Name = "Panel5"
-        Me.Panel5.Size = New System.Drawing.Size(1530, 380)
+        Me.Panel5.Size = New System.Drawing.Size(1490, 380)
         Me.Panel5.TabIndex = 6
         '
         'Button35
         '
-        Me.Button35.Location = New System.Drawing.Point(414, 114)
+        Me.Button35.Location = New System.Drawing.Point(456, 114)
         Me.Button35.Name = "Button35"
-        Me.Button35.Size = New System.Drawing.Size(124, 25)
+        Me.Button35.Size = New System.Drawing.Size(138, 25)
         Me.Button35.TabIndex = 7
         Me.Button35.Text = "Desmarcar a mano"
         Me.Button35.UseVisualStyleBackColor = True
         '
         'Panel6
         '
-        Me.Panel6.Location = New System.Drawing.Point(350, 114)
+        Me.Panel6.Location = New System.Drawing.Point(586, 114)
         Me.Panel6.Name = "Panel6"
         Me.Panel6.Size = New System.Drawing.Size(60, 25)
         Me.Panel6.TabIndex = 16
         '
         'Panel7
         '
-        Me.Panel7.Location = New System.Drawing.Point(426, 114)
+        Me.Panel7.Location = New System.Drawing.Point(662, 114)
         Me.Panel7.Name = "Panel7"
         Me.Panel7.Size = New System.Drawing.Size(60, 25)
         Me.Panel7.TabIndex = 17
@@ -6602,9 +6600,9 @@ Partial Class Isometrico
         '
         'RB_general
         '
-        Me.RB_general.Location = New System.Drawing.Point(366, 20)
+        Me.RB_general.Location = New System.Drawing.Point(395, 20)
         Me.RB_general.Name = "RB_general"
-        Me.RB_general.Size = New System.Drawing.Size(73, 17)
+        Me.RB_general.Size = New System.Drawing.Size(81, 17)
         Me.RB_general.TabIndex = 4
         Me.RB_general.Text = "General"
         Me.RB_general.UseVisualStyleBackColor = True
@@ -6612,44 +6610,44 @@ Partial Class Isometrico
         '
         'Button37
         '
-        Me.Button37.Location = New System.Drawing.Point(363, 127)
+        Me.Button37.Location = New System.Drawing.Point(1102, 332)
         Me.Button37.Name = "Button37"
         Me.Button37.Size = New System.Drawing.Size(90, 25)
-        Me.Button37.TabIndex = 17
+        Me.Button37.TabIndex = 18
         Me.Button37.Text = "Sin uso"
         Me.Button37.UseVisualStyleBackColor = True
         '
         'Button36
         '
-        Me.Button36.Location = New System.Drawing.Point(257, 127)
+        Me.Button36.Location = New System.Drawing.Point(996, 332)
         Me.Button36.Name = "Button36"
         Me.Button36.Size = New System.Drawing.Size(90, 25)
-        Me.Button36.TabIndex = 16
+        Me.Button36.TabIndex = 17
         Me.Button36.Text = "Sin uso"
         Me.Button36.UseVisualStyleBackColor = True
         '
         'Panel8
         '
-        Me.Panel8.Location = New System.Drawing.Point(736, 127)
+        Me.Panel8.Location = New System.Drawing.Point(8, 373)
         Me.Panel8.Name = "Panel8"
         Me.Panel8.Size = New System.Drawing.Size(60, 25)
-        Me.Panel8.TabIndex = 23
+        Me.Panel8.TabIndex = 24
         '
         'Label113
         '
         Me.Label113.AutoSize = True
-        Me.Label113.Location = New System.Drawing.Point(658, 127)
+        Me.Label113.Location = New System.Drawing.Point(1403, 332)
         Me.Label113.Name = "Label113"
         Me.Label113.Size = New System.Drawing.Size(10, 13)
-        Me.Label113.TabIndex = 20
+        Me.Label113.TabIndex = 21
         Me.Label113.Text = ""
         '
         'CheckBox5
         '
-        Me.CheckBox5.Location = New System.Drawing.Point(575, 127)
+        Me.CheckBox5.Location = New System.Drawing.Point(1314, 332)
         Me.CheckBox5.Name = "CheckBox5"
-        Me.CheckBox5.Size = New System.Drawing.Size(67, 17)
-        Me.CheckBox5.TabIndex = 19
+        Me.CheckBox5.Size = New System.Drawing.Size(73, 17)
+        Me.CheckBox5.TabIndex = 20
         Me.CheckBox5.Text = "Opción"
         Me.CheckBox5.UseVisualStyleBackColor = True
         Me.CheckBox5.AutoSize = True
@@ -6657,31 +6655,31 @@ Partial Class Isometrico
         'Label98
         '
         Me.Label98.AutoSize = True
-        Me.Label98.Location = New System.Drawing.Point(710, 127)
+        Me.Label98.Location = New System.Drawing.Point(1455, 332)
         Me.Label98.Name = "Label98"
         Me.Label98.Size = New System.Drawing.Size(10, 13)
-        Me.Label98.TabIndex = 22
+        Me.Label98.TabIndex = 23
         Me.Label98.Text = ""
         '
         'Label96
         '
         Me.Label96.AutoSize = True
-        Me.Label96.Location = New System.Drawing.Point(684, 127)
+        Me.Label96.Location = New System.Drawing.Point(1429, 332)
         Me.Label96.Name = "Label96"
         Me.Label96.Size = New System.Drawing.Size(10, 13)
-        Me.Label96.TabIndex = 21
+        Me.Label96.TabIndex = 22
         Me.Label96.Text = ""
         '
         'MonthCalendar2
         '
-        Me.MonthCalendar2.Location = New System.Drawing.Point(1046, 553)
+        Me.MonthCalendar2.Location = New System.Drawing.Point(1046, 541)
         Me.MonthCalendar2.Name = "MonthCalendar2"
         Me.MonthCalendar2.Size = New System.Drawing.Size(230, 165)
         Me.MonthCalendar2.TabIndex = 31
         '
         'MonthCalendar1
         '
-        Me.MonthCalendar1.Location = New System.Drawing.Point(800, 553)
+        Me.MonthCalendar1.Location = New System.Drawing.Point(800, 541)
         Me.MonthCalendar1.Name = "MonthCalendar1"
         Me.MonthCalendar1.Size = New System.Drawing.Size(230, 165)
         Me.MonthCalendar1.TabIndex = 30
@@ -6690,17 +6688,17 @@ Partial Class Isometrico
         '
         Me.GroupBox9.Controls.Add(Me.RadioButton14)
         Me.GroupBox9.Controls.Add(Me.RadioButton15)
-        Me.GroupBox9.Location = New System.Drawing.Point(974, 8)
+        Me.GroupBox9.Location = New System.Drawing.Point(8, 266)
         Me.GroupBox9.Name = "GroupBox9"
         Me.GroupBox9.Size = New System.Drawing.Size(500, 45)
-        Me.GroupBox9.TabIndex = 3
+        Me.GroupBox9.TabIndex = 4
         Me.GroupBox9.Text = "Opciones"
         '
         'RadioButton14
         '
         Me.RadioButton14.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton14.Name = "RadioButton14"
-        Me.RadioButton14.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton14.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton14.TabIndex = 0
         Me.RadioButton14.Text = "Opción"
         Me.RadioButton14.UseVisualStyleBackColor = True
@@ -6708,9 +6706,9 @@ Partial Class Isometrico
         '
         'RadioButton15
         '
-        Me.RadioButton15.Location = New System.Drawing.Point(91, 20)
+        Me.RadioButton15.Location = New System.Drawing.Point(97, 20)
         Me.RadioButton15.Name = "RadioButton15"
-        Me.RadioButton15.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton15.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton15.TabIndex = 1
         Me.RadioButton15.Text = "Opción"
         Me.RadioButton15.UseVisualStyleBackColor = True
@@ -6719,16 +6717,16 @@ Partial Class Isometrico
         'Panel9
         '
         Me.Panel9.Controls.Add(Me.RadioButton10)
-        Me.Panel9.Location = New System.Drawing.Point(8, 61)
+        Me.Panel9.Location = New System.Drawing.Point(524, 266)
         Me.Panel9.Name = "Panel9"
         Me.Panel9.Size = New System.Drawing.Size(260, 33)
-        Me.Panel9.TabIndex = 4
+        Me.Panel9.TabIndex = 5
         '
         'RadioButton10
         '
         Me.RadioButton10.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton10.Name = "RadioButton10"
-        Me.RadioButton10.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton10.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton10.TabIndex = 0
         Me.RadioButton10.Text = "Opción"
         Me.RadioButton10.UseVisualStyleBackColor = True
@@ -6740,16 +6738,16 @@ Partial Class Isometrico
         Me.Panel10.Controls.Add(Me.RadioButton17)
         Me.Panel10.Controls.Add(Me.RadioButton12)
         Me.Panel10.Controls.Add(Me.RadioButton13)
-        Me.Panel10.Location = New System.Drawing.Point(284, 61)
+        Me.Panel10.Location = New System.Drawing.Point(800, 266)
         Me.Panel10.Name = "Panel10"
         Me.Panel10.Size = New System.Drawing.Size(260, 58)
-        Me.Panel10.TabIndex = 5
+        Me.Panel10.TabIndex = 6
         '
         'RadioButton16
         '
         Me.RadioButton16.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton16.Name = "RadioButton16"
-        Me.RadioButton16.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton16.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton16.TabIndex = 0
         Me.RadioButton16.Text = "Opción"
         Me.RadioButton16.UseVisualStyleBackColor = True
@@ -6757,9 +6755,9 @@ Partial Class Isometrico
         '
         'RadioButton17
         '
-        Me.RadioButton17.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton17.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton17.Name = "RadioButton17"
-        Me.RadioButton17.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton17.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton17.TabIndex = 1
         Me.RadioButton17.Text = "Opción"
         Me.RadioButton17.UseVisualStyleBackColor = True
@@ -6767,9 +6765,9 @@ Partial Class Isometrico
         '
         'RadioButton12
         '
-        Me.RadioButton12.Location = New System.Drawing.Point(174, 8)
+        Me.RadioButton12.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton12.Name = "RadioButton12"
-        Me.RadioButton12.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton12.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton12.TabIndex = 2
         Me.RadioButton12.Text = "Opción"
         Me.RadioButton12.UseVisualStyleBackColor = True
@@ -6777,9 +6775,9 @@ Partial Class Isometrico
         '
         'RadioButton13
         '
-        Me.RadioButton13.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton13.Location = New System.Drawing.Point(97, 33)
         Me.RadioButton13.Name = "RadioButton13"
-        Me.RadioButton13.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton13.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton13.TabIndex = 3
         Me.RadioButton13.Text = "Opción"
         Me.RadioButton13.UseVisualStyleBackColor = True
@@ -6789,7 +6787,7 @@ Partial Class Isometrico
         '
         Me.DataGridView4.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column3, Me.Column4, Me.Column5, Me.Column6, Me.Column7})
         Me.DataGridView4.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView4.Location = New System.Drawing.Point(8, 385)
+        Me.DataGridView4.Location = New System.Drawing.Point(84, 373)
         Me.DataGridView4.Name = "DataGridView4"
         Me.DataGridView4.Size = New System.Drawing.Size(500, 160)
         Me.DataGridView4.TabIndex = 25
@@ -6797,21 +6795,21 @@ Partial Class Isometrico
         'DataGridView2
         '
         Me.DataGridView2.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView2.Location = New System.Drawing.Point(812, 127)
+        Me.DataGridView2.Location = New System.Drawing.Point(985, 8)
         Me.DataGridView2.Name = "DataGridView2"
         Me.DataGridView2.Size = New System.Drawing.Size(450, 250)
-        Me.DataGridView2.TabIndex = 24
+        Me.DataGridView2.TabIndex = 3
         '
         'Chart2
         '
-        Me.Chart2.Location = New System.Drawing.Point(384, 726)
+        Me.Chart2.Location = New System.Drawing.Point(384, 714)
         Me.Chart2.Name = "Chart2"
         Me.Chart2.Size = New System.Drawing.Size(360, 220)
         Me.Chart2.TabIndex = 33
         '
         'Chart1
         '
-        Me.Chart1.Location = New System.Drawing.Point(8, 726)
+        Me.Chart1.Location = New System.Drawing.Point(8, 714)
         Me.Chart1.Name = "Chart1"
         Me.Chart1.Size = New System.Drawing.Size(360, 220)
         Me.Chart1.TabIndex = 32
@@ -6819,7 +6817,7 @@ Partial Class Isometrico
         'DataGridView6
         '
         Me.DataGridView6.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView6.Location = New System.Drawing.Point(900, 385)
+        Me.DataGridView6.Location = New System.Drawing.Point(976, 373)
         Me.DataGridView6.Name = "DataGridView6"
         Me.DataGridView6.Size = New System.Drawing.Size(360, 160)
         Me.DataGridView6.TabIndex = 27
@@ -6827,7 +6825,7 @@ Partial Class Isometrico
         'DataGridView5
         '
         Me.DataGridView5.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView5.Location = New System.Drawing.Point(524, 385)
+        Me.DataGridView5.Location = New System.Drawing.Point(600, 373)
         Me.DataGridView5.Name = "DataGridView5"
         Me.DataGridView5.Size = New System.Drawing.Size(360, 160)
         Me.DataGridView5.TabIndex = 26
@@ -6835,15 +6833,15 @@ Partial Class Isometrico
         'Label39
         '
         Me.Label39.AutoSize = True
-        Me.Label39.Location = New System.Drawing.Point(122, 85)
+        Me.Label39.Location = New System.Drawing.Point(691, 81)
         Me.Label39.Name = "Label39"
-        Me.Label39.Size = New System.Drawing.Size(97, 13)
+        Me.Label39.Size = New System.Drawing.Size(110, 13)
         Me.Label39.TabIndex = 25
         Me.Label39.Text = "Suma diámetros"
         '
         'TextBox8
         '
-        Me.TextBox8.Location = New System.Drawing.Point(225, 82)
+        Me.TextBox8.Location = New System.Drawing.Point(807, 78)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(110, 20)
         Me.TextBox8.TabIndex = 26
@@ -6851,15 +6849,15 @@ Partial Class Isometrico
         'Label43
         '
         Me.Label43.AutoSize = True
-        Me.Label43.Location = New System.Drawing.Point(351, 85)
+        Me.Label43.Location = New System.Drawing.Point(933, 81)
         Me.Label43.Name = "Label43"
-        Me.Label43.Size = New System.Drawing.Size(116, 13)
+        Me.Label43.Size = New System.Drawing.Size(132, 13)
         Me.Label43.TabIndex = 27
         Me.Label43.Text = "Suma pulg. equiv."
         '
         'TextBox9
         '
-        Me.TextBox9.Location = New System.Drawing.Point(473, 82)
+        Me.TextBox9.Location = New System.Drawing.Point(1071, 78)
         Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.Size = New System.Drawing.Size(110, 20)
         Me.TextBox9.TabIndex = 28
@@ -6868,16 +6866,16 @@ Partial Class Isometrico
         '
         Me.Panel11.Controls.Add(Me.RadioButton18)
         Me.Panel11.Controls.Add(Me.RadioButton27)
-        Me.Panel11.Location = New System.Drawing.Point(560, 61)
+        Me.Panel11.Location = New System.Drawing.Point(1076, 266)
         Me.Panel11.Name = "Panel11"
         Me.Panel11.Size = New System.Drawing.Size(260, 33)
-        Me.Panel11.TabIndex = 6
+        Me.Panel11.TabIndex = 7
         '
         'RadioButton18
         '
         Me.RadioButton18.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton18.Name = "RadioButton18"
-        Me.RadioButton18.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton18.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton18.TabIndex = 0
         Me.RadioButton18.Text = "Opción"
         Me.RadioButton18.UseVisualStyleBackColor = True
@@ -6885,9 +6883,9 @@ Partial Class Isometrico
         '
         'RadioButton27
         '
-        Me.RadioButton27.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton27.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton27.Name = "RadioButton27"
-        Me.RadioButton27.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton27.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton27.TabIndex = 1
         Me.RadioButton27.Text = "Opción"
         Me.RadioButton27.UseVisualStyleBackColor = True
@@ -6897,16 +6895,16 @@ Partial Class Isometrico
         '
         Me.Panel12.Controls.Add(Me.RadioButton28)
         Me.Panel12.Controls.Add(Me.RadioButton29)
-        Me.Panel12.Location = New System.Drawing.Point(836, 61)
+        Me.Panel12.Location = New System.Drawing.Point(8, 332)
         Me.Panel12.Name = "Panel12"
         Me.Panel12.Size = New System.Drawing.Size(260, 33)
-        Me.Panel12.TabIndex = 7
+        Me.Panel12.TabIndex = 8
         '
         'RadioButton28
         '
         Me.RadioButton28.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton28.Name = "RadioButton28"
-        Me.RadioButton28.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton28.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton28.TabIndex = 0
         Me.RadioButton28.Text = "Opción"
         Me.RadioButton28.UseVisualStyleBackColor = True
@@ -6914,9 +6912,9 @@ Partial Class Isometrico
         '
         'RadioButton29
         '
-        Me.RadioButton29.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton29.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton29.Name = "RadioButton29"
-        Me.RadioButton29.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton29.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton29.TabIndex = 1
         Me.RadioButton29.Text = "Opción"
         Me.RadioButton29.UseVisualStyleBackColor = True
@@ -6924,9 +6922,9 @@ Partial Class Isometrico
         '
         'RB_Obra
         '
-        Me.RB_Obra.Location = New System.Drawing.Point(296, 20)
+        Me.RB_Obra.Location = New System.Drawing.Point(320, 20)
         Me.RB_Obra.Name = "RB_Obra"
-        Me.RB_Obra.Size = New System.Drawing.Size(54, 17)
+        Me.RB_Obra.Size = New System.Drawing.Size(59, 17)
         Me.RB_Obra.TabIndex = 3
         Me.RB_Obra.Text = "Obra"
         Me.RB_Obra.UseVisualStyleBackColor = True
@@ -6934,18 +6932,18 @@ Partial Class Isometrico
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(281, 507)
+        Me.Button2.Location = New System.Drawing.Point(309, 246)
         Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(117, 25)
-        Me.Button2.TabIndex = 5
+        Me.Button2.Size = New System.Drawing.Size(131, 25)
+        Me.Button2.TabIndex = 4
         Me.Button2.Text = "Recargar listas"
         Me.Button2.UseVisualStyleBackColor = True
         '
         'Button38
         '
-        Me.Button38.Location = New System.Drawing.Point(326, 138)
+        Me.Button38.Location = New System.Drawing.Point(341, 138)
         Me.Button38.Name = "Button38"
-        Me.Button38.Size = New System.Drawing.Size(98, 25)
+        Me.Button38.Size = New System.Drawing.Size(109, 25)
         Me.Button38.TabIndex = 4
         Me.Button38.Text = "Subir un PDF"
         Me.Button38.UseVisualStyleBackColor = True
@@ -6955,69 +6953,69 @@ Partial Class Isometrico
         Me.Label76.AutoSize = True
         Me.Label76.Location = New System.Drawing.Point(8, 23)
         Me.Label76.Name = "Label76"
-        Me.Label76.Size = New System.Drawing.Size(38, 13)
+        Me.Label76.Size = New System.Drawing.Size(44, 13)
         Me.Label76.TabIndex = 0
         Me.Label76.Text = "Spool"
         '
         'DateTimePicker10
         '
-        Me.DateTimePicker10.Location = New System.Drawing.Point(1202, 20)
+        Me.DateTimePicker10.Location = New System.Drawing.Point(8, 49)
         Me.DateTimePicker10.Name = "DateTimePicker10"
-        Me.DateTimePicker10.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker10.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker10.TabIndex = 10
         '
         'Label82
         '
         Me.Label82.AutoSize = True
-        Me.Label82.Location = New System.Drawing.Point(514, 23)
+        Me.Label82.Location = New System.Drawing.Point(531, 23)
         Me.Label82.Name = "Label82"
-        Me.Label82.Size = New System.Drawing.Size(77, 13)
+        Me.Label82.Size = New System.Drawing.Size(88, 13)
         Me.Label82.TabIndex = 4
         Me.Label82.Text = "Fecha spool"
         '
         'Label81
         '
         Me.Label81.AutoSize = True
-        Me.Label81.Location = New System.Drawing.Point(238, 23)
+        Me.Label81.Location = New System.Drawing.Point(244, 23)
         Me.Label81.Name = "Label81"
-        Me.Label81.Size = New System.Drawing.Size(84, 13)
+        Me.Label81.Size = New System.Drawing.Size(95, 13)
         Me.Label81.TabIndex = 2
         Me.Label81.Text = "Trameado por"
         '
         'ComboBox42
         '
         Me.ComboBox42.FormattingEnabled = True
-        Me.ComboBox42.Location = New System.Drawing.Point(328, 20)
+        Me.ComboBox42.Location = New System.Drawing.Point(345, 20)
         Me.ComboBox42.Name = "ComboBox42"
         Me.ComboBox42.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox42.TabIndex = 3
         '
         'DateTimePicker8
         '
-        Me.DateTimePicker8.Location = New System.Drawing.Point(597, 20)
+        Me.DateTimePicker8.Location = New System.Drawing.Point(625, 20)
         Me.DateTimePicker8.Name = "DateTimePicker8"
-        Me.DateTimePicker8.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker8.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker8.TabIndex = 5
         '
         'Label80
         '
         Me.Label80.AutoSize = True
-        Me.Label80.Location = New System.Drawing.Point(743, 23)
+        Me.Label80.Location = New System.Drawing.Point(861, 23)
         Me.Label80.Name = "Label80"
-        Me.Label80.Size = New System.Drawing.Size(77, 13)
+        Me.Label80.Size = New System.Drawing.Size(88, 13)
         Me.Label80.TabIndex = 6
         Me.Label80.Text = "Responsable"
         '
         'TextBox10
         '
-        Me.TextBox10.Location = New System.Drawing.Point(65, 53)
+        Me.TextBox10.Location = New System.Drawing.Point(427, 49)
         Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.Size = New System.Drawing.Size(110, 20)
         Me.TextBox10.TabIndex = 13
         '
         'TextBox12
         '
-        Me.TextBox12.Location = New System.Drawing.Point(248, 53)
+        Me.TextBox12.Location = New System.Drawing.Point(618, 49)
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(110, 20)
         Me.TextBox12.TabIndex = 15
@@ -7025,56 +7023,56 @@ Partial Class Isometrico
         'Label115
         '
         Me.Label115.AutoSize = True
-        Me.Label115.Location = New System.Drawing.Point(1012, 23)
+        Me.Label115.Location = New System.Drawing.Point(1141, 23)
         Me.Label115.Name = "Label115"
-        Me.Label115.Size = New System.Drawing.Size(38, 13)
+        Me.Label115.Size = New System.Drawing.Size(44, 13)
         Me.Label115.TabIndex = 8
         Me.Label115.Text = "Fecha"
         '
         'DateTimePicker11
         '
-        Me.DateTimePicker11.Location = New System.Drawing.Point(1056, 20)
+        Me.DateTimePicker11.Location = New System.Drawing.Point(1191, 20)
         Me.DateTimePicker11.Name = "DateTimePicker11"
-        Me.DateTimePicker11.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker11.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker11.TabIndex = 9
         '
         'Label114
         '
         Me.Label114.AutoSize = True
-        Me.Label114.Location = New System.Drawing.Point(8, 56)
+        Me.Label114.Location = New System.Drawing.Point(362, 52)
         Me.Label114.Name = "Label114"
-        Me.Label114.Size = New System.Drawing.Size(51, 13)
+        Me.Label114.Size = New System.Drawing.Size(59, 13)
         Me.Label114.TabIndex = 12
         Me.Label114.Text = "Uniones"
         '
         'Label95
         '
         Me.Label95.AutoSize = True
-        Me.Label95.Location = New System.Drawing.Point(191, 56)
+        Me.Label95.Location = New System.Drawing.Point(553, 52)
         Me.Label95.Name = "Label95"
-        Me.Label95.Size = New System.Drawing.Size(51, 13)
+        Me.Label95.Size = New System.Drawing.Size(59, 13)
         Me.Label95.TabIndex = 14
         Me.Label95.Text = "Armadas"
         '
         'Label83
         '
         Me.Label83.AutoSize = True
-        Me.Label83.Location = New System.Drawing.Point(374, 56)
+        Me.Label83.Location = New System.Drawing.Point(744, 52)
         Me.Label83.Name = "Label83"
-        Me.Label83.Size = New System.Drawing.Size(58, 13)
+        Me.Label83.Size = New System.Drawing.Size(66, 13)
         Me.Label83.TabIndex = 16
         Me.Label83.Text = "Soldadas"
         '
         'TextBox41
         '
-        Me.TextBox41.Location = New System.Drawing.Point(465, 81)
+        Me.TextBox41.Location = New System.Drawing.Point(938, 82)
         Me.TextBox41.Name = "TextBox41"
         Me.TextBox41.Size = New System.Drawing.Size(110, 20)
         Me.TextBox41.TabIndex = 30
         '
         'TextBox40
         '
-        Me.TextBox40.Location = New System.Drawing.Point(339, 81)
+        Me.TextBox40.Location = New System.Drawing.Point(812, 82)
         Me.TextBox40.Name = "TextBox40"
         Me.TextBox40.Size = New System.Drawing.Size(110, 20)
         Me.TextBox40.TabIndex = 29
@@ -7082,22 +7080,22 @@ Partial Class Isometrico
         'Label84
         '
         Me.Label84.AutoSize = True
-        Me.Label84.Location = New System.Drawing.Point(564, 56)
+        Me.Label84.Location = New System.Drawing.Point(942, 52)
         Me.Label84.Name = "Label84"
-        Me.Label84.Size = New System.Drawing.Size(77, 13)
+        Me.Label84.Size = New System.Drawing.Size(88, 13)
         Me.Label84.TabIndex = 18
         Me.Label84.Text = "Pend. armar"
         '
         'TextBox27
         '
-        Me.TextBox27.Location = New System.Drawing.Point(104, 81)
+        Me.TextBox27.Location = New System.Drawing.Point(563, 82)
         Me.TextBox27.Name = "TextBox27"
         Me.TextBox27.Size = New System.Drawing.Size(110, 20)
         Me.TextBox27.TabIndex = 27
         '
         'TextBox26
         '
-        Me.TextBox26.Location = New System.Drawing.Point(1288, 53)
+        Me.TextBox26.Location = New System.Drawing.Point(329, 82)
         Me.TextBox26.Name = "TextBox26"
         Me.TextBox26.Size = New System.Drawing.Size(110, 20)
         Me.TextBox26.TabIndex = 25
@@ -7105,39 +7103,39 @@ Partial Class Isometrico
         'Label94
         '
         Me.Label94.AutoSize = True
-        Me.Label94.Location = New System.Drawing.Point(773, 56)
+        Me.Label94.Location = New System.Drawing.Point(1162, 52)
         Me.Label94.Name = "Label94"
-        Me.Label94.Size = New System.Drawing.Size(84, 13)
+        Me.Label94.Size = New System.Drawing.Size(95, 13)
         Me.Label94.TabIndex = 20
         Me.Label94.Text = "Pend. soldar"
         '
         'Label118
         '
         Me.Label118.AutoSize = True
-        Me.Label118.Location = New System.Drawing.Point(989, 56)
+        Me.Label118.Location = New System.Drawing.Point(8, 85)
         Me.Label118.Name = "Label118"
-        Me.Label118.Size = New System.Drawing.Size(77, 13)
+        Me.Label118.Size = New System.Drawing.Size(88, 13)
         Me.Label118.TabIndex = 22
         Me.Label118.Text = "Diám. total"
         '
         'ComboBox43
         '
         Me.ComboBox43.FormattingEnabled = True
-        Me.ComboBox43.Location = New System.Drawing.Point(826, 20)
+        Me.ComboBox43.Location = New System.Drawing.Point(955, 20)
         Me.ComboBox43.Name = "ComboBox43"
         Me.ComboBox43.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox43.TabIndex = 7
         '
         'TextBox15
         '
-        Me.TextBox15.Location = New System.Drawing.Point(863, 53)
+        Me.TextBox15.Location = New System.Drawing.Point(1263, 49)
         Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.Size = New System.Drawing.Size(110, 20)
         Me.TextBox15.TabIndex = 21
         '
         'TextBox21
         '
-        Me.TextBox21.Location = New System.Drawing.Point(1072, 53)
+        Me.TextBox21.Location = New System.Drawing.Point(102, 82)
         Me.TextBox21.Name = "TextBox21"
         Me.TextBox21.Size = New System.Drawing.Size(110, 20)
         Me.TextBox21.TabIndex = 23
@@ -7145,22 +7143,22 @@ Partial Class Isometrico
         'Label117
         '
         Me.Label117.AutoSize = True
-        Me.Label117.Location = New System.Drawing.Point(1198, 56)
+        Me.Label117.Location = New System.Drawing.Point(228, 85)
         Me.Label117.Name = "Label117"
-        Me.Label117.Size = New System.Drawing.Size(84, 13)
+        Me.Label117.Size = New System.Drawing.Size(95, 13)
         Me.Label117.TabIndex = 24
         Me.Label117.Text = "Diám. armado"
         '
         'TextBox13
         '
-        Me.TextBox13.Location = New System.Drawing.Point(438, 53)
+        Me.TextBox13.Location = New System.Drawing.Point(816, 49)
         Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(110, 20)
         Me.TextBox13.TabIndex = 17
         '
         'TextBox14
         '
-        Me.TextBox14.Location = New System.Drawing.Point(647, 53)
+        Me.TextBox14.Location = New System.Drawing.Point(1036, 49)
         Me.TextBox14.Name = "TextBox14"
         Me.TextBox14.Size = New System.Drawing.Size(110, 20)
         Me.TextBox14.TabIndex = 19
@@ -7168,38 +7166,38 @@ Partial Class Isometrico
         'Label116
         '
         Me.Label116.AutoSize = True
-        Me.Label116.Location = New System.Drawing.Point(8, 84)
+        Me.Label116.Location = New System.Drawing.Point(455, 85)
         Me.Label116.Name = "Label116"
-        Me.Label116.Size = New System.Drawing.Size(90, 13)
+        Me.Label116.Size = New System.Drawing.Size(102, 13)
         Me.Label116.TabIndex = 26
         Me.Label116.Text = "Diám. soldado"
         '
         'Label173
         '
         Me.Label173.AutoSize = True
-        Me.Label173.Location = New System.Drawing.Point(230, 84)
+        Me.Label173.Location = New System.Drawing.Point(689, 85)
         Me.Label173.Name = "Label173"
-        Me.Label173.Size = New System.Drawing.Size(103, 13)
+        Me.Label173.Size = New System.Drawing.Size(117, 13)
         Me.Label173.TabIndex = 28
         Me.Label173.Text = "Pulg. eq. total"
         '
         'TextBox47
         '
-        Me.TextBox47.Location = New System.Drawing.Point(770, 982)
+        Me.TextBox47.Location = New System.Drawing.Point(1090, 970)
         Me.TextBox47.Name = "TextBox47"
         Me.TextBox47.Size = New System.Drawing.Size(110, 20)
         Me.TextBox47.TabIndex = 66
         '
         'TextBox48
         '
-        Me.TextBox48.Location = New System.Drawing.Point(940, 982)
+        Me.TextBox48.Location = New System.Drawing.Point(1266, 970)
         Me.TextBox48.Name = "TextBox48"
         Me.TextBox48.Size = New System.Drawing.Size(110, 20)
         Me.TextBox48.TabIndex = 68
         '
         'TextBox35
         '
-        Me.TextBox35.Location = New System.Drawing.Point(966, 954)
+        Me.TextBox35.Location = New System.Drawing.Point(1166, 942)
         Me.TextBox35.Name = "TextBox35"
         Me.TextBox35.Size = New System.Drawing.Size(110, 20)
         Me.TextBox35.TabIndex = 53
@@ -7207,22 +7205,22 @@ Partial Class Isometrico
         'Label166
         '
         Me.Label166.AutoSize = True
-        Me.Label166.Location = New System.Drawing.Point(1218, 957)
+        Me.Label166.Location = New System.Drawing.Point(8, 973)
         Me.Label166.Name = "Label166"
-        Me.Label166.Size = New System.Drawing.Size(38, 13)
+        Me.Label166.Size = New System.Drawing.Size(44, 13)
         Me.Label166.TabIndex = 55
         Me.Label166.Text = "Valor"
         '
         'TextBox36
         '
-        Me.TextBox36.Location = New System.Drawing.Point(1092, 954)
+        Me.TextBox36.Location = New System.Drawing.Point(1292, 942)
         Me.TextBox36.Name = "TextBox36"
         Me.TextBox36.Size = New System.Drawing.Size(110, 20)
         Me.TextBox36.TabIndex = 54
         '
         'TextBox37
         '
-        Me.TextBox37.Location = New System.Drawing.Point(1262, 954)
+        Me.TextBox37.Location = New System.Drawing.Point(58, 970)
         Me.TextBox37.Name = "TextBox37"
         Me.TextBox37.Size = New System.Drawing.Size(110, 20)
         Me.TextBox37.TabIndex = 56
@@ -7230,22 +7228,22 @@ Partial Class Isometrico
         'Label167
         '
         Me.Label167.AutoSize = True
-        Me.Label167.Location = New System.Drawing.Point(8, 985)
+        Me.Label167.Location = New System.Drawing.Point(310, 973)
         Me.Label167.Name = "Label167"
-        Me.Label167.Size = New System.Drawing.Size(38, 13)
+        Me.Label167.Size = New System.Drawing.Size(44, 13)
         Me.Label167.TabIndex = 58
         Me.Label167.Text = "Valor"
         '
         'TextBox38
         '
-        Me.TextBox38.Location = New System.Drawing.Point(1388, 954)
+        Me.TextBox38.Location = New System.Drawing.Point(184, 970)
         Me.TextBox38.Name = "TextBox38"
         Me.TextBox38.Size = New System.Drawing.Size(110, 20)
         Me.TextBox38.TabIndex = 57
         '
         'TextBox39
         '
-        Me.TextBox39.Location = New System.Drawing.Point(52, 982)
+        Me.TextBox39.Location = New System.Drawing.Point(360, 970)
         Me.TextBox39.Name = "TextBox39"
         Me.TextBox39.Size = New System.Drawing.Size(110, 20)
         Me.TextBox39.TabIndex = 59
@@ -7253,22 +7251,22 @@ Partial Class Isometrico
         'Label168
         '
         Me.Label168.AutoSize = True
-        Me.Label168.Location = New System.Drawing.Point(304, 985)
+        Me.Label168.Location = New System.Drawing.Point(612, 973)
         Me.Label168.Name = "Label168"
-        Me.Label168.Size = New System.Drawing.Size(38, 13)
+        Me.Label168.Size = New System.Drawing.Size(44, 13)
         Me.Label168.TabIndex = 61
         Me.Label168.Text = "Valor"
         '
         'TextBox43
         '
-        Me.TextBox43.Location = New System.Drawing.Point(178, 982)
+        Me.TextBox43.Location = New System.Drawing.Point(486, 970)
         Me.TextBox43.Name = "TextBox43"
         Me.TextBox43.Size = New System.Drawing.Size(110, 20)
         Me.TextBox43.TabIndex = 60
         '
         'TextBox44
         '
-        Me.TextBox44.Location = New System.Drawing.Point(348, 982)
+        Me.TextBox44.Location = New System.Drawing.Point(662, 970)
         Me.TextBox44.Name = "TextBox44"
         Me.TextBox44.Size = New System.Drawing.Size(110, 20)
         Me.TextBox44.TabIndex = 62
@@ -7276,25 +7274,25 @@ Partial Class Isometrico
         'Label169
         '
         Me.Label169.AutoSize = True
-        Me.Label169.Location = New System.Drawing.Point(600, 985)
+        Me.Label169.Location = New System.Drawing.Point(914, 973)
         Me.Label169.Name = "Label169"
-        Me.Label169.Size = New System.Drawing.Size(38, 13)
+        Me.Label169.Size = New System.Drawing.Size(44, 13)
         Me.Label169.TabIndex = 64
         Me.Label169.Text = "Valor"
         '
         'Label170
         '
         Me.Label170.AutoSize = True
-        Me.Label170.Location = New System.Drawing.Point(896, 985)
+        Me.Label170.Location = New System.Drawing.Point(1216, 973)
         Me.Label170.Name = "Label170"
-        Me.Label170.Size = New System.Drawing.Size(38, 13)
+        Me.Label170.Size = New System.Drawing.Size(44, 13)
         Me.Label170.TabIndex = 67
         Me.Label170.Text = "Valor"
         '
         'Label171
         '
         Me.Label171.AutoSize = True
-        Me.Label171.Location = New System.Drawing.Point(1066, 982)
+        Me.Label171.Location = New System.Drawing.Point(1392, 970)
         Me.Label171.Name = "Label171"
         Me.Label171.Size = New System.Drawing.Size(10, 13)
         Me.Label171.TabIndex = 69
@@ -7302,14 +7300,14 @@ Partial Class Isometrico
         '
         'TextBox45
         '
-        Me.TextBox45.Location = New System.Drawing.Point(474, 982)
+        Me.TextBox45.Location = New System.Drawing.Point(788, 970)
         Me.TextBox45.Name = "TextBox45"
         Me.TextBox45.Size = New System.Drawing.Size(110, 20)
         Me.TextBox45.TabIndex = 63
         '
         'TextBox46
         '
-        Me.TextBox46.Location = New System.Drawing.Point(644, 982)
+        Me.TextBox46.Location = New System.Drawing.Point(964, 970)
         Me.TextBox46.Name = "TextBox46"
         Me.TextBox46.Size = New System.Drawing.Size(110, 20)
         Me.TextBox46.TabIndex = 65
@@ -7317,7 +7315,7 @@ Partial Class Isometrico
         'Label172
         '
         Me.Label172.AutoSize = True
-        Me.Label172.Location = New System.Drawing.Point(1092, 982)
+        Me.Label172.Location = New System.Drawing.Point(1418, 970)
         Me.Label172.Name = "Label172"
         Me.Label172.Size = New System.Drawing.Size(10, 13)
         Me.Label172.TabIndex = 70
@@ -7327,7 +7325,7 @@ Partial Class Isometrico
         '
         Me.DataGridView8.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6})
         Me.DataGridView8.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView8.Location = New System.Drawing.Point(404, 553)
+        Me.DataGridView8.Location = New System.Drawing.Point(404, 541)
         Me.DataGridView8.Name = "DataGridView8"
         Me.DataGridView8.Size = New System.Drawing.Size(380, 160)
         Me.DataGridView8.TabIndex = 29
@@ -7349,7 +7347,7 @@ Partial Class Isometrico
         '
         'TextBox34
         '
-        Me.TextBox34.Location = New System.Drawing.Point(770, 954)
+        Me.TextBox34.Location = New System.Drawing.Point(964, 942)
         Me.TextBox34.Name = "TextBox34"
         Me.TextBox34.Size = New System.Drawing.Size(110, 20)
         Me.TextBox34.TabIndex = 50
@@ -7357,22 +7355,22 @@ Partial Class Isometrico
         'Label160
         '
         Me.Label160.AutoSize = True
-        Me.Label160.Location = New System.Drawing.Point(922, 957)
+        Me.Label160.Location = New System.Drawing.Point(1116, 945)
         Me.Label160.Name = "Label160"
-        Me.Label160.Size = New System.Drawing.Size(38, 13)
+        Me.Label160.Size = New System.Drawing.Size(44, 13)
         Me.Label160.TabIndex = 52
         Me.Label160.Text = "Valor"
         '
         'TextBox22
         '
-        Me.TextBox22.Location = New System.Drawing.Point(804, 726)
+        Me.TextBox22.Location = New System.Drawing.Point(810, 714)
         Me.TextBox22.Name = "TextBox22"
         Me.TextBox22.Size = New System.Drawing.Size(110, 20)
         Me.TextBox22.TabIndex = 35
         '
         'TextBox23
         '
-        Me.TextBox23.Location = New System.Drawing.Point(930, 726)
+        Me.TextBox23.Location = New System.Drawing.Point(936, 714)
         Me.TextBox23.Name = "TextBox23"
         Me.TextBox23.Size = New System.Drawing.Size(110, 20)
         Me.TextBox23.TabIndex = 36
@@ -7380,22 +7378,22 @@ Partial Class Isometrico
         'Label119
         '
         Me.Label119.AutoSize = True
-        Me.Label119.Location = New System.Drawing.Point(760, 729)
+        Me.Label119.Location = New System.Drawing.Point(760, 717)
         Me.Label119.Name = "Label119"
-        Me.Label119.Size = New System.Drawing.Size(38, 13)
+        Me.Label119.Size = New System.Drawing.Size(44, 13)
         Me.Label119.TabIndex = 34
         Me.Label119.Text = "Valor"
         '
         'TextBox24
         '
-        Me.TextBox24.Location = New System.Drawing.Point(1100, 726)
+        Me.TextBox24.Location = New System.Drawing.Point(1112, 714)
         Me.TextBox24.Name = "TextBox24"
         Me.TextBox24.Size = New System.Drawing.Size(110, 20)
         Me.TextBox24.TabIndex = 38
         '
         'TextBox25
         '
-        Me.TextBox25.Location = New System.Drawing.Point(1226, 726)
+        Me.TextBox25.Location = New System.Drawing.Point(1238, 714)
         Me.TextBox25.Name = "TextBox25"
         Me.TextBox25.Size = New System.Drawing.Size(110, 20)
         Me.TextBox25.TabIndex = 39
@@ -7403,22 +7401,22 @@ Partial Class Isometrico
         'Label123
         '
         Me.Label123.AutoSize = True
-        Me.Label123.Location = New System.Drawing.Point(1056, 729)
+        Me.Label123.Location = New System.Drawing.Point(1062, 717)
         Me.Label123.Name = "Label123"
-        Me.Label123.Size = New System.Drawing.Size(38, 13)
+        Me.Label123.Size = New System.Drawing.Size(44, 13)
         Me.Label123.TabIndex = 37
         Me.Label123.Text = "Valor"
         '
         'TextBox28
         '
-        Me.TextBox28.Location = New System.Drawing.Point(1396, 726)
+        Me.TextBox28.Location = New System.Drawing.Point(58, 942)
         Me.TextBox28.Name = "TextBox28"
         Me.TextBox28.Size = New System.Drawing.Size(110, 20)
         Me.TextBox28.TabIndex = 41
         '
         'TextBox29
         '
-        Me.TextBox29.Location = New System.Drawing.Point(8, 954)
+        Me.TextBox29.Location = New System.Drawing.Point(184, 942)
         Me.TextBox29.Name = "TextBox29"
         Me.TextBox29.Size = New System.Drawing.Size(110, 20)
         Me.TextBox29.TabIndex = 42
@@ -7426,40 +7424,40 @@ Partial Class Isometrico
         'Label124
         '
         Me.Label124.AutoSize = True
-        Me.Label124.Location = New System.Drawing.Point(1352, 729)
+        Me.Label124.Location = New System.Drawing.Point(8, 945)
         Me.Label124.Name = "Label124"
-        Me.Label124.Size = New System.Drawing.Size(38, 13)
+        Me.Label124.Size = New System.Drawing.Size(44, 13)
         Me.Label124.TabIndex = 40
         Me.Label124.Text = "Valor"
         '
         'Label154
         '
         Me.Label154.AutoSize = True
-        Me.Label154.Location = New System.Drawing.Point(134, 957)
+        Me.Label154.Location = New System.Drawing.Point(310, 945)
         Me.Label154.Name = "Label154"
-        Me.Label154.Size = New System.Drawing.Size(38, 13)
+        Me.Label154.Size = New System.Drawing.Size(44, 13)
         Me.Label154.TabIndex = 43
         Me.Label154.Text = "Valor"
         '
         'Label155
         '
         Me.Label155.AutoSize = True
-        Me.Label155.Location = New System.Drawing.Point(430, 957)
+        Me.Label155.Location = New System.Drawing.Point(612, 945)
         Me.Label155.Name = "Label155"
-        Me.Label155.Size = New System.Drawing.Size(38, 13)
+        Me.Label155.Size = New System.Drawing.Size(44, 13)
         Me.Label155.TabIndex = 46
         Me.Label155.Text = "Valor"
         '
         'TextBox30
         '
-        Me.TextBox30.Location = New System.Drawing.Point(178, 954)
+        Me.TextBox30.Location = New System.Drawing.Point(360, 942)
         Me.TextBox30.Name = "TextBox30"
         Me.TextBox30.Size = New System.Drawing.Size(110, 20)
         Me.TextBox30.TabIndex = 44
         '
         'TextBox31
         '
-        Me.TextBox31.Location = New System.Drawing.Point(304, 954)
+        Me.TextBox31.Location = New System.Drawing.Point(486, 942)
         Me.TextBox31.Name = "TextBox31"
         Me.TextBox31.Size = New System.Drawing.Size(110, 20)
         Me.TextBox31.TabIndex = 45
@@ -7467,22 +7465,22 @@ Partial Class Isometrico
         'Label156
         '
         Me.Label156.AutoSize = True
-        Me.Label156.Location = New System.Drawing.Point(726, 957)
+        Me.Label156.Location = New System.Drawing.Point(914, 945)
         Me.Label156.Name = "Label156"
-        Me.Label156.Size = New System.Drawing.Size(38, 13)
+        Me.Label156.Size = New System.Drawing.Size(44, 13)
         Me.Label156.TabIndex = 49
         Me.Label156.Text = "Valor"
         '
         'TextBox32
         '
-        Me.TextBox32.Location = New System.Drawing.Point(474, 954)
+        Me.TextBox32.Location = New System.Drawing.Point(662, 942)
         Me.TextBox32.Name = "TextBox32"
         Me.TextBox32.Size = New System.Drawing.Size(110, 20)
         Me.TextBox32.TabIndex = 47
         '
         'TextBox33
         '
-        Me.TextBox33.Location = New System.Drawing.Point(600, 954)
+        Me.TextBox33.Location = New System.Drawing.Point(788, 942)
         Me.TextBox33.Name = "TextBox33"
         Me.TextBox33.Size = New System.Drawing.Size(110, 20)
         Me.TextBox33.TabIndex = 48
@@ -7490,7 +7488,7 @@ Partial Class Isometrico
         'Label157
         '
         Me.Label157.AutoSize = True
-        Me.Label157.Location = New System.Drawing.Point(896, 954)
+        Me.Label157.Location = New System.Drawing.Point(1090, 942)
         Me.Label157.Name = "Label157"
         Me.Label157.Size = New System.Drawing.Size(10, 13)
         Me.Label157.TabIndex = 51
@@ -7500,7 +7498,7 @@ Partial Class Isometrico
         '
         Me.DataGridView7.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn1, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3})
         Me.DataGridView7.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView7.Location = New System.Drawing.Point(8, 553)
+        Me.DataGridView7.Location = New System.Drawing.Point(8, 541)
         Me.DataGridView7.Name = "DataGridView7"
         Me.DataGridView7.Size = New System.Drawing.Size(380, 160)
         Me.DataGridView7.TabIndex = 28
@@ -7522,10 +7520,10 @@ Partial Class Isometrico
         '
         'Button39
         '
-        Me.Button39.Location = New System.Drawing.Point(469, 127)
+        Me.Button39.Location = New System.Drawing.Point(1208, 332)
         Me.Button39.Name = "Button39"
         Me.Button39.Size = New System.Drawing.Size(90, 25)
-        Me.Button39.TabIndex = 18
+        Me.Button39.TabIndex = 19
         Me.Button39.Text = "Sin uso"
         Me.Button39.UseVisualStyleBackColor = True
         '
@@ -7599,31 +7597,31 @@ Partial Class Isometrico
         Me.TabPage12.AutoScroll = True
         Me.TabPage12.Name = "TabPage12"
         Me.TabPage12.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage12.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage12.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage12.TabIndex = 8
         Me.TabPage12.Text = "Materiales"
         Me.TabPage12.UseVisualStyleBackColor = True
         '
         'DateTimePicker12
         '
-        Me.DateTimePicker12.Location = New System.Drawing.Point(993, 8)
+        Me.DateTimePicker12.Location = New System.Drawing.Point(1060, 8)
         Me.DateTimePicker12.Name = "DateTimePicker12"
-        Me.DateTimePicker12.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker12.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker12.TabIndex = 8
         '
         'Label175
         '
         Me.Label175.AutoSize = True
-        Me.Label175.Location = New System.Drawing.Point(903, 11)
+        Me.Label175.Location = New System.Drawing.Point(959, 11)
         Me.Label175.Name = "Label175"
-        Me.Label175.Size = New System.Drawing.Size(84, 13)
+        Me.Label175.Size = New System.Drawing.Size(95, 13)
         Me.Label175.TabIndex = 7
         Me.Label175.Text = "Fecha límite"
         '
         'ComboBox44
         '
         Me.ComboBox44.FormattingEnabled = True
-        Me.ComboBox44.Location = New System.Drawing.Point(610, 8)
+        Me.ComboBox44.Location = New System.Drawing.Point(655, 8)
         Me.ComboBox44.Name = "ComboBox44"
         Me.ComboBox44.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox44.TabIndex = 5
@@ -7631,15 +7629,15 @@ Partial Class Isometrico
         'Label174
         '
         Me.Label174.AutoSize = True
-        Me.Label174.Location = New System.Drawing.Point(475, 11)
+        Me.Label174.Location = New System.Drawing.Point(503, 11)
         Me.Label174.Name = "Label174"
-        Me.Label174.Size = New System.Drawing.Size(129, 13)
+        Me.Label174.Size = New System.Drawing.Size(146, 13)
         Me.Label174.TabIndex = 4
         Me.Label174.Text = "Lista de materiales"
         '
         'NumericUpDown7
         '
-        Me.NumericUpDown7.Location = New System.Drawing.Point(72, 41)
+        Me.NumericUpDown7.Location = New System.Drawing.Point(426, 41)
         Me.NumericUpDown7.Name = "NumericUpDown7"
         Me.NumericUpDown7.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown7.TabIndex = 12
@@ -7648,16 +7646,16 @@ Partial Class Isometrico
         '
         'Button40
         '
-        Me.Button40.Location = New System.Drawing.Point(698, 41)
+        Me.Button40.Location = New System.Drawing.Point(1078, 41)
         Me.Button40.Name = "Button40"
-        Me.Button40.Size = New System.Drawing.Size(137, 25)
+        Me.Button40.Size = New System.Drawing.Size(153, 25)
         Me.Button40.TabIndex = 18
         Me.Button40.Text = "Modificar elemento"
         Me.Button40.UseVisualStyleBackColor = True
         '
         'Button41
         '
-        Me.Button41.Location = New System.Drawing.Point(851, 41)
+        Me.Button41.Location = New System.Drawing.Point(1247, 41)
         Me.Button41.Name = "Button41"
         Me.Button41.Size = New System.Drawing.Size(90, 25)
         Me.Button41.TabIndex = 19
@@ -7666,9 +7664,9 @@ Partial Class Isometrico
         '
         'Button42
         '
-        Me.Button42.Location = New System.Drawing.Point(565, 41)
+        Me.Button42.Location = New System.Drawing.Point(931, 41)
         Me.Button42.Name = "Button42"
-        Me.Button42.Size = New System.Drawing.Size(117, 25)
+        Me.Button42.Size = New System.Drawing.Size(131, 25)
         Me.Button42.TabIndex = 17
         Me.Button42.Text = "Añadir elemento"
         Me.Button42.UseVisualStyleBackColor = True
@@ -7676,7 +7674,7 @@ Partial Class Isometrico
         'ComboBox45
         '
         Me.ComboBox45.FormattingEnabled = True
-        Me.ComboBox45.Location = New System.Drawing.Point(1281, 8)
+        Me.ComboBox45.Location = New System.Drawing.Point(168, 41)
         Me.ComboBox45.Name = "ComboBox45"
         Me.ComboBox45.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox45.TabIndex = 10
@@ -7684,42 +7682,42 @@ Partial Class Isometrico
         'Label178
         '
         Me.Label178.AutoSize = True
-        Me.Label178.Location = New System.Drawing.Point(1139, 11)
+        Me.Label178.Location = New System.Drawing.Point(8, 44)
         Me.Label178.Name = "Label178"
-        Me.Label178.Size = New System.Drawing.Size(136, 13)
+        Me.Label178.Size = New System.Drawing.Size(154, 13)
         Me.Label178.TabIndex = 9
         Me.Label178.Text = "Elemento de la lista"
         '
         'Label179
         '
         Me.Label179.AutoSize = True
-        Me.Label179.Location = New System.Drawing.Point(8, 44)
+        Me.Label179.Location = New System.Drawing.Point(354, 44)
         Me.Label179.Name = "Label179"
-        Me.Label179.Size = New System.Drawing.Size(58, 13)
+        Me.Label179.Size = New System.Drawing.Size(66, 13)
         Me.Label179.TabIndex = 11
         Me.Label179.Text = "Cantidad"
         '
         'Label189
         '
         Me.Label189.AutoSize = True
-        Me.Label189.Location = New System.Drawing.Point(395, 44)
+        Me.Label189.Location = New System.Drawing.Point(755, 44)
         Me.Label189.Name = "Label189"
-        Me.Label189.Size = New System.Drawing.Size(38, 13)
+        Me.Label189.Size = New System.Drawing.Size(44, 13)
         Me.Label189.TabIndex = 15
         Me.Label189.Text = "Largo"
         '
         'TextBox49
         '
-        Me.TextBox49.Location = New System.Drawing.Point(439, 41)
+        Me.TextBox49.Location = New System.Drawing.Point(805, 41)
         Me.TextBox49.Name = "TextBox49"
         Me.TextBox49.Size = New System.Drawing.Size(110, 20)
         Me.TextBox49.TabIndex = 16
         '
         'RadioButton37
         '
-        Me.RadioButton37.Location = New System.Drawing.Point(110, 8)
+        Me.RadioButton37.Location = New System.Drawing.Point(119, 8)
         Me.RadioButton37.Name = "RadioButton37"
-        Me.RadioButton37.Size = New System.Drawing.Size(119, 17)
+        Me.RadioButton37.Size = New System.Drawing.Size(132, 17)
         Me.RadioButton37.TabIndex = 1
         Me.RadioButton37.Text = "Ver Isometrico"
         Me.RadioButton37.UseVisualStyleBackColor = True
@@ -7728,36 +7726,36 @@ Partial Class Isometrico
         'Label184
         '
         Me.Label184.AutoSize = True
-        Me.Label184.Location = New System.Drawing.Point(1079, 199)
+        Me.Label184.Location = New System.Drawing.Point(8, 261)
         Me.Label184.Name = "Label184"
-        Me.Label184.Size = New System.Drawing.Size(71, 13)
+        Me.Label184.Size = New System.Drawing.Size(81, 13)
         Me.Label184.TabIndex = 40
         Me.Label184.Text = "Tipo unión"
         '
         'Label183
         '
         Me.Label183.AutoSize = True
-        Me.Label183.Location = New System.Drawing.Point(829, 199)
+        Me.Label183.Location = New System.Drawing.Point(1237, 208)
         Me.Label183.Name = "Label183"
-        Me.Label183.Size = New System.Drawing.Size(58, 13)
+        Me.Label183.Size = New System.Drawing.Size(66, 13)
         Me.Label183.TabIndex = 38
         Me.Label183.Text = "Schedule"
         '
         'Label182
         '
         Me.Label182.AutoSize = True
-        Me.Label182.Location = New System.Drawing.Point(592, 199)
+        Me.Label182.Location = New System.Drawing.Point(994, 208)
         Me.Label182.Name = "Label182"
-        Me.Label182.Size = New System.Drawing.Size(45, 13)
+        Me.Label182.Size = New System.Drawing.Size(51, 13)
         Me.Label182.TabIndex = 36
         Me.Label182.Text = "Rating"
         '
         'Label177
         '
         Me.Label177.AutoSize = True
-        Me.Label177.Location = New System.Drawing.Point(8, 199)
+        Me.Label177.Location = New System.Drawing.Point(384, 208)
         Me.Label177.Name = "Label177"
-        Me.Label177.Size = New System.Drawing.Size(110, 13)
+        Me.Label177.Size = New System.Drawing.Size(124, 13)
         Me.Label177.TabIndex = 32
         Me.Label177.Text = "Material cliente"
         '
@@ -7765,16 +7763,16 @@ Partial Class Isometrico
         '
         Me.Panel13.AutoScroll = True
         Me.Panel13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel13.Location = New System.Drawing.Point(8, 443)
+        Me.Panel13.Location = New System.Drawing.Point(8, 505)
         Me.Panel13.Name = "Panel13"
-        Me.Panel13.Size = New System.Drawing.Size(1530, 300)
+        Me.Panel13.Size = New System.Drawing.Size(1490, 300)
         Me.Panel13.TabIndex = 59
         '
         'RadioButton34
         '
         Me.RadioButton34.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton34.Name = "RadioButton34"
-        Me.RadioButton34.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton34.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton34.TabIndex = 0
         Me.RadioButton34.Text = "Ver Spool"
         Me.RadioButton34.UseVisualStyleBackColor = True
@@ -7785,7 +7783,7 @@ Partial Class Isometrico
         Me.GroupBox39.Controls.Add(Me.RadioButton35)
         Me.GroupBox39.Controls.Add(Me.RadioButton36)
         Me.GroupBox39.Controls.Add(Me.RadioButton43)
-        Me.GroupBox39.Location = New System.Drawing.Point(1107, 143)
+        Me.GroupBox39.Location = New System.Drawing.Point(8, 205)
         Me.GroupBox39.Name = "GroupBox39"
         Me.GroupBox39.Size = New System.Drawing.Size(360, 45)
         Me.GroupBox39.TabIndex = 31
@@ -7794,16 +7792,16 @@ Partial Class Isometrico
         'Label176
         '
         Me.Label176.AutoSize = True
-        Me.Label176.Location = New System.Drawing.Point(258, 228)
+        Me.Label176.Location = New System.Drawing.Point(539, 261)
         Me.Label176.Name = "Label176"
-        Me.Label176.Size = New System.Drawing.Size(90, 13)
+        Me.Label176.Size = New System.Drawing.Size(102, 13)
         Me.Label176.TabIndex = 44
         Me.Label176.Text = "Unidad medida"
         '
         'ComboBox48
         '
         Me.ComboBox48.FormattingEnabled = True
-        Me.ComboBox48.Location = New System.Drawing.Point(354, 225)
+        Me.ComboBox48.Location = New System.Drawing.Point(647, 258)
         Me.ComboBox48.Name = "ComboBox48"
         Me.ComboBox48.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox48.TabIndex = 45
@@ -7812,7 +7810,7 @@ Partial Class Isometrico
         '
         Me.RadioButton35.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton35.Name = "RadioButton35"
-        Me.RadioButton35.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton35.Size = New System.Drawing.Size(81, 17)
         Me.RadioButton35.TabIndex = 0
         Me.RadioButton35.Text = "Tuberia"
         Me.RadioButton35.UseVisualStyleBackColor = True
@@ -7820,9 +7818,9 @@ Partial Class Isometrico
         '
         'RadioButton36
         '
-        Me.RadioButton36.Location = New System.Drawing.Point(97, 20)
+        Me.RadioButton36.Location = New System.Drawing.Point(105, 20)
         Me.RadioButton36.Name = "RadioButton36"
-        Me.RadioButton36.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton36.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton36.TabIndex = 1
         Me.RadioButton36.Text = "Accesorio"
         Me.RadioButton36.UseVisualStyleBackColor = True
@@ -7831,17 +7829,17 @@ Partial Class Isometrico
         'Label186
         '
         Me.Label186.AutoSize = True
-        Me.Label186.Location = New System.Drawing.Point(8, 228)
+        Me.Label186.Location = New System.Drawing.Point(281, 261)
         Me.Label186.Name = "Label186"
-        Me.Label186.Size = New System.Drawing.Size(58, 13)
+        Me.Label186.Size = New System.Drawing.Size(66, 13)
         Me.Label186.TabIndex = 42
         Me.Label186.Text = "Diámetro"
         '
         'Button44
         '
-        Me.Button44.Location = New System.Drawing.Point(1358, 225)
+        Me.Button44.Location = New System.Drawing.Point(380, 287)
         Me.Button44.Name = "Button44"
-        Me.Button44.Size = New System.Drawing.Size(111, 25)
+        Me.Button44.Size = New System.Drawing.Size(124, 25)
         Me.Button44.TabIndex = 57
         Me.Button44.Text = "Crear material"
         Me.Button44.UseVisualStyleBackColor = True
@@ -7849,7 +7847,7 @@ Partial Class Isometrico
         'ComboBox52
         '
         Me.ComboBox52.FormattingEnabled = True
-        Me.ComboBox52.Location = New System.Drawing.Point(406, 196)
+        Me.ComboBox52.Location = New System.Drawing.Point(808, 205)
         Me.ComboBox52.Name = "ComboBox52"
         Me.ComboBox52.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox52.TabIndex = 35
@@ -7857,34 +7855,34 @@ Partial Class Isometrico
         'Label187
         '
         Me.Label187.AutoSize = True
-        Me.Label187.Location = New System.Drawing.Point(730, 228)
+        Me.Label187.Location = New System.Drawing.Point(1031, 261)
         Me.Label187.Name = "Label187"
-        Me.Label187.Size = New System.Drawing.Size(77, 13)
+        Me.Label187.Size = New System.Drawing.Size(88, 13)
         Me.Label187.TabIndex = 48
         Me.Label187.Text = "Descripción"
         '
         'Label181
         '
         Me.Label181.AutoSize = True
-        Me.Label181.Location = New System.Drawing.Point(310, 199)
+        Me.Label181.Location = New System.Drawing.Point(700, 208)
         Me.Label181.Name = "Label181"
-        Me.Label181.Size = New System.Drawing.Size(90, 13)
+        Me.Label181.Size = New System.Drawing.Size(102, 13)
         Me.Label181.TabIndex = 34
         Me.Label181.Text = "Tipo material"
         '
         'Label188
         '
         Me.Label188.AutoSize = True
-        Me.Label188.Location = New System.Drawing.Point(999, 228)
+        Me.Label188.Location = New System.Drawing.Point(8, 290)
         Me.Label188.Name = "Label188"
-        Me.Label188.Size = New System.Drawing.Size(97, 13)
+        Me.Label188.Size = New System.Drawing.Size(110, 13)
         Me.Label188.TabIndex = 50
         Me.Label188.Text = "Código cliente"
         '
         'ComboBox46
         '
         Me.ComboBox46.FormattingEnabled = True
-        Me.ComboBox46.Location = New System.Drawing.Point(124, 196)
+        Me.ComboBox46.Location = New System.Drawing.Point(514, 205)
         Me.ComboBox46.Name = "ComboBox46"
         Me.ComboBox46.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox46.TabIndex = 33
@@ -7892,7 +7890,7 @@ Partial Class Isometrico
         'ComboBox53
         '
         Me.ComboBox53.FormattingEnabled = True
-        Me.ComboBox53.Location = New System.Drawing.Point(643, 196)
+        Me.ComboBox53.Location = New System.Drawing.Point(1051, 205)
         Me.ComboBox53.Name = "ComboBox53"
         Me.ComboBox53.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox53.TabIndex = 37
@@ -7900,7 +7898,7 @@ Partial Class Isometrico
         'ComboBox60
         '
         Me.ComboBox60.FormattingEnabled = True
-        Me.ComboBox60.Location = New System.Drawing.Point(893, 196)
+        Me.ComboBox60.Location = New System.Drawing.Point(1309, 205)
         Me.ComboBox60.Name = "ComboBox60"
         Me.ComboBox60.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox60.TabIndex = 39
@@ -7908,16 +7906,16 @@ Partial Class Isometrico
         'Label180
         '
         Me.Label180.AutoSize = True
-        Me.Label180.Location = New System.Drawing.Point(540, 228)
+        Me.Label180.Location = New System.Drawing.Point(833, 261)
         Me.Label180.Name = "Label180"
-        Me.Label180.Size = New System.Drawing.Size(58, 13)
+        Me.Label180.Size = New System.Drawing.Size(66, 13)
         Me.Label180.TabIndex = 46
         Me.Label180.Text = "Estándar"
         '
         'Label190
         '
         Me.Label190.AutoSize = True
-        Me.Label190.Location = New System.Drawing.Point(1228, 225)
+        Me.Label190.Location = New System.Drawing.Point(250, 287)
         Me.Label190.Name = "Label190"
         Me.Label190.Size = New System.Drawing.Size(10, 13)
         Me.Label190.TabIndex = 52
@@ -7926,7 +7924,7 @@ Partial Class Isometrico
         'ComboBox67
         '
         Me.ComboBox67.FormattingEnabled = True
-        Me.ComboBox67.Location = New System.Drawing.Point(72, 225)
+        Me.ComboBox67.Location = New System.Drawing.Point(353, 258)
         Me.ComboBox67.Name = "ComboBox67"
         Me.ComboBox67.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox67.TabIndex = 43
@@ -7934,7 +7932,7 @@ Partial Class Isometrico
         'Label191
         '
         Me.Label191.AutoSize = True
-        Me.Label191.Location = New System.Drawing.Point(1254, 225)
+        Me.Label191.Location = New System.Drawing.Point(276, 287)
         Me.Label191.Name = "Label191"
         Me.Label191.Size = New System.Drawing.Size(10, 13)
         Me.Label191.TabIndex = 53
@@ -7943,16 +7941,16 @@ Partial Class Isometrico
         'ComboBox66
         '
         Me.ComboBox66.FormattingEnabled = True
-        Me.ComboBox66.Location = New System.Drawing.Point(1156, 196)
+        Me.ComboBox66.Location = New System.Drawing.Point(95, 258)
         Me.ComboBox66.Name = "ComboBox66"
         Me.ComboBox66.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox66.TabIndex = 41
         '
         'Button43
         '
-        Me.Button43.Location = New System.Drawing.Point(796, 8)
+        Me.Button43.Location = New System.Drawing.Point(841, 8)
         Me.Button43.Name = "Button43"
-        Me.Button43.Size = New System.Drawing.Size(91, 25)
+        Me.Button43.Size = New System.Drawing.Size(102, 25)
         Me.Button43.TabIndex = 6
         Me.Button43.Text = "Crear lista"
         Me.Button43.UseVisualStyleBackColor = True
@@ -7964,9 +7962,9 @@ Partial Class Isometrico
         Me.GroupBox38.Controls.Add(Me.RadioButton30)
         Me.GroupBox38.Controls.Add(Me.RadioButton31)
         Me.GroupBox38.Controls.Add(Me.RadioButton32)
-        Me.GroupBox38.Location = New System.Drawing.Point(8, 143)
+        Me.GroupBox38.Location = New System.Drawing.Point(8, 127)
         Me.GroupBox38.Name = "GroupBox38"
-        Me.GroupBox38.Size = New System.Drawing.Size(720, 45)
+        Me.GroupBox38.Size = New System.Drawing.Size(720, 70)
         Me.GroupBox38.TabIndex = 27
         Me.GroupBox38.Text = "Estado"
         '
@@ -7974,7 +7972,7 @@ Partial Class Isometrico
         '
         Me.RadioButton33.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton33.Name = "RadioButton33"
-        Me.RadioButton33.Size = New System.Drawing.Size(158, 17)
+        Me.RadioButton33.Size = New System.Drawing.Size(176, 17)
         Me.RadioButton33.TabIndex = 0
         Me.RadioButton33.Text = "Cambiar fecha límite"
         Me.RadioButton33.UseVisualStyleBackColor = True
@@ -7982,9 +7980,9 @@ Partial Class Isometrico
         '
         'RadioButton32
         '
-        Me.RadioButton32.Location = New System.Drawing.Point(567, 20)
+        Me.RadioButton32.Location = New System.Drawing.Point(8, 45)
         Me.RadioButton32.Name = "RadioButton32"
-        Me.RadioButton32.Size = New System.Drawing.Size(106, 17)
+        Me.RadioButton32.Size = New System.Drawing.Size(117, 17)
         Me.RadioButton32.TabIndex = 4
         Me.RadioButton32.Text = "Recepcionado"
         Me.RadioButton32.UseVisualStyleBackColor = True
@@ -7992,9 +7990,9 @@ Partial Class Isometrico
         '
         'RadioButton31
         '
-        Me.RadioButton31.Location = New System.Drawing.Point(465, 20)
+        Me.RadioButton31.Location = New System.Drawing.Point(511, 20)
         Me.RadioButton31.Name = "RadioButton31"
-        Me.RadioButton31.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton31.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton31.TabIndex = 3
         Me.RadioButton31.Text = "Reclamado"
         Me.RadioButton31.UseVisualStyleBackColor = True
@@ -8002,9 +8000,9 @@ Partial Class Isometrico
         '
         'RadioButton30
         '
-        Me.RadioButton30.Location = New System.Drawing.Point(291, 20)
+        Me.RadioButton30.Location = New System.Drawing.Point(319, 20)
         Me.RadioButton30.Name = "RadioButton30"
-        Me.RadioButton30.Size = New System.Drawing.Size(158, 17)
+        Me.RadioButton30.Size = New System.Drawing.Size(176, 17)
         Me.RadioButton30.TabIndex = 2
         Me.RadioButton30.Text = "Previsión de entrega"
         Me.RadioButton30.UseVisualStyleBackColor = True
@@ -8012,9 +8010,9 @@ Partial Class Isometrico
         '
         'RadioButton11
         '
-        Me.RadioButton11.Location = New System.Drawing.Point(182, 20)
+        Me.RadioButton11.Location = New System.Drawing.Point(200, 20)
         Me.RadioButton11.Name = "RadioButton11"
-        Me.RadioButton11.Size = New System.Drawing.Size(93, 17)
+        Me.RadioButton11.Size = New System.Drawing.Size(103, 17)
         Me.RadioButton11.TabIndex = 1
         Me.RadioButton11.Text = "Solicitado"
         Me.RadioButton11.UseVisualStyleBackColor = True
@@ -8022,24 +8020,24 @@ Partial Class Isometrico
         '
         'DateTimePicker13
         '
-        Me.DateTimePicker13.Location = New System.Drawing.Point(834, 143)
+        Me.DateTimePicker13.Location = New System.Drawing.Point(845, 127)
         Me.DateTimePicker13.Name = "DateTimePicker13"
-        Me.DateTimePicker13.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker13.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker13.TabIndex = 29
         '
         'DataGridView9
         '
         Me.DataGridView9.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView9.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView9.Location = New System.Drawing.Point(8, 751)
+        Me.DataGridView9.Location = New System.Drawing.Point(8, 813)
         Me.DataGridView9.Name = "DataGridView9"
-        Me.DataGridView9.Size = New System.Drawing.Size(1530, 220)
+        Me.DataGridView9.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView9.TabIndex = 60
         '
         'ComboBox49
         '
         Me.ComboBox49.FormattingEnabled = True
-        Me.ComboBox49.Location = New System.Drawing.Point(289, 8)
+        Me.ComboBox49.Location = New System.Drawing.Point(317, 8)
         Me.ComboBox49.Name = "ComboBox49"
         Me.ComboBox49.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox49.TabIndex = 3
@@ -8047,16 +8045,16 @@ Partial Class Isometrico
         'Label192
         '
         Me.Label192.AutoSize = True
-        Me.Label192.Location = New System.Drawing.Point(245, 11)
+        Me.Label192.Location = New System.Drawing.Point(267, 11)
         Me.Label192.Name = "Label192"
-        Me.Label192.Size = New System.Drawing.Size(38, 13)
+        Me.Label192.Size = New System.Drawing.Size(44, 13)
         Me.Label192.TabIndex = 2
         Me.Label192.Text = "Spool"
         '
         'Label194
         '
         Me.Label194.AutoSize = True
-        Me.Label194.Location = New System.Drawing.Point(1280, 225)
+        Me.Label194.Location = New System.Drawing.Point(302, 287)
         Me.Label194.Name = "Label194"
         Me.Label194.Size = New System.Drawing.Size(10, 13)
         Me.Label194.TabIndex = 54
@@ -8065,7 +8063,7 @@ Partial Class Isometrico
         'ComboBox50
         '
         Me.ComboBox50.FormattingEnabled = True
-        Me.ComboBox50.Location = New System.Drawing.Point(209, 41)
+        Me.ComboBox50.Location = New System.Drawing.Point(569, 41)
         Me.ComboBox50.Name = "ComboBox50"
         Me.ComboBox50.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox50.TabIndex = 14
@@ -8073,7 +8071,7 @@ Partial Class Isometrico
         'Label207
         '
         Me.Label207.AutoSize = True
-        Me.Label207.Location = New System.Drawing.Point(1306, 225)
+        Me.Label207.Location = New System.Drawing.Point(328, 287)
         Me.Label207.Name = "Label207"
         Me.Label207.Size = New System.Drawing.Size(10, 13)
         Me.Label207.TabIndex = 55
@@ -8082,7 +8080,7 @@ Partial Class Isometrico
         'ComboBox51
         '
         Me.ComboBox51.FormattingEnabled = True
-        Me.ComboBox51.Location = New System.Drawing.Point(813, 225)
+        Me.ComboBox51.Location = New System.Drawing.Point(1125, 258)
         Me.ComboBox51.Name = "ComboBox51"
         Me.ComboBox51.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox51.TabIndex = 49
@@ -8090,7 +8088,7 @@ Partial Class Isometrico
         'Label208
         '
         Me.Label208.AutoSize = True
-        Me.Label208.Location = New System.Drawing.Point(1332, 225)
+        Me.Label208.Location = New System.Drawing.Point(354, 287)
         Me.Label208.Name = "Label208"
         Me.Label208.Size = New System.Drawing.Size(10, 13)
         Me.Label208.TabIndex = 56
@@ -8098,16 +8096,16 @@ Partial Class Isometrico
         '
         'TextBox50
         '
-        Me.TextBox50.Location = New System.Drawing.Point(1102, 225)
+        Me.TextBox50.Location = New System.Drawing.Point(124, 287)
         Me.TextBox50.Name = "TextBox50"
         Me.TextBox50.Size = New System.Drawing.Size(110, 20)
         Me.TextBox50.TabIndex = 51
         '
         'Button45
         '
-        Me.Button45.Location = New System.Drawing.Point(980, 143)
+        Me.Button45.Location = New System.Drawing.Point(1081, 127)
         Me.Button45.Name = "Button45"
-        Me.Button45.Size = New System.Drawing.Size(111, 25)
+        Me.Button45.Size = New System.Drawing.Size(124, 25)
         Me.Button45.TabIndex = 30
         Me.Button45.Text = "Guardar estado"
         Me.Button45.UseVisualStyleBackColor = True
@@ -8115,17 +8113,17 @@ Partial Class Isometrico
         'Label185
         '
         Me.Label185.AutoSize = True
-        Me.Label185.Location = New System.Drawing.Point(744, 146)
+        Me.Label185.Location = New System.Drawing.Point(744, 130)
         Me.Label185.Name = "Label185"
-        Me.Label185.Size = New System.Drawing.Size(84, 13)
+        Me.Label185.Size = New System.Drawing.Size(95, 13)
         Me.Label185.TabIndex = 28
         Me.Label185.Text = "Fecha estado"
         '
         'Button46
         '
-        Me.Button46.Location = New System.Drawing.Point(776, 90)
+        Me.Button46.Location = New System.Drawing.Point(1306, 74)
         Me.Button46.Name = "Button46"
-        Me.Button46.Size = New System.Drawing.Size(137, 25)
+        Me.Button46.Size = New System.Drawing.Size(153, 25)
         Me.Button46.TabIndex = 26
         Me.Button46.Text = "Guardar asignación"
         Me.Button46.UseVisualStyleBackColor = True
@@ -8133,7 +8131,7 @@ Partial Class Isometrico
         'ComboBox47
         '
         Me.ComboBox47.FormattingEnabled = True
-        Me.ComboBox47.Location = New System.Drawing.Point(52, 20)
+        Me.ComboBox47.Location = New System.Drawing.Point(58, 20)
         Me.ComboBox47.Name = "ComboBox47"
         Me.ComboBox47.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox47.TabIndex = 1
@@ -8141,7 +8139,7 @@ Partial Class Isometrico
         'ComboBox63
         '
         Me.ComboBox63.FormattingEnabled = True
-        Me.ComboBox63.Location = New System.Drawing.Point(302, 49)
+        Me.ComboBox63.Location = New System.Drawing.Point(574, 49)
         Me.ComboBox63.Name = "ComboBox63"
         Me.ComboBox63.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox63.TabIndex = 15
@@ -8149,7 +8147,7 @@ Partial Class Isometrico
         'DataGridView11
         '
         Me.DataGridView11.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView11.Location = New System.Drawing.Point(8, 979)
+        Me.DataGridView11.Location = New System.Drawing.Point(8, 1041)
         Me.DataGridView11.Name = "DataGridView11"
         Me.DataGridView11.Size = New System.Drawing.Size(760, 220)
         Me.DataGridView11.TabIndex = 61
@@ -8158,7 +8156,7 @@ Partial Class Isometrico
         '
         Me.DataGridView10.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.c1, Me.C2, Me.C2_1, Me.C3, Me.C4, Me.C5, Me.C6, Me.C7, Me.C8, Me.C9})
         Me.DataGridView10.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView10.Location = New System.Drawing.Point(8, 1435)
+        Me.DataGridView10.Location = New System.Drawing.Point(8, 1725)
         Me.DataGridView10.Name = "DataGridView10"
         Me.DataGridView10.Size = New System.Drawing.Size(760, 160)
         Me.DataGridView10.TabIndex = 64
@@ -8222,7 +8220,7 @@ Partial Class Isometrico
         Me.GroupBox40.Controls.Add(Me.Panel16)
         Me.GroupBox40.Controls.Add(Me.Panel17)
         Me.GroupBox40.Controls.Add(Me.Button48)
-        Me.GroupBox40.Location = New System.Drawing.Point(8, 258)
+        Me.GroupBox40.Location = New System.Drawing.Point(8, 320)
         Me.GroupBox40.Name = "GroupBox40"
         Me.GroupBox40.Size = New System.Drawing.Size(1000, 177)
         Me.GroupBox40.TabIndex = 58
@@ -8232,7 +8230,7 @@ Partial Class Isometrico
         '
         Me.RadioButton42.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton42.Name = "RadioButton42"
-        Me.RadioButton42.Size = New System.Drawing.Size(93, 17)
+        Me.RadioButton42.Size = New System.Drawing.Size(103, 17)
         Me.RadioButton42.TabIndex = 0
         Me.RadioButton42.Text = "Solicitado"
         Me.RadioButton42.UseVisualStyleBackColor = True
@@ -8242,7 +8240,7 @@ Partial Class Isometrico
         '
         Me.RadioButton41.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton41.Name = "RadioButton41"
-        Me.RadioButton41.Size = New System.Drawing.Size(158, 17)
+        Me.RadioButton41.Size = New System.Drawing.Size(176, 17)
         Me.RadioButton41.TabIndex = 1
         Me.RadioButton41.Text = "Previsión de Entrega"
         Me.RadioButton41.UseVisualStyleBackColor = True
@@ -8261,7 +8259,7 @@ Partial Class Isometrico
         '
         Me.RadioButton40.Location = New System.Drawing.Point(8, 58)
         Me.RadioButton40.Name = "RadioButton40"
-        Me.RadioButton40.Size = New System.Drawing.Size(106, 17)
+        Me.RadioButton40.Size = New System.Drawing.Size(117, 17)
         Me.RadioButton40.TabIndex = 2
         Me.RadioButton40.Text = "Recepcionado"
         Me.RadioButton40.UseVisualStyleBackColor = True
@@ -8272,7 +8270,7 @@ Partial Class Isometrico
         Me.Panel14.Controls.Add(Me.RadioButton39)
         Me.Panel14.Controls.Add(Me.RadioButton38)
         Me.Panel14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel14.Location = New System.Drawing.Point(362, 20)
+        Me.Panel14.Location = New System.Drawing.Point(399, 20)
         Me.Panel14.Name = "Panel14"
         Me.Panel14.Size = New System.Drawing.Size(260, 33)
         Me.Panel14.TabIndex = 2
@@ -8281,7 +8279,7 @@ Partial Class Isometrico
         '
         Me.RadioButton39.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton39.Name = "RadioButton39"
-        Me.RadioButton39.Size = New System.Drawing.Size(93, 17)
+        Me.RadioButton39.Size = New System.Drawing.Size(103, 17)
         Me.RadioButton39.TabIndex = 0
         Me.RadioButton39.Text = "Isométrico"
         Me.RadioButton39.UseVisualStyleBackColor = True
@@ -8289,9 +8287,9 @@ Partial Class Isometrico
         '
         'RadioButton38
         '
-        Me.RadioButton38.Location = New System.Drawing.Point(117, 8)
+        Me.RadioButton38.Location = New System.Drawing.Point(127, 8)
         Me.RadioButton38.Name = "RadioButton38"
-        Me.RadioButton38.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton38.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton38.TabIndex = 1
         Me.RadioButton38.Text = "Todos"
         Me.RadioButton38.UseVisualStyleBackColor = True
@@ -8301,7 +8299,7 @@ Partial Class Isometrico
         '
         Me.GroupBox41.Controls.Add(Me.Label193)
         Me.GroupBox41.Controls.Add(Me.Label195)
-        Me.GroupBox41.Location = New System.Drawing.Point(983, 41)
+        Me.GroupBox41.Location = New System.Drawing.Point(8, 74)
         Me.GroupBox41.Name = "GroupBox41"
         Me.GroupBox41.Size = New System.Drawing.Size(500, 41)
         Me.GroupBox41.TabIndex = 21
@@ -8321,22 +8319,22 @@ Partial Class Isometrico
         Me.Label195.AutoSize = True
         Me.Label195.Location = New System.Drawing.Point(34, 20)
         Me.Label195.Name = "Label195"
-        Me.Label195.Size = New System.Drawing.Size(45, 13)
+        Me.Label195.Size = New System.Drawing.Size(51, 13)
         Me.Label195.TabIndex = 1
         Me.Label195.Text = "Unidad"
         '
         'TextBox7
         '
-        Me.TextBox7.Location = New System.Drawing.Point(604, 225)
+        Me.TextBox7.Location = New System.Drawing.Point(905, 258)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(110, 20)
         Me.TextBox7.TabIndex = 47
         '
         'RadioButton43
         '
-        Me.RadioButton43.Location = New System.Drawing.Point(199, 20)
+        Me.RadioButton43.Location = New System.Drawing.Point(216, 20)
         Me.RadioButton43.Name = "RadioButton43"
-        Me.RadioButton43.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton43.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton43.TabIndex = 2
         Me.RadioButton43.Text = "Chapa"
         Me.RadioButton43.UseVisualStyleBackColor = True
@@ -8348,7 +8346,7 @@ Partial Class Isometrico
         Me.Panel15.Controls.Add(Me.RadioButton41)
         Me.Panel15.Controls.Add(Me.RadioButton40)
         Me.Panel15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel15.Location = New System.Drawing.Point(638, 20)
+        Me.Panel15.Location = New System.Drawing.Point(675, 20)
         Me.Panel15.Name = "Panel15"
         Me.Panel15.Size = New System.Drawing.Size(260, 83)
         Me.Panel15.TabIndex = 3
@@ -8357,7 +8355,7 @@ Partial Class Isometrico
         '
         Me.RadioButton44.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton44.Name = "RadioButton44"
-        Me.RadioButton44.Size = New System.Drawing.Size(158, 17)
+        Me.RadioButton44.Size = New System.Drawing.Size(176, 17)
         Me.RadioButton44.TabIndex = 0
         Me.RadioButton44.Text = "Orden de fabricación"
         Me.RadioButton44.UseVisualStyleBackColor = True
@@ -8366,7 +8364,7 @@ Partial Class Isometrico
         'Label203
         '
         Me.Label203.AutoSize = True
-        Me.Label203.Location = New System.Drawing.Point(957, 41)
+        Me.Label203.Location = New System.Drawing.Point(1353, 41)
         Me.Label203.Name = "Label203"
         Me.Label203.Size = New System.Drawing.Size(10, 13)
         Me.Label203.TabIndex = 20
@@ -8375,9 +8373,9 @@ Partial Class Isometrico
         'Label202
         '
         Me.Label202.AutoSize = True
-        Me.Label202.Location = New System.Drawing.Point(158, 44)
+        Me.Label202.Location = New System.Drawing.Point(512, 44)
         Me.Label202.Name = "Label202"
-        Me.Label202.Size = New System.Drawing.Size(45, 13)
+        Me.Label202.Size = New System.Drawing.Size(51, 13)
         Me.Label202.TabIndex = 13
         Me.Label202.Text = "Colada"
         '
@@ -8386,7 +8384,7 @@ Partial Class Isometrico
         Me.GroupBox42.Controls.Add(Me.RadioButton45)
         Me.GroupBox42.Controls.Add(Me.RadioButton46)
         Me.GroupBox42.Controls.Add(Me.RadioButton47)
-        Me.GroupBox42.Location = New System.Drawing.Point(8, 90)
+        Me.GroupBox42.Location = New System.Drawing.Point(524, 74)
         Me.GroupBox42.Name = "GroupBox42"
         Me.GroupBox42.Size = New System.Drawing.Size(400, 45)
         Me.GroupBox42.TabIndex = 22
@@ -8396,7 +8394,7 @@ Partial Class Isometrico
         '
         Me.RadioButton45.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton45.Name = "RadioButton45"
-        Me.RadioButton45.Size = New System.Drawing.Size(99, 17)
+        Me.RadioButton45.Size = New System.Drawing.Size(110, 17)
         Me.RadioButton45.TabIndex = 0
         Me.RadioButton45.Text = "Crear lista"
         Me.RadioButton45.UseVisualStyleBackColor = True
@@ -8404,9 +8402,9 @@ Partial Class Isometrico
         '
         'RadioButton46
         '
-        Me.RadioButton46.Location = New System.Drawing.Point(123, 20)
+        Me.RadioButton46.Location = New System.Drawing.Point(134, 20)
         Me.RadioButton46.Name = "RadioButton46"
-        Me.RadioButton46.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton46.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton46.TabIndex = 1
         Me.RadioButton46.Text = "Ver Lista"
         Me.RadioButton46.UseVisualStyleBackColor = True
@@ -8415,23 +8413,23 @@ Partial Class Isometrico
         'DataGridView12
         '
         Me.DataGridView12.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView12.Location = New System.Drawing.Point(784, 979)
+        Me.DataGridView12.Location = New System.Drawing.Point(8, 1269)
         Me.DataGridView12.Name = "DataGridView12"
         Me.DataGridView12.Size = New System.Drawing.Size(760, 220)
         Me.DataGridView12.TabIndex = 62
         '
         'Button57
         '
-        Me.Button57.Location = New System.Drawing.Point(424, 90)
+        Me.Button57.Location = New System.Drawing.Point(940, 74)
         Me.Button57.Name = "Button57"
-        Me.Button57.Size = New System.Drawing.Size(124, 25)
+        Me.Button57.Size = New System.Drawing.Size(138, 25)
         Me.Button57.TabIndex = 23
         Me.Button57.Text = "Guardar despiece"
         Me.Button57.UseVisualStyleBackColor = True
         '
         'Button61
         '
-        Me.Button61.Location = New System.Drawing.Point(564, 90)
+        Me.Button61.Location = New System.Drawing.Point(1094, 74)
         Me.Button61.Name = "Button61"
         Me.Button61.Size = New System.Drawing.Size(90, 25)
         Me.Button61.TabIndex = 24
@@ -8440,7 +8438,7 @@ Partial Class Isometrico
         '
         'Button62
         '
-        Me.Button62.Location = New System.Drawing.Point(670, 90)
+        Me.Button62.Location = New System.Drawing.Point(1200, 74)
         Me.Button62.Name = "Button62"
         Me.Button62.Size = New System.Drawing.Size(90, 25)
         Me.Button62.TabIndex = 25
@@ -8449,9 +8447,9 @@ Partial Class Isometrico
         '
         'RadioButton47
         '
-        Me.RadioButton47.Location = New System.Drawing.Point(225, 20)
+        Me.RadioButton47.Location = New System.Drawing.Point(245, 20)
         Me.RadioButton47.Name = "RadioButton47"
-        Me.RadioButton47.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton47.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton47.TabIndex = 2
         Me.RadioButton47.Text = "Despiece"
         Me.RadioButton47.UseVisualStyleBackColor = True
@@ -8459,9 +8457,9 @@ Partial Class Isometrico
         '
         'RadioButton48
         '
-        Me.RadioButton48.Location = New System.Drawing.Point(182, 20)
+        Me.RadioButton48.Location = New System.Drawing.Point(200, 20)
         Me.RadioButton48.Name = "RadioButton48"
-        Me.RadioButton48.Size = New System.Drawing.Size(164, 17)
+        Me.RadioButton48.Size = New System.Drawing.Size(183, 17)
         Me.RadioButton48.TabIndex = 1
         Me.RadioButton48.Text = "Listado de materiales"
         Me.RadioButton48.UseVisualStyleBackColor = True
@@ -8481,7 +8479,7 @@ Partial Class Isometrico
         '
         Me.RadioButton49.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton49.Name = "RadioButton49"
-        Me.RadioButton49.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton49.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton49.TabIndex = 0
         Me.RadioButton49.Text = "Tubero"
         Me.RadioButton49.UseVisualStyleBackColor = True
@@ -8489,9 +8487,9 @@ Partial Class Isometrico
         '
         'RadioButton50
         '
-        Me.RadioButton50.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton50.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton50.Name = "RadioButton50"
-        Me.RadioButton50.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton50.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton50.TabIndex = 1
         Me.RadioButton50.Text = "Soldador"
         Me.RadioButton50.UseVisualStyleBackColor = True
@@ -8501,9 +8499,9 @@ Partial Class Isometrico
         '
         Me.DataGridView13.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.id_despiece, Me.id_elementos_lista, Me.cod_despiece, Me.material, Me.cant_listado, Me.ud_despiece, Me.dimensiones, Me.colada, Me.fecha_limite, Me.ud_asignadas, Me.ud_pte_asignar, Me.solicitado, Me.prevision_entrega, Me.reclamado, Me.recepcionado, Me.id_material, Me.estandar})
         Me.DataGridView13.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView13.Location = New System.Drawing.Point(8, 1207)
+        Me.DataGridView13.Location = New System.Drawing.Point(8, 1497)
         Me.DataGridView13.Name = "DataGridView13"
-        Me.DataGridView13.Size = New System.Drawing.Size(1530, 220)
+        Me.DataGridView13.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView13.TabIndex = 63
         '
         'Panel17
@@ -8521,7 +8519,7 @@ Partial Class Isometrico
         '
         Me.RadioButton51.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton51.Name = "RadioButton51"
-        Me.RadioButton51.Size = New System.Drawing.Size(106, 17)
+        Me.RadioButton51.Size = New System.Drawing.Size(117, 17)
         Me.RadioButton51.TabIndex = 0
         Me.RadioButton51.Text = "Con despiece"
         Me.RadioButton51.UseVisualStyleBackColor = True
@@ -8529,9 +8527,9 @@ Partial Class Isometrico
         '
         'RadioButton52
         '
-        Me.RadioButton52.Location = New System.Drawing.Point(130, 8)
+        Me.RadioButton52.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton52.Name = "RadioButton52"
-        Me.RadioButton52.Size = New System.Drawing.Size(106, 17)
+        Me.RadioButton52.Size = New System.Drawing.Size(117, 17)
         Me.RadioButton52.TabIndex = 1
         Me.RadioButton52.Text = "Sin despiece"
         Me.RadioButton52.UseVisualStyleBackColor = True
@@ -8539,9 +8537,9 @@ Partial Class Isometrico
         '
         'RadioButton53
         '
-        Me.RadioButton53.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton53.Location = New System.Drawing.Point(141, 33)
         Me.RadioButton53.Name = "RadioButton53"
-        Me.RadioButton53.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton53.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton53.TabIndex = 2
         Me.RadioButton53.Text = "Todos"
         Me.RadioButton53.UseVisualStyleBackColor = True
@@ -8550,22 +8548,22 @@ Partial Class Isometrico
         'Label196
         '
         Me.Label196.AutoSize = True
-        Me.Label196.Location = New System.Drawing.Point(743, 52)
+        Me.Label196.Location = New System.Drawing.Point(1031, 52)
         Me.Label196.Name = "Label196"
-        Me.Label196.Size = New System.Drawing.Size(71, 13)
+        Me.Label196.Size = New System.Drawing.Size(81, 13)
         Me.Label196.TabIndex = 18
         Me.Label196.Text = "Nº inicial"
         '
         'TextBox16
         '
-        Me.TextBox16.Location = New System.Drawing.Point(820, 49)
+        Me.TextBox16.Location = New System.Drawing.Point(1118, 49)
         Me.TextBox16.Name = "TextBox16"
         Me.TextBox16.Size = New System.Drawing.Size(110, 20)
         Me.TextBox16.TabIndex = 19
         '
         'TextBox1
         '
-        Me.TextBox1.Location = New System.Drawing.Point(1294, 49)
+        Me.TextBox1.Location = New System.Drawing.Point(1346, 49)
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(110, 20)
         Me.TextBox1.TabIndex = 24
@@ -8573,22 +8571,22 @@ Partial Class Isometrico
         'Label197
         '
         Me.Label197.AutoSize = True
-        Me.Label197.Location = New System.Drawing.Point(1230, 52)
+        Me.Label197.Location = New System.Drawing.Point(1274, 52)
         Me.Label197.Name = "Label197"
-        Me.Label197.Size = New System.Drawing.Size(58, 13)
+        Me.Label197.Size = New System.Drawing.Size(66, 13)
         Me.Label197.TabIndex = 23
         Me.Label197.Text = "Revisión"
         '
         'DateTimePicker14
         '
-        Me.DateTimePicker14.Location = New System.Drawing.Point(643, 8)
+        Me.DateTimePicker14.Location = New System.Drawing.Point(692, 8)
         Me.DateTimePicker14.Name = "DateTimePicker14"
-        Me.DateTimePicker14.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker14.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker14.TabIndex = 5
         '
         'TextBox51
         '
-        Me.TextBox51.Location = New System.Drawing.Point(65, 20)
+        Me.TextBox51.Location = New System.Drawing.Point(73, 20)
         Me.TextBox51.Name = "TextBox51"
         Me.TextBox51.Size = New System.Drawing.Size(110, 20)
         Me.TextBox51.TabIndex = 1
@@ -8605,22 +8603,22 @@ Partial Class Isometrico
         Me.GroupBox43.Controls.Add(Me.Label200)
         Me.GroupBox43.Controls.Add(Me.TextBox54)
         Me.GroupBox43.Controls.Add(Me.Button64)
-        Me.GroupBox43.Location = New System.Drawing.Point(524, 649)
+        Me.GroupBox43.Location = New System.Drawing.Point(524, 1123)
         Me.GroupBox43.Name = "GroupBox43"
         Me.GroupBox43.Size = New System.Drawing.Size(760, 86)
-        Me.GroupBox43.TabIndex = 10
+        Me.GroupBox43.TabIndex = 11
         Me.GroupBox43.Text = "Valores"
         '
         'TextBox52
         '
-        Me.TextBox52.Location = New System.Drawing.Point(191, 20)
+        Me.TextBox52.Location = New System.Drawing.Point(199, 20)
         Me.TextBox52.Name = "TextBox52"
         Me.TextBox52.Size = New System.Drawing.Size(110, 20)
         Me.TextBox52.TabIndex = 2
         '
         'Button63
         '
-        Me.Button63.Location = New System.Drawing.Point(317, 20)
+        Me.Button63.Location = New System.Drawing.Point(325, 20)
         Me.Button63.Name = "Button63"
         Me.Button63.Size = New System.Drawing.Size(90, 25)
         Me.Button63.TabIndex = 3
@@ -8632,13 +8630,13 @@ Partial Class Isometrico
         Me.Label198.AutoSize = True
         Me.Label198.Location = New System.Drawing.Point(8, 23)
         Me.Label198.Name = "Label198"
-        Me.Label198.Size = New System.Drawing.Size(51, 13)
+        Me.Label198.Size = New System.Drawing.Size(59, 13)
         Me.Label198.TabIndex = 0
         Me.Label198.Text = "Valor 1"
         '
         'TextBox53
         '
-        Me.TextBox53.Location = New System.Drawing.Point(423, 20)
+        Me.TextBox53.Location = New System.Drawing.Point(431, 20)
         Me.TextBox53.Name = "TextBox53"
         Me.TextBox53.Size = New System.Drawing.Size(110, 20)
         Me.TextBox53.TabIndex = 4
@@ -8646,7 +8644,7 @@ Partial Class Isometrico
         'ComboBox68
         '
         Me.ComboBox68.FormattingEnabled = True
-        Me.ComboBox68.Location = New System.Drawing.Point(59, 53)
+        Me.ComboBox68.Location = New System.Drawing.Point(65, 53)
         Me.ComboBox68.Name = "ComboBox68"
         Me.ComboBox68.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox68.TabIndex = 6
@@ -8656,13 +8654,13 @@ Partial Class Isometrico
         Me.Label199.AutoSize = True
         Me.Label199.Location = New System.Drawing.Point(8, 56)
         Me.Label199.Name = "Label199"
-        Me.Label199.Size = New System.Drawing.Size(45, 13)
+        Me.Label199.Size = New System.Drawing.Size(51, 13)
         Me.Label199.TabIndex = 5
         Me.Label199.Text = "Opción"
         '
         'Button64
         '
-        Me.Button64.Location = New System.Drawing.Point(415, 53)
+        Me.Button64.Location = New System.Drawing.Point(427, 53)
         Me.Button64.Name = "Button64"
         Me.Button64.Size = New System.Drawing.Size(90, 25)
         Me.Button64.TabIndex = 9
@@ -8672,15 +8670,15 @@ Partial Class Isometrico
         'Label200
         '
         Me.Label200.AutoSize = True
-        Me.Label200.Location = New System.Drawing.Point(245, 56)
+        Me.Label200.Location = New System.Drawing.Point(251, 56)
         Me.Label200.Name = "Label200"
-        Me.Label200.Size = New System.Drawing.Size(38, 13)
+        Me.Label200.Size = New System.Drawing.Size(44, 13)
         Me.Label200.TabIndex = 7
         Me.Label200.Text = "Valor"
         '
         'TextBox54
         '
-        Me.TextBox54.Location = New System.Drawing.Point(289, 53)
+        Me.TextBox54.Location = New System.Drawing.Point(301, 53)
         Me.TextBox54.Name = "TextBox54"
         Me.TextBox54.Size = New System.Drawing.Size(110, 20)
         Me.TextBox54.TabIndex = 8
@@ -8689,7 +8687,7 @@ Partial Class Isometrico
         '
         Me.GroupBox44.Controls.Add(Me.RadioButton54)
         Me.GroupBox44.Controls.Add(Me.RadioButton55)
-        Me.GroupBox44.Location = New System.Drawing.Point(238, 8)
+        Me.GroupBox44.Location = New System.Drawing.Point(244, 8)
         Me.GroupBox44.Name = "GroupBox44"
         Me.GroupBox44.Size = New System.Drawing.Size(260, 45)
         Me.GroupBox44.TabIndex = 2
@@ -8699,7 +8697,7 @@ Partial Class Isometrico
         '
         Me.RadioButton54.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton54.Name = "RadioButton54"
-        Me.RadioButton54.Size = New System.Drawing.Size(93, 17)
+        Me.RadioButton54.Size = New System.Drawing.Size(103, 17)
         Me.RadioButton54.TabIndex = 0
         Me.RadioButton54.Text = "Isométrico"
         Me.RadioButton54.UseVisualStyleBackColor = True
@@ -8707,9 +8705,9 @@ Partial Class Isometrico
         '
         'RadioButton55
         '
-        Me.RadioButton55.Location = New System.Drawing.Point(117, 20)
+        Me.RadioButton55.Location = New System.Drawing.Point(127, 20)
         Me.RadioButton55.Name = "RadioButton55"
-        Me.RadioButton55.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton55.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton55.TabIndex = 1
         Me.RadioButton55.Text = "Línea"
         Me.RadioButton55.UseVisualStyleBackColor = True
@@ -8814,7 +8812,7 @@ Partial Class Isometrico
         '
         Me.RadioButton56.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton56.Name = "RadioButton56"
-        Me.RadioButton56.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton56.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton56.TabIndex = 0
         Me.RadioButton56.Text = "Normal"
         Me.RadioButton56.UseVisualStyleBackColor = True
@@ -8822,9 +8820,9 @@ Partial Class Isometrico
         '
         'RadioButton57
         '
-        Me.RadioButton57.Location = New System.Drawing.Point(91, 20)
+        Me.RadioButton57.Location = New System.Drawing.Point(97, 20)
         Me.RadioButton57.Name = "RadioButton57"
-        Me.RadioButton57.Size = New System.Drawing.Size(80, 17)
+        Me.RadioButton57.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton57.TabIndex = 1
         Me.RadioButton57.Text = "Reducido"
         Me.RadioButton57.UseVisualStyleBackColor = True
@@ -8841,26 +8839,26 @@ Partial Class Isometrico
         Me.TabPage13.Controls.Add(Me.Button67)
         Me.TabPage13.Controls.Add(Me.Button68)
         Me.TabPage13.Controls.Add(Me.Button69)
-        Me.TabPage13.Controls.Add(Me.Label205)
-        Me.TabPage13.Controls.Add(Me.Label206)
-        Me.TabPage13.Controls.Add(Me.Label209)
-        Me.TabPage13.Controls.Add(Me.Label210)
-        Me.TabPage13.Controls.Add(Me.Label211)
-        Me.TabPage13.Controls.Add(Me.Label212)
-        Me.TabPage13.Controls.Add(Me.Label213)
         Me.TabPage13.Controls.Add(Me.Label214)
         Me.TabPage13.Controls.Add(Me.Label215)
+        Me.TabPage13.Controls.Add(Me.Label205)
         Me.TabPage13.Controls.Add(Me.Panel20)
+        Me.TabPage13.Controls.Add(Me.Label206)
         Me.TabPage13.Controls.Add(Me.Panel21)
+        Me.TabPage13.Controls.Add(Me.Label209)
         Me.TabPage13.Controls.Add(Me.Panel22)
+        Me.TabPage13.Controls.Add(Me.Label210)
         Me.TabPage13.Controls.Add(Me.Panel18)
+        Me.TabPage13.Controls.Add(Me.Label211)
         Me.TabPage13.Controls.Add(Me.Panel19)
+        Me.TabPage13.Controls.Add(Me.Label212)
         Me.TabPage13.Controls.Add(Me.Panel23)
+        Me.TabPage13.Controls.Add(Me.Label213)
         Me.TabPage13.Controls.Add(Me.Panel24)
         Me.TabPage13.AutoScroll = True
         Me.TabPage13.Name = "TabPage13"
         Me.TabPage13.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage13.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage13.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage13.TabIndex = 9
         Me.TabPage13.Text = "Organigrama"
         Me.TabPage13.UseVisualStyleBackColor = True
@@ -8869,33 +8867,33 @@ Partial Class Isometrico
         '
         Me.Panel19.AutoScroll = True
         Me.Panel19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel19.Location = New System.Drawing.Point(784, 249)
+        Me.Panel19.Location = New System.Drawing.Point(8, 577)
         Me.Panel19.Name = "Panel19"
         Me.Panel19.Size = New System.Drawing.Size(760, 320)
-        Me.Panel19.TabIndex = 22
+        Me.Panel19.TabIndex = 20
         '
         'Panel18
         '
         Me.Panel18.AutoScroll = True
         Me.Panel18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel18.Location = New System.Drawing.Point(8, 249)
+        Me.Panel18.Location = New System.Drawing.Point(192, 249)
         Me.Panel18.Name = "Panel18"
         Me.Panel18.Size = New System.Drawing.Size(760, 320)
-        Me.Panel18.TabIndex = 21
+        Me.Panel18.TabIndex = 18
         '
         'Label201
         '
         Me.Label201.AutoSize = True
         Me.Label201.Location = New System.Drawing.Point(8, 11)
         Me.Label201.Name = "Label201"
-        Me.Label201.Size = New System.Drawing.Size(58, 13)
+        Me.Label201.Size = New System.Drawing.Size(66, 13)
         Me.Label201.TabIndex = 0
         Me.Label201.Text = "Empleado"
         '
         'ComboBox69
         '
         Me.ComboBox69.FormattingEnabled = True
-        Me.ComboBox69.Location = New System.Drawing.Point(72, 8)
+        Me.ComboBox69.Location = New System.Drawing.Point(80, 8)
         Me.ComboBox69.Name = "ComboBox69"
         Me.ComboBox69.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox69.TabIndex = 1
@@ -8904,19 +8902,19 @@ Partial Class Isometrico
         '
         Me.Panel22.AutoScroll = True
         Me.Panel22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel22.Location = New System.Drawing.Point(760, 41)
+        Me.Panel22.Location = New System.Drawing.Point(1033, 41)
         Me.Panel22.Name = "Panel22"
         Me.Panel22.Size = New System.Drawing.Size(360, 200)
-        Me.Panel22.TabIndex = 20
+        Me.Panel22.TabIndex = 16
         '
         'Panel21
         '
         Me.Panel21.AutoScroll = True
         Me.Panel21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel21.Location = New System.Drawing.Point(384, 41)
+        Me.Panel21.Location = New System.Drawing.Point(444, 41)
         Me.Panel21.Name = "Panel21"
         Me.Panel21.Size = New System.Drawing.Size(360, 200)
-        Me.Panel21.TabIndex = 19
+        Me.Panel21.TabIndex = 14
         '
         'Panel20
         '
@@ -8925,21 +8923,21 @@ Partial Class Isometrico
         Me.Panel20.Location = New System.Drawing.Point(8, 41)
         Me.Panel20.Name = "Panel20"
         Me.Panel20.Size = New System.Drawing.Size(360, 200)
-        Me.Panel20.TabIndex = 18
+        Me.Panel20.TabIndex = 12
         '
         'Label204
         '
         Me.Label204.AutoSize = True
-        Me.Label204.Location = New System.Drawing.Point(258, 11)
+        Me.Label204.Location = New System.Drawing.Point(266, 11)
         Me.Label204.Name = "Label204"
-        Me.Label204.Size = New System.Drawing.Size(58, 13)
+        Me.Label204.Size = New System.Drawing.Size(66, 13)
         Me.Label204.TabIndex = 2
         Me.Label204.Text = "Superior"
         '
         'ComboBox70
         '
         Me.ComboBox70.FormattingEnabled = True
-        Me.ComboBox70.Location = New System.Drawing.Point(322, 8)
+        Me.ComboBox70.Location = New System.Drawing.Point(338, 8)
         Me.ComboBox70.Name = "ComboBox70"
         Me.ComboBox70.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox70.TabIndex = 3
@@ -8947,35 +8945,35 @@ Partial Class Isometrico
         'Label209
         '
         Me.Label209.AutoSize = True
-        Me.Label209.Location = New System.Drawing.Point(1315, 8)
+        Me.Label209.Location = New System.Drawing.Point(820, 41)
         Me.Label209.Name = "Label209"
-        Me.Label209.Size = New System.Drawing.Size(10, 13)
-        Me.Label209.TabIndex = 11
-        Me.Label209.Text = ""
+        Me.Label209.Size = New System.Drawing.Size(197, 13)
+        Me.Label209.TabIndex = 15
+        Me.Label209.Text = "Avisos (doble clic: todos)"
         '
         'Label206
         '
         Me.Label206.AutoSize = True
-        Me.Label206.Location = New System.Drawing.Point(1289, 8)
+        Me.Label206.Location = New System.Drawing.Point(384, 41)
         Me.Label206.Name = "Label206"
-        Me.Label206.Size = New System.Drawing.Size(10, 13)
-        Me.Label206.TabIndex = 10
-        Me.Label206.Text = ""
+        Me.Label206.Size = New System.Drawing.Size(44, 13)
+        Me.Label206.TabIndex = 13
+        Me.Label206.Text = "Cargo"
         '
         'Label205
         '
         Me.Label205.AutoSize = True
-        Me.Label205.Location = New System.Drawing.Point(1263, 8)
+        Me.Label205.Location = New System.Drawing.Point(1402, 8)
         Me.Label205.Name = "Label205"
-        Me.Label205.Size = New System.Drawing.Size(10, 13)
-        Me.Label205.TabIndex = 9
-        Me.Label205.Text = ""
+        Me.Label205.Size = New System.Drawing.Size(95, 13)
+        Me.Label205.TabIndex = 11
+        Me.Label205.Text = "Departamento"
         '
         'Button65
         '
-        Me.Button65.Location = New System.Drawing.Point(508, 8)
+        Me.Button65.Location = New System.Drawing.Point(524, 8)
         Me.Button65.Name = "Button65"
-        Me.Button65.Size = New System.Drawing.Size(156, 25)
+        Me.Button65.Size = New System.Drawing.Size(175, 25)
         Me.Button65.TabIndex = 4
         Me.Button65.Text = "Añadir al organigrama"
         Me.Button65.UseVisualStyleBackColor = True
@@ -8983,17 +8981,17 @@ Partial Class Isometrico
         'Label213
         '
         Me.Label213.AutoSize = True
-        Me.Label213.Location = New System.Drawing.Point(1419, 8)
+        Me.Label213.Location = New System.Drawing.Point(784, 905)
         Me.Label213.Name = "Label213"
-        Me.Label213.Size = New System.Drawing.Size(10, 13)
-        Me.Label213.TabIndex = 15
-        Me.Label213.Text = ""
+        Me.Label213.Size = New System.Drawing.Size(146, 13)
+        Me.Label213.TabIndex = 23
+        Me.Label213.Text = "Circuitos asignados"
         '
         'Panel24
         '
         Me.Panel24.AutoScroll = True
         Me.Panel24.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel24.Location = New System.Drawing.Point(784, 577)
+        Me.Panel24.Location = New System.Drawing.Point(8, 1173)
         Me.Panel24.Name = "Panel24"
         Me.Panel24.Size = New System.Drawing.Size(760, 260)
         Me.Panel24.TabIndex = 24
@@ -9001,44 +8999,44 @@ Partial Class Isometrico
         'Label212
         '
         Me.Label212.AutoSize = True
-        Me.Label212.Location = New System.Drawing.Point(1393, 8)
+        Me.Label212.Location = New System.Drawing.Point(784, 577)
         Me.Label212.Name = "Label212"
-        Me.Label212.Size = New System.Drawing.Size(10, 13)
-        Me.Label212.TabIndex = 14
-        Me.Label212.Text = ""
+        Me.Label212.Size = New System.Drawing.Size(161, 13)
+        Me.Label212.TabIndex = 21
+        Me.Label212.Text = "Isométricos asignados"
         '
         'Panel23
         '
         Me.Panel23.AutoScroll = True
         Me.Panel23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel23.Location = New System.Drawing.Point(8, 577)
+        Me.Panel23.Location = New System.Drawing.Point(8, 905)
         Me.Panel23.Name = "Panel23"
         Me.Panel23.Size = New System.Drawing.Size(760, 260)
-        Me.Panel23.TabIndex = 23
+        Me.Panel23.TabIndex = 22
         '
         'Button68
         '
-        Me.Button68.Location = New System.Drawing.Point(1011, 8)
+        Me.Button68.Location = New System.Drawing.Point(1082, 8)
         Me.Button68.Name = "Button68"
-        Me.Button68.Size = New System.Drawing.Size(130, 25)
+        Me.Button68.Size = New System.Drawing.Size(146, 25)
         Me.Button68.TabIndex = 7
         Me.Button68.Text = "Asignar circuitos"
         Me.Button68.UseVisualStyleBackColor = True
         '
         'Button67
         '
-        Me.Button67.Location = New System.Drawing.Point(852, 8)
+        Me.Button67.Location = New System.Drawing.Point(906, 8)
         Me.Button67.Name = "Button67"
-        Me.Button67.Size = New System.Drawing.Size(143, 25)
+        Me.Button67.Size = New System.Drawing.Size(160, 25)
         Me.Button67.TabIndex = 6
         Me.Button67.Text = "Asignar isométricos"
         Me.Button67.UseVisualStyleBackColor = True
         '
         'Button66
         '
-        Me.Button66.Location = New System.Drawing.Point(680, 8)
+        Me.Button66.Location = New System.Drawing.Point(715, 8)
         Me.Button66.Name = "Button66"
-        Me.Button66.Size = New System.Drawing.Size(156, 25)
+        Me.Button66.Size = New System.Drawing.Size(175, 25)
         Me.Button66.TabIndex = 5
         Me.Button66.Text = "Modificar organigrama"
         Me.Button66.UseVisualStyleBackColor = True
@@ -9046,24 +9044,24 @@ Partial Class Isometrico
         'Label211
         '
         Me.Label211.AutoSize = True
-        Me.Label211.Location = New System.Drawing.Point(1367, 8)
+        Me.Label211.Location = New System.Drawing.Point(968, 249)
         Me.Label211.Name = "Label211"
-        Me.Label211.Size = New System.Drawing.Size(10, 13)
-        Me.Label211.TabIndex = 13
-        Me.Label211.Text = ""
+        Me.Label211.Size = New System.Drawing.Size(146, 13)
+        Me.Label211.TabIndex = 19
+        Me.Label211.Text = "Organigrama calidad"
         '
         'Label210
         '
         Me.Label210.AutoSize = True
-        Me.Label210.Location = New System.Drawing.Point(1341, 8)
+        Me.Label210.Location = New System.Drawing.Point(8, 249)
         Me.Label210.Name = "Label210"
-        Me.Label210.Size = New System.Drawing.Size(10, 13)
-        Me.Label210.TabIndex = 12
-        Me.Label210.Text = ""
+        Me.Label210.Size = New System.Drawing.Size(168, 13)
+        Me.Label210.TabIndex = 17
+        Me.Label210.Text = "Organigrama producción"
         '
         'Button69
         '
-        Me.Button69.Location = New System.Drawing.Point(1157, 8)
+        Me.Button69.Location = New System.Drawing.Point(1244, 8)
         Me.Button69.Name = "Button69"
         Me.Button69.Size = New System.Drawing.Size(90, 25)
         Me.Button69.TabIndex = 8
@@ -9073,19 +9071,19 @@ Partial Class Isometrico
         'Label215
         '
         Me.Label215.AutoSize = True
-        Me.Label215.Location = New System.Drawing.Point(1471, 8)
+        Me.Label215.Location = New System.Drawing.Point(1376, 8)
         Me.Label215.Name = "Label215"
         Me.Label215.Size = New System.Drawing.Size(10, 13)
-        Me.Label215.TabIndex = 17
+        Me.Label215.TabIndex = 10
         Me.Label215.Text = ""
         '
         'Label214
         '
         Me.Label214.AutoSize = True
-        Me.Label214.Location = New System.Drawing.Point(1445, 8)
+        Me.Label214.Location = New System.Drawing.Point(1350, 8)
         Me.Label214.Name = "Label214"
         Me.Label214.Size = New System.Drawing.Size(10, 13)
-        Me.Label214.TabIndex = 16
+        Me.Label214.TabIndex = 9
         Me.Label214.Text = ""
         '
         'TabPage14
@@ -9136,7 +9134,7 @@ Partial Class Isometrico
         Me.TabPage14.AutoScroll = True
         Me.TabPage14.Name = "TabPage14"
         Me.TabPage14.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage14.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage14.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage14.TabIndex = 10
         Me.TabPage14.Text = "Soportes ingeniería"
         Me.TabPage14.UseVisualStyleBackColor = True
@@ -9144,14 +9142,15 @@ Partial Class Isometrico
         'DataGridView14
         '
         Me.DataGridView14.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView14.Location = New System.Drawing.Point(8, 194)
+        Me.DataGridView14.Location = New System.Drawing.Point(676, 219)
         Me.DataGridView14.Name = "DataGridView14"
         Me.DataGridView14.Size = New System.Drawing.Size(700, 200)
         Me.DataGridView14.TabIndex = 39
         '
         'PictureBox1
         '
-        Me.PictureBox1.Location = New System.Drawing.Point(724, 194)
+        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox1.Location = New System.Drawing.Point(8, 427)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(200, 150)
         Me.PictureBox1.TabIndex = 40
@@ -9159,7 +9158,7 @@ Partial Class Isometrico
         'Label228
         '
         Me.Label228.AutoSize = True
-        Me.Label228.Location = New System.Drawing.Point(1323, 37)
+        Me.Label228.Location = New System.Drawing.Point(192, 70)
         Me.Label228.Name = "Label228"
         Me.Label228.Size = New System.Drawing.Size(10, 13)
         Me.Label228.TabIndex = 30
@@ -9168,7 +9167,7 @@ Partial Class Isometrico
         'Label227
         '
         Me.Label227.AutoSize = True
-        Me.Label227.Location = New System.Drawing.Point(1297, 37)
+        Me.Label227.Location = New System.Drawing.Point(166, 70)
         Me.Label227.Name = "Label227"
         Me.Label227.Size = New System.Drawing.Size(10, 13)
         Me.Label227.TabIndex = 29
@@ -9177,7 +9176,7 @@ Partial Class Isometrico
         'Label226
         '
         Me.Label226.AutoSize = True
-        Me.Label226.Location = New System.Drawing.Point(1271, 37)
+        Me.Label226.Location = New System.Drawing.Point(140, 70)
         Me.Label226.Name = "Label226"
         Me.Label226.Size = New System.Drawing.Size(10, 13)
         Me.Label226.TabIndex = 28
@@ -9185,7 +9184,7 @@ Partial Class Isometrico
         '
         'GroupBox49
         '
-        Me.GroupBox49.Location = New System.Drawing.Point(8, 136)
+        Me.GroupBox49.Location = New System.Drawing.Point(524, 161)
         Me.GroupBox49.Name = "GroupBox49"
         Me.GroupBox49.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox49.TabIndex = 35
@@ -9193,7 +9192,7 @@ Partial Class Isometrico
         '
         'GroupBox48
         '
-        Me.GroupBox48.Location = New System.Drawing.Point(800, 70)
+        Me.GroupBox48.Location = New System.Drawing.Point(8, 161)
         Me.GroupBox48.Name = "GroupBox48"
         Me.GroupBox48.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox48.TabIndex = 34
@@ -9201,7 +9200,7 @@ Partial Class Isometrico
         '
         'GroupBox46
         '
-        Me.GroupBox46.Location = New System.Drawing.Point(284, 70)
+        Me.GroupBox46.Location = New System.Drawing.Point(520, 70)
         Me.GroupBox46.Name = "GroupBox46"
         Me.GroupBox46.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox46.TabIndex = 33
@@ -9209,7 +9208,7 @@ Partial Class Isometrico
         '
         'Button71
         '
-        Me.Button71.Location = New System.Drawing.Point(927, 37)
+        Me.Button71.Location = New System.Drawing.Point(1241, 37)
         Me.Button71.Name = "Button71"
         Me.Button71.Size = New System.Drawing.Size(90, 25)
         Me.Button71.TabIndex = 24
@@ -9219,7 +9218,7 @@ Partial Class Isometrico
         'Label225
         '
         Me.Label225.AutoSize = True
-        Me.Label225.Location = New System.Drawing.Point(1245, 37)
+        Me.Label225.Location = New System.Drawing.Point(114, 70)
         Me.Label225.Name = "Label225"
         Me.Label225.Size = New System.Drawing.Size(10, 13)
         Me.Label225.TabIndex = 27
@@ -9227,14 +9226,14 @@ Partial Class Isometrico
         '
         'Panel25
         '
-        Me.Panel25.Location = New System.Drawing.Point(1040, 136)
+        Me.Panel25.Location = New System.Drawing.Point(524, 219)
         Me.Panel25.Name = "Panel25"
         Me.Panel25.Size = New System.Drawing.Size(60, 25)
         Me.Panel25.TabIndex = 37
         '
         'Button70
         '
-        Me.Button70.Location = New System.Drawing.Point(821, 37)
+        Me.Button70.Location = New System.Drawing.Point(1135, 37)
         Me.Button70.Name = "Button70"
         Me.Button70.Size = New System.Drawing.Size(90, 25)
         Me.Button70.TabIndex = 23
@@ -9243,14 +9242,14 @@ Partial Class Isometrico
         '
         'DateTimePicker15
         '
-        Me.DateTimePicker15.Location = New System.Drawing.Point(1425, 8)
+        Me.DateTimePicker15.Location = New System.Drawing.Point(58, 37)
         Me.DateTimePicker15.Name = "DateTimePicker15"
-        Me.DateTimePicker15.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker15.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker15.TabIndex = 13
         '
         'NumericUpDown1
         '
-        Me.NumericUpDown1.Location = New System.Drawing.Point(1295, 8)
+        Me.NumericUpDown1.Location = New System.Drawing.Point(1341, 8)
         Me.NumericUpDown1.Name = "NumericUpDown1"
         Me.NumericUpDown1.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown1.TabIndex = 11
@@ -9258,7 +9257,7 @@ Partial Class Isometrico
         'Label224
         '
         Me.Label224.AutoSize = True
-        Me.Label224.Location = New System.Drawing.Point(8, 37)
+        Me.Label224.Location = New System.Drawing.Point(294, 37)
         Me.Label224.Name = "Label224"
         Me.Label224.Size = New System.Drawing.Size(10, 13)
         Me.Label224.TabIndex = 14
@@ -9267,25 +9266,25 @@ Partial Class Isometrico
         'Label223
         '
         Me.Label223.AutoSize = True
-        Me.Label223.Location = New System.Drawing.Point(1381, 11)
+        Me.Label223.Location = New System.Drawing.Point(8, 40)
         Me.Label223.Name = "Label223"
-        Me.Label223.Size = New System.Drawing.Size(38, 13)
+        Me.Label223.Size = New System.Drawing.Size(44, 13)
         Me.Label223.TabIndex = 12
         Me.Label223.Text = "Fecha"
         '
         'Label221
         '
         Me.Label221.AutoSize = True
-        Me.Label221.Location = New System.Drawing.Point(1231, 11)
+        Me.Label221.Location = New System.Drawing.Point(1269, 11)
         Me.Label221.Name = "Label221"
-        Me.Label221.Size = New System.Drawing.Size(58, 13)
+        Me.Label221.Size = New System.Drawing.Size(66, 13)
         Me.Label221.TabIndex = 10
         Me.Label221.Text = "Unidades"
         '
         'ComboBox75
         '
         Me.ComboBox75.FormattingEnabled = True
-        Me.ComboBox75.Location = New System.Drawing.Point(1045, 8)
+        Me.ComboBox75.Location = New System.Drawing.Point(1083, 8)
         Me.ComboBox75.Name = "ComboBox75"
         Me.ComboBox75.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox75.TabIndex = 9
@@ -9293,16 +9292,16 @@ Partial Class Isometrico
         'Label220
         '
         Me.Label220.AutoSize = True
-        Me.Label220.Location = New System.Drawing.Point(981, 11)
+        Me.Label220.Location = New System.Drawing.Point(1011, 11)
         Me.Label220.Name = "Label220"
-        Me.Label220.Size = New System.Drawing.Size(58, 13)
+        Me.Label220.Size = New System.Drawing.Size(66, 13)
         Me.Label220.TabIndex = 8
         Me.Label220.Text = "Material"
         '
         'ComboBox74
         '
         Me.ComboBox74.FormattingEnabled = True
-        Me.ComboBox74.Location = New System.Drawing.Point(795, 8)
+        Me.ComboBox74.Location = New System.Drawing.Point(825, 8)
         Me.ComboBox74.Name = "ComboBox74"
         Me.ComboBox74.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox74.TabIndex = 7
@@ -9310,16 +9309,16 @@ Partial Class Isometrico
         'Label219
         '
         Me.Label219.AutoSize = True
-        Me.Label219.Location = New System.Drawing.Point(731, 11)
+        Me.Label219.Location = New System.Drawing.Point(753, 11)
         Me.Label219.Name = "Label219"
-        Me.Label219.Size = New System.Drawing.Size(58, 13)
+        Me.Label219.Size = New System.Drawing.Size(66, 13)
         Me.Label219.TabIndex = 6
         Me.Label219.Text = "Diámetro"
         '
         'ComboBox73
         '
         Me.ComboBox73.FormattingEnabled = True
-        Me.ComboBox73.Location = New System.Drawing.Point(545, 8)
+        Me.ComboBox73.Location = New System.Drawing.Point(567, 8)
         Me.ComboBox73.Name = "ComboBox73"
         Me.ComboBox73.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox73.TabIndex = 5
@@ -9327,16 +9326,16 @@ Partial Class Isometrico
         'Label218
         '
         Me.Label218.AutoSize = True
-        Me.Label218.Location = New System.Drawing.Point(481, 11)
+        Me.Label218.Location = New System.Drawing.Point(495, 11)
         Me.Label218.Name = "Label218"
-        Me.Label218.Size = New System.Drawing.Size(58, 13)
+        Me.Label218.Size = New System.Drawing.Size(66, 13)
         Me.Label218.TabIndex = 4
         Me.Label218.Text = "Variante"
         '
         'ComboBox72
         '
         Me.ComboBox72.FormattingEnabled = True
-        Me.ComboBox72.Location = New System.Drawing.Point(295, 8)
+        Me.ComboBox72.Location = New System.Drawing.Point(309, 8)
         Me.ComboBox72.Name = "ComboBox72"
         Me.ComboBox72.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox72.TabIndex = 3
@@ -9344,16 +9343,16 @@ Partial Class Isometrico
         'Label217
         '
         Me.Label217.AutoSize = True
-        Me.Label217.Location = New System.Drawing.Point(238, 11)
+        Me.Label217.Location = New System.Drawing.Point(244, 11)
         Me.Label217.Name = "Label217"
-        Me.Label217.Size = New System.Drawing.Size(51, 13)
+        Me.Label217.Size = New System.Drawing.Size(59, 13)
         Me.Label217.TabIndex = 2
         Me.Label217.Text = "Soporte"
         '
         'ComboBox71
         '
         Me.ComboBox71.FormattingEnabled = True
-        Me.ComboBox71.Location = New System.Drawing.Point(52, 8)
+        Me.ComboBox71.Location = New System.Drawing.Point(58, 8)
         Me.ComboBox71.Name = "ComboBox71"
         Me.ComboBox71.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox71.TabIndex = 1
@@ -9363,7 +9362,7 @@ Partial Class Isometrico
         Me.Label216.AutoSize = True
         Me.Label216.Location = New System.Drawing.Point(8, 11)
         Me.Label216.Name = "Label216"
-        Me.Label216.Size = New System.Drawing.Size(38, 13)
+        Me.Label216.Size = New System.Drawing.Size(44, 13)
         Me.Label216.TabIndex = 0
         Me.Label216.Text = "Clase"
         '
@@ -9374,16 +9373,16 @@ Partial Class Isometrico
         Me.Panel27.Controls.Add(Me.RadioButton60)
         Me.Panel27.Controls.Add(Me.RadioButton61)
         Me.Panel27.Controls.Add(Me.RadioButton62)
-        Me.Panel27.Location = New System.Drawing.Point(8, 70)
+        Me.Panel27.Location = New System.Drawing.Point(244, 70)
         Me.Panel27.Name = "Panel27"
-        Me.Panel27.Size = New System.Drawing.Size(260, 58)
+        Me.Panel27.Size = New System.Drawing.Size(260, 83)
         Me.Panel27.TabIndex = 32
         '
         'RadioButton62
         '
-        Me.RadioButton62.Location = New System.Drawing.Point(91, 33)
+        Me.RadioButton62.Location = New System.Drawing.Point(8, 58)
         Me.RadioButton62.Name = "RadioButton62"
-        Me.RadioButton62.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton62.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton62.TabIndex = 4
         Me.RadioButton62.Text = "Opción"
         Me.RadioButton62.UseVisualStyleBackColor = True
@@ -9391,9 +9390,9 @@ Partial Class Isometrico
         '
         'RadioButton61
         '
-        Me.RadioButton61.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton61.Location = New System.Drawing.Point(97, 33)
         Me.RadioButton61.Name = "RadioButton61"
-        Me.RadioButton61.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton61.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton61.TabIndex = 3
         Me.RadioButton61.Text = "Opción"
         Me.RadioButton61.UseVisualStyleBackColor = True
@@ -9403,7 +9402,7 @@ Partial Class Isometrico
         '
         Me.RadioButton58.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton58.Name = "RadioButton58"
-        Me.RadioButton58.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton58.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton58.TabIndex = 0
         Me.RadioButton58.Text = "Opción"
         Me.RadioButton58.UseVisualStyleBackColor = True
@@ -9411,9 +9410,9 @@ Partial Class Isometrico
         '
         'RadioButton59
         '
-        Me.RadioButton59.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton59.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton59.Name = "RadioButton59"
-        Me.RadioButton59.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton59.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton59.TabIndex = 1
         Me.RadioButton59.Text = "Opción"
         Me.RadioButton59.UseVisualStyleBackColor = True
@@ -9421,9 +9420,9 @@ Partial Class Isometrico
         '
         'RadioButton60
         '
-        Me.RadioButton60.Location = New System.Drawing.Point(174, 8)
+        Me.RadioButton60.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton60.Name = "RadioButton60"
-        Me.RadioButton60.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton60.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton60.TabIndex = 2
         Me.RadioButton60.Text = "Opción"
         Me.RadioButton60.UseVisualStyleBackColor = True
@@ -9432,7 +9431,7 @@ Partial Class Isometrico
         'Label229
         '
         Me.Label229.AutoSize = True
-        Me.Label229.Location = New System.Drawing.Point(1349, 37)
+        Me.Label229.Location = New System.Drawing.Point(218, 70)
         Me.Label229.Name = "Label229"
         Me.Label229.Size = New System.Drawing.Size(10, 13)
         Me.Label229.TabIndex = 31
@@ -9440,7 +9439,7 @@ Partial Class Isometrico
         '
         'GroupBox50
         '
-        Me.GroupBox50.Location = New System.Drawing.Point(524, 136)
+        Me.GroupBox50.Location = New System.Drawing.Point(8, 219)
         Me.GroupBox50.Name = "GroupBox50"
         Me.GroupBox50.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox50.TabIndex = 36
@@ -9448,14 +9447,14 @@ Partial Class Isometrico
         '
         'Panel26
         '
-        Me.Panel26.Location = New System.Drawing.Point(1116, 136)
+        Me.Panel26.Location = New System.Drawing.Point(600, 219)
         Me.Panel26.Name = "Panel26"
         Me.Panel26.Size = New System.Drawing.Size(60, 25)
         Me.Panel26.TabIndex = 38
         '
         'Button73
         '
-        Me.Button73.Location = New System.Drawing.Point(1139, 37)
+        Me.Button73.Location = New System.Drawing.Point(8, 70)
         Me.Button73.Name = "Button73"
         Me.Button73.Size = New System.Drawing.Size(90, 25)
         Me.Button73.TabIndex = 26
@@ -9465,15 +9464,15 @@ Partial Class Isometrico
         'Label231
         '
         Me.Label231.AutoSize = True
-        Me.Label231.Location = New System.Drawing.Point(388, 40)
+        Me.Label231.Location = New System.Drawing.Point(686, 40)
         Me.Label231.Name = "Label231"
-        Me.Label231.Size = New System.Drawing.Size(51, 13)
+        Me.Label231.Size = New System.Drawing.Size(59, 13)
         Me.Label231.TabIndex = 19
         Me.Label231.Text = "Ejemplo"
         '
         'TextBox56
         '
-        Me.TextBox56.Location = New System.Drawing.Point(262, 37)
+        Me.TextBox56.Location = New System.Drawing.Point(560, 37)
         Me.TextBox56.Name = "TextBox56"
         Me.TextBox56.Size = New System.Drawing.Size(110, 20)
         Me.TextBox56.TabIndex = 18
@@ -9481,15 +9480,15 @@ Partial Class Isometrico
         'Label230
         '
         Me.Label230.AutoSize = True
-        Me.Label230.Location = New System.Drawing.Point(211, 40)
+        Me.Label230.Location = New System.Drawing.Point(503, 40)
         Me.Label230.Name = "Label230"
-        Me.Label230.Size = New System.Drawing.Size(45, 13)
+        Me.Label230.Size = New System.Drawing.Size(51, 13)
         Me.Label230.TabIndex = 17
         Me.Label230.Text = "Índice"
         '
         'TextBox55
         '
-        Me.TextBox55.Location = New System.Drawing.Point(85, 37)
+        Me.TextBox55.Location = New System.Drawing.Point(377, 37)
         Me.TextBox55.Name = "TextBox55"
         Me.TextBox55.Size = New System.Drawing.Size(110, 20)
         Me.TextBox55.TabIndex = 16
@@ -9497,15 +9496,15 @@ Partial Class Isometrico
         'Label222
         '
         Me.Label222.AutoSize = True
-        Me.Label222.Location = New System.Drawing.Point(34, 40)
+        Me.Label222.Location = New System.Drawing.Point(320, 40)
         Me.Label222.Name = "Label222"
-        Me.Label222.Size = New System.Drawing.Size(45, 13)
+        Me.Label222.Size = New System.Drawing.Size(51, 13)
         Me.Label222.TabIndex = 15
         Me.Label222.Text = "Nombre"
         '
         'Button72
         '
-        Me.Button72.Location = New System.Drawing.Point(1033, 37)
+        Me.Button72.Location = New System.Drawing.Point(1347, 37)
         Me.Button72.Name = "Button72"
         Me.Button72.Size = New System.Drawing.Size(90, 25)
         Me.Button72.TabIndex = 25
@@ -9514,21 +9513,23 @@ Partial Class Isometrico
         '
         'PictureBox3
         '
-        Me.PictureBox3.Location = New System.Drawing.Point(1156, 194)
+        Me.PictureBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox3.Location = New System.Drawing.Point(440, 427)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(200, 150)
         Me.PictureBox3.TabIndex = 42
         '
         'PictureBox2
         '
-        Me.PictureBox2.Location = New System.Drawing.Point(940, 194)
+        Me.PictureBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox2.Location = New System.Drawing.Point(224, 427)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(200, 150)
         Me.PictureBox2.TabIndex = 41
         '
         'TextBox57
         '
-        Me.TextBox57.Location = New System.Drawing.Point(445, 37)
+        Me.TextBox57.Location = New System.Drawing.Point(751, 37)
         Me.TextBox57.Name = "TextBox57"
         Me.TextBox57.Size = New System.Drawing.Size(110, 20)
         Me.TextBox57.TabIndex = 20
@@ -9536,7 +9537,7 @@ Partial Class Isometrico
         'ComboBox77
         '
         Me.ComboBox77.FormattingEnabled = True
-        Me.ComboBox77.Location = New System.Drawing.Point(635, 37)
+        Me.ComboBox77.Location = New System.Drawing.Point(949, 37)
         Me.ComboBox77.Name = "ComboBox77"
         Me.ComboBox77.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox77.TabIndex = 22
@@ -9544,9 +9545,9 @@ Partial Class Isometrico
         'Label232
         '
         Me.Label232.AutoSize = True
-        Me.Label232.Location = New System.Drawing.Point(571, 40)
+        Me.Label232.Location = New System.Drawing.Point(877, 40)
         Me.Label232.Name = "Label232"
-        Me.Label232.Size = New System.Drawing.Size(58, 13)
+        Me.Label232.Size = New System.Drawing.Size(66, 13)
         Me.Label232.TabIndex = 21
         Me.Label232.Text = "Revisión"
         '
@@ -9673,7 +9674,7 @@ Partial Class Isometrico
         Me.TabPage15.AutoScroll = True
         Me.TabPage15.Name = "TabPage15"
         Me.TabPage15.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage15.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage15.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage15.TabIndex = 11
         Me.TabPage15.Text = "Soportes"
         Me.TabPage15.UseVisualStyleBackColor = True
@@ -9685,16 +9686,16 @@ Partial Class Isometrico
         Me.Panel29.Controls.Add(Me.RadioButton65)
         Me.Panel29.Controls.Add(Me.RadioButton66)
         Me.Panel29.Controls.Add(Me.RadioButton67)
-        Me.Panel29.Location = New System.Drawing.Point(347, 1096)
+        Me.Panel29.Location = New System.Drawing.Point(633, 618)
         Me.Panel29.Name = "Panel29"
-        Me.Panel29.Size = New System.Drawing.Size(260, 83)
+        Me.Panel29.Size = New System.Drawing.Size(260, 108)
         Me.Panel29.TabIndex = 72
         '
         'RadioButton67
         '
-        Me.RadioButton67.Location = New System.Drawing.Point(8, 58)
+        Me.RadioButton67.Location = New System.Drawing.Point(8, 83)
         Me.RadioButton67.Name = "RadioButton67"
-        Me.RadioButton67.Size = New System.Drawing.Size(119, 17)
+        Me.RadioButton67.Size = New System.Drawing.Size(132, 17)
         Me.RadioButton67.TabIndex = 4
         Me.RadioButton67.Text = "Inspeccionados"
         Me.RadioButton67.UseVisualStyleBackColor = True
@@ -9702,9 +9703,9 @@ Partial Class Isometrico
         '
         'RadioButton66
         '
-        Me.RadioButton66.Location = New System.Drawing.Point(143, 33)
+        Me.RadioButton66.Location = New System.Drawing.Point(8, 58)
         Me.RadioButton66.Name = "RadioButton66"
-        Me.RadioButton66.Size = New System.Drawing.Size(93, 17)
+        Me.RadioButton66.Size = New System.Drawing.Size(103, 17)
         Me.RadioButton66.TabIndex = 3
         Me.RadioButton66.Text = "Terminados"
         Me.RadioButton66.UseVisualStyleBackColor = True
@@ -9712,9 +9713,9 @@ Partial Class Isometrico
         '
         'RadioButton64
         '
-        Me.RadioButton64.Location = New System.Drawing.Point(84, 8)
+        Me.RadioButton64.Location = New System.Drawing.Point(90, 8)
         Me.RadioButton64.Name = "RadioButton64"
-        Me.RadioButton64.Size = New System.Drawing.Size(86, 17)
+        Me.RadioButton64.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton64.TabIndex = 1
         Me.RadioButton64.Text = "Sin orden"
         Me.RadioButton64.UseVisualStyleBackColor = True
@@ -9724,7 +9725,7 @@ Partial Class Isometrico
         '
         Me.RadioButton63.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton63.Name = "RadioButton63"
-        Me.RadioButton63.Size = New System.Drawing.Size(60, 17)
+        Me.RadioButton63.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton63.TabIndex = 0
         Me.RadioButton63.Text = "Todos"
         Me.RadioButton63.UseVisualStyleBackColor = True
@@ -9734,7 +9735,7 @@ Partial Class Isometrico
         '
         Me.RadioButton65.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton65.Name = "RadioButton65"
-        Me.RadioButton65.Size = New System.Drawing.Size(119, 17)
+        Me.RadioButton65.Size = New System.Drawing.Size(132, 17)
         Me.RadioButton65.TabIndex = 2
         Me.RadioButton65.Text = "En fabricación"
         Me.RadioButton65.UseVisualStyleBackColor = True
@@ -9742,7 +9743,7 @@ Partial Class Isometrico
         '
         'Panel31
         '
-        Me.Panel31.Location = New System.Drawing.Point(634, 1220)
+        Me.Panel31.Location = New System.Drawing.Point(170, 800)
         Me.Panel31.Name = "Panel31"
         Me.Panel31.Size = New System.Drawing.Size(60, 25)
         Me.Panel31.TabIndex = 104
@@ -9750,15 +9751,15 @@ Partial Class Isometrico
         'Label246
         '
         Me.Label246.AutoSize = True
-        Me.Label246.Location = New System.Drawing.Point(879, 605)
+        Me.Label246.Location = New System.Drawing.Point(281, 131)
         Me.Label246.Name = "Label246"
-        Me.Label246.Size = New System.Drawing.Size(38, 13)
+        Me.Label246.Size = New System.Drawing.Size(44, 13)
         Me.Label246.TabIndex = 47
         Me.Label246.Text = "Fecha"
         '
         'Button75
         '
-        Me.Button75.Location = New System.Drawing.Point(1454, 602)
+        Me.Button75.Location = New System.Drawing.Point(982, 128)
         Me.Button75.Name = "Button75"
         Me.Button75.Size = New System.Drawing.Size(90, 25)
         Me.Button75.TabIndex = 52
@@ -9767,14 +9768,14 @@ Partial Class Isometrico
         '
         'Panel30
         '
-        Me.Panel30.Location = New System.Drawing.Point(558, 1220)
+        Me.Panel30.Location = New System.Drawing.Point(94, 800)
         Me.Panel30.Name = "Panel30"
         Me.Panel30.Size = New System.Drawing.Size(60, 25)
         Me.Panel30.TabIndex = 103
         '
         'Button79
         '
-        Me.Button79.Location = New System.Drawing.Point(8, 635)
+        Me.Button79.Location = New System.Drawing.Point(1088, 128)
         Me.Button79.Name = "Button79"
         Me.Button79.Size = New System.Drawing.Size(90, 25)
         Me.Button79.TabIndex = 53
@@ -9784,7 +9785,7 @@ Partial Class Isometrico
         'Label254
         '
         Me.Label254.AutoSize = True
-        Me.Label254.Location = New System.Drawing.Point(1288, 1063)
+        Me.Label254.Location = New System.Drawing.Point(8, 618)
         Me.Label254.Name = "Label254"
         Me.Label254.Size = New System.Drawing.Size(10, 13)
         Me.Label254.TabIndex = 67
@@ -9793,7 +9794,7 @@ Partial Class Isometrico
         'ComboBox87
         '
         Me.ComboBox87.FormattingEnabled = True
-        Me.ComboBox87.Location = New System.Drawing.Point(617, 1063)
+        Me.ComboBox87.Location = New System.Drawing.Point(647, 589)
         Me.ComboBox87.Name = "ComboBox87"
         Me.ComboBox87.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox87.TabIndex = 62
@@ -9801,41 +9802,41 @@ Partial Class Isometrico
         'Label253
         '
         Me.Label253.AutoSize = True
-        Me.Label253.Location = New System.Drawing.Point(1065, 1066)
+        Me.Label253.Location = New System.Drawing.Point(1199, 592)
         Me.Label253.Name = "Label253"
-        Me.Label253.Size = New System.Drawing.Size(71, 13)
+        Me.Label253.Size = New System.Drawing.Size(81, 13)
         Me.Label253.TabIndex = 65
         Me.Label253.Text = "Fecha real"
         '
         'ComboBox86
         '
         Me.ComboBox86.FormattingEnabled = True
-        Me.ComboBox86.Location = New System.Drawing.Point(380, 1063)
+        Me.ComboBox86.Location = New System.Drawing.Point(404, 589)
         Me.ComboBox86.Name = "ComboBox86"
         Me.ComboBox86.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox86.TabIndex = 60
         '
         'DateTimePicker17
         '
-        Me.DateTimePicker17.Location = New System.Drawing.Point(919, 1063)
+        Me.DateTimePicker17.Location = New System.Drawing.Point(963, 589)
         Me.DateTimePicker17.Name = "DateTimePicker17"
-        Me.DateTimePicker17.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker17.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker17.TabIndex = 64
         '
         'Label252
         '
         Me.Label252.AutoSize = True
-        Me.Label252.Location = New System.Drawing.Point(803, 1066)
+        Me.Label252.Location = New System.Drawing.Point(833, 592)
         Me.Label252.Name = "Label252"
-        Me.Label252.Size = New System.Drawing.Size(110, 13)
+        Me.Label252.Size = New System.Drawing.Size(124, 13)
         Me.Label252.TabIndex = 63
         Me.Label252.Text = "Fecha programada"
         '
         'Button78
         '
-        Me.Button78.Location = New System.Drawing.Point(1314, 1063)
+        Me.Button78.Location = New System.Drawing.Point(34, 618)
         Me.Button78.Name = "Button78"
-        Me.Button78.Size = New System.Drawing.Size(91, 25)
+        Me.Button78.Size = New System.Drawing.Size(102, 25)
         Me.Button78.TabIndex = 68
         Me.Button78.Text = "Crear orden"
         Me.Button78.UseVisualStyleBackColor = True
@@ -9843,43 +9844,43 @@ Partial Class Isometrico
         'Label251
         '
         Me.Label251.AutoSize = True
-        Me.Label251.Location = New System.Drawing.Point(566, 1066)
+        Me.Label251.Location = New System.Drawing.Point(590, 592)
         Me.Label251.Name = "Label251"
-        Me.Label251.Size = New System.Drawing.Size(45, 13)
+        Me.Label251.Size = New System.Drawing.Size(51, 13)
         Me.Label251.TabIndex = 61
         Me.Label251.Text = "Tubero"
         '
         'Label250
         '
         Me.Label250.AutoSize = True
-        Me.Label250.Location = New System.Drawing.Point(316, 1066)
+        Me.Label250.Location = New System.Drawing.Point(332, 592)
         Me.Label250.Name = "Label250"
-        Me.Label250.Size = New System.Drawing.Size(58, 13)
+        Me.Label250.Size = New System.Drawing.Size(66, 13)
         Me.Label250.TabIndex = 59
         Me.Label250.Text = "Soldador"
         '
         'Label249
         '
         Me.Label249.AutoSize = True
-        Me.Label249.Location = New System.Drawing.Point(8, 1066)
+        Me.Label249.Location = New System.Drawing.Point(8, 592)
         Me.Label249.Name = "Label249"
-        Me.Label249.Size = New System.Drawing.Size(116, 13)
+        Me.Label249.Size = New System.Drawing.Size(132, 13)
         Me.Label249.TabIndex = 57
         Me.Label249.Text = "Orden fabricación"
         '
         'ComboBox85
         '
         Me.ComboBox85.FormattingEnabled = True
-        Me.ComboBox85.Location = New System.Drawing.Point(1367, 334)
+        Me.ComboBox85.Location = New System.Drawing.Point(565, 99)
         Me.ComboBox85.Name = "ComboBox85"
         Me.ComboBox85.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox85.TabIndex = 38
         '
         'Button76
         '
-        Me.Button76.Location = New System.Drawing.Point(1069, 602)
+        Me.Button76.Location = New System.Drawing.Point(567, 128)
         Me.Button76.Name = "Button76"
-        Me.Button76.Size = New System.Drawing.Size(117, 25)
+        Me.Button76.Size = New System.Drawing.Size(131, 25)
         Me.Button76.TabIndex = 49
         Me.Button76.Text = "Guardar soporte"
         Me.Button76.UseVisualStyleBackColor = True
@@ -9888,7 +9889,7 @@ Partial Class Isometrico
         '
         Me.Panel28.AutoScroll = True
         Me.Panel28.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel28.Location = New System.Drawing.Point(140, 635)
+        Me.Panel28.Location = New System.Drawing.Point(8, 161)
         Me.Panel28.Name = "Panel28"
         Me.Panel28.Size = New System.Drawing.Size(900, 420)
         Me.Panel28.TabIndex = 55
@@ -9896,16 +9897,16 @@ Partial Class Isometrico
         'Label243
         '
         Me.Label243.AutoSize = True
-        Me.Label243.Location = New System.Drawing.Point(687, 337)
+        Me.Label243.Location = New System.Drawing.Point(1245, 69)
         Me.Label243.Name = "Label243"
-        Me.Label243.Size = New System.Drawing.Size(58, 13)
+        Me.Label243.Size = New System.Drawing.Size(66, 13)
         Me.Label243.TabIndex = 31
         Me.Label243.Text = "Revisión"
         '
         'ComboBox83
         '
         Me.ComboBox83.FormattingEnabled = True
-        Me.ComboBox83.Location = New System.Drawing.Point(689, 8)
+        Me.ComboBox83.Location = New System.Drawing.Point(727, 8)
         Me.ComboBox83.Name = "ComboBox83"
         Me.ComboBox83.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox83.TabIndex = 5
@@ -9913,15 +9914,15 @@ Partial Class Isometrico
         'Label242
         '
         Me.Label242.AutoSize = True
-        Me.Label242.Location = New System.Drawing.Point(444, 337)
+        Me.Label242.Location = New System.Drawing.Point(994, 69)
         Me.Label242.Name = "Label242"
-        Me.Label242.Size = New System.Drawing.Size(51, 13)
+        Me.Label242.Size = New System.Drawing.Size(59, 13)
         Me.Label242.TabIndex = 29
         Me.Label242.Text = "Soporte"
         '
         'Panel32
         '
-        Me.Panel32.Location = New System.Drawing.Point(710, 1220)
+        Me.Panel32.Location = New System.Drawing.Point(246, 800)
         Me.Panel32.Name = "Panel32"
         Me.Panel32.Size = New System.Drawing.Size(60, 25)
         Me.Panel32.TabIndex = 105
@@ -9929,32 +9930,33 @@ Partial Class Isometrico
         'Label248
         '
         Me.Label248.AutoSize = True
-        Me.Label248.Location = New System.Drawing.Point(1290, 337)
+        Me.Label248.Location = New System.Drawing.Point(478, 102)
         Me.Label248.Name = "Label248"
-        Me.Label248.Size = New System.Drawing.Size(71, 13)
+        Me.Label248.Size = New System.Drawing.Size(81, 13)
         Me.Label248.TabIndex = 37
         Me.Label248.Text = "Delegación"
         '
         'ComboBox84
         '
         Me.ComboBox84.FormattingEnabled = True
-        Me.ComboBox84.Location = New System.Drawing.Point(374, 8)
+        Me.ComboBox84.Location = New System.Drawing.Point(396, 8)
         Me.ComboBox84.Name = "ComboBox84"
         Me.ComboBox84.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox84.TabIndex = 3
         '
         'Button77
         '
-        Me.Button77.Location = New System.Drawing.Point(8, 66)
+        Me.Button77.Location = New System.Drawing.Point(281, 66)
         Me.Button77.Name = "Button77"
-        Me.Button77.Size = New System.Drawing.Size(163, 25)
+        Me.Button77.Size = New System.Drawing.Size(182, 25)
         Me.Button77.TabIndex = 22
         Me.Button77.Text = "Crear soporte standard"
         Me.Button77.UseVisualStyleBackColor = True
         '
         'PictureBox4
         '
-        Me.PictureBox4.Location = New System.Drawing.Point(1056, 635)
+        Me.PictureBox4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox4.Location = New System.Drawing.Point(924, 161)
         Me.PictureBox4.Name = "PictureBox4"
         Me.PictureBox4.Size = New System.Drawing.Size(300, 300)
         Me.PictureBox4.TabIndex = 56
@@ -9962,15 +9964,15 @@ Partial Class Isometrico
         'Label241
         '
         Me.Label241.AutoSize = True
-        Me.Label241.Location = New System.Drawing.Point(837, 337)
+        Me.Label241.Location = New System.Drawing.Point(8, 102)
         Me.Label241.Name = "Label241"
-        Me.Label241.Size = New System.Drawing.Size(45, 13)
+        Me.Label241.Size = New System.Drawing.Size(51, 13)
         Me.Label241.TabIndex = 33
         Me.Label241.Text = "Nombre"
         '
         'TextBox58
         '
-        Me.TextBox58.Location = New System.Drawing.Point(888, 334)
+        Me.TextBox58.Location = New System.Drawing.Point(65, 99)
         Me.TextBox58.Name = "TextBox58"
         Me.TextBox58.Size = New System.Drawing.Size(110, 20)
         Me.TextBox58.TabIndex = 34
@@ -9978,14 +9980,14 @@ Partial Class Isometrico
         'ComboBox76
         '
         Me.ComboBox76.FormattingEnabled = True
-        Me.ComboBox76.Location = New System.Drawing.Point(693, 602)
+        Me.ComboBox76.Location = New System.Drawing.Point(95, 128)
         Me.ComboBox76.Name = "ComboBox76"
         Me.ComboBox76.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox76.TabIndex = 46
         '
         'Button74
         '
-        Me.Button74.Location = New System.Drawing.Point(1348, 602)
+        Me.Button74.Location = New System.Drawing.Point(876, 128)
         Me.Button74.Name = "Button74"
         Me.Button74.Size = New System.Drawing.Size(90, 25)
         Me.Button74.TabIndex = 51
@@ -9994,14 +9996,14 @@ Partial Class Isometrico
         '
         'DateTimePicker16
         '
-        Me.DateTimePicker16.Location = New System.Drawing.Point(923, 602)
+        Me.DateTimePicker16.Location = New System.Drawing.Point(331, 128)
         Me.DateTimePicker16.Name = "DateTimePicker16"
-        Me.DateTimePicker16.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker16.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker16.TabIndex = 48
         '
         'NumericUpDown2
         '
-        Me.NumericUpDown2.Location = New System.Drawing.Point(380, 37)
+        Me.NumericUpDown2.Location = New System.Drawing.Point(404, 37)
         Me.NumericUpDown2.Name = "NumericUpDown2"
         Me.NumericUpDown2.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown2.TabIndex = 13
@@ -10011,32 +10013,32 @@ Partial Class Isometrico
         Me.Label233.AutoSize = True
         Me.Label233.Location = New System.Drawing.Point(8, 11)
         Me.Label233.Name = "Label233"
-        Me.Label233.Size = New System.Drawing.Size(110, 13)
+        Me.Label233.Size = New System.Drawing.Size(124, 13)
         Me.Label233.TabIndex = 0
         Me.Label233.Text = "Soporte standard"
         '
         'Label234
         '
         Me.Label234.AutoSize = True
-        Me.Label234.Location = New System.Drawing.Point(310, 11)
+        Me.Label234.Location = New System.Drawing.Point(324, 11)
         Me.Label234.Name = "Label234"
-        Me.Label234.Size = New System.Drawing.Size(58, 13)
+        Me.Label234.Size = New System.Drawing.Size(66, 13)
         Me.Label234.TabIndex = 2
         Me.Label234.Text = "Variante"
         '
         'Label235
         '
         Me.Label235.AutoSize = True
-        Me.Label235.Location = New System.Drawing.Point(560, 11)
+        Me.Label235.Location = New System.Drawing.Point(582, 11)
         Me.Label235.Name = "Label235"
-        Me.Label235.Size = New System.Drawing.Size(123, 13)
+        Me.Label235.Size = New System.Drawing.Size(139, 13)
         Me.Label235.TabIndex = 4
         Me.Label235.Text = "Diámetro principal"
         '
         'ComboBox78
         '
         Me.ComboBox78.FormattingEnabled = True
-        Me.ComboBox78.Location = New System.Drawing.Point(124, 8)
+        Me.ComboBox78.Location = New System.Drawing.Point(138, 8)
         Me.ComboBox78.Name = "ComboBox78"
         Me.ComboBox78.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox78.TabIndex = 1
@@ -10044,16 +10046,16 @@ Partial Class Isometrico
         'Label236
         '
         Me.Label236.AutoSize = True
-        Me.Label236.Location = New System.Drawing.Point(875, 11)
+        Me.Label236.Location = New System.Drawing.Point(913, 11)
         Me.Label236.Name = "Label236"
-        Me.Label236.Size = New System.Drawing.Size(71, 13)
+        Me.Label236.Size = New System.Drawing.Size(81, 13)
         Me.Label236.TabIndex = 6
         Me.Label236.Text = "Ingeniería"
         '
         'ComboBox80
         '
         Me.ComboBox80.FormattingEnabled = True
-        Me.ComboBox80.Location = New System.Drawing.Point(952, 8)
+        Me.ComboBox80.Location = New System.Drawing.Point(1000, 8)
         Me.ComboBox80.Name = "ComboBox80"
         Me.ComboBox80.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox80.TabIndex = 7
@@ -10061,16 +10063,16 @@ Partial Class Isometrico
         'Label238
         '
         Me.Label238.AutoSize = True
-        Me.Label238.Location = New System.Drawing.Point(1138, 11)
+        Me.Label238.Location = New System.Drawing.Point(1186, 11)
         Me.Label238.Name = "Label238"
-        Me.Label238.Size = New System.Drawing.Size(38, 13)
+        Me.Label238.Size = New System.Drawing.Size(44, 13)
         Me.Label238.TabIndex = 8
         Me.Label238.Text = "Clase"
         '
         'ComboBox81
         '
         Me.ComboBox81.FormattingEnabled = True
-        Me.ComboBox81.Location = New System.Drawing.Point(1182, 8)
+        Me.ComboBox81.Location = New System.Drawing.Point(1236, 8)
         Me.ComboBox81.Name = "ComboBox81"
         Me.ComboBox81.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox81.TabIndex = 9
@@ -10080,14 +10082,14 @@ Partial Class Isometrico
         Me.Label239.AutoSize = True
         Me.Label239.Location = New System.Drawing.Point(8, 40)
         Me.Label239.Name = "Label239"
-        Me.Label239.Size = New System.Drawing.Size(116, 13)
+        Me.Label239.Size = New System.Drawing.Size(132, 13)
         Me.Label239.TabIndex = 10
         Me.Label239.Text = "Revisión standard"
         '
         'ComboBox82
         '
         Me.ComboBox82.FormattingEnabled = True
-        Me.ComboBox82.Location = New System.Drawing.Point(130, 37)
+        Me.ComboBox82.Location = New System.Drawing.Point(146, 37)
         Me.ComboBox82.Name = "ComboBox82"
         Me.ComboBox82.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox82.TabIndex = 11
@@ -10095,9 +10097,9 @@ Partial Class Isometrico
         'Label240
         '
         Me.Label240.AutoSize = True
-        Me.Label240.Location = New System.Drawing.Point(316, 40)
+        Me.Label240.Location = New System.Drawing.Point(332, 40)
         Me.Label240.Name = "Label240"
-        Me.Label240.Size = New System.Drawing.Size(58, 13)
+        Me.Label240.Size = New System.Drawing.Size(66, 13)
         Me.Label240.TabIndex = 12
         Me.Label240.Text = "Revisión"
         '
@@ -10105,7 +10107,7 @@ Partial Class Isometrico
         '
         Me.Panel33.Controls.Add(Me.RadioButton68)
         Me.Panel33.Controls.Add(Me.RadioButton69)
-        Me.Panel33.Location = New System.Drawing.Point(786, 1220)
+        Me.Panel33.Location = New System.Drawing.Point(322, 800)
         Me.Panel33.Name = "Panel33"
         Me.Panel33.Size = New System.Drawing.Size(260, 33)
         Me.Panel33.TabIndex = 106
@@ -10114,7 +10116,7 @@ Partial Class Isometrico
         '
         Me.RadioButton68.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton68.Name = "RadioButton68"
-        Me.RadioButton68.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton68.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton68.TabIndex = 0
         Me.RadioButton68.Text = "Opción"
         Me.RadioButton68.UseVisualStyleBackColor = True
@@ -10122,9 +10124,9 @@ Partial Class Isometrico
         '
         'RadioButton69
         '
-        Me.RadioButton69.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton69.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton69.Name = "RadioButton69"
-        Me.RadioButton69.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton69.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton69.TabIndex = 1
         Me.RadioButton69.Text = "Opción"
         Me.RadioButton69.UseVisualStyleBackColor = True
@@ -10134,9 +10136,9 @@ Partial Class Isometrico
         '
         Me.DataGridView15.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView15.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView15.Location = New System.Drawing.Point(8, 1364)
+        Me.DataGridView15.Location = New System.Drawing.Point(8, 936)
         Me.DataGridView15.Name = "DataGridView15"
-        Me.DataGridView15.Size = New System.Drawing.Size(1530, 260)
+        Me.DataGridView15.Size = New System.Drawing.Size(1490, 260)
         Me.DataGridView15.TabIndex = 116
         '
         'BackgroundWorker3
@@ -10145,16 +10147,16 @@ Partial Class Isometrico
         'Label247
         '
         Me.Label247.AutoSize = True
-        Me.Label247.Location = New System.Drawing.Point(1014, 337)
+        Me.Label247.Location = New System.Drawing.Point(191, 102)
         Me.Label247.Name = "Label247"
-        Me.Label247.Size = New System.Drawing.Size(84, 13)
+        Me.Label247.Size = New System.Drawing.Size(95, 13)
         Me.Label247.TabIndex = 35
         Me.Label247.Text = "Código unión"
         '
         'ComboBox88
         '
         Me.ComboBox88.FormattingEnabled = True
-        Me.ComboBox88.Location = New System.Drawing.Point(1104, 334)
+        Me.ComboBox88.Location = New System.Drawing.Point(292, 99)
         Me.ComboBox88.Name = "ComboBox88"
         Me.ComboBox88.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox88.TabIndex = 36
@@ -10162,15 +10164,15 @@ Partial Class Isometrico
         'Label245
         '
         Me.Label245.AutoSize = True
-        Me.Label245.Location = New System.Drawing.Point(185, 605)
+        Me.Label245.Location = New System.Drawing.Point(934, 102)
         Me.Label245.Name = "Label245"
-        Me.Label245.Size = New System.Drawing.Size(103, 13)
+        Me.Label245.Size = New System.Drawing.Size(117, 13)
         Me.Label245.TabIndex = 41
         Me.Label245.Text = "Ejemplo lectura"
         '
         'TextBox61
         '
-        Me.TextBox61.Location = New System.Drawing.Point(294, 602)
+        Me.TextBox61.Location = New System.Drawing.Point(1057, 99)
         Me.TextBox61.Name = "TextBox61"
         Me.TextBox61.Size = New System.Drawing.Size(110, 20)
         Me.TextBox61.TabIndex = 42
@@ -10178,15 +10180,15 @@ Partial Class Isometrico
         'Label244
         '
         Me.Label244.AutoSize = True
-        Me.Label244.Location = New System.Drawing.Point(8, 605)
+        Me.Label244.Location = New System.Drawing.Point(751, 102)
         Me.Label244.Name = "Label244"
-        Me.Label244.Size = New System.Drawing.Size(45, 13)
+        Me.Label244.Size = New System.Drawing.Size(51, 13)
         Me.Label244.TabIndex = 39
         Me.Label244.Text = "Índice"
         '
         'TextBox60
         '
-        Me.TextBox60.Location = New System.Drawing.Point(59, 602)
+        Me.TextBox60.Location = New System.Drawing.Point(808, 99)
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(110, 20)
         Me.TextBox60.TabIndex = 40
@@ -10197,7 +10199,7 @@ Partial Class Isometrico
         'ComboBox79
         '
         Me.ComboBox79.FormattingEnabled = True
-        Me.ComboBox79.Location = New System.Drawing.Point(504, 37)
+        Me.ComboBox79.Location = New System.Drawing.Point(533, 37)
         Me.ComboBox79.Name = "ComboBox79"
         Me.ComboBox79.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox79.TabIndex = 15
@@ -10205,16 +10207,16 @@ Partial Class Isometrico
         'Label237
         '
         Me.Label237.AutoSize = True
-        Me.Label237.Location = New System.Drawing.Point(466, 40)
+        Me.Label237.Location = New System.Drawing.Point(490, 40)
         Me.Label237.Name = "Label237"
-        Me.Label237.Size = New System.Drawing.Size(32, 13)
+        Me.Label237.Size = New System.Drawing.Size(37, 13)
         Me.Label237.TabIndex = 14
         Me.Label237.Text = "Zona"
         '
         'ComboBox90
         '
         Me.ComboBox90.FormattingEnabled = True
-        Me.ComboBox90.Location = New System.Drawing.Point(780, 37)
+        Me.ComboBox90.Location = New System.Drawing.Point(820, 37)
         Me.ComboBox90.Name = "ComboBox90"
         Me.ComboBox90.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox90.TabIndex = 17
@@ -10222,15 +10224,15 @@ Partial Class Isometrico
         'Label256
         '
         Me.Label256.AutoSize = True
-        Me.Label256.Location = New System.Drawing.Point(690, 40)
+        Me.Label256.Location = New System.Drawing.Point(719, 40)
         Me.Label256.Name = "Label256"
-        Me.Label256.Size = New System.Drawing.Size(84, 13)
+        Me.Label256.Size = New System.Drawing.Size(95, 13)
         Me.Label256.TabIndex = 16
         Me.Label256.Text = "Tipo soporte"
         '
         'Panel34
         '
-        Me.Panel34.Location = New System.Drawing.Point(1062, 1220)
+        Me.Panel34.Location = New System.Drawing.Point(598, 800)
         Me.Panel34.Name = "Panel34"
         Me.Panel34.Size = New System.Drawing.Size(60, 25)
         Me.Panel34.TabIndex = 107
@@ -10238,14 +10240,14 @@ Partial Class Isometrico
         'ComboBox92
         '
         Me.ComboBox92.FormattingEnabled = True
-        Me.ComboBox92.Location = New System.Drawing.Point(501, 334)
+        Me.ComboBox92.Location = New System.Drawing.Point(1059, 66)
         Me.ComboBox92.Name = "ComboBox92"
         Me.ComboBox92.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox92.TabIndex = 30
         '
         'NumericUpDown3
         '
-        Me.NumericUpDown3.Location = New System.Drawing.Point(751, 334)
+        Me.NumericUpDown3.Location = New System.Drawing.Point(1317, 66)
         Me.NumericUpDown3.Name = "NumericUpDown3"
         Me.NumericUpDown3.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown3.TabIndex = 32
@@ -10253,42 +10255,42 @@ Partial Class Isometrico
         'Label258
         '
         Me.Label258.AutoSize = True
-        Me.Label258.Location = New System.Drawing.Point(420, 605)
+        Me.Label258.Location = New System.Drawing.Point(1183, 102)
         Me.Label258.Name = "Label258"
-        Me.Label258.Size = New System.Drawing.Size(64, 13)
+        Me.Label258.Size = New System.Drawing.Size(73, 13)
         Me.Label258.TabIndex = 43
         Me.Label258.Text = "Peso (kg)"
         '
         'Label259
         '
         Me.Label259.AutoSize = True
-        Me.Label259.Location = New System.Drawing.Point(616, 605)
+        Me.Label259.Location = New System.Drawing.Point(8, 131)
         Me.Label259.Name = "Label259"
-        Me.Label259.Size = New System.Drawing.Size(71, 13)
+        Me.Label259.Size = New System.Drawing.Size(81, 13)
         Me.Label259.TabIndex = 45
         Me.Label259.Text = "Isométrico"
         '
         'TextBox59
         '
-        Me.TextBox59.Location = New System.Drawing.Point(490, 602)
+        Me.TextBox59.Location = New System.Drawing.Point(1262, 99)
         Me.TextBox59.Name = "TextBox59"
         Me.TextBox59.Size = New System.Drawing.Size(110, 20)
         Me.TextBox59.TabIndex = 44
         '
         'Button83
         '
-        Me.Button83.Location = New System.Drawing.Point(499, 66)
+        Me.Button83.Location = New System.Drawing.Point(825, 66)
         Me.Button83.Name = "Button83"
-        Me.Button83.Size = New System.Drawing.Size(137, 25)
+        Me.Button83.Size = New System.Drawing.Size(153, 25)
         Me.Button83.TabIndex = 25
         Me.Button83.Text = "Descargar imágenes"
         Me.Button83.UseVisualStyleBackColor = True
         '
         'Button82
         '
-        Me.Button82.Location = New System.Drawing.Point(353, 66)
+        Me.Button82.Location = New System.Drawing.Point(663, 66)
         Me.Button82.Name = "Button82"
-        Me.Button82.Size = New System.Drawing.Size(130, 25)
+        Me.Button82.Size = New System.Drawing.Size(146, 25)
         Me.Button82.TabIndex = 24
         Me.Button82.Text = "Imprimir planilla"
         Me.Button82.UseVisualStyleBackColor = True
@@ -10296,7 +10298,7 @@ Partial Class Isometrico
         'ComboBox91
         '
         Me.ComboBox91.FormattingEnabled = True
-        Me.ComboBox91.Location = New System.Drawing.Point(1299, 37)
+        Me.ComboBox91.Location = New System.Drawing.Point(95, 66)
         Me.ComboBox91.Name = "ComboBox91"
         Me.ComboBox91.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox91.TabIndex = 21
@@ -10304,26 +10306,26 @@ Partial Class Isometrico
         'Label257
         '
         Me.Label257.AutoSize = True
-        Me.Label257.Location = New System.Drawing.Point(1222, 40)
+        Me.Label257.Location = New System.Drawing.Point(8, 69)
         Me.Label257.Name = "Label257"
-        Me.Label257.Size = New System.Drawing.Size(71, 13)
+        Me.Label257.Size = New System.Drawing.Size(81, 13)
         Me.Label257.TabIndex = 20
         Me.Label257.Text = "Prontuario"
         '
         'Button81
         '
-        Me.Button81.Location = New System.Drawing.Point(187, 66)
+        Me.Button81.Location = New System.Drawing.Point(479, 66)
         Me.Button81.Name = "Button81"
-        Me.Button81.Size = New System.Drawing.Size(150, 25)
+        Me.Button81.Size = New System.Drawing.Size(168, 25)
         Me.Button81.TabIndex = 23
         Me.Button81.Text = "Plantilla: diámetros"
         Me.Button81.UseVisualStyleBackColor = True
         '
         'Button80
         '
-        Me.Button80.Location = New System.Drawing.Point(1202, 602)
+        Me.Button80.Location = New System.Drawing.Point(714, 128)
         Me.Button80.Name = "Button80"
-        Me.Button80.Size = New System.Drawing.Size(130, 25)
+        Me.Button80.Size = New System.Drawing.Size(146, 25)
         Me.Button80.TabIndex = 50
         Me.Button80.Text = "Dibujar elementos"
         Me.Button80.UseVisualStyleBackColor = True
@@ -10331,7 +10333,7 @@ Partial Class Isometrico
         'ComboBox89
         '
         Me.ComboBox89.FormattingEnabled = True
-        Me.ComboBox89.Location = New System.Drawing.Point(1036, 37)
+        Me.ComboBox89.Location = New System.Drawing.Point(1085, 37)
         Me.ComboBox89.Name = "ComboBox89"
         Me.ComboBox89.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox89.TabIndex = 19
@@ -10339,16 +10341,16 @@ Partial Class Isometrico
         'Label255
         '
         Me.Label255.AutoSize = True
-        Me.Label255.Location = New System.Drawing.Point(966, 40)
+        Me.Label255.Location = New System.Drawing.Point(1006, 40)
         Me.Label255.Name = "Label255"
-        Me.Label255.Size = New System.Drawing.Size(64, 13)
+        Me.Label255.Size = New System.Drawing.Size(73, 13)
         Me.Label255.TabIndex = 18
         Me.Label255.Text = "Prioridad"
         '
         'Label260
         '
         Me.Label260.AutoSize = True
-        Me.Label260.Location = New System.Drawing.Point(114, 635)
+        Me.Label260.Location = New System.Drawing.Point(1194, 128)
         Me.Label260.Name = "Label260"
         Me.Label260.Size = New System.Drawing.Size(10, 13)
         Me.Label260.TabIndex = 54
@@ -10356,14 +10358,14 @@ Partial Class Isometrico
         '
         'Panel35
         '
-        Me.Panel35.Location = New System.Drawing.Point(1138, 1220)
+        Me.Panel35.Location = New System.Drawing.Point(674, 800)
         Me.Panel35.Name = "Panel35"
         Me.Panel35.Size = New System.Drawing.Size(60, 25)
         Me.Panel35.TabIndex = 108
         '
         'Orden_prioridad
         '
-        Me.Orden_prioridad.Location = New System.Drawing.Point(360, 1261)
+        Me.Orden_prioridad.Location = New System.Drawing.Point(1254, 800)
         Me.Orden_prioridad.Name = "Orden_prioridad"
         Me.Orden_prioridad.Size = New System.Drawing.Size(250, 95)
         Me.Orden_prioridad.TabIndex = 113
@@ -10371,7 +10373,7 @@ Partial Class Isometrico
         'Label266
         '
         Me.Label266.AutoSize = True
-        Me.Label266.Location = New System.Drawing.Point(1244, 1187)
+        Me.Label266.Location = New System.Drawing.Point(458, 767)
         Me.Label266.Name = "Label266"
         Me.Label266.Size = New System.Drawing.Size(10, 13)
         Me.Label266.TabIndex = 92
@@ -10380,7 +10382,7 @@ Partial Class Isometrico
         'Label267
         '
         Me.Label267.AutoSize = True
-        Me.Label267.Location = New System.Drawing.Point(1270, 1187)
+        Me.Label267.Location = New System.Drawing.Point(484, 767)
         Me.Label267.Name = "Label267"
         Me.Label267.Size = New System.Drawing.Size(10, 13)
         Me.Label267.TabIndex = 93
@@ -10388,7 +10390,7 @@ Partial Class Isometrico
         '
         'Button85
         '
-        Me.Button85.Location = New System.Drawing.Point(688, 1187)
+        Me.Button85.Location = New System.Drawing.Point(1355, 734)
         Me.Button85.Name = "Button85"
         Me.Button85.Size = New System.Drawing.Size(90, 25)
         Me.Button85.TabIndex = 86
@@ -10397,7 +10399,7 @@ Partial Class Isometrico
         '
         'Button86
         '
-        Me.Button86.Location = New System.Drawing.Point(794, 1187)
+        Me.Button86.Location = New System.Drawing.Point(8, 767)
         Me.Button86.Name = "Button86"
         Me.Button86.Size = New System.Drawing.Size(90, 25)
         Me.Button86.TabIndex = 87
@@ -10406,7 +10408,7 @@ Partial Class Isometrico
         '
         'Button84
         '
-        Me.Button84.Location = New System.Drawing.Point(1421, 1063)
+        Me.Button84.Location = New System.Drawing.Point(152, 618)
         Me.Button84.Name = "Button84"
         Me.Button84.Size = New System.Drawing.Size(90, 25)
         Me.Button84.TabIndex = 69
@@ -10415,15 +10417,15 @@ Partial Class Isometrico
         '
         'DateTimePicker18
         '
-        Me.DateTimePicker18.Location = New System.Drawing.Point(1142, 1063)
+        Me.DateTimePicker18.Location = New System.Drawing.Point(1286, 589)
         Me.DateTimePicker18.Name = "DateTimePicker18"
-        Me.DateTimePicker18.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker18.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker18.TabIndex = 66
         '
         'Label261
         '
         Me.Label261.AutoSize = True
-        Me.Label261.Location = New System.Drawing.Point(1218, 1187)
+        Me.Label261.Location = New System.Drawing.Point(432, 767)
         Me.Label261.Name = "Label261"
         Me.Label261.Size = New System.Drawing.Size(10, 13)
         Me.Label261.TabIndex = 91
@@ -10431,7 +10433,7 @@ Partial Class Isometrico
         '
         'Button88
         '
-        Me.Button88.Location = New System.Drawing.Point(732, 1261)
+        Me.Button88.Location = New System.Drawing.Point(114, 903)
         Me.Button88.Name = "Button88"
         Me.Button88.Size = New System.Drawing.Size(90, 25)
         Me.Button88.TabIndex = 115
@@ -10440,7 +10442,7 @@ Partial Class Isometrico
         '
         'Button87
         '
-        Me.Button87.Location = New System.Drawing.Point(626, 1261)
+        Me.Button87.Location = New System.Drawing.Point(8, 903)
         Me.Button87.Name = "Button87"
         Me.Button87.Size = New System.Drawing.Size(90, 25)
         Me.Button87.TabIndex = 114
@@ -10449,49 +10451,49 @@ Partial Class Isometrico
         '
         'DateTimePicker21
         '
-        Me.DateTimePicker21.Location = New System.Drawing.Point(326, 1220)
+        Me.DateTimePicker21.Location = New System.Drawing.Point(1222, 767)
         Me.DateTimePicker21.Name = "DateTimePicker21"
-        Me.DateTimePicker21.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker21.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker21.TabIndex = 101
         '
         'NumericUpDown6
         '
-        Me.NumericUpDown6.Location = New System.Drawing.Point(472, 1220)
+        Me.NumericUpDown6.Location = New System.Drawing.Point(8, 800)
         Me.NumericUpDown6.Name = "NumericUpDown6"
         Me.NumericUpDown6.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown6.TabIndex = 102
         '
         'DateTimePicker20
         '
-        Me.DateTimePicker20.Location = New System.Drawing.Point(94, 1220)
+        Me.DateTimePicker20.Location = New System.Drawing.Point(900, 767)
         Me.DateTimePicker20.Name = "DateTimePicker20"
-        Me.DateTimePicker20.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker20.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker20.TabIndex = 99
         '
         'NumericUpDown5
         '
-        Me.NumericUpDown5.Location = New System.Drawing.Point(240, 1220)
+        Me.NumericUpDown5.Location = New System.Drawing.Point(1136, 767)
         Me.NumericUpDown5.Name = "NumericUpDown5"
         Me.NumericUpDown5.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown5.TabIndex = 100
         '
         'DateTimePicker19
         '
-        Me.DateTimePicker19.Location = New System.Drawing.Point(1364, 1187)
+        Me.DateTimePicker19.Location = New System.Drawing.Point(578, 767)
         Me.DateTimePicker19.Name = "DateTimePicker19"
-        Me.DateTimePicker19.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker19.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker19.TabIndex = 97
         '
         'NumericUpDown4
         '
-        Me.NumericUpDown4.Location = New System.Drawing.Point(8, 1220)
+        Me.NumericUpDown4.Location = New System.Drawing.Point(814, 767)
         Me.NumericUpDown4.Name = "NumericUpDown4"
         Me.NumericUpDown4.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown4.TabIndex = 98
         '
         'Button89
         '
-        Me.Button89.Location = New System.Drawing.Point(900, 1187)
+        Me.Button89.Location = New System.Drawing.Point(114, 767)
         Me.Button89.Name = "Button89"
         Me.Button89.Size = New System.Drawing.Size(90, 25)
         Me.Button89.TabIndex = 88
@@ -10501,25 +10503,25 @@ Partial Class Isometrico
         'DataGridView16
         '
         Me.DataGridView16.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView16.Location = New System.Drawing.Point(8, 1632)
+        Me.DataGridView16.Location = New System.Drawing.Point(8, 1204)
         Me.DataGridView16.Name = "DataGridView16"
         Me.DataGridView16.Size = New System.Drawing.Size(700, 160)
         Me.DataGridView16.TabIndex = 117
         '
         'Button90
         '
-        Me.Button90.Location = New System.Drawing.Point(8, 1096)
+        Me.Button90.Location = New System.Drawing.Point(258, 618)
         Me.Button90.Name = "Button90"
-        Me.Button90.Size = New System.Drawing.Size(182, 25)
+        Me.Button90.Size = New System.Drawing.Size(204, 25)
         Me.Button90.TabIndex = 70
         Me.Button90.Text = "Terminado e inspeccionado"
         Me.Button90.UseVisualStyleBackColor = True
         '
         'CheckBox7
         '
-        Me.CheckBox7.Location = New System.Drawing.Point(605, 1187)
+        Me.CheckBox7.Location = New System.Drawing.Point(1266, 734)
         Me.CheckBox7.Name = "CheckBox7"
-        Me.CheckBox7.Size = New System.Drawing.Size(67, 17)
+        Me.CheckBox7.Size = New System.Drawing.Size(73, 17)
         Me.CheckBox7.TabIndex = 85
         Me.CheckBox7.Text = "Tubero"
         Me.CheckBox7.UseVisualStyleBackColor = True
@@ -10527,9 +10529,9 @@ Partial Class Isometrico
         '
         'CheckBox6
         '
-        Me.CheckBox6.Location = New System.Drawing.Point(509, 1187)
+        Me.CheckBox6.Location = New System.Drawing.Point(1162, 734)
         Me.CheckBox6.Name = "CheckBox6"
-        Me.CheckBox6.Size = New System.Drawing.Size(80, 17)
+        Me.CheckBox6.Size = New System.Drawing.Size(88, 17)
         Me.CheckBox6.TabIndex = 84
         Me.CheckBox6.Text = "Soldador"
         Me.CheckBox6.UseVisualStyleBackColor = True
@@ -10538,7 +10540,7 @@ Partial Class Isometrico
         'ComboBox94
         '
         Me.ComboBox94.FormattingEnabled = True
-        Me.ComboBox94.Location = New System.Drawing.Point(130, 1063)
+        Me.ComboBox94.Location = New System.Drawing.Point(146, 589)
         Me.ComboBox94.Name = "ComboBox94"
         Me.ComboBox94.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox94.TabIndex = 58
@@ -10549,7 +10551,7 @@ Partial Class Isometrico
         Me.Panel36.Controls.Add(Me.Button93)
         Me.Panel36.AutoScroll = True
         Me.Panel36.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel36.Location = New System.Drawing.Point(652, 66)
+        Me.Panel36.Location = New System.Drawing.Point(18, 171)
         Me.Panel36.Name = "Panel36"
         Me.Panel36.Size = New System.Drawing.Size(320, 260)
         Me.Panel36.TabIndex = 26
@@ -10563,7 +10565,7 @@ Partial Class Isometrico
         Me.Panel37.Controls.Add(Me.Button94)
         Me.Panel37.AutoScroll = True
         Me.Panel37.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel37.Location = New System.Drawing.Point(988, 66)
+        Me.Panel37.Location = New System.Drawing.Point(18, 171)
         Me.Panel37.Name = "Panel37"
         Me.Panel37.Size = New System.Drawing.Size(420, 260)
         Me.Panel37.TabIndex = 27
@@ -10573,7 +10575,7 @@ Partial Class Isometrico
         '
         Me.Button92.Location = New System.Drawing.Point(8, 41)
         Me.Button92.Name = "Button92"
-        Me.Button92.Size = New System.Drawing.Size(130, 25)
+        Me.Button92.Size = New System.Drawing.Size(146, 25)
         Me.Button92.TabIndex = 2
         Me.Button92.Text = "Guardar elementos"
         Me.Button92.UseVisualStyleBackColor = True
@@ -10598,7 +10600,7 @@ Partial Class Isometrico
         '
         'Button94
         '
-        Me.Button94.Location = New System.Drawing.Point(154, 41)
+        Me.Button94.Location = New System.Drawing.Point(170, 41)
         Me.Button94.Name = "Button94"
         Me.Button94.Size = New System.Drawing.Size(90, 25)
         Me.Button94.TabIndex = 3
@@ -10608,7 +10610,7 @@ Partial Class Isometrico
         'ComboBox95
         '
         Me.ComboBox95.FormattingEnabled = True
-        Me.ComboBox95.Location = New System.Drawing.Point(1250, 1096)
+        Me.ComboBox95.Location = New System.Drawing.Point(363, 734)
         Me.ComboBox95.Name = "ComboBox95"
         Me.ComboBox95.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox95.TabIndex = 78
@@ -10616,37 +10618,37 @@ Partial Class Isometrico
         'ComboBox93
         '
         Me.ComboBox93.FormattingEnabled = True
-        Me.ComboBox93.Location = New System.Drawing.Point(809, 1096)
+        Me.ComboBox93.Location = New System.Drawing.Point(1115, 618)
         Me.ComboBox93.Name = "ComboBox93"
         Me.ComboBox93.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox93.TabIndex = 75
         '
         'DateTimePicker23
         '
-        Me.DateTimePicker23.Location = New System.Drawing.Point(8, 1187)
+        Me.DateTimePicker23.Location = New System.Drawing.Point(549, 734)
         Me.DateTimePicker23.Name = "DateTimePicker23"
-        Me.DateTimePicker23.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker23.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker23.TabIndex = 79
         '
         'DateTimePicker22
         '
-        Me.DateTimePicker22.Location = New System.Drawing.Point(995, 1096)
+        Me.DateTimePicker22.Location = New System.Drawing.Point(8, 734)
         Me.DateTimePicker22.Name = "DateTimePicker22"
-        Me.DateTimePicker22.Size = New System.Drawing.Size(130, 20)
+        Me.DateTimePicker22.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker22.TabIndex = 76
         '
         'Panel38
         '
-        Me.Panel38.Location = New System.Drawing.Point(1214, 1220)
+        Me.Panel38.Location = New System.Drawing.Point(750, 800)
         Me.Panel38.Name = "Panel38"
         Me.Panel38.Size = New System.Drawing.Size(60, 25)
         Me.Panel38.TabIndex = 109
         '
         'CheckBox8
         '
-        Me.CheckBox8.Location = New System.Drawing.Point(623, 1096)
+        Me.CheckBox8.Location = New System.Drawing.Point(909, 618)
         Me.CheckBox8.Name = "CheckBox8"
-        Me.CheckBox8.Size = New System.Drawing.Size(93, 17)
+        Me.CheckBox8.Size = New System.Drawing.Size(103, 17)
         Me.CheckBox8.TabIndex = 73
         Me.CheckBox8.Text = "Delegación"
         Me.CheckBox8.UseVisualStyleBackColor = True
@@ -10655,15 +10657,15 @@ Partial Class Isometrico
         'Label262
         '
         Me.Label262.AutoSize = True
-        Me.Label262.Location = New System.Drawing.Point(732, 1099)
+        Me.Label262.Location = New System.Drawing.Point(1028, 621)
         Me.Label262.Name = "Label262"
-        Me.Label262.Size = New System.Drawing.Size(71, 13)
+        Me.Label262.Size = New System.Drawing.Size(81, 13)
         Me.Label262.TabIndex = 74
         Me.Label262.Text = "Delegación"
         '
         'Button96
         '
-        Me.Button96.Location = New System.Drawing.Point(1112, 1187)
+        Me.Button96.Location = New System.Drawing.Point(326, 767)
         Me.Button96.Name = "Button96"
         Me.Button96.Size = New System.Drawing.Size(90, 25)
         Me.Button96.TabIndex = 90
@@ -10672,7 +10674,7 @@ Partial Class Isometrico
         '
         'Button95
         '
-        Me.Button95.Location = New System.Drawing.Point(1006, 1187)
+        Me.Button95.Location = New System.Drawing.Point(220, 767)
         Me.Button95.Name = "Button95"
         Me.Button95.Size = New System.Drawing.Size(90, 25)
         Me.Button95.TabIndex = 89
@@ -10681,7 +10683,7 @@ Partial Class Isometrico
         '
         'Panel41
         '
-        Me.Panel41.Location = New System.Drawing.Point(284, 1261)
+        Me.Panel41.Location = New System.Drawing.Point(1178, 800)
         Me.Panel41.Name = "Panel41"
         Me.Panel41.Size = New System.Drawing.Size(60, 25)
         Me.Panel41.TabIndex = 112
@@ -10691,16 +10693,16 @@ Partial Class Isometrico
         Me.Panel40.Controls.Add(Me.RadioButton73)
         Me.Panel40.Controls.Add(Me.RadioButton74)
         Me.Panel40.Controls.Add(Me.RadioButton75)
-        Me.Panel40.Location = New System.Drawing.Point(8, 1261)
+        Me.Panel40.Location = New System.Drawing.Point(902, 800)
         Me.Panel40.Name = "Panel40"
-        Me.Panel40.Size = New System.Drawing.Size(260, 33)
+        Me.Panel40.Size = New System.Drawing.Size(260, 58)
         Me.Panel40.TabIndex = 111
         '
         'RadioButton75
         '
-        Me.RadioButton75.Location = New System.Drawing.Point(174, 8)
+        Me.RadioButton75.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton75.Name = "RadioButton75"
-        Me.RadioButton75.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton75.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton75.TabIndex = 2
         Me.RadioButton75.Text = "Opción"
         Me.RadioButton75.UseVisualStyleBackColor = True
@@ -10710,7 +10712,7 @@ Partial Class Isometrico
         '
         Me.RadioButton73.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton73.Name = "RadioButton73"
-        Me.RadioButton73.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton73.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton73.TabIndex = 0
         Me.RadioButton73.Text = "Opción"
         Me.RadioButton73.UseVisualStyleBackColor = True
@@ -10718,9 +10720,9 @@ Partial Class Isometrico
         '
         'RadioButton74
         '
-        Me.RadioButton74.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton74.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton74.Name = "RadioButton74"
-        Me.RadioButton74.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton74.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton74.TabIndex = 1
         Me.RadioButton74.Text = "Opción"
         Me.RadioButton74.UseVisualStyleBackColor = True
@@ -10728,7 +10730,7 @@ Partial Class Isometrico
         '
         'Panel39
         '
-        Me.Panel39.Location = New System.Drawing.Point(1290, 1220)
+        Me.Panel39.Location = New System.Drawing.Point(826, 800)
         Me.Panel39.Name = "Panel39"
         Me.Panel39.Size = New System.Drawing.Size(60, 25)
         Me.Panel39.TabIndex = 110
@@ -10736,24 +10738,24 @@ Partial Class Isometrico
         'Label265
         '
         Me.Label265.AutoSize = True
-        Me.Label265.Location = New System.Drawing.Point(306, 1190)
+        Me.Label265.Location = New System.Drawing.Point(949, 737)
         Me.Label265.Name = "Label265"
-        Me.Label265.Size = New System.Drawing.Size(71, 13)
+        Me.Label265.Size = New System.Drawing.Size(81, 13)
         Me.Label265.TabIndex = 82
         Me.Label265.Text = "Peso total"
         '
         'TextBox62
         '
-        Me.TextBox62.Location = New System.Drawing.Point(383, 1187)
+        Me.TextBox62.Location = New System.Drawing.Point(1036, 734)
         Me.TextBox62.Name = "TextBox62"
         Me.TextBox62.Size = New System.Drawing.Size(110, 20)
         Me.TextBox62.TabIndex = 83
         '
         'CheckBox9
         '
-        Me.CheckBox9.Location = New System.Drawing.Point(1141, 1096)
+        Me.CheckBox9.Location = New System.Drawing.Point(244, 734)
         Me.CheckBox9.Name = "CheckBox9"
-        Me.CheckBox9.Size = New System.Drawing.Size(93, 17)
+        Me.CheckBox9.Size = New System.Drawing.Size(103, 17)
         Me.CheckBox9.TabIndex = 77
         Me.CheckBox9.Text = "Isométrico"
         Me.CheckBox9.UseVisualStyleBackColor = True
@@ -10761,9 +10763,9 @@ Partial Class Isometrico
         '
         'CheckBox11
         '
-        Me.CheckBox11.Location = New System.Drawing.Point(230, 1187)
+        Me.CheckBox11.Location = New System.Drawing.Point(867, 734)
         Me.CheckBox11.Name = "CheckBox11"
-        Me.CheckBox11.Size = New System.Drawing.Size(60, 17)
+        Me.CheckBox11.Size = New System.Drawing.Size(66, 17)
         Me.CheckBox11.TabIndex = 81
         Me.CheckBox11.Text = "Hasta"
         Me.CheckBox11.UseVisualStyleBackColor = True
@@ -10771,9 +10773,9 @@ Partial Class Isometrico
         '
         'CheckBox10
         '
-        Me.CheckBox10.Location = New System.Drawing.Point(154, 1187)
+        Me.CheckBox10.Location = New System.Drawing.Point(785, 734)
         Me.CheckBox10.Name = "CheckBox10"
-        Me.CheckBox10.Size = New System.Drawing.Size(60, 17)
+        Me.CheckBox10.Size = New System.Drawing.Size(66, 17)
         Me.CheckBox10.TabIndex = 80
         Me.CheckBox10.Text = "Desde"
         Me.CheckBox10.UseVisualStyleBackColor = True
@@ -10802,7 +10804,7 @@ Partial Class Isometrico
         Me.Panel42.Controls.Add(Me.Button97)
         Me.Panel42.AutoScroll = True
         Me.Panel42.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel42.Location = New System.Drawing.Point(8, 334)
+        Me.Panel42.Location = New System.Drawing.Point(18, 171)
         Me.Panel42.Name = "Panel42"
         Me.Panel42.Size = New System.Drawing.Size(420, 260)
         Me.Panel42.TabIndex = 28
@@ -10810,7 +10812,7 @@ Partial Class Isometrico
         '
         'Button97
         '
-        Me.Button97.Location = New System.Drawing.Point(167, 8)
+        Me.Button97.Location = New System.Drawing.Point(184, 8)
         Me.Button97.Name = "Button97"
         Me.Button97.Size = New System.Drawing.Size(90, 25)
         Me.Button97.TabIndex = 1
@@ -10821,7 +10823,7 @@ Partial Class Isometrico
         '
         Me.Button98.Location = New System.Drawing.Point(8, 8)
         Me.Button98.Name = "Button98"
-        Me.Button98.Size = New System.Drawing.Size(143, 25)
+        Me.Button98.Size = New System.Drawing.Size(160, 25)
         Me.Button98.TabIndex = 0
         Me.Button98.Text = "Guardar dimensiones"
         Me.Button98.UseVisualStyleBackColor = True
@@ -10829,7 +10831,7 @@ Partial Class Isometrico
         'Label264
         '
         Me.Label264.AutoSize = True
-        Me.Label264.Location = New System.Drawing.Point(1322, 1187)
+        Me.Label264.Location = New System.Drawing.Point(536, 767)
         Me.Label264.Name = "Label264"
         Me.Label264.Size = New System.Drawing.Size(10, 13)
         Me.Label264.TabIndex = 95
@@ -10838,7 +10840,7 @@ Partial Class Isometrico
         'Label263
         '
         Me.Label263.AutoSize = True
-        Me.Label263.Location = New System.Drawing.Point(1296, 1187)
+        Me.Label263.Location = New System.Drawing.Point(510, 767)
         Me.Label263.Name = "Label263"
         Me.Label263.Size = New System.Drawing.Size(10, 13)
         Me.Label263.TabIndex = 94
@@ -10847,7 +10849,7 @@ Partial Class Isometrico
         'Label268
         '
         Me.Label268.AutoSize = True
-        Me.Label268.Location = New System.Drawing.Point(1348, 1190)
+        Me.Label268.Location = New System.Drawing.Point(562, 770)
         Me.Label268.Name = "Label268"
         Me.Label268.Size = New System.Drawing.Size(10, 13)
         Me.Label268.TabIndex = 96
@@ -10858,9 +10860,9 @@ Partial Class Isometrico
         '
         'CheckBox12
         '
-        Me.CheckBox12.Location = New System.Drawing.Point(206, 1096)
+        Me.CheckBox12.Location = New System.Drawing.Point(478, 618)
         Me.CheckBox12.Name = "CheckBox12"
-        Me.CheckBox12.Size = New System.Drawing.Size(125, 17)
+        Me.CheckBox12.Size = New System.Drawing.Size(139, 17)
         Me.CheckBox12.TabIndex = 71
         Me.CheckBox12.Text = "Varios soportes"
         Me.CheckBox12.UseVisualStyleBackColor = True
@@ -10870,7 +10872,7 @@ Partial Class Isometrico
         '
         Me.Button99.Location = New System.Drawing.Point(194, 8)
         Me.Button99.Name = "Button99"
-        Me.Button99.Size = New System.Drawing.Size(117, 25)
+        Me.Button99.Size = New System.Drawing.Size(131, 25)
         Me.Button99.TabIndex = 1
         Me.Button99.Text = "Añadir elemento"
         Me.Button99.UseVisualStyleBackColor = True
@@ -10891,7 +10893,7 @@ Partial Class Isometrico
         Me.TabPage16.AutoScroll = True
         Me.TabPage16.Name = "TabPage16"
         Me.TabPage16.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage16.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage16.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage16.TabIndex = 12
         Me.TabPage16.Text = "Panel de isométricos"
         Me.TabPage16.UseVisualStyleBackColor = True
@@ -10901,7 +10903,7 @@ Partial Class Isometrico
         Me.DataGridView21.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView21.Location = New System.Drawing.Point(8, 544)
         Me.DataGridView21.Name = "DataGridView21"
-        Me.DataGridView21.Size = New System.Drawing.Size(1530, 250)
+        Me.DataGridView21.Size = New System.Drawing.Size(1490, 250)
         Me.DataGridView21.TabIndex = 2
         '
         'DataGridView19
@@ -10909,7 +10911,7 @@ Partial Class Isometrico
         Me.DataGridView19.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView19.Location = New System.Drawing.Point(8, 316)
         Me.DataGridView19.Name = "DataGridView19"
-        Me.DataGridView19.Size = New System.Drawing.Size(1530, 220)
+        Me.DataGridView19.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView19.TabIndex = 1
         '
         'DataGridView18
@@ -10917,16 +10919,17 @@ Partial Class Isometrico
         Me.DataGridView18.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView18.Location = New System.Drawing.Point(8, 8)
         Me.DataGridView18.Name = "DataGridView18"
-        Me.DataGridView18.Size = New System.Drawing.Size(1530, 300)
+        Me.DataGridView18.Size = New System.Drawing.Size(1490, 300)
         Me.DataGridView18.TabIndex = 0
         '
         'TabPage17
         '
+        Me.TabPage17.Controls.Add(Me.Label269)
         Me.TabPage17.Controls.Add(Me.Panel43)
         Me.TabPage17.Controls.Add(Me.Panel46)
         Me.TabPage17.Controls.Add(Me.Button100)
-        Me.TabPage17.Controls.Add(Me.Button106)
-        Me.TabPage17.Controls.Add(Me.Label269)
+        Me.TabPage17.Controls.Add(Me.SplitContainer18)
+        Me.TabPage17.Controls.Add(Me.DataGridView22)
         Me.TabPage17.Controls.Add(Me.Button117)
         Me.TabPage17.Controls.Add(Me.TextBox64)
         Me.TabPage17.Controls.Add(Me.Button101)
@@ -10936,8 +10939,6 @@ Partial Class Isometrico
         Me.TabPage17.Controls.Add(Me.SplitContainer7)
         Me.TabPage17.Controls.Add(Me.Button119)
         Me.TabPage17.Controls.Add(Me.TextBox72)
-        Me.TabPage17.Controls.Add(Me.SplitContainer18)
-        Me.TabPage17.Controls.Add(Me.DataGridView22)
         Me.TabPage17.Controls.Add(Me.DataGridView24)
         Me.TabPage17.Controls.Add(Me.DataGridView25)
         Me.TabPage17.Controls.Add(Me.DataGridView23)
@@ -10955,6 +10956,7 @@ Partial Class Isometrico
         Me.TabPage17.Controls.Add(Me.RadioButton82)
         Me.TabPage17.Controls.Add(Me.Button102)
         Me.TabPage17.Controls.Add(Me.Button103)
+        Me.TabPage17.Controls.Add(Me.Button106)
         Me.TabPage17.Controls.Add(Me.Button107)
         Me.TabPage17.Controls.Add(Me.Button109)
         Me.TabPage17.Controls.Add(Me.Button110)
@@ -10999,7 +11001,7 @@ Partial Class Isometrico
         Me.TabPage17.AutoScroll = True
         Me.TabPage17.Name = "TabPage17"
         Me.TabPage17.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage17.Size = New System.Drawing.Size(1568, 829)
+        Me.TabPage17.Size = New System.Drawing.Size(1524, 829)
         Me.TabPage17.TabIndex = 13
         Me.TabPage17.Text = "Listas de materiales"
         Me.TabPage17.UseVisualStyleBackColor = True
@@ -11011,7 +11013,7 @@ Partial Class Isometrico
         '
         Me.Panel2.AutoScroll = True
         Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel2.Location = New System.Drawing.Point(544, 127)
+        Me.Panel2.Location = New System.Drawing.Point(8, 435)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(1000, 420)
         Me.Panel2.TabIndex = 30
@@ -11022,13 +11024,13 @@ Partial Class Isometrico
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel1.Location = New System.Drawing.Point(8, 888)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(1500, 380)
+        Me.Panel1.Size = New System.Drawing.Size(1490, 380)
         Me.Panel1.TabIndex = 28
         '
         'SplitContainer2
         '
         Me.SplitContainer2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer2.Location = New System.Drawing.Point(1010, 809)
+        Me.SplitContainer2.Location = New System.Drawing.Point(1328, 809)
         Me.SplitContainer2.Name = "SplitContainer2"
         Me.SplitContainer2.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer2.SplitterDistance = 58
@@ -11037,7 +11039,7 @@ Partial Class Isometrico
         'SplitContainer3
         '
         Me.SplitContainer3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer3.Location = New System.Drawing.Point(1146, 809)
+        Me.SplitContainer3.Location = New System.Drawing.Point(8, 847)
         Me.SplitContainer3.Name = "SplitContainer3"
         Me.SplitContainer3.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer3.SplitterDistance = 58
@@ -11046,7 +11048,7 @@ Partial Class Isometrico
         'SplitContainer4
         '
         Me.SplitContainer4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer4.Location = New System.Drawing.Point(1282, 809)
+        Me.SplitContainer4.Location = New System.Drawing.Point(144, 847)
         Me.SplitContainer4.Name = "SplitContainer4"
         Me.SplitContainer4.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer4.SplitterDistance = 58
@@ -11055,7 +11057,7 @@ Partial Class Isometrico
         'SplitContainer5
         '
         Me.SplitContainer5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer5.Location = New System.Drawing.Point(1418, 809)
+        Me.SplitContainer5.Location = New System.Drawing.Point(280, 847)
         Me.SplitContainer5.Name = "SplitContainer5"
         Me.SplitContainer5.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer5.SplitterDistance = 58
@@ -11063,17 +11065,17 @@ Partial Class Isometrico
         '
         'Button117
         '
-        Me.Button117.Location = New System.Drawing.Point(890, 8)
+        Me.Button117.Location = New System.Drawing.Point(8, 342)
         Me.Button117.Name = "Button117"
-        Me.Button117.Size = New System.Drawing.Size(90, 25)
-        Me.Button117.TabIndex = 5
+        Me.Button117.Size = New System.Drawing.Size(95, 25)
+        Me.Button117.TabIndex = 6
         Me.Button117.Text = "Ver listas"
         Me.Button117.UseVisualStyleBackColor = True
         '
         'SplitContainer16
         '
         Me.SplitContainer16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer16.Location = New System.Drawing.Point(1096, 847)
+        Me.SplitContainer16.Location = New System.Drawing.Point(8, 885)
         Me.SplitContainer16.Name = "SplitContainer16"
         Me.SplitContainer16.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer16.SplitterDistance = 58
@@ -11081,15 +11083,15 @@ Partial Class Isometrico
         '
         'TextBox64
         '
-        Me.TextBox64.Location = New System.Drawing.Point(996, 8)
+        Me.TextBox64.Location = New System.Drawing.Point(119, 342)
         Me.TextBox64.Name = "TextBox64"
         Me.TextBox64.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox64.TabIndex = 6
+        Me.TextBox64.TabIndex = 7
         '
         'SplitContainer17
         '
         Me.SplitContainer17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer17.Location = New System.Drawing.Point(1232, 847)
+        Me.SplitContainer17.Location = New System.Drawing.Point(144, 885)
         Me.SplitContainer17.Name = "SplitContainer17"
         Me.SplitContainer17.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer17.SplitterDistance = 58
@@ -11097,29 +11099,29 @@ Partial Class Isometrico
         '
         'Button101
         '
-        Me.Button101.Location = New System.Drawing.Point(1122, 8)
+        Me.Button101.Location = New System.Drawing.Point(245, 342)
         Me.Button101.Name = "Button101"
-        Me.Button101.Size = New System.Drawing.Size(91, 25)
-        Me.Button101.TabIndex = 7
+        Me.Button101.Size = New System.Drawing.Size(102, 25)
+        Me.Button101.TabIndex = 8
         Me.Button101.Text = "Crear lista"
         Me.Button101.UseVisualStyleBackColor = True
         '
         'RadioButton76
         '
-        Me.RadioButton76.Location = New System.Drawing.Point(1229, 8)
+        Me.RadioButton76.Location = New System.Drawing.Point(363, 342)
         Me.RadioButton76.Name = "RadioButton76"
-        Me.RadioButton76.Size = New System.Drawing.Size(73, 17)
-        Me.RadioButton76.TabIndex = 8
+        Me.RadioButton76.Size = New System.Drawing.Size(81, 17)
+        Me.RadioButton76.TabIndex = 9
         Me.RadioButton76.Text = "Cliente"
         Me.RadioButton76.UseVisualStyleBackColor = True
         Me.RadioButton76.AutoSize = True
         '
         'RadioButton77
         '
-        Me.RadioButton77.Location = New System.Drawing.Point(1318, 8)
+        Me.RadioButton77.Location = New System.Drawing.Point(460, 342)
         Me.RadioButton77.Name = "RadioButton77"
-        Me.RadioButton77.Size = New System.Drawing.Size(73, 17)
-        Me.RadioButton77.TabIndex = 9
+        Me.RadioButton77.Size = New System.Drawing.Size(81, 17)
+        Me.RadioButton77.TabIndex = 10
         Me.RadioButton77.Text = "Interna"
         Me.RadioButton77.UseVisualStyleBackColor = True
         Me.RadioButton77.AutoSize = True
@@ -11130,13 +11132,13 @@ Partial Class Isometrico
         Me.DataGridView24.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DataGridView24.Location = New System.Drawing.Point(8, 380)
         Me.DataGridView24.Name = "DataGridView24"
-        Me.DataGridView24.Size = New System.Drawing.Size(760, 260)
-        Me.DataGridView24.TabIndex = 16
+        Me.DataGridView24.Size = New System.Drawing.Size(738, 260)
+        Me.DataGridView24.TabIndex = 15
         '
         'SplitContainer19
         '
         Me.SplitContainer19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer19.Location = New System.Drawing.Point(1368, 847)
+        Me.SplitContainer19.Location = New System.Drawing.Point(280, 885)
         Me.SplitContainer19.Name = "SplitContainer19"
         Me.SplitContainer19.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer19.SplitterDistance = 58
@@ -11145,7 +11147,7 @@ Partial Class Isometrico
         'SplitContainer20
         '
         Me.SplitContainer20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer20.Location = New System.Drawing.Point(8, 885)
+        Me.SplitContainer20.Location = New System.Drawing.Point(416, 885)
         Me.SplitContainer20.Name = "SplitContainer20"
         Me.SplitContainer20.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer20.SplitterDistance = 58
@@ -11153,17 +11155,17 @@ Partial Class Isometrico
         '
         'Button119
         '
-        Me.Button119.Location = New System.Drawing.Point(640, 74)
+        Me.Button119.Location = New System.Drawing.Point(1109, 342)
         Me.Button119.Name = "Button119"
-        Me.Button119.Size = New System.Drawing.Size(143, 25)
-        Me.Button119.TabIndex = 12
+        Me.Button119.Size = New System.Drawing.Size(160, 25)
+        Me.Button119.TabIndex = 13
         Me.Button119.Text = "Ver listas 2º nivel"
         Me.Button119.UseVisualStyleBackColor = True
         '
         'SplitContainer21
         '
         Me.SplitContainer21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer21.Location = New System.Drawing.Point(144, 885)
+        Me.SplitContainer21.Location = New System.Drawing.Point(552, 885)
         Me.SplitContainer21.Name = "SplitContainer21"
         Me.SplitContainer21.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer21.SplitterDistance = 58
@@ -11171,15 +11173,15 @@ Partial Class Isometrico
         '
         'TextBox72
         '
-        Me.TextBox72.Location = New System.Drawing.Point(799, 74)
+        Me.TextBox72.Location = New System.Drawing.Point(1285, 342)
         Me.TextBox72.Name = "TextBox72"
         Me.TextBox72.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox72.TabIndex = 13
+        Me.TextBox72.TabIndex = 14
         '
         'SplitContainer22
         '
         Me.SplitContainer22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer22.Location = New System.Drawing.Point(280, 885)
+        Me.SplitContainer22.Location = New System.Drawing.Point(688, 885)
         Me.SplitContainer22.Name = "SplitContainer22"
         Me.SplitContainer22.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer22.SplitterDistance = 58
@@ -11187,7 +11189,7 @@ Partial Class Isometrico
         '
         'Button120
         '
-        Me.Button120.Location = New System.Drawing.Point(8, 809)
+        Me.Button120.Location = New System.Drawing.Point(326, 809)
         Me.Button120.Name = "Button120"
         Me.Button120.Size = New System.Drawing.Size(90, 25)
         Me.Button120.TabIndex = 43
@@ -11196,25 +11198,25 @@ Partial Class Isometrico
         '
         'Button102
         '
-        Me.Button102.Location = New System.Drawing.Point(257, 776)
+        Me.Button102.Location = New System.Drawing.Point(364, 776)
         Me.Button102.Name = "Button102"
         Me.Button102.Size = New System.Drawing.Size(90, 25)
-        Me.Button102.TabIndex = 31
+        Me.Button102.TabIndex = 30
         Me.Button102.Text = "Sin uso"
         Me.Button102.UseVisualStyleBackColor = True
         '
         'DataGridView25
         '
         Me.DataGridView25.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView25.Location = New System.Drawing.Point(784, 380)
+        Me.DataGridView25.Location = New System.Drawing.Point(762, 380)
         Me.DataGridView25.Name = "DataGridView25"
-        Me.DataGridView25.Size = New System.Drawing.Size(760, 260)
-        Me.DataGridView25.TabIndex = 17
+        Me.DataGridView25.Size = New System.Drawing.Size(738, 260)
+        Me.DataGridView25.TabIndex = 16
         '
         'SplitContainer10
         '
         Me.SplitContainer10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer10.Location = New System.Drawing.Point(280, 847)
+        Me.SplitContainer10.Location = New System.Drawing.Point(688, 847)
         Me.SplitContainer10.Name = "SplitContainer10"
         Me.SplitContainer10.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer10.SplitterDistance = 58
@@ -11223,7 +11225,7 @@ Partial Class Isometrico
         'SplitContainer23
         '
         Me.SplitContainer23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer23.Location = New System.Drawing.Point(416, 885)
+        Me.SplitContainer23.Location = New System.Drawing.Point(824, 885)
         Me.SplitContainer23.Name = "SplitContainer23"
         Me.SplitContainer23.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer23.SplitterDistance = 58
@@ -11231,7 +11233,7 @@ Partial Class Isometrico
         '
         'Button116
         '
-        Me.Button116.Location = New System.Drawing.Point(1317, 776)
+        Me.Button116.Location = New System.Drawing.Point(114, 809)
         Me.Button116.Name = "Button116"
         Me.Button116.Size = New System.Drawing.Size(90, 25)
         Me.Button116.TabIndex = 41
@@ -11240,7 +11242,7 @@ Partial Class Isometrico
         '
         'Button118
         '
-        Me.Button118.Location = New System.Drawing.Point(1423, 776)
+        Me.Button118.Location = New System.Drawing.Point(220, 809)
         Me.Button118.Name = "Button118"
         Me.Button118.Size = New System.Drawing.Size(90, 25)
         Me.Button118.TabIndex = 42
@@ -11249,14 +11251,14 @@ Partial Class Isometrico
         '
         'Panel55
         '
-        Me.Panel55.Location = New System.Drawing.Point(722, 809)
+        Me.Panel55.Location = New System.Drawing.Point(1040, 809)
         Me.Panel55.Name = "Panel55"
         Me.Panel55.Size = New System.Drawing.Size(60, 25)
         Me.Panel55.TabIndex = 52
         '
         'Button114
         '
-        Me.Button114.Location = New System.Drawing.Point(1105, 776)
+        Me.Button114.Location = New System.Drawing.Point(1318, 776)
         Me.Button114.Name = "Button114"
         Me.Button114.Size = New System.Drawing.Size(90, 25)
         Me.Button114.TabIndex = 39
@@ -11265,7 +11267,7 @@ Partial Class Isometrico
         '
         'Panel54
         '
-        Me.Panel54.Location = New System.Drawing.Point(646, 809)
+        Me.Panel54.Location = New System.Drawing.Point(964, 809)
         Me.Panel54.Name = "Panel54"
         Me.Panel54.Size = New System.Drawing.Size(60, 25)
         Me.Panel54.TabIndex = 51
@@ -11273,7 +11275,7 @@ Partial Class Isometrico
         'SplitContainer12
         '
         Me.SplitContainer12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer12.Location = New System.Drawing.Point(552, 847)
+        Me.SplitContainer12.Location = New System.Drawing.Point(960, 847)
         Me.SplitContainer12.Name = "SplitContainer12"
         Me.SplitContainer12.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer12.SplitterDistance = 58
@@ -11282,7 +11284,7 @@ Partial Class Isometrico
         'SplitContainer13
         '
         Me.SplitContainer13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer13.Location = New System.Drawing.Point(688, 847)
+        Me.SplitContainer13.Location = New System.Drawing.Point(1096, 847)
         Me.SplitContainer13.Name = "SplitContainer13"
         Me.SplitContainer13.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer13.SplitterDistance = 58
@@ -11290,7 +11292,7 @@ Partial Class Isometrico
         '
         'Button112
         '
-        Me.Button112.Location = New System.Drawing.Point(893, 776)
+        Me.Button112.Location = New System.Drawing.Point(1106, 776)
         Me.Button112.Name = "Button112"
         Me.Button112.Size = New System.Drawing.Size(90, 25)
         Me.Button112.TabIndex = 37
@@ -11299,7 +11301,7 @@ Partial Class Isometrico
         '
         'Button113
         '
-        Me.Button113.Location = New System.Drawing.Point(999, 776)
+        Me.Button113.Location = New System.Drawing.Point(1212, 776)
         Me.Button113.Name = "Button113"
         Me.Button113.Size = New System.Drawing.Size(90, 25)
         Me.Button113.TabIndex = 38
@@ -11309,7 +11311,7 @@ Partial Class Isometrico
         'SplitContainer14
         '
         Me.SplitContainer14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer14.Location = New System.Drawing.Point(824, 847)
+        Me.SplitContainer14.Location = New System.Drawing.Point(1232, 847)
         Me.SplitContainer14.Name = "SplitContainer14"
         Me.SplitContainer14.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer14.SplitterDistance = 58
@@ -11318,7 +11320,7 @@ Partial Class Isometrico
         'SplitContainer15
         '
         Me.SplitContainer15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer15.Location = New System.Drawing.Point(960, 847)
+        Me.SplitContainer15.Location = New System.Drawing.Point(1368, 847)
         Me.SplitContainer15.Name = "SplitContainer15"
         Me.SplitContainer15.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer15.SplitterDistance = 58
@@ -11326,21 +11328,21 @@ Partial Class Isometrico
         '
         'TextBox70
         '
-        Me.TextBox70.Location = New System.Drawing.Point(982, 648)
+        Me.TextBox70.Location = New System.Drawing.Point(928, 648)
         Me.TextBox70.Name = "TextBox70"
         Me.TextBox70.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox70.TabIndex = 23
+        Me.TextBox70.TabIndex = 22
         '
         'TextBox71
         '
-        Me.TextBox71.Location = New System.Drawing.Point(1108, 648)
+        Me.TextBox71.Location = New System.Drawing.Point(1054, 648)
         Me.TextBox71.Name = "TextBox71"
         Me.TextBox71.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox71.TabIndex = 24
+        Me.TextBox71.TabIndex = 23
         '
         'Button111
         '
-        Me.Button111.Location = New System.Drawing.Point(787, 776)
+        Me.Button111.Location = New System.Drawing.Point(1000, 776)
         Me.Button111.Name = "Button111"
         Me.Button111.Size = New System.Drawing.Size(90, 25)
         Me.Button111.TabIndex = 36
@@ -11349,7 +11351,7 @@ Partial Class Isometrico
         '
         'Panel53
         '
-        Me.Panel53.Location = New System.Drawing.Point(570, 809)
+        Me.Panel53.Location = New System.Drawing.Point(888, 809)
         Me.Panel53.Name = "Panel53"
         Me.Panel53.Size = New System.Drawing.Size(60, 25)
         Me.Panel53.TabIndex = 50
@@ -11357,7 +11359,7 @@ Partial Class Isometrico
         'SplitContainer11
         '
         Me.SplitContainer11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer11.Location = New System.Drawing.Point(416, 847)
+        Me.SplitContainer11.Location = New System.Drawing.Point(824, 847)
         Me.SplitContainer11.Name = "SplitContainer11"
         Me.SplitContainer11.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer11.SplitterDistance = 58
@@ -11365,7 +11367,7 @@ Partial Class Isometrico
         '
         'Button110
         '
-        Me.Button110.Location = New System.Drawing.Point(681, 776)
+        Me.Button110.Location = New System.Drawing.Point(894, 776)
         Me.Button110.Name = "Button110"
         Me.Button110.Size = New System.Drawing.Size(90, 25)
         Me.Button110.TabIndex = 35
@@ -11374,57 +11376,57 @@ Partial Class Isometrico
         '
         'DateTimePicker27
         '
-        Me.DateTimePicker27.Location = New System.Drawing.Point(1234, 648)
+        Me.DateTimePicker27.Location = New System.Drawing.Point(1180, 648)
         Me.DateTimePicker27.Name = "DateTimePicker27"
-        Me.DateTimePicker27.Size = New System.Drawing.Size(130, 20)
-        Me.DateTimePicker27.TabIndex = 25
+        Me.DateTimePicker27.Size = New System.Drawing.Size(220, 20)
+        Me.DateTimePicker27.TabIndex = 24
         '
         'RadioButton79
         '
-        Me.RadioButton79.Location = New System.Drawing.Point(1463, 648)
+        Me.RadioButton79.Location = New System.Drawing.Point(8, 776)
         Me.RadioButton79.Name = "RadioButton79"
-        Me.RadioButton79.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton79.TabIndex = 27
+        Me.RadioButton79.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton79.TabIndex = 26
         Me.RadioButton79.Text = "Opción"
         Me.RadioButton79.UseVisualStyleBackColor = True
         Me.RadioButton79.AutoSize = True
         '
         'RadioButton78
         '
-        Me.RadioButton78.Location = New System.Drawing.Point(1380, 648)
+        Me.RadioButton78.Location = New System.Drawing.Point(1416, 648)
         Me.RadioButton78.Name = "RadioButton78"
-        Me.RadioButton78.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton78.TabIndex = 26
+        Me.RadioButton78.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton78.TabIndex = 25
         Me.RadioButton78.Text = "Opción"
         Me.RadioButton78.UseVisualStyleBackColor = True
         Me.RadioButton78.AutoSize = True
         '
         'RadioButton80
         '
-        Me.RadioButton80.Location = New System.Drawing.Point(8, 776)
+        Me.RadioButton80.Location = New System.Drawing.Point(97, 776)
         Me.RadioButton80.Name = "RadioButton80"
-        Me.RadioButton80.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton80.TabIndex = 28
+        Me.RadioButton80.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton80.TabIndex = 27
         Me.RadioButton80.Text = "Opción"
         Me.RadioButton80.UseVisualStyleBackColor = True
         Me.RadioButton80.AutoSize = True
         '
         'RadioButton81
         '
-        Me.RadioButton81.Location = New System.Drawing.Point(91, 776)
+        Me.RadioButton81.Location = New System.Drawing.Point(186, 776)
         Me.RadioButton81.Name = "RadioButton81"
-        Me.RadioButton81.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton81.TabIndex = 29
+        Me.RadioButton81.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton81.TabIndex = 28
         Me.RadioButton81.Text = "Opción"
         Me.RadioButton81.UseVisualStyleBackColor = True
         Me.RadioButton81.AutoSize = True
         '
         'RadioButton82
         '
-        Me.RadioButton82.Location = New System.Drawing.Point(174, 776)
+        Me.RadioButton82.Location = New System.Drawing.Point(275, 776)
         Me.RadioButton82.Name = "RadioButton82"
-        Me.RadioButton82.Size = New System.Drawing.Size(67, 17)
-        Me.RadioButton82.TabIndex = 30
+        Me.RadioButton82.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton82.TabIndex = 29
         Me.RadioButton82.Text = "Opción"
         Me.RadioButton82.UseVisualStyleBackColor = True
         Me.RadioButton82.AutoSize = True
@@ -11434,11 +11436,11 @@ Partial Class Isometrico
         Me.SplitContainer7.Panel1.Controls.Add(Me.TextBox67)
         Me.SplitContainer7.Panel2.Controls.Add(Me.Button105)
         Me.SplitContainer7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer7.Location = New System.Drawing.Point(324, 74)
+        Me.SplitContainer7.Location = New System.Drawing.Point(833, 342)
         Me.SplitContainer7.Name = "SplitContainer7"
-        Me.SplitContainer7.Size = New System.Drawing.Size(300, 30)
-        Me.SplitContainer7.SplitterDistance = 148
-        Me.SplitContainer7.TabIndex = 11
+        Me.SplitContainer7.Size = New System.Drawing.Size(260, 30)
+        Me.SplitContainer7.SplitterDistance = 128
+        Me.SplitContainer7.TabIndex = 12
         '
         'Button105
         '
@@ -11458,7 +11460,7 @@ Partial Class Isometrico
         '
         'Panel48
         '
-        Me.Panel48.Location = New System.Drawing.Point(342, 809)
+        Me.Panel48.Location = New System.Drawing.Point(660, 809)
         Me.Panel48.Name = "Panel48"
         Me.Panel48.Size = New System.Drawing.Size(60, 25)
         Me.Panel48.TabIndex = 47
@@ -11468,37 +11470,37 @@ Partial Class Isometrico
         Me.Label271.AutoSize = True
         Me.Label271.Location = New System.Drawing.Point(524, 648)
         Me.Label271.Name = "Label271"
-        Me.Label271.Size = New System.Drawing.Size(64, 13)
-        Me.Label271.TabIndex = 19
-        Me.Label271.Text = "Proveedor"
+        Me.Label271.Size = New System.Drawing.Size(10, 13)
+        Me.Label271.TabIndex = 18
+        Me.Label271.Text = ""
         '
         'Panel47
         '
-        Me.Panel47.Location = New System.Drawing.Point(266, 809)
+        Me.Panel47.Location = New System.Drawing.Point(584, 809)
         Me.Panel47.Name = "Panel47"
         Me.Panel47.Size = New System.Drawing.Size(60, 25)
         Me.Panel47.TabIndex = 46
         '
         'TextBox65
         '
-        Me.TextBox65.Location = New System.Drawing.Point(604, 648)
+        Me.TextBox65.Location = New System.Drawing.Point(550, 648)
         Me.TextBox65.Name = "TextBox65"
         Me.TextBox65.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox65.TabIndex = 20
+        Me.TextBox65.TabIndex = 19
         '
         'Panel49
         '
-        Me.Panel49.Location = New System.Drawing.Point(418, 809)
+        Me.Panel49.Location = New System.Drawing.Point(736, 809)
         Me.Panel49.Name = "Panel49"
         Me.Panel49.Size = New System.Drawing.Size(60, 25)
         Me.Panel49.TabIndex = 48
         '
         'Button103
         '
-        Me.Button103.Location = New System.Drawing.Point(363, 776)
+        Me.Button103.Location = New System.Drawing.Point(470, 776)
         Me.Button103.Name = "Button103"
         Me.Button103.Size = New System.Drawing.Size(90, 25)
-        Me.Button103.TabIndex = 32
+        Me.Button103.TabIndex = 31
         Me.Button103.Text = "Sin uso"
         Me.Button103.UseVisualStyleBackColor = True
         '
@@ -11507,11 +11509,11 @@ Partial Class Isometrico
         Me.SplitContainer6.Panel1.Controls.Add(Me.TextBox66)
         Me.SplitContainer6.Panel2.Controls.Add(Me.Button104)
         Me.SplitContainer6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer6.Location = New System.Drawing.Point(8, 74)
+        Me.SplitContainer6.Location = New System.Drawing.Point(557, 342)
         Me.SplitContainer6.Name = "SplitContainer6"
-        Me.SplitContainer6.Size = New System.Drawing.Size(300, 30)
-        Me.SplitContainer6.SplitterDistance = 148
-        Me.SplitContainer6.TabIndex = 10
+        Me.SplitContainer6.Size = New System.Drawing.Size(260, 30)
+        Me.SplitContainer6.SplitterDistance = 128
+        Me.SplitContainer6.TabIndex = 11
         '
         'Button104
         '
@@ -11535,12 +11537,12 @@ Partial Class Isometrico
         Me.DataGridView23.Location = New System.Drawing.Point(8, 648)
         Me.DataGridView23.Name = "DataGridView23"
         Me.DataGridView23.Size = New System.Drawing.Size(500, 120)
-        Me.DataGridView23.TabIndex = 18
+        Me.DataGridView23.TabIndex = 17
         '
         'SplitContainer1
         '
         Me.SplitContainer1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer1.Location = New System.Drawing.Point(874, 809)
+        Me.SplitContainer1.Location = New System.Drawing.Point(1192, 809)
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer1.SplitterDistance = 58
@@ -11550,11 +11552,11 @@ Partial Class Isometrico
         '
         Me.SplitContainer18.Panel1.Controls.Add(Me.Button108)
         Me.SplitContainer18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer18.Location = New System.Drawing.Point(925, 74)
+        Me.SplitContainer18.Location = New System.Drawing.Point(764, 8)
         Me.SplitContainer18.Name = "SplitContainer18"
         Me.SplitContainer18.Size = New System.Drawing.Size(200, 30)
         Me.SplitContainer18.SplitterDistance = 98
-        Me.SplitContainer18.TabIndex = 14
+        Me.SplitContainer18.TabIndex = 4
         '
         'Button108
         '
@@ -11567,14 +11569,14 @@ Partial Class Isometrico
         '
         'Panel56
         '
-        Me.Panel56.Location = New System.Drawing.Point(798, 809)
+        Me.Panel56.Location = New System.Drawing.Point(1116, 809)
         Me.Panel56.Name = "Panel56"
         Me.Panel56.Size = New System.Drawing.Size(60, 25)
         Me.Panel56.TabIndex = 53
         '
         'Button115
         '
-        Me.Button115.Location = New System.Drawing.Point(1211, 776)
+        Me.Button115.Location = New System.Drawing.Point(8, 809)
         Me.Button115.Name = "Button115"
         Me.Button115.Size = New System.Drawing.Size(90, 25)
         Me.Button115.TabIndex = 40
@@ -11584,7 +11586,7 @@ Partial Class Isometrico
         'SplitContainer9
         '
         Me.SplitContainer9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer9.Location = New System.Drawing.Point(144, 847)
+        Me.SplitContainer9.Location = New System.Drawing.Point(552, 847)
         Me.SplitContainer9.Name = "SplitContainer9"
         Me.SplitContainer9.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer9.SplitterDistance = 58
@@ -11592,7 +11594,7 @@ Partial Class Isometrico
         '
         'Button109
         '
-        Me.Button109.Location = New System.Drawing.Point(575, 776)
+        Me.Button109.Location = New System.Drawing.Point(788, 776)
         Me.Button109.Name = "Button109"
         Me.Button109.Size = New System.Drawing.Size(90, 25)
         Me.Button109.TabIndex = 34
@@ -11601,15 +11603,15 @@ Partial Class Isometrico
         '
         'TextBox69
         '
-        Me.TextBox69.Location = New System.Drawing.Point(856, 648)
+        Me.TextBox69.Location = New System.Drawing.Point(802, 648)
         Me.TextBox69.Name = "TextBox69"
         Me.TextBox69.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox69.TabIndex = 22
+        Me.TextBox69.TabIndex = 21
         '
         'SplitContainer8
         '
         Me.SplitContainer8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer8.Location = New System.Drawing.Point(8, 847)
+        Me.SplitContainer8.Location = New System.Drawing.Point(416, 847)
         Me.SplitContainer8.Name = "SplitContainer8"
         Me.SplitContainer8.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer8.SplitterDistance = 58
@@ -11617,7 +11619,7 @@ Partial Class Isometrico
         '
         'Button107
         '
-        Me.Button107.Location = New System.Drawing.Point(469, 776)
+        Me.Button107.Location = New System.Drawing.Point(682, 776)
         Me.Button107.Name = "Button107"
         Me.Button107.Size = New System.Drawing.Size(90, 25)
         Me.Button107.TabIndex = 33
@@ -11626,24 +11628,24 @@ Partial Class Isometrico
         '
         'TextBox68
         '
-        Me.TextBox68.Location = New System.Drawing.Point(730, 648)
+        Me.TextBox68.Location = New System.Drawing.Point(676, 648)
         Me.TextBox68.Name = "TextBox68"
         Me.TextBox68.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox68.TabIndex = 21
+        Me.TextBox68.TabIndex = 20
         '
         'Panel51
         '
-        Me.Panel51.Location = New System.Drawing.Point(494, 809)
+        Me.Panel51.Location = New System.Drawing.Point(812, 809)
         Me.Panel51.Name = "Panel51"
         Me.Panel51.Size = New System.Drawing.Size(60, 25)
         Me.Panel51.TabIndex = 49
         '
         'Button106
         '
-        Me.Button106.Location = New System.Drawing.Point(619, 8)
+        Me.Button106.Location = New System.Drawing.Point(576, 776)
         Me.Button106.Name = "Button106"
         Me.Button106.Size = New System.Drawing.Size(90, 25)
-        Me.Button106.TabIndex = 3
+        Me.Button106.TabIndex = 32
         Me.Button106.Text = "Sin uso"
         Me.Button106.UseVisualStyleBackColor = True
         '
@@ -11651,10 +11653,10 @@ Partial Class Isometrico
         '
         Me.Panel46.Controls.Add(Me.TextBox63)
         Me.Panel46.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel46.Location = New System.Drawing.Point(224, 8)
+        Me.Panel46.Location = New System.Drawing.Point(408, 8)
         Me.Panel46.Name = "Panel46"
         Me.Panel46.Size = New System.Drawing.Size(200, 36)
-        Me.Panel46.TabIndex = 1
+        Me.Panel46.TabIndex = 2
         '
         'TextBox63
         '
@@ -11665,7 +11667,7 @@ Partial Class Isometrico
         '
         'Panel45
         '
-        Me.Panel45.Location = New System.Drawing.Point(190, 809)
+        Me.Panel45.Location = New System.Drawing.Point(508, 809)
         Me.Panel45.Name = "Panel45"
         Me.Panel45.Size = New System.Drawing.Size(60, 25)
         Me.Panel45.TabIndex = 45
@@ -11673,26 +11675,26 @@ Partial Class Isometrico
         'Label269
         '
         Me.Label269.AutoSize = True
-        Me.Label269.Location = New System.Drawing.Point(725, 8)
+        Me.Label269.Location = New System.Drawing.Point(8, 8)
         Me.Label269.Name = "Label269"
-        Me.Label269.Size = New System.Drawing.Size(149, 13)
-        Me.Label269.TabIndex = 4
+        Me.Label269.Size = New System.Drawing.Size(168, 13)
+        Me.Label269.TabIndex = 0
         Me.Label269.Text = "Materiales del cliente"
         '
         'Panel44
         '
-        Me.Panel44.Location = New System.Drawing.Point(114, 809)
+        Me.Panel44.Location = New System.Drawing.Point(432, 809)
         Me.Panel44.Name = "Panel44"
         Me.Panel44.Size = New System.Drawing.Size(60, 25)
         Me.Panel44.TabIndex = 44
         '
         'Button100
         '
-        Me.Button100.Location = New System.Drawing.Point(440, 8)
+        Me.Button100.Location = New System.Drawing.Point(624, 8)
         Me.Button100.Name = "Button100"
-        Me.Button100.Size = New System.Drawing.Size(163, 25)
-        Me.Button100.TabIndex = 2
-        Me.Button100.Text = "Materiales del cliente"
+        Me.Button100.Size = New System.Drawing.Size(124, 25)
+        Me.Button100.TabIndex = 3
+        Me.Button100.Text = "Ver materiales"
         Me.Button100.UseVisualStyleBackColor = True
         '
         'Panel43
@@ -11701,16 +11703,16 @@ Partial Class Isometrico
         Me.Panel43.Controls.Add(Me.RadioButton71)
         Me.Panel43.Controls.Add(Me.RadioButton72)
         Me.Panel43.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel43.Location = New System.Drawing.Point(8, 8)
+        Me.Panel43.Location = New System.Drawing.Point(192, 8)
         Me.Panel43.Name = "Panel43"
         Me.Panel43.Size = New System.Drawing.Size(200, 58)
-        Me.Panel43.TabIndex = 0
+        Me.Panel43.TabIndex = 1
         '
         'RadioButton72
         '
         Me.RadioButton72.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton72.Name = "RadioButton72"
-        Me.RadioButton72.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton72.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton72.TabIndex = 2
         Me.RadioButton72.Text = "Opción"
         Me.RadioButton72.UseVisualStyleBackColor = True
@@ -11718,9 +11720,9 @@ Partial Class Isometrico
         '
         'RadioButton71
         '
-        Me.RadioButton71.Location = New System.Drawing.Point(91, 8)
+        Me.RadioButton71.Location = New System.Drawing.Point(97, 8)
         Me.RadioButton71.Name = "RadioButton71"
-        Me.RadioButton71.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton71.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton71.TabIndex = 1
         Me.RadioButton71.Text = "Opción"
         Me.RadioButton71.UseVisualStyleBackColor = True
@@ -11730,7 +11732,7 @@ Partial Class Isometrico
         '
         Me.RadioButton70.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton70.Name = "RadioButton70"
-        Me.RadioButton70.Size = New System.Drawing.Size(67, 17)
+        Me.RadioButton70.Size = New System.Drawing.Size(73, 17)
         Me.RadioButton70.TabIndex = 0
         Me.RadioButton70.Text = "Opción"
         Me.RadioButton70.UseVisualStyleBackColor = True
@@ -11739,16 +11741,15 @@ Partial Class Isometrico
         'DataGridView22
         '
         Me.DataGridView22.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView22.Location = New System.Drawing.Point(8, 112)
+        Me.DataGridView22.Location = New System.Drawing.Point(8, 74)
         Me.DataGridView22.Name = "DataGridView22"
-        Me.DataGridView22.Size = New System.Drawing.Size(1530, 260)
-        Me.DataGridView22.TabIndex = 15
+        Me.DataGridView22.Size = New System.Drawing.Size(1490, 260)
+        Me.DataGridView22.TabIndex = 5
         '
         'Isometrico
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1584, 900)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(1540, 900)
         Me.Controls.Add(Me.Label34)
         Me.Controls.Add(Me.ComboBox23)
         Me.Controls.Add(Me.Label35)
@@ -11811,8 +11812,6 @@ Partial Class Isometrico
         CType(Me.DataGridView3, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView4, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView2, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.Chart2, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.Chart1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView6, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView5, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView8, System.ComponentModel.ISupportInitialize).EndInit()
