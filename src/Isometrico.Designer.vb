@@ -9604,9 +9604,6 @@ Partial Class Isometrico
         Me.TabPage15.Controls.Add(Me.DateTimePicker16)
         Me.TabPage15.Controls.Add(Me.Button76)
         Me.TabPage15.Controls.Add(Me.Button80)
-        Me.TabPage15.Controls.Add(Me.Button74)
-        Me.TabPage15.Controls.Add(Me.Button75)
-        Me.TabPage15.Controls.Add(Me.Button79)
         Me.TabPage15.Controls.Add(Me.Label260)
         Me.TabPage15.Controls.Add(Me.Panel28)
         Me.TabPage15.Controls.Add(Me.PictureBox4)
@@ -9620,36 +9617,43 @@ Partial Class Isometrico
         Me.TabPage15.Controls.Add(Me.DateTimePicker17)
         Me.TabPage15.Controls.Add(Me.Label253)
         Me.TabPage15.Controls.Add(Me.DateTimePicker18)
-        Me.TabPage15.Controls.Add(Me.Label254)
+        Me.TabPage15.Controls.Add(Me.CheckBox6)
+        Me.TabPage15.Controls.Add(Me.ComboBox93)
+        Me.TabPage15.Controls.Add(Me.DateTimePicker22)
+        Me.TabPage15.Controls.Add(Me.CheckBox7)
+        Me.TabPage15.Controls.Add(Me.ComboBox95)
+        Me.TabPage15.Controls.Add(Me.DateTimePicker23)
         Me.TabPage15.Controls.Add(Me.Button78)
         Me.TabPage15.Controls.Add(Me.Button84)
         Me.TabPage15.Controls.Add(Me.Button90)
         Me.TabPage15.Controls.Add(Me.CheckBox12)
+        Me.TabPage15.Controls.Add(Me.Label254)
         Me.TabPage15.Controls.Add(Me.Panel29)
         Me.TabPage15.Controls.Add(Me.CheckBox8)
-        Me.TabPage15.Controls.Add(Me.Label262)
-        Me.TabPage15.Controls.Add(Me.ComboBox93)
-        Me.TabPage15.Controls.Add(Me.DateTimePicker22)
         Me.TabPage15.Controls.Add(Me.CheckBox9)
-        Me.TabPage15.Controls.Add(Me.ComboBox95)
-        Me.TabPage15.Controls.Add(Me.DateTimePicker23)
         Me.TabPage15.Controls.Add(Me.CheckBox10)
         Me.TabPage15.Controls.Add(Me.CheckBox11)
         Me.TabPage15.Controls.Add(Me.Label265)
         Me.TabPage15.Controls.Add(Me.TextBox62)
-        Me.TabPage15.Controls.Add(Me.CheckBox6)
-        Me.TabPage15.Controls.Add(Me.CheckBox7)
-        Me.TabPage15.Controls.Add(Me.Button85)
-        Me.TabPage15.Controls.Add(Me.Button86)
-        Me.TabPage15.Controls.Add(Me.Button89)
-        Me.TabPage15.Controls.Add(Me.Button95)
-        Me.TabPage15.Controls.Add(Me.Button96)
+        Me.TabPage15.Controls.Add(Me.DataGridView15)
+        Me.TabPage15.Controls.Add(Me.Orden_prioridad)
+        Me.TabPage15.Controls.Add(Me.Button87)
+        Me.TabPage15.Controls.Add(Me.Button88)
         Me.TabPage15.Controls.Add(Me.Label261)
+        Me.TabPage15.Controls.Add(Me.Label262)
         Me.TabPage15.Controls.Add(Me.Label266)
         Me.TabPage15.Controls.Add(Me.Label267)
         Me.TabPage15.Controls.Add(Me.Label263)
         Me.TabPage15.Controls.Add(Me.Label264)
         Me.TabPage15.Controls.Add(Me.Label268)
+        Me.TabPage15.Controls.Add(Me.Button74)
+        Me.TabPage15.Controls.Add(Me.Button75)
+        Me.TabPage15.Controls.Add(Me.Button79)
+        Me.TabPage15.Controls.Add(Me.Button85)
+        Me.TabPage15.Controls.Add(Me.Button86)
+        Me.TabPage15.Controls.Add(Me.Button89)
+        Me.TabPage15.Controls.Add(Me.Button95)
+        Me.TabPage15.Controls.Add(Me.Button96)
         Me.TabPage15.Controls.Add(Me.DateTimePicker19)
         Me.TabPage15.Controls.Add(Me.NumericUpDown4)
         Me.TabPage15.Controls.Add(Me.DateTimePicker20)
@@ -9666,10 +9670,6 @@ Partial Class Isometrico
         Me.TabPage15.Controls.Add(Me.Panel39)
         Me.TabPage15.Controls.Add(Me.Panel40)
         Me.TabPage15.Controls.Add(Me.Panel41)
-        Me.TabPage15.Controls.Add(Me.Orden_prioridad)
-        Me.TabPage15.Controls.Add(Me.Button87)
-        Me.TabPage15.Controls.Add(Me.Button88)
-        Me.TabPage15.Controls.Add(Me.DataGridView15)
         Me.TabPage15.Controls.Add(Me.DataGridView16)
         Me.TabPage15.AutoScroll = True
         Me.TabPage15.Name = "TabPage15"
@@ -9686,28 +9686,28 @@ Partial Class Isometrico
         Me.Panel29.Controls.Add(Me.RadioButton65)
         Me.Panel29.Controls.Add(Me.RadioButton66)
         Me.Panel29.Controls.Add(Me.RadioButton67)
-        Me.Panel29.Location = New System.Drawing.Point(633, 618)
+        Me.Panel29.Location = New System.Drawing.Point(409, 651)
         Me.Panel29.Name = "Panel29"
-        Me.Panel29.Size = New System.Drawing.Size(260, 108)
-        Me.Panel29.TabIndex = 72
+        Me.Panel29.Size = New System.Drawing.Size(260, 83)
+        Me.Panel29.TabIndex = 75
         '
         'RadioButton67
         '
-        Me.RadioButton67.Location = New System.Drawing.Point(8, 83)
+        Me.RadioButton67.Location = New System.Drawing.Point(8, 58)
         Me.RadioButton67.Name = "RadioButton67"
-        Me.RadioButton67.Size = New System.Drawing.Size(132, 17)
+        Me.RadioButton67.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton67.TabIndex = 4
-        Me.RadioButton67.Text = "Inspeccionados"
+        Me.RadioButton67.Text = "Spool"
         Me.RadioButton67.UseVisualStyleBackColor = True
         Me.RadioButton67.AutoSize = True
         '
         'RadioButton66
         '
-        Me.RadioButton66.Location = New System.Drawing.Point(8, 58)
+        Me.RadioButton66.Location = New System.Drawing.Point(90, 33)
         Me.RadioButton66.Name = "RadioButton66"
-        Me.RadioButton66.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton66.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton66.TabIndex = 3
-        Me.RadioButton66.Text = "Terminados"
+        Me.RadioButton66.Text = "Circuito"
         Me.RadioButton66.UseVisualStyleBackColor = True
         Me.RadioButton66.AutoSize = True
         '
@@ -9715,9 +9715,9 @@ Partial Class Isometrico
         '
         Me.RadioButton64.Location = New System.Drawing.Point(90, 8)
         Me.RadioButton64.Name = "RadioButton64"
-        Me.RadioButton64.Size = New System.Drawing.Size(95, 17)
+        Me.RadioButton64.Size = New System.Drawing.Size(103, 17)
         Me.RadioButton64.TabIndex = 1
-        Me.RadioButton64.Text = "Sin orden"
+        Me.RadioButton64.Text = "Isométrico"
         Me.RadioButton64.UseVisualStyleBackColor = True
         Me.RadioButton64.AutoSize = True
         '
@@ -9735,18 +9735,18 @@ Partial Class Isometrico
         '
         Me.RadioButton65.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton65.Name = "RadioButton65"
-        Me.RadioButton65.Size = New System.Drawing.Size(132, 17)
+        Me.RadioButton65.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton65.TabIndex = 2
-        Me.RadioButton65.Text = "En fabricación"
+        Me.RadioButton65.Text = "Línea"
         Me.RadioButton65.UseVisualStyleBackColor = True
         Me.RadioButton65.AutoSize = True
         '
         'Panel31
         '
-        Me.Panel31.Location = New System.Drawing.Point(170, 800)
+        Me.Panel31.Location = New System.Drawing.Point(1050, 1113)
         Me.Panel31.Name = "Panel31"
         Me.Panel31.Size = New System.Drawing.Size(60, 25)
-        Me.Panel31.TabIndex = 104
+        Me.Panel31.TabIndex = 108
         '
         'Label246
         '
@@ -9759,36 +9759,36 @@ Partial Class Isometrico
         '
         'Button75
         '
-        Me.Button75.Location = New System.Drawing.Point(982, 128)
+        Me.Button75.Location = New System.Drawing.Point(774, 1010)
         Me.Button75.Name = "Button75"
         Me.Button75.Size = New System.Drawing.Size(90, 25)
-        Me.Button75.TabIndex = 52
+        Me.Button75.TabIndex = 94
         Me.Button75.Text = "Sin uso"
         Me.Button75.UseVisualStyleBackColor = True
         '
         'Panel30
         '
-        Me.Panel30.Location = New System.Drawing.Point(94, 800)
+        Me.Panel30.Location = New System.Drawing.Point(974, 1113)
         Me.Panel30.Name = "Panel30"
         Me.Panel30.Size = New System.Drawing.Size(60, 25)
-        Me.Panel30.TabIndex = 103
+        Me.Panel30.TabIndex = 107
         '
         'Button79
         '
-        Me.Button79.Location = New System.Drawing.Point(1088, 128)
+        Me.Button79.Location = New System.Drawing.Point(880, 1010)
         Me.Button79.Name = "Button79"
         Me.Button79.Size = New System.Drawing.Size(90, 25)
-        Me.Button79.TabIndex = 53
+        Me.Button79.TabIndex = 95
         Me.Button79.Text = "Sin uso"
         Me.Button79.UseVisualStyleBackColor = True
         '
         'Label254
         '
         Me.Label254.AutoSize = True
-        Me.Label254.Location = New System.Drawing.Point(8, 618)
+        Me.Label254.Location = New System.Drawing.Point(383, 651)
         Me.Label254.Name = "Label254"
         Me.Label254.Size = New System.Drawing.Size(10, 13)
-        Me.Label254.TabIndex = 67
+        Me.Label254.TabIndex = 74
         Me.Label254.Text = ""
         '
         'ComboBox87
@@ -9797,7 +9797,7 @@ Partial Class Isometrico
         Me.ComboBox87.Location = New System.Drawing.Point(647, 589)
         Me.ComboBox87.Name = "ComboBox87"
         Me.ComboBox87.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox87.TabIndex = 62
+        Me.ComboBox87.TabIndex = 59
         '
         'Label253
         '
@@ -9805,7 +9805,7 @@ Partial Class Isometrico
         Me.Label253.Location = New System.Drawing.Point(1199, 592)
         Me.Label253.Name = "Label253"
         Me.Label253.Size = New System.Drawing.Size(81, 13)
-        Me.Label253.TabIndex = 65
+        Me.Label253.TabIndex = 62
         Me.Label253.Text = "Fecha real"
         '
         'ComboBox86
@@ -9814,14 +9814,14 @@ Partial Class Isometrico
         Me.ComboBox86.Location = New System.Drawing.Point(404, 589)
         Me.ComboBox86.Name = "ComboBox86"
         Me.ComboBox86.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox86.TabIndex = 60
+        Me.ComboBox86.TabIndex = 57
         '
         'DateTimePicker17
         '
         Me.DateTimePicker17.Location = New System.Drawing.Point(963, 589)
         Me.DateTimePicker17.Name = "DateTimePicker17"
         Me.DateTimePicker17.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker17.TabIndex = 64
+        Me.DateTimePicker17.TabIndex = 61
         '
         'Label252
         '
@@ -9829,15 +9829,15 @@ Partial Class Isometrico
         Me.Label252.Location = New System.Drawing.Point(833, 592)
         Me.Label252.Name = "Label252"
         Me.Label252.Size = New System.Drawing.Size(124, 13)
-        Me.Label252.TabIndex = 63
+        Me.Label252.TabIndex = 60
         Me.Label252.Text = "Fecha programada"
         '
         'Button78
         '
-        Me.Button78.Location = New System.Drawing.Point(34, 618)
+        Me.Button78.Location = New System.Drawing.Point(1126, 618)
         Me.Button78.Name = "Button78"
         Me.Button78.Size = New System.Drawing.Size(102, 25)
-        Me.Button78.TabIndex = 68
+        Me.Button78.TabIndex = 70
         Me.Button78.Text = "Crear orden"
         Me.Button78.UseVisualStyleBackColor = True
         '
@@ -9847,7 +9847,7 @@ Partial Class Isometrico
         Me.Label251.Location = New System.Drawing.Point(590, 592)
         Me.Label251.Name = "Label251"
         Me.Label251.Size = New System.Drawing.Size(51, 13)
-        Me.Label251.TabIndex = 61
+        Me.Label251.TabIndex = 58
         Me.Label251.Text = "Tubero"
         '
         'Label250
@@ -9856,7 +9856,7 @@ Partial Class Isometrico
         Me.Label250.Location = New System.Drawing.Point(332, 592)
         Me.Label250.Name = "Label250"
         Me.Label250.Size = New System.Drawing.Size(66, 13)
-        Me.Label250.TabIndex = 59
+        Me.Label250.TabIndex = 56
         Me.Label250.Text = "Soldador"
         '
         'Label249
@@ -9865,7 +9865,7 @@ Partial Class Isometrico
         Me.Label249.Location = New System.Drawing.Point(8, 592)
         Me.Label249.Name = "Label249"
         Me.Label249.Size = New System.Drawing.Size(132, 13)
-        Me.Label249.TabIndex = 57
+        Me.Label249.TabIndex = 54
         Me.Label249.Text = "Orden fabricación"
         '
         'ComboBox85
@@ -9892,7 +9892,7 @@ Partial Class Isometrico
         Me.Panel28.Location = New System.Drawing.Point(8, 161)
         Me.Panel28.Name = "Panel28"
         Me.Panel28.Size = New System.Drawing.Size(900, 420)
-        Me.Panel28.TabIndex = 55
+        Me.Panel28.TabIndex = 52
         '
         'Label243
         '
@@ -9922,10 +9922,10 @@ Partial Class Isometrico
         '
         'Panel32
         '
-        Me.Panel32.Location = New System.Drawing.Point(246, 800)
+        Me.Panel32.Location = New System.Drawing.Point(1126, 1113)
         Me.Panel32.Name = "Panel32"
         Me.Panel32.Size = New System.Drawing.Size(60, 25)
-        Me.Panel32.TabIndex = 105
+        Me.Panel32.TabIndex = 109
         '
         'Label248
         '
@@ -9959,7 +9959,7 @@ Partial Class Isometrico
         Me.PictureBox4.Location = New System.Drawing.Point(924, 161)
         Me.PictureBox4.Name = "PictureBox4"
         Me.PictureBox4.Size = New System.Drawing.Size(300, 300)
-        Me.PictureBox4.TabIndex = 56
+        Me.PictureBox4.TabIndex = 53
         '
         'Label241
         '
@@ -9987,10 +9987,10 @@ Partial Class Isometrico
         '
         'Button74
         '
-        Me.Button74.Location = New System.Drawing.Point(876, 128)
+        Me.Button74.Location = New System.Drawing.Point(668, 1010)
         Me.Button74.Name = "Button74"
         Me.Button74.Size = New System.Drawing.Size(90, 25)
-        Me.Button74.TabIndex = 51
+        Me.Button74.TabIndex = 93
         Me.Button74.Text = "Sin uso"
         Me.Button74.UseVisualStyleBackColor = True
         '
@@ -10107,10 +10107,10 @@ Partial Class Isometrico
         '
         Me.Panel33.Controls.Add(Me.RadioButton68)
         Me.Panel33.Controls.Add(Me.RadioButton69)
-        Me.Panel33.Location = New System.Drawing.Point(322, 800)
+        Me.Panel33.Location = New System.Drawing.Point(1202, 1113)
         Me.Panel33.Name = "Panel33"
         Me.Panel33.Size = New System.Drawing.Size(260, 33)
-        Me.Panel33.TabIndex = 106
+        Me.Panel33.TabIndex = 110
         '
         'RadioButton68
         '
@@ -10136,10 +10136,10 @@ Partial Class Isometrico
         '
         Me.DataGridView15.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView15.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView15.Location = New System.Drawing.Point(8, 936)
+        Me.DataGridView15.Location = New System.Drawing.Point(8, 742)
         Me.DataGridView15.Name = "DataGridView15"
         Me.DataGridView15.Size = New System.Drawing.Size(1490, 260)
-        Me.DataGridView15.TabIndex = 116
+        Me.DataGridView15.TabIndex = 82
         '
         'BackgroundWorker3
         '
@@ -10232,10 +10232,10 @@ Partial Class Isometrico
         '
         'Panel34
         '
-        Me.Panel34.Location = New System.Drawing.Point(598, 800)
+        Me.Panel34.Location = New System.Drawing.Point(8, 1154)
         Me.Panel34.Name = "Panel34"
         Me.Panel34.Size = New System.Drawing.Size(60, 25)
-        Me.Panel34.TabIndex = 107
+        Me.Panel34.TabIndex = 111
         '
         'ComboBox92
         '
@@ -10350,68 +10350,68 @@ Partial Class Isometrico
         'Label260
         '
         Me.Label260.AutoSize = True
-        Me.Label260.Location = New System.Drawing.Point(1194, 128)
+        Me.Label260.Location = New System.Drawing.Point(876, 128)
         Me.Label260.Name = "Label260"
         Me.Label260.Size = New System.Drawing.Size(10, 13)
-        Me.Label260.TabIndex = 54
+        Me.Label260.TabIndex = 51
         Me.Label260.Text = ""
         '
         'Panel35
         '
-        Me.Panel35.Location = New System.Drawing.Point(674, 800)
+        Me.Panel35.Location = New System.Drawing.Point(84, 1154)
         Me.Panel35.Name = "Panel35"
         Me.Panel35.Size = New System.Drawing.Size(60, 25)
-        Me.Panel35.TabIndex = 108
+        Me.Panel35.TabIndex = 112
         '
         'Orden_prioridad
         '
-        Me.Orden_prioridad.Location = New System.Drawing.Point(1254, 800)
+        Me.Orden_prioridad.Location = New System.Drawing.Point(8, 1010)
         Me.Orden_prioridad.Name = "Orden_prioridad"
         Me.Orden_prioridad.Size = New System.Drawing.Size(250, 95)
-        Me.Orden_prioridad.TabIndex = 113
+        Me.Orden_prioridad.TabIndex = 83
         '
         'Label266
         '
         Me.Label266.AutoSize = True
-        Me.Label266.Location = New System.Drawing.Point(458, 767)
+        Me.Label266.Location = New System.Drawing.Point(538, 1010)
         Me.Label266.Name = "Label266"
         Me.Label266.Size = New System.Drawing.Size(10, 13)
-        Me.Label266.TabIndex = 92
+        Me.Label266.TabIndex = 88
         Me.Label266.Text = ""
         '
         'Label267
         '
         Me.Label267.AutoSize = True
-        Me.Label267.Location = New System.Drawing.Point(484, 767)
+        Me.Label267.Location = New System.Drawing.Point(564, 1010)
         Me.Label267.Name = "Label267"
         Me.Label267.Size = New System.Drawing.Size(10, 13)
-        Me.Label267.TabIndex = 93
+        Me.Label267.TabIndex = 89
         Me.Label267.Text = ""
         '
         'Button85
         '
-        Me.Button85.Location = New System.Drawing.Point(1355, 734)
+        Me.Button85.Location = New System.Drawing.Point(986, 1010)
         Me.Button85.Name = "Button85"
         Me.Button85.Size = New System.Drawing.Size(90, 25)
-        Me.Button85.TabIndex = 86
+        Me.Button85.TabIndex = 96
         Me.Button85.Text = "Sin uso"
         Me.Button85.UseVisualStyleBackColor = True
         '
         'Button86
         '
-        Me.Button86.Location = New System.Drawing.Point(8, 767)
+        Me.Button86.Location = New System.Drawing.Point(1092, 1010)
         Me.Button86.Name = "Button86"
         Me.Button86.Size = New System.Drawing.Size(90, 25)
-        Me.Button86.TabIndex = 87
+        Me.Button86.TabIndex = 97
         Me.Button86.Text = "Sin uso"
         Me.Button86.UseVisualStyleBackColor = True
         '
         'Button84
         '
-        Me.Button84.Location = New System.Drawing.Point(152, 618)
+        Me.Button84.Location = New System.Drawing.Point(1244, 618)
         Me.Button84.Name = "Button84"
         Me.Button84.Size = New System.Drawing.Size(90, 25)
-        Me.Button84.TabIndex = 69
+        Me.Button84.TabIndex = 71
         Me.Button84.Text = "Terminado"
         Me.Button84.UseVisualStyleBackColor = True
         '
@@ -10420,120 +10420,120 @@ Partial Class Isometrico
         Me.DateTimePicker18.Location = New System.Drawing.Point(1286, 589)
         Me.DateTimePicker18.Name = "DateTimePicker18"
         Me.DateTimePicker18.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker18.TabIndex = 66
+        Me.DateTimePicker18.TabIndex = 63
         '
         'Label261
         '
         Me.Label261.AutoSize = True
-        Me.Label261.Location = New System.Drawing.Point(432, 767)
+        Me.Label261.Location = New System.Drawing.Point(486, 1010)
         Me.Label261.Name = "Label261"
         Me.Label261.Size = New System.Drawing.Size(10, 13)
-        Me.Label261.TabIndex = 91
+        Me.Label261.TabIndex = 86
         Me.Label261.Text = ""
         '
         'Button88
         '
-        Me.Button88.Location = New System.Drawing.Point(114, 903)
+        Me.Button88.Location = New System.Drawing.Point(380, 1010)
         Me.Button88.Name = "Button88"
         Me.Button88.Size = New System.Drawing.Size(90, 25)
-        Me.Button88.TabIndex = 115
+        Me.Button88.TabIndex = 85
         Me.Button88.Text = "Bajar"
         Me.Button88.UseVisualStyleBackColor = True
         '
         'Button87
         '
-        Me.Button87.Location = New System.Drawing.Point(8, 903)
+        Me.Button87.Location = New System.Drawing.Point(274, 1010)
         Me.Button87.Name = "Button87"
         Me.Button87.Size = New System.Drawing.Size(90, 25)
-        Me.Button87.TabIndex = 114
+        Me.Button87.TabIndex = 84
         Me.Button87.Text = "Subir"
         Me.Button87.UseVisualStyleBackColor = True
         '
         'DateTimePicker21
         '
-        Me.DateTimePicker21.Location = New System.Drawing.Point(1222, 767)
+        Me.DateTimePicker21.Location = New System.Drawing.Point(652, 1113)
         Me.DateTimePicker21.Name = "DateTimePicker21"
         Me.DateTimePicker21.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker21.TabIndex = 101
+        Me.DateTimePicker21.TabIndex = 105
         '
         'NumericUpDown6
         '
-        Me.NumericUpDown6.Location = New System.Drawing.Point(8, 800)
+        Me.NumericUpDown6.Location = New System.Drawing.Point(888, 1113)
         Me.NumericUpDown6.Name = "NumericUpDown6"
         Me.NumericUpDown6.Size = New System.Drawing.Size(70, 20)
-        Me.NumericUpDown6.TabIndex = 102
+        Me.NumericUpDown6.TabIndex = 106
         '
         'DateTimePicker20
         '
-        Me.DateTimePicker20.Location = New System.Drawing.Point(900, 767)
+        Me.DateTimePicker20.Location = New System.Drawing.Point(330, 1113)
         Me.DateTimePicker20.Name = "DateTimePicker20"
         Me.DateTimePicker20.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker20.TabIndex = 99
+        Me.DateTimePicker20.TabIndex = 103
         '
         'NumericUpDown5
         '
-        Me.NumericUpDown5.Location = New System.Drawing.Point(1136, 767)
+        Me.NumericUpDown5.Location = New System.Drawing.Point(566, 1113)
         Me.NumericUpDown5.Name = "NumericUpDown5"
         Me.NumericUpDown5.Size = New System.Drawing.Size(70, 20)
-        Me.NumericUpDown5.TabIndex = 100
+        Me.NumericUpDown5.TabIndex = 104
         '
         'DateTimePicker19
         '
-        Me.DateTimePicker19.Location = New System.Drawing.Point(578, 767)
+        Me.DateTimePicker19.Location = New System.Drawing.Point(8, 1113)
         Me.DateTimePicker19.Name = "DateTimePicker19"
         Me.DateTimePicker19.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker19.TabIndex = 97
+        Me.DateTimePicker19.TabIndex = 101
         '
         'NumericUpDown4
         '
-        Me.NumericUpDown4.Location = New System.Drawing.Point(814, 767)
+        Me.NumericUpDown4.Location = New System.Drawing.Point(244, 1113)
         Me.NumericUpDown4.Name = "NumericUpDown4"
         Me.NumericUpDown4.Size = New System.Drawing.Size(70, 20)
-        Me.NumericUpDown4.TabIndex = 98
+        Me.NumericUpDown4.TabIndex = 102
         '
         'Button89
         '
-        Me.Button89.Location = New System.Drawing.Point(114, 767)
+        Me.Button89.Location = New System.Drawing.Point(1198, 1010)
         Me.Button89.Name = "Button89"
         Me.Button89.Size = New System.Drawing.Size(90, 25)
-        Me.Button89.TabIndex = 88
+        Me.Button89.TabIndex = 98
         Me.Button89.Text = "Sin uso"
         Me.Button89.UseVisualStyleBackColor = True
         '
         'DataGridView16
         '
         Me.DataGridView16.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView16.Location = New System.Drawing.Point(8, 1204)
+        Me.DataGridView16.Location = New System.Drawing.Point(664, 1154)
         Me.DataGridView16.Name = "DataGridView16"
         Me.DataGridView16.Size = New System.Drawing.Size(700, 160)
         Me.DataGridView16.TabIndex = 117
         '
         'Button90
         '
-        Me.Button90.Location = New System.Drawing.Point(258, 618)
+        Me.Button90.Location = New System.Drawing.Point(8, 651)
         Me.Button90.Name = "Button90"
         Me.Button90.Size = New System.Drawing.Size(204, 25)
-        Me.Button90.TabIndex = 70
+        Me.Button90.TabIndex = 72
         Me.Button90.Text = "Terminado e inspeccionado"
         Me.Button90.UseVisualStyleBackColor = True
         '
         'CheckBox7
         '
-        Me.CheckBox7.Location = New System.Drawing.Point(1266, 734)
+        Me.CheckBox7.Location = New System.Drawing.Point(600, 618)
         Me.CheckBox7.Name = "CheckBox7"
-        Me.CheckBox7.Size = New System.Drawing.Size(73, 17)
-        Me.CheckBox7.TabIndex = 85
-        Me.CheckBox7.Text = "Tubero"
+        Me.CheckBox7.Size = New System.Drawing.Size(88, 17)
+        Me.CheckBox7.TabIndex = 67
+        Me.CheckBox7.Text = "Líquidos"
         Me.CheckBox7.UseVisualStyleBackColor = True
         Me.CheckBox7.AutoSize = True
         '
         'CheckBox6
         '
-        Me.CheckBox6.Location = New System.Drawing.Point(1162, 734)
+        Me.CheckBox6.Location = New System.Drawing.Point(8, 618)
         Me.CheckBox6.Name = "CheckBox6"
-        Me.CheckBox6.Size = New System.Drawing.Size(88, 17)
-        Me.CheckBox6.TabIndex = 84
-        Me.CheckBox6.Text = "Soldador"
+        Me.CheckBox6.Size = New System.Drawing.Size(154, 17)
+        Me.CheckBox6.TabIndex = 64
+        Me.CheckBox6.Text = "Inspección visual"
         Me.CheckBox6.UseVisualStyleBackColor = True
         Me.CheckBox6.AutoSize = True
         '
@@ -10543,7 +10543,7 @@ Partial Class Isometrico
         Me.ComboBox94.Location = New System.Drawing.Point(146, 589)
         Me.ComboBox94.Name = "ComboBox94"
         Me.ComboBox94.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox94.TabIndex = 58
+        Me.ComboBox94.TabIndex = 55
         '
         'Panel36
         '
@@ -10610,93 +10610,93 @@ Partial Class Isometrico
         'ComboBox95
         '
         Me.ComboBox95.FormattingEnabled = True
-        Me.ComboBox95.Location = New System.Drawing.Point(363, 734)
+        Me.ComboBox95.Location = New System.Drawing.Point(704, 618)
         Me.ComboBox95.Name = "ComboBox95"
         Me.ComboBox95.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox95.TabIndex = 78
+        Me.ComboBox95.TabIndex = 68
         '
         'ComboBox93
         '
         Me.ComboBox93.FormattingEnabled = True
-        Me.ComboBox93.Location = New System.Drawing.Point(1115, 618)
+        Me.ComboBox93.Location = New System.Drawing.Point(178, 618)
         Me.ComboBox93.Name = "ComboBox93"
         Me.ComboBox93.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox93.TabIndex = 75
+        Me.ComboBox93.TabIndex = 65
         '
         'DateTimePicker23
         '
-        Me.DateTimePicker23.Location = New System.Drawing.Point(549, 734)
+        Me.DateTimePicker23.Location = New System.Drawing.Point(890, 618)
         Me.DateTimePicker23.Name = "DateTimePicker23"
         Me.DateTimePicker23.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker23.TabIndex = 79
+        Me.DateTimePicker23.TabIndex = 69
         '
         'DateTimePicker22
         '
-        Me.DateTimePicker22.Location = New System.Drawing.Point(8, 734)
+        Me.DateTimePicker22.Location = New System.Drawing.Point(364, 618)
         Me.DateTimePicker22.Name = "DateTimePicker22"
         Me.DateTimePicker22.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker22.TabIndex = 76
+        Me.DateTimePicker22.TabIndex = 66
         '
         'Panel38
         '
-        Me.Panel38.Location = New System.Drawing.Point(750, 800)
+        Me.Panel38.Location = New System.Drawing.Point(160, 1154)
         Me.Panel38.Name = "Panel38"
         Me.Panel38.Size = New System.Drawing.Size(60, 25)
-        Me.Panel38.TabIndex = 109
+        Me.Panel38.TabIndex = 113
         '
         'CheckBox8
         '
-        Me.CheckBox8.Location = New System.Drawing.Point(909, 618)
+        Me.CheckBox8.Location = New System.Drawing.Point(685, 651)
         Me.CheckBox8.Name = "CheckBox8"
-        Me.CheckBox8.Size = New System.Drawing.Size(103, 17)
-        Me.CheckBox8.TabIndex = 73
-        Me.CheckBox8.Text = "Delegación"
+        Me.CheckBox8.Size = New System.Drawing.Size(132, 17)
+        Me.CheckBox8.TabIndex = 76
+        Me.CheckBox8.Text = "Sin eliminados"
         Me.CheckBox8.UseVisualStyleBackColor = True
         Me.CheckBox8.AutoSize = True
         '
         'Label262
         '
         Me.Label262.AutoSize = True
-        Me.Label262.Location = New System.Drawing.Point(1028, 621)
+        Me.Label262.Location = New System.Drawing.Point(512, 1010)
         Me.Label262.Name = "Label262"
-        Me.Label262.Size = New System.Drawing.Size(81, 13)
-        Me.Label262.TabIndex = 74
-        Me.Label262.Text = "Delegación"
+        Me.Label262.Size = New System.Drawing.Size(10, 13)
+        Me.Label262.TabIndex = 87
+        Me.Label262.Text = ""
         '
         'Button96
         '
-        Me.Button96.Location = New System.Drawing.Point(326, 767)
+        Me.Button96.Location = New System.Drawing.Point(1410, 1010)
         Me.Button96.Name = "Button96"
         Me.Button96.Size = New System.Drawing.Size(90, 25)
-        Me.Button96.TabIndex = 90
+        Me.Button96.TabIndex = 100
         Me.Button96.Text = "Sin uso"
         Me.Button96.UseVisualStyleBackColor = True
         '
         'Button95
         '
-        Me.Button95.Location = New System.Drawing.Point(220, 767)
+        Me.Button95.Location = New System.Drawing.Point(1304, 1010)
         Me.Button95.Name = "Button95"
         Me.Button95.Size = New System.Drawing.Size(90, 25)
-        Me.Button95.TabIndex = 89
+        Me.Button95.TabIndex = 99
         Me.Button95.Text = "Sin uso"
         Me.Button95.UseVisualStyleBackColor = True
         '
         'Panel41
         '
-        Me.Panel41.Location = New System.Drawing.Point(1178, 800)
+        Me.Panel41.Location = New System.Drawing.Point(588, 1154)
         Me.Panel41.Name = "Panel41"
         Me.Panel41.Size = New System.Drawing.Size(60, 25)
-        Me.Panel41.TabIndex = 112
+        Me.Panel41.TabIndex = 116
         '
         'Panel40
         '
         Me.Panel40.Controls.Add(Me.RadioButton73)
         Me.Panel40.Controls.Add(Me.RadioButton74)
         Me.Panel40.Controls.Add(Me.RadioButton75)
-        Me.Panel40.Location = New System.Drawing.Point(902, 800)
+        Me.Panel40.Location = New System.Drawing.Point(312, 1154)
         Me.Panel40.Name = "Panel40"
         Me.Panel40.Size = New System.Drawing.Size(260, 58)
-        Me.Panel40.TabIndex = 111
+        Me.Panel40.TabIndex = 115
         '
         'RadioButton75
         '
@@ -10730,54 +10730,54 @@ Partial Class Isometrico
         '
         'Panel39
         '
-        Me.Panel39.Location = New System.Drawing.Point(826, 800)
+        Me.Panel39.Location = New System.Drawing.Point(236, 1154)
         Me.Panel39.Name = "Panel39"
         Me.Panel39.Size = New System.Drawing.Size(60, 25)
-        Me.Panel39.TabIndex = 110
+        Me.Panel39.TabIndex = 114
         '
         'Label265
         '
         Me.Label265.AutoSize = True
-        Me.Label265.Location = New System.Drawing.Point(949, 737)
+        Me.Label265.Location = New System.Drawing.Point(1240, 654)
         Me.Label265.Name = "Label265"
         Me.Label265.Size = New System.Drawing.Size(81, 13)
-        Me.Label265.TabIndex = 82
+        Me.Label265.TabIndex = 80
         Me.Label265.Text = "Peso total"
         '
         'TextBox62
         '
-        Me.TextBox62.Location = New System.Drawing.Point(1036, 734)
+        Me.TextBox62.Location = New System.Drawing.Point(1327, 651)
         Me.TextBox62.Name = "TextBox62"
         Me.TextBox62.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox62.TabIndex = 83
+        Me.TextBox62.TabIndex = 81
         '
         'CheckBox9
         '
-        Me.CheckBox9.Location = New System.Drawing.Point(244, 734)
+        Me.CheckBox9.Location = New System.Drawing.Point(833, 651)
         Me.CheckBox9.Name = "CheckBox9"
-        Me.CheckBox9.Size = New System.Drawing.Size(103, 17)
+        Me.CheckBox9.Size = New System.Drawing.Size(124, 17)
         Me.CheckBox9.TabIndex = 77
-        Me.CheckBox9.Text = "Isométrico"
+        Me.CheckBox9.Text = "END pendiente"
         Me.CheckBox9.UseVisualStyleBackColor = True
         Me.CheckBox9.AutoSize = True
         '
         'CheckBox11
         '
-        Me.CheckBox11.Location = New System.Drawing.Point(867, 734)
+        Me.CheckBox11.Location = New System.Drawing.Point(1121, 651)
         Me.CheckBox11.Name = "CheckBox11"
-        Me.CheckBox11.Size = New System.Drawing.Size(66, 17)
-        Me.CheckBox11.TabIndex = 81
-        Me.CheckBox11.Text = "Hasta"
+        Me.CheckBox11.Size = New System.Drawing.Size(103, 17)
+        Me.CheckBox11.TabIndex = 79
+        Me.CheckBox11.Text = "Fabricados"
         Me.CheckBox11.UseVisualStyleBackColor = True
         Me.CheckBox11.AutoSize = True
         '
         'CheckBox10
         '
-        Me.CheckBox10.Location = New System.Drawing.Point(785, 734)
+        Me.CheckBox10.Location = New System.Drawing.Point(973, 651)
         Me.CheckBox10.Name = "CheckBox10"
-        Me.CheckBox10.Size = New System.Drawing.Size(66, 17)
-        Me.CheckBox10.TabIndex = 80
-        Me.CheckBox10.Text = "Desde"
+        Me.CheckBox10.Size = New System.Drawing.Size(132, 17)
+        Me.CheckBox10.TabIndex = 78
+        Me.CheckBox10.Text = "En fabricación"
         Me.CheckBox10.UseVisualStyleBackColor = True
         Me.CheckBox10.AutoSize = True
         '
@@ -10831,28 +10831,28 @@ Partial Class Isometrico
         'Label264
         '
         Me.Label264.AutoSize = True
-        Me.Label264.Location = New System.Drawing.Point(536, 767)
+        Me.Label264.Location = New System.Drawing.Point(616, 1010)
         Me.Label264.Name = "Label264"
         Me.Label264.Size = New System.Drawing.Size(10, 13)
-        Me.Label264.TabIndex = 95
+        Me.Label264.TabIndex = 91
         Me.Label264.Text = ""
         '
         'Label263
         '
         Me.Label263.AutoSize = True
-        Me.Label263.Location = New System.Drawing.Point(510, 767)
+        Me.Label263.Location = New System.Drawing.Point(590, 1010)
         Me.Label263.Name = "Label263"
         Me.Label263.Size = New System.Drawing.Size(10, 13)
-        Me.Label263.TabIndex = 94
+        Me.Label263.TabIndex = 90
         Me.Label263.Text = ""
         '
         'Label268
         '
         Me.Label268.AutoSize = True
-        Me.Label268.Location = New System.Drawing.Point(562, 770)
+        Me.Label268.Location = New System.Drawing.Point(642, 1010)
         Me.Label268.Name = "Label268"
         Me.Label268.Size = New System.Drawing.Size(10, 13)
-        Me.Label268.TabIndex = 96
+        Me.Label268.TabIndex = 92
         Me.Label268.Text = ""
         '
         'BackgroundWorker_soportes2
@@ -10860,10 +10860,10 @@ Partial Class Isometrico
         '
         'CheckBox12
         '
-        Me.CheckBox12.Location = New System.Drawing.Point(478, 618)
+        Me.CheckBox12.Location = New System.Drawing.Point(228, 651)
         Me.CheckBox12.Name = "CheckBox12"
         Me.CheckBox12.Size = New System.Drawing.Size(139, 17)
-        Me.CheckBox12.TabIndex = 71
+        Me.CheckBox12.TabIndex = 73
         Me.CheckBox12.Text = "Varios soportes"
         Me.CheckBox12.UseVisualStyleBackColor = True
         Me.CheckBox12.AutoSize = True
