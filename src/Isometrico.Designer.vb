@@ -2017,7 +2017,7 @@ Partial Class Isometrico
         Me.TabControl4.Controls.Add(Me.TabPage11)
         Me.TabControl4.Location = New System.Drawing.Point(8, 8)
         Me.TabControl4.Name = "TabControl4"
-        Me.TabControl4.Size = New System.Drawing.Size(1496, 200)
+        Me.TabControl4.Size = New System.Drawing.Size(1496, 185)
         Me.TabControl4.SelectedIndex = 0
         Me.TabControl4.TabIndex = 0
         '
@@ -2039,7 +2039,7 @@ Partial Class Isometrico
         Me.TabPage19.AutoScroll = True
         Me.TabPage19.Name = "TabPage19"
         Me.TabPage19.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage19.Size = New System.Drawing.Size(1488, 174)
+        Me.TabPage19.Size = New System.Drawing.Size(1488, 159)
         Me.TabPage19.TabIndex = 0
         Me.TabPage19.Text = "Remesa"
         Me.TabPage19.UseVisualStyleBackColor = True
@@ -2171,9 +2171,6 @@ Partial Class Isometrico
         Me.DataGridView17.Name = "DataGridView17"
         Me.DataGridView17.Size = New System.Drawing.Size(1000, 200)
         Me.DataGridView17.TabIndex = 5
-        '
-        'ToolTip1
-        '
         '
         'Label38
         '
@@ -2728,7 +2725,7 @@ Partial Class Isometrico
         Me.GroupBox11.Controls.Add(Me.Button6)
         Me.GroupBox11.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox11.Name = "GroupBox11"
-        Me.GroupBox11.Size = New System.Drawing.Size(1000, 115)
+        Me.GroupBox11.Size = New System.Drawing.Size(900, 148)
         Me.GroupBox11.TabIndex = 0
         Me.GroupBox11.Text = "Informe"
         '
@@ -2984,7 +2981,7 @@ Partial Class Isometrico
         '
         'Button6
         '
-        Me.Button6.Location = New System.Drawing.Point(847, 82)
+        Me.Button6.Location = New System.Drawing.Point(8, 115)
         Me.Button6.Name = "Button6"
         Me.Button6.Size = New System.Drawing.Size(138, 25)
         Me.Button6.TabIndex = 17
@@ -5651,9 +5648,9 @@ Partial Class Isometrico
         '
         Me.TabControl2.Controls.Add(Me.TabPage7)
         Me.TabControl2.Controls.Add(Me.TabPage8)
-        Me.TabControl2.Location = New System.Drawing.Point(8, 216)
+        Me.TabControl2.Location = New System.Drawing.Point(8, 201)
         Me.TabControl2.Name = "TabControl2"
-        Me.TabControl2.Size = New System.Drawing.Size(1496, 470)
+        Me.TabControl2.Size = New System.Drawing.Size(1496, 570)
         Me.TabControl2.SelectedIndex = 0
         Me.TabControl2.TabIndex = 1
         '
@@ -5678,7 +5675,7 @@ Partial Class Isometrico
         Me.TabPage7.AutoScroll = True
         Me.TabPage7.Name = "TabPage7"
         Me.TabPage7.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage7.Size = New System.Drawing.Size(1488, 444)
+        Me.TabPage7.Size = New System.Drawing.Size(1488, 544)
         Me.TabPage7.TabIndex = 0
         Me.TabPage7.Text = "Preparar remesa"
         Me.TabPage7.UseVisualStyleBackColor = True
@@ -5707,7 +5704,7 @@ Partial Class Isometrico
         Me.Panel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel3.Location = New System.Drawing.Point(0, 81)
         Me.Panel3.Name = "Panel3"
-        Me.Panel3.Size = New System.Drawing.Size(1500, 330)
+        Me.Panel3.Size = New System.Drawing.Size(1480, 420)
         Me.Panel3.TabIndex = 15
         '
         'Label153
@@ -5830,7 +5827,7 @@ Partial Class Isometrico
         Me.TabPage8.AutoScroll = True
         Me.TabPage8.Name = "TabPage8"
         Me.TabPage8.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage8.Size = New System.Drawing.Size(1488, 444)
+        Me.TabPage8.Size = New System.Drawing.Size(1488, 544)
         Me.TabPage8.TabIndex = 1
         Me.TabPage8.Text = "Resultados"
         Me.TabPage8.UseVisualStyleBackColor = True
@@ -5920,7 +5917,7 @@ Partial Class Isometrico
         Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel4.Location = New System.Drawing.Point(8, 62)
         Me.Panel4.Name = "Panel4"
-        Me.Panel4.Size = New System.Drawing.Size(1206, 450)
+        Me.Panel4.Size = New System.Drawing.Size(1206, 430)
         Me.Panel4.TabIndex = 15
         '
         'Label162
@@ -6117,9 +6114,6 @@ Partial Class Isometrico
         Me.TabPage10.Text = "Historial de ensayos"
         Me.TabPage10.UseVisualStyleBackColor = True
         '
-        'BackgroundWorker1
-        '
-        '
         'RichTextBox1
         '
         Me.RichTextBox1.Location = New System.Drawing.Point(558, 8)
@@ -6247,7 +6241,7 @@ Partial Class Isometrico
         Me.TabPage11.AutoScroll = True
         Me.TabPage11.Name = "TabPage11"
         Me.TabPage11.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage11.Size = New System.Drawing.Size(1488, 174)
+        Me.TabPage11.Size = New System.Drawing.Size(1488, 159)
         Me.TabPage11.TabIndex = 1
         Me.TabPage11.Text = "Informes"
         Me.TabPage11.UseVisualStyleBackColor = True
@@ -6259,9 +6253,9 @@ Partial Class Isometrico
         Me.GroupBox7.Controls.Add(Me.Button29)
         Me.GroupBox7.Controls.Add(Me.Button32)
         Me.GroupBox7.Controls.Add(Me.Button38)
-        Me.GroupBox7.Location = New System.Drawing.Point(8, 131)
+        Me.GroupBox7.Location = New System.Drawing.Point(924, 8)
         Me.GroupBox7.Name = "GroupBox7"
-        Me.GroupBox7.Size = New System.Drawing.Size(520, 171)
+        Me.GroupBox7.Size = New System.Drawing.Size(520, 141)
         Me.GroupBox7.TabIndex = 1
         Me.GroupBox7.Text = "PDF del informe"
         '
@@ -6269,12 +6263,12 @@ Partial Class Isometrico
         '
         Me.ListBox1.Location = New System.Drawing.Point(8, 20)
         Me.ListBox1.Name = "ListBox1"
-        Me.ListBox1.Size = New System.Drawing.Size(420, 110)
+        Me.ListBox1.Size = New System.Drawing.Size(360, 80)
         Me.ListBox1.TabIndex = 0
         '
         'Button32
         '
-        Me.Button32.Location = New System.Drawing.Point(230, 138)
+        Me.Button32.Location = New System.Drawing.Point(119, 108)
         Me.Button32.Name = "Button32"
         Me.Button32.Size = New System.Drawing.Size(95, 25)
         Me.Button32.TabIndex = 3
@@ -6283,7 +6277,7 @@ Partial Class Isometrico
         '
         'Button29
         '
-        Me.Button29.Location = New System.Drawing.Point(119, 138)
+        Me.Button29.Location = New System.Drawing.Point(8, 108)
         Me.Button29.Name = "Button29"
         Me.Button29.Size = New System.Drawing.Size(95, 25)
         Me.Button29.TabIndex = 2
@@ -6292,7 +6286,7 @@ Partial Class Isometrico
         '
         'Button15
         '
-        Me.Button15.Location = New System.Drawing.Point(8, 138)
+        Me.Button15.Location = New System.Drawing.Point(384, 20)
         Me.Button15.Name = "Button15"
         Me.Button15.Size = New System.Drawing.Size(95, 25)
         Me.Button15.TabIndex = 1
@@ -6549,9 +6543,6 @@ Partial Class Isometrico
         Me.Label93.Size = New System.Drawing.Size(29, 13)
         Me.Label93.TabIndex = 14
         Me.Label93.Text = "WPS"
-        '
-        'BackgroundWorker2
-        '
         '
         'Panel5
         '
@@ -6941,7 +6932,7 @@ Partial Class Isometrico
         '
         'Button38
         '
-        Me.Button38.Location = New System.Drawing.Point(341, 138)
+        Me.Button38.Location = New System.Drawing.Point(230, 108)
         Me.Button38.Name = "Button38"
         Me.Button38.Size = New System.Drawing.Size(109, 25)
         Me.Button38.TabIndex = 4
@@ -8867,18 +8858,18 @@ Partial Class Isometrico
         '
         Me.Panel19.AutoScroll = True
         Me.Panel19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel19.Location = New System.Drawing.Point(8, 577)
+        Me.Panel19.Location = New System.Drawing.Point(910, 249)
         Me.Panel19.Name = "Panel19"
-        Me.Panel19.Size = New System.Drawing.Size(760, 320)
+        Me.Panel19.Size = New System.Drawing.Size(560, 320)
         Me.Panel19.TabIndex = 20
         '
         'Panel18
         '
         Me.Panel18.AutoScroll = True
         Me.Panel18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel18.Location = New System.Drawing.Point(192, 249)
+        Me.Panel18.Location = New System.Drawing.Point(182, 249)
         Me.Panel18.Name = "Panel18"
-        Me.Panel18.Size = New System.Drawing.Size(760, 320)
+        Me.Panel18.Size = New System.Drawing.Size(560, 320)
         Me.Panel18.TabIndex = 18
         '
         'Label201
@@ -8902,7 +8893,7 @@ Partial Class Isometrico
         '
         Me.Panel22.AutoScroll = True
         Me.Panel22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel22.Location = New System.Drawing.Point(1033, 41)
+        Me.Panel22.Location = New System.Drawing.Point(1114, 41)
         Me.Panel22.Name = "Panel22"
         Me.Panel22.Size = New System.Drawing.Size(360, 200)
         Me.Panel22.TabIndex = 16
@@ -8911,7 +8902,7 @@ Partial Class Isometrico
         '
         Me.Panel21.AutoScroll = True
         Me.Panel21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel21.Location = New System.Drawing.Point(444, 41)
+        Me.Panel21.Location = New System.Drawing.Point(535, 41)
         Me.Panel21.Name = "Panel21"
         Me.Panel21.Size = New System.Drawing.Size(360, 200)
         Me.Panel21.TabIndex = 14
@@ -8920,7 +8911,7 @@ Partial Class Isometrico
         '
         Me.Panel20.AutoScroll = True
         Me.Panel20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel20.Location = New System.Drawing.Point(8, 41)
+        Me.Panel20.Location = New System.Drawing.Point(109, 41)
         Me.Panel20.Name = "Panel20"
         Me.Panel20.Size = New System.Drawing.Size(360, 200)
         Me.Panel20.TabIndex = 12
@@ -8945,7 +8936,7 @@ Partial Class Isometrico
         'Label209
         '
         Me.Label209.AutoSize = True
-        Me.Label209.Location = New System.Drawing.Point(820, 41)
+        Me.Label209.Location = New System.Drawing.Point(911, 44)
         Me.Label209.Name = "Label209"
         Me.Label209.Size = New System.Drawing.Size(197, 13)
         Me.Label209.TabIndex = 15
@@ -8954,7 +8945,7 @@ Partial Class Isometrico
         'Label206
         '
         Me.Label206.AutoSize = True
-        Me.Label206.Location = New System.Drawing.Point(384, 41)
+        Me.Label206.Location = New System.Drawing.Point(485, 44)
         Me.Label206.Name = "Label206"
         Me.Label206.Size = New System.Drawing.Size(44, 13)
         Me.Label206.TabIndex = 13
@@ -8963,7 +8954,7 @@ Partial Class Isometrico
         'Label205
         '
         Me.Label205.AutoSize = True
-        Me.Label205.Location = New System.Drawing.Point(1402, 8)
+        Me.Label205.Location = New System.Drawing.Point(8, 44)
         Me.Label205.Name = "Label205"
         Me.Label205.Size = New System.Drawing.Size(95, 13)
         Me.Label205.TabIndex = 11
@@ -8981,7 +8972,7 @@ Partial Class Isometrico
         'Label213
         '
         Me.Label213.AutoSize = True
-        Me.Label213.Location = New System.Drawing.Point(784, 905)
+        Me.Label213.Location = New System.Drawing.Point(751, 580)
         Me.Label213.Name = "Label213"
         Me.Label213.Size = New System.Drawing.Size(146, 13)
         Me.Label213.TabIndex = 23
@@ -8991,15 +8982,15 @@ Partial Class Isometrico
         '
         Me.Panel24.AutoScroll = True
         Me.Panel24.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel24.Location = New System.Drawing.Point(8, 1173)
+        Me.Panel24.Location = New System.Drawing.Point(903, 577)
         Me.Panel24.Name = "Panel24"
-        Me.Panel24.Size = New System.Drawing.Size(760, 260)
+        Me.Panel24.Size = New System.Drawing.Size(560, 260)
         Me.Panel24.TabIndex = 24
         '
         'Label212
         '
         Me.Label212.AutoSize = True
-        Me.Label212.Location = New System.Drawing.Point(784, 577)
+        Me.Label212.Location = New System.Drawing.Point(8, 580)
         Me.Label212.Name = "Label212"
         Me.Label212.Size = New System.Drawing.Size(161, 13)
         Me.Label212.TabIndex = 21
@@ -9009,9 +9000,9 @@ Partial Class Isometrico
         '
         Me.Panel23.AutoScroll = True
         Me.Panel23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel23.Location = New System.Drawing.Point(8, 905)
+        Me.Panel23.Location = New System.Drawing.Point(175, 577)
         Me.Panel23.Name = "Panel23"
-        Me.Panel23.Size = New System.Drawing.Size(760, 260)
+        Me.Panel23.Size = New System.Drawing.Size(560, 260)
         Me.Panel23.TabIndex = 22
         '
         'Button68
@@ -9044,7 +9035,7 @@ Partial Class Isometrico
         'Label211
         '
         Me.Label211.AutoSize = True
-        Me.Label211.Location = New System.Drawing.Point(968, 249)
+        Me.Label211.Location = New System.Drawing.Point(758, 252)
         Me.Label211.Name = "Label211"
         Me.Label211.Size = New System.Drawing.Size(146, 13)
         Me.Label211.TabIndex = 19
@@ -9053,7 +9044,7 @@ Partial Class Isometrico
         'Label210
         '
         Me.Label210.AutoSize = True
-        Me.Label210.Location = New System.Drawing.Point(8, 249)
+        Me.Label210.Location = New System.Drawing.Point(8, 252)
         Me.Label210.Name = "Label210"
         Me.Label210.Size = New System.Drawing.Size(168, 13)
         Me.Label210.TabIndex = 17
@@ -10141,9 +10132,6 @@ Partial Class Isometrico
         Me.DataGridView15.Size = New System.Drawing.Size(1490, 260)
         Me.DataGridView15.TabIndex = 82
         '
-        'BackgroundWorker3
-        '
-        '
         'Label247
         '
         Me.Label247.AutoSize = True
@@ -10192,9 +10180,6 @@ Partial Class Isometrico
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(110, 20)
         Me.TextBox60.TabIndex = 40
-        '
-        'BackgroundWorker_soportes
-        '
         '
         'ComboBox79
         '
@@ -10788,12 +10773,6 @@ Partial Class Isometrico
         Me.PrintPreviewDialog1.Name = "PrintPreviewDialog1"
         Me.PrintPreviewDialog1.Visible = False
         '
-        'PrintDocument1
-        '
-        '
-        'PageSetupDialog1
-        '
-        '
         'PrintDialog1
         '
         Me.PrintDialog1.UseEXDialog = True
@@ -10854,9 +10833,6 @@ Partial Class Isometrico
         Me.Label268.Size = New System.Drawing.Size(10, 13)
         Me.Label268.TabIndex = 92
         Me.Label268.Text = ""
-        '
-        'BackgroundWorker_soportes2
-        '
         '
         'CheckBox12
         '
@@ -11005,9 +10981,6 @@ Partial Class Isometrico
         Me.TabPage17.TabIndex = 13
         Me.TabPage17.Text = "Listas de materiales"
         Me.TabPage17.UseVisualStyleBackColor = True
-        '
-        'Timer1
-        '
         '
         'Panel2
         '
@@ -11552,7 +11525,7 @@ Partial Class Isometrico
         '
         Me.SplitContainer18.Panel1.Controls.Add(Me.Button108)
         Me.SplitContainer18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer18.Location = New System.Drawing.Point(764, 8)
+        Me.SplitContainer18.Location = New System.Drawing.Point(754, 8)
         Me.SplitContainer18.Name = "SplitContainer18"
         Me.SplitContainer18.Size = New System.Drawing.Size(200, 30)
         Me.SplitContainer18.SplitterDistance = 98
@@ -11653,7 +11626,7 @@ Partial Class Isometrico
         '
         Me.Panel46.Controls.Add(Me.TextBox63)
         Me.Panel46.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel46.Location = New System.Drawing.Point(408, 8)
+        Me.Panel46.Location = New System.Drawing.Point(398, 8)
         Me.Panel46.Name = "Panel46"
         Me.Panel46.Size = New System.Drawing.Size(200, 36)
         Me.Panel46.TabIndex = 2
@@ -11675,7 +11648,7 @@ Partial Class Isometrico
         'Label269
         '
         Me.Label269.AutoSize = True
-        Me.Label269.Location = New System.Drawing.Point(8, 8)
+        Me.Label269.Location = New System.Drawing.Point(8, 11)
         Me.Label269.Name = "Label269"
         Me.Label269.Size = New System.Drawing.Size(168, 13)
         Me.Label269.TabIndex = 0
@@ -11690,7 +11663,7 @@ Partial Class Isometrico
         '
         'Button100
         '
-        Me.Button100.Location = New System.Drawing.Point(624, 8)
+        Me.Button100.Location = New System.Drawing.Point(614, 8)
         Me.Button100.Name = "Button100"
         Me.Button100.Size = New System.Drawing.Size(124, 25)
         Me.Button100.TabIndex = 3
@@ -11703,7 +11676,7 @@ Partial Class Isometrico
         Me.Panel43.Controls.Add(Me.RadioButton71)
         Me.Panel43.Controls.Add(Me.RadioButton72)
         Me.Panel43.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel43.Location = New System.Drawing.Point(192, 8)
+        Me.Panel43.Location = New System.Drawing.Point(182, 8)
         Me.Panel43.Name = "Panel43"
         Me.Panel43.Size = New System.Drawing.Size(200, 58)
         Me.Panel43.TabIndex = 1
