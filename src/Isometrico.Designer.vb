@@ -5125,7 +5125,7 @@ Partial Class Isometrico
         'Label70
         '
         Me.Label70.AutoSize = True
-        Me.Label70.Location = New System.Drawing.Point(90, 127)
+        Me.Label70.Location = New System.Drawing.Point(97, 127)
         Me.Label70.Name = "Label70"
         Me.Label70.Size = New System.Drawing.Size(10, 13)
         Me.Label70.TabIndex = 28
@@ -5195,7 +5195,7 @@ Partial Class Isometrico
         Me.DataGridView3.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewComboBoxColumn47, Me.DataGridViewComboBoxColumn66, Me.Column1, Me.Column14, Me.DataGridViewComboBoxColumn67, Me.Column2, Me.Column26})
         Me.DataGridView3.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView3.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView3.Location = New System.Drawing.Point(116, 127)
+        Me.DataGridView3.Location = New System.Drawing.Point(123, 127)
         Me.DataGridView3.Name = "DataGridView3"
         Me.DataGridView3.Size = New System.Drawing.Size(520, 300)
         Me.DataGridView3.TabIndex = 29
@@ -6231,7 +6231,7 @@ Partial Class Isometrico
         Me.Button7.Name = "Button7"
         Me.Button7.Size = New System.Drawing.Size(90, 25)
         Me.Button7.TabIndex = 15
-        Me.Button7.Text = "Aceptar"
+        Me.Button7.Text = "Sin uso"
         Me.Button7.UseVisualStyleBackColor = True
         '
         'TabPage11
@@ -6352,9 +6352,9 @@ Partial Class Isometrico
         '
         Me.CheckBox39.Location = New System.Drawing.Point(8, 127)
         Me.CheckBox39.Name = "CheckBox39"
-        Me.CheckBox39.Size = New System.Drawing.Size(66, 17)
+        Me.CheckBox39.Size = New System.Drawing.Size(73, 17)
         Me.CheckBox39.TabIndex = 27
-        Me.CheckBox39.Text = "Todos"
+        Me.CheckBox39.Text = "Opción"
         Me.CheckBox39.UseVisualStyleBackColor = True
         Me.CheckBox39.AutoSize = True
         '
