@@ -2019,7 +2019,7 @@ Partial Class Isometrico
         Me.TabControl4.Name = "TabControl4"
         Me.TabControl4.Size = New System.Drawing.Size(1496, 185)
         Me.TabControl4.SelectedIndex = 0
-        Me.TabControl4.TabIndex = 0
+        Me.TabControl4.TabIndex = 1
         '
         'TabPage19
         '
@@ -5652,7 +5652,7 @@ Partial Class Isometrico
         Me.TabControl2.Name = "TabControl2"
         Me.TabControl2.Size = New System.Drawing.Size(1496, 570)
         Me.TabControl2.SelectedIndex = 0
-        Me.TabControl2.TabIndex = 1
+        Me.TabControl2.TabIndex = 0
         '
         'TabPage7
         '
