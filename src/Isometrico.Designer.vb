@@ -7806,6 +7806,8 @@ Partial Class Isometrico
         Me.RadioButton35.Text = "Tuberia"
         Me.RadioButton35.UseVisualStyleBackColor = True
         Me.RadioButton35.AutoSize = True
+        Me.RadioButton35.Checked = True
+        Me.RadioButton35.TabStop = True
         '
         'RadioButton36
         '
@@ -8226,6 +8228,8 @@ Partial Class Isometrico
         Me.RadioButton42.Text = "Solicitado"
         Me.RadioButton42.UseVisualStyleBackColor = True
         Me.RadioButton42.AutoSize = True
+        Me.RadioButton42.Checked = True
+        Me.RadioButton42.TabStop = True
         '
         'RadioButton41
         '
@@ -8285,6 +8289,8 @@ Partial Class Isometrico
         Me.RadioButton38.Text = "Todos"
         Me.RadioButton38.UseVisualStyleBackColor = True
         Me.RadioButton38.AutoSize = True
+        Me.RadioButton38.Checked = True
+        Me.RadioButton38.TabStop = True
         '
         'GroupBox41
         '
@@ -8455,6 +8461,8 @@ Partial Class Isometrico
         Me.RadioButton48.Text = "Listado de materiales"
         Me.RadioButton48.UseVisualStyleBackColor = True
         Me.RadioButton48.AutoSize = True
+        Me.RadioButton48.Checked = True
+        Me.RadioButton48.TabStop = True
         '
         'Panel16
         '
@@ -8535,6 +8543,8 @@ Partial Class Isometrico
         Me.RadioButton53.Text = "Todos"
         Me.RadioButton53.UseVisualStyleBackColor = True
         Me.RadioButton53.AutoSize = True
+        Me.RadioButton53.Checked = True
+        Me.RadioButton53.TabStop = True
         '
         'Label196
         '
@@ -8693,6 +8703,8 @@ Partial Class Isometrico
         Me.RadioButton54.Text = "Isométrico"
         Me.RadioButton54.UseVisualStyleBackColor = True
         Me.RadioButton54.AutoSize = True
+        Me.RadioButton54.Checked = True
+        Me.RadioButton54.TabStop = True
         '
         'RadioButton55
         '
@@ -8808,6 +8820,8 @@ Partial Class Isometrico
         Me.RadioButton56.Text = "Normal"
         Me.RadioButton56.UseVisualStyleBackColor = True
         Me.RadioButton56.AutoSize = True
+        Me.RadioButton56.Checked = True
+        Me.RadioButton56.TabStop = True
         '
         'RadioButton57
         '
