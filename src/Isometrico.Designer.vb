@@ -1650,19 +1650,19 @@ Partial Class Isometrico
         '
         'Button3
         '
-        Me.Button3.Location = New System.Drawing.Point(783, 78)
+        Me.Button3.Location = New System.Drawing.Point(332, 111)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(160, 25)
-        Me.Button3.TabIndex = 31
+        Me.Button3.TabIndex = 35
         Me.Button3.Text = "Eliminar isométrico"
         Me.Button3.UseVisualStyleBackColor = True
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(305, 78)
+        Me.Button1.Location = New System.Drawing.Point(1177, 78)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(138, 25)
-        Me.Button1.TabIndex = 28
+        Me.Button1.TabIndex = 32
         Me.Button1.Text = "Crear isométrico"
         Me.Button1.UseVisualStyleBackColor = True
         '
@@ -1672,14 +1672,12 @@ Partial Class Isometrico
         Me.GroupBox2.Controls.Add(Me.TextBox3)
         Me.GroupBox2.Controls.Add(Me.Label9)
         Me.GroupBox2.Controls.Add(Me.TextBox2)
-        Me.GroupBox2.Controls.Add(Me.Label16)
         Me.GroupBox2.Controls.Add(Me.DateTimePicker1)
-        Me.GroupBox2.Controls.Add(Me.DateTimePicker2)
-        Me.GroupBox2.Location = New System.Drawing.Point(8, 1039)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 1071)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(760, 76)
+        Me.GroupBox2.Size = New System.Drawing.Size(760, 48)
         Me.GroupBox2.TabIndex = 8
-        Me.GroupBox2.Text = "Datos"
+        Me.GroupBox2.Text = ""
         '
         'GroupBox1
         '
@@ -1695,176 +1693,185 @@ Partial Class Isometrico
         Me.GroupBox1.Controls.Add(Me.ComboBox9)
         Me.GroupBox1.Controls.Add(Me.Label10)
         Me.GroupBox1.Controls.Add(Me.ComboBox8)
-        Me.GroupBox1.Location = New System.Drawing.Point(8, 953)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 985)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(760, 78)
         Me.GroupBox1.TabIndex = 7
-        Me.GroupBox1.Text = "Datos"
+        Me.GroupBox1.Text = ""
         '
         'ComboBox13
         '
         Me.ComboBox13.FormattingEnabled = True
-        Me.ComboBox13.Location = New System.Drawing.Point(65, 20)
+        Me.ComboBox13.Location = New System.Drawing.Point(24, 20)
         Me.ComboBox13.Name = "ComboBox13"
         Me.ComboBox13.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox13.TabIndex = 1
+        Me.ComboBox13.Enabled = False
         '
         'ComboBox12
         '
         Me.ComboBox12.FormattingEnabled = True
-        Me.ComboBox12.Location = New System.Drawing.Point(308, 20)
+        Me.ComboBox12.Location = New System.Drawing.Point(226, 20)
         Me.ComboBox12.Name = "ComboBox12"
         Me.ComboBox12.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox12.TabIndex = 3
+        Me.ComboBox12.Enabled = False
         '
         'ComboBox11
         '
         Me.ComboBox11.FormattingEnabled = True
-        Me.ComboBox11.Location = New System.Drawing.Point(551, 20)
+        Me.ComboBox11.Location = New System.Drawing.Point(428, 20)
         Me.ComboBox11.Name = "ComboBox11"
         Me.ComboBox11.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox11.TabIndex = 5
+        Me.ComboBox11.Enabled = False
         '
         'ComboBox10
         '
         Me.ComboBox10.FormattingEnabled = True
-        Me.ComboBox10.Location = New System.Drawing.Point(65, 49)
+        Me.ComboBox10.Location = New System.Drawing.Point(24, 49)
         Me.ComboBox10.Name = "ComboBox10"
         Me.ComboBox10.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox10.TabIndex = 7
+        Me.ComboBox10.Enabled = False
         '
         'ComboBox9
         '
         Me.ComboBox9.FormattingEnabled = True
-        Me.ComboBox9.Location = New System.Drawing.Point(308, 49)
+        Me.ComboBox9.Location = New System.Drawing.Point(226, 49)
         Me.ComboBox9.Name = "ComboBox9"
         Me.ComboBox9.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox9.TabIndex = 9
+        Me.ComboBox9.Enabled = False
         '
         'ComboBox8
         '
         Me.ComboBox8.FormattingEnabled = True
-        Me.ComboBox8.Location = New System.Drawing.Point(551, 49)
+        Me.ComboBox8.Location = New System.Drawing.Point(428, 49)
         Me.ComboBox8.Name = "ComboBox8"
         Me.ComboBox8.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox8.TabIndex = 11
+        Me.ComboBox8.Enabled = False
         '
         'Label15
         '
         Me.Label15.AutoSize = True
         Me.Label15.Location = New System.Drawing.Point(8, 23)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(51, 13)
+        Me.Label15.Size = New System.Drawing.Size(10, 13)
         Me.Label15.TabIndex = 0
-        Me.Label15.Text = "Dato 6"
+        Me.Label15.Text = ""
         '
         'Label14
         '
         Me.Label14.AutoSize = True
-        Me.Label14.Location = New System.Drawing.Point(251, 23)
+        Me.Label14.Location = New System.Drawing.Point(210, 23)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(51, 13)
+        Me.Label14.Size = New System.Drawing.Size(10, 13)
         Me.Label14.TabIndex = 2
-        Me.Label14.Text = "Dato 5"
+        Me.Label14.Text = ""
         '
         'Label13
         '
         Me.Label13.AutoSize = True
-        Me.Label13.Location = New System.Drawing.Point(494, 23)
+        Me.Label13.Location = New System.Drawing.Point(412, 23)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(51, 13)
+        Me.Label13.Size = New System.Drawing.Size(10, 13)
         Me.Label13.TabIndex = 4
-        Me.Label13.Text = "Dato 4"
+        Me.Label13.Text = ""
         '
         'Label12
         '
         Me.Label12.AutoSize = True
         Me.Label12.Location = New System.Drawing.Point(8, 52)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(51, 13)
+        Me.Label12.Size = New System.Drawing.Size(10, 13)
         Me.Label12.TabIndex = 6
-        Me.Label12.Text = "Dato 3"
+        Me.Label12.Text = ""
         '
         'Label11
         '
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(251, 52)
+        Me.Label11.Location = New System.Drawing.Point(210, 52)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(51, 13)
+        Me.Label11.Size = New System.Drawing.Size(10, 13)
         Me.Label11.TabIndex = 8
-        Me.Label11.Text = "Dato 2"
+        Me.Label11.Text = ""
         '
         'Label10
         '
         Me.Label10.AutoSize = True
-        Me.Label10.Location = New System.Drawing.Point(494, 52)
+        Me.Label10.Location = New System.Drawing.Point(412, 52)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(51, 13)
+        Me.Label10.Size = New System.Drawing.Size(10, 13)
         Me.Label10.TabIndex = 10
-        Me.Label10.Text = "Dato 1"
+        Me.Label10.Text = ""
         '
         'TextBox3
         '
-        Me.TextBox3.Location = New System.Drawing.Point(73, 20)
+        Me.TextBox3.Location = New System.Drawing.Point(24, 20)
         Me.TextBox3.Name = "TextBox3"
         Me.TextBox3.Size = New System.Drawing.Size(110, 20)
         Me.TextBox3.TabIndex = 1
+        Me.TextBox3.Enabled = False
         '
         'Label17
         '
         Me.Label17.AutoSize = True
         Me.Label17.Location = New System.Drawing.Point(8, 23)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(59, 13)
+        Me.Label17.Size = New System.Drawing.Size(10, 13)
         Me.Label17.TabIndex = 0
-        Me.Label17.Text = "Texto 2"
+        Me.Label17.Text = ""
         '
         'TextBox2
         '
-        Me.TextBox2.Location = New System.Drawing.Point(264, 20)
+        Me.TextBox2.Location = New System.Drawing.Point(166, 20)
         Me.TextBox2.Name = "TextBox2"
         Me.TextBox2.Size = New System.Drawing.Size(110, 20)
         Me.TextBox2.TabIndex = 3
+        Me.TextBox2.Enabled = False
         '
         'Label9
         '
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(199, 23)
+        Me.Label9.Location = New System.Drawing.Point(150, 23)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(59, 13)
+        Me.Label9.Size = New System.Drawing.Size(10, 13)
         Me.Label9.TabIndex = 2
-        Me.Label9.Text = "Texto 1"
+        Me.Label9.Text = ""
         '
         'Label16
         '
         Me.Label16.AutoSize = True
-        Me.Label16.Location = New System.Drawing.Point(390, 23)
+        Me.Label16.Location = New System.Drawing.Point(279, 81)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(44, 13)
-        Me.Label16.TabIndex = 4
-        Me.Label16.Text = "Fecha"
+        Me.Label16.Size = New System.Drawing.Size(110, 13)
+        Me.Label16.TabIndex = 27
+        Me.Label16.Text = "Fecha revisión"
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.Location = New System.Drawing.Point(440, 20)
+        Me.DateTimePicker1.Location = New System.Drawing.Point(292, 20)
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker1.TabIndex = 5
+        Me.DateTimePicker1.TabIndex = 4
+        Me.DateTimePicker1.Enabled = False
         '
         'DateTimePicker2
         '
-        Me.DateTimePicker2.Location = New System.Drawing.Point(8, 48)
+        Me.DateTimePicker2.Location = New System.Drawing.Point(395, 78)
         Me.DateTimePicker2.Name = "DateTimePicker2"
         Me.DateTimePicker2.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker2.TabIndex = 6
+        Me.DateTimePicker2.TabIndex = 28
         '
         'Label25
         '
         Me.Label25.AutoSize = True
-        Me.Label25.Location = New System.Drawing.Point(279, 78)
+        Me.Label25.Location = New System.Drawing.Point(1151, 78)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(10, 13)
-        Me.Label25.TabIndex = 27
+        Me.Label25.TabIndex = 31
         Me.Label25.Text = ""
         '
         'Label24
@@ -1903,7 +1910,7 @@ Partial Class Isometrico
         '
         Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView1.Location = New System.Drawing.Point(8, 279)
+        Me.DataGridView1.Location = New System.Drawing.Point(8, 312)
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.Size = New System.Drawing.Size(1490, 380)
         Me.DataGridView1.TabIndex = 5
@@ -1958,7 +1965,7 @@ Partial Class Isometrico
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(500, 104)
         Me.GroupBox3.TabIndex = 0
-        Me.GroupBox3.Text = "Fechas"
+        Me.GroupBox3.Text = ""
         '
         'DateTimePicker5
         '
@@ -1966,6 +1973,7 @@ Partial Class Isometrico
         Me.DateTimePicker5.Name = "DateTimePicker5"
         Me.DateTimePicker5.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker5.TabIndex = 5
+        Me.DateTimePicker5.Enabled = False
         '
         'DateTimePicker4
         '
@@ -1973,43 +1981,48 @@ Partial Class Isometrico
         Me.DateTimePicker4.Name = "DateTimePicker4"
         Me.DateTimePicker4.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker4.TabIndex = 3
+        Me.DateTimePicker4.Enabled = False
         '
         'DateTimePicker3
         '
-        Me.DateTimePicker3.Location = New System.Drawing.Point(105, 20)
+        Me.DateTimePicker3.Location = New System.Drawing.Point(54, 20)
         Me.DateTimePicker3.Name = "DateTimePicker3"
         Me.DateTimePicker3.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker3.TabIndex = 1
+        Me.DateTimePicker3.Enabled = False
         '
         'CheckBox3
         '
         Me.CheckBox3.Location = New System.Drawing.Point(244, 48)
         Me.CheckBox3.Name = "CheckBox3"
-        Me.CheckBox3.Size = New System.Drawing.Size(81, 17)
+        Me.CheckBox3.Size = New System.Drawing.Size(30, 17)
         Me.CheckBox3.TabIndex = 4
-        Me.CheckBox3.Text = "Fecha 3"
+        Me.CheckBox3.Text = ""
         Me.CheckBox3.UseVisualStyleBackColor = True
         Me.CheckBox3.AutoSize = True
+        Me.CheckBox3.Enabled = False
         '
         'CheckBox2
         '
-        Me.CheckBox2.Location = New System.Drawing.Point(341, 20)
+        Me.CheckBox2.Location = New System.Drawing.Point(290, 20)
         Me.CheckBox2.Name = "CheckBox2"
-        Me.CheckBox2.Size = New System.Drawing.Size(81, 17)
+        Me.CheckBox2.Size = New System.Drawing.Size(30, 17)
         Me.CheckBox2.TabIndex = 2
-        Me.CheckBox2.Text = "Fecha 2"
+        Me.CheckBox2.Text = ""
         Me.CheckBox2.UseVisualStyleBackColor = True
         Me.CheckBox2.AutoSize = True
+        Me.CheckBox2.Enabled = False
         '
         'CheckBox1
         '
         Me.CheckBox1.Location = New System.Drawing.Point(8, 20)
         Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(81, 17)
+        Me.CheckBox1.Size = New System.Drawing.Size(30, 17)
         Me.CheckBox1.TabIndex = 0
-        Me.CheckBox1.Text = "Fecha 1"
+        Me.CheckBox1.Text = ""
         Me.CheckBox1.UseVisualStyleBackColor = True
         Me.CheckBox1.AutoSize = True
+        Me.CheckBox1.Enabled = False
         '
         'TabControl4
         '
@@ -2199,50 +2212,50 @@ Partial Class Isometrico
         Me.GroupBox4.Controls.Add(Me.DateTimePicker8)
         Me.GroupBox4.Controls.Add(Me.Label80)
         Me.GroupBox4.Controls.Add(Me.ComboBox43)
-        Me.GroupBox4.Controls.Add(Me.Label115)
-        Me.GroupBox4.Controls.Add(Me.DateTimePicker11)
-        Me.GroupBox4.Controls.Add(Me.DateTimePicker10)
         Me.GroupBox4.Controls.Add(Me.Button47)
         Me.GroupBox4.Controls.Add(Me.Label114)
-        Me.GroupBox4.Controls.Add(Me.TextBox10)
-        Me.GroupBox4.Controls.Add(Me.Label95)
-        Me.GroupBox4.Controls.Add(Me.TextBox12)
-        Me.GroupBox4.Controls.Add(Me.Label83)
-        Me.GroupBox4.Controls.Add(Me.TextBox13)
-        Me.GroupBox4.Controls.Add(Me.Label84)
-        Me.GroupBox4.Controls.Add(Me.TextBox14)
-        Me.GroupBox4.Controls.Add(Me.Label94)
-        Me.GroupBox4.Controls.Add(Me.TextBox15)
-        Me.GroupBox4.Controls.Add(Me.Label118)
         Me.GroupBox4.Controls.Add(Me.TextBox21)
+        Me.GroupBox4.Controls.Add(Me.Label95)
+        Me.GroupBox4.Controls.Add(Me.TextBox14)
+        Me.GroupBox4.Controls.Add(Me.Label83)
+        Me.GroupBox4.Controls.Add(Me.TextBox12)
+        Me.GroupBox4.Controls.Add(Me.Label84)
+        Me.GroupBox4.Controls.Add(Me.TextBox15)
+        Me.GroupBox4.Controls.Add(Me.Label94)
+        Me.GroupBox4.Controls.Add(Me.TextBox13)
+        Me.GroupBox4.Controls.Add(Me.Label118)
+        Me.GroupBox4.Controls.Add(Me.TextBox10)
         Me.GroupBox4.Controls.Add(Me.Label117)
         Me.GroupBox4.Controls.Add(Me.TextBox26)
         Me.GroupBox4.Controls.Add(Me.Label116)
-        Me.GroupBox4.Controls.Add(Me.TextBox27)
-        Me.GroupBox4.Controls.Add(Me.Label173)
         Me.GroupBox4.Controls.Add(Me.TextBox40)
+        Me.GroupBox4.Controls.Add(Me.Label173)
+        Me.GroupBox4.Controls.Add(Me.TextBox27)
+        Me.GroupBox4.Controls.Add(Me.Label115)
         Me.GroupBox4.Controls.Add(Me.TextBox41)
+        Me.GroupBox4.Controls.Add(Me.DateTimePicker11)
+        Me.GroupBox4.Controls.Add(Me.DateTimePicker10)
         Me.GroupBox4.Controls.Add(Me.DataGridView20)
-        Me.GroupBox4.Location = New System.Drawing.Point(8, 667)
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 700)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(1490, 278)
+        Me.GroupBox4.Size = New System.Drawing.Size(1490, 277)
         Me.GroupBox4.TabIndex = 6
         Me.GroupBox4.Text = "Spools"
         '
         'DataGridView20
         '
         Me.DataGridView20.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView20.Location = New System.Drawing.Point(8, 110)
+        Me.DataGridView20.Location = New System.Drawing.Point(8, 109)
         Me.DataGridView20.Name = "DataGridView20"
         Me.DataGridView20.Size = New System.Drawing.Size(700, 160)
         Me.DataGridView20.TabIndex = 31
         '
         'Button47
         '
-        Me.Button47.Location = New System.Drawing.Point(244, 49)
+        Me.Button47.Location = New System.Drawing.Point(1141, 20)
         Me.Button47.Name = "Button47"
         Me.Button47.Size = New System.Drawing.Size(102, 25)
-        Me.Button47.TabIndex = 11
+        Me.Button47.TabIndex = 8
         Me.Button47.Text = "Crear spool"
         Me.Button47.UseVisualStyleBackColor = True
         '
@@ -2458,10 +2471,10 @@ Partial Class Isometrico
         '
         'Button5
         '
-        Me.Button5.Location = New System.Drawing.Point(643, 78)
+        Me.Button5.Location = New System.Drawing.Point(192, 111)
         Me.Button5.Name = "Button5"
         Me.Button5.Size = New System.Drawing.Size(124, 25)
-        Me.Button5.TabIndex = 30
+        Me.Button5.TabIndex = 34
         Me.Button5.Text = "Nueva revisión"
         Me.Button5.UseVisualStyleBackColor = True
         '
@@ -2496,7 +2509,7 @@ Partial Class Isometrico
         Me.GroupBox5.Controls.Add(Me.TextBox8)
         Me.GroupBox5.Controls.Add(Me.Label43)
         Me.GroupBox5.Controls.Add(Me.TextBox9)
-        Me.GroupBox5.Location = New System.Drawing.Point(8, 127)
+        Me.GroupBox5.Location = New System.Drawing.Point(8, 160)
         Me.GroupBox5.Name = "GroupBox5"
         Me.GroupBox5.Size = New System.Drawing.Size(1490, 111)
         Me.GroupBox5.TabIndex = 1
@@ -2504,7 +2517,7 @@ Partial Class Isometrico
         '
         'Button8
         '
-        Me.Button8.Location = New System.Drawing.Point(8, 246)
+        Me.Button8.Location = New System.Drawing.Point(8, 279)
         Me.Button8.Name = "Button8"
         Me.Button8.Size = New System.Drawing.Size(131, 25)
         Me.Button8.TabIndex = 2
@@ -2516,32 +2529,33 @@ Partial Class Isometrico
         Me.GroupBox8.Controls.Add(Me.Label86)
         Me.GroupBox8.Controls.Add(Me.TextBox11)
         Me.GroupBox8.Controls.Add(Me.Label85)
-        Me.GroupBox8.Location = New System.Drawing.Point(784, 1039)
+        Me.GroupBox8.Location = New System.Drawing.Point(784, 1071)
         Me.GroupBox8.Name = "GroupBox8"
         Me.GroupBox8.Size = New System.Drawing.Size(500, 48)
         Me.GroupBox8.TabIndex = 9
-        Me.GroupBox8.Text = "Spool"
+        Me.GroupBox8.Text = ""
         '
         'Label86
         '
         Me.Label86.AutoSize = True
         Me.Label86.Location = New System.Drawing.Point(8, 23)
         Me.Label86.Name = "Label86"
-        Me.Label86.Size = New System.Drawing.Size(44, 13)
+        Me.Label86.Size = New System.Drawing.Size(10, 13)
         Me.Label86.TabIndex = 0
-        Me.Label86.Text = "Valor"
+        Me.Label86.Text = ""
         '
         'TextBox11
         '
-        Me.TextBox11.Location = New System.Drawing.Point(58, 20)
+        Me.TextBox11.Location = New System.Drawing.Point(24, 20)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(110, 20)
         Me.TextBox11.TabIndex = 1
+        Me.TextBox11.Enabled = False
         '
         'Label85
         '
         Me.Label85.AutoSize = True
-        Me.Label85.Location = New System.Drawing.Point(184, 20)
+        Me.Label85.Location = New System.Drawing.Point(150, 20)
         Me.Label85.Name = "Label85"
         Me.Label85.Size = New System.Drawing.Size(10, 13)
         Me.Label85.TabIndex = 2
@@ -2549,7 +2563,7 @@ Partial Class Isometrico
         '
         'Button51
         '
-        Me.Button51.Location = New System.Drawing.Point(155, 246)
+        Me.Button51.Location = New System.Drawing.Point(155, 279)
         Me.Button51.Name = "Button51"
         Me.Button51.Size = New System.Drawing.Size(138, 25)
         Me.Button51.TabIndex = 3
@@ -2580,43 +2594,45 @@ Partial Class Isometrico
         Me.GroupBox12.Controls.Add(Me.TextBox17)
         Me.GroupBox12.Controls.Add(Me.Label102)
         Me.GroupBox12.Controls.Add(Me.TextBox18)
-        Me.GroupBox12.Location = New System.Drawing.Point(8, 1123)
+        Me.GroupBox12.Location = New System.Drawing.Point(8, 1127)
         Me.GroupBox12.Name = "GroupBox12"
         Me.GroupBox12.Size = New System.Drawing.Size(500, 48)
         Me.GroupBox12.TabIndex = 10
-        Me.GroupBox12.Text = "Valores"
+        Me.GroupBox12.Text = ""
         '
         'Label101
         '
         Me.Label101.AutoSize = True
         Me.Label101.Location = New System.Drawing.Point(8, 23)
         Me.Label101.Name = "Label101"
-        Me.Label101.Size = New System.Drawing.Size(59, 13)
+        Me.Label101.Size = New System.Drawing.Size(10, 13)
         Me.Label101.TabIndex = 0
-        Me.Label101.Text = "Valor 1"
+        Me.Label101.Text = ""
         '
         'TextBox17
         '
-        Me.TextBox17.Location = New System.Drawing.Point(73, 20)
+        Me.TextBox17.Location = New System.Drawing.Point(24, 20)
         Me.TextBox17.Name = "TextBox17"
         Me.TextBox17.Size = New System.Drawing.Size(110, 20)
         Me.TextBox17.TabIndex = 1
+        Me.TextBox17.Enabled = False
         '
         'Label102
         '
         Me.Label102.AutoSize = True
-        Me.Label102.Location = New System.Drawing.Point(199, 23)
+        Me.Label102.Location = New System.Drawing.Point(150, 23)
         Me.Label102.Name = "Label102"
-        Me.Label102.Size = New System.Drawing.Size(59, 13)
+        Me.Label102.Size = New System.Drawing.Size(10, 13)
         Me.Label102.TabIndex = 2
-        Me.Label102.Text = "Valor 2"
+        Me.Label102.Text = ""
         '
         'TextBox18
         '
-        Me.TextBox18.Location = New System.Drawing.Point(264, 20)
+        Me.TextBox18.Location = New System.Drawing.Point(166, 20)
         Me.TextBox18.Name = "TextBox18"
         Me.TextBox18.Size = New System.Drawing.Size(110, 20)
         Me.TextBox18.TabIndex = 3
+        Me.TextBox18.Enabled = False
         '
         'GroupBox13
         '
@@ -2647,6 +2663,10 @@ Partial Class Isometrico
         Me.GroupBox13.Controls.Add(Me.TextBox1)
         Me.GroupBox13.Controls.Add(Me.Label24)
         Me.GroupBox13.Controls.Add(Me.TextBox4)
+        Me.GroupBox13.Controls.Add(Me.Label16)
+        Me.GroupBox13.Controls.Add(Me.DateTimePicker2)
+        Me.GroupBox13.Controls.Add(Me.Label199)
+        Me.GroupBox13.Controls.Add(Me.TextBox51)
         Me.GroupBox13.Controls.Add(Me.Label25)
         Me.GroupBox13.Controls.Add(Me.Button1)
         Me.GroupBox13.Controls.Add(Me.Button54)
@@ -2654,16 +2674,16 @@ Partial Class Isometrico
         Me.GroupBox13.Controls.Add(Me.Button3)
         Me.GroupBox13.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox13.Name = "GroupBox13"
-        Me.GroupBox13.Size = New System.Drawing.Size(1490, 111)
+        Me.GroupBox13.Size = New System.Drawing.Size(1490, 144)
         Me.GroupBox13.TabIndex = 0
         Me.GroupBox13.Text = "Isométrico"
         '
         'Button54
         '
-        Me.Button54.Location = New System.Drawing.Point(459, 78)
+        Me.Button54.Location = New System.Drawing.Point(8, 111)
         Me.Button54.Name = "Button54"
         Me.Button54.Size = New System.Drawing.Size(168, 25)
-        Me.Button54.TabIndex = 29
+        Me.Button54.TabIndex = 33
         Me.Button54.Text = "Modificar isométrico"
         Me.Button54.UseVisualStyleBackColor = True
         '
@@ -3253,9 +3273,10 @@ Partial Class Isometrico
         Me.TabPage5.Controls.Add(Me.Button18)
         Me.TabPage5.Controls.Add(Me.Button13)
         Me.TabPage5.Controls.Add(Me.Label147)
+        Me.TabPage5.Controls.Add(Me.ComboBox40)
+        Me.TabPage5.Controls.Add(Me.Label70)
         Me.TabPage5.Controls.Add(Me.ComboBox41)
         Me.TabPage5.Controls.Add(Me.Label146)
-        Me.TabPage5.Controls.Add(Me.ComboBox40)
         Me.TabPage5.Controls.Add(Me.GroupBox6)
         Me.TabPage5.Controls.Add(Me.Label65)
         Me.TabPage5.Controls.Add(Me.ComboBox37)
@@ -3264,13 +3285,12 @@ Partial Class Isometrico
         Me.TabPage5.Controls.Add(Me.Button17)
         Me.TabPage5.Controls.Add(Me.Label33)
         Me.TabPage5.Controls.Add(Me.ComboBox38)
-        Me.TabPage5.Controls.Add(Me.Label66)
-        Me.TabPage5.Controls.Add(Me.ComboBox24)
         Me.TabPage5.Controls.Add(Me.Label87)
         Me.TabPage5.Controls.Add(Me.ComboBox25)
+        Me.TabPage5.Controls.Add(Me.Label66)
+        Me.TabPage5.Controls.Add(Me.ComboBox24)
         Me.TabPage5.Controls.Add(Me.Button21)
         Me.TabPage5.Controls.Add(Me.CheckBox39)
-        Me.TabPage5.Controls.Add(Me.Label70)
         Me.TabPage5.Controls.Add(Me.DataGridView3)
         Me.TabPage5.Controls.Add(Me.Panel2)
         Me.TabPage5.AutoScroll = True
@@ -3284,26 +3304,26 @@ Partial Class Isometrico
         'Label65
         '
         Me.Label65.AutoSize = True
-        Me.Label65.Location = New System.Drawing.Point(1159, 44)
+        Me.Label65.Location = New System.Drawing.Point(8, 97)
         Me.Label65.Name = "Label65"
         Me.Label65.Size = New System.Drawing.Size(44, 13)
-        Me.Label65.TabIndex = 15
+        Me.Label65.TabIndex = 16
         Me.Label65.Text = "Línea"
         '
         'ComboBox37
         '
         Me.ComboBox37.FormattingEnabled = True
-        Me.ComboBox37.Location = New System.Drawing.Point(1209, 41)
+        Me.ComboBox37.Location = New System.Drawing.Point(58, 94)
         Me.ComboBox37.Name = "ComboBox37"
         Me.ComboBox37.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox37.TabIndex = 16
+        Me.ComboBox37.TabIndex = 17
         '
         'Button17
         '
-        Me.Button17.Location = New System.Drawing.Point(281, 94)
+        Me.Button17.Location = New System.Drawing.Point(517, 94)
         Me.Button17.Name = "Button17"
         Me.Button17.Size = New System.Drawing.Size(146, 25)
-        Me.Button17.TabIndex = 19
+        Me.Button17.TabIndex = 20
         Me.Button17.Text = "Meter en circuito"
         Me.Button17.UseVisualStyleBackColor = True
         '
@@ -3421,10 +3441,11 @@ Partial Class Isometrico
         '
         Me.Button20.Location = New System.Drawing.Point(750, 114)
         Me.Button20.Name = "Button20"
-        Me.Button20.Size = New System.Drawing.Size(90, 25)
+        Me.Button20.Size = New System.Drawing.Size(60, 25)
         Me.Button20.TabIndex = 9
-        Me.Button20.Text = "Sin uso"
+        Me.Button20.Text = ""
         Me.Button20.UseVisualStyleBackColor = True
+        Me.Button20.Enabled = False
         '
         'Button19
         '
@@ -3437,10 +3458,10 @@ Partial Class Isometrico
         '
         'Button21
         '
-        Me.Button21.Location = New System.Drawing.Point(1347, 94)
+        Me.Button21.Location = New System.Drawing.Point(302, 127)
         Me.Button21.Name = "Button21"
         Me.Button21.Size = New System.Drawing.Size(138, 25)
-        Me.Button21.TabIndex = 26
+        Me.Button21.TabIndex = 27
         Me.Button21.Text = "Mover a circuito"
         Me.Button21.UseVisualStyleBackColor = True
         '
@@ -3456,27 +3477,27 @@ Partial Class Isometrico
         'ComboBox41
         '
         Me.ComboBox41.FormattingEnabled = True
-        Me.ComboBox41.Location = New System.Drawing.Point(116, 41)
+        Me.ComboBox41.Location = New System.Drawing.Point(410, 41)
         Me.ComboBox41.Name = "ComboBox41"
         Me.ComboBox41.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox41.TabIndex = 11
+        Me.ComboBox41.TabIndex = 13
         '
         'Label146
         '
         Me.Label146.AutoSize = True
-        Me.Label146.Location = New System.Drawing.Point(302, 41)
+        Me.Label146.Location = New System.Drawing.Point(596, 41)
         Me.Label146.Name = "Label146"
-        Me.Label146.Size = New System.Drawing.Size(139, 13)
-        Me.Label146.TabIndex = 12
-        Me.Label146.Text = "Añadir subcircuito"
+        Me.Label146.Size = New System.Drawing.Size(205, 13)
+        Me.Label146.TabIndex = 14
+        Me.Label146.Text = "Añadir subcircuito 1 (clic)"
         '
         'ComboBox40
         '
         Me.ComboBox40.FormattingEnabled = True
-        Me.ComboBox40.Location = New System.Drawing.Point(457, 41)
+        Me.ComboBox40.Location = New System.Drawing.Point(116, 41)
         Me.ComboBox40.Name = "ComboBox40"
         Me.ComboBox40.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox40.TabIndex = 13
+        Me.ComboBox40.TabIndex = 11
         '
         'RadioButton29_0
         '
@@ -5125,11 +5146,11 @@ Partial Class Isometrico
         'Label70
         '
         Me.Label70.AutoSize = True
-        Me.Label70.Location = New System.Drawing.Point(97, 127)
+        Me.Label70.Location = New System.Drawing.Point(302, 44)
         Me.Label70.Name = "Label70"
-        Me.Label70.Size = New System.Drawing.Size(10, 13)
-        Me.Label70.TabIndex = 28
-        Me.Label70.Text = ""
+        Me.Label70.Size = New System.Drawing.Size(102, 13)
+        Me.Label70.TabIndex = 12
+        Me.Label70.Text = "Subcircuito 2"
         '
         'Button13
         '
@@ -5143,19 +5164,19 @@ Partial Class Isometrico
         'Label63
         '
         Me.Label63.AutoSize = True
-        Me.Label63.Location = New System.Drawing.Point(8, 97)
+        Me.Label63.Location = New System.Drawing.Point(244, 97)
         Me.Label63.Name = "Label63"
         Me.Label63.Size = New System.Drawing.Size(81, 13)
-        Me.Label63.TabIndex = 17
+        Me.Label63.TabIndex = 18
         Me.Label63.Text = "Isométrico"
         '
         'ComboBox36
         '
         Me.ComboBox36.FormattingEnabled = True
-        Me.ComboBox36.Location = New System.Drawing.Point(95, 94)
+        Me.ComboBox36.Location = New System.Drawing.Point(331, 94)
         Me.ComboBox36.Name = "ComboBox36"
         Me.ComboBox36.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox36.TabIndex = 18
+        Me.ComboBox36.TabIndex = 19
         '
         'Label71
         '
@@ -5195,7 +5216,7 @@ Partial Class Isometrico
         Me.DataGridView3.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewComboBoxColumn47, Me.DataGridViewComboBoxColumn66, Me.Column1, Me.Column14, Me.DataGridViewComboBoxColumn67, Me.Column2, Me.Column26})
         Me.DataGridView3.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView3.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView3.Location = New System.Drawing.Point(123, 127)
+        Me.DataGridView3.Location = New System.Drawing.Point(502, 127)
         Me.DataGridView3.Name = "DataGridView3"
         Me.DataGridView3.Size = New System.Drawing.Size(520, 300)
         Me.DataGridView3.TabIndex = 29
@@ -5511,63 +5532,69 @@ Partial Class Isometrico
         '
         'RadioButton19
         '
-        Me.RadioButton19.Location = New System.Drawing.Point(284, 332)
+        Me.RadioButton19.Location = New System.Drawing.Point(284, 319)
         Me.RadioButton19.Name = "RadioButton19"
-        Me.RadioButton19.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton19.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton19.TabIndex = 9
-        Me.RadioButton19.Text = "Opción"
+        Me.RadioButton19.Text = ""
         Me.RadioButton19.UseVisualStyleBackColor = True
         Me.RadioButton19.AutoSize = True
+        Me.RadioButton19.Enabled = False
         '
         'RadioButton20
         '
-        Me.RadioButton20.Location = New System.Drawing.Point(373, 332)
+        Me.RadioButton20.Location = New System.Drawing.Point(330, 319)
         Me.RadioButton20.Name = "RadioButton20"
-        Me.RadioButton20.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton20.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton20.TabIndex = 10
-        Me.RadioButton20.Text = "Opción"
+        Me.RadioButton20.Text = ""
         Me.RadioButton20.UseVisualStyleBackColor = True
         Me.RadioButton20.AutoSize = True
+        Me.RadioButton20.Enabled = False
         '
         'RadioButton22
         '
-        Me.RadioButton22.Location = New System.Drawing.Point(551, 332)
+        Me.RadioButton22.Location = New System.Drawing.Point(422, 319)
         Me.RadioButton22.Name = "RadioButton22"
-        Me.RadioButton22.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton22.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton22.TabIndex = 12
-        Me.RadioButton22.Text = "Opción"
+        Me.RadioButton22.Text = ""
         Me.RadioButton22.UseVisualStyleBackColor = True
         Me.RadioButton22.AutoSize = True
+        Me.RadioButton22.Enabled = False
         '
         'RadioButton21
         '
-        Me.RadioButton21.Location = New System.Drawing.Point(462, 332)
+        Me.RadioButton21.Location = New System.Drawing.Point(376, 319)
         Me.RadioButton21.Name = "RadioButton21"
-        Me.RadioButton21.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton21.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton21.TabIndex = 11
-        Me.RadioButton21.Text = "Opción"
+        Me.RadioButton21.Text = ""
         Me.RadioButton21.UseVisualStyleBackColor = True
         Me.RadioButton21.AutoSize = True
+        Me.RadioButton21.Enabled = False
         '
         'RadioButton24
         '
-        Me.RadioButton24.Location = New System.Drawing.Point(729, 332)
+        Me.RadioButton24.Location = New System.Drawing.Point(514, 319)
         Me.RadioButton24.Name = "RadioButton24"
-        Me.RadioButton24.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton24.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton24.TabIndex = 14
-        Me.RadioButton24.Text = "Opción"
+        Me.RadioButton24.Text = ""
         Me.RadioButton24.UseVisualStyleBackColor = True
         Me.RadioButton24.AutoSize = True
+        Me.RadioButton24.Enabled = False
         '
         'RadioButton23
         '
-        Me.RadioButton23.Location = New System.Drawing.Point(640, 332)
+        Me.RadioButton23.Location = New System.Drawing.Point(468, 319)
         Me.RadioButton23.Name = "RadioButton23"
-        Me.RadioButton23.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton23.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton23.TabIndex = 13
-        Me.RadioButton23.Text = "Opción"
+        Me.RadioButton23.Text = ""
         Me.RadioButton23.UseVisualStyleBackColor = True
         Me.RadioButton23.AutoSize = True
+        Me.RadioButton23.Enabled = False
         '
         'Column7
         '
@@ -5596,23 +5623,25 @@ Partial Class Isometrico
         '
         'RadioButton26
         '
-        Me.RadioButton26.Location = New System.Drawing.Point(907, 332)
+        Me.RadioButton26.Location = New System.Drawing.Point(606, 319)
         Me.RadioButton26.Name = "RadioButton26"
-        Me.RadioButton26.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton26.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton26.TabIndex = 16
-        Me.RadioButton26.Text = "Opción"
+        Me.RadioButton26.Text = ""
         Me.RadioButton26.UseVisualStyleBackColor = True
         Me.RadioButton26.AutoSize = True
+        Me.RadioButton26.Enabled = False
         '
         'RadioButton25
         '
-        Me.RadioButton25.Location = New System.Drawing.Point(818, 332)
+        Me.RadioButton25.Location = New System.Drawing.Point(560, 319)
         Me.RadioButton25.Name = "RadioButton25"
-        Me.RadioButton25.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton25.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton25.TabIndex = 15
-        Me.RadioButton25.Text = "Opción"
+        Me.RadioButton25.Text = ""
         Me.RadioButton25.UseVisualStyleBackColor = True
         Me.RadioButton25.AutoSize = True
+        Me.RadioButton25.Enabled = False
         '
         'RB_asunto
         '
@@ -5969,10 +5998,10 @@ Partial Class Isometrico
         '
         Me.GroupBox6.Controls.Add(Me.RadioButton5)
         Me.GroupBox6.Controls.Add(Me.RadioButton6)
-        Me.GroupBox6.Location = New System.Drawing.Point(643, 41)
+        Me.GroupBox6.Location = New System.Drawing.Point(817, 41)
         Me.GroupBox6.Name = "GroupBox6"
         Me.GroupBox6.Size = New System.Drawing.Size(500, 45)
-        Me.GroupBox6.TabIndex = 14
+        Me.GroupBox6.TabIndex = 15
         Me.GroupBox6.Text = "Resultado prueba"
         '
         'RadioButton6
@@ -6028,19 +6057,19 @@ Partial Class Isometrico
         'Label33
         '
         Me.Label33.AutoSize = True
-        Me.Label33.Location = New System.Drawing.Point(443, 97)
+        Me.Label33.Location = New System.Drawing.Point(679, 97)
         Me.Label33.Name = "Label33"
         Me.Label33.Size = New System.Drawing.Size(124, 13)
-        Me.Label33.TabIndex = 20
+        Me.Label33.TabIndex = 21
         Me.Label33.Text = "Circuito destino"
         '
         'ComboBox38
         '
         Me.ComboBox38.FormattingEnabled = True
-        Me.ComboBox38.Location = New System.Drawing.Point(573, 94)
+        Me.ComboBox38.Location = New System.Drawing.Point(809, 94)
         Me.ComboBox38.Name = "ComboBox38"
         Me.ComboBox38.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox38.TabIndex = 21
+        Me.ComboBox38.TabIndex = 22
         '
         'Column9
         '
@@ -6127,6 +6156,7 @@ Partial Class Isometrico
         Me.RichTextBox12.Name = "RichTextBox12"
         Me.RichTextBox12.Size = New System.Drawing.Size(220, 45)
         Me.RichTextBox12.TabIndex = 14
+        Me.RichTextBox12.Enabled = False
         '
         'RichTextBox11
         '
@@ -6350,47 +6380,48 @@ Partial Class Isometrico
         '
         'CheckBox39
         '
-        Me.CheckBox39.Location = New System.Drawing.Point(8, 127)
+        Me.CheckBox39.Location = New System.Drawing.Point(456, 127)
         Me.CheckBox39.Name = "CheckBox39"
-        Me.CheckBox39.Size = New System.Drawing.Size(73, 17)
-        Me.CheckBox39.TabIndex = 27
-        Me.CheckBox39.Text = "Opción"
+        Me.CheckBox39.Size = New System.Drawing.Size(30, 17)
+        Me.CheckBox39.TabIndex = 28
+        Me.CheckBox39.Text = ""
         Me.CheckBox39.UseVisualStyleBackColor = True
         Me.CheckBox39.AutoSize = True
+        Me.CheckBox39.Enabled = False
         '
         'Label66
         '
         Me.Label66.AutoSize = True
-        Me.Label66.Location = New System.Drawing.Point(759, 97)
+        Me.Label66.Location = New System.Drawing.Point(8, 130)
         Me.Label66.Name = "Label66"
         Me.Label66.Size = New System.Drawing.Size(102, 13)
-        Me.Label66.TabIndex = 22
-        Me.Label66.Text = "Subcircuito 1"
+        Me.Label66.TabIndex = 25
+        Me.Label66.Text = "Subcircuito 2"
         '
         'ComboBox24
         '
         Me.ComboBox24.FormattingEnabled = True
-        Me.ComboBox24.Location = New System.Drawing.Point(867, 94)
+        Me.ComboBox24.Location = New System.Drawing.Point(116, 127)
         Me.ComboBox24.Name = "ComboBox24"
         Me.ComboBox24.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox24.TabIndex = 23
+        Me.ComboBox24.TabIndex = 26
         '
         'Label87
         '
         Me.Label87.AutoSize = True
-        Me.Label87.Location = New System.Drawing.Point(1053, 97)
+        Me.Label87.Location = New System.Drawing.Point(995, 97)
         Me.Label87.Name = "Label87"
         Me.Label87.Size = New System.Drawing.Size(102, 13)
-        Me.Label87.TabIndex = 24
-        Me.Label87.Text = "Subcircuito 2"
+        Me.Label87.TabIndex = 23
+        Me.Label87.Text = "Subcircuito 1"
         '
         'ComboBox25
         '
         Me.ComboBox25.FormattingEnabled = True
-        Me.ComboBox25.Location = New System.Drawing.Point(1161, 94)
+        Me.ComboBox25.Location = New System.Drawing.Point(1103, 94)
         Me.ComboBox25.Name = "ComboBox25"
         Me.ComboBox25.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox25.TabIndex = 25
+        Me.ComboBox25.TabIndex = 24
         '
         'GroupBox17
         '
@@ -6601,25 +6632,27 @@ Partial Class Isometrico
         '
         'Button37
         '
-        Me.Button37.Location = New System.Drawing.Point(1102, 332)
+        Me.Button37.Location = New System.Drawing.Point(728, 319)
         Me.Button37.Name = "Button37"
-        Me.Button37.Size = New System.Drawing.Size(90, 25)
+        Me.Button37.Size = New System.Drawing.Size(60, 25)
         Me.Button37.TabIndex = 18
-        Me.Button37.Text = "Sin uso"
+        Me.Button37.Text = ""
         Me.Button37.UseVisualStyleBackColor = True
+        Me.Button37.Enabled = False
         '
         'Button36
         '
-        Me.Button36.Location = New System.Drawing.Point(996, 332)
+        Me.Button36.Location = New System.Drawing.Point(652, 319)
         Me.Button36.Name = "Button36"
-        Me.Button36.Size = New System.Drawing.Size(90, 25)
+        Me.Button36.Size = New System.Drawing.Size(60, 25)
         Me.Button36.TabIndex = 17
-        Me.Button36.Text = "Sin uso"
+        Me.Button36.Text = ""
         Me.Button36.UseVisualStyleBackColor = True
+        Me.Button36.Enabled = False
         '
         'Panel8
         '
-        Me.Panel8.Location = New System.Drawing.Point(8, 373)
+        Me.Panel8.Location = New System.Drawing.Point(1004, 319)
         Me.Panel8.Name = "Panel8"
         Me.Panel8.Size = New System.Drawing.Size(60, 25)
         Me.Panel8.TabIndex = 24
@@ -6627,7 +6660,7 @@ Partial Class Isometrico
         'Label113
         '
         Me.Label113.AutoSize = True
-        Me.Label113.Location = New System.Drawing.Point(1403, 332)
+        Me.Label113.Location = New System.Drawing.Point(926, 319)
         Me.Label113.Name = "Label113"
         Me.Label113.Size = New System.Drawing.Size(10, 13)
         Me.Label113.TabIndex = 21
@@ -6635,18 +6668,19 @@ Partial Class Isometrico
         '
         'CheckBox5
         '
-        Me.CheckBox5.Location = New System.Drawing.Point(1314, 332)
+        Me.CheckBox5.Location = New System.Drawing.Point(880, 319)
         Me.CheckBox5.Name = "CheckBox5"
-        Me.CheckBox5.Size = New System.Drawing.Size(73, 17)
+        Me.CheckBox5.Size = New System.Drawing.Size(30, 17)
         Me.CheckBox5.TabIndex = 20
-        Me.CheckBox5.Text = "Opción"
+        Me.CheckBox5.Text = ""
         Me.CheckBox5.UseVisualStyleBackColor = True
         Me.CheckBox5.AutoSize = True
+        Me.CheckBox5.Enabled = False
         '
         'Label98
         '
         Me.Label98.AutoSize = True
-        Me.Label98.Location = New System.Drawing.Point(1455, 332)
+        Me.Label98.Location = New System.Drawing.Point(978, 319)
         Me.Label98.Name = "Label98"
         Me.Label98.Size = New System.Drawing.Size(10, 13)
         Me.Label98.TabIndex = 23
@@ -6655,7 +6689,7 @@ Partial Class Isometrico
         'Label96
         '
         Me.Label96.AutoSize = True
-        Me.Label96.Location = New System.Drawing.Point(1429, 332)
+        Me.Label96.Location = New System.Drawing.Point(952, 319)
         Me.Label96.Name = "Label96"
         Me.Label96.Size = New System.Drawing.Size(10, 13)
         Me.Label96.TabIndex = 22
@@ -6663,17 +6697,19 @@ Partial Class Isometrico
         '
         'MonthCalendar2
         '
-        Me.MonthCalendar2.Location = New System.Drawing.Point(1046, 541)
+        Me.MonthCalendar2.Location = New System.Drawing.Point(1046, 528)
         Me.MonthCalendar2.Name = "MonthCalendar2"
         Me.MonthCalendar2.Size = New System.Drawing.Size(230, 165)
         Me.MonthCalendar2.TabIndex = 31
+        Me.MonthCalendar2.Enabled = False
         '
         'MonthCalendar1
         '
-        Me.MonthCalendar1.Location = New System.Drawing.Point(800, 541)
+        Me.MonthCalendar1.Location = New System.Drawing.Point(800, 528)
         Me.MonthCalendar1.Name = "MonthCalendar1"
         Me.MonthCalendar1.Size = New System.Drawing.Size(230, 165)
         Me.MonthCalendar1.TabIndex = 30
+        Me.MonthCalendar1.Enabled = False
         '
         'GroupBox9
         '
@@ -6683,27 +6719,29 @@ Partial Class Isometrico
         Me.GroupBox9.Name = "GroupBox9"
         Me.GroupBox9.Size = New System.Drawing.Size(500, 45)
         Me.GroupBox9.TabIndex = 4
-        Me.GroupBox9.Text = "Opciones"
+        Me.GroupBox9.Text = ""
         '
         'RadioButton14
         '
         Me.RadioButton14.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton14.Name = "RadioButton14"
-        Me.RadioButton14.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton14.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton14.TabIndex = 0
-        Me.RadioButton14.Text = "Opción"
+        Me.RadioButton14.Text = ""
         Me.RadioButton14.UseVisualStyleBackColor = True
         Me.RadioButton14.AutoSize = True
+        Me.RadioButton14.Enabled = False
         '
         'RadioButton15
         '
-        Me.RadioButton15.Location = New System.Drawing.Point(97, 20)
+        Me.RadioButton15.Location = New System.Drawing.Point(54, 20)
         Me.RadioButton15.Name = "RadioButton15"
-        Me.RadioButton15.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton15.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton15.TabIndex = 1
-        Me.RadioButton15.Text = "Opción"
+        Me.RadioButton15.Text = ""
         Me.RadioButton15.UseVisualStyleBackColor = True
         Me.RadioButton15.AutoSize = True
+        Me.RadioButton15.Enabled = False
         '
         'Panel9
         '
@@ -6717,11 +6755,12 @@ Partial Class Isometrico
         '
         Me.RadioButton10.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton10.Name = "RadioButton10"
-        Me.RadioButton10.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton10.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton10.TabIndex = 0
-        Me.RadioButton10.Text = "Opción"
+        Me.RadioButton10.Text = ""
         Me.RadioButton10.UseVisualStyleBackColor = True
         Me.RadioButton10.AutoSize = True
+        Me.RadioButton10.Enabled = False
         '
         'Panel10
         '
@@ -6731,57 +6770,62 @@ Partial Class Isometrico
         Me.Panel10.Controls.Add(Me.RadioButton13)
         Me.Panel10.Location = New System.Drawing.Point(800, 266)
         Me.Panel10.Name = "Panel10"
-        Me.Panel10.Size = New System.Drawing.Size(260, 58)
+        Me.Panel10.Size = New System.Drawing.Size(260, 33)
         Me.Panel10.TabIndex = 6
         '
         'RadioButton16
         '
         Me.RadioButton16.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton16.Name = "RadioButton16"
-        Me.RadioButton16.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton16.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton16.TabIndex = 0
-        Me.RadioButton16.Text = "Opción"
+        Me.RadioButton16.Text = ""
         Me.RadioButton16.UseVisualStyleBackColor = True
         Me.RadioButton16.AutoSize = True
+        Me.RadioButton16.Enabled = False
         '
         'RadioButton17
         '
-        Me.RadioButton17.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton17.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton17.Name = "RadioButton17"
-        Me.RadioButton17.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton17.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton17.TabIndex = 1
-        Me.RadioButton17.Text = "Opción"
+        Me.RadioButton17.Text = ""
         Me.RadioButton17.UseVisualStyleBackColor = True
         Me.RadioButton17.AutoSize = True
+        Me.RadioButton17.Enabled = False
         '
         'RadioButton12
         '
-        Me.RadioButton12.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton12.Location = New System.Drawing.Point(100, 8)
         Me.RadioButton12.Name = "RadioButton12"
-        Me.RadioButton12.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton12.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton12.TabIndex = 2
-        Me.RadioButton12.Text = "Opción"
+        Me.RadioButton12.Text = ""
         Me.RadioButton12.UseVisualStyleBackColor = True
         Me.RadioButton12.AutoSize = True
+        Me.RadioButton12.Enabled = False
         '
         'RadioButton13
         '
-        Me.RadioButton13.Location = New System.Drawing.Point(97, 33)
+        Me.RadioButton13.Location = New System.Drawing.Point(146, 8)
         Me.RadioButton13.Name = "RadioButton13"
-        Me.RadioButton13.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton13.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton13.TabIndex = 3
-        Me.RadioButton13.Text = "Opción"
+        Me.RadioButton13.Text = ""
         Me.RadioButton13.UseVisualStyleBackColor = True
         Me.RadioButton13.AutoSize = True
+        Me.RadioButton13.Enabled = False
         '
         'DataGridView4
         '
         Me.DataGridView4.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column3, Me.Column4, Me.Column5, Me.Column6, Me.Column7})
         Me.DataGridView4.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView4.Location = New System.Drawing.Point(84, 373)
+        Me.DataGridView4.Location = New System.Drawing.Point(8, 360)
         Me.DataGridView4.Name = "DataGridView4"
         Me.DataGridView4.Size = New System.Drawing.Size(500, 160)
         Me.DataGridView4.TabIndex = 25
+        Me.DataGridView4.Enabled = False
         '
         'DataGridView2
         '
@@ -6793,33 +6837,37 @@ Partial Class Isometrico
         '
         'Chart2
         '
-        Me.Chart2.Location = New System.Drawing.Point(384, 714)
+        Me.Chart2.Location = New System.Drawing.Point(384, 701)
         Me.Chart2.Name = "Chart2"
         Me.Chart2.Size = New System.Drawing.Size(360, 220)
         Me.Chart2.TabIndex = 33
+        Me.Chart2.Enabled = False
         '
         'Chart1
         '
-        Me.Chart1.Location = New System.Drawing.Point(8, 714)
+        Me.Chart1.Location = New System.Drawing.Point(8, 701)
         Me.Chart1.Name = "Chart1"
         Me.Chart1.Size = New System.Drawing.Size(360, 220)
         Me.Chart1.TabIndex = 32
+        Me.Chart1.Enabled = False
         '
         'DataGridView6
         '
         Me.DataGridView6.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView6.Location = New System.Drawing.Point(976, 373)
+        Me.DataGridView6.Location = New System.Drawing.Point(900, 360)
         Me.DataGridView6.Name = "DataGridView6"
         Me.DataGridView6.Size = New System.Drawing.Size(360, 160)
         Me.DataGridView6.TabIndex = 27
+        Me.DataGridView6.Enabled = False
         '
         'DataGridView5
         '
         Me.DataGridView5.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView5.Location = New System.Drawing.Point(600, 373)
+        Me.DataGridView5.Location = New System.Drawing.Point(524, 360)
         Me.DataGridView5.Name = "DataGridView5"
         Me.DataGridView5.Size = New System.Drawing.Size(360, 160)
         Me.DataGridView5.TabIndex = 26
+        Me.DataGridView5.Enabled = False
         '
         'Label39
         '
@@ -6866,27 +6914,29 @@ Partial Class Isometrico
         '
         Me.RadioButton18.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton18.Name = "RadioButton18"
-        Me.RadioButton18.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton18.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton18.TabIndex = 0
-        Me.RadioButton18.Text = "Opción"
+        Me.RadioButton18.Text = ""
         Me.RadioButton18.UseVisualStyleBackColor = True
         Me.RadioButton18.AutoSize = True
+        Me.RadioButton18.Enabled = False
         '
         'RadioButton27
         '
-        Me.RadioButton27.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton27.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton27.Name = "RadioButton27"
-        Me.RadioButton27.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton27.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton27.TabIndex = 1
-        Me.RadioButton27.Text = "Opción"
+        Me.RadioButton27.Text = ""
         Me.RadioButton27.UseVisualStyleBackColor = True
         Me.RadioButton27.AutoSize = True
+        Me.RadioButton27.Enabled = False
         '
         'Panel12
         '
         Me.Panel12.Controls.Add(Me.RadioButton28)
         Me.Panel12.Controls.Add(Me.RadioButton29)
-        Me.Panel12.Location = New System.Drawing.Point(8, 332)
+        Me.Panel12.Location = New System.Drawing.Point(8, 319)
         Me.Panel12.Name = "Panel12"
         Me.Panel12.Size = New System.Drawing.Size(260, 33)
         Me.Panel12.TabIndex = 8
@@ -6895,21 +6945,23 @@ Partial Class Isometrico
         '
         Me.RadioButton28.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton28.Name = "RadioButton28"
-        Me.RadioButton28.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton28.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton28.TabIndex = 0
-        Me.RadioButton28.Text = "Opción"
+        Me.RadioButton28.Text = ""
         Me.RadioButton28.UseVisualStyleBackColor = True
         Me.RadioButton28.AutoSize = True
+        Me.RadioButton28.Enabled = False
         '
         'RadioButton29
         '
-        Me.RadioButton29.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton29.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton29.Name = "RadioButton29"
-        Me.RadioButton29.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton29.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton29.TabIndex = 1
-        Me.RadioButton29.Text = "Opción"
+        Me.RadioButton29.Text = ""
         Me.RadioButton29.UseVisualStyleBackColor = True
         Me.RadioButton29.AutoSize = True
+        Me.RadioButton29.Enabled = False
         '
         'RB_Obra
         '
@@ -6923,7 +6975,7 @@ Partial Class Isometrico
         '
         'Button2
         '
-        Me.Button2.Location = New System.Drawing.Point(309, 246)
+        Me.Button2.Location = New System.Drawing.Point(309, 279)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(131, 25)
         Me.Button2.TabIndex = 4
@@ -6950,10 +7002,11 @@ Partial Class Isometrico
         '
         'DateTimePicker10
         '
-        Me.DateTimePicker10.Location = New System.Drawing.Point(8, 49)
+        Me.DateTimePicker10.Location = New System.Drawing.Point(699, 81)
         Me.DateTimePicker10.Name = "DateTimePicker10"
         Me.DateTimePicker10.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker10.TabIndex = 10
+        Me.DateTimePicker10.TabIndex = 30
+        Me.DateTimePicker10.Enabled = False
         '
         'Label82
         '
@@ -6999,115 +7052,116 @@ Partial Class Isometrico
         '
         'TextBox10
         '
-        Me.TextBox10.Location = New System.Drawing.Point(427, 49)
+        Me.TextBox10.Location = New System.Drawing.Point(909, 53)
         Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox10.TabIndex = 13
+        Me.TextBox10.TabIndex = 20
         '
         'TextBox12
         '
-        Me.TextBox12.Location = New System.Drawing.Point(618, 49)
+        Me.TextBox12.Location = New System.Drawing.Point(293, 53)
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox12.TabIndex = 15
+        Me.TextBox12.TabIndex = 14
         '
         'Label115
         '
         Me.Label115.AutoSize = True
-        Me.Label115.Location = New System.Drawing.Point(1141, 23)
+        Me.Label115.Location = New System.Drawing.Point(221, 84)
         Me.Label115.Name = "Label115"
-        Me.Label115.Size = New System.Drawing.Size(44, 13)
-        Me.Label115.TabIndex = 8
-        Me.Label115.Text = "Fecha"
+        Me.Label115.Size = New System.Drawing.Size(110, 13)
+        Me.Label115.TabIndex = 27
+        Me.Label115.Text = "Última soldada"
         '
         'DateTimePicker11
         '
-        Me.DateTimePicker11.Location = New System.Drawing.Point(1191, 20)
+        Me.DateTimePicker11.Location = New System.Drawing.Point(463, 81)
         Me.DateTimePicker11.Name = "DateTimePicker11"
         Me.DateTimePicker11.Size = New System.Drawing.Size(220, 20)
-        Me.DateTimePicker11.TabIndex = 9
+        Me.DateTimePicker11.TabIndex = 29
+        Me.DateTimePicker11.Enabled = False
         '
         'Label114
         '
         Me.Label114.AutoSize = True
-        Me.Label114.Location = New System.Drawing.Point(362, 52)
+        Me.Label114.Location = New System.Drawing.Point(1259, 23)
         Me.Label114.Name = "Label114"
         Me.Label114.Size = New System.Drawing.Size(59, 13)
-        Me.Label114.TabIndex = 12
+        Me.Label114.TabIndex = 9
         Me.Label114.Text = "Uniones"
         '
         'Label95
         '
         Me.Label95.AutoSize = True
-        Me.Label95.Location = New System.Drawing.Point(553, 52)
+        Me.Label95.Location = New System.Drawing.Point(8, 56)
         Me.Label95.Name = "Label95"
         Me.Label95.Size = New System.Drawing.Size(59, 13)
-        Me.Label95.TabIndex = 14
+        Me.Label95.TabIndex = 11
         Me.Label95.Text = "Armadas"
         '
         'Label83
         '
         Me.Label83.AutoSize = True
-        Me.Label83.Location = New System.Drawing.Point(744, 52)
+        Me.Label83.Location = New System.Drawing.Point(199, 56)
         Me.Label83.Name = "Label83"
-        Me.Label83.Size = New System.Drawing.Size(66, 13)
-        Me.Label83.TabIndex = 16
-        Me.Label83.Text = "Soldadas"
+        Me.Label83.Size = New System.Drawing.Size(88, 13)
+        Me.Label83.TabIndex = 13
+        Me.Label83.Text = "Pend. armar"
         '
         'TextBox41
         '
-        Me.TextBox41.Location = New System.Drawing.Point(938, 82)
+        Me.TextBox41.Location = New System.Drawing.Point(337, 81)
         Me.TextBox41.Name = "TextBox41"
         Me.TextBox41.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox41.TabIndex = 30
+        Me.TextBox41.TabIndex = 28
         '
         'TextBox40
         '
-        Me.TextBox40.Location = New System.Drawing.Point(812, 82)
+        Me.TextBox40.Location = New System.Drawing.Point(1348, 53)
         Me.TextBox40.Name = "TextBox40"
         Me.TextBox40.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox40.TabIndex = 29
+        Me.TextBox40.TabIndex = 24
         '
         'Label84
         '
         Me.Label84.AutoSize = True
-        Me.Label84.Location = New System.Drawing.Point(942, 52)
+        Me.Label84.Location = New System.Drawing.Point(419, 56)
         Me.Label84.Name = "Label84"
-        Me.Label84.Size = New System.Drawing.Size(88, 13)
-        Me.Label84.TabIndex = 18
-        Me.Label84.Text = "Pend. armar"
+        Me.Label84.Size = New System.Drawing.Size(59, 13)
+        Me.Label84.TabIndex = 15
+        Me.Label84.Text = "Uniones"
         '
         'TextBox27
         '
-        Me.TextBox27.Location = New System.Drawing.Point(563, 82)
+        Me.TextBox27.Location = New System.Drawing.Point(95, 81)
         Me.TextBox27.Name = "TextBox27"
         Me.TextBox27.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox27.TabIndex = 27
+        Me.TextBox27.TabIndex = 26
         '
         'TextBox26
         '
-        Me.TextBox26.Location = New System.Drawing.Point(329, 82)
+        Me.TextBox26.Location = New System.Drawing.Point(1114, 53)
         Me.TextBox26.Name = "TextBox26"
         Me.TextBox26.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox26.TabIndex = 25
+        Me.TextBox26.TabIndex = 22
         '
         'Label94
         '
         Me.Label94.AutoSize = True
-        Me.Label94.Location = New System.Drawing.Point(1162, 52)
+        Me.Label94.Location = New System.Drawing.Point(610, 56)
         Me.Label94.Name = "Label94"
-        Me.Label94.Size = New System.Drawing.Size(95, 13)
-        Me.Label94.TabIndex = 20
-        Me.Label94.Text = "Pend. soldar"
+        Me.Label94.Size = New System.Drawing.Size(66, 13)
+        Me.Label94.TabIndex = 17
+        Me.Label94.Text = "Soldadas"
         '
         'Label118
         '
         Me.Label118.AutoSize = True
-        Me.Label118.Location = New System.Drawing.Point(8, 85)
+        Me.Label118.Location = New System.Drawing.Point(808, 56)
         Me.Label118.Name = "Label118"
-        Me.Label118.Size = New System.Drawing.Size(88, 13)
-        Me.Label118.TabIndex = 22
-        Me.Label118.Text = "Diám. total"
+        Me.Label118.Size = New System.Drawing.Size(95, 13)
+        Me.Label118.TabIndex = 19
+        Me.Label118.Text = "Pend. soldar"
         '
         'ComboBox43
         '
@@ -7119,171 +7173,180 @@ Partial Class Isometrico
         '
         'TextBox15
         '
-        Me.TextBox15.Location = New System.Drawing.Point(1263, 49)
+        Me.TextBox15.Location = New System.Drawing.Point(484, 53)
         Me.TextBox15.Name = "TextBox15"
         Me.TextBox15.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox15.TabIndex = 21
+        Me.TextBox15.TabIndex = 16
         '
         'TextBox21
         '
-        Me.TextBox21.Location = New System.Drawing.Point(102, 82)
+        Me.TextBox21.Location = New System.Drawing.Point(1324, 20)
         Me.TextBox21.Name = "TextBox21"
         Me.TextBox21.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox21.TabIndex = 23
+        Me.TextBox21.TabIndex = 10
         '
         'Label117
         '
         Me.Label117.AutoSize = True
-        Me.Label117.Location = New System.Drawing.Point(228, 85)
+        Me.Label117.Location = New System.Drawing.Point(1035, 56)
         Me.Label117.Name = "Label117"
-        Me.Label117.Size = New System.Drawing.Size(95, 13)
-        Me.Label117.TabIndex = 24
-        Me.Label117.Text = "Diám. armado"
+        Me.Label117.Size = New System.Drawing.Size(73, 13)
+        Me.Label117.TabIndex = 21
+        Me.Label117.Text = "1ª armada"
         '
         'TextBox13
         '
-        Me.TextBox13.Location = New System.Drawing.Point(816, 49)
+        Me.TextBox13.Location = New System.Drawing.Point(682, 53)
         Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox13.TabIndex = 17
+        Me.TextBox13.TabIndex = 18
         '
         'TextBox14
         '
-        Me.TextBox14.Location = New System.Drawing.Point(1036, 49)
+        Me.TextBox14.Location = New System.Drawing.Point(73, 53)
         Me.TextBox14.Name = "TextBox14"
         Me.TextBox14.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox14.TabIndex = 19
+        Me.TextBox14.TabIndex = 12
         '
         'Label116
         '
         Me.Label116.AutoSize = True
-        Me.Label116.Location = New System.Drawing.Point(455, 85)
+        Me.Label116.Location = New System.Drawing.Point(1240, 56)
         Me.Label116.Name = "Label116"
         Me.Label116.Size = New System.Drawing.Size(102, 13)
-        Me.Label116.TabIndex = 26
-        Me.Label116.Text = "Diám. soldado"
+        Me.Label116.TabIndex = 23
+        Me.Label116.Text = "Última armada"
         '
         'Label173
         '
         Me.Label173.AutoSize = True
-        Me.Label173.Location = New System.Drawing.Point(689, 85)
+        Me.Label173.Location = New System.Drawing.Point(8, 84)
         Me.Label173.Name = "Label173"
-        Me.Label173.Size = New System.Drawing.Size(117, 13)
-        Me.Label173.TabIndex = 28
-        Me.Label173.Text = "Pulg. eq. total"
+        Me.Label173.Size = New System.Drawing.Size(81, 13)
+        Me.Label173.TabIndex = 25
+        Me.Label173.Text = "1ª soldada"
         '
         'TextBox47
         '
-        Me.TextBox47.Location = New System.Drawing.Point(1090, 970)
+        Me.TextBox47.Location = New System.Drawing.Point(544, 957)
         Me.TextBox47.Name = "TextBox47"
         Me.TextBox47.Size = New System.Drawing.Size(110, 20)
         Me.TextBox47.TabIndex = 66
+        Me.TextBox47.Enabled = False
         '
         'TextBox48
         '
-        Me.TextBox48.Location = New System.Drawing.Point(1266, 970)
+        Me.TextBox48.Location = New System.Drawing.Point(686, 957)
         Me.TextBox48.Name = "TextBox48"
         Me.TextBox48.Size = New System.Drawing.Size(110, 20)
         Me.TextBox48.TabIndex = 68
+        Me.TextBox48.Enabled = False
         '
         'TextBox35
         '
-        Me.TextBox35.Location = New System.Drawing.Point(1166, 942)
+        Me.TextBox35.Location = New System.Drawing.Point(854, 929)
         Me.TextBox35.Name = "TextBox35"
         Me.TextBox35.Size = New System.Drawing.Size(110, 20)
         Me.TextBox35.TabIndex = 53
+        Me.TextBox35.Enabled = False
         '
         'Label166
         '
         Me.Label166.AutoSize = True
-        Me.Label166.Location = New System.Drawing.Point(8, 973)
+        Me.Label166.Location = New System.Drawing.Point(1106, 932)
         Me.Label166.Name = "Label166"
-        Me.Label166.Size = New System.Drawing.Size(44, 13)
+        Me.Label166.Size = New System.Drawing.Size(10, 13)
         Me.Label166.TabIndex = 55
-        Me.Label166.Text = "Valor"
+        Me.Label166.Text = ""
         '
         'TextBox36
         '
-        Me.TextBox36.Location = New System.Drawing.Point(1292, 942)
+        Me.TextBox36.Location = New System.Drawing.Point(980, 929)
         Me.TextBox36.Name = "TextBox36"
         Me.TextBox36.Size = New System.Drawing.Size(110, 20)
         Me.TextBox36.TabIndex = 54
+        Me.TextBox36.Enabled = False
         '
         'TextBox37
         '
-        Me.TextBox37.Location = New System.Drawing.Point(58, 970)
+        Me.TextBox37.Location = New System.Drawing.Point(1122, 929)
         Me.TextBox37.Name = "TextBox37"
         Me.TextBox37.Size = New System.Drawing.Size(110, 20)
         Me.TextBox37.TabIndex = 56
+        Me.TextBox37.Enabled = False
         '
         'Label167
         '
         Me.Label167.AutoSize = True
-        Me.Label167.Location = New System.Drawing.Point(310, 973)
+        Me.Label167.Location = New System.Drawing.Point(1374, 932)
         Me.Label167.Name = "Label167"
-        Me.Label167.Size = New System.Drawing.Size(44, 13)
+        Me.Label167.Size = New System.Drawing.Size(10, 13)
         Me.Label167.TabIndex = 58
-        Me.Label167.Text = "Valor"
+        Me.Label167.Text = ""
         '
         'TextBox38
         '
-        Me.TextBox38.Location = New System.Drawing.Point(184, 970)
+        Me.TextBox38.Location = New System.Drawing.Point(1248, 929)
         Me.TextBox38.Name = "TextBox38"
         Me.TextBox38.Size = New System.Drawing.Size(110, 20)
         Me.TextBox38.TabIndex = 57
+        Me.TextBox38.Enabled = False
         '
         'TextBox39
         '
-        Me.TextBox39.Location = New System.Drawing.Point(360, 970)
+        Me.TextBox39.Location = New System.Drawing.Point(1390, 929)
         Me.TextBox39.Name = "TextBox39"
         Me.TextBox39.Size = New System.Drawing.Size(110, 20)
         Me.TextBox39.TabIndex = 59
+        Me.TextBox39.Enabled = False
         '
         'Label168
         '
         Me.Label168.AutoSize = True
-        Me.Label168.Location = New System.Drawing.Point(612, 973)
+        Me.Label168.Location = New System.Drawing.Point(134, 960)
         Me.Label168.Name = "Label168"
-        Me.Label168.Size = New System.Drawing.Size(44, 13)
+        Me.Label168.Size = New System.Drawing.Size(10, 13)
         Me.Label168.TabIndex = 61
-        Me.Label168.Text = "Valor"
+        Me.Label168.Text = ""
         '
         'TextBox43
         '
-        Me.TextBox43.Location = New System.Drawing.Point(486, 970)
+        Me.TextBox43.Location = New System.Drawing.Point(8, 957)
         Me.TextBox43.Name = "TextBox43"
         Me.TextBox43.Size = New System.Drawing.Size(110, 20)
         Me.TextBox43.TabIndex = 60
+        Me.TextBox43.Enabled = False
         '
         'TextBox44
         '
-        Me.TextBox44.Location = New System.Drawing.Point(662, 970)
+        Me.TextBox44.Location = New System.Drawing.Point(150, 957)
         Me.TextBox44.Name = "TextBox44"
         Me.TextBox44.Size = New System.Drawing.Size(110, 20)
         Me.TextBox44.TabIndex = 62
+        Me.TextBox44.Enabled = False
         '
         'Label169
         '
         Me.Label169.AutoSize = True
-        Me.Label169.Location = New System.Drawing.Point(914, 973)
+        Me.Label169.Location = New System.Drawing.Point(402, 960)
         Me.Label169.Name = "Label169"
-        Me.Label169.Size = New System.Drawing.Size(44, 13)
+        Me.Label169.Size = New System.Drawing.Size(10, 13)
         Me.Label169.TabIndex = 64
-        Me.Label169.Text = "Valor"
+        Me.Label169.Text = ""
         '
         'Label170
         '
         Me.Label170.AutoSize = True
-        Me.Label170.Location = New System.Drawing.Point(1216, 973)
+        Me.Label170.Location = New System.Drawing.Point(670, 960)
         Me.Label170.Name = "Label170"
-        Me.Label170.Size = New System.Drawing.Size(44, 13)
+        Me.Label170.Size = New System.Drawing.Size(10, 13)
         Me.Label170.TabIndex = 67
-        Me.Label170.Text = "Valor"
+        Me.Label170.Text = ""
         '
         'Label171
         '
         Me.Label171.AutoSize = True
-        Me.Label171.Location = New System.Drawing.Point(1392, 970)
+        Me.Label171.Location = New System.Drawing.Point(812, 957)
         Me.Label171.Name = "Label171"
         Me.Label171.Size = New System.Drawing.Size(10, 13)
         Me.Label171.TabIndex = 69
@@ -7291,22 +7354,24 @@ Partial Class Isometrico
         '
         'TextBox45
         '
-        Me.TextBox45.Location = New System.Drawing.Point(788, 970)
+        Me.TextBox45.Location = New System.Drawing.Point(276, 957)
         Me.TextBox45.Name = "TextBox45"
         Me.TextBox45.Size = New System.Drawing.Size(110, 20)
         Me.TextBox45.TabIndex = 63
+        Me.TextBox45.Enabled = False
         '
         'TextBox46
         '
-        Me.TextBox46.Location = New System.Drawing.Point(964, 970)
+        Me.TextBox46.Location = New System.Drawing.Point(418, 957)
         Me.TextBox46.Name = "TextBox46"
         Me.TextBox46.Size = New System.Drawing.Size(110, 20)
         Me.TextBox46.TabIndex = 65
+        Me.TextBox46.Enabled = False
         '
         'Label172
         '
         Me.Label172.AutoSize = True
-        Me.Label172.Location = New System.Drawing.Point(1418, 970)
+        Me.Label172.Location = New System.Drawing.Point(838, 957)
         Me.Label172.Name = "Label172"
         Me.Label172.Size = New System.Drawing.Size(10, 13)
         Me.Label172.TabIndex = 70
@@ -7316,10 +7381,11 @@ Partial Class Isometrico
         '
         Me.DataGridView8.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn4, Me.DataGridViewTextBoxColumn5, Me.DataGridViewTextBoxColumn6})
         Me.DataGridView8.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView8.Location = New System.Drawing.Point(404, 541)
+        Me.DataGridView8.Location = New System.Drawing.Point(404, 528)
         Me.DataGridView8.Name = "DataGridView8"
         Me.DataGridView8.Size = New System.Drawing.Size(380, 160)
         Me.DataGridView8.TabIndex = 29
+        Me.DataGridView8.Enabled = False
         '
         'DataGridViewTextBoxColumn4
         '
@@ -7338,148 +7404,159 @@ Partial Class Isometrico
         '
         'TextBox34
         '
-        Me.TextBox34.Location = New System.Drawing.Point(964, 942)
+        Me.TextBox34.Location = New System.Drawing.Point(686, 929)
         Me.TextBox34.Name = "TextBox34"
         Me.TextBox34.Size = New System.Drawing.Size(110, 20)
         Me.TextBox34.TabIndex = 50
+        Me.TextBox34.Enabled = False
         '
         'Label160
         '
         Me.Label160.AutoSize = True
-        Me.Label160.Location = New System.Drawing.Point(1116, 945)
+        Me.Label160.Location = New System.Drawing.Point(838, 932)
         Me.Label160.Name = "Label160"
-        Me.Label160.Size = New System.Drawing.Size(44, 13)
+        Me.Label160.Size = New System.Drawing.Size(10, 13)
         Me.Label160.TabIndex = 52
-        Me.Label160.Text = "Valor"
+        Me.Label160.Text = ""
         '
         'TextBox22
         '
-        Me.TextBox22.Location = New System.Drawing.Point(810, 714)
+        Me.TextBox22.Location = New System.Drawing.Point(776, 701)
         Me.TextBox22.Name = "TextBox22"
         Me.TextBox22.Size = New System.Drawing.Size(110, 20)
         Me.TextBox22.TabIndex = 35
+        Me.TextBox22.Enabled = False
         '
         'TextBox23
         '
-        Me.TextBox23.Location = New System.Drawing.Point(936, 714)
+        Me.TextBox23.Location = New System.Drawing.Point(902, 701)
         Me.TextBox23.Name = "TextBox23"
         Me.TextBox23.Size = New System.Drawing.Size(110, 20)
         Me.TextBox23.TabIndex = 36
+        Me.TextBox23.Enabled = False
         '
         'Label119
         '
         Me.Label119.AutoSize = True
-        Me.Label119.Location = New System.Drawing.Point(760, 717)
+        Me.Label119.Location = New System.Drawing.Point(760, 704)
         Me.Label119.Name = "Label119"
-        Me.Label119.Size = New System.Drawing.Size(44, 13)
+        Me.Label119.Size = New System.Drawing.Size(10, 13)
         Me.Label119.TabIndex = 34
-        Me.Label119.Text = "Valor"
+        Me.Label119.Text = ""
         '
         'TextBox24
         '
-        Me.TextBox24.Location = New System.Drawing.Point(1112, 714)
+        Me.TextBox24.Location = New System.Drawing.Point(1044, 701)
         Me.TextBox24.Name = "TextBox24"
         Me.TextBox24.Size = New System.Drawing.Size(110, 20)
         Me.TextBox24.TabIndex = 38
+        Me.TextBox24.Enabled = False
         '
         'TextBox25
         '
-        Me.TextBox25.Location = New System.Drawing.Point(1238, 714)
+        Me.TextBox25.Location = New System.Drawing.Point(1170, 701)
         Me.TextBox25.Name = "TextBox25"
         Me.TextBox25.Size = New System.Drawing.Size(110, 20)
         Me.TextBox25.TabIndex = 39
+        Me.TextBox25.Enabled = False
         '
         'Label123
         '
         Me.Label123.AutoSize = True
-        Me.Label123.Location = New System.Drawing.Point(1062, 717)
+        Me.Label123.Location = New System.Drawing.Point(1028, 704)
         Me.Label123.Name = "Label123"
-        Me.Label123.Size = New System.Drawing.Size(44, 13)
+        Me.Label123.Size = New System.Drawing.Size(10, 13)
         Me.Label123.TabIndex = 37
-        Me.Label123.Text = "Valor"
+        Me.Label123.Text = ""
         '
         'TextBox28
         '
-        Me.TextBox28.Location = New System.Drawing.Point(58, 942)
+        Me.TextBox28.Location = New System.Drawing.Point(1312, 701)
         Me.TextBox28.Name = "TextBox28"
         Me.TextBox28.Size = New System.Drawing.Size(110, 20)
         Me.TextBox28.TabIndex = 41
+        Me.TextBox28.Enabled = False
         '
         'TextBox29
         '
-        Me.TextBox29.Location = New System.Drawing.Point(184, 942)
+        Me.TextBox29.Location = New System.Drawing.Point(8, 929)
         Me.TextBox29.Name = "TextBox29"
         Me.TextBox29.Size = New System.Drawing.Size(110, 20)
         Me.TextBox29.TabIndex = 42
+        Me.TextBox29.Enabled = False
         '
         'Label124
         '
         Me.Label124.AutoSize = True
-        Me.Label124.Location = New System.Drawing.Point(8, 945)
+        Me.Label124.Location = New System.Drawing.Point(1296, 704)
         Me.Label124.Name = "Label124"
-        Me.Label124.Size = New System.Drawing.Size(44, 13)
+        Me.Label124.Size = New System.Drawing.Size(10, 13)
         Me.Label124.TabIndex = 40
-        Me.Label124.Text = "Valor"
+        Me.Label124.Text = ""
         '
         'Label154
         '
         Me.Label154.AutoSize = True
-        Me.Label154.Location = New System.Drawing.Point(310, 945)
+        Me.Label154.Location = New System.Drawing.Point(134, 932)
         Me.Label154.Name = "Label154"
-        Me.Label154.Size = New System.Drawing.Size(44, 13)
+        Me.Label154.Size = New System.Drawing.Size(10, 13)
         Me.Label154.TabIndex = 43
-        Me.Label154.Text = "Valor"
+        Me.Label154.Text = ""
         '
         'Label155
         '
         Me.Label155.AutoSize = True
-        Me.Label155.Location = New System.Drawing.Point(612, 945)
+        Me.Label155.Location = New System.Drawing.Point(402, 932)
         Me.Label155.Name = "Label155"
-        Me.Label155.Size = New System.Drawing.Size(44, 13)
+        Me.Label155.Size = New System.Drawing.Size(10, 13)
         Me.Label155.TabIndex = 46
-        Me.Label155.Text = "Valor"
+        Me.Label155.Text = ""
         '
         'TextBox30
         '
-        Me.TextBox30.Location = New System.Drawing.Point(360, 942)
+        Me.TextBox30.Location = New System.Drawing.Point(150, 929)
         Me.TextBox30.Name = "TextBox30"
         Me.TextBox30.Size = New System.Drawing.Size(110, 20)
         Me.TextBox30.TabIndex = 44
+        Me.TextBox30.Enabled = False
         '
         'TextBox31
         '
-        Me.TextBox31.Location = New System.Drawing.Point(486, 942)
+        Me.TextBox31.Location = New System.Drawing.Point(276, 929)
         Me.TextBox31.Name = "TextBox31"
         Me.TextBox31.Size = New System.Drawing.Size(110, 20)
         Me.TextBox31.TabIndex = 45
+        Me.TextBox31.Enabled = False
         '
         'Label156
         '
         Me.Label156.AutoSize = True
-        Me.Label156.Location = New System.Drawing.Point(914, 945)
+        Me.Label156.Location = New System.Drawing.Point(670, 932)
         Me.Label156.Name = "Label156"
-        Me.Label156.Size = New System.Drawing.Size(44, 13)
+        Me.Label156.Size = New System.Drawing.Size(10, 13)
         Me.Label156.TabIndex = 49
-        Me.Label156.Text = "Valor"
+        Me.Label156.Text = ""
         '
         'TextBox32
         '
-        Me.TextBox32.Location = New System.Drawing.Point(662, 942)
+        Me.TextBox32.Location = New System.Drawing.Point(418, 929)
         Me.TextBox32.Name = "TextBox32"
         Me.TextBox32.Size = New System.Drawing.Size(110, 20)
         Me.TextBox32.TabIndex = 47
+        Me.TextBox32.Enabled = False
         '
         'TextBox33
         '
-        Me.TextBox33.Location = New System.Drawing.Point(788, 942)
+        Me.TextBox33.Location = New System.Drawing.Point(544, 929)
         Me.TextBox33.Name = "TextBox33"
         Me.TextBox33.Size = New System.Drawing.Size(110, 20)
         Me.TextBox33.TabIndex = 48
+        Me.TextBox33.Enabled = False
         '
         'Label157
         '
         Me.Label157.AutoSize = True
-        Me.Label157.Location = New System.Drawing.Point(1090, 942)
+        Me.Label157.Location = New System.Drawing.Point(812, 929)
         Me.Label157.Name = "Label157"
         Me.Label157.Size = New System.Drawing.Size(10, 13)
         Me.Label157.TabIndex = 51
@@ -7489,10 +7566,11 @@ Partial Class Isometrico
         '
         Me.DataGridView7.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn1, Me.DataGridViewTextBoxColumn2, Me.DataGridViewTextBoxColumn3})
         Me.DataGridView7.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView7.Location = New System.Drawing.Point(8, 541)
+        Me.DataGridView7.Location = New System.Drawing.Point(8, 528)
         Me.DataGridView7.Name = "DataGridView7"
         Me.DataGridView7.Size = New System.Drawing.Size(380, 160)
         Me.DataGridView7.TabIndex = 28
+        Me.DataGridView7.Enabled = False
         '
         'DataGridViewTextBoxColumn1
         '
@@ -7511,12 +7589,13 @@ Partial Class Isometrico
         '
         'Button39
         '
-        Me.Button39.Location = New System.Drawing.Point(1208, 332)
+        Me.Button39.Location = New System.Drawing.Point(804, 319)
         Me.Button39.Name = "Button39"
-        Me.Button39.Size = New System.Drawing.Size(90, 25)
+        Me.Button39.Size = New System.Drawing.Size(60, 25)
         Me.Button39.TabIndex = 19
-        Me.Button39.Text = "Sin uso"
+        Me.Button39.Text = ""
         Me.Button39.UseVisualStyleBackColor = True
+        Me.Button39.Enabled = False
         '
         'TabPage12
         '
@@ -7637,7 +7716,7 @@ Partial Class Isometrico
         '
         'Button40
         '
-        Me.Button40.Location = New System.Drawing.Point(1078, 41)
+        Me.Button40.Location = New System.Drawing.Point(1044, 41)
         Me.Button40.Name = "Button40"
         Me.Button40.Size = New System.Drawing.Size(153, 25)
         Me.Button40.TabIndex = 18
@@ -7646,7 +7725,7 @@ Partial Class Isometrico
         '
         'Button41
         '
-        Me.Button41.Location = New System.Drawing.Point(1247, 41)
+        Me.Button41.Location = New System.Drawing.Point(1213, 41)
         Me.Button41.Name = "Button41"
         Me.Button41.Size = New System.Drawing.Size(90, 25)
         Me.Button41.TabIndex = 19
@@ -7655,7 +7734,7 @@ Partial Class Isometrico
         '
         'Button42
         '
-        Me.Button42.Location = New System.Drawing.Point(931, 41)
+        Me.Button42.Location = New System.Drawing.Point(897, 41)
         Me.Button42.Name = "Button42"
         Me.Button42.Size = New System.Drawing.Size(131, 25)
         Me.Button42.TabIndex = 17
@@ -7693,16 +7772,17 @@ Partial Class Isometrico
         Me.Label189.AutoSize = True
         Me.Label189.Location = New System.Drawing.Point(755, 44)
         Me.Label189.Name = "Label189"
-        Me.Label189.Size = New System.Drawing.Size(44, 13)
+        Me.Label189.Size = New System.Drawing.Size(10, 13)
         Me.Label189.TabIndex = 15
-        Me.Label189.Text = "Largo"
+        Me.Label189.Text = ""
         '
         'TextBox49
         '
-        Me.TextBox49.Location = New System.Drawing.Point(805, 41)
+        Me.TextBox49.Location = New System.Drawing.Point(771, 41)
         Me.TextBox49.Name = "TextBox49"
         Me.TextBox49.Size = New System.Drawing.Size(110, 20)
         Me.TextBox49.TabIndex = 16
+        Me.TextBox49.Enabled = False
         '
         'RadioButton37
         '
@@ -8153,6 +8233,7 @@ Partial Class Isometrico
         Me.DataGridView10.Name = "DataGridView10"
         Me.DataGridView10.Size = New System.Drawing.Size(760, 160)
         Me.DataGridView10.TabIndex = 64
+        Me.DataGridView10.Enabled = False
         '
         'c1
         '
@@ -8300,7 +8381,7 @@ Partial Class Isometrico
         Me.GroupBox41.Name = "GroupBox41"
         Me.GroupBox41.Size = New System.Drawing.Size(500, 41)
         Me.GroupBox41.TabIndex = 21
-        Me.GroupBox41.Text = "Despiece"
+        Me.GroupBox41.Text = ""
         '
         'Label193
         '
@@ -8361,7 +8442,7 @@ Partial Class Isometrico
         'Label203
         '
         Me.Label203.AutoSize = True
-        Me.Label203.Location = New System.Drawing.Point(1353, 41)
+        Me.Label203.Location = New System.Drawing.Point(1319, 41)
         Me.Label203.Name = "Label203"
         Me.Label203.Size = New System.Drawing.Size(10, 13)
         Me.Label203.TabIndex = 20
@@ -8587,102 +8668,105 @@ Partial Class Isometrico
         '
         'TextBox51
         '
-        Me.TextBox51.Location = New System.Drawing.Point(73, 20)
+        Me.TextBox51.Location = New System.Drawing.Point(805, 78)
         Me.TextBox51.Name = "TextBox51"
-        Me.TextBox51.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox51.TabIndex = 1
+        Me.TextBox51.Size = New System.Drawing.Size(330, 20)
+        Me.TextBox51.TabIndex = 30
         '
         'GroupBox43
         '
         Me.GroupBox43.Controls.Add(Me.Label198)
-        Me.GroupBox43.Controls.Add(Me.TextBox51)
         Me.GroupBox43.Controls.Add(Me.TextBox52)
         Me.GroupBox43.Controls.Add(Me.Button63)
         Me.GroupBox43.Controls.Add(Me.TextBox53)
-        Me.GroupBox43.Controls.Add(Me.Label199)
         Me.GroupBox43.Controls.Add(Me.ComboBox68)
         Me.GroupBox43.Controls.Add(Me.Label200)
         Me.GroupBox43.Controls.Add(Me.TextBox54)
         Me.GroupBox43.Controls.Add(Me.Button64)
-        Me.GroupBox43.Location = New System.Drawing.Point(524, 1123)
+        Me.GroupBox43.Location = New System.Drawing.Point(524, 1127)
         Me.GroupBox43.Name = "GroupBox43"
         Me.GroupBox43.Size = New System.Drawing.Size(760, 86)
         Me.GroupBox43.TabIndex = 11
-        Me.GroupBox43.Text = "Valores"
+        Me.GroupBox43.Text = ""
         '
         'TextBox52
         '
-        Me.TextBox52.Location = New System.Drawing.Point(199, 20)
+        Me.TextBox52.Location = New System.Drawing.Point(24, 20)
         Me.TextBox52.Name = "TextBox52"
         Me.TextBox52.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox52.TabIndex = 2
+        Me.TextBox52.TabIndex = 1
+        Me.TextBox52.Enabled = False
         '
         'Button63
         '
-        Me.Button63.Location = New System.Drawing.Point(325, 20)
+        Me.Button63.Location = New System.Drawing.Point(150, 20)
         Me.Button63.Name = "Button63"
-        Me.Button63.Size = New System.Drawing.Size(90, 25)
-        Me.Button63.TabIndex = 3
-        Me.Button63.Text = "Sin uso"
+        Me.Button63.Size = New System.Drawing.Size(60, 25)
+        Me.Button63.TabIndex = 2
+        Me.Button63.Text = ""
         Me.Button63.UseVisualStyleBackColor = True
+        Me.Button63.Enabled = False
         '
         'Label198
         '
         Me.Label198.AutoSize = True
         Me.Label198.Location = New System.Drawing.Point(8, 23)
         Me.Label198.Name = "Label198"
-        Me.Label198.Size = New System.Drawing.Size(59, 13)
+        Me.Label198.Size = New System.Drawing.Size(10, 13)
         Me.Label198.TabIndex = 0
-        Me.Label198.Text = "Valor 1"
+        Me.Label198.Text = ""
         '
         'TextBox53
         '
-        Me.TextBox53.Location = New System.Drawing.Point(431, 20)
+        Me.TextBox53.Location = New System.Drawing.Point(226, 20)
         Me.TextBox53.Name = "TextBox53"
         Me.TextBox53.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox53.TabIndex = 4
+        Me.TextBox53.TabIndex = 3
+        Me.TextBox53.Enabled = False
         '
         'ComboBox68
         '
         Me.ComboBox68.FormattingEnabled = True
-        Me.ComboBox68.Location = New System.Drawing.Point(65, 53)
+        Me.ComboBox68.Location = New System.Drawing.Point(352, 20)
         Me.ComboBox68.Name = "ComboBox68"
         Me.ComboBox68.Size = New System.Drawing.Size(170, 21)
-        Me.ComboBox68.TabIndex = 6
+        Me.ComboBox68.TabIndex = 4
+        Me.ComboBox68.Enabled = False
         '
         'Label199
         '
         Me.Label199.AutoSize = True
-        Me.Label199.Location = New System.Drawing.Point(8, 56)
+        Me.Label199.Location = New System.Drawing.Point(631, 81)
         Me.Label199.Name = "Label199"
-        Me.Label199.Size = New System.Drawing.Size(51, 13)
-        Me.Label199.TabIndex = 5
-        Me.Label199.Text = "Opción"
+        Me.Label199.Size = New System.Drawing.Size(168, 13)
+        Me.Label199.TabIndex = 29
+        Me.Label199.Text = "Observaciones revisión"
         '
         'Button64
         '
-        Me.Button64.Location = New System.Drawing.Point(427, 53)
+        Me.Button64.Location = New System.Drawing.Point(8, 53)
         Me.Button64.Name = "Button64"
         Me.Button64.Size = New System.Drawing.Size(90, 25)
-        Me.Button64.TabIndex = 9
+        Me.Button64.TabIndex = 7
         Me.Button64.Text = "Sin uso"
         Me.Button64.UseVisualStyleBackColor = True
         '
         'Label200
         '
         Me.Label200.AutoSize = True
-        Me.Label200.Location = New System.Drawing.Point(251, 56)
+        Me.Label200.Location = New System.Drawing.Point(538, 23)
         Me.Label200.Name = "Label200"
-        Me.Label200.Size = New System.Drawing.Size(44, 13)
-        Me.Label200.TabIndex = 7
-        Me.Label200.Text = "Valor"
+        Me.Label200.Size = New System.Drawing.Size(10, 13)
+        Me.Label200.TabIndex = 5
+        Me.Label200.Text = ""
         '
         'TextBox54
         '
-        Me.TextBox54.Location = New System.Drawing.Point(301, 53)
+        Me.TextBox54.Location = New System.Drawing.Point(554, 20)
         Me.TextBox54.Name = "TextBox54"
         Me.TextBox54.Size = New System.Drawing.Size(110, 20)
-        Me.TextBox54.TabIndex = 8
+        Me.TextBox54.TabIndex = 6
+        Me.TextBox54.Enabled = False
         '
         'GroupBox44
         '
@@ -9068,15 +9152,16 @@ Partial Class Isometrico
         '
         Me.Button69.Location = New System.Drawing.Point(1244, 8)
         Me.Button69.Name = "Button69"
-        Me.Button69.Size = New System.Drawing.Size(90, 25)
+        Me.Button69.Size = New System.Drawing.Size(60, 25)
         Me.Button69.TabIndex = 8
-        Me.Button69.Text = "Sin uso"
+        Me.Button69.Text = ""
         Me.Button69.UseVisualStyleBackColor = True
+        Me.Button69.Enabled = False
         '
         'Label215
         '
         Me.Label215.AutoSize = True
-        Me.Label215.Location = New System.Drawing.Point(1376, 8)
+        Me.Label215.Location = New System.Drawing.Point(1346, 8)
         Me.Label215.Name = "Label215"
         Me.Label215.Size = New System.Drawing.Size(10, 13)
         Me.Label215.TabIndex = 10
@@ -9085,7 +9170,7 @@ Partial Class Isometrico
         'Label214
         '
         Me.Label214.AutoSize = True
-        Me.Label214.Location = New System.Drawing.Point(1350, 8)
+        Me.Label214.Location = New System.Drawing.Point(1320, 8)
         Me.Label214.Name = "Label214"
         Me.Label214.Size = New System.Drawing.Size(10, 13)
         Me.Label214.TabIndex = 9
@@ -9147,23 +9232,25 @@ Partial Class Isometrico
         'DataGridView14
         '
         Me.DataGridView14.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView14.Location = New System.Drawing.Point(676, 219)
+        Me.DataGridView14.Location = New System.Drawing.Point(8, 194)
         Me.DataGridView14.Name = "DataGridView14"
         Me.DataGridView14.Size = New System.Drawing.Size(700, 200)
         Me.DataGridView14.TabIndex = 39
+        Me.DataGridView14.Enabled = False
         '
         'PictureBox1
         '
         Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox1.Location = New System.Drawing.Point(8, 427)
+        Me.PictureBox1.Location = New System.Drawing.Point(724, 194)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(200, 150)
         Me.PictureBox1.TabIndex = 40
+        Me.PictureBox1.Enabled = False
         '
         'Label228
         '
         Me.Label228.AutoSize = True
-        Me.Label228.Location = New System.Drawing.Point(192, 70)
+        Me.Label228.Location = New System.Drawing.Point(1018, 37)
         Me.Label228.Name = "Label228"
         Me.Label228.Size = New System.Drawing.Size(10, 13)
         Me.Label228.TabIndex = 30
@@ -9172,7 +9259,7 @@ Partial Class Isometrico
         'Label227
         '
         Me.Label227.AutoSize = True
-        Me.Label227.Location = New System.Drawing.Point(166, 70)
+        Me.Label227.Location = New System.Drawing.Point(992, 37)
         Me.Label227.Name = "Label227"
         Me.Label227.Size = New System.Drawing.Size(10, 13)
         Me.Label227.TabIndex = 29
@@ -9181,7 +9268,7 @@ Partial Class Isometrico
         'Label226
         '
         Me.Label226.AutoSize = True
-        Me.Label226.Location = New System.Drawing.Point(140, 70)
+        Me.Label226.Location = New System.Drawing.Point(966, 37)
         Me.Label226.Name = "Label226"
         Me.Label226.Size = New System.Drawing.Size(10, 13)
         Me.Label226.TabIndex = 28
@@ -9189,41 +9276,42 @@ Partial Class Isometrico
         '
         'GroupBox49
         '
-        Me.GroupBox49.Location = New System.Drawing.Point(524, 161)
+        Me.GroupBox49.Location = New System.Drawing.Point(8, 136)
         Me.GroupBox49.Name = "GroupBox49"
         Me.GroupBox49.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox49.TabIndex = 35
-        Me.GroupBox49.Text = "Datos"
+        Me.GroupBox49.Text = ""
         '
         'GroupBox48
         '
-        Me.GroupBox48.Location = New System.Drawing.Point(8, 161)
+        Me.GroupBox48.Location = New System.Drawing.Point(524, 78)
         Me.GroupBox48.Name = "GroupBox48"
         Me.GroupBox48.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox48.TabIndex = 34
-        Me.GroupBox48.Text = "Datos"
+        Me.GroupBox48.Text = ""
         '
         'GroupBox46
         '
-        Me.GroupBox46.Location = New System.Drawing.Point(520, 70)
+        Me.GroupBox46.Location = New System.Drawing.Point(8, 78)
         Me.GroupBox46.Name = "GroupBox46"
         Me.GroupBox46.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox46.TabIndex = 33
-        Me.GroupBox46.Text = "Datos"
+        Me.GroupBox46.Text = ""
         '
         'Button71
         '
-        Me.Button71.Location = New System.Drawing.Point(1241, 37)
+        Me.Button71.Location = New System.Drawing.Point(712, 37)
         Me.Button71.Name = "Button71"
-        Me.Button71.Size = New System.Drawing.Size(90, 25)
+        Me.Button71.Size = New System.Drawing.Size(60, 25)
         Me.Button71.TabIndex = 24
-        Me.Button71.Text = "Sin uso"
+        Me.Button71.Text = ""
         Me.Button71.UseVisualStyleBackColor = True
+        Me.Button71.Enabled = False
         '
         'Label225
         '
         Me.Label225.AutoSize = True
-        Me.Label225.Location = New System.Drawing.Point(114, 70)
+        Me.Label225.Location = New System.Drawing.Point(940, 37)
         Me.Label225.Name = "Label225"
         Me.Label225.Size = New System.Drawing.Size(10, 13)
         Me.Label225.TabIndex = 27
@@ -9231,38 +9319,41 @@ Partial Class Isometrico
         '
         'Panel25
         '
-        Me.Panel25.Location = New System.Drawing.Point(524, 219)
+        Me.Panel25.Location = New System.Drawing.Point(1040, 136)
         Me.Panel25.Name = "Panel25"
         Me.Panel25.Size = New System.Drawing.Size(60, 25)
         Me.Panel25.TabIndex = 37
         '
         'Button70
         '
-        Me.Button70.Location = New System.Drawing.Point(1135, 37)
+        Me.Button70.Location = New System.Drawing.Point(636, 37)
         Me.Button70.Name = "Button70"
-        Me.Button70.Size = New System.Drawing.Size(90, 25)
+        Me.Button70.Size = New System.Drawing.Size(60, 25)
         Me.Button70.TabIndex = 23
-        Me.Button70.Text = "Sin uso"
+        Me.Button70.Text = ""
         Me.Button70.UseVisualStyleBackColor = True
+        Me.Button70.Enabled = False
         '
         'DateTimePicker15
         '
-        Me.DateTimePicker15.Location = New System.Drawing.Point(58, 37)
+        Me.DateTimePicker15.Location = New System.Drawing.Point(1136, 8)
         Me.DateTimePicker15.Name = "DateTimePicker15"
         Me.DateTimePicker15.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker15.TabIndex = 13
+        Me.DateTimePicker15.Enabled = False
         '
         'NumericUpDown1
         '
-        Me.NumericUpDown1.Location = New System.Drawing.Point(1341, 8)
+        Me.NumericUpDown1.Location = New System.Drawing.Point(1034, 8)
         Me.NumericUpDown1.Name = "NumericUpDown1"
         Me.NumericUpDown1.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown1.TabIndex = 11
+        Me.NumericUpDown1.Enabled = False
         '
         'Label224
         '
         Me.Label224.AutoSize = True
-        Me.Label224.Location = New System.Drawing.Point(294, 37)
+        Me.Label224.Location = New System.Drawing.Point(1372, 8)
         Me.Label224.Name = "Label224"
         Me.Label224.Size = New System.Drawing.Size(10, 13)
         Me.Label224.TabIndex = 14
@@ -9271,105 +9362,110 @@ Partial Class Isometrico
         'Label223
         '
         Me.Label223.AutoSize = True
-        Me.Label223.Location = New System.Drawing.Point(8, 40)
+        Me.Label223.Location = New System.Drawing.Point(1120, 11)
         Me.Label223.Name = "Label223"
-        Me.Label223.Size = New System.Drawing.Size(44, 13)
+        Me.Label223.Size = New System.Drawing.Size(10, 13)
         Me.Label223.TabIndex = 12
-        Me.Label223.Text = "Fecha"
+        Me.Label223.Text = ""
         '
         'Label221
         '
         Me.Label221.AutoSize = True
-        Me.Label221.Location = New System.Drawing.Point(1269, 11)
+        Me.Label221.Location = New System.Drawing.Point(1018, 11)
         Me.Label221.Name = "Label221"
-        Me.Label221.Size = New System.Drawing.Size(66, 13)
+        Me.Label221.Size = New System.Drawing.Size(10, 13)
         Me.Label221.TabIndex = 10
-        Me.Label221.Text = "Unidades"
+        Me.Label221.Text = ""
         '
         'ComboBox75
         '
         Me.ComboBox75.FormattingEnabled = True
-        Me.ComboBox75.Location = New System.Drawing.Point(1083, 8)
+        Me.ComboBox75.Location = New System.Drawing.Point(832, 8)
         Me.ComboBox75.Name = "ComboBox75"
         Me.ComboBox75.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox75.TabIndex = 9
+        Me.ComboBox75.Enabled = False
         '
         'Label220
         '
         Me.Label220.AutoSize = True
-        Me.Label220.Location = New System.Drawing.Point(1011, 11)
+        Me.Label220.Location = New System.Drawing.Point(816, 11)
         Me.Label220.Name = "Label220"
-        Me.Label220.Size = New System.Drawing.Size(66, 13)
+        Me.Label220.Size = New System.Drawing.Size(10, 13)
         Me.Label220.TabIndex = 8
-        Me.Label220.Text = "Material"
+        Me.Label220.Text = ""
         '
         'ComboBox74
         '
         Me.ComboBox74.FormattingEnabled = True
-        Me.ComboBox74.Location = New System.Drawing.Point(825, 8)
+        Me.ComboBox74.Location = New System.Drawing.Point(630, 8)
         Me.ComboBox74.Name = "ComboBox74"
         Me.ComboBox74.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox74.TabIndex = 7
+        Me.ComboBox74.Enabled = False
         '
         'Label219
         '
         Me.Label219.AutoSize = True
-        Me.Label219.Location = New System.Drawing.Point(753, 11)
+        Me.Label219.Location = New System.Drawing.Point(614, 11)
         Me.Label219.Name = "Label219"
-        Me.Label219.Size = New System.Drawing.Size(66, 13)
+        Me.Label219.Size = New System.Drawing.Size(10, 13)
         Me.Label219.TabIndex = 6
-        Me.Label219.Text = "Diámetro"
+        Me.Label219.Text = ""
         '
         'ComboBox73
         '
         Me.ComboBox73.FormattingEnabled = True
-        Me.ComboBox73.Location = New System.Drawing.Point(567, 8)
+        Me.ComboBox73.Location = New System.Drawing.Point(428, 8)
         Me.ComboBox73.Name = "ComboBox73"
         Me.ComboBox73.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox73.TabIndex = 5
+        Me.ComboBox73.Enabled = False
         '
         'Label218
         '
         Me.Label218.AutoSize = True
-        Me.Label218.Location = New System.Drawing.Point(495, 11)
+        Me.Label218.Location = New System.Drawing.Point(412, 11)
         Me.Label218.Name = "Label218"
-        Me.Label218.Size = New System.Drawing.Size(66, 13)
+        Me.Label218.Size = New System.Drawing.Size(10, 13)
         Me.Label218.TabIndex = 4
-        Me.Label218.Text = "Variante"
+        Me.Label218.Text = ""
         '
         'ComboBox72
         '
         Me.ComboBox72.FormattingEnabled = True
-        Me.ComboBox72.Location = New System.Drawing.Point(309, 8)
+        Me.ComboBox72.Location = New System.Drawing.Point(226, 8)
         Me.ComboBox72.Name = "ComboBox72"
         Me.ComboBox72.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox72.TabIndex = 3
+        Me.ComboBox72.Enabled = False
         '
         'Label217
         '
         Me.Label217.AutoSize = True
-        Me.Label217.Location = New System.Drawing.Point(244, 11)
+        Me.Label217.Location = New System.Drawing.Point(210, 11)
         Me.Label217.Name = "Label217"
-        Me.Label217.Size = New System.Drawing.Size(59, 13)
+        Me.Label217.Size = New System.Drawing.Size(10, 13)
         Me.Label217.TabIndex = 2
-        Me.Label217.Text = "Soporte"
+        Me.Label217.Text = ""
         '
         'ComboBox71
         '
         Me.ComboBox71.FormattingEnabled = True
-        Me.ComboBox71.Location = New System.Drawing.Point(58, 8)
+        Me.ComboBox71.Location = New System.Drawing.Point(24, 8)
         Me.ComboBox71.Name = "ComboBox71"
         Me.ComboBox71.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox71.TabIndex = 1
+        Me.ComboBox71.Enabled = False
         '
         'Label216
         '
         Me.Label216.AutoSize = True
         Me.Label216.Location = New System.Drawing.Point(8, 11)
         Me.Label216.Name = "Label216"
-        Me.Label216.Size = New System.Drawing.Size(44, 13)
+        Me.Label216.Size = New System.Drawing.Size(10, 13)
         Me.Label216.TabIndex = 0
-        Me.Label216.Text = "Clase"
+        Me.Label216.Text = ""
         '
         'Panel27
         '
@@ -9378,65 +9474,70 @@ Partial Class Isometrico
         Me.Panel27.Controls.Add(Me.RadioButton60)
         Me.Panel27.Controls.Add(Me.RadioButton61)
         Me.Panel27.Controls.Add(Me.RadioButton62)
-        Me.Panel27.Location = New System.Drawing.Point(244, 70)
+        Me.Panel27.Location = New System.Drawing.Point(1070, 37)
         Me.Panel27.Name = "Panel27"
-        Me.Panel27.Size = New System.Drawing.Size(260, 83)
+        Me.Panel27.Size = New System.Drawing.Size(260, 33)
         Me.Panel27.TabIndex = 32
         '
         'RadioButton62
         '
-        Me.RadioButton62.Location = New System.Drawing.Point(8, 58)
+        Me.RadioButton62.Location = New System.Drawing.Point(192, 8)
         Me.RadioButton62.Name = "RadioButton62"
-        Me.RadioButton62.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton62.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton62.TabIndex = 4
-        Me.RadioButton62.Text = "Opción"
+        Me.RadioButton62.Text = ""
         Me.RadioButton62.UseVisualStyleBackColor = True
         Me.RadioButton62.AutoSize = True
+        Me.RadioButton62.Enabled = False
         '
         'RadioButton61
         '
-        Me.RadioButton61.Location = New System.Drawing.Point(97, 33)
+        Me.RadioButton61.Location = New System.Drawing.Point(146, 8)
         Me.RadioButton61.Name = "RadioButton61"
-        Me.RadioButton61.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton61.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton61.TabIndex = 3
-        Me.RadioButton61.Text = "Opción"
+        Me.RadioButton61.Text = ""
         Me.RadioButton61.UseVisualStyleBackColor = True
         Me.RadioButton61.AutoSize = True
+        Me.RadioButton61.Enabled = False
         '
         'RadioButton58
         '
         Me.RadioButton58.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton58.Name = "RadioButton58"
-        Me.RadioButton58.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton58.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton58.TabIndex = 0
-        Me.RadioButton58.Text = "Opción"
+        Me.RadioButton58.Text = ""
         Me.RadioButton58.UseVisualStyleBackColor = True
         Me.RadioButton58.AutoSize = True
+        Me.RadioButton58.Enabled = False
         '
         'RadioButton59
         '
-        Me.RadioButton59.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton59.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton59.Name = "RadioButton59"
-        Me.RadioButton59.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton59.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton59.TabIndex = 1
-        Me.RadioButton59.Text = "Opción"
+        Me.RadioButton59.Text = ""
         Me.RadioButton59.UseVisualStyleBackColor = True
         Me.RadioButton59.AutoSize = True
+        Me.RadioButton59.Enabled = False
         '
         'RadioButton60
         '
-        Me.RadioButton60.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton60.Location = New System.Drawing.Point(100, 8)
         Me.RadioButton60.Name = "RadioButton60"
-        Me.RadioButton60.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton60.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton60.TabIndex = 2
-        Me.RadioButton60.Text = "Opción"
+        Me.RadioButton60.Text = ""
         Me.RadioButton60.UseVisualStyleBackColor = True
         Me.RadioButton60.AutoSize = True
+        Me.RadioButton60.Enabled = False
         '
         'Label229
         '
         Me.Label229.AutoSize = True
-        Me.Label229.Location = New System.Drawing.Point(218, 70)
+        Me.Label229.Location = New System.Drawing.Point(1044, 37)
         Me.Label229.Name = "Label229"
         Me.Label229.Size = New System.Drawing.Size(10, 13)
         Me.Label229.TabIndex = 31
@@ -9444,117 +9545,125 @@ Partial Class Isometrico
         '
         'GroupBox50
         '
-        Me.GroupBox50.Location = New System.Drawing.Point(8, 219)
+        Me.GroupBox50.Location = New System.Drawing.Point(524, 136)
         Me.GroupBox50.Name = "GroupBox50"
         Me.GroupBox50.Size = New System.Drawing.Size(500, 50)
         Me.GroupBox50.TabIndex = 36
-        Me.GroupBox50.Text = "Datos"
+        Me.GroupBox50.Text = ""
         '
         'Panel26
         '
-        Me.Panel26.Location = New System.Drawing.Point(600, 219)
+        Me.Panel26.Location = New System.Drawing.Point(1116, 136)
         Me.Panel26.Name = "Panel26"
         Me.Panel26.Size = New System.Drawing.Size(60, 25)
         Me.Panel26.TabIndex = 38
         '
         'Button73
         '
-        Me.Button73.Location = New System.Drawing.Point(8, 70)
+        Me.Button73.Location = New System.Drawing.Point(864, 37)
         Me.Button73.Name = "Button73"
-        Me.Button73.Size = New System.Drawing.Size(90, 25)
+        Me.Button73.Size = New System.Drawing.Size(60, 25)
         Me.Button73.TabIndex = 26
-        Me.Button73.Text = "Sin uso"
+        Me.Button73.Text = ""
         Me.Button73.UseVisualStyleBackColor = True
+        Me.Button73.Enabled = False
         '
         'Label231
         '
         Me.Label231.AutoSize = True
-        Me.Label231.Location = New System.Drawing.Point(686, 40)
+        Me.Label231.Location = New System.Drawing.Point(292, 40)
         Me.Label231.Name = "Label231"
-        Me.Label231.Size = New System.Drawing.Size(59, 13)
+        Me.Label231.Size = New System.Drawing.Size(10, 13)
         Me.Label231.TabIndex = 19
-        Me.Label231.Text = "Ejemplo"
+        Me.Label231.Text = ""
         '
         'TextBox56
         '
-        Me.TextBox56.Location = New System.Drawing.Point(560, 37)
+        Me.TextBox56.Location = New System.Drawing.Point(166, 37)
         Me.TextBox56.Name = "TextBox56"
         Me.TextBox56.Size = New System.Drawing.Size(110, 20)
         Me.TextBox56.TabIndex = 18
+        Me.TextBox56.Enabled = False
         '
         'Label230
         '
         Me.Label230.AutoSize = True
-        Me.Label230.Location = New System.Drawing.Point(503, 40)
+        Me.Label230.Location = New System.Drawing.Point(150, 40)
         Me.Label230.Name = "Label230"
-        Me.Label230.Size = New System.Drawing.Size(51, 13)
+        Me.Label230.Size = New System.Drawing.Size(10, 13)
         Me.Label230.TabIndex = 17
-        Me.Label230.Text = "Índice"
+        Me.Label230.Text = ""
         '
         'TextBox55
         '
-        Me.TextBox55.Location = New System.Drawing.Point(377, 37)
+        Me.TextBox55.Location = New System.Drawing.Point(24, 37)
         Me.TextBox55.Name = "TextBox55"
         Me.TextBox55.Size = New System.Drawing.Size(110, 20)
         Me.TextBox55.TabIndex = 16
+        Me.TextBox55.Enabled = False
         '
         'Label222
         '
         Me.Label222.AutoSize = True
-        Me.Label222.Location = New System.Drawing.Point(320, 40)
+        Me.Label222.Location = New System.Drawing.Point(8, 40)
         Me.Label222.Name = "Label222"
-        Me.Label222.Size = New System.Drawing.Size(51, 13)
+        Me.Label222.Size = New System.Drawing.Size(10, 13)
         Me.Label222.TabIndex = 15
-        Me.Label222.Text = "Nombre"
+        Me.Label222.Text = ""
         '
         'Button72
         '
-        Me.Button72.Location = New System.Drawing.Point(1347, 37)
+        Me.Button72.Location = New System.Drawing.Point(788, 37)
         Me.Button72.Name = "Button72"
-        Me.Button72.Size = New System.Drawing.Size(90, 25)
+        Me.Button72.Size = New System.Drawing.Size(60, 25)
         Me.Button72.TabIndex = 25
-        Me.Button72.Text = "Sin uso"
+        Me.Button72.Text = ""
         Me.Button72.UseVisualStyleBackColor = True
+        Me.Button72.Enabled = False
         '
         'PictureBox3
         '
         Me.PictureBox3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox3.Location = New System.Drawing.Point(440, 427)
+        Me.PictureBox3.Location = New System.Drawing.Point(1156, 194)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(200, 150)
         Me.PictureBox3.TabIndex = 42
+        Me.PictureBox3.Enabled = False
         '
         'PictureBox2
         '
         Me.PictureBox2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox2.Location = New System.Drawing.Point(224, 427)
+        Me.PictureBox2.Location = New System.Drawing.Point(940, 194)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(200, 150)
         Me.PictureBox2.TabIndex = 41
+        Me.PictureBox2.Enabled = False
         '
         'TextBox57
         '
-        Me.TextBox57.Location = New System.Drawing.Point(751, 37)
+        Me.TextBox57.Location = New System.Drawing.Point(308, 37)
         Me.TextBox57.Name = "TextBox57"
         Me.TextBox57.Size = New System.Drawing.Size(110, 20)
         Me.TextBox57.TabIndex = 20
+        Me.TextBox57.Enabled = False
         '
         'ComboBox77
         '
         Me.ComboBox77.FormattingEnabled = True
-        Me.ComboBox77.Location = New System.Drawing.Point(949, 37)
+        Me.ComboBox77.Location = New System.Drawing.Point(450, 37)
         Me.ComboBox77.Name = "ComboBox77"
         Me.ComboBox77.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox77.TabIndex = 22
+        Me.ComboBox77.Enabled = False
         '
         'Label232
         '
         Me.Label232.AutoSize = True
-        Me.Label232.Location = New System.Drawing.Point(877, 40)
+        Me.Label232.Location = New System.Drawing.Point(434, 40)
         Me.Label232.Name = "Label232"
-        Me.Label232.Size = New System.Drawing.Size(66, 13)
+        Me.Label232.Size = New System.Drawing.Size(10, 13)
         Me.Label232.TabIndex = 21
-        Me.Label232.Text = "Revisión"
+        Me.Label232.Text = ""
         '
         'TabPage15
         '
@@ -9748,7 +9857,7 @@ Partial Class Isometrico
         '
         'Panel31
         '
-        Me.Panel31.Location = New System.Drawing.Point(1050, 1113)
+        Me.Panel31.Location = New System.Drawing.Point(814, 1113)
         Me.Panel31.Name = "Panel31"
         Me.Panel31.Size = New System.Drawing.Size(60, 25)
         Me.Panel31.TabIndex = 108
@@ -9756,7 +9865,7 @@ Partial Class Isometrico
         'Label246
         '
         Me.Label246.AutoSize = True
-        Me.Label246.Location = New System.Drawing.Point(281, 131)
+        Me.Label246.Location = New System.Drawing.Point(8, 131)
         Me.Label246.Name = "Label246"
         Me.Label246.Size = New System.Drawing.Size(44, 13)
         Me.Label246.TabIndex = 47
@@ -9764,28 +9873,30 @@ Partial Class Isometrico
         '
         'Button75
         '
-        Me.Button75.Location = New System.Drawing.Point(774, 1010)
+        Me.Button75.Location = New System.Drawing.Point(744, 1010)
         Me.Button75.Name = "Button75"
-        Me.Button75.Size = New System.Drawing.Size(90, 25)
+        Me.Button75.Size = New System.Drawing.Size(60, 25)
         Me.Button75.TabIndex = 94
-        Me.Button75.Text = "Sin uso"
+        Me.Button75.Text = ""
         Me.Button75.UseVisualStyleBackColor = True
+        Me.Button75.Enabled = False
         '
         'Panel30
         '
-        Me.Panel30.Location = New System.Drawing.Point(974, 1113)
+        Me.Panel30.Location = New System.Drawing.Point(738, 1113)
         Me.Panel30.Name = "Panel30"
         Me.Panel30.Size = New System.Drawing.Size(60, 25)
         Me.Panel30.TabIndex = 107
         '
         'Button79
         '
-        Me.Button79.Location = New System.Drawing.Point(880, 1010)
+        Me.Button79.Location = New System.Drawing.Point(820, 1010)
         Me.Button79.Name = "Button79"
-        Me.Button79.Size = New System.Drawing.Size(90, 25)
+        Me.Button79.Size = New System.Drawing.Size(60, 25)
         Me.Button79.TabIndex = 95
-        Me.Button79.Text = "Sin uso"
+        Me.Button79.Text = ""
         Me.Button79.UseVisualStyleBackColor = True
+        Me.Button79.Enabled = False
         '
         'Label254
         '
@@ -9876,14 +9987,14 @@ Partial Class Isometrico
         'ComboBox85
         '
         Me.ComboBox85.FormattingEnabled = True
-        Me.ComboBox85.Location = New System.Drawing.Point(565, 99)
+        Me.ComboBox85.Location = New System.Drawing.Point(382, 99)
         Me.ComboBox85.Name = "ComboBox85"
         Me.ComboBox85.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox85.TabIndex = 38
         '
         'Button76
         '
-        Me.Button76.Location = New System.Drawing.Point(567, 128)
+        Me.Button76.Location = New System.Drawing.Point(294, 128)
         Me.Button76.Name = "Button76"
         Me.Button76.Size = New System.Drawing.Size(131, 25)
         Me.Button76.TabIndex = 49
@@ -9902,7 +10013,7 @@ Partial Class Isometrico
         'Label243
         '
         Me.Label243.AutoSize = True
-        Me.Label243.Location = New System.Drawing.Point(1245, 69)
+        Me.Label243.Location = New System.Drawing.Point(972, 69)
         Me.Label243.Name = "Label243"
         Me.Label243.Size = New System.Drawing.Size(66, 13)
         Me.Label243.TabIndex = 31
@@ -9919,7 +10030,7 @@ Partial Class Isometrico
         'Label242
         '
         Me.Label242.AutoSize = True
-        Me.Label242.Location = New System.Drawing.Point(994, 69)
+        Me.Label242.Location = New System.Drawing.Point(721, 69)
         Me.Label242.Name = "Label242"
         Me.Label242.Size = New System.Drawing.Size(59, 13)
         Me.Label242.TabIndex = 29
@@ -9927,7 +10038,7 @@ Partial Class Isometrico
         '
         'Panel32
         '
-        Me.Panel32.Location = New System.Drawing.Point(1126, 1113)
+        Me.Panel32.Location = New System.Drawing.Point(890, 1113)
         Me.Panel32.Name = "Panel32"
         Me.Panel32.Size = New System.Drawing.Size(60, 25)
         Me.Panel32.TabIndex = 109
@@ -9935,7 +10046,7 @@ Partial Class Isometrico
         'Label248
         '
         Me.Label248.AutoSize = True
-        Me.Label248.Location = New System.Drawing.Point(478, 102)
+        Me.Label248.Location = New System.Drawing.Point(295, 102)
         Me.Label248.Name = "Label248"
         Me.Label248.Size = New System.Drawing.Size(81, 13)
         Me.Label248.TabIndex = 37
@@ -9951,7 +10062,7 @@ Partial Class Isometrico
         '
         'Button77
         '
-        Me.Button77.Location = New System.Drawing.Point(281, 66)
+        Me.Button77.Location = New System.Drawing.Point(8, 66)
         Me.Button77.Name = "Button77"
         Me.Button77.Size = New System.Drawing.Size(182, 25)
         Me.Button77.TabIndex = 22
@@ -9969,23 +10080,24 @@ Partial Class Isometrico
         'Label241
         '
         Me.Label241.AutoSize = True
-        Me.Label241.Location = New System.Drawing.Point(8, 102)
+        Me.Label241.Location = New System.Drawing.Point(1130, 69)
         Me.Label241.Name = "Label241"
-        Me.Label241.Size = New System.Drawing.Size(51, 13)
+        Me.Label241.Size = New System.Drawing.Size(10, 13)
         Me.Label241.TabIndex = 33
-        Me.Label241.Text = "Nombre"
+        Me.Label241.Text = ""
         '
         'TextBox58
         '
-        Me.TextBox58.Location = New System.Drawing.Point(65, 99)
+        Me.TextBox58.Location = New System.Drawing.Point(1146, 66)
         Me.TextBox58.Name = "TextBox58"
         Me.TextBox58.Size = New System.Drawing.Size(110, 20)
         Me.TextBox58.TabIndex = 34
+        Me.TextBox58.Enabled = False
         '
         'ComboBox76
         '
         Me.ComboBox76.FormattingEnabled = True
-        Me.ComboBox76.Location = New System.Drawing.Point(95, 128)
+        Me.ComboBox76.Location = New System.Drawing.Point(1144, 99)
         Me.ComboBox76.Name = "ComboBox76"
         Me.ComboBox76.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox76.TabIndex = 46
@@ -9994,14 +10106,15 @@ Partial Class Isometrico
         '
         Me.Button74.Location = New System.Drawing.Point(668, 1010)
         Me.Button74.Name = "Button74"
-        Me.Button74.Size = New System.Drawing.Size(90, 25)
+        Me.Button74.Size = New System.Drawing.Size(60, 25)
         Me.Button74.TabIndex = 93
-        Me.Button74.Text = "Sin uso"
+        Me.Button74.Text = ""
         Me.Button74.UseVisualStyleBackColor = True
+        Me.Button74.Enabled = False
         '
         'DateTimePicker16
         '
-        Me.DateTimePicker16.Location = New System.Drawing.Point(331, 128)
+        Me.DateTimePicker16.Location = New System.Drawing.Point(58, 128)
         Me.DateTimePicker16.Name = "DateTimePicker16"
         Me.DateTimePicker16.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker16.TabIndex = 48
@@ -10112,7 +10225,7 @@ Partial Class Isometrico
         '
         Me.Panel33.Controls.Add(Me.RadioButton68)
         Me.Panel33.Controls.Add(Me.RadioButton69)
-        Me.Panel33.Location = New System.Drawing.Point(1202, 1113)
+        Me.Panel33.Location = New System.Drawing.Point(966, 1113)
         Me.Panel33.Name = "Panel33"
         Me.Panel33.Size = New System.Drawing.Size(260, 33)
         Me.Panel33.TabIndex = 110
@@ -10121,21 +10234,23 @@ Partial Class Isometrico
         '
         Me.RadioButton68.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton68.Name = "RadioButton68"
-        Me.RadioButton68.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton68.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton68.TabIndex = 0
-        Me.RadioButton68.Text = "Opción"
+        Me.RadioButton68.Text = ""
         Me.RadioButton68.UseVisualStyleBackColor = True
         Me.RadioButton68.AutoSize = True
+        Me.RadioButton68.Enabled = False
         '
         'RadioButton69
         '
-        Me.RadioButton69.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton69.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton69.Name = "RadioButton69"
-        Me.RadioButton69.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton69.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton69.TabIndex = 1
-        Me.RadioButton69.Text = "Opción"
+        Me.RadioButton69.Text = ""
         Me.RadioButton69.UseVisualStyleBackColor = True
         Me.RadioButton69.AutoSize = True
+        Me.RadioButton69.Enabled = False
         '
         'DataGridView15
         '
@@ -10149,7 +10264,7 @@ Partial Class Isometrico
         'Label247
         '
         Me.Label247.AutoSize = True
-        Me.Label247.Location = New System.Drawing.Point(191, 102)
+        Me.Label247.Location = New System.Drawing.Point(8, 102)
         Me.Label247.Name = "Label247"
         Me.Label247.Size = New System.Drawing.Size(95, 13)
         Me.Label247.TabIndex = 35
@@ -10158,7 +10273,7 @@ Partial Class Isometrico
         'ComboBox88
         '
         Me.ComboBox88.FormattingEnabled = True
-        Me.ComboBox88.Location = New System.Drawing.Point(292, 99)
+        Me.ComboBox88.Location = New System.Drawing.Point(109, 99)
         Me.ComboBox88.Name = "ComboBox88"
         Me.ComboBox88.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox88.TabIndex = 36
@@ -10166,72 +10281,76 @@ Partial Class Isometrico
         'Label245
         '
         Me.Label245.AutoSize = True
-        Me.Label245.Location = New System.Drawing.Point(934, 102)
+        Me.Label245.Location = New System.Drawing.Point(710, 102)
         Me.Label245.Name = "Label245"
-        Me.Label245.Size = New System.Drawing.Size(117, 13)
+        Me.Label245.Size = New System.Drawing.Size(10, 13)
         Me.Label245.TabIndex = 41
-        Me.Label245.Text = "Ejemplo lectura"
+        Me.Label245.Text = ""
         '
         'TextBox61
         '
-        Me.TextBox61.Location = New System.Drawing.Point(1057, 99)
+        Me.TextBox61.Location = New System.Drawing.Point(726, 99)
         Me.TextBox61.Name = "TextBox61"
         Me.TextBox61.Size = New System.Drawing.Size(110, 20)
         Me.TextBox61.TabIndex = 42
+        Me.TextBox61.Enabled = False
         '
         'Label244
         '
         Me.Label244.AutoSize = True
-        Me.Label244.Location = New System.Drawing.Point(751, 102)
+        Me.Label244.Location = New System.Drawing.Point(568, 102)
         Me.Label244.Name = "Label244"
-        Me.Label244.Size = New System.Drawing.Size(51, 13)
+        Me.Label244.Size = New System.Drawing.Size(10, 13)
         Me.Label244.TabIndex = 39
-        Me.Label244.Text = "Índice"
+        Me.Label244.Text = ""
         '
         'TextBox60
         '
-        Me.TextBox60.Location = New System.Drawing.Point(808, 99)
+        Me.TextBox60.Location = New System.Drawing.Point(584, 99)
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(110, 20)
         Me.TextBox60.TabIndex = 40
+        Me.TextBox60.Enabled = False
         '
         'ComboBox79
         '
         Me.ComboBox79.FormattingEnabled = True
-        Me.ComboBox79.Location = New System.Drawing.Point(533, 37)
+        Me.ComboBox79.Location = New System.Drawing.Point(506, 37)
         Me.ComboBox79.Name = "ComboBox79"
         Me.ComboBox79.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox79.TabIndex = 15
+        Me.ComboBox79.Enabled = False
         '
         'Label237
         '
         Me.Label237.AutoSize = True
         Me.Label237.Location = New System.Drawing.Point(490, 40)
         Me.Label237.Name = "Label237"
-        Me.Label237.Size = New System.Drawing.Size(37, 13)
+        Me.Label237.Size = New System.Drawing.Size(10, 13)
         Me.Label237.TabIndex = 14
-        Me.Label237.Text = "Zona"
+        Me.Label237.Text = ""
         '
         'ComboBox90
         '
         Me.ComboBox90.FormattingEnabled = True
-        Me.ComboBox90.Location = New System.Drawing.Point(820, 37)
+        Me.ComboBox90.Location = New System.Drawing.Point(708, 37)
         Me.ComboBox90.Name = "ComboBox90"
         Me.ComboBox90.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox90.TabIndex = 17
+        Me.ComboBox90.Enabled = False
         '
         'Label256
         '
         Me.Label256.AutoSize = True
-        Me.Label256.Location = New System.Drawing.Point(719, 40)
+        Me.Label256.Location = New System.Drawing.Point(692, 40)
         Me.Label256.Name = "Label256"
-        Me.Label256.Size = New System.Drawing.Size(95, 13)
+        Me.Label256.Size = New System.Drawing.Size(10, 13)
         Me.Label256.TabIndex = 16
-        Me.Label256.Text = "Tipo soporte"
+        Me.Label256.Text = ""
         '
         'Panel34
         '
-        Me.Panel34.Location = New System.Drawing.Point(8, 1154)
+        Me.Panel34.Location = New System.Drawing.Point(1242, 1113)
         Me.Panel34.Name = "Panel34"
         Me.Panel34.Size = New System.Drawing.Size(60, 25)
         Me.Panel34.TabIndex = 111
@@ -10239,14 +10358,14 @@ Partial Class Isometrico
         'ComboBox92
         '
         Me.ComboBox92.FormattingEnabled = True
-        Me.ComboBox92.Location = New System.Drawing.Point(1059, 66)
+        Me.ComboBox92.Location = New System.Drawing.Point(786, 66)
         Me.ComboBox92.Name = "ComboBox92"
         Me.ComboBox92.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox92.TabIndex = 30
         '
         'NumericUpDown3
         '
-        Me.NumericUpDown3.Location = New System.Drawing.Point(1317, 66)
+        Me.NumericUpDown3.Location = New System.Drawing.Point(1044, 66)
         Me.NumericUpDown3.Name = "NumericUpDown3"
         Me.NumericUpDown3.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown3.TabIndex = 32
@@ -10254,7 +10373,7 @@ Partial Class Isometrico
         'Label258
         '
         Me.Label258.AutoSize = True
-        Me.Label258.Location = New System.Drawing.Point(1183, 102)
+        Me.Label258.Location = New System.Drawing.Point(852, 102)
         Me.Label258.Name = "Label258"
         Me.Label258.Size = New System.Drawing.Size(73, 13)
         Me.Label258.TabIndex = 43
@@ -10263,7 +10382,7 @@ Partial Class Isometrico
         'Label259
         '
         Me.Label259.AutoSize = True
-        Me.Label259.Location = New System.Drawing.Point(8, 131)
+        Me.Label259.Location = New System.Drawing.Point(1057, 102)
         Me.Label259.Name = "Label259"
         Me.Label259.Size = New System.Drawing.Size(81, 13)
         Me.Label259.TabIndex = 45
@@ -10271,14 +10390,14 @@ Partial Class Isometrico
         '
         'TextBox59
         '
-        Me.TextBox59.Location = New System.Drawing.Point(1262, 99)
+        Me.TextBox59.Location = New System.Drawing.Point(931, 99)
         Me.TextBox59.Name = "TextBox59"
         Me.TextBox59.Size = New System.Drawing.Size(110, 20)
         Me.TextBox59.TabIndex = 44
         '
         'Button83
         '
-        Me.Button83.Location = New System.Drawing.Point(825, 66)
+        Me.Button83.Location = New System.Drawing.Point(552, 66)
         Me.Button83.Name = "Button83"
         Me.Button83.Size = New System.Drawing.Size(153, 25)
         Me.Button83.TabIndex = 25
@@ -10287,7 +10406,7 @@ Partial Class Isometrico
         '
         'Button82
         '
-        Me.Button82.Location = New System.Drawing.Point(663, 66)
+        Me.Button82.Location = New System.Drawing.Point(390, 66)
         Me.Button82.Name = "Button82"
         Me.Button82.Size = New System.Drawing.Size(146, 25)
         Me.Button82.TabIndex = 24
@@ -10297,23 +10416,24 @@ Partial Class Isometrico
         'ComboBox91
         '
         Me.ComboBox91.FormattingEnabled = True
-        Me.ComboBox91.Location = New System.Drawing.Point(95, 66)
+        Me.ComboBox91.Location = New System.Drawing.Point(1175, 37)
         Me.ComboBox91.Name = "ComboBox91"
         Me.ComboBox91.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox91.TabIndex = 21
+        Me.ComboBox91.Enabled = False
         '
         'Label257
         '
         Me.Label257.AutoSize = True
-        Me.Label257.Location = New System.Drawing.Point(8, 69)
+        Me.Label257.Location = New System.Drawing.Point(1159, 40)
         Me.Label257.Name = "Label257"
-        Me.Label257.Size = New System.Drawing.Size(81, 13)
+        Me.Label257.Size = New System.Drawing.Size(10, 13)
         Me.Label257.TabIndex = 20
-        Me.Label257.Text = "Prontuario"
+        Me.Label257.Text = ""
         '
         'Button81
         '
-        Me.Button81.Location = New System.Drawing.Point(479, 66)
+        Me.Button81.Location = New System.Drawing.Point(206, 66)
         Me.Button81.Name = "Button81"
         Me.Button81.Size = New System.Drawing.Size(168, 25)
         Me.Button81.TabIndex = 23
@@ -10322,7 +10442,7 @@ Partial Class Isometrico
         '
         'Button80
         '
-        Me.Button80.Location = New System.Drawing.Point(714, 128)
+        Me.Button80.Location = New System.Drawing.Point(441, 128)
         Me.Button80.Name = "Button80"
         Me.Button80.Size = New System.Drawing.Size(146, 25)
         Me.Button80.TabIndex = 50
@@ -10332,7 +10452,7 @@ Partial Class Isometrico
         'ComboBox89
         '
         Me.ComboBox89.FormattingEnabled = True
-        Me.ComboBox89.Location = New System.Drawing.Point(1085, 37)
+        Me.ComboBox89.Location = New System.Drawing.Point(973, 37)
         Me.ComboBox89.Name = "ComboBox89"
         Me.ComboBox89.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox89.TabIndex = 19
@@ -10340,7 +10460,7 @@ Partial Class Isometrico
         'Label255
         '
         Me.Label255.AutoSize = True
-        Me.Label255.Location = New System.Drawing.Point(1006, 40)
+        Me.Label255.Location = New System.Drawing.Point(894, 40)
         Me.Label255.Name = "Label255"
         Me.Label255.Size = New System.Drawing.Size(73, 13)
         Me.Label255.TabIndex = 18
@@ -10349,7 +10469,7 @@ Partial Class Isometrico
         'Label260
         '
         Me.Label260.AutoSize = True
-        Me.Label260.Location = New System.Drawing.Point(876, 128)
+        Me.Label260.Location = New System.Drawing.Point(603, 128)
         Me.Label260.Name = "Label260"
         Me.Label260.Size = New System.Drawing.Size(10, 13)
         Me.Label260.TabIndex = 51
@@ -10357,7 +10477,7 @@ Partial Class Isometrico
         '
         'Panel35
         '
-        Me.Panel35.Location = New System.Drawing.Point(84, 1154)
+        Me.Panel35.Location = New System.Drawing.Point(1318, 1113)
         Me.Panel35.Name = "Panel35"
         Me.Panel35.Size = New System.Drawing.Size(60, 25)
         Me.Panel35.TabIndex = 112
@@ -10389,21 +10509,23 @@ Partial Class Isometrico
         '
         'Button85
         '
-        Me.Button85.Location = New System.Drawing.Point(986, 1010)
+        Me.Button85.Location = New System.Drawing.Point(896, 1010)
         Me.Button85.Name = "Button85"
-        Me.Button85.Size = New System.Drawing.Size(90, 25)
+        Me.Button85.Size = New System.Drawing.Size(60, 25)
         Me.Button85.TabIndex = 96
-        Me.Button85.Text = "Sin uso"
+        Me.Button85.Text = ""
         Me.Button85.UseVisualStyleBackColor = True
+        Me.Button85.Enabled = False
         '
         'Button86
         '
-        Me.Button86.Location = New System.Drawing.Point(1092, 1010)
+        Me.Button86.Location = New System.Drawing.Point(972, 1010)
         Me.Button86.Name = "Button86"
-        Me.Button86.Size = New System.Drawing.Size(90, 25)
+        Me.Button86.Size = New System.Drawing.Size(60, 25)
         Me.Button86.TabIndex = 97
-        Me.Button86.Text = "Sin uso"
+        Me.Button86.Text = ""
         Me.Button86.UseVisualStyleBackColor = True
+        Me.Button86.Enabled = False
         '
         'Button84
         '
@@ -10450,62 +10572,70 @@ Partial Class Isometrico
         '
         'DateTimePicker21
         '
-        Me.DateTimePicker21.Location = New System.Drawing.Point(652, 1113)
+        Me.DateTimePicker21.Location = New System.Drawing.Point(416, 1113)
         Me.DateTimePicker21.Name = "DateTimePicker21"
         Me.DateTimePicker21.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker21.TabIndex = 105
+        Me.DateTimePicker21.Enabled = False
         '
         'NumericUpDown6
         '
-        Me.NumericUpDown6.Location = New System.Drawing.Point(888, 1113)
+        Me.NumericUpDown6.Location = New System.Drawing.Point(652, 1113)
         Me.NumericUpDown6.Name = "NumericUpDown6"
         Me.NumericUpDown6.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown6.TabIndex = 106
+        Me.NumericUpDown6.Enabled = False
         '
         'DateTimePicker20
         '
-        Me.DateTimePicker20.Location = New System.Drawing.Point(330, 1113)
+        Me.DateTimePicker20.Location = New System.Drawing.Point(94, 1113)
         Me.DateTimePicker20.Name = "DateTimePicker20"
         Me.DateTimePicker20.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker20.TabIndex = 103
+        Me.DateTimePicker20.Enabled = False
         '
         'NumericUpDown5
         '
-        Me.NumericUpDown5.Location = New System.Drawing.Point(566, 1113)
+        Me.NumericUpDown5.Location = New System.Drawing.Point(330, 1113)
         Me.NumericUpDown5.Name = "NumericUpDown5"
         Me.NumericUpDown5.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown5.TabIndex = 104
+        Me.NumericUpDown5.Enabled = False
         '
         'DateTimePicker19
         '
-        Me.DateTimePicker19.Location = New System.Drawing.Point(8, 1113)
+        Me.DateTimePicker19.Location = New System.Drawing.Point(1276, 1010)
         Me.DateTimePicker19.Name = "DateTimePicker19"
         Me.DateTimePicker19.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker19.TabIndex = 101
+        Me.DateTimePicker19.Enabled = False
         '
         'NumericUpDown4
         '
-        Me.NumericUpDown4.Location = New System.Drawing.Point(244, 1113)
+        Me.NumericUpDown4.Location = New System.Drawing.Point(8, 1113)
         Me.NumericUpDown4.Name = "NumericUpDown4"
         Me.NumericUpDown4.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown4.TabIndex = 102
+        Me.NumericUpDown4.Enabled = False
         '
         'Button89
         '
-        Me.Button89.Location = New System.Drawing.Point(1198, 1010)
+        Me.Button89.Location = New System.Drawing.Point(1048, 1010)
         Me.Button89.Name = "Button89"
-        Me.Button89.Size = New System.Drawing.Size(90, 25)
+        Me.Button89.Size = New System.Drawing.Size(60, 25)
         Me.Button89.TabIndex = 98
-        Me.Button89.Text = "Sin uso"
+        Me.Button89.Text = ""
         Me.Button89.UseVisualStyleBackColor = True
+        Me.Button89.Enabled = False
         '
         'DataGridView16
         '
         Me.DataGridView16.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView16.Location = New System.Drawing.Point(664, 1154)
+        Me.DataGridView16.Location = New System.Drawing.Point(436, 1154)
         Me.DataGridView16.Name = "DataGridView16"
         Me.DataGridView16.Size = New System.Drawing.Size(700, 160)
         Me.DataGridView16.TabIndex = 117
+        Me.DataGridView16.Enabled = False
         '
         'Button90
         '
@@ -10638,7 +10768,7 @@ Partial Class Isometrico
         '
         'Panel38
         '
-        Me.Panel38.Location = New System.Drawing.Point(160, 1154)
+        Me.Panel38.Location = New System.Drawing.Point(1394, 1113)
         Me.Panel38.Name = "Panel38"
         Me.Panel38.Size = New System.Drawing.Size(60, 25)
         Me.Panel38.TabIndex = 113
@@ -10664,25 +10794,27 @@ Partial Class Isometrico
         '
         'Button96
         '
-        Me.Button96.Location = New System.Drawing.Point(1410, 1010)
+        Me.Button96.Location = New System.Drawing.Point(1200, 1010)
         Me.Button96.Name = "Button96"
-        Me.Button96.Size = New System.Drawing.Size(90, 25)
+        Me.Button96.Size = New System.Drawing.Size(60, 25)
         Me.Button96.TabIndex = 100
-        Me.Button96.Text = "Sin uso"
+        Me.Button96.Text = ""
         Me.Button96.UseVisualStyleBackColor = True
+        Me.Button96.Enabled = False
         '
         'Button95
         '
-        Me.Button95.Location = New System.Drawing.Point(1304, 1010)
+        Me.Button95.Location = New System.Drawing.Point(1124, 1010)
         Me.Button95.Name = "Button95"
-        Me.Button95.Size = New System.Drawing.Size(90, 25)
+        Me.Button95.Size = New System.Drawing.Size(60, 25)
         Me.Button95.TabIndex = 99
-        Me.Button95.Text = "Sin uso"
+        Me.Button95.Text = ""
         Me.Button95.UseVisualStyleBackColor = True
+        Me.Button95.Enabled = False
         '
         'Panel41
         '
-        Me.Panel41.Location = New System.Drawing.Point(588, 1154)
+        Me.Panel41.Location = New System.Drawing.Point(360, 1154)
         Me.Panel41.Name = "Panel41"
         Me.Panel41.Size = New System.Drawing.Size(60, 25)
         Me.Panel41.TabIndex = 116
@@ -10692,44 +10824,47 @@ Partial Class Isometrico
         Me.Panel40.Controls.Add(Me.RadioButton73)
         Me.Panel40.Controls.Add(Me.RadioButton74)
         Me.Panel40.Controls.Add(Me.RadioButton75)
-        Me.Panel40.Location = New System.Drawing.Point(312, 1154)
+        Me.Panel40.Location = New System.Drawing.Point(84, 1154)
         Me.Panel40.Name = "Panel40"
-        Me.Panel40.Size = New System.Drawing.Size(260, 58)
+        Me.Panel40.Size = New System.Drawing.Size(260, 33)
         Me.Panel40.TabIndex = 115
         '
         'RadioButton75
         '
-        Me.RadioButton75.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton75.Location = New System.Drawing.Point(100, 8)
         Me.RadioButton75.Name = "RadioButton75"
-        Me.RadioButton75.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton75.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton75.TabIndex = 2
-        Me.RadioButton75.Text = "Opción"
+        Me.RadioButton75.Text = ""
         Me.RadioButton75.UseVisualStyleBackColor = True
         Me.RadioButton75.AutoSize = True
+        Me.RadioButton75.Enabled = False
         '
         'RadioButton73
         '
         Me.RadioButton73.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton73.Name = "RadioButton73"
-        Me.RadioButton73.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton73.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton73.TabIndex = 0
-        Me.RadioButton73.Text = "Opción"
+        Me.RadioButton73.Text = ""
         Me.RadioButton73.UseVisualStyleBackColor = True
         Me.RadioButton73.AutoSize = True
+        Me.RadioButton73.Enabled = False
         '
         'RadioButton74
         '
-        Me.RadioButton74.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton74.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton74.Name = "RadioButton74"
-        Me.RadioButton74.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton74.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton74.TabIndex = 1
-        Me.RadioButton74.Text = "Opción"
+        Me.RadioButton74.Text = ""
         Me.RadioButton74.UseVisualStyleBackColor = True
         Me.RadioButton74.AutoSize = True
+        Me.RadioButton74.Enabled = False
         '
         'Panel39
         '
-        Me.Panel39.Location = New System.Drawing.Point(236, 1154)
+        Me.Panel39.Location = New System.Drawing.Point(8, 1154)
         Me.Panel39.Name = "Panel39"
         Me.Panel39.Size = New System.Drawing.Size(60, 25)
         Me.Panel39.TabIndex = 114
@@ -11017,7 +11152,7 @@ Partial Class Isometrico
         'SplitContainer2
         '
         Me.SplitContainer2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer2.Location = New System.Drawing.Point(1328, 809)
+        Me.SplitContainer2.Location = New System.Drawing.Point(676, 787)
         Me.SplitContainer2.Name = "SplitContainer2"
         Me.SplitContainer2.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer2.SplitterDistance = 58
@@ -11026,7 +11161,7 @@ Partial Class Isometrico
         'SplitContainer3
         '
         Me.SplitContainer3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer3.Location = New System.Drawing.Point(8, 847)
+        Me.SplitContainer3.Location = New System.Drawing.Point(812, 787)
         Me.SplitContainer3.Name = "SplitContainer3"
         Me.SplitContainer3.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer3.SplitterDistance = 58
@@ -11035,7 +11170,7 @@ Partial Class Isometrico
         'SplitContainer4
         '
         Me.SplitContainer4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer4.Location = New System.Drawing.Point(144, 847)
+        Me.SplitContainer4.Location = New System.Drawing.Point(948, 787)
         Me.SplitContainer4.Name = "SplitContainer4"
         Me.SplitContainer4.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer4.SplitterDistance = 58
@@ -11044,7 +11179,7 @@ Partial Class Isometrico
         'SplitContainer5
         '
         Me.SplitContainer5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer5.Location = New System.Drawing.Point(280, 847)
+        Me.SplitContainer5.Location = New System.Drawing.Point(1084, 787)
         Me.SplitContainer5.Name = "SplitContainer5"
         Me.SplitContainer5.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer5.SplitterDistance = 58
@@ -11052,7 +11187,7 @@ Partial Class Isometrico
         '
         'Button117
         '
-        Me.Button117.Location = New System.Drawing.Point(8, 342)
+        Me.Button117.Location = New System.Drawing.Point(8, 320)
         Me.Button117.Name = "Button117"
         Me.Button117.Size = New System.Drawing.Size(95, 25)
         Me.Button117.TabIndex = 6
@@ -11062,7 +11197,7 @@ Partial Class Isometrico
         'SplitContainer16
         '
         Me.SplitContainer16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer16.Location = New System.Drawing.Point(8, 885)
+        Me.SplitContainer16.Location = New System.Drawing.Point(824, 825)
         Me.SplitContainer16.Name = "SplitContainer16"
         Me.SplitContainer16.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer16.SplitterDistance = 58
@@ -11070,7 +11205,7 @@ Partial Class Isometrico
         '
         'TextBox64
         '
-        Me.TextBox64.Location = New System.Drawing.Point(119, 342)
+        Me.TextBox64.Location = New System.Drawing.Point(119, 320)
         Me.TextBox64.Name = "TextBox64"
         Me.TextBox64.Size = New System.Drawing.Size(110, 20)
         Me.TextBox64.TabIndex = 7
@@ -11078,7 +11213,7 @@ Partial Class Isometrico
         'SplitContainer17
         '
         Me.SplitContainer17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer17.Location = New System.Drawing.Point(144, 885)
+        Me.SplitContainer17.Location = New System.Drawing.Point(960, 825)
         Me.SplitContainer17.Name = "SplitContainer17"
         Me.SplitContainer17.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer17.SplitterDistance = 58
@@ -11086,7 +11221,7 @@ Partial Class Isometrico
         '
         'Button101
         '
-        Me.Button101.Location = New System.Drawing.Point(245, 342)
+        Me.Button101.Location = New System.Drawing.Point(245, 320)
         Me.Button101.Name = "Button101"
         Me.Button101.Size = New System.Drawing.Size(102, 25)
         Me.Button101.TabIndex = 8
@@ -11095,7 +11230,7 @@ Partial Class Isometrico
         '
         'RadioButton76
         '
-        Me.RadioButton76.Location = New System.Drawing.Point(363, 342)
+        Me.RadioButton76.Location = New System.Drawing.Point(363, 320)
         Me.RadioButton76.Name = "RadioButton76"
         Me.RadioButton76.Size = New System.Drawing.Size(81, 17)
         Me.RadioButton76.TabIndex = 9
@@ -11105,7 +11240,7 @@ Partial Class Isometrico
         '
         'RadioButton77
         '
-        Me.RadioButton77.Location = New System.Drawing.Point(460, 342)
+        Me.RadioButton77.Location = New System.Drawing.Point(460, 320)
         Me.RadioButton77.Name = "RadioButton77"
         Me.RadioButton77.Size = New System.Drawing.Size(81, 17)
         Me.RadioButton77.TabIndex = 10
@@ -11117,7 +11252,7 @@ Partial Class Isometrico
         '
         Me.DataGridView24.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView24.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView24.Location = New System.Drawing.Point(8, 380)
+        Me.DataGridView24.Location = New System.Drawing.Point(8, 358)
         Me.DataGridView24.Name = "DataGridView24"
         Me.DataGridView24.Size = New System.Drawing.Size(738, 260)
         Me.DataGridView24.TabIndex = 15
@@ -11125,7 +11260,7 @@ Partial Class Isometrico
         'SplitContainer19
         '
         Me.SplitContainer19.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer19.Location = New System.Drawing.Point(280, 885)
+        Me.SplitContainer19.Location = New System.Drawing.Point(1096, 825)
         Me.SplitContainer19.Name = "SplitContainer19"
         Me.SplitContainer19.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer19.SplitterDistance = 58
@@ -11134,7 +11269,7 @@ Partial Class Isometrico
         'SplitContainer20
         '
         Me.SplitContainer20.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer20.Location = New System.Drawing.Point(416, 885)
+        Me.SplitContainer20.Location = New System.Drawing.Point(1232, 825)
         Me.SplitContainer20.Name = "SplitContainer20"
         Me.SplitContainer20.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer20.SplitterDistance = 58
@@ -11142,7 +11277,7 @@ Partial Class Isometrico
         '
         'Button119
         '
-        Me.Button119.Location = New System.Drawing.Point(1109, 342)
+        Me.Button119.Location = New System.Drawing.Point(1109, 320)
         Me.Button119.Name = "Button119"
         Me.Button119.Size = New System.Drawing.Size(160, 25)
         Me.Button119.TabIndex = 13
@@ -11152,7 +11287,7 @@ Partial Class Isometrico
         'SplitContainer21
         '
         Me.SplitContainer21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer21.Location = New System.Drawing.Point(552, 885)
+        Me.SplitContainer21.Location = New System.Drawing.Point(1368, 825)
         Me.SplitContainer21.Name = "SplitContainer21"
         Me.SplitContainer21.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer21.SplitterDistance = 58
@@ -11160,7 +11295,7 @@ Partial Class Isometrico
         '
         'TextBox72
         '
-        Me.TextBox72.Location = New System.Drawing.Point(1285, 342)
+        Me.TextBox72.Location = New System.Drawing.Point(1285, 320)
         Me.TextBox72.Name = "TextBox72"
         Me.TextBox72.Size = New System.Drawing.Size(110, 20)
         Me.TextBox72.TabIndex = 14
@@ -11168,7 +11303,7 @@ Partial Class Isometrico
         'SplitContainer22
         '
         Me.SplitContainer22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer22.Location = New System.Drawing.Point(688, 885)
+        Me.SplitContainer22.Location = New System.Drawing.Point(8, 863)
         Me.SplitContainer22.Name = "SplitContainer22"
         Me.SplitContainer22.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer22.SplitterDistance = 58
@@ -11176,26 +11311,28 @@ Partial Class Isometrico
         '
         'Button120
         '
-        Me.Button120.Location = New System.Drawing.Point(326, 809)
+        Me.Button120.Location = New System.Drawing.Point(1164, 754)
         Me.Button120.Name = "Button120"
-        Me.Button120.Size = New System.Drawing.Size(90, 25)
+        Me.Button120.Size = New System.Drawing.Size(60, 25)
         Me.Button120.TabIndex = 43
-        Me.Button120.Text = "Sin uso"
+        Me.Button120.Text = ""
         Me.Button120.UseVisualStyleBackColor = True
+        Me.Button120.Enabled = False
         '
         'Button102
         '
-        Me.Button102.Location = New System.Drawing.Point(364, 776)
+        Me.Button102.Location = New System.Drawing.Point(146, 754)
         Me.Button102.Name = "Button102"
-        Me.Button102.Size = New System.Drawing.Size(90, 25)
+        Me.Button102.Size = New System.Drawing.Size(60, 25)
         Me.Button102.TabIndex = 30
-        Me.Button102.Text = "Sin uso"
+        Me.Button102.Text = ""
         Me.Button102.UseVisualStyleBackColor = True
+        Me.Button102.Enabled = False
         '
         'DataGridView25
         '
         Me.DataGridView25.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView25.Location = New System.Drawing.Point(762, 380)
+        Me.DataGridView25.Location = New System.Drawing.Point(762, 358)
         Me.DataGridView25.Name = "DataGridView25"
         Me.DataGridView25.Size = New System.Drawing.Size(738, 260)
         Me.DataGridView25.TabIndex = 16
@@ -11203,7 +11340,7 @@ Partial Class Isometrico
         'SplitContainer10
         '
         Me.SplitContainer10.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer10.Location = New System.Drawing.Point(688, 847)
+        Me.SplitContainer10.Location = New System.Drawing.Point(8, 825)
         Me.SplitContainer10.Name = "SplitContainer10"
         Me.SplitContainer10.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer10.SplitterDistance = 58
@@ -11212,7 +11349,7 @@ Partial Class Isometrico
         'SplitContainer23
         '
         Me.SplitContainer23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer23.Location = New System.Drawing.Point(824, 885)
+        Me.SplitContainer23.Location = New System.Drawing.Point(144, 863)
         Me.SplitContainer23.Name = "SplitContainer23"
         Me.SplitContainer23.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer23.SplitterDistance = 58
@@ -11220,41 +11357,44 @@ Partial Class Isometrico
         '
         'Button116
         '
-        Me.Button116.Location = New System.Drawing.Point(114, 809)
+        Me.Button116.Location = New System.Drawing.Point(1012, 754)
         Me.Button116.Name = "Button116"
-        Me.Button116.Size = New System.Drawing.Size(90, 25)
+        Me.Button116.Size = New System.Drawing.Size(60, 25)
         Me.Button116.TabIndex = 41
-        Me.Button116.Text = "Sin uso"
+        Me.Button116.Text = ""
         Me.Button116.UseVisualStyleBackColor = True
+        Me.Button116.Enabled = False
         '
         'Button118
         '
-        Me.Button118.Location = New System.Drawing.Point(220, 809)
+        Me.Button118.Location = New System.Drawing.Point(1088, 754)
         Me.Button118.Name = "Button118"
-        Me.Button118.Size = New System.Drawing.Size(90, 25)
+        Me.Button118.Size = New System.Drawing.Size(60, 25)
         Me.Button118.TabIndex = 42
-        Me.Button118.Text = "Sin uso"
+        Me.Button118.Text = ""
         Me.Button118.UseVisualStyleBackColor = True
+        Me.Button118.Enabled = False
         '
         'Panel55
         '
-        Me.Panel55.Location = New System.Drawing.Point(1040, 809)
+        Me.Panel55.Location = New System.Drawing.Point(388, 787)
         Me.Panel55.Name = "Panel55"
         Me.Panel55.Size = New System.Drawing.Size(60, 25)
         Me.Panel55.TabIndex = 52
         '
         'Button114
         '
-        Me.Button114.Location = New System.Drawing.Point(1318, 776)
+        Me.Button114.Location = New System.Drawing.Point(860, 754)
         Me.Button114.Name = "Button114"
-        Me.Button114.Size = New System.Drawing.Size(90, 25)
+        Me.Button114.Size = New System.Drawing.Size(60, 25)
         Me.Button114.TabIndex = 39
-        Me.Button114.Text = "Sin uso"
+        Me.Button114.Text = ""
         Me.Button114.UseVisualStyleBackColor = True
+        Me.Button114.Enabled = False
         '
         'Panel54
         '
-        Me.Panel54.Location = New System.Drawing.Point(964, 809)
+        Me.Panel54.Location = New System.Drawing.Point(312, 787)
         Me.Panel54.Name = "Panel54"
         Me.Panel54.Size = New System.Drawing.Size(60, 25)
         Me.Panel54.TabIndex = 51
@@ -11262,7 +11402,7 @@ Partial Class Isometrico
         'SplitContainer12
         '
         Me.SplitContainer12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer12.Location = New System.Drawing.Point(960, 847)
+        Me.SplitContainer12.Location = New System.Drawing.Point(280, 825)
         Me.SplitContainer12.Name = "SplitContainer12"
         Me.SplitContainer12.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer12.SplitterDistance = 58
@@ -11271,7 +11411,7 @@ Partial Class Isometrico
         'SplitContainer13
         '
         Me.SplitContainer13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer13.Location = New System.Drawing.Point(1096, 847)
+        Me.SplitContainer13.Location = New System.Drawing.Point(416, 825)
         Me.SplitContainer13.Name = "SplitContainer13"
         Me.SplitContainer13.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer13.SplitterDistance = 58
@@ -11279,26 +11419,28 @@ Partial Class Isometrico
         '
         'Button112
         '
-        Me.Button112.Location = New System.Drawing.Point(1106, 776)
+        Me.Button112.Location = New System.Drawing.Point(708, 754)
         Me.Button112.Name = "Button112"
-        Me.Button112.Size = New System.Drawing.Size(90, 25)
+        Me.Button112.Size = New System.Drawing.Size(60, 25)
         Me.Button112.TabIndex = 37
-        Me.Button112.Text = "Sin uso"
+        Me.Button112.Text = ""
         Me.Button112.UseVisualStyleBackColor = True
+        Me.Button112.Enabled = False
         '
         'Button113
         '
-        Me.Button113.Location = New System.Drawing.Point(1212, 776)
+        Me.Button113.Location = New System.Drawing.Point(784, 754)
         Me.Button113.Name = "Button113"
-        Me.Button113.Size = New System.Drawing.Size(90, 25)
+        Me.Button113.Size = New System.Drawing.Size(60, 25)
         Me.Button113.TabIndex = 38
-        Me.Button113.Text = "Sin uso"
+        Me.Button113.Text = ""
         Me.Button113.UseVisualStyleBackColor = True
+        Me.Button113.Enabled = False
         '
         'SplitContainer14
         '
         Me.SplitContainer14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer14.Location = New System.Drawing.Point(1232, 847)
+        Me.SplitContainer14.Location = New System.Drawing.Point(552, 825)
         Me.SplitContainer14.Name = "SplitContainer14"
         Me.SplitContainer14.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer14.SplitterDistance = 58
@@ -11307,7 +11449,7 @@ Partial Class Isometrico
         'SplitContainer15
         '
         Me.SplitContainer15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer15.Location = New System.Drawing.Point(1368, 847)
+        Me.SplitContainer15.Location = New System.Drawing.Point(688, 825)
         Me.SplitContainer15.Name = "SplitContainer15"
         Me.SplitContainer15.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer15.SplitterDistance = 58
@@ -11315,30 +11457,33 @@ Partial Class Isometrico
         '
         'TextBox70
         '
-        Me.TextBox70.Location = New System.Drawing.Point(928, 648)
+        Me.TextBox70.Location = New System.Drawing.Point(928, 626)
         Me.TextBox70.Name = "TextBox70"
         Me.TextBox70.Size = New System.Drawing.Size(110, 20)
         Me.TextBox70.TabIndex = 22
+        Me.TextBox70.Enabled = False
         '
         'TextBox71
         '
-        Me.TextBox71.Location = New System.Drawing.Point(1054, 648)
+        Me.TextBox71.Location = New System.Drawing.Point(1054, 626)
         Me.TextBox71.Name = "TextBox71"
         Me.TextBox71.Size = New System.Drawing.Size(110, 20)
         Me.TextBox71.TabIndex = 23
+        Me.TextBox71.Enabled = False
         '
         'Button111
         '
-        Me.Button111.Location = New System.Drawing.Point(1000, 776)
+        Me.Button111.Location = New System.Drawing.Point(632, 754)
         Me.Button111.Name = "Button111"
-        Me.Button111.Size = New System.Drawing.Size(90, 25)
+        Me.Button111.Size = New System.Drawing.Size(60, 25)
         Me.Button111.TabIndex = 36
-        Me.Button111.Text = "Sin uso"
+        Me.Button111.Text = ""
         Me.Button111.UseVisualStyleBackColor = True
+        Me.Button111.Enabled = False
         '
         'Panel53
         '
-        Me.Panel53.Location = New System.Drawing.Point(888, 809)
+        Me.Panel53.Location = New System.Drawing.Point(236, 787)
         Me.Panel53.Name = "Panel53"
         Me.Panel53.Size = New System.Drawing.Size(60, 25)
         Me.Panel53.TabIndex = 50
@@ -11346,7 +11491,7 @@ Partial Class Isometrico
         'SplitContainer11
         '
         Me.SplitContainer11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer11.Location = New System.Drawing.Point(824, 847)
+        Me.SplitContainer11.Location = New System.Drawing.Point(144, 825)
         Me.SplitContainer11.Name = "SplitContainer11"
         Me.SplitContainer11.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer11.SplitterDistance = 58
@@ -11354,76 +11499,83 @@ Partial Class Isometrico
         '
         'Button110
         '
-        Me.Button110.Location = New System.Drawing.Point(894, 776)
+        Me.Button110.Location = New System.Drawing.Point(556, 754)
         Me.Button110.Name = "Button110"
-        Me.Button110.Size = New System.Drawing.Size(90, 25)
+        Me.Button110.Size = New System.Drawing.Size(60, 25)
         Me.Button110.TabIndex = 35
-        Me.Button110.Text = "Sin uso"
+        Me.Button110.Text = ""
         Me.Button110.UseVisualStyleBackColor = True
+        Me.Button110.Enabled = False
         '
         'DateTimePicker27
         '
-        Me.DateTimePicker27.Location = New System.Drawing.Point(1180, 648)
+        Me.DateTimePicker27.Location = New System.Drawing.Point(1180, 626)
         Me.DateTimePicker27.Name = "DateTimePicker27"
         Me.DateTimePicker27.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker27.TabIndex = 24
+        Me.DateTimePicker27.Enabled = False
         '
         'RadioButton79
         '
-        Me.RadioButton79.Location = New System.Drawing.Point(8, 776)
+        Me.RadioButton79.Location = New System.Drawing.Point(1462, 626)
         Me.RadioButton79.Name = "RadioButton79"
-        Me.RadioButton79.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton79.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton79.TabIndex = 26
-        Me.RadioButton79.Text = "Opción"
+        Me.RadioButton79.Text = ""
         Me.RadioButton79.UseVisualStyleBackColor = True
         Me.RadioButton79.AutoSize = True
+        Me.RadioButton79.Enabled = False
         '
         'RadioButton78
         '
-        Me.RadioButton78.Location = New System.Drawing.Point(1416, 648)
+        Me.RadioButton78.Location = New System.Drawing.Point(1416, 626)
         Me.RadioButton78.Name = "RadioButton78"
-        Me.RadioButton78.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton78.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton78.TabIndex = 25
-        Me.RadioButton78.Text = "Opción"
+        Me.RadioButton78.Text = ""
         Me.RadioButton78.UseVisualStyleBackColor = True
         Me.RadioButton78.AutoSize = True
+        Me.RadioButton78.Enabled = False
         '
         'RadioButton80
         '
-        Me.RadioButton80.Location = New System.Drawing.Point(97, 776)
+        Me.RadioButton80.Location = New System.Drawing.Point(8, 754)
         Me.RadioButton80.Name = "RadioButton80"
-        Me.RadioButton80.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton80.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton80.TabIndex = 27
-        Me.RadioButton80.Text = "Opción"
+        Me.RadioButton80.Text = ""
         Me.RadioButton80.UseVisualStyleBackColor = True
         Me.RadioButton80.AutoSize = True
+        Me.RadioButton80.Enabled = False
         '
         'RadioButton81
         '
-        Me.RadioButton81.Location = New System.Drawing.Point(186, 776)
+        Me.RadioButton81.Location = New System.Drawing.Point(54, 754)
         Me.RadioButton81.Name = "RadioButton81"
-        Me.RadioButton81.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton81.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton81.TabIndex = 28
-        Me.RadioButton81.Text = "Opción"
+        Me.RadioButton81.Text = ""
         Me.RadioButton81.UseVisualStyleBackColor = True
         Me.RadioButton81.AutoSize = True
+        Me.RadioButton81.Enabled = False
         '
         'RadioButton82
         '
-        Me.RadioButton82.Location = New System.Drawing.Point(275, 776)
+        Me.RadioButton82.Location = New System.Drawing.Point(100, 754)
         Me.RadioButton82.Name = "RadioButton82"
-        Me.RadioButton82.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton82.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton82.TabIndex = 29
-        Me.RadioButton82.Text = "Opción"
+        Me.RadioButton82.Text = ""
         Me.RadioButton82.UseVisualStyleBackColor = True
         Me.RadioButton82.AutoSize = True
+        Me.RadioButton82.Enabled = False
         '
         'SplitContainer7
         '
         Me.SplitContainer7.Panel1.Controls.Add(Me.TextBox67)
         Me.SplitContainer7.Panel2.Controls.Add(Me.Button105)
         Me.SplitContainer7.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer7.Location = New System.Drawing.Point(833, 342)
+        Me.SplitContainer7.Location = New System.Drawing.Point(833, 320)
         Me.SplitContainer7.Name = "SplitContainer7"
         Me.SplitContainer7.Size = New System.Drawing.Size(260, 30)
         Me.SplitContainer7.SplitterDistance = 128
@@ -11433,10 +11585,11 @@ Partial Class Isometrico
         '
         Me.Button105.Location = New System.Drawing.Point(3, 3)
         Me.Button105.Name = "Button105"
-        Me.Button105.Size = New System.Drawing.Size(90, 25)
+        Me.Button105.Size = New System.Drawing.Size(60, 25)
         Me.Button105.TabIndex = 0
-        Me.Button105.Text = "Sin uso"
+        Me.Button105.Text = ""
         Me.Button105.UseVisualStyleBackColor = True
+        Me.Button105.Enabled = False
         '
         'TextBox67
         '
@@ -11447,7 +11600,7 @@ Partial Class Isometrico
         '
         'Panel48
         '
-        Me.Panel48.Location = New System.Drawing.Point(660, 809)
+        Me.Panel48.Location = New System.Drawing.Point(8, 787)
         Me.Panel48.Name = "Panel48"
         Me.Panel48.Size = New System.Drawing.Size(60, 25)
         Me.Panel48.TabIndex = 47
@@ -11455,7 +11608,7 @@ Partial Class Isometrico
         'Label271
         '
         Me.Label271.AutoSize = True
-        Me.Label271.Location = New System.Drawing.Point(524, 648)
+        Me.Label271.Location = New System.Drawing.Point(524, 626)
         Me.Label271.Name = "Label271"
         Me.Label271.Size = New System.Drawing.Size(10, 13)
         Me.Label271.TabIndex = 18
@@ -11463,40 +11616,42 @@ Partial Class Isometrico
         '
         'Panel47
         '
-        Me.Panel47.Location = New System.Drawing.Point(584, 809)
+        Me.Panel47.Location = New System.Drawing.Point(1392, 754)
         Me.Panel47.Name = "Panel47"
         Me.Panel47.Size = New System.Drawing.Size(60, 25)
         Me.Panel47.TabIndex = 46
         '
         'TextBox65
         '
-        Me.TextBox65.Location = New System.Drawing.Point(550, 648)
+        Me.TextBox65.Location = New System.Drawing.Point(550, 626)
         Me.TextBox65.Name = "TextBox65"
         Me.TextBox65.Size = New System.Drawing.Size(110, 20)
         Me.TextBox65.TabIndex = 19
+        Me.TextBox65.Enabled = False
         '
         'Panel49
         '
-        Me.Panel49.Location = New System.Drawing.Point(736, 809)
+        Me.Panel49.Location = New System.Drawing.Point(84, 787)
         Me.Panel49.Name = "Panel49"
         Me.Panel49.Size = New System.Drawing.Size(60, 25)
         Me.Panel49.TabIndex = 48
         '
         'Button103
         '
-        Me.Button103.Location = New System.Drawing.Point(470, 776)
+        Me.Button103.Location = New System.Drawing.Point(222, 754)
         Me.Button103.Name = "Button103"
-        Me.Button103.Size = New System.Drawing.Size(90, 25)
+        Me.Button103.Size = New System.Drawing.Size(60, 25)
         Me.Button103.TabIndex = 31
-        Me.Button103.Text = "Sin uso"
+        Me.Button103.Text = ""
         Me.Button103.UseVisualStyleBackColor = True
+        Me.Button103.Enabled = False
         '
         'SplitContainer6
         '
         Me.SplitContainer6.Panel1.Controls.Add(Me.TextBox66)
         Me.SplitContainer6.Panel2.Controls.Add(Me.Button104)
         Me.SplitContainer6.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer6.Location = New System.Drawing.Point(557, 342)
+        Me.SplitContainer6.Location = New System.Drawing.Point(557, 320)
         Me.SplitContainer6.Name = "SplitContainer6"
         Me.SplitContainer6.Size = New System.Drawing.Size(260, 30)
         Me.SplitContainer6.SplitterDistance = 128
@@ -11506,10 +11661,11 @@ Partial Class Isometrico
         '
         Me.Button104.Location = New System.Drawing.Point(3, 3)
         Me.Button104.Name = "Button104"
-        Me.Button104.Size = New System.Drawing.Size(90, 25)
+        Me.Button104.Size = New System.Drawing.Size(60, 25)
         Me.Button104.TabIndex = 0
-        Me.Button104.Text = "Sin uso"
+        Me.Button104.Text = ""
         Me.Button104.UseVisualStyleBackColor = True
+        Me.Button104.Enabled = False
         '
         'TextBox66
         '
@@ -11521,15 +11677,16 @@ Partial Class Isometrico
         'DataGridView23
         '
         Me.DataGridView23.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView23.Location = New System.Drawing.Point(8, 648)
+        Me.DataGridView23.Location = New System.Drawing.Point(8, 626)
         Me.DataGridView23.Name = "DataGridView23"
         Me.DataGridView23.Size = New System.Drawing.Size(500, 120)
         Me.DataGridView23.TabIndex = 17
+        Me.DataGridView23.Enabled = False
         '
         'SplitContainer1
         '
         Me.SplitContainer1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer1.Location = New System.Drawing.Point(1192, 809)
+        Me.SplitContainer1.Location = New System.Drawing.Point(540, 787)
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer1.SplitterDistance = 58
@@ -11556,24 +11713,25 @@ Partial Class Isometrico
         '
         'Panel56
         '
-        Me.Panel56.Location = New System.Drawing.Point(1116, 809)
+        Me.Panel56.Location = New System.Drawing.Point(464, 787)
         Me.Panel56.Name = "Panel56"
         Me.Panel56.Size = New System.Drawing.Size(60, 25)
         Me.Panel56.TabIndex = 53
         '
         'Button115
         '
-        Me.Button115.Location = New System.Drawing.Point(8, 809)
+        Me.Button115.Location = New System.Drawing.Point(936, 754)
         Me.Button115.Name = "Button115"
-        Me.Button115.Size = New System.Drawing.Size(90, 25)
+        Me.Button115.Size = New System.Drawing.Size(60, 25)
         Me.Button115.TabIndex = 40
-        Me.Button115.Text = "Sin uso"
+        Me.Button115.Text = ""
         Me.Button115.UseVisualStyleBackColor = True
+        Me.Button115.Enabled = False
         '
         'SplitContainer9
         '
         Me.SplitContainer9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer9.Location = New System.Drawing.Point(552, 847)
+        Me.SplitContainer9.Location = New System.Drawing.Point(1356, 787)
         Me.SplitContainer9.Name = "SplitContainer9"
         Me.SplitContainer9.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer9.SplitterDistance = 58
@@ -11581,24 +11739,26 @@ Partial Class Isometrico
         '
         'Button109
         '
-        Me.Button109.Location = New System.Drawing.Point(788, 776)
+        Me.Button109.Location = New System.Drawing.Point(480, 754)
         Me.Button109.Name = "Button109"
-        Me.Button109.Size = New System.Drawing.Size(90, 25)
+        Me.Button109.Size = New System.Drawing.Size(60, 25)
         Me.Button109.TabIndex = 34
-        Me.Button109.Text = "Sin uso"
+        Me.Button109.Text = ""
         Me.Button109.UseVisualStyleBackColor = True
+        Me.Button109.Enabled = False
         '
         'TextBox69
         '
-        Me.TextBox69.Location = New System.Drawing.Point(802, 648)
+        Me.TextBox69.Location = New System.Drawing.Point(802, 626)
         Me.TextBox69.Name = "TextBox69"
         Me.TextBox69.Size = New System.Drawing.Size(110, 20)
         Me.TextBox69.TabIndex = 21
+        Me.TextBox69.Enabled = False
         '
         'SplitContainer8
         '
         Me.SplitContainer8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer8.Location = New System.Drawing.Point(416, 847)
+        Me.SplitContainer8.Location = New System.Drawing.Point(1220, 787)
         Me.SplitContainer8.Name = "SplitContainer8"
         Me.SplitContainer8.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer8.SplitterDistance = 58
@@ -11606,30 +11766,32 @@ Partial Class Isometrico
         '
         'Button107
         '
-        Me.Button107.Location = New System.Drawing.Point(682, 776)
+        Me.Button107.Location = New System.Drawing.Point(404, 754)
         Me.Button107.Name = "Button107"
-        Me.Button107.Size = New System.Drawing.Size(90, 25)
+        Me.Button107.Size = New System.Drawing.Size(60, 25)
         Me.Button107.TabIndex = 33
-        Me.Button107.Text = "Sin uso"
+        Me.Button107.Text = ""
         Me.Button107.UseVisualStyleBackColor = True
+        Me.Button107.Enabled = False
         '
         'TextBox68
         '
-        Me.TextBox68.Location = New System.Drawing.Point(676, 648)
+        Me.TextBox68.Location = New System.Drawing.Point(676, 626)
         Me.TextBox68.Name = "TextBox68"
         Me.TextBox68.Size = New System.Drawing.Size(110, 20)
         Me.TextBox68.TabIndex = 20
+        Me.TextBox68.Enabled = False
         '
         'Panel51
         '
-        Me.Panel51.Location = New System.Drawing.Point(812, 809)
+        Me.Panel51.Location = New System.Drawing.Point(160, 787)
         Me.Panel51.Name = "Panel51"
         Me.Panel51.Size = New System.Drawing.Size(60, 25)
         Me.Panel51.TabIndex = 49
         '
         'Button106
         '
-        Me.Button106.Location = New System.Drawing.Point(576, 776)
+        Me.Button106.Location = New System.Drawing.Point(298, 754)
         Me.Button106.Name = "Button106"
         Me.Button106.Size = New System.Drawing.Size(90, 25)
         Me.Button106.TabIndex = 32
@@ -11654,7 +11816,7 @@ Partial Class Isometrico
         '
         'Panel45
         '
-        Me.Panel45.Location = New System.Drawing.Point(508, 809)
+        Me.Panel45.Location = New System.Drawing.Point(1316, 754)
         Me.Panel45.Name = "Panel45"
         Me.Panel45.Size = New System.Drawing.Size(60, 25)
         Me.Panel45.TabIndex = 45
@@ -11670,7 +11832,7 @@ Partial Class Isometrico
         '
         'Panel44
         '
-        Me.Panel44.Location = New System.Drawing.Point(432, 809)
+        Me.Panel44.Location = New System.Drawing.Point(1240, 754)
         Me.Panel44.Name = "Panel44"
         Me.Panel44.Size = New System.Drawing.Size(60, 25)
         Me.Panel44.TabIndex = 44
@@ -11692,43 +11854,46 @@ Partial Class Isometrico
         Me.Panel43.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel43.Location = New System.Drawing.Point(182, 8)
         Me.Panel43.Name = "Panel43"
-        Me.Panel43.Size = New System.Drawing.Size(200, 58)
+        Me.Panel43.Size = New System.Drawing.Size(200, 33)
         Me.Panel43.TabIndex = 1
         '
         'RadioButton72
         '
-        Me.RadioButton72.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton72.Location = New System.Drawing.Point(100, 8)
         Me.RadioButton72.Name = "RadioButton72"
-        Me.RadioButton72.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton72.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton72.TabIndex = 2
-        Me.RadioButton72.Text = "Opción"
+        Me.RadioButton72.Text = ""
         Me.RadioButton72.UseVisualStyleBackColor = True
         Me.RadioButton72.AutoSize = True
+        Me.RadioButton72.Enabled = False
         '
         'RadioButton71
         '
-        Me.RadioButton71.Location = New System.Drawing.Point(97, 8)
+        Me.RadioButton71.Location = New System.Drawing.Point(54, 8)
         Me.RadioButton71.Name = "RadioButton71"
-        Me.RadioButton71.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton71.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton71.TabIndex = 1
-        Me.RadioButton71.Text = "Opción"
+        Me.RadioButton71.Text = ""
         Me.RadioButton71.UseVisualStyleBackColor = True
         Me.RadioButton71.AutoSize = True
+        Me.RadioButton71.Enabled = False
         '
         'RadioButton70
         '
         Me.RadioButton70.Location = New System.Drawing.Point(8, 8)
         Me.RadioButton70.Name = "RadioButton70"
-        Me.RadioButton70.Size = New System.Drawing.Size(73, 17)
+        Me.RadioButton70.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton70.TabIndex = 0
-        Me.RadioButton70.Text = "Opción"
+        Me.RadioButton70.Text = ""
         Me.RadioButton70.UseVisualStyleBackColor = True
         Me.RadioButton70.AutoSize = True
+        Me.RadioButton70.Enabled = False
         '
         'DataGridView22
         '
         Me.DataGridView22.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView22.Location = New System.Drawing.Point(8, 74)
+        Me.DataGridView22.Location = New System.Drawing.Point(8, 52)
         Me.DataGridView22.Name = "DataGridView22"
         Me.DataGridView22.Size = New System.Drawing.Size(1490, 260)
         Me.DataGridView22.TabIndex = 5
