@@ -7806,7 +7806,7 @@ Partial Class Isometrico
         'Label183
         '
         Me.Label183.AutoSize = True
-        Me.Label183.Location = New System.Drawing.Point(1237, 208)
+        Me.Label183.Location = New System.Drawing.Point(1223, 208)
         Me.Label183.Name = "Label183"
         Me.Label183.Size = New System.Drawing.Size(66, 13)
         Me.Label183.TabIndex = 38
@@ -7815,7 +7815,7 @@ Partial Class Isometrico
         'Label182
         '
         Me.Label182.AutoSize = True
-        Me.Label182.Location = New System.Drawing.Point(994, 208)
+        Me.Label182.Location = New System.Drawing.Point(980, 208)
         Me.Label182.Name = "Label182"
         Me.Label182.Size = New System.Drawing.Size(51, 13)
         Me.Label182.TabIndex = 36
@@ -7826,15 +7826,15 @@ Partial Class Isometrico
         Me.Label177.AutoSize = True
         Me.Label177.Location = New System.Drawing.Point(384, 208)
         Me.Label177.Name = "Label177"
-        Me.Label177.Size = New System.Drawing.Size(124, 13)
+        Me.Label177.Size = New System.Drawing.Size(110, 13)
         Me.Label177.TabIndex = 32
-        Me.Label177.Text = "Material cliente"
+        Me.Label177.Text = "Código cliente"
         '
         'Panel13
         '
         Me.Panel13.AutoScroll = True
         Me.Panel13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel13.Location = New System.Drawing.Point(8, 505)
+        Me.Panel13.Location = New System.Drawing.Point(8, 472)
         Me.Panel13.Name = "Panel13"
         Me.Panel13.Size = New System.Drawing.Size(1490, 300)
         Me.Panel13.TabIndex = 59
@@ -7910,7 +7910,7 @@ Partial Class Isometrico
         '
         'Button44
         '
-        Me.Button44.Location = New System.Drawing.Point(380, 287)
+        Me.Button44.Location = New System.Drawing.Point(358, 287)
         Me.Button44.Name = "Button44"
         Me.Button44.Size = New System.Drawing.Size(124, 25)
         Me.Button44.TabIndex = 57
@@ -7920,7 +7920,7 @@ Partial Class Isometrico
         'ComboBox52
         '
         Me.ComboBox52.FormattingEnabled = True
-        Me.ComboBox52.Location = New System.Drawing.Point(808, 205)
+        Me.ComboBox52.Location = New System.Drawing.Point(794, 205)
         Me.ComboBox52.Name = "ComboBox52"
         Me.ComboBox52.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox52.TabIndex = 35
@@ -7930,14 +7930,14 @@ Partial Class Isometrico
         Me.Label187.AutoSize = True
         Me.Label187.Location = New System.Drawing.Point(1031, 261)
         Me.Label187.Name = "Label187"
-        Me.Label187.Size = New System.Drawing.Size(88, 13)
+        Me.Label187.Size = New System.Drawing.Size(124, 13)
         Me.Label187.TabIndex = 48
-        Me.Label187.Text = "Descripción"
+        Me.Label187.Text = "Material interno"
         '
         'Label181
         '
         Me.Label181.AutoSize = True
-        Me.Label181.Location = New System.Drawing.Point(700, 208)
+        Me.Label181.Location = New System.Drawing.Point(686, 208)
         Me.Label181.Name = "Label181"
         Me.Label181.Size = New System.Drawing.Size(102, 13)
         Me.Label181.TabIndex = 34
@@ -7948,14 +7948,14 @@ Partial Class Isometrico
         Me.Label188.AutoSize = True
         Me.Label188.Location = New System.Drawing.Point(8, 290)
         Me.Label188.Name = "Label188"
-        Me.Label188.Size = New System.Drawing.Size(110, 13)
+        Me.Label188.Size = New System.Drawing.Size(88, 13)
         Me.Label188.TabIndex = 50
-        Me.Label188.Text = "Código cliente"
+        Me.Label188.Text = "Descripción"
         '
         'ComboBox46
         '
         Me.ComboBox46.FormattingEnabled = True
-        Me.ComboBox46.Location = New System.Drawing.Point(514, 205)
+        Me.ComboBox46.Location = New System.Drawing.Point(500, 205)
         Me.ComboBox46.Name = "ComboBox46"
         Me.ComboBox46.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox46.TabIndex = 33
@@ -7963,7 +7963,7 @@ Partial Class Isometrico
         'ComboBox53
         '
         Me.ComboBox53.FormattingEnabled = True
-        Me.ComboBox53.Location = New System.Drawing.Point(1051, 205)
+        Me.ComboBox53.Location = New System.Drawing.Point(1037, 205)
         Me.ComboBox53.Name = "ComboBox53"
         Me.ComboBox53.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox53.TabIndex = 37
@@ -7971,7 +7971,7 @@ Partial Class Isometrico
         'ComboBox60
         '
         Me.ComboBox60.FormattingEnabled = True
-        Me.ComboBox60.Location = New System.Drawing.Point(1309, 205)
+        Me.ComboBox60.Location = New System.Drawing.Point(1295, 205)
         Me.ComboBox60.Name = "ComboBox60"
         Me.ComboBox60.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox60.TabIndex = 39
@@ -7988,7 +7988,7 @@ Partial Class Isometrico
         'Label190
         '
         Me.Label190.AutoSize = True
-        Me.Label190.Location = New System.Drawing.Point(250, 287)
+        Me.Label190.Location = New System.Drawing.Point(228, 287)
         Me.Label190.Name = "Label190"
         Me.Label190.Size = New System.Drawing.Size(10, 13)
         Me.Label190.TabIndex = 52
@@ -8005,7 +8005,7 @@ Partial Class Isometrico
         'Label191
         '
         Me.Label191.AutoSize = True
-        Me.Label191.Location = New System.Drawing.Point(276, 287)
+        Me.Label191.Location = New System.Drawing.Point(254, 287)
         Me.Label191.Name = "Label191"
         Me.Label191.Size = New System.Drawing.Size(10, 13)
         Me.Label191.TabIndex = 53
@@ -8102,7 +8102,7 @@ Partial Class Isometrico
         '
         Me.DataGridView9.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView9.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView9.Location = New System.Drawing.Point(8, 813)
+        Me.DataGridView9.Location = New System.Drawing.Point(8, 780)
         Me.DataGridView9.Name = "DataGridView9"
         Me.DataGridView9.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView9.TabIndex = 60
@@ -8127,7 +8127,7 @@ Partial Class Isometrico
         'Label194
         '
         Me.Label194.AutoSize = True
-        Me.Label194.Location = New System.Drawing.Point(302, 287)
+        Me.Label194.Location = New System.Drawing.Point(280, 287)
         Me.Label194.Name = "Label194"
         Me.Label194.Size = New System.Drawing.Size(10, 13)
         Me.Label194.TabIndex = 54
@@ -8144,7 +8144,7 @@ Partial Class Isometrico
         'Label207
         '
         Me.Label207.AutoSize = True
-        Me.Label207.Location = New System.Drawing.Point(328, 287)
+        Me.Label207.Location = New System.Drawing.Point(306, 287)
         Me.Label207.Name = "Label207"
         Me.Label207.Size = New System.Drawing.Size(10, 13)
         Me.Label207.TabIndex = 55
@@ -8153,7 +8153,7 @@ Partial Class Isometrico
         'ComboBox51
         '
         Me.ComboBox51.FormattingEnabled = True
-        Me.ComboBox51.Location = New System.Drawing.Point(1125, 258)
+        Me.ComboBox51.Location = New System.Drawing.Point(1161, 258)
         Me.ComboBox51.Name = "ComboBox51"
         Me.ComboBox51.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox51.TabIndex = 49
@@ -8161,7 +8161,7 @@ Partial Class Isometrico
         'Label208
         '
         Me.Label208.AutoSize = True
-        Me.Label208.Location = New System.Drawing.Point(354, 287)
+        Me.Label208.Location = New System.Drawing.Point(332, 287)
         Me.Label208.Name = "Label208"
         Me.Label208.Size = New System.Drawing.Size(10, 13)
         Me.Label208.TabIndex = 56
@@ -8169,7 +8169,7 @@ Partial Class Isometrico
         '
         'TextBox50
         '
-        Me.TextBox50.Location = New System.Drawing.Point(124, 287)
+        Me.TextBox50.Location = New System.Drawing.Point(102, 287)
         Me.TextBox50.Name = "TextBox50"
         Me.TextBox50.Size = New System.Drawing.Size(110, 20)
         Me.TextBox50.TabIndex = 51
@@ -8220,7 +8220,7 @@ Partial Class Isometrico
         'DataGridView11
         '
         Me.DataGridView11.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView11.Location = New System.Drawing.Point(8, 1041)
+        Me.DataGridView11.Location = New System.Drawing.Point(8, 1008)
         Me.DataGridView11.Name = "DataGridView11"
         Me.DataGridView11.Size = New System.Drawing.Size(760, 220)
         Me.DataGridView11.TabIndex = 61
@@ -8229,7 +8229,7 @@ Partial Class Isometrico
         '
         Me.DataGridView10.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.c1, Me.C2, Me.C2_1, Me.C3, Me.C4, Me.C5, Me.C6, Me.C7, Me.C8, Me.C9})
         Me.DataGridView10.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView10.Location = New System.Drawing.Point(8, 1725)
+        Me.DataGridView10.Location = New System.Drawing.Point(8, 1692)
         Me.DataGridView10.Name = "DataGridView10"
         Me.DataGridView10.Size = New System.Drawing.Size(760, 160)
         Me.DataGridView10.TabIndex = 64
@@ -8294,7 +8294,7 @@ Partial Class Isometrico
         Me.GroupBox40.Controls.Add(Me.Panel16)
         Me.GroupBox40.Controls.Add(Me.Panel17)
         Me.GroupBox40.Controls.Add(Me.Button48)
-        Me.GroupBox40.Location = New System.Drawing.Point(8, 320)
+        Me.GroupBox40.Location = New System.Drawing.Point(498, 287)
         Me.GroupBox40.Name = "GroupBox40"
         Me.GroupBox40.Size = New System.Drawing.Size(1000, 177)
         Me.GroupBox40.TabIndex = 58
@@ -8491,7 +8491,7 @@ Partial Class Isometrico
         'DataGridView12
         '
         Me.DataGridView12.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView12.Location = New System.Drawing.Point(8, 1269)
+        Me.DataGridView12.Location = New System.Drawing.Point(8, 1236)
         Me.DataGridView12.Name = "DataGridView12"
         Me.DataGridView12.Size = New System.Drawing.Size(760, 220)
         Me.DataGridView12.TabIndex = 62
@@ -8579,7 +8579,7 @@ Partial Class Isometrico
         '
         Me.DataGridView13.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.id_despiece, Me.id_elementos_lista, Me.cod_despiece, Me.material, Me.cant_listado, Me.ud_despiece, Me.dimensiones, Me.colada, Me.fecha_limite, Me.ud_asignadas, Me.ud_pte_asignar, Me.solicitado, Me.prevision_entrega, Me.reclamado, Me.recepcionado, Me.id_material, Me.estandar})
         Me.DataGridView13.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView13.Location = New System.Drawing.Point(8, 1497)
+        Me.DataGridView13.Location = New System.Drawing.Point(8, 1464)
         Me.DataGridView13.Name = "DataGridView13"
         Me.DataGridView13.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView13.TabIndex = 63
