@@ -6259,9 +6259,9 @@ Partial Class Isometrico
         '
         Me.Button7.Location = New System.Drawing.Point(480, 114)
         Me.Button7.Name = "Button7"
-        Me.Button7.Size = New System.Drawing.Size(90, 25)
+        Me.Button7.Size = New System.Drawing.Size(60, 25)
         Me.Button7.TabIndex = 15
-        Me.Button7.Text = "Sin uso"
+        Me.Button7.Text = ""
         Me.Button7.UseVisualStyleBackColor = True
         '
         'TabPage11
@@ -6341,15 +6341,15 @@ Partial Class Isometrico
         '
         Me.RadioButton7.Location = New System.Drawing.Point(8, 20)
         Me.RadioButton7.Name = "RadioButton7"
-        Me.RadioButton7.Size = New System.Drawing.Size(44, 17)
+        Me.RadioButton7.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton7.TabIndex = 0
-        Me.RadioButton7.Text = "FW"
+        Me.RadioButton7.Text = ""
         Me.RadioButton7.UseVisualStyleBackColor = True
         Me.RadioButton7.AutoSize = True
         '
         'RadioButton8
         '
-        Me.RadioButton8.Location = New System.Drawing.Point(68, 20)
+        Me.RadioButton8.Location = New System.Drawing.Point(54, 20)
         Me.RadioButton8.Name = "RadioButton8"
         Me.RadioButton8.Size = New System.Drawing.Size(44, 17)
         Me.RadioButton8.TabIndex = 1
@@ -6359,7 +6359,7 @@ Partial Class Isometrico
         '
         'RadioButton9
         '
-        Me.RadioButton9.Location = New System.Drawing.Point(128, 20)
+        Me.RadioButton9.Location = New System.Drawing.Point(114, 20)
         Me.RadioButton9.Name = "RadioButton9"
         Me.RadioButton9.Size = New System.Drawing.Size(44, 17)
         Me.RadioButton9.TabIndex = 2
@@ -6595,14 +6595,14 @@ Partial Class Isometrico
         '
         'Panel6
         '
-        Me.Panel6.Location = New System.Drawing.Point(586, 114)
+        Me.Panel6.Location = New System.Drawing.Point(556, 114)
         Me.Panel6.Name = "Panel6"
         Me.Panel6.Size = New System.Drawing.Size(60, 25)
         Me.Panel6.TabIndex = 16
         '
         'Panel7
         '
-        Me.Panel7.Location = New System.Drawing.Point(662, 114)
+        Me.Panel7.Location = New System.Drawing.Point(632, 114)
         Me.Panel7.Name = "Panel7"
         Me.Panel7.Size = New System.Drawing.Size(60, 25)
         Me.Panel7.TabIndex = 17
@@ -7727,9 +7727,9 @@ Partial Class Isometrico
         '
         Me.Button41.Location = New System.Drawing.Point(1213, 41)
         Me.Button41.Name = "Button41"
-        Me.Button41.Size = New System.Drawing.Size(90, 25)
+        Me.Button41.Size = New System.Drawing.Size(60, 25)
         Me.Button41.TabIndex = 19
-        Me.Button41.Text = "Sin uso"
+        Me.Button41.Text = ""
         Me.Button41.UseVisualStyleBackColor = True
         '
         'Button42
@@ -7834,7 +7834,7 @@ Partial Class Isometrico
         '
         Me.Panel13.AutoScroll = True
         Me.Panel13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel13.Location = New System.Drawing.Point(8, 472)
+        Me.Panel13.Location = New System.Drawing.Point(8, 447)
         Me.Panel13.Name = "Panel13"
         Me.Panel13.Size = New System.Drawing.Size(1490, 300)
         Me.Panel13.TabIndex = 59
@@ -8102,7 +8102,7 @@ Partial Class Isometrico
         '
         Me.DataGridView9.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView9.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView9.Location = New System.Drawing.Point(8, 780)
+        Me.DataGridView9.Location = New System.Drawing.Point(8, 755)
         Me.DataGridView9.Name = "DataGridView9"
         Me.DataGridView9.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView9.TabIndex = 60
@@ -8194,7 +8194,7 @@ Partial Class Isometrico
         '
         'Button46
         '
-        Me.Button46.Location = New System.Drawing.Point(1306, 74)
+        Me.Button46.Location = New System.Drawing.Point(1246, 74)
         Me.Button46.Name = "Button46"
         Me.Button46.Size = New System.Drawing.Size(153, 25)
         Me.Button46.TabIndex = 26
@@ -8220,7 +8220,7 @@ Partial Class Isometrico
         'DataGridView11
         '
         Me.DataGridView11.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView11.Location = New System.Drawing.Point(8, 1008)
+        Me.DataGridView11.Location = New System.Drawing.Point(8, 983)
         Me.DataGridView11.Name = "DataGridView11"
         Me.DataGridView11.Size = New System.Drawing.Size(760, 220)
         Me.DataGridView11.TabIndex = 61
@@ -8229,7 +8229,7 @@ Partial Class Isometrico
         '
         Me.DataGridView10.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.c1, Me.C2, Me.C2_1, Me.C3, Me.C4, Me.C5, Me.C6, Me.C7, Me.C8, Me.C9})
         Me.DataGridView10.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView10.Location = New System.Drawing.Point(8, 1692)
+        Me.DataGridView10.Location = New System.Drawing.Point(8, 1667)
         Me.DataGridView10.Name = "DataGridView10"
         Me.DataGridView10.Size = New System.Drawing.Size(760, 160)
         Me.DataGridView10.TabIndex = 64
@@ -8296,7 +8296,7 @@ Partial Class Isometrico
         Me.GroupBox40.Controls.Add(Me.Button48)
         Me.GroupBox40.Location = New System.Drawing.Point(498, 287)
         Me.GroupBox40.Name = "GroupBox40"
-        Me.GroupBox40.Size = New System.Drawing.Size(1000, 177)
+        Me.GroupBox40.Size = New System.Drawing.Size(1000, 152)
         Me.GroupBox40.TabIndex = 58
         Me.GroupBox40.Text = "Imprimir"
         '
@@ -8314,17 +8314,17 @@ Partial Class Isometrico
         '
         'RadioButton41
         '
-        Me.RadioButton41.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton41.Location = New System.Drawing.Point(127, 8)
         Me.RadioButton41.Name = "RadioButton41"
-        Me.RadioButton41.Size = New System.Drawing.Size(176, 17)
+        Me.RadioButton41.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton41.TabIndex = 1
-        Me.RadioButton41.Text = "Previsión de Entrega"
+        Me.RadioButton41.Text = ""
         Me.RadioButton41.UseVisualStyleBackColor = True
         Me.RadioButton41.AutoSize = True
         '
         'Button48
         '
-        Me.Button48.Location = New System.Drawing.Point(560, 111)
+        Me.Button48.Location = New System.Drawing.Point(560, 86)
         Me.Button48.Name = "Button48"
         Me.Button48.Size = New System.Drawing.Size(90, 25)
         Me.Button48.TabIndex = 6
@@ -8333,7 +8333,7 @@ Partial Class Isometrico
         '
         'RadioButton40
         '
-        Me.RadioButton40.Location = New System.Drawing.Point(8, 58)
+        Me.RadioButton40.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton40.Name = "RadioButton40"
         Me.RadioButton40.Size = New System.Drawing.Size(117, 17)
         Me.RadioButton40.TabIndex = 2
@@ -8426,7 +8426,7 @@ Partial Class Isometrico
         Me.Panel15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel15.Location = New System.Drawing.Point(675, 20)
         Me.Panel15.Name = "Panel15"
-        Me.Panel15.Size = New System.Drawing.Size(260, 83)
+        Me.Panel15.Size = New System.Drawing.Size(260, 58)
         Me.Panel15.TabIndex = 3
         '
         'RadioButton44
@@ -8442,7 +8442,7 @@ Partial Class Isometrico
         'Label203
         '
         Me.Label203.AutoSize = True
-        Me.Label203.Location = New System.Drawing.Point(1319, 41)
+        Me.Label203.Location = New System.Drawing.Point(1289, 41)
         Me.Label203.Name = "Label203"
         Me.Label203.Size = New System.Drawing.Size(10, 13)
         Me.Label203.TabIndex = 20
@@ -8491,7 +8491,7 @@ Partial Class Isometrico
         'DataGridView12
         '
         Me.DataGridView12.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView12.Location = New System.Drawing.Point(8, 1236)
+        Me.DataGridView12.Location = New System.Drawing.Point(8, 1211)
         Me.DataGridView12.Name = "DataGridView12"
         Me.DataGridView12.Size = New System.Drawing.Size(760, 220)
         Me.DataGridView12.TabIndex = 62
@@ -8509,18 +8509,18 @@ Partial Class Isometrico
         '
         Me.Button61.Location = New System.Drawing.Point(1094, 74)
         Me.Button61.Name = "Button61"
-        Me.Button61.Size = New System.Drawing.Size(90, 25)
+        Me.Button61.Size = New System.Drawing.Size(60, 25)
         Me.Button61.TabIndex = 24
-        Me.Button61.Text = "Sin uso"
+        Me.Button61.Text = ""
         Me.Button61.UseVisualStyleBackColor = True
         '
         'Button62
         '
-        Me.Button62.Location = New System.Drawing.Point(1200, 74)
+        Me.Button62.Location = New System.Drawing.Point(1170, 74)
         Me.Button62.Name = "Button62"
-        Me.Button62.Size = New System.Drawing.Size(90, 25)
+        Me.Button62.Size = New System.Drawing.Size(60, 25)
         Me.Button62.TabIndex = 25
-        Me.Button62.Text = "Sin uso"
+        Me.Button62.Text = ""
         Me.Button62.UseVisualStyleBackColor = True
         '
         'RadioButton47
@@ -8550,7 +8550,7 @@ Partial Class Isometrico
         Me.Panel16.Controls.Add(Me.RadioButton49)
         Me.Panel16.Controls.Add(Me.RadioButton50)
         Me.Panel16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel16.Location = New System.Drawing.Point(8, 111)
+        Me.Panel16.Location = New System.Drawing.Point(8, 86)
         Me.Panel16.Name = "Panel16"
         Me.Panel16.Size = New System.Drawing.Size(260, 33)
         Me.Panel16.TabIndex = 4
@@ -8579,7 +8579,7 @@ Partial Class Isometrico
         '
         Me.DataGridView13.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.id_despiece, Me.id_elementos_lista, Me.cod_despiece, Me.material, Me.cant_listado, Me.ud_despiece, Me.dimensiones, Me.colada, Me.fecha_limite, Me.ud_asignadas, Me.ud_pte_asignar, Me.solicitado, Me.prevision_entrega, Me.reclamado, Me.recepcionado, Me.id_material, Me.estandar})
         Me.DataGridView13.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView13.Location = New System.Drawing.Point(8, 1464)
+        Me.DataGridView13.Location = New System.Drawing.Point(8, 1439)
         Me.DataGridView13.Name = "DataGridView13"
         Me.DataGridView13.Size = New System.Drawing.Size(1490, 220)
         Me.DataGridView13.TabIndex = 63
@@ -8590,7 +8590,7 @@ Partial Class Isometrico
         Me.Panel17.Controls.Add(Me.RadioButton52)
         Me.Panel17.Controls.Add(Me.RadioButton53)
         Me.Panel17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel17.Location = New System.Drawing.Point(284, 111)
+        Me.Panel17.Location = New System.Drawing.Point(284, 86)
         Me.Panel17.Name = "Panel17"
         Me.Panel17.Size = New System.Drawing.Size(260, 58)
         Me.Panel17.TabIndex = 5
@@ -8685,7 +8685,7 @@ Partial Class Isometrico
         Me.GroupBox43.Controls.Add(Me.Button64)
         Me.GroupBox43.Location = New System.Drawing.Point(524, 1127)
         Me.GroupBox43.Name = "GroupBox43"
-        Me.GroupBox43.Size = New System.Drawing.Size(760, 86)
+        Me.GroupBox43.Size = New System.Drawing.Size(760, 53)
         Me.GroupBox43.TabIndex = 11
         Me.GroupBox43.Text = ""
         '
@@ -8744,11 +8744,11 @@ Partial Class Isometrico
         '
         'Button64
         '
-        Me.Button64.Location = New System.Drawing.Point(8, 53)
+        Me.Button64.Location = New System.Drawing.Point(680, 20)
         Me.Button64.Name = "Button64"
-        Me.Button64.Size = New System.Drawing.Size(90, 25)
+        Me.Button64.Size = New System.Drawing.Size(60, 25)
         Me.Button64.TabIndex = 7
-        Me.Button64.Text = "Sin uso"
+        Me.Button64.Text = ""
         Me.Button64.UseVisualStyleBackColor = True
         '
         'Label200
@@ -9802,12 +9802,12 @@ Partial Class Isometrico
         Me.Panel29.Controls.Add(Me.RadioButton67)
         Me.Panel29.Location = New System.Drawing.Point(409, 651)
         Me.Panel29.Name = "Panel29"
-        Me.Panel29.Size = New System.Drawing.Size(260, 83)
+        Me.Panel29.Size = New System.Drawing.Size(260, 58)
         Me.Panel29.TabIndex = 75
         '
         'RadioButton67
         '
-        Me.RadioButton67.Location = New System.Drawing.Point(8, 58)
+        Me.RadioButton67.Location = New System.Drawing.Point(112, 33)
         Me.RadioButton67.Name = "RadioButton67"
         Me.RadioButton67.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton67.TabIndex = 4
@@ -9817,7 +9817,7 @@ Partial Class Isometrico
         '
         'RadioButton66
         '
-        Me.RadioButton66.Location = New System.Drawing.Point(90, 33)
+        Me.RadioButton66.Location = New System.Drawing.Point(8, 33)
         Me.RadioButton66.Name = "RadioButton66"
         Me.RadioButton66.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton66.TabIndex = 3
@@ -9829,9 +9829,9 @@ Partial Class Isometrico
         '
         Me.RadioButton64.Location = New System.Drawing.Point(90, 8)
         Me.RadioButton64.Name = "RadioButton64"
-        Me.RadioButton64.Size = New System.Drawing.Size(103, 17)
+        Me.RadioButton64.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton64.TabIndex = 1
-        Me.RadioButton64.Text = "Isométrico"
+        Me.RadioButton64.Text = ""
         Me.RadioButton64.UseVisualStyleBackColor = True
         Me.RadioButton64.AutoSize = True
         '
@@ -9847,7 +9847,7 @@ Partial Class Isometrico
         '
         'RadioButton65
         '
-        Me.RadioButton65.Location = New System.Drawing.Point(8, 33)
+        Me.RadioButton65.Location = New System.Drawing.Point(136, 8)
         Me.RadioButton65.Name = "RadioButton65"
         Me.RadioButton65.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton65.TabIndex = 2
@@ -9857,7 +9857,7 @@ Partial Class Isometrico
         '
         'Panel31
         '
-        Me.Panel31.Location = New System.Drawing.Point(814, 1113)
+        Me.Panel31.Location = New System.Drawing.Point(814, 1088)
         Me.Panel31.Name = "Panel31"
         Me.Panel31.Size = New System.Drawing.Size(60, 25)
         Me.Panel31.TabIndex = 108
@@ -9873,7 +9873,7 @@ Partial Class Isometrico
         '
         'Button75
         '
-        Me.Button75.Location = New System.Drawing.Point(744, 1010)
+        Me.Button75.Location = New System.Drawing.Point(744, 985)
         Me.Button75.Name = "Button75"
         Me.Button75.Size = New System.Drawing.Size(60, 25)
         Me.Button75.TabIndex = 94
@@ -9883,14 +9883,14 @@ Partial Class Isometrico
         '
         'Panel30
         '
-        Me.Panel30.Location = New System.Drawing.Point(738, 1113)
+        Me.Panel30.Location = New System.Drawing.Point(738, 1088)
         Me.Panel30.Name = "Panel30"
         Me.Panel30.Size = New System.Drawing.Size(60, 25)
         Me.Panel30.TabIndex = 107
         '
         'Button79
         '
-        Me.Button79.Location = New System.Drawing.Point(820, 1010)
+        Me.Button79.Location = New System.Drawing.Point(820, 985)
         Me.Button79.Name = "Button79"
         Me.Button79.Size = New System.Drawing.Size(60, 25)
         Me.Button79.TabIndex = 95
@@ -10038,7 +10038,7 @@ Partial Class Isometrico
         '
         'Panel32
         '
-        Me.Panel32.Location = New System.Drawing.Point(890, 1113)
+        Me.Panel32.Location = New System.Drawing.Point(890, 1088)
         Me.Panel32.Name = "Panel32"
         Me.Panel32.Size = New System.Drawing.Size(60, 25)
         Me.Panel32.TabIndex = 109
@@ -10104,7 +10104,7 @@ Partial Class Isometrico
         '
         'Button74
         '
-        Me.Button74.Location = New System.Drawing.Point(668, 1010)
+        Me.Button74.Location = New System.Drawing.Point(668, 985)
         Me.Button74.Name = "Button74"
         Me.Button74.Size = New System.Drawing.Size(60, 25)
         Me.Button74.TabIndex = 93
@@ -10225,7 +10225,7 @@ Partial Class Isometrico
         '
         Me.Panel33.Controls.Add(Me.RadioButton68)
         Me.Panel33.Controls.Add(Me.RadioButton69)
-        Me.Panel33.Location = New System.Drawing.Point(966, 1113)
+        Me.Panel33.Location = New System.Drawing.Point(966, 1088)
         Me.Panel33.Name = "Panel33"
         Me.Panel33.Size = New System.Drawing.Size(260, 33)
         Me.Panel33.TabIndex = 110
@@ -10256,7 +10256,7 @@ Partial Class Isometrico
         '
         Me.DataGridView15.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView15.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView15.Location = New System.Drawing.Point(8, 742)
+        Me.DataGridView15.Location = New System.Drawing.Point(8, 717)
         Me.DataGridView15.Name = "DataGridView15"
         Me.DataGridView15.Size = New System.Drawing.Size(1490, 260)
         Me.DataGridView15.TabIndex = 82
@@ -10350,7 +10350,7 @@ Partial Class Isometrico
         '
         'Panel34
         '
-        Me.Panel34.Location = New System.Drawing.Point(1242, 1113)
+        Me.Panel34.Location = New System.Drawing.Point(1242, 1088)
         Me.Panel34.Name = "Panel34"
         Me.Panel34.Size = New System.Drawing.Size(60, 25)
         Me.Panel34.TabIndex = 111
@@ -10477,14 +10477,14 @@ Partial Class Isometrico
         '
         'Panel35
         '
-        Me.Panel35.Location = New System.Drawing.Point(1318, 1113)
+        Me.Panel35.Location = New System.Drawing.Point(1318, 1088)
         Me.Panel35.Name = "Panel35"
         Me.Panel35.Size = New System.Drawing.Size(60, 25)
         Me.Panel35.TabIndex = 112
         '
         'Orden_prioridad
         '
-        Me.Orden_prioridad.Location = New System.Drawing.Point(8, 1010)
+        Me.Orden_prioridad.Location = New System.Drawing.Point(8, 985)
         Me.Orden_prioridad.Name = "Orden_prioridad"
         Me.Orden_prioridad.Size = New System.Drawing.Size(250, 95)
         Me.Orden_prioridad.TabIndex = 83
@@ -10492,7 +10492,7 @@ Partial Class Isometrico
         'Label266
         '
         Me.Label266.AutoSize = True
-        Me.Label266.Location = New System.Drawing.Point(538, 1010)
+        Me.Label266.Location = New System.Drawing.Point(538, 985)
         Me.Label266.Name = "Label266"
         Me.Label266.Size = New System.Drawing.Size(10, 13)
         Me.Label266.TabIndex = 88
@@ -10501,7 +10501,7 @@ Partial Class Isometrico
         'Label267
         '
         Me.Label267.AutoSize = True
-        Me.Label267.Location = New System.Drawing.Point(564, 1010)
+        Me.Label267.Location = New System.Drawing.Point(564, 985)
         Me.Label267.Name = "Label267"
         Me.Label267.Size = New System.Drawing.Size(10, 13)
         Me.Label267.TabIndex = 89
@@ -10509,7 +10509,7 @@ Partial Class Isometrico
         '
         'Button85
         '
-        Me.Button85.Location = New System.Drawing.Point(896, 1010)
+        Me.Button85.Location = New System.Drawing.Point(896, 985)
         Me.Button85.Name = "Button85"
         Me.Button85.Size = New System.Drawing.Size(60, 25)
         Me.Button85.TabIndex = 96
@@ -10519,7 +10519,7 @@ Partial Class Isometrico
         '
         'Button86
         '
-        Me.Button86.Location = New System.Drawing.Point(972, 1010)
+        Me.Button86.Location = New System.Drawing.Point(972, 985)
         Me.Button86.Name = "Button86"
         Me.Button86.Size = New System.Drawing.Size(60, 25)
         Me.Button86.TabIndex = 97
@@ -10546,7 +10546,7 @@ Partial Class Isometrico
         'Label261
         '
         Me.Label261.AutoSize = True
-        Me.Label261.Location = New System.Drawing.Point(486, 1010)
+        Me.Label261.Location = New System.Drawing.Point(486, 985)
         Me.Label261.Name = "Label261"
         Me.Label261.Size = New System.Drawing.Size(10, 13)
         Me.Label261.TabIndex = 86
@@ -10554,7 +10554,7 @@ Partial Class Isometrico
         '
         'Button88
         '
-        Me.Button88.Location = New System.Drawing.Point(380, 1010)
+        Me.Button88.Location = New System.Drawing.Point(380, 985)
         Me.Button88.Name = "Button88"
         Me.Button88.Size = New System.Drawing.Size(90, 25)
         Me.Button88.TabIndex = 85
@@ -10563,7 +10563,7 @@ Partial Class Isometrico
         '
         'Button87
         '
-        Me.Button87.Location = New System.Drawing.Point(274, 1010)
+        Me.Button87.Location = New System.Drawing.Point(274, 985)
         Me.Button87.Name = "Button87"
         Me.Button87.Size = New System.Drawing.Size(90, 25)
         Me.Button87.TabIndex = 84
@@ -10572,7 +10572,7 @@ Partial Class Isometrico
         '
         'DateTimePicker21
         '
-        Me.DateTimePicker21.Location = New System.Drawing.Point(416, 1113)
+        Me.DateTimePicker21.Location = New System.Drawing.Point(416, 1088)
         Me.DateTimePicker21.Name = "DateTimePicker21"
         Me.DateTimePicker21.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker21.TabIndex = 105
@@ -10580,7 +10580,7 @@ Partial Class Isometrico
         '
         'NumericUpDown6
         '
-        Me.NumericUpDown6.Location = New System.Drawing.Point(652, 1113)
+        Me.NumericUpDown6.Location = New System.Drawing.Point(652, 1088)
         Me.NumericUpDown6.Name = "NumericUpDown6"
         Me.NumericUpDown6.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown6.TabIndex = 106
@@ -10588,7 +10588,7 @@ Partial Class Isometrico
         '
         'DateTimePicker20
         '
-        Me.DateTimePicker20.Location = New System.Drawing.Point(94, 1113)
+        Me.DateTimePicker20.Location = New System.Drawing.Point(94, 1088)
         Me.DateTimePicker20.Name = "DateTimePicker20"
         Me.DateTimePicker20.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker20.TabIndex = 103
@@ -10596,7 +10596,7 @@ Partial Class Isometrico
         '
         'NumericUpDown5
         '
-        Me.NumericUpDown5.Location = New System.Drawing.Point(330, 1113)
+        Me.NumericUpDown5.Location = New System.Drawing.Point(330, 1088)
         Me.NumericUpDown5.Name = "NumericUpDown5"
         Me.NumericUpDown5.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown5.TabIndex = 104
@@ -10604,7 +10604,7 @@ Partial Class Isometrico
         '
         'DateTimePicker19
         '
-        Me.DateTimePicker19.Location = New System.Drawing.Point(1276, 1010)
+        Me.DateTimePicker19.Location = New System.Drawing.Point(1276, 985)
         Me.DateTimePicker19.Name = "DateTimePicker19"
         Me.DateTimePicker19.Size = New System.Drawing.Size(220, 20)
         Me.DateTimePicker19.TabIndex = 101
@@ -10612,7 +10612,7 @@ Partial Class Isometrico
         '
         'NumericUpDown4
         '
-        Me.NumericUpDown4.Location = New System.Drawing.Point(8, 1113)
+        Me.NumericUpDown4.Location = New System.Drawing.Point(8, 1088)
         Me.NumericUpDown4.Name = "NumericUpDown4"
         Me.NumericUpDown4.Size = New System.Drawing.Size(70, 20)
         Me.NumericUpDown4.TabIndex = 102
@@ -10620,7 +10620,7 @@ Partial Class Isometrico
         '
         'Button89
         '
-        Me.Button89.Location = New System.Drawing.Point(1048, 1010)
+        Me.Button89.Location = New System.Drawing.Point(1048, 985)
         Me.Button89.Name = "Button89"
         Me.Button89.Size = New System.Drawing.Size(60, 25)
         Me.Button89.TabIndex = 98
@@ -10631,7 +10631,7 @@ Partial Class Isometrico
         'DataGridView16
         '
         Me.DataGridView16.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView16.Location = New System.Drawing.Point(436, 1154)
+        Me.DataGridView16.Location = New System.Drawing.Point(436, 1129)
         Me.DataGridView16.Name = "DataGridView16"
         Me.DataGridView16.Size = New System.Drawing.Size(700, 160)
         Me.DataGridView16.TabIndex = 117
@@ -10768,7 +10768,7 @@ Partial Class Isometrico
         '
         'Panel38
         '
-        Me.Panel38.Location = New System.Drawing.Point(1394, 1113)
+        Me.Panel38.Location = New System.Drawing.Point(1394, 1088)
         Me.Panel38.Name = "Panel38"
         Me.Panel38.Size = New System.Drawing.Size(60, 25)
         Me.Panel38.TabIndex = 113
@@ -10786,7 +10786,7 @@ Partial Class Isometrico
         'Label262
         '
         Me.Label262.AutoSize = True
-        Me.Label262.Location = New System.Drawing.Point(512, 1010)
+        Me.Label262.Location = New System.Drawing.Point(512, 985)
         Me.Label262.Name = "Label262"
         Me.Label262.Size = New System.Drawing.Size(10, 13)
         Me.Label262.TabIndex = 87
@@ -10794,7 +10794,7 @@ Partial Class Isometrico
         '
         'Button96
         '
-        Me.Button96.Location = New System.Drawing.Point(1200, 1010)
+        Me.Button96.Location = New System.Drawing.Point(1200, 985)
         Me.Button96.Name = "Button96"
         Me.Button96.Size = New System.Drawing.Size(60, 25)
         Me.Button96.TabIndex = 100
@@ -10804,7 +10804,7 @@ Partial Class Isometrico
         '
         'Button95
         '
-        Me.Button95.Location = New System.Drawing.Point(1124, 1010)
+        Me.Button95.Location = New System.Drawing.Point(1124, 985)
         Me.Button95.Name = "Button95"
         Me.Button95.Size = New System.Drawing.Size(60, 25)
         Me.Button95.TabIndex = 99
@@ -10814,7 +10814,7 @@ Partial Class Isometrico
         '
         'Panel41
         '
-        Me.Panel41.Location = New System.Drawing.Point(360, 1154)
+        Me.Panel41.Location = New System.Drawing.Point(360, 1129)
         Me.Panel41.Name = "Panel41"
         Me.Panel41.Size = New System.Drawing.Size(60, 25)
         Me.Panel41.TabIndex = 116
@@ -10824,7 +10824,7 @@ Partial Class Isometrico
         Me.Panel40.Controls.Add(Me.RadioButton73)
         Me.Panel40.Controls.Add(Me.RadioButton74)
         Me.Panel40.Controls.Add(Me.RadioButton75)
-        Me.Panel40.Location = New System.Drawing.Point(84, 1154)
+        Me.Panel40.Location = New System.Drawing.Point(84, 1129)
         Me.Panel40.Name = "Panel40"
         Me.Panel40.Size = New System.Drawing.Size(260, 33)
         Me.Panel40.TabIndex = 115
@@ -10864,7 +10864,7 @@ Partial Class Isometrico
         '
         'Panel39
         '
-        Me.Panel39.Location = New System.Drawing.Point(8, 1154)
+        Me.Panel39.Location = New System.Drawing.Point(8, 1129)
         Me.Panel39.Name = "Panel39"
         Me.Panel39.Size = New System.Drawing.Size(60, 25)
         Me.Panel39.TabIndex = 114
@@ -10959,7 +10959,7 @@ Partial Class Isometrico
         'Label264
         '
         Me.Label264.AutoSize = True
-        Me.Label264.Location = New System.Drawing.Point(616, 1010)
+        Me.Label264.Location = New System.Drawing.Point(616, 985)
         Me.Label264.Name = "Label264"
         Me.Label264.Size = New System.Drawing.Size(10, 13)
         Me.Label264.TabIndex = 91
@@ -10968,7 +10968,7 @@ Partial Class Isometrico
         'Label263
         '
         Me.Label263.AutoSize = True
-        Me.Label263.Location = New System.Drawing.Point(590, 1010)
+        Me.Label263.Location = New System.Drawing.Point(590, 985)
         Me.Label263.Name = "Label263"
         Me.Label263.Size = New System.Drawing.Size(10, 13)
         Me.Label263.TabIndex = 90
@@ -10977,7 +10977,7 @@ Partial Class Isometrico
         'Label268
         '
         Me.Label268.AutoSize = True
-        Me.Label268.Location = New System.Drawing.Point(642, 1010)
+        Me.Label268.Location = New System.Drawing.Point(642, 985)
         Me.Label268.Name = "Label268"
         Me.Label268.Size = New System.Drawing.Size(10, 13)
         Me.Label268.TabIndex = 92
@@ -11152,7 +11152,7 @@ Partial Class Isometrico
         'SplitContainer2
         '
         Me.SplitContainer2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer2.Location = New System.Drawing.Point(676, 787)
+        Me.SplitContainer2.Location = New System.Drawing.Point(600, 787)
         Me.SplitContainer2.Name = "SplitContainer2"
         Me.SplitContainer2.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer2.SplitterDistance = 58
@@ -11161,7 +11161,7 @@ Partial Class Isometrico
         'SplitContainer3
         '
         Me.SplitContainer3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer3.Location = New System.Drawing.Point(812, 787)
+        Me.SplitContainer3.Location = New System.Drawing.Point(736, 787)
         Me.SplitContainer3.Name = "SplitContainer3"
         Me.SplitContainer3.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer3.SplitterDistance = 58
@@ -11170,7 +11170,7 @@ Partial Class Isometrico
         'SplitContainer4
         '
         Me.SplitContainer4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer4.Location = New System.Drawing.Point(948, 787)
+        Me.SplitContainer4.Location = New System.Drawing.Point(872, 787)
         Me.SplitContainer4.Name = "SplitContainer4"
         Me.SplitContainer4.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer4.SplitterDistance = 58
@@ -11179,7 +11179,7 @@ Partial Class Isometrico
         'SplitContainer5
         '
         Me.SplitContainer5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer5.Location = New System.Drawing.Point(1084, 787)
+        Me.SplitContainer5.Location = New System.Drawing.Point(1008, 787)
         Me.SplitContainer5.Name = "SplitContainer5"
         Me.SplitContainer5.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer5.SplitterDistance = 58
@@ -11311,7 +11311,7 @@ Partial Class Isometrico
         '
         'Button120
         '
-        Me.Button120.Location = New System.Drawing.Point(1164, 754)
+        Me.Button120.Location = New System.Drawing.Point(1134, 754)
         Me.Button120.Name = "Button120"
         Me.Button120.Size = New System.Drawing.Size(60, 25)
         Me.Button120.TabIndex = 43
@@ -11357,7 +11357,7 @@ Partial Class Isometrico
         '
         'Button116
         '
-        Me.Button116.Location = New System.Drawing.Point(1012, 754)
+        Me.Button116.Location = New System.Drawing.Point(982, 754)
         Me.Button116.Name = "Button116"
         Me.Button116.Size = New System.Drawing.Size(60, 25)
         Me.Button116.TabIndex = 41
@@ -11367,7 +11367,7 @@ Partial Class Isometrico
         '
         'Button118
         '
-        Me.Button118.Location = New System.Drawing.Point(1088, 754)
+        Me.Button118.Location = New System.Drawing.Point(1058, 754)
         Me.Button118.Name = "Button118"
         Me.Button118.Size = New System.Drawing.Size(60, 25)
         Me.Button118.TabIndex = 42
@@ -11377,14 +11377,14 @@ Partial Class Isometrico
         '
         'Panel55
         '
-        Me.Panel55.Location = New System.Drawing.Point(388, 787)
+        Me.Panel55.Location = New System.Drawing.Point(312, 787)
         Me.Panel55.Name = "Panel55"
         Me.Panel55.Size = New System.Drawing.Size(60, 25)
         Me.Panel55.TabIndex = 52
         '
         'Button114
         '
-        Me.Button114.Location = New System.Drawing.Point(860, 754)
+        Me.Button114.Location = New System.Drawing.Point(830, 754)
         Me.Button114.Name = "Button114"
         Me.Button114.Size = New System.Drawing.Size(60, 25)
         Me.Button114.TabIndex = 39
@@ -11394,7 +11394,7 @@ Partial Class Isometrico
         '
         'Panel54
         '
-        Me.Panel54.Location = New System.Drawing.Point(312, 787)
+        Me.Panel54.Location = New System.Drawing.Point(236, 787)
         Me.Panel54.Name = "Panel54"
         Me.Panel54.Size = New System.Drawing.Size(60, 25)
         Me.Panel54.TabIndex = 51
@@ -11419,7 +11419,7 @@ Partial Class Isometrico
         '
         'Button112
         '
-        Me.Button112.Location = New System.Drawing.Point(708, 754)
+        Me.Button112.Location = New System.Drawing.Point(678, 754)
         Me.Button112.Name = "Button112"
         Me.Button112.Size = New System.Drawing.Size(60, 25)
         Me.Button112.TabIndex = 37
@@ -11429,7 +11429,7 @@ Partial Class Isometrico
         '
         'Button113
         '
-        Me.Button113.Location = New System.Drawing.Point(784, 754)
+        Me.Button113.Location = New System.Drawing.Point(754, 754)
         Me.Button113.Name = "Button113"
         Me.Button113.Size = New System.Drawing.Size(60, 25)
         Me.Button113.TabIndex = 38
@@ -11473,7 +11473,7 @@ Partial Class Isometrico
         '
         'Button111
         '
-        Me.Button111.Location = New System.Drawing.Point(632, 754)
+        Me.Button111.Location = New System.Drawing.Point(602, 754)
         Me.Button111.Name = "Button111"
         Me.Button111.Size = New System.Drawing.Size(60, 25)
         Me.Button111.TabIndex = 36
@@ -11483,7 +11483,7 @@ Partial Class Isometrico
         '
         'Panel53
         '
-        Me.Panel53.Location = New System.Drawing.Point(236, 787)
+        Me.Panel53.Location = New System.Drawing.Point(160, 787)
         Me.Panel53.Name = "Panel53"
         Me.Panel53.Size = New System.Drawing.Size(60, 25)
         Me.Panel53.TabIndex = 50
@@ -11499,7 +11499,7 @@ Partial Class Isometrico
         '
         'Button110
         '
-        Me.Button110.Location = New System.Drawing.Point(556, 754)
+        Me.Button110.Location = New System.Drawing.Point(526, 754)
         Me.Button110.Name = "Button110"
         Me.Button110.Size = New System.Drawing.Size(60, 25)
         Me.Button110.TabIndex = 35
@@ -11600,7 +11600,7 @@ Partial Class Isometrico
         '
         'Panel48
         '
-        Me.Panel48.Location = New System.Drawing.Point(8, 787)
+        Me.Panel48.Location = New System.Drawing.Point(1438, 754)
         Me.Panel48.Name = "Panel48"
         Me.Panel48.Size = New System.Drawing.Size(60, 25)
         Me.Panel48.TabIndex = 47
@@ -11616,7 +11616,7 @@ Partial Class Isometrico
         '
         'Panel47
         '
-        Me.Panel47.Location = New System.Drawing.Point(1392, 754)
+        Me.Panel47.Location = New System.Drawing.Point(1362, 754)
         Me.Panel47.Name = "Panel47"
         Me.Panel47.Size = New System.Drawing.Size(60, 25)
         Me.Panel47.TabIndex = 46
@@ -11631,7 +11631,7 @@ Partial Class Isometrico
         '
         'Panel49
         '
-        Me.Panel49.Location = New System.Drawing.Point(84, 787)
+        Me.Panel49.Location = New System.Drawing.Point(8, 787)
         Me.Panel49.Name = "Panel49"
         Me.Panel49.Size = New System.Drawing.Size(60, 25)
         Me.Panel49.TabIndex = 48
@@ -11686,7 +11686,7 @@ Partial Class Isometrico
         'SplitContainer1
         '
         Me.SplitContainer1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer1.Location = New System.Drawing.Point(540, 787)
+        Me.SplitContainer1.Location = New System.Drawing.Point(464, 787)
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer1.SplitterDistance = 58
@@ -11713,14 +11713,14 @@ Partial Class Isometrico
         '
         'Panel56
         '
-        Me.Panel56.Location = New System.Drawing.Point(464, 787)
+        Me.Panel56.Location = New System.Drawing.Point(388, 787)
         Me.Panel56.Name = "Panel56"
         Me.Panel56.Size = New System.Drawing.Size(60, 25)
         Me.Panel56.TabIndex = 53
         '
         'Button115
         '
-        Me.Button115.Location = New System.Drawing.Point(936, 754)
+        Me.Button115.Location = New System.Drawing.Point(906, 754)
         Me.Button115.Name = "Button115"
         Me.Button115.Size = New System.Drawing.Size(60, 25)
         Me.Button115.TabIndex = 40
@@ -11731,7 +11731,7 @@ Partial Class Isometrico
         'SplitContainer9
         '
         Me.SplitContainer9.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer9.Location = New System.Drawing.Point(1356, 787)
+        Me.SplitContainer9.Location = New System.Drawing.Point(1280, 787)
         Me.SplitContainer9.Name = "SplitContainer9"
         Me.SplitContainer9.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer9.SplitterDistance = 58
@@ -11739,7 +11739,7 @@ Partial Class Isometrico
         '
         'Button109
         '
-        Me.Button109.Location = New System.Drawing.Point(480, 754)
+        Me.Button109.Location = New System.Drawing.Point(450, 754)
         Me.Button109.Name = "Button109"
         Me.Button109.Size = New System.Drawing.Size(60, 25)
         Me.Button109.TabIndex = 34
@@ -11758,7 +11758,7 @@ Partial Class Isometrico
         'SplitContainer8
         '
         Me.SplitContainer8.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.SplitContainer8.Location = New System.Drawing.Point(1220, 787)
+        Me.SplitContainer8.Location = New System.Drawing.Point(1144, 787)
         Me.SplitContainer8.Name = "SplitContainer8"
         Me.SplitContainer8.Size = New System.Drawing.Size(120, 30)
         Me.SplitContainer8.SplitterDistance = 58
@@ -11766,7 +11766,7 @@ Partial Class Isometrico
         '
         'Button107
         '
-        Me.Button107.Location = New System.Drawing.Point(404, 754)
+        Me.Button107.Location = New System.Drawing.Point(374, 754)
         Me.Button107.Name = "Button107"
         Me.Button107.Size = New System.Drawing.Size(60, 25)
         Me.Button107.TabIndex = 33
@@ -11784,7 +11784,7 @@ Partial Class Isometrico
         '
         'Panel51
         '
-        Me.Panel51.Location = New System.Drawing.Point(160, 787)
+        Me.Panel51.Location = New System.Drawing.Point(84, 787)
         Me.Panel51.Name = "Panel51"
         Me.Panel51.Size = New System.Drawing.Size(60, 25)
         Me.Panel51.TabIndex = 49
@@ -11793,9 +11793,9 @@ Partial Class Isometrico
         '
         Me.Button106.Location = New System.Drawing.Point(298, 754)
         Me.Button106.Name = "Button106"
-        Me.Button106.Size = New System.Drawing.Size(90, 25)
+        Me.Button106.Size = New System.Drawing.Size(60, 25)
         Me.Button106.TabIndex = 32
-        Me.Button106.Text = "Sin uso"
+        Me.Button106.Text = ""
         Me.Button106.UseVisualStyleBackColor = True
         '
         'Panel46
@@ -11816,7 +11816,7 @@ Partial Class Isometrico
         '
         'Panel45
         '
-        Me.Panel45.Location = New System.Drawing.Point(1316, 754)
+        Me.Panel45.Location = New System.Drawing.Point(1286, 754)
         Me.Panel45.Name = "Panel45"
         Me.Panel45.Size = New System.Drawing.Size(60, 25)
         Me.Panel45.TabIndex = 45
@@ -11832,7 +11832,7 @@ Partial Class Isometrico
         '
         'Panel44
         '
-        Me.Panel44.Location = New System.Drawing.Point(1240, 754)
+        Me.Panel44.Location = New System.Drawing.Point(1210, 754)
         Me.Panel44.Name = "Panel44"
         Me.Panel44.Size = New System.Drawing.Size(60, 25)
         Me.Panel44.TabIndex = 44
