@@ -61,7 +61,9 @@ Public Class VentanasTests
     <Fact>
     Public Sub Isometricos_elige_el_asunto_y_al_cerrar_cierra_la_sesion()
         Dim v = Abrir(Of Isometrico)("Button3")
-        Assert.Equal("OBRA-PRUEBA", Texto(v, "ComboBox23"))
+        Dim asunto = CType(AccesoTests.Control(v, "ComboBox23"), ComboBox)
+        Assert.Equal(1, asunto.SelectedValue)
+        Assert.Equal("OBRA-PRUEBA", asunto.GetItemText(asunto.SelectedItem))
         Cierra_la_sesion(v)
         Cerrar()
     End Sub
