@@ -11,27 +11,13 @@ Public Class AccesoTests
         Return f.Controls.Find(nombre, True)(0)
     End Function
 
-    ' Types user and password into a shown start form and clicks ENTRAR. A MsgBox that opens is
-    ' closed and its text returned.
+    ' Types user and password into a shown start form and clicks ENTRAR. Returns the text of the
+    ' message box that opens, if one does.
     Friend Shared Function Entrar(f As Formulario_Acceso, usuario As String, contraseña As String) As String
         f.Show()
         Control(f, "TextBox1").Text = usuario
         Control(f, "TextBox2").Text = contraseña
-        Dim mensaje As String = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each abierto As Form In Application.OpenForms
-                                   If abierto IsNot f Then
-                                       mensaje = abierto.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(abierto)
-                                       abierto.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        CType(Control(f, "Button1"), Button).PerformClick()
-        t.Stop()
-        Return mensaje
+        Return Contestando(Sub() CType(Control(f, "Button1"), Button).PerformClick()).FirstOrDefault()
     End Function
 
     Friend Shared Function Escalar(sql As String) As Object

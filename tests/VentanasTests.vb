@@ -11,7 +11,7 @@ Imports Xunit
 Public Class VentanasTests
 
     ' Logs in, clicks the start form's button and returns the window it opened.
-    Private Shared Function Abrir(Of T As Form)(boton As String) As T
+    Friend Shared Function Abrir(Of T As Form)(boton As String) As T
         ' Background workers hand their results back through the window's message loop, as in the program.
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim acceso As New Formulario_Acceso
@@ -21,7 +21,7 @@ Public Class VentanasTests
     End Function
 
     ' Lets the window's background workers hand their results back to it.
-    Private Shared Sub Esperar(hecho As Func(Of Boolean))
+    Friend Shared Sub Esperar(hecho As Func(Of Boolean))
         Dim limite = Now.AddSeconds(30)
         While Not hecho() AndAlso Now < limite
             Application.DoEvents()
@@ -29,11 +29,11 @@ Public Class VentanasTests
         End While
     End Sub
 
-    Private Shared Function Texto(f As Form, nombre As String) As String
+    Friend Shared Function Texto(f As Form, nombre As String) As String
         Return AccesoTests.Control(f, nombre).Text
     End Function
 
-    Private Shared Sub Cerrar()
+    Friend Shared Sub Cerrar()
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
             f.Close()
         Next
@@ -41,7 +41,7 @@ Public Class VentanasTests
     End Sub
 
     ' Closing the window writes the end of the session into the access row the log-in wrote.
-    Private Shared Sub Cierra_la_sesion(v As Form)
+    Friend Shared Sub Cierra_la_sesion(v As Form)
         Dim id_acceso = Application.OpenForms.OfType(Of Formulario_Acceso)().Last().id_acceso
         v.Close()
         Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_salida FROM gstpr_acceso WHERE id_acceso = " & id_acceso))
@@ -100,7 +100,7 @@ Public Class VentanasTests
         Cerrar()
     End Sub
 
-    Private Shared Function Todos(c As Control) As IEnumerable(Of Control)
+    Friend Shared Function Todos(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(h) {h}.Concat(Todos(h)))
     End Function
 End Class

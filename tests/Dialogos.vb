@@ -1,0 +1,35 @@
+''' <summary>
+''' Answers the modal dialogs that a click opens (MsgBox, InputBox, a form's ShowDialog) as a user
+''' would, so that the tests drive the windows without changing their code.
+''' </summary>
+Friend Module Dialogos
+
+    ' Runs clic. Each modal form that opens meanwhile goes to contestar, which fills and closes it
+    ' (by default it is closed as it is). Returns the texts of the message boxes, in order.
+    Friend Function Contestando(clic As Action, Optional contestar As Action(Of Form) = Nothing) As List(Of String)
+        Dim mensajes As New List(Of String)
+        Dim vistos As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each abierto In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If abierto.Modal AndAlso vistos.Add(abierto) Then
+                                       Dim texto = abierto.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       If texto IsNot Nothing Then mensajes.Add(texto.GetValue(abierto))
+                                       If contestar Is Nothing Then abierto.Close() Else contestar(abierto)
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            clic()
+        Finally
+            t.Stop()
+        End Try
+        Return mensajes
+    End Function
+
+    ' The answer of a message box or dialog: Yes, No, OK, Cancel...
+    Friend Sub Responder(dialogo As Form, respuesta As DialogResult)
+        dialogo.DialogResult = respuesta
+    End Sub
+End Module
