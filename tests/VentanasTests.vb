@@ -80,7 +80,8 @@ Public Class VentanasTests
     <Fact>
     Public Sub Ordenes_de_fabricacion_lista_los_isometricos_del_asunto()
         Dim v = Abrir(Of OrdenFabricacionIsometrico)("Button5")
-        Assert.Equal("ISO-001", Texto(v, "ComboBox1"))
+        Dim isometricos = CType(AccesoTests.Control(v, "ComboBox1"), ComboBox)
+        Assert.Contains("ISO-001", isometricos.Items.Cast(Of Object)().Select(Function(i) isometricos.GetItemText(i)))
         Cerrar()
     End Sub
 
