@@ -1027,7 +1027,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_hora_firma_permisos` (
 CREATE TABLE IF NOT EXISTS `gstpr_prod_list_asignacionmateriales` (
   `fecha` DATETIME,
   `fecha_quitar_asignacion` DATETIME,
-  `id_asign_materiales` INT,
+  `id_asign_materiales` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_material1` INT,
   `id_material2` INT,
   `id_orden_fabricacion` INT,
@@ -1087,7 +1087,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_list_listademateriales` (
   `fecha_limite` DATE,
   `id_asunto` INT,
   `id_isometrico` INT,
-  `id_lista_mat` INT,
+  `id_lista_mat` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_usuario` INT,
   `lista_materiales` VARCHAR(255)
 );
@@ -1099,7 +1099,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_list_listademateriales_2_nivel` (
   `f_crear` DATETIME,
   `f_eliminar` DATETIME,
   `f_modificar` DATETIME,
-  `id_lista_materiales2` INT,
+  `id_lista_materiales2` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_lista_original` INT,
   `id_proveeor` INT,
   `lista_materiales2` VARCHAR(255),

@@ -66,3 +66,53 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Issue 9, OrdenFabricacionIsometrico (with CompararDatosUnion) and ControlMateriales: two fitter-welders
+-- under contract for the crew buttons, an isometric of project 1 with its revision, one spool and three
+-- joints that already have production rows (the joint grid lists production rows), a client material
+-- (6000 mm bar) in a material list of project 1 with three elements and their stock pieces for the
+-- breakdown, and a RAL colour for the painting list. Joints OF4-OF7 are further on: OF4 welded with both
+-- materials assigned and no order (PTE. O FABRIC), OF5 in order 901 and OF6 in order 902 (EN FABRICACION),
+-- OF7 alone in spool SP-902, welded and marked fabricated in order 902 (a spool ready for painting). Element
+-- 903 is fully assigned to them; a list of project 2 stays out of project 1's breakdown; list 901 has a
+-- second-level list.
+INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
+  (901, 'Tomás', 'Ferrer Tubo', 'Tomás Ferrer Tubo', 'SD901'), (902, 'Sara', 'Gil Arco', 'Sara Gil Arco', 'SD902');
+INSERT INTO historico_contratos (cod_empleado, f_alta) VALUES (901, '2020-01-01'), (902, '2020-01-01');
+INSERT INTO gstpr_iso_isometricos (id_isometrico, cod_isometrico, id_asunto, id_diametro, fecha_creacion) VALUES
+  (901, 'ISO-OF-901', 1, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (901, 0, '2026-01-12 08:00:00', 'Emisión inicial');
+INSERT INTO gstpr_iso_spool (id_spool, spool, id_isometrico, fecha_creacion) VALUES (901, 'SP-901', 901, '2026-01-12 08:00:00');
+INSERT INTO gstpr_iso_union (id_union, cod_union, id_isometrico, spool, id_tipo_union, id_diametro, id_material, id_zona_trabajo, fecha_creacion) VALUES
+  (901, 'OF1', 901, 901, 1, 1, 1, 1, '2026-01-12 08:00:00'), (902, 'OF2', 901, 901, 1, 1, 1, 1, '2026-01-12 08:00:00'),
+  (903, 'OF3', 901, 901, 1, 1, 1, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_iso_produccion (id_produccion_iso, id_union, empleado_crear, fecha_crear) VALUES
+  (901, 901, 1, '2026-01-12 08:00:00'), (902, 902, 1, '2026-01-12 08:00:00'), (903, 903, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_material_cliente (id_material, cliente, cod_material_cliente, descripcion, Estandar, id_unidad_medida, tipo_pieza, fecha) VALUES
+  (901, 1, 'TUB-901', 'Tubo 2 pulg. SCH40 A106', 6000, 'mm', 'Tubo', '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, id_asunto, fecha_limite, fecha_creacion) VALUES
+  (901, 'LISTA-OF-901', 1, '2027-06-30', '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, cantidad, fecha_limite, id_lista, id_material, fecha_creacion) VALUES
+  (901, 5, '2027-06-30', 901, 901, '2026-01-12 08:00:00'), (902, 4, '2027-06-30', 901, 901, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, fecha_alta) VALUES
+  (901, 901, 5, 6000, '2026-01-12 08:00:00'), (902, 902, 4, 6000, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_pint_ral (id_ral_pintura, ral_pintura) VALUES (1, 'RAL 1015');
+INSERT INTO gstpr_iso_spool (id_spool, spool, id_isometrico, fecha_creacion) VALUES (902, 'SP-902', 901, '2026-01-12 08:00:00');
+INSERT INTO gstpr_iso_union (id_union, cod_union, id_isometrico, spool, id_tipo_union, id_diametro, id_material, id_zona_trabajo, fecha_creacion) VALUES
+  (9904, 'OF4', 901, 901, 1, 1, 1, 1, '2026-01-12 08:00:00'), (9905, 'OF5', 901, 901, 1, 1, 1, 1, '2026-01-12 08:00:00'),
+  (9906, 'OF6', 901, 901, 1, 1, 1, 1, '2026-01-12 08:00:00'), (9907, 'OF7', 901, 902, 1, 1, 1, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_ordenfabricacion (id_orden_fabricacion, id_asunto, responsable, u_crear, f_crear, f_fabricar) VALUES
+  (901, 1, 901, 1, '2026-01-12 08:00:00', '2026-01-13'), (902, 1, 901, 1, '2026-01-12 08:00:00', '2026-01-13');
+INSERT INTO gstpr_iso_produccion (id_produccion_iso, id_union, armado1, soldado1, orden_fabricacion, fabricado, empleado_crear, fecha_crear) VALUES
+  (9904, 9904, 901, 902, NULL, NULL, 1, '2026-01-12 08:00:00'), (9905, 9905, 901, 902, 901, NULL, 1, '2026-01-12 08:00:00'),
+  (9906, 9906, 901, 902, 902, NULL, 1, '2026-01-12 08:00:00'), (9907, 9907, 901, 902, 902, 1, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, cantidad, fecha_limite, id_lista, id_material, fecha_creacion) VALUES
+  (903, 4, '2027-06-30', 901, 901, '2026-01-12 08:00:00'), (904, 3, '2027-06-30', 902, 901, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, fecha_alta) VALUES
+  (903, 903, 4, 6000, '2026-01-12 08:00:00'), (904, 904, 3, 6000, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, id_asunto, fecha_limite, fecha_creacion) VALUES
+  (902, 'LISTA-OF-AJENA', 2, '2027-06-30', '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_listademateriales_2_nivel (id_lista_materiales2, lista_materiales2, id_lista_original, e_crear, f_crear) VALUES
+  (901, 'SUBLISTA-901', 901, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_material2, id_usuario, fecha) VALUES
+  (9904, 903, 903, 1, '2026-01-12 08:00:00'), (9905, 903, 903, 1, '2026-01-12 08:00:00'), (9906, 903, 903, 1, '2026-01-12 08:00:00'),
+  (9907, 903, 903, 1, '2026-01-12 08:00:00');

@@ -16,9 +16,9 @@ Partial Public Class CompararDatosUnion
         val_soldador2 = IIf(TextBox30.Text = "", -1, TextBox30.Text)
         val_material1 = IIf(TextBox28.Text = "", -1, TextBox28.Text)
         val_material2 = IIf(TextBox31.Text = "", -1, TextBox31.Text)
-        val_wps = IIf(TextBox11.Text = "", -1, TextBox11.Text)
-        val_material_aporte = IIf(TextBox9.Text = "", -1, TextBox9.Text)
-        val_colada_mat_aporte = IIf(TextBox10.Text = "", -1, TextBox10.Text)
+        val_wps = IIf(TextBox34.Text = "", -1, TextBox34.Text)
+        val_material_aporte = IIf(TextBox32.Text = "", -1, TextBox32.Text)
+        val_colada_mat_aporte = IIf(TextBox33.Text = "", -1, TextBox33.Text)
         ' PerformClick toggles the selection rather than setting it, so a field that is already
         ' selected gets deselected. The flags are never reset after a save.
         If val_tubero1 <> -1 And val_tubero1 <> IIf(TextBox12.Text = "", -1, TextBox12.Text) Then

@@ -155,10 +155,10 @@ Public Class Consultas_OrdenFabricacion
 
         Dim condicion As String
 
-        If asunto = -1 Then
+        If id_asunto = -1 Then
             condicion = ""
         Else
-            condicion = " AND lm.id_asunto = " & asunto
+            condicion = " AND lm.id_asunto = " & id_asunto
         End If
 
         Dim condicion2 As String
@@ -984,11 +984,11 @@ WHERE p.fecha_eliminar IS NULL AND p.fabricado IS NOT NULL AND (a.id_material1 =
         Try
             Dim sql As String
             If tt = 0 Then
-                sql = "INSERT INTO gstpr_iso_produccion (fabricado, fecha_armado) SELECT 2, '" & fecha & "' FROM 
-gstpr_iso_produccion ON DUPLICATE KEY UPDATE fecha_eliminar IS NULL AND id_union = " & id_union
+                sql = "UPDATE gstpr_iso_produccion SET fabricado = 2, fecha_armado = '" & fecha & "' WHERE 
+fecha_eliminar IS NULL AND orden_fabricacion = " & id_ordenfabricacion & " AND id_union = " & id_union
             Else
-                sql = "INSERT INTO gstpr_iso_produccion (fabricado, fecha_fabricado, fecha_armado, fecha_soldado) SELECT 1, Now(), IFNULL(fecha_armado, '" & fecha & "'), '" & fecha & "' FROM 
-gstpr_iso_produccion ON DUPLICATE KEY UPDATE fecha_eliminar IS NULL AND id_union = " & id_union
+                sql = "UPDATE gstpr_iso_produccion SET fabricado = 1, fecha_fabricado = Now(), fecha_armado = IFNULL(fecha_armado, '" & fecha & "'), fecha_soldado = '" & fecha & "' WHERE 
+fecha_eliminar IS NULL AND orden_fabricacion = " & id_ordenfabricacion & " AND id_union = " & id_union
             End If
 
             c.manipuladorDatos(sql)

@@ -385,7 +385,7 @@ Partial Public Class ControlMateriales
                 Dim comentario As String = TextBox67.Text
                 ' The parent list's id goes in the last parameter, where first-level actions pass
                 ' -1.
-                clase.acciones_listas_materiales(1, columna_editada, idlista, nombre_lista, estado_lista, id_asunto, fechalimite, origenlistamateriales, id_proveedor, comentario, id_lista_primer_nivel)
+                clase.acciones_listas_materiales(2, columna_editada, idlista, nombre_lista, estado_lista, id_asunto, fechalimite, origenlistamateriales, id_proveedor, comentario, id_lista_primer_nivel)
                 ' Only the second-level grid is reloaded after the action.
                 Button119.PerformClick()
             Catch ex As System.Exception

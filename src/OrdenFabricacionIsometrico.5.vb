@@ -239,10 +239,10 @@ Partial Public Class OrdenFabricacionIsometrico
         Dim id_orden_fabricacion As Integer = ComboBox6.SelectedValue
         Dim fecha = DateTimePicker1.Value.ToString("yyyy-MM-dd")
         Dim _marcar_fabricado As Integer = 1
-        ' A checked radio button whose name contains "Armado" sends 0, which marks the joints as
+        ' A checked radio button whose caption contains "Armado" sends 0, which marks the joints as
         ' assembled. Any other checked button sends 1, which marks them as fabricated.
         Dim rb = Panel1.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
-        If rb.Name.Contains("Armado") Then
+        If rb.Text.Contains("Armado") Then
             _marcar_fabricado = 0
         End If
         ' The grid is rebuilt from fresh data so the new statuses and colours appear.
@@ -256,7 +256,7 @@ Partial Public Class OrdenFabricacionIsometrico
         Dim fecha = DateTimePicker1.Value.ToString("yyyy-MM-dd")
         Dim _marcar_fabricado As Integer = 1
         Dim rb = Panel1.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
-        If rb.Name.Contains("Armado") Then
+        If rb.Text.Contains("Armado") Then
             _marcar_fabricado = 0
         End If
         ' Looks for the joints grid that dibujar_DTG_uniones_asignar placed in this panel. With no

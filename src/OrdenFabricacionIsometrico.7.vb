@@ -21,7 +21,7 @@ Partial Public Class OrdenFabricacionIsometrico
             Dim subcontrata As Integer
             Dim estado_pintura As Integer
             Dim estado_fabricacion As Integer
-            Dim id_fase As Integer
+            Dim id_fase As Integer = -1
 
 
             Dim clase_consulta As New Consultas_OrdenFabricacion(id_asunto, _auth_id, id_cliente, _obra_generica)
@@ -63,8 +63,8 @@ Partial Public Class OrdenFabricacionIsometrico
                         For Each row In dgv.SelectedRows
 
                             Dim id_tramo As Integer
-                            ' The third cell of each selected row is the key passed to GetSpool.
-                            id_tramo = dgv.Rows(row.index).Cells(2).Value
+                            ' The second cell of each selected row, its isometric, is the key passed to GetSpool.
+                            id_tramo = dgv.Rows(row.index).Cells(1).Value
                             todosSpool = clase_consulta.GetSpool(id_tramo)
 
                             For Each row_spool In todosSpool.Rows

@@ -1,0 +1,293 @@
+Imports Xunit
+
+''' <summary>
+''' Fabrication orders (OrdenFabricacionIsometrico, with CompararDatosUnion in its right panel) and
+''' material control (ControlMateriales), opened from the start form as a user does it, on the
+''' isometric ISO-OF-901, its joints OF1-OF7 and the material list LISTA-OF-901 of db/seed.sql.
+''' </summary>
+Public Class OrdenesMaterialesTests
+
+    Private Shared Function C(f As Form, nombre As String) As Control
+        Return AccesoTests.Control(f, nombre)
+    End Function
+
+    Private Shared Sub Clic(f As Form, nombre As String)
+        CType(C(f, nombre), Button).PerformClick()
+    End Sub
+
+    ' Clicks and answers Yes to every message box and dialog; returns the messages.
+    Private Shared Function ClicSi(f As Form, nombre As String) As List(Of String)
+        Return Contestando(Sub() Clic(f, nombre), Sub(d) Responder(d, DialogResult.Yes))
+    End Function
+
+    Private Shared Function Mensajes(f As Form, nombre As String) As List(Of String)
+        Return Contestando(Sub() Clic(f, nombre))
+    End Function
+
+    Private Shared Function Rejilla(f As Form, nombre As String) As DataGridView
+        Return CType(C(f, nombre), DataGridView)
+    End Function
+
+    Private Shared Function Fila(g As DataGridView, campo As String, valor As Object) As DataGridViewRow
+        Dim i = Columna(g, campo)
+        Return g.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(i).Value.ToString() = CStr(valor))
+    End Function
+
+    ' The grids the window draws at run time name their columns only by the data they show.
+    Private Shared Function Columna(g As DataGridView, nombre As String) As Integer
+        Return g.Columns.Cast(Of DataGridViewColumn)().First(Function(k) k.Name = nombre OrElse k.DataPropertyName = nombre).Index
+    End Function
+
+    Private Shared Sub Elegir(g As DataGridView, ParamArray filas() As DataGridViewRow)
+        g.ClearSelection()
+        For Each r In filas
+            r.Selected = True
+        Next
+    End Sub
+
+    ' The grid's CellClick, as a click on that cell raises it.
+    Private Shared Sub ClicCelda(g As DataGridView, columna As Integer, fila As Integer)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(g, {New DataGridViewCellEventArgs(columna, fila)})
+    End Sub
+
+    Private Shared Function Valor(sql As String) As String
+        Return If(AccesoTests.Escalar(sql), "").ToString()
+    End Function
+
+    ' ---------- Órdenes de fabricación ----------
+
+    Private Shared Function Ordenes() As OrdenFabricacionIsometrico
+        Return VentanasTests.Abrir(Of OrdenFabricacionIsometrico)("Button5")
+    End Function
+
+    ' The joints of ISO-OF-901 in the grid the window draws.
+    Private Shared Function Uniones(v As Form) As DataGridView
+        CType(C(v, "ComboBox1"), ComboBox).SelectedValue = 901
+        Return Rejilla(v, "dtg_orden_fabricacion")
+    End Function
+
+    Private Shared Sub Fecha(v As Form)
+        CType(C(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 2)
+    End Sub
+
+    Private Shared Sub Elegir_empleado(v As Form, combo As String, boton As String, empleado As Integer)
+        CType(C(v, combo), ComboBox).SelectedValue = empleado
+        Clic(v, boton)
+    End Sub
+
+    <Fact>
+    Public Sub Despiece_del_asunto_por_lista_y_estado()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        ' The project filter, on at Load, leaves out the list of project 2.
+        Assert.DoesNotContain(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("id_elementos_lista").Value.ToString() = "904")
+        Clic(v, "Button5")
+        Assert.Contains(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("id_elementos_lista").Value.ToString() = "904")
+        CType(C(v, "ComboBox5"), ComboBox).SelectedValue = 901
+        Clic(v, "Button4")
+        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.StartsWith("TUB-901", r.Cells("Material").Value.ToString()))
+        Assert.Equal("ASIGNADO", Fila(g, "id_despiece", 903).Cells("estado").Value)
+        Clic(v, "Button6")
+        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("DISPONIBLE", r.Cells("estado").Value))
+        Assert.DoesNotContain(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("id_despiece").Value.ToString() = "903")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Corta_piezas_iguales_de_una_barra()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Elegir(g, Fila(g, "id_despiece", 902))
+        Clic(v, "Button112")
+        C(v, "TextBox71").Text = "1500"
+        Assert.Equal({"Introduzca cantidad y medidas"}, Mensajes(v, "Button111"))
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_list_despiece WHERE origen = 902"))
+        C(v, "TextBox70").Text = "3"
+        Clic(v, "Button111")
+        ' Three pieces of 1500 and the 1500 offcut take the place of the bar.
+        Assert.Equal("1", Valor("SELECT COUNT(*) FROM gstpr_prod_list_despiece WHERE origen = 902 AND cantidad = 3 AND largo = 1500"))
+        Assert.Equal("True", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 902"))
+        Assert.Contains(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("origen").Value.ToString() = "902")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Deshace_un_corte_a_medida()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Elegir(g, Fila(g, "id_despiece", 901))
+        Clic(v, "Button113")
+        C(v, "TextBox71").Text = "2500"
+        Clic(v, "Button111")
+        Assert.Equal("True", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 901"))
+        Elegir(g, Fila(g, "origen", 901))
+        Assert.Equal({"Se restaura la pieza a su estado inicial"}, Mensajes(v, "Button32"))
+        Assert.Equal("", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 901"))
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_list_despiece WHERE origen = 901 AND pasa_a_despiece IS NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Cuadrilla_del_dia_en_orden_y_sin_repetir()
+        Dim v = Ordenes()
+        Fecha(v)
+        Assert.Equal({"Seleccione el soldador 1 antes"}, Contestando(Sub() Elegir_empleado(v, "ComboBox8", "Button13", 902)))
+        Elegir_empleado(v, "ComboBox7", "Button16", 901)
+        Assert.Equal(Drawing.Color.PaleGreen, C(v, "Button16").BackColor)
+        Assert.Equal({"Ambos tuberos no pueden ser el mismo, seleccione otro"}, Contestando(Sub() Elegir_empleado(v, "ComboBox7", "Button19", 901)))
+        Assert.Equal(Drawing.SystemColors.Control, C(v, "Button19").BackColor)
+        Elegir_empleado(v, "ComboBox7", "Button19", 1)
+        Assert.Equal(Drawing.Color.PaleGreen, C(v, "Button19").BackColor)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Reserva_material_1_y_2_para_la_union()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Dim reserva = "SELECT {0} FROM gstpr_prod_list_asignacionmateriales WHERE id_union = 1 AND fecha_quitar_asignacion IS NULL AND id_usuario = 1"
+        g.CurrentCell = Fila(g, "id_despiece", 903).Cells("Material")
+        Assert.Equal({"Cantidad insuficiente o material no disponible"}, Mensajes(v, "Button34"))
+        g.CurrentCell = Fila(g, "id_despiece", 901).Cells("Material")
+        Clic(v, "Button34")
+        g.CurrentCell = Fila(g, "id_despiece", 901).Cells("Material")
+        Clic(v, "Button35")
+        Assert.Equal("901", Valor(String.Format(reserva, "id_material1")))
+        Assert.Equal("901", Valor(String.Format(reserva, "id_material2")))
+        Assert.Equal(Drawing.Color.PaleGreen, C(v, "Button35").BackColor)
+        VentanasTests.Cerrar()
+        Assert.Equal("", Valor(String.Format(reserva, "id_material1")))
+    End Sub
+
+    <Fact>
+    Public Sub Uniones_por_isometrico_y_por_spool()
+        Dim v = Ordenes()
+        Dim codigos = Function() Rejilla(v, "dtg_orden_fabricacion").Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(Columna(Rejilla(v, "dtg_orden_fabricacion"), "cod_union")).Value.ToString()).ToList()
+        Uniones(v)
+        Assert.Subset(codigos().ToHashSet(), {"OF1", "OF2", "OF3", "OF4", "OF5", "OF6", "OF7"}.ToHashSet())
+        CType(C(v, "ComboBox2"), ComboBox).SelectedValue = 902
+        Assert.Equal({"OF7"}, codigos())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Compara_la_union_y_guarda_lo_elegido()
+        Dim v = Ordenes()
+        Fecha(v)
+        Elegir_empleado(v, "ComboBox7", "Button16", 902)
+        Elegir_empleado(v, "ComboBox8", "Button17", 902)
+        Dim g = Uniones(v)
+        ClicCelda(g, 0, Fila(g, "cod_union", "OF1").Index)
+        Dim cdu = CType(C(v, "CompararDatosUnion"), Form)
+        Assert.Equal("OF1", C(cdu, "TextBox2").Text)
+        Assert.Equal("ISO-OF-901", C(cdu, "TextBox35").Text)
+        Assert.Equal("Gil Arco, Sara_902", C(cdu, "TextBox19").Text)
+        ' Fields that differ come chosen; the user leaves out the welder.
+        Assert.Equal(Drawing.Color.Blue, C(cdu, "Button15").BackColor)
+        Clic(cdu, "Button17")
+        Assert.Equal(Drawing.SystemColors.Control, C(cdu, "Button17").BackColor)
+        Clic(cdu, "Button13")
+        Assert.Equal("902", Valor("SELECT armado1 FROM gstpr_iso_produccion WHERE id_union = 901 AND fecha_eliminar IS NULL"))
+        Assert.Equal("", Valor("SELECT soldado1 FROM gstpr_iso_produccion WHERE id_union = 901 AND fecha_eliminar IS NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Comparacion_sin_nada_elegido_no_guarda_y_cierra_el_panel()
+        Dim v = Ordenes()
+        Dim g = Uniones(v)
+        ClicCelda(g, 0, Fila(g, "cod_union", "OF3").Index)
+        Dim cdu = CType(C(v, "CompararDatosUnion"), Form)
+        Assert.Equal({"No hay datos para modificar"}, Mensajes(cdu, "Button13"))
+        Clic(CType(C(v, "CompararDatosUnion"), Form), "Button25")
+        Assert.True(CType(C(v, "SplitContainer9"), SplitContainer).Panel2Collapsed)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Guarda_la_cuadrilla_en_las_uniones_elegidas()
+        Dim v = Ordenes()
+        Dim g = Uniones(v)
+        Elegir(g, Fila(g, "cod_union", "OF2"))
+        Assert.Equal({"No hay datos para modificar"}, Mensajes(v, "Button40"))
+        Fecha(v)
+        Elegir_empleado(v, "ComboBox7", "Button16", 901)
+        Elegir_empleado(v, "ComboBox8", "Button17", 902)
+        g = Rejilla(v, "dtg_orden_fabricacion")
+        Elegir(g, Fila(g, "cod_union", "OF2"), Fila(g, "cod_union", "OF3"))
+        Clic(v, "Button40")
+        For Each union In {902, 903}
+            Assert.Equal("901", Valor("SELECT armado1 FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = " & union))
+            Assert.Equal("902", Valor("SELECT soldado1 FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = " & union))
+        Next
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_modifica_y_borra_una_orden()
+        Dim v = Ordenes()
+        Dim responsable = CType(C(v, "ComboBox13"), ComboBox)
+        responsable.SelectedIndex = -1
+        Assert.Equal({"seleccione un responsable de la orden de fabricacion. No olvide seleccionar una fecha"}, Mensajes(v, "Button27"))
+        responsable.SelectedValue = 901
+        ClicSi(v, "Button27")
+        Dim orden = CInt(CType(C(v, "ComboBox6"), ComboBox).SelectedValue)
+        Assert.Equal("901", Valor("SELECT responsable FROM gstpr_prod_list_ordenfabricacion WHERE id_asunto = 1 AND id_orden_fabricacion = " & orden))
+        Clic(v, "Button8")
+        responsable.SelectedValue = 902
+        ClicSi(v, "Button27")
+        Assert.Equal("902", Valor("SELECT responsable FROM gstpr_prod_list_ordenfabricacion WHERE id_orden_fabricacion = " & orden))
+        ClicSi(v, "Button28")
+        Assert.NotEqual("", Valor("SELECT f_eliminar FROM gstpr_prod_list_ordenfabricacion WHERE id_orden_fabricacion = " & orden))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Anade_a_la_orden_solo_las_uniones_pendientes()
+        Dim v = Ordenes()
+        CType(C(v, "ComboBox6"), ComboBox).SelectedValue = 901
+        Dim g = Uniones(v)
+        Elegir(g, Fila(g, "cod_union", "OF4"), Fila(g, "cod_union", "OF3"))
+        Dim avisos = Mensajes(v, "Button23")
+        Assert.Contains(avisos, Function(m) m.Contains("OF3") AndAlso m.Contains("faltan datos por introducir"))
+        Assert.Equal("901", Valor("SELECT orden_fabricacion FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = 9904"))
+        Assert.Equal("1", Valor("SELECT COUNT(*) FROM gstpr_iso_produccion WHERE fecha_eliminar IS NOT NULL AND id_union = 9904"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Marca_la_orden_soldada_y_una_union_armada()
+        Dim v = Ordenes()
+        CType(C(v, "ComboBox6"), ComboBox).SelectedValue = 901
+        Clic(v, "Button12")
+        Assert.Equal("1", Valor("SELECT fabricado FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = 9905"))
+        CType(C(v, "ComboBox6"), ComboBox).SelectedValue = 902
+        CType(C(v, "RadioButton2"), RadioButton).Checked = True
+        Dim g = Uniones(v)
+        g.ClearSelection()
+        Assert.Equal({"Selecciona las uniones que quieres marcar como fabricadas"}, Mensajes(v, "Button39"))
+        Elegir(g, Fila(g, "cod_union", "OF6"))
+        Clic(v, "Button39")
+        Assert.Equal("2", Valor("SELECT fabricado FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = 9906"))
+        Assert.Equal("1", Valor("SELECT fabricado FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = 9907"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Envia_a_pintura_los_spools_fabricados()
+        Dim v = Ordenes()
+        Clic(v, "Button10")
+        Dim g = Rejilla(v, "dtg_pintar_spool")
+        g.ClearSelection()
+        Assert.Equal({"Selecciona los tramos que vas a comunicar en pintura"}, Mensajes(v, "Button42"))
+        CType(C(v, "ComboBox12"), ComboBox).SelectedValue = 1
+        C(v, "TextBox5").Text = "OT-PINT-901"
+        Clic(v, "Button30")
+        Elegir(g, Fila(g, "spool", "SP-902"))
+        ClicSi(v, "Button42")
+        Assert.Equal("9907", Valor("SELECT id_union FROM gstpr_prod_pint_pintura WHERE id_spool = 902 AND estado = 0 AND id_ral_pintura = 1 AND observaciones = 'OT-PINT-901'"))
+        Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
+        VentanasTests.Cerrar()
+    End Sub
+End Class
