@@ -74,7 +74,7 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
 -- materials assigned and no order (PTE. O FABRIC), OF5 in order 901 and OF6 in order 902 (EN FABRICACION),
 -- OF7 alone in spool SP-902, welded and marked fabricated in order 902 (a spool ready for painting). Element
 -- 903 is fully assigned to them; a list of project 2 stays out of project 1's breakdown; list 901 has a
--- second-level list.
+-- second-level list; a supplier has a delivery note in project 1 (the supplier pick list of the lists).
 INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
   (901, 'Tomás', 'Ferrer Tubo', 'Tomás Ferrer Tubo', 'SD901'), (902, 'Sara', 'Gil Arco', 'Sara Gil Arco', 'SD902');
 INSERT INTO historico_contratos (cod_empleado, f_alta) VALUES (901, '2020-01-01'), (902, '2020-01-01');
@@ -88,7 +88,7 @@ INSERT INTO gstpr_iso_union (id_union, cod_union, id_isometrico, spool, id_tipo_
 INSERT INTO gstpr_iso_produccion (id_produccion_iso, id_union, empleado_crear, fecha_crear) VALUES
   (901, 901, 1, '2026-01-12 08:00:00'), (902, 902, 1, '2026-01-12 08:00:00'), (903, 903, 1, '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_material_cliente (id_material, cliente, cod_material_cliente, descripcion, Estandar, id_unidad_medida, tipo_pieza, fecha) VALUES
-  (901, 1, 'TUB-901', 'Tubo 2 pulg. SCH40 A106', 6000, 'mm', 'Tubo', '2026-01-12 08:00:00');
+  (901, 1, 'TUB-901', 'Tubo 2 pulg. SCH40 A106', 6000, 'Mts', 'Tuberia', '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, id_asunto, fecha_limite, fecha_creacion) VALUES
   (901, 'LISTA-OF-901', 1, '2027-06-30', '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, cantidad, fecha_limite, id_lista, id_material, fecha_creacion) VALUES
@@ -110,9 +110,11 @@ INSERT INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, cantidad, fe
 INSERT INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, fecha_alta) VALUES
   (903, 903, 4, 6000, '2026-01-12 08:00:00'), (904, 904, 3, 6000, '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, id_asunto, fecha_limite, fecha_creacion) VALUES
-  (902, 'LISTA-OF-AJENA', 2, '2027-06-30', '2026-01-12 08:00:00');
+  (902, 'LISTA-OF-AJENA', 2, '2027-06-30', '2026-01-12 08:00:00'), (903, 'LISTA-OF-903', 1, '2027-06-30', '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_listademateriales_2_nivel (id_lista_materiales2, lista_materiales2, id_lista_original, e_crear, f_crear) VALUES
   (901, 'SUBLISTA-901', 901, 1, '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_material2, id_usuario, fecha) VALUES
   (9904, 903, 903, 1, '2026-01-12 08:00:00'), (9905, 903, 903, 1, '2026-01-12 08:00:00'), (9906, 903, 903, 1, '2026-01-12 08:00:00'),
   (9907, 903, 903, 1, '2026-01-12 08:00:00');
+INSERT INTO murano.murano_Proveedores (CodigoProveedor, CodigoEmpresa, RazonSocial) VALUES ('9901', 1001, 'Tubos del Norte SL');
+INSERT INTO gstpr_prod_subc_albaranes (albaran, fecha, id_asunto, id_subcontratista) VALUES ('ALB-9901', '2026-01-12', 1, 9901);

@@ -355,7 +355,7 @@ Partial Public Class ControlMateriales
     End Sub
 
     Private Sub DataGridView25_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView25.CellClick
-        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 Then
+        If e.ColumnIndex >= 4 And e.ColumnIndex <= 6 Then
             Try
                 Dim id_lista_primer_nivel As Integer
                 ' A second-level action needs exactly one selected first-level list as its parent.
@@ -371,7 +371,7 @@ Partial Public Class ControlMateriales
                     Next
                 End If
 
-                Dim columna_editada = e.ColumnIndex
+                Dim columna_editada = e.ColumnIndex - 1
                 Dim idlista = DataGridView25.Rows(e.RowIndex).Cells(0).Value.ToString
                 Dim nombre_lista = DataGridView25.Rows(e.RowIndex).Cells(1).Value.ToString
                 Dim estado_lista As Integer = IIf(ComboBox1.Text = "", -1, ComboBox1.SelectedValue)

@@ -24,6 +24,14 @@ Public Class OrdenesMaterialesTests
         Return Contestando(Sub() Clic(f, nombre))
     End Function
 
+    Private Shared Function Mensajes(f As Form, clic As Action) As List(Of String)
+        Return Contestando(clic)
+    End Function
+
+    Private Shared Function ClicSi(f As Form, clic As Action) As List(Of String)
+        Return Contestando(clic, Sub(d) Responder(d, DialogResult.Yes))
+    End Function
+
     Private Shared Function Rejilla(f As Form, nombre As String) As DataGridView
         Return CType(C(f, nombre), DataGridView)
     End Function
@@ -288,6 +296,157 @@ Public Class OrdenesMaterialesTests
         ClicSi(v, "Button42")
         Assert.Equal("9907", Valor("SELECT id_union FROM gstpr_prod_pint_pintura WHERE id_spool = 902 AND estado = 0 AND id_ral_pintura = 1 AND observaciones = 'OT-PINT-901'"))
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
+        VentanasTests.Cerrar()
+    End Sub
+    ' ---------- Control de materiales ----------
+
+    Private Shared Function Materiales() As ControlMateriales
+        Dim v = VentanasTests.Abrir(Of ControlMateriales)("Button6")
+        VentanasTests.Esperar(Function() C(v, "ComboBox1").Text <> "")
+        Return v
+    End Function
+
+    ' Loads the catalogue and clicks the cell of material TUB-901 in the given column.
+    Private Shared Function Catalogo(v As Form) As DataGridView
+        Clic(v, "Button100")
+        Return Rejilla(v, "DataGridView22")
+    End Function
+
+    ' Loads the lists and clicks list LISTA-OF-901, whose elements fill DataGridView23.
+    Private Shared Function Lista(v As Form) As DataGridView
+        Clic(v, "Button117")
+        Dim g = Rejilla(v, "DataGridView24")
+        Dim f = Fila(g, "codigo", 901)
+        Elegir(g, f)
+        ClicCelda(g, 1, f.Index)
+        Return Rejilla(v, "DataGridView23")
+    End Function
+
+    <Fact>
+    Public Sub Catalogo_modifica_anade_y_con_candado_borra_sin_preguntar()
+        Dim v = Materiales()
+        Dim g = Catalogo(v)
+        Dim f = Fila(g, "Cod_cliente", "TUB-901")
+        f.Cells("Descripcion").Value = "Tubo 2 pulg. SCH80 A106"
+        ClicSi(v, Sub() ClicCelda(g, 15, f.Index))
+        Assert.Equal("Tubo 2 pulg. SCH80 A106", Valor("SELECT descripcion FROM gstpr_prod_list_material_cliente WHERE id_material = 901"))
+        g = Rejilla(v, "DataGridView22")
+        f = Fila(g, "Cod_cliente", "TUB-901")
+        Assert.Contains(ClicSi(v, Sub() ClicCelda(g, 14, f.Index)), Function(m) m = "Acción no permitida, codigo cliente o descripcion ya existen")
+        f.Cells("Cod_cliente").Value = "CM9-CODO"
+        f.Cells("Descripcion").Value = "Codo 90 2 pulg. CM9"
+        ClicSi(v, Sub() ClicCelda(g, 14, f.Index))
+        Dim nuevo = Valor("SELECT id_material FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'CM9-CODO' AND descripcion = 'Codo 90 2 pulg. CM9' AND tipo_pieza = 'Tuberia'")
+        Assert.NotEqual("", nuevo)
+        Clic(v, "Button108")
+        g = Rejilla(v, "DataGridView22")
+        Assert.Empty(Contestando(Sub() ClicCelda(g, 16, Fila(g, "id_material", nuevo).Index)))
+        Assert.NotEqual("", Valor("SELECT f_eliminar FROM gstpr_prod_list_material_cliente WHERE id_material = " & nuevo))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_una_lista_de_primer_nivel()
+        Dim v = Materiales()
+        Clic(v, "Button117")
+        Assert.Equal({"Introduzca un nombre de lista"}, Mensajes(v, "Button101"))
+        C(v, "TextBox64").Text = "LISTA-CM-901"
+        CType(C(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2027, 5, 31)
+        ClicSi(v, "Button101")
+        Assert.Equal("2027-05-31", CDate(AccesoTests.Escalar("SELECT fecha_limite FROM gstpr_prod_list_listademateriales WHERE id_asunto = 1 AND f_eliminar IS NULL AND lista_materiales = 'LISTA-CM-901'")).ToString("yyyy-MM-dd"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Modifica_una_lista_de_segundo_nivel_de_su_lista_padre()
+        Dim v = Materiales()
+        Clic(v, "Button117")
+        Dim padres = Rejilla(v, "DataGridView24")
+        Dim g = Rejilla(v, "DataGridView25")
+        Dim f = Fila(g, "codigo", 901)
+        padres.SelectAll()
+        Assert.Equal({"Solo puede seleccionar una lista padre"}, Mensajes(v, Sub() ClicCelda(g, 5, f.Index)))
+        Elegir(padres, Fila(padres, "codigo", 901))
+        f.Cells("nombre").Value = "SUBLISTA-901-B"
+        ClicSi(v, Sub() ClicCelda(g, 5, f.Index))
+        Assert.Equal("SUBLISTA-901-B", Valor("SELECT lista_materiales2 FROM gstpr_prod_list_listademateriales_2_nivel WHERE id_lista_materiales2 = 901 AND f_eliminar IS NULL"))
+        Assert.Equal("LISTA-OF-901", Valor("SELECT lista_materiales FROM gstpr_prod_list_listademateriales WHERE id_lista_mat = 901"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Muestra_los_elementos_de_la_lista()
+        Dim v = Materiales()
+        Dim elementos = Lista(v).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("id_elementos_lista").Value.ToString()).ToList()
+        Assert.Subset(elementos.ToHashSet(), {"901", "902", "903"}.ToHashSet())
+        Assert.DoesNotContain("904", elementos)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Anade_un_material_a_la_lista()
+        Dim v = Materiales()
+        Dim g = Catalogo(v)
+        Dim elementos = Lista(v)
+        ClicCelda(g, 1, Fila(g, "Cod_cliente", "TUB-901").Index)
+        Assert.Equal({"Falta introducir cantidad"}, Mensajes(v, "Button106"))
+        C(v, "TextBox69").Text = "7"
+        Assert.Equal({"Se ha añadido un nuevo elemento a la lista de material"}, Mensajes(v, "Button106"))
+        Assert.Equal("1", Valor("SELECT COUNT(*) FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 901 AND id_material = 901 AND cantidad = 7"))
+        Assert.Contains(Rejilla(v, "DataGridView23").Rows.Cast(Of DataGridViewRow)(), Function(r) CDec(r.Cells("cantidad").Value) = 7)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Prevision_y_recepcion_de_un_elemento()
+        Dim v = Materiales()
+        Dim g = Lista(v)
+        Dim fecha = CType(C(v, "DateTimePicker1"), DateTimePicker)
+        Elegir(g, Fila(g, "id_elementos_lista", 902))
+        Clic(v, "Button4")
+        fecha.Value = New Date(2027, 5, 3)
+        Assert.Empty(Mensajes(v, "Button10"))
+        Assert.Equal("2", Valor("SELECT id_estado FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 902 AND fecha_fin_estado IS NULL"))
+        g = Rejilla(v, "DataGridView23")
+        Elegir(g, Fila(g, "id_elementos_lista", 902))
+        Clic(v, "Button6")
+        fecha.Value = New Date(2027, 7, 15)
+        Assert.Equal({"La recepcion que está introduciendo no puede ser posterior a la fecha limite. No se ha modificado"}, Mensajes(v, "Button10"))
+        fecha.Value = New Date(2027, 5, 10)
+        CType(C(v, "RadioButton2"), RadioButton).Checked = True
+        C(v, "TextBox2").Text = "B"
+        C(v, "TextBox3").Text = "12"
+        Elegir(g, Fila(g, "id_elementos_lista", 902))
+        Assert.Empty(Mensajes(v, "Button10"))
+        Assert.Equal("4", Valor("SELECT cantidad_recibida FROM gstpr_prod_list_elementosdelalista WHERE id_elementos_lista = 902").Split(","c, "."c)(0))
+        Assert.Equal("Taller B 12", Valor("SELECT CONCAT_WS(' ', ubicacion_lugar, ubicacion_eje_x, ubicacion_eje_y) FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 902 AND id_estado = 4 AND fecha_fin_estado IS NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Pulgadas_del_isometrico_y_del_spool()
+        Dim v = Materiales()
+        CType(C(v, "ComboBox1"), ComboBox).SelectedValue = 901
+        Assert.Equal(14D, Decimal.Parse(C(v, "TextBox8").Text))
+        CType(C(v, "ComboBox3"), ComboBox).SelectedValue = 902
+        Assert.Equal(2D, Decimal.Parse(C(v, "TextBox9").Text))
+        Clic(v, "Button19")
+        Clic(v, "Button22")
+        Assert.Equal("PULG. Eq", C(v, "Button22").Text)
+        Assert.Equal(0D, Decimal.Parse(C(v, "TextBox8").Text))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Lista_de_proveedores_al_entrar_en_el_campo()
+        Dim v = Materiales()
+        CType(C(v, "RadioButton77"), RadioButton).Checked = True
+        Dim campo = C(v, "TextBox66")
+        campo.Focus()
+        Dim lista = campo.Parent.Controls.OfType(Of ListBox)().Single()
+        Assert.Contains("Tubos del Norte SL", lista.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
+        lista.SelectedIndex = lista.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = "Tubos del Norte SL")
+        Assert.Equal("Tubos del Norte SL", campo.Text)
         VentanasTests.Cerrar()
     End Sub
 End Class
