@@ -860,10 +860,9 @@ Now()," & IIf(id_reservado = -1, "Null", id_reservado) & ", " & IIf(id_reserva =
         End Try
     End Function
     ''' <summary>
-    ''' Returns 1 when a live production row with fabricado set belongs to an order whose
-    ''' assignments use the given id in either material slot; otherwise 0.
+    ''' Returns 1 when a live production row with fabricado set belongs to the order; otherwise 0.
     ''' </summary>
-    Function OrdenFabricada(id_despiece As Integer) As Integer
+    Function OrdenFabricada(id_ordenfabricacion As Integer) As Integer
         Dim visado As Integer = 0
         Dim c As New Conexion
         Dim reader As MySqlDataReader
@@ -872,7 +871,7 @@ Now()," & IIf(id_reservado = -1, "Null", id_reservado) & ", " & IIf(id_reserva =
         End If
         Dim sql As String = "SELECT p.id_produccion_iso FROM gstpr_iso_produccion as p
 LEFT JOIN gstpr_prod_list_asignacionmateriales as a on a.id_orden_fabricacion=p.orden_fabricacion
-WHERE p.fecha_eliminar IS NULL AND p.fabricado IS NOT NULL AND (a.id_material1 = " & id_despiece & " OR a.id_material2 = " & id_despiece & ")"
+WHERE p.fecha_eliminar IS NULL AND p.fabricado IS NOT NULL AND p.orden_fabricacion = " & id_ordenfabricacion
 
         Dim adapter As New MySqlDataAdapter(sql, c.conexion)
         reader = c.consulta(sql)

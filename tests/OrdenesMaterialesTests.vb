@@ -248,6 +248,10 @@ Public Class OrdenesMaterialesTests
         Assert.Equal("902", Valor("SELECT responsable FROM gstpr_prod_list_ordenfabricacion WHERE id_orden_fabricacion = " & orden))
         ClicSi(v, "Button28")
         Assert.NotEqual("", Valor("SELECT f_eliminar FROM gstpr_prod_list_ordenfabricacion WHERE id_orden_fabricacion = " & orden))
+        ' Order 902 holds the fabricated joint OF7.
+        CType(C(v, "ComboBox6"), ComboBox).SelectedValue = 902
+        Assert.Equal({"La union se encuentra fabricada, no se puede eliminar"}, Mensajes(v, "Button28"))
+        Assert.Equal("", Valor("SELECT f_eliminar FROM gstpr_prod_list_ordenfabricacion WHERE id_orden_fabricacion = 902"))
         VentanasTests.Cerrar()
     End Sub
 
