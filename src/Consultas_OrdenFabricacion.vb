@@ -155,10 +155,10 @@ Public Class Consultas_OrdenFabricacion
 
         Dim condicion As String
 
-        If asunto = -1 Then
+        If id_asunto = -1 Then
             condicion = ""
         Else
-            condicion = " AND lm.id_asunto = " & asunto
+            condicion = " AND lm.id_asunto = " & id_asunto
         End If
 
         Dim condicion2 As String
@@ -860,10 +860,9 @@ Now()," & IIf(id_reservado = -1, "Null", id_reservado) & ", " & IIf(id_reserva =
         End Try
     End Function
     ''' <summary>
-    ''' Returns 1 when a live production row with fabricado set belongs to an order whose
-    ''' assignments use the given id in either material slot; otherwise 0.
+    ''' Returns 1 when a live production row with fabricado set belongs to the order; otherwise 0.
     ''' </summary>
-    Function OrdenFabricada(id_despiece As Integer) As Integer
+    Function OrdenFabricada(id_ordenfabricacion As Integer) As Integer
         Dim visado As Integer = 0
         Dim c As New Conexion
         Dim reader As MySqlDataReader
@@ -872,7 +871,7 @@ Now()," & IIf(id_reservado = -1, "Null", id_reservado) & ", " & IIf(id_reserva =
         End If
         Dim sql As String = "SELECT p.id_produccion_iso FROM gstpr_iso_produccion as p
 LEFT JOIN gstpr_prod_list_asignacionmateriales as a on a.id_orden_fabricacion=p.orden_fabricacion
-WHERE p.fecha_eliminar IS NULL AND p.fabricado IS NOT NULL AND (a.id_material1 = " & id_despiece & " OR a.id_material2 = " & id_despiece & ")"
+WHERE p.fecha_eliminar IS NULL AND p.fabricado IS NOT NULL AND p.orden_fabricacion = " & id_ordenfabricacion
 
         Dim adapter As New MySqlDataAdapter(sql, c.conexion)
         reader = c.consulta(sql)
@@ -984,11 +983,11 @@ WHERE p.fecha_eliminar IS NULL AND p.fabricado IS NOT NULL AND (a.id_material1 =
         Try
             Dim sql As String
             If tt = 0 Then
-                sql = "INSERT INTO gstpr_iso_produccion (fabricado, fecha_armado) SELECT 2, '" & fecha & "' FROM 
-gstpr_iso_produccion ON DUPLICATE KEY UPDATE fecha_eliminar IS NULL AND id_union = " & id_union
+                sql = "UPDATE gstpr_iso_produccion SET fabricado = 2, fecha_armado = '" & fecha & "' WHERE 
+fecha_eliminar IS NULL AND orden_fabricacion = " & id_ordenfabricacion & " AND id_union = " & id_union
             Else
-                sql = "INSERT INTO gstpr_iso_produccion (fabricado, fecha_fabricado, fecha_armado, fecha_soldado) SELECT 1, Now(), IFNULL(fecha_armado, '" & fecha & "'), '" & fecha & "' FROM 
-gstpr_iso_produccion ON DUPLICATE KEY UPDATE fecha_eliminar IS NULL AND id_union = " & id_union
+                sql = "UPDATE gstpr_iso_produccion SET fabricado = 1, fecha_fabricado = Now(), fecha_armado = IFNULL(fecha_armado, '" & fecha & "'), fecha_soldado = '" & fecha & "' WHERE 
+fecha_eliminar IS NULL AND orden_fabricacion = " & id_ordenfabricacion & " AND id_union = " & id_union
             End If
 
             c.manipuladorDatos(sql)
