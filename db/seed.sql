@@ -66,3 +66,34 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Issue 10, HomologacionSoldador: welders SW001, SW002 and SW004 on staff and SW003 whose contract has ended,
+-- WPS-I10-A with the compatible WPS-I10-B and WPS-I10-C (same materials, rod, electrode, joint and
+-- design, thicknesses inside 3-12) beside WPS-I10-D of another material, a second test-piece material,
+-- joint type and design for the value buttons, a PQR, a laboratory, the qualifications of process 1001
+-- (SW001's expired, SW002's current) and 1002 (SW001's current), process 1003 with SW004 and SW003
+-- called and no result yet, the empty process 1004, and the document types 3 (WPS), 4 (qualification
+-- certificate), 5 (PQR report) and 6 (PQR NDT) its upload, viewer and download buttons look up.
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador, dni, cod_soldador_BP, cod_soldador_Portugal) VALUES
+  (1001, 'Ana', 'Soldadora', 'Ana Soldadora', 'SW001', '10010010A', 'BP-001', NULL),
+  (1002, 'Luis', 'Soldador', 'Luis Soldador', 'SW002', '10020020B', NULL, 'PT-002'),
+  (1003, 'Marta', 'Tubera', 'Marta Tubera', 'SW003', '10030030C', NULL, NULL), (1004, 'Pablo', 'Calderero', 'Pablo Calderero', 'SW004', '10040040D', NULL, NULL);
+INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta, f_baja) VALUES
+  (1001, 1001, '2021-01-01', NULL), (1002, 1002, '2021-01-01', NULL), (1003, 1003, '2020-01-01', '2022-12-31'), (1004, 1004, '2021-01-01', NULL);
+INSERT IGNORE INTO gstpr_calidad_homol_probetas (id_probetas, material, probeta_material) VALUES (2, 'Acero inoxidable', 'P8');
+INSERT INTO gstpr_calidad_homol_tipounion (id_tipo_union_homologacion, nombre_tipo_union) VALUES (2, 'En ángulo');
+INSERT INTO `gstpr_calidad_homol_diseño` (id_diseno_homologacion, diseno) VALUES (2, 'Chaflán en X');
+INSERT IGNORE INTO gstpr_calidad_wps (id_wps, procedimiento, n_P_y_grupo, n_P_y_grupo_2, varilla, electrodo, tipounion, disenounion, espesor1, espesor2, e_todos) VALUES
+  (1001, 'WPS-I10-A', 1, 1, 'SI', 'NO', 1, 1, 3.00, 12.00, '0'), (1002, 'WPS-I10-B', 1, 1, 'SI', 'NO', 1, 1, 4.00, 10.00, '0'),
+  (1003, 'WPS-I10-C', 1, 1, 'SI', 'NO', 1, 1, 5.00, 8.00, '0'), (1004, 'WPS-I10-D', 2, 2, 'SI', 'NO', 1, 1, 5.00, 8.00, '0');
+INSERT IGNORE INTO gstpr_calidad_homol_pqr (id_pqr, pqr) VALUES (1001, 'PQR-I10');
+INSERT IGNORE INTO gstpr_calidad_laboratorios (id_laboratorio, laboratorio) VALUES (1001, 'Laboratorio I10');
+INSERT IGNORE INTO gstpr_calidad_homol_procesos (id_proceso_homologacion, nombre_proceso, fecha_solicitud, fecha_realizacion, laboratorio, id_wps, delegacion, empleado_crear, fecha_crear, id_periodo_revision) VALUES
+  (1001, 'PROC-I10-1', '2020-01-01', '2020-01-01', 1, 1001, 1, 1, '2020-01-01', 4), (1002, 'PROC-I10-2', '2025-06-01', '2025-06-01', 1, 1002, 1, 1, '2025-06-01', 4),
+  (1003, 'PROC-I10-3', '2025-01-10', '2025-01-10', 1, 1003, 1, 1, '2025-01-10', 4), (1004, 'PROC-I10-4', '2025-02-01', '2025-02-01', 1, 1001, 1, 1, '2025-02-01', 4);
+INSERT IGNORE INTO gstpr_calidad_homol_homologacionesSoldadores (id_homologacion, cod_empleado, id_wps, id_proceso_homologacion, nombre, empleado_crear, fecha_crear, fecha_renovacion, resultado) VALUES
+  (1001, 1001, 1001, 1001, '1001_1001', 1, '2020-01-01', '2020-06-30', 1), (1002, 1002, 1001, 1001, '1002_1001', 1, '2020-01-01', '2099-12-31', 1),
+  (1003, 1001, 1002, 1002, '1001_1002', 1, '2025-06-01', '2099-06-30', 1),
+  (1004, 1004, 1003, 1003, '1004_1003', 1, '2025-01-10', NULL, NULL), (1005, 1003, 1003, 1003, '1003_1003', 1, '2025-01-10', NULL, NULL);
+INSERT INTO gstpr_calidad_documentacion (id_tabla_documentacion, tabla, campo_id, campo_nombre, id_tipo_fichero) VALUES
+  (3, 'gstpr_calidad_wps', 'id_wps', 'procedimiento', 1), (4, 'gstpr_calidad_homol_homologacionesSoldadores', 'id_homologacion', 'nombre', 1),
+  (5, 'gstpr_calidad_homol_pqr', 'id_pqr', 'pqr', 1), (6, 'gstpr_calidad_homol_pqr', 'id_pqr', 'pqr', 1);

@@ -283,7 +283,7 @@ WHERE w.fecha_eliminar IS NULL AND id_wps = " & id_wps
             dr.Close()
         Else
             While dr.Read()
-                dato = dr("id_proceso_homologacion") & "#" & dr("fecha_realizacion")
+                dato = dr("id_proceso_homologacion")
             End While
             dr.Close()
         End If

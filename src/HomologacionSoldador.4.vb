@@ -242,7 +242,7 @@ Partial Public Class HomologacionSoldador
     ''' </summary>
     Private Sub ver_wps_compatible(sender As Button, e As EventArgs)
         '... SELECIONAR CORRESPONDIENTE WPS COMBO
-        ComboBox4.SelectedValue = sender.Name
+        ComboBox4.SelectedValue = CInt(sender.Name)
     End Sub
 
     ''' <summary>

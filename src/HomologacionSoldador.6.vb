@@ -138,7 +138,7 @@ Partial Public Class HomologacionSoldador
                 ' the rows are rolled back but the file stays on the server.
                 sftp.UploadFile(Arch, id_upload & "." & exten)
 
-                sSQL = "INSERT gstpr_gestor_documental (tabla, id_tabla, id_documento, id_upload, hash_doc, empleado_crear, fecha_crear) VALUES (@tabla, @id_tabla, @id_documento, @id_upload, @hash, @empleado, Now())"
+                sSQL = "INSERT gstpr_gestor_documental (tabla, id_tabla, id_documento, id_elemento_general, id_upload, hash_doc, empleado_crear, fecha_crear) VALUES (@tabla, @id_tabla, @id_documento, @id_documento, @id_upload, @hash, @empleado, Now())"
                 Using cmd As New MySqlCommand(sSQL, conn.conexion, conn.mytrans)
                     cmd.Parameters.AddWithValue("@tabla", nombre_tabla_bd)
                     cmd.Parameters.AddWithValue("@id_tabla", id_doc_bd)
@@ -252,10 +252,10 @@ Partial Public Class HomologacionSoldador
                             sftp.DownloadFile(entry.FullName, fileStream, Nothing)
                             fileStream.Close()
                             ' The file is written under its remote name first, then renamed.
-                            Rename("C:\temporal\" & entry.Name, "C:\temporal\" & nombre_descarga)
+                            Rename(Combine("C:\temporal\", entry.Name), Combine("C:\temporal\", nombre_descarga))
                         End If
-                        AxAcroPDF2.src = "C:\temporal\" & nombre_descarga
-                        pdf_para_borrar = "C:\temporal\" & nombre_descarga
+                        AxAcroPDF2.src = Combine("C:\temporal\", nombre_descarga)
+                        pdf_para_borrar = Combine("C:\temporal\", nombre_descarga)
                     End If
                 End If
             Next
@@ -328,7 +328,7 @@ Partial Public Class HomologacionSoldador
                             fileStream = File.OpenWrite(Combine("C:\temporal\", entry.Name))
                             sftp.DownloadFile(entry.FullName, fileStream, Nothing)
                             fileStream.Close()
-                            Rename("C:\temporal\" & entry.Name, "C:\temporal\" & nombre_descarga)
+                            Rename(Combine("C:\temporal\", entry.Name), Combine("C:\temporal\", nombre_descarga))
 
                             MsgBox("Documento descargado: " & nombre_descarga)
                         End If
@@ -470,11 +470,9 @@ Partial Public Class HomologacionSoldador
         Dim consultas As New ConsultasHomologacionSoldador(id_asunto_, _auth_id, id_cliente_)
         For Each row In DataGrid_table.SelectedRows
             Dim id_soldador As Integer = DataGrid_table.Item(0, row.Index).Value
-            ' This lookup uses ComboBox4, unlike the favourable and unfavourable buttons, which
-            ' use ComboBox5.
-            Dim resp_i As String = consultas.GetExisteHomologacionSoldadores(id_soldador, ComboBox4.SelectedValue)
+            Dim resp_i As String = consultas.GetExisteHomologacionSoldadores(id_soldador, ComboBox5.SelectedValue)
 
-            If resp_i = 0 Then
+            If resp_i.Split("_")(0) = 0 Then
 
                 ' First argument 1 registers a new qualification. The -1 stands for there being no
                 ' qualification id from the grid.
