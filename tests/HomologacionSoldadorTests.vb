@@ -63,7 +63,6 @@ Public Class HomologacionSoldadorTests
                                    Next
                                    VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
                                Else
-                                   Console.WriteLine("DLG " & String.Join(" | ", VentanasTests.Todos(d).Select(Function(x) x.Text)))
                                    d.Close()
                                End If
                            End Sub)
