@@ -7,10 +7,12 @@ cd "$(dirname "$0")"
 ./servers.sh
 dotnet build src/NorlaLor.vbproj -nologo -v q
 mkdir -p run && cd run
+# The download folder the code takes as given.
+mkdir -p 'C:\temporal'
 export LANG=es_ES.UTF-8
 if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99
-    Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+    Xvfb :99 -screen 0 1600x1000x24 >/dev/null 2>&1 &
     sleep 1
     echo "NorlaLor runs on display :99; a screenshot: import -display :99 -window root shot.png"
 fi
