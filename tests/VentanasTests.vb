@@ -38,6 +38,9 @@ Public Class VentanasTests
             f.Close()
         Next
         Application.DoEvents()
+        ' Windows that were created and never shown are finalized now, not while the next test builds its own.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 
     ' Closing the window writes the end of the session into the access row the log-in wrote.

@@ -19,8 +19,18 @@ Namespace Microsoft.Office.Interop.Excel
             _workbooks = New Workbooks(Me)
         End Sub
 
-        ''' <summary>Kept only; there is no Excel window.</summary>
+        Private _visible As Boolean
+
+        ''' <summary>There is no Excel window: a visible Excel's new workbooks are shown by writing them to a file (Workbook.Mostrar).</summary>
         Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                If value Then _workbooks.MostrarNuevos()
+            End Set
+        End Property
 
         ''' <summary>Kept only; the stand-in never asks anything.</summary>
         Public Property DisplayAlerts As Boolean = True
@@ -68,7 +78,9 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function Add(Optional Template As Object = Nothing) As Workbook
             Dim book As New XSSFWorkbook()
             book.CreateSheet("Hoja1")
-            Return Register(New Workbook(_app, book, Nothing))
+            Dim wb = Register(New Workbook(_app, book, Nothing))
+            If _app.Visible Then wb.Mostrar()
+            Return wb
         End Function
 
         ''' <summary>Reads an .xls or .xlsx/.xlsm file. UpdateLinks, ReadOnly, Format and Password are ignored.</summary>
@@ -89,6 +101,16 @@ Namespace Microsoft.Office.Interop.Excel
             _open.Remove(wb)
             If Active Is wb Then Active = If(_open.Count > 0, _open(_open.Count - 1), Nothing)
         End Sub
+
+        Friend Sub MostrarNuevos()
+            For Each wb In _open.Where(Function(b) b.FullName Is Nothing)
+                wb.Mostrar()
+            Next
+        End Sub
+
+        Friend Function IsOpen(wb As Workbook) As Boolean
+            Return _open.Contains(wb)
+        End Function
 
         Friend Sub CloseAll()
             For Each wb In _open.ToArray()
@@ -154,6 +176,27 @@ Namespace Microsoft.Office.Interop.Excel
                 SaveAs(FullName)
             End If
             App.Workbooks.Remove(Me)
+        End Sub
+
+        Private Shared _libros As Integer
+        Private _mostrar As System.Windows.Forms.Timer
+
+        ''' <summary>
+        ''' A visible Excel shows a new workbook to the user while the code fills it and leaves it open.
+        ''' The stand-in writes it instead, once the code that fills it has handed control back to the
+        ''' message loop, as LibroN.xlsx in the user's documents folder, unless it was saved or closed.
+        ''' </summary>
+        Friend Sub Mostrar()
+            If _mostrar IsNot Nothing Then Return
+            _mostrar = New System.Windows.Forms.Timer With {.Interval = 500}
+            AddHandler _mostrar.Tick, Sub()
+                                          _mostrar.Stop()
+                                          If FullName Is Nothing AndAlso App.Workbooks.IsOpen(Me) Then
+                                              _libros += 1
+                                              SaveAs(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Libro" & _libros & ".xlsx"))
+                                          End If
+                                      End Sub
+            _mostrar.Start()
         End Sub
 
         Friend Function ActiveWorksheet() As Worksheet
