@@ -1268,7 +1268,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_previsto_a_fin` (
 CREATE TABLE IF NOT EXISTS `gstpr_prod_produccion` (
   `id_produccion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `administracion` TINYINT(1),
-  `cert_administracion` TINYINT(1),
+  `cert_administracion` INT,
   `empleado_creacion` INT,
   `empleado_elimina` INT,
   `empleado_modifica` INT,
@@ -1443,7 +1443,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_tipo_actividad_cliente` (
 CREATE TABLE IF NOT EXISTS `gstpr_prod_tipo_hora` (
   `id_tipo_hora` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `iniciales` VARCHAR(255),
-  `tipo_hora` DECIMAL(12,2)
+  `tipo_hora` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_tipo_hora_cliente` (
   `id_tipo_hora_cliente` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

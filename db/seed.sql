@@ -66,3 +66,42 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Issue 12, Resumen_Asunto, Rendimientos and PartesPresenciaNorravex: two workers, the hour types
+-- 1 (N) and 2 (E), the labour types MOD/MOI, a price list line, three OTs of project 1 (one
+-- certified and accepted, one finished without certification, one open) with their production,
+-- executed, certified and forecast amounts, a retén, an unproductive code, the overtime chapters
+-- 4-7, the N1/N2 workload, an attendance sheet, the calendar of 2026 and a Darwing clocking.
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo) VALUES
+  (1201, 'Amaia', 'Rendimiento', 'Amaia Rendimiento'), (1202, 'Bruno', 'Jornada', 'Bruno Jornada');
+INSERT IGNORE INTO gstpr_prod_tipo_hora (id_tipo_hora, tipo_hora, iniciales) VALUES (1, 'N', 'N'), (2, 'E', 'E'), (7, 'IT', 'IT');
+INSERT INTO gstpr_prod_tipo_mano_obra_solvirel (id_tipo_mo_solvirel, tipo_mo_solvirel, mod_moi)
+  SELECT 1, 'Oficial', 'MOD' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM gstpr_prod_tipo_mano_obra_solvirel WHERE id_tipo_mo_solvirel = 1) UNION ALL
+  SELECT 2, 'Encargado', 'MOI' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM gstpr_prod_tipo_mano_obra_solvirel WHERE id_tipo_mo_solvirel = 2);
+INSERT IGNORE INTO gstpr_prod_empleadosmeisa (id_empleados_produccion, id_empleados, obra_generica, tipo_mo_solvirel, grabar_norravex, entra_listado_zalreto) VALUES
+  (1201, 1201, 1, 1, 'S', '2020-01-01'), (1202, 1202, 1, 2, 'S', '2020-01-01');
+INSERT IGNORE INTO gstpr_prod_preciario (id_preciario, id_asunto, linea, descripcion, precio_unitario, unidad, tiempo_estimado_dorranix, cuenta_equipos_dorranix, clas_linea) VALUES
+  (1201, 1, '1201', 'Hora de oficial', 40.00, 'h', 1.00, 1.00, '0');
+INSERT IGNORE INTO gstpr_prod_not (id_not, n_ot, orden, not_nueva, fecha, fecha_fin, id_asunto, contrato, id_subasunto, id_supervisor, tipo_actividad, tag, descripcion, certificacion, estado_norravex, importe_previsto, horas_previstas) VALUES
+  (1201, 'OT-R12A', 1, 'OT-R12A-1', '2026-03-02', '2026-03-06', 1, 'C-0001', 1, 1, 1, 'U12-BOMBA', 'Cambio de bomba', 'C12-1', 'Aceptado', 400, 10),
+  (1202, 'OT-R12B', 1, 'OT-R12B-1', '2026-03-03', '2026-03-05', 1, 'C-0001', 1, 1, 2, 'U12-VALV', 'Revisión de válvula', NULL, NULL, 0, 6),
+  (1203, 'OT-R12C', 1, 'OT-R12C-1', '2026-03-04', NULL, 1, 'C-0001', 1, 1, 1, 'U12-TANQ', 'Limpieza de tanque', NULL, NULL, 0, 8);
+INSERT IGNORE INTO gstpr_prod_produccion (id_produccion, fecha, id_not, id_asunto, id_subasunto, id_empleado, id_jefeequipo, id_tipohora, hr, hcl, grabar_cliente, administracion, id_codigo_improductivo, id_permiso) VALUES
+  (1201, '2026-03-02', 1201, 1, 1, 1201, 1201, 1, 8.00, 8.00, 'S', 0, NULL, 1),
+  (1202, '2026-03-02', 1201, 1, 1, 1202, 1201, 1, 8.00, 8.00, 'S', 0, NULL, 1),
+  (1203, '2026-03-03', 1202, 1, 1, 1201, 1201, 2, 2.00, 2.00, 'S', 1, NULL, 1),
+  (1204, '2026-03-04', 1203, 1, 1, 1202, 1201, 1, 6.00, 5.00, 'S', 1, 1, 1);
+INSERT IGNORE INTO gstpr_prod_ejecutado (id_ejecutado, asunto, linea, cantidad, fecha, id_not) VALUES (1201, 1, 1201, 12.00, '2026-03-06', 1201), (1202, 1, 1201, 2.00, '2026-03-05', 1202);
+INSERT IGNORE INTO gstpr_prod_certificado (id_certificado, asunto, linea, cantidad, fecha, id_not) VALUES (1201, 1, 1201, 10.00, '2026-03-06', 1201);
+INSERT IGNORE INTO gstpr_prod_previsto_a_fin (id_previsto_a_fin, asunto, linea, cantidad, fecha, id_not) VALUES (1201, 1, 1201, 10.00, '2026-03-06', 1201);
+INSERT IGNORE INTO gstpr_prod_reten (id_reten, id_not, fecha_reten, cuenta_empleados, hr, hcl, id_tipohora, id_produccion) VALUES (1201, 1201, '2026-03-02', 1, 2.00, 2.00, 1, 1201);
+INSERT IGNORE INTO gstpr_prod_codigo_improductivo (id_cod_improductivo, codigo_improd, definicion, id_cliente) VALUES (1, 1, 'Espera de permiso', 1);
+INSERT IGNORE INTO gstpr_prod_capitulos_tnp_zalreto (id_capitulo_tnp_zalreto, capitulo, id_asunto) VALUES
+  (4, 'Horas extra', 1), (5, 'Grúas', 1), (6, 'Nocturnas', 1), (7, 'Festivas', 1);
+INSERT IGNORE INTO gstpr_prod_programacion_n1_n2 (id_not, fecha_carga, fecha_n1, fecha_n2, unidad) VALUES (1201, '2026-02-27', '2026-03-02', '2026-03-03', 'U12');
+INSERT IGNORE INTO gstpr_prod_partes_presencia_norravex (id_parte_presencia_norravex, id_not, nombre_excel, fecha, linea, hcl_N, hcl_E, id_supervisor, empresa_o_subcontrata, asignado, fecha_crear) VALUES
+  (1201, 1201, 'PARTE-R12.xls', '2026-03-02', '1', 16.00, 0.00, 1, 'Solvirel', 0, '2026-03-02 18:00:00');
+INSERT IGNORE INTO fechas (fecha) SELECT DATE_ADD('2026-01-01', INTERVAL n DAY) FROM (SELECT a.i + b.i * 10 + c.i * 100 AS n FROM
+  (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3 UNION SELECT 4 UNION SELECT 5 UNION SELECT 6 UNION SELECT 7 UNION SELECT 8 UNION SELECT 9) a,
+  (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3 UNION SELECT 4 UNION SELECT 5 UNION SELECT 6 UNION SELECT 7 UNION SELECT 8 UNION SELECT 9) b,
+  (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3) c) d WHERE n < 365 AND NOT EXISTS (SELECT 1 FROM fechas WHERE YEAR(fecha) = 2026);
+UPDATE gstpr_prod_contrato_cliente SET inicio_contrato = '2026-01-01', fin_contrato = '2026-12-31' WHERE id_asunto = 1;

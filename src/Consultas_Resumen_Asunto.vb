@@ -723,7 +723,7 @@ OR `20`>0 OR `21`>0 OR `22`>0 OR `23`>0 OR `24`>0 OR `25`>0 OR `26`>0 OR `27`>0 
         ' day, and REPLACE removes the commas, so 8 hours and initials AB on one day read "8+AB".
         strsql = "SELECT
 '' as id_not,
-'' as n_ot,
+'' as N_OT,
 '' as id_subasunto,
 '' as subasunto,
 s.id_empleado,
@@ -2039,7 +2039,7 @@ ORDER BY x.not_nueva"
 
         Dim final As String
         Dim val_from As String = "linea"
-        Dim val_select As String = "sum(pr1.Cantidad) as Cantidad , sum(pr1.total_linea) as total, sum(pr1.h_dir_contr) as h_dir_contr, sum(pr1.h_ind_contr) as h_ind_contr, sum(pr1.MO_D) as MO_D, sum(pr1.MO_I) as MO_I"
+        Dim val_select As String = "sum(pr1.Cantidad) as cantidad , sum(pr1.total_linea) as total, sum(pr1.h_dir_contr) as h_dir_contr, sum(pr1.h_ind_contr) as h_ind_contr, sum(pr1.MO_D) as MO_D, sum(pr1.MO_I) as MO_I"
         Dim left As String = ""
         Dim cc As String = ""
         Dim cas As String = ""
@@ -2048,7 +2048,7 @@ ORDER BY x.not_nueva"
 
         ' Rendimiento
         If rendimiento = 0 Then
-            final0 = " sum(pr1.Cantidad) as Cantidad "
+            final0 = " sum(pr1.Cantidad) as cantidad "
         End If
         'hrs hcl
 
@@ -2113,13 +2113,13 @@ WHERE n.id_asunto = @asunto AND n.fecha_eliminacion IS NULL)"
         If rbuton3 = "Sí" Then
             ' With "Sí" rows stay per OT and line; otherwise they are summed per line code.
             val_from = "not_nueva, linea"
-            val_select = "(pr1.Cantidad) as Cantidad , (pr1.total_linea) as total, (pr1.h_dir_contr) as h_dir_contr, (pr1.h_ind_contr) as h_ind_contr, pr1.MO_D, pr1.MO_I"
+            val_select = "(pr1.Cantidad) as cantidad , (pr1.total_linea) as total, (pr1.h_dir_contr) as h_dir_contr, (pr1.h_ind_contr) as h_ind_contr, pr1.MO_D, pr1.MO_I"
         End If
         If lineascero = 1 Then
             ' Adds preciario lines with no certified or executed rows in the window, filled with
             ' zeros. Its 18 columns must stay in the order and count of the main SELECT, or the
             ' UNION fails.
-            consultalineasvacia = " UNION SELECT '' as id_not, '' as not_nueva, linea, descripcion, precio_unitario, 0 as Cantidad, 0 as total, 0 as h_dir_contr, 0 as h_ind_contr, 0 as MO_D, 0 as MO_I, '' as descripcion_ot, 
+            consultalineasvacia = " UNION SELECT '' as id_not, '' as not_nueva, linea, descripcion, precio_unitario, 0 as cantidad, 0 as total, 0 as h_dir_contr, 0 as h_ind_contr, 0 as MO_D, 0 as MO_I, '' as descripcion_ot, 
 '' as cod_supervisor, '' as jefe_equipo, '' as subcapitulo, 0 as cantidad_contrato, '' as nombre_subasunto, '' as fecha FROM gstpr_prod_preciario AS pc WHERE pc.id_asunto=@asunto AND id_preciario NOT IN 
 (SELECT c.linea as id_preciario FROM gstpr_prod_certificado AS c WHERE c.fecha_eliminacion IS NULL AND c.asunto = @asunto AND c.fecha >= @inicio_c 
 AND c.fecha <= @fin_c GROUP BY c.id_not, c.linea " & cas & ");"

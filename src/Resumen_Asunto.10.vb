@@ -230,8 +230,8 @@ GROUP BY PERIODO) as z GROUP BY _AÑO, _MES ORDER BY _AÑO, _MES) as y GROUP BY 
 y.PERIODO,
 COUNT(DISTINCT y.id_not) AS Cuenta_OT,
 sum(y.TC) AS TC,
-sum(y.total_pte_acta) AS total_pte_acta,
-sum(y.total_acta) AS total_acta,
+sum(y.total_pte_acta) AS Total_pte_acta,
+sum(y.total_acta) AS Total_acta,
 sum(y.hcl) as hcl,
 sum(y.hr) as hr
 FROM

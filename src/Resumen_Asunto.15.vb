@@ -112,7 +112,7 @@ Partial Public Class Resumen_Asunto
         Dim id_not As Integer
         Dim linea_not As Integer = -1
         Dim observaciones_cert As String = TextBox78.Text
-        Dim fecha_certificada As String
+        Dim fecha_certificada As String = "'" & Now.ToString("yyyy-MM-dd") & "'"
         Dim cantidad_total_cert As Decimal = 0
         ' The certified quantity is the sum of the pending hour strings, parsed with the current
         ' culture. For example, "2,5" and "3" under a comma-decimal culture give 5.5.
@@ -150,19 +150,19 @@ Partial Public Class Resumen_Asunto
             Next
             ' The record ties the case, contract line, total quantity and work order together. The
             ' notes are escaped because they are concatenated into the SQL. The last value sets
-            ' the administriacion flag to 1.
+            ' the administracion flag to 1.
             sql = "INSERT INTO gstpr_prod_ejecutado (asunto, linea, cantidad, fecha, id_not, observaciones, 
-                    administriacion) VALUES (" & asunto_ & ", " & id_detalle & ", " & cantidad_total_cert & ", " & fecha_certificada & ", 
+                    administracion) VALUES (" & id_asunto_ & ", " & id_detalle & ", " & Str(cantidad_total_cert) & ", " & fecha_certificada & ", 
                     " & id_not & ", '" & MySqlHelper.EscapeString(If(observaciones_cert, "")) & "', 1)"
             c.manipuladorDatos(sql)
             ' The value read here is the filter for every production update in the loop below.
             Dim id_ejecutado As Integer = c.ultimo_id("gstpr_prod_ejecutado")
             Dim id_produccion As Integer
-            ' Each update writes the whole certified total, not a per-row share. A non-numeric
+            ' Each selected production row is tied to the execution record. A non-numeric
             ' element makes Integer.Parse throw, which rolls back the insert too.
             For Each elemento As String In matriz_produccion
                 id_produccion = Integer.Parse(elemento.ToString)
-                sql = "UPDATE gstpr_prod_produccion SET cert_administracion = " & cantidad_total_cert & " WHERE id_ejecutado = " & id_ejecutado
+                sql = "UPDATE gstpr_prod_produccion SET cert_administracion = " & id_ejecutado & " WHERE id_produccion = " & id_produccion
                 c.manipuladorDatos(sql)
             Next
             c.mytrans.Commit()
@@ -206,19 +206,19 @@ Partial Public Class Resumen_Asunto
         Dim importe_cert_adm As Double = 0
         Dim precio_m_cert_adm As Double = 0
         Dim precio_s_cert_adm As Double = 0
-        ' Columns 12 to 21 are summed by position, with DBNull counted as 0. Reordering the grid
+        ' Columns 13 to 22 are summed by position, with DBNull counted as 0. Reordering the grid
         ' columns changes which total each box shows.
         For Each fila As DataGridViewRow In DataGridView2.Rows
-            cantidad_pedida += IIf(IsDBNull(fila.Cells(12).Value), 0, fila.Cells(12).Value)
-            ptes_certificacion += IIf(IsDBNull(fila.Cells(13).Value), 0, fila.Cells(13).Value)
-            cantidad_pte_ejecutar += IIf(IsDBNull(fila.Cells(14).Value), 0, fila.Cells(14).Value)
-            cantidad_limpia += IIf(IsDBNull(fila.Cells(15).Value), 0, fila.Cells(15).Value)
-            importe_ofertado += IIf(IsDBNull(fila.Cells(16).Value), 0, fila.Cells(16).Value)
-            importe_certificado += IIf(IsDBNull(fila.Cells(17).Value), 0, fila.Cells(17).Value)
-            precio_m_ofertado += IIf(IsDBNull(fila.Cells(18).Value), 0, fila.Cells(18).Value)
-            importe_cert_adm += IIf(IsDBNull(fila.Cells(19).Value), 0, fila.Cells(19).Value)
-            precio_m_cert_adm += IIf(IsDBNull(fila.Cells(20).Value), 0, fila.Cells(20).Value)
-            precio_s_cert_adm += IIf(IsDBNull(fila.Cells(21).Value), 0, fila.Cells(21).Value)
+            cantidad_pedida += IIf(IsDBNull(fila.Cells(13).Value), 0, fila.Cells(13).Value)
+            ptes_certificacion += IIf(IsDBNull(fila.Cells(14).Value), 0, fila.Cells(14).Value)
+            cantidad_pte_ejecutar += IIf(IsDBNull(fila.Cells(15).Value), 0, fila.Cells(15).Value)
+            cantidad_limpia += IIf(IsDBNull(fila.Cells(16).Value), 0, fila.Cells(16).Value)
+            importe_ofertado += IIf(IsDBNull(fila.Cells(17).Value), 0, fila.Cells(17).Value)
+            importe_certificado += IIf(IsDBNull(fila.Cells(18).Value), 0, fila.Cells(18).Value)
+            precio_m_ofertado += IIf(IsDBNull(fila.Cells(19).Value), 0, fila.Cells(19).Value)
+            importe_cert_adm += IIf(IsDBNull(fila.Cells(20).Value), 0, fila.Cells(20).Value)
+            precio_m_cert_adm += IIf(IsDBNull(fila.Cells(21).Value), 0, fila.Cells(21).Value)
+            precio_s_cert_adm += IIf(IsDBNull(fila.Cells(22).Value), 0, fila.Cells(22).Value)
         Next
         TextBox105.Text = Format(Decimal.Parse(cantidad_pedida), "N")
         TextBox6.Text = Format(Decimal.Parse(ptes_certificacion), "N")
@@ -260,16 +260,16 @@ Partial Public Class Resumen_Asunto
         Dim precio_m_cert_adm As Double = 0
         Dim precio_s_cert_adm As Double = 0
         For Each fila As DataGridViewRow In DataGridView2.Rows
-            cantidad_pedida += IIf(IsDBNull(fila.Cells(12).Value), 0, fila.Cells(12).Value)
-            ptes_certificacion += IIf(IsDBNull(fila.Cells(13).Value), 0, fila.Cells(13).Value)
-            cantidad_pte_ejecutar += IIf(IsDBNull(fila.Cells(14).Value), 0, fila.Cells(14).Value)
-            cantidad_limpia += IIf(IsDBNull(fila.Cells(15).Value), 0, fila.Cells(15).Value)
-            importe_ofertado += IIf(IsDBNull(fila.Cells(16).Value), 0, fila.Cells(16).Value)
-            importe_certificado += IIf(IsDBNull(fila.Cells(17).Value), 0, fila.Cells(17).Value)
-            precio_m_ofertado += IIf(IsDBNull(fila.Cells(18).Value), 0, fila.Cells(18).Value)
-            importe_cert_adm += IIf(IsDBNull(fila.Cells(19).Value), 0, fila.Cells(19).Value)
-            precio_m_cert_adm += IIf(IsDBNull(fila.Cells(20).Value), 0, fila.Cells(20).Value)
-            precio_s_cert_adm += IIf(IsDBNull(fila.Cells(21).Value), 0, fila.Cells(21).Value)
+            cantidad_pedida += IIf(IsDBNull(fila.Cells(13).Value), 0, fila.Cells(13).Value)
+            ptes_certificacion += IIf(IsDBNull(fila.Cells(14).Value), 0, fila.Cells(14).Value)
+            cantidad_pte_ejecutar += IIf(IsDBNull(fila.Cells(15).Value), 0, fila.Cells(15).Value)
+            cantidad_limpia += IIf(IsDBNull(fila.Cells(16).Value), 0, fila.Cells(16).Value)
+            importe_ofertado += IIf(IsDBNull(fila.Cells(17).Value), 0, fila.Cells(17).Value)
+            importe_certificado += IIf(IsDBNull(fila.Cells(18).Value), 0, fila.Cells(18).Value)
+            precio_m_ofertado += IIf(IsDBNull(fila.Cells(19).Value), 0, fila.Cells(19).Value)
+            importe_cert_adm += IIf(IsDBNull(fila.Cells(20).Value), 0, fila.Cells(20).Value)
+            precio_m_cert_adm += IIf(IsDBNull(fila.Cells(21).Value), 0, fila.Cells(21).Value)
+            precio_s_cert_adm += IIf(IsDBNull(fila.Cells(22).Value), 0, fila.Cells(22).Value)
         Next
         TextBox105.Text = Format(Decimal.Parse(cantidad_pedida), "N")
         TextBox6.Text = Format(Decimal.Parse(ptes_certificacion), "N")

@@ -249,16 +249,14 @@ ORDER BY dias_sin_actividad DESC"
         Dim resultado_hr As Double
         Dim resultado_hcl As Double
 
-        ' Cells(n) is the column's position in the result set, not its DisplayIndex. Adding or
-        ' reordering SELECT columns changes which values these totals add up.
         For Each row As DataGridViewRow In DataGridView1.Rows
 
-            resultado_ejecutado += IIf(IsDBNull(row.Cells(12).Value), 0, row.Cells(12).Value)
-            resultado_previsto += IIf(IsDBNull(row.Cells(13).Value), 0, row.Cells(13).Value)
-            resultado_certificado += IIf(IsDBNull(row.Cells(14).Value), 0, row.Cells(14).Value)
+            resultado_ejecutado += IIf(IsDBNull(row.Cells("ejecutado").Value), 0, row.Cells("ejecutado").Value)
+            resultado_previsto += IIf(IsDBNull(row.Cells("previsto").Value), 0, row.Cells("previsto").Value)
+            resultado_certificado += IIf(IsDBNull(row.Cells("certificado").Value), 0, row.Cells("certificado").Value)
 
-            resultado_hr += IIf(IsDBNull(row.Cells(6).Value), 0, row.Cells(6).Value)
-            resultado_hcl += IIf(IsDBNull(row.Cells(7).Value), 0, row.Cells(7).Value)
+            resultado_hr += IIf(IsDBNull(row.Cells("hr").Value), 0, row.Cells("hr").Value)
+            resultado_hcl += IIf(IsDBNull(row.Cells("hcl").Value), 0, row.Cells("hcl").Value)
 
         Next
 

@@ -63,7 +63,7 @@ Partial Public Class Resumen_Asunto
 
         ' Grouped per work order. Type groups (1, 6, 9, 11) count as normal hours and (2, 3, 4, 5,
         ' 16, 17) as overtime. MOD means direct and MOI indirect. Retained hours from the same
-        ' production row and date range are subtracted.
+        ' production row and date range are subtracted from the direct hours.
         Dim comando As String = "SELECT
 		n.id_not,
 		n.not_nueva,
@@ -72,7 +72,7 @@ Partial Public Class Resumen_Asunto
 		n.fecha_fin,
 		n.certificacion,
 		SUM(IF( p1.id_tipohora IN ( 1, 6, 9, 11 ) AND mo.mod_moi = 'MOD', p1." & variable_horas & ", 0 )) - SUM(IF( r.id_tipohora IN ( 1, 6, 9, 11 ), r." & variable_horas & ", 0 )) AS HN_directos,
-		SUM(IF( p1.id_tipohora IN ( 1, 6, 9, 11 ) AND mo.mod_moi = 'MOI', p1." & variable_horas & ", 0 )) - SUM(IF( r.id_tipohora IN ( 1, 6, 9, 11 ), r." & variable_horas & ", 0 )) AS HN_indirectos,
+		SUM(IF( p1.id_tipohora IN ( 1, 6, 9, 11 ) AND mo.mod_moi = 'MOI', p1." & variable_horas & ", 0 )) AS HN_indirectos,
 		SUM(IF(	p1.id_tipohora IN ( 2, 3, 4, 5, 16, 17 ) AND mo.mod_moi = 'MOD', p1." & variable_horas & ",	0)) - SUM(IF( r.id_tipohora IN ( 2, 3, 4, 5, 16, 17 ), r." & variable_horas & ", 0 )) AS HE_directos, 
 		sum( r." & variable_horas & " ) AS hr_reten 
 		FROM gstpr_prod_produccion AS p1 
@@ -155,7 +155,7 @@ Partial Public Class Resumen_Asunto
             comando = "SELECT
 		CONCAT(YEAR(p1.fecha), '-', MONTH(p1.fecha)) as PERIODO,
 		SUM(IF( p1.id_tipohora IN ( 1, 6, 9, 11 ) AND mo.mod_moi = 'MOD', p1." & variable_horas & ", 0 )) - SUM(IF( r.id_tipohora IN ( 1, 6, 9, 11 ), r." & variable_horas & ", 0 )) AS HN_directos,
-		SUM(IF( p1.id_tipohora IN ( 1, 6, 9, 11 ) AND mo.mod_moi = 'MOI', p1." & variable_horas & ", 0 )) - SUM(IF( r.id_tipohora IN ( 1, 6, 9, 11 ), r." & variable_horas & ", 0 )) AS HN_indirectos,
+		SUM(IF( p1.id_tipohora IN ( 1, 6, 9, 11 ) AND mo.mod_moi = 'MOI', p1." & variable_horas & ", 0 )) AS HN_indirectos,
 		SUM(IF(	p1.id_tipohora IN ( 2, 3, 4, 5, 16, 17 ) AND mo.mod_moi = 'MOD', p1." & variable_horas & ",	0)) - SUM(IF( r.id_tipohora IN ( 2, 3, 4, 5, 16, 17 ), r." & variable_horas & ", 0 )) AS HE_directos, 
 		sum( r." & variable_horas & " ) AS hr_reten 
 		FROM gstpr_prod_produccion AS p1 

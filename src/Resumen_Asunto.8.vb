@@ -143,7 +143,7 @@ LEFT JOIN gstpr_prod_supervisores as s on s.id_supervisor=n1.id_supervisor "
             campo1 = ""
         ElseIf opcion_agrupar.Text = "Carga Trabajo" Then
             group_by_2 = "GROUP BY w.nombre, w._ANO, w._MES "
-            lt_1 = "'' AS nombre,"
+            lt_1 = ", '' AS nombre "
             campos = ", w.nombre "
             rsubasnos = ""
             campo1 = ""
@@ -163,7 +163,7 @@ LEFT JOIN gstpr_prod_supervisores as s on s.id_supervisor=n1.id_supervisor "
 w._ANO, w._MES, w.PERIODO,
 SUM(w.horas_f) as horas,
 sum(w.certif_je) as certificado,
-sum(w.certif_je)/SUM(w.horas_f) as precio_medio
+sum(w.certif_je)/SUM(w.horas_f) as Precio_medio
 " & campos & tablas_not & " 
 FROM(
 SELECT

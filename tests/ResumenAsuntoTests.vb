@@ -1,0 +1,176 @@
+Imports Xunit
+
+''' <summary>
+''' Resumen_Asunto as Form_Produccion's summary labels open it, Rendimientos as Resumen_Asunto opens
+''' it, and the attendance sheets of PartesPresenciaNorravex, on the issue-12 rows of db/seed.sql:
+''' OTs OT-R12A (finished, certified, accepted), OT-R12B (finished, not certified) and OT-R12C
+''' (open) of project 1, worked in March 2026 by Amaia Rendimiento (MOD) and Bruno Jornada (MOI).
+''' Mono's Chart holds no series (SeriesCollection.Add is not implemented), so the jobs that end in a
+''' chart are read up to the grid and boxes they fill before it.
+''' </summary>
+Public Class ResumenAsuntoTests
+
+    ' Opens Form_Produccion from the start and double-clicks its summary label with that caption.
+    Private Shared Function Abrir(etiqueta As String) As Resumen_Asunto
+        Dim fp = VentanasTests.Abrir(Of Form_Produccion)("Button4")
+        Dim label = VentanasTests.Todos(fp).OfType(Of Label)().First(Function(l) l.Text = etiqueta AndAlso l.Name <> "Label24")
+        Evento(label, "OnDoubleClick", EventArgs.Empty)
+        Dim ra = Application.OpenForms.OfType(Of Resumen_Asunto)().Last()
+        VentanasTests.Esperar(Function() CType(C(ra, "ComboBox1"), ComboBox).DataSource IsNot Nothing)
+        For Each p In VentanasTests.Todos(ra).OfType(Of DateTimePicker)()
+            p.Value = New Date(2026, 3, 31)
+        Next
+        For Each n In {1, 3, 9, 12, 14, 16, 21, 24, 8}
+            Fecha(ra, "DateTimePicker" & n) = New Date(2026, 3, 1)
+        Next
+        Return ra
+    End Function
+
+    Private Shared Function C(f As Control, nombre As String) As Control
+        Return f.Controls.Find(nombre, True)(0)
+    End Function
+
+    Private Shared WriteOnly Property Fecha(f As Form, nombre As String) As Date
+        Set(value As Date)
+            CType(C(f, nombre), DateTimePicker).Value = value
+        End Set
+    End Property
+
+    ' Raises an event the way the control does (OnDoubleClick, OnClick...).
+    Private Shared Sub Evento(c As Control, metodo As String, e As EventArgs)
+        c.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ' Selects the page holding the control, as the user does before clicking it, and clicks it.
+    Private Shared Function Pulsar(f As Form, boton As String) As List(Of String)
+        Dim b = C(f, boton)
+        Dim p = b.Parent
+        While Not TypeOf p Is TabPage
+            p = p.Parent
+        End While
+        CType(C(f, "TabControl1"), TabControl).SelectedTab = p
+        Return Contestando(Sub() CType(b, Button).PerformClick())
+    End Function
+
+    ' Clicks a button whose job ends by drawing on a Chart, which Mono cannot do (see above).
+    Private Shared Sub Pulsar_hasta_el_grafico(f As Form, boton As String)
+        Try
+            Pulsar(f, boton)
+        Catch ex As Exception When ex.StackTrace.Contains("Chart") OrElse TypeOf ex Is NotImplementedException OrElse TypeOf ex Is ArgumentOutOfRangeException
+        End Try
+    End Sub
+
+    Private Shared Function Filas(g As Control) As List(Of DataGridViewRow)
+        Return CType(g, DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
+    End Function
+
+    Private Shared Function Columna(g As Control, nombre As String) As List(Of String)
+        Return Filas(g).Select(Function(r) CStr(If(r.Cells(nombre).Value, "").ToString())).ToList()
+    End Function
+
+    Private Shared Function Suma(g As Control, nombre As String) As Decimal
+        Return Filas(g).Sum(Function(r) If(IsDBNull(r.Cells(nombre).Value), 0D, CDec(r.Cells(nombre).Value)))
+    End Function
+
+    Private Shared Function Numero(t As Control) As Decimal
+        Return Decimal.Parse(t.Text.Replace("€", "").Trim())
+    End Function
+
+    <Fact>
+    Public Sub R1_desglose_de_OT_terminadas_con_descripcion_suma_cada_columna_por_su_nombre()
+        Dim ra = Abrir("TT")
+        Assert.Equal("TT", C(ra, "Label2").Text)
+        Evento(C(ra, "Label22"), "OnDoubleClick", EventArgs.Empty)
+        Dim g = C(ra, "DataGridView1")
+        Assert.Contains("OT-R12A-1", Columna(g, "not_nueva"))
+        Assert.Contains("Cambio de bomba", Columna(g, "descripcion"))
+        Assert.Equal(Suma(g, "ejecutado"), Numero(C(ra, "TextBox2")))
+        Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox4")))
+        Assert.Equal(Suma(g, "hr"), Numero(C(ra, "TextBox93")))
+        Pulsar(ra, "Button55")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R2_informe_de_produccion_totales_de_terminadas_por_columna()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button1")
+        Dim g = C(ra, "DataGridView2")
+        Assert.Contains("OT-R12A-1", Columna(g, "not_nueva"))
+        CType(C(ra, "RadioButton66"), RadioButton).Checked = True
+        Assert.DoesNotContain("OT-R12C-1", Columna(g, "not_nueva"))
+        Assert.Equal(Suma(g, "hr"), Numero(C(ra, "TextBox6")))
+        Assert.Equal(Suma(g, "ejecutado"), Numero(C(ra, "TextBox8")))
+        Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox17")))
+        Pulsar(ra, "Button11")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R4_horas_MOD_MOI_descuentan_el_reten_solo_de_las_directas()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button6")
+        Dim fila = Filas(C(ra, "DataGridView3")).Single(Function(r) CStr(r.Cells("not_nueva").Value) = "OT-R12A-1")
+        Assert.Equal(6D, CDec(fila.Cells("HN_directos").Value))
+        Assert.Equal(8D, CDec(fila.Cells("HN_indirectos").Value))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R5_consulta_general_agrupa_por_carga_de_trabajo()
+        Dim ra = Abrir("TC")
+        CType(C(ra, "RadioButton8"), RadioButton).Checked = True
+        Pulsar_hasta_el_grafico(ra, "Button9")
+        Dim g = C(ra, "DataGridView4")
+        Assert.Contains("2026-3", Columna(g, "PERIODO"))
+        Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox51")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R7_previsto_a_fin_de_contrato_por_mes()
+        Dim ra = Abrir("TC")
+        Pulsar_hasta_el_grafico(ra, "Button10")
+        Dim g = C(ra, "DataGridView6")
+        Assert.Contains("2026-3", Columna(g, "PERIODO"))
+        Assert.True(Suma(g, "Total_pte_acta") > 0)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R10_certifica_horas_de_administracion_de_una_OT_y_no_de_dos()
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET cert_administracion = NULL WHERE id_produccion = 1203")
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button22")
+        Dim g = CType(C(ra, "DataGridView15"), DataGridView)
+        Dim b = Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 1203)
+        Dim otra = Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 1204)
+        CType(C(ra, "ComboBox17"), ComboBox).SelectedValue = 1201
+        g.ClearSelection()
+        b.Selected = True
+        otra.Selected = True
+        Assert.Equal({"Solo puede certificar lineas de la misma orden de trabajo"}, Pulsar(ra, "Button23"))
+        Assert.IsType(Of DBNull)(AccesoTests.Escalar("SELECT cert_administracion FROM gstpr_prod_produccion WHERE id_produccion = 1203"))
+        otra.Selected = False
+        Assert.Empty(Pulsar(ra, "Button23"))
+        Dim id_ejecutado = AccesoTests.Escalar("SELECT cert_administracion FROM gstpr_prod_produccion WHERE id_produccion = 1203")
+        Assert.Equal("1|1201|2.00|1202|1|" & Now.ToString("yyyy-MM-dd"), AccesoTests.Escalar(
+            "SELECT CONCAT_WS('|', asunto, linea, cantidad, id_not, administracion, fecha) FROM gstpr_prod_ejecutado WHERE id_ejecutado = " & id_ejecutado))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R16_informe_diario_de_las_OT_que_terminan_el_dia_en_Word_y_PDF()
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker24") = New Date(2026, 3, 6)
+        Dim carpeta = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORMES_MANTENIMIENTO\C-0001\marzo-2026\06-03-2026\SOLVIREL_INFORME_NOT_OT-R12A_U12-BOMBA"
+        For Each ext In {".doc", ".pdf"}
+            If IO.File.Exists(carpeta & ext) Then IO.File.Delete(carpeta & ext)
+        Next
+        Pulsar(ra, "Button78")
+        Assert.StartsWith("%PDF", IO.File.ReadAllText(carpeta & ".pdf"))
+        Assert.Contains("<img", IO.File.ReadAllText(carpeta & ".doc"))
+        VentanasTests.Cerrar()
+    End Sub
+
+End Class
