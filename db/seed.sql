@@ -70,7 +70,8 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
 -- 1 (N) and 2 (E), the labour types MOD/MOI, a price list line, three OTs of project 1 (one
 -- certified and accepted, one finished without certification, one open) with their production,
 -- executed, certified and forecast amounts, a retén, an unproductive code, the overtime chapters
--- 4-7, the N1/N2 workload, an attendance sheet, the calendar of 2026 and a Darwing clocking.
+-- 4-7, the N1/N2 workload, two attendance sheets (one still without number, one accepted), a
+-- second sub-asunto to move lines to and the calendar of 2026.
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo) VALUES
   (1201, 'Amaia', 'Rendimiento', 'Amaia Rendimiento'), (1202, 'Bruno', 'Jornada', 'Bruno Jornada');
 INSERT IGNORE INTO gstpr_prod_tipo_hora (id_tipo_hora, tipo_hora, iniciales) VALUES (1, 'N', 'N'), (2, 'E', 'E'), (7, 'IT', 'IT');
@@ -89,7 +90,10 @@ INSERT IGNORE INTO gstpr_prod_produccion (id_produccion, fecha, id_not, id_asunt
   (1201, '2026-03-02', 1201, 1, 1, 1201, 1201, 1, 8.00, 8.00, 'S', 0, NULL, 1),
   (1202, '2026-03-02', 1201, 1, 1, 1202, 1201, 1, 8.00, 8.00, 'S', 0, NULL, 1),
   (1203, '2026-03-03', 1202, 1, 1, 1201, 1201, 2, 2.00, 2.00, 'S', 1, NULL, 1),
-  (1204, '2026-03-04', 1203, 1, 1, 1202, 1201, 1, 6.00, 5.00, 'S', 1, 1, 1);
+  (1204, '2026-03-04', 1203, 1, 1, 1202, 1201, 1, 6.00, 5.00, 'S', 1, 1, 1),
+  (12001, '2026-03-05', 1203, 1, 1, 1201, 1201, 1, 4.00, 4.00, 'S', 0, NULL, 1),
+  (1200002, '2026-03-05', 1203, 1, 1, 1202, 1201, 7, 8.00, 0.00, 'N', 0, NULL, 1);
+INSERT IGNORE INTO subasuntos (id_subasunto, id_asunto, subasunto, nombre_subasunto) VALUES (1201, 1, '12', 'Mantenimiento R12');
 INSERT IGNORE INTO gstpr_prod_ejecutado (id_ejecutado, asunto, linea, cantidad, fecha, id_not) VALUES (1201, 1, 1201, 12.00, '2026-03-06', 1201), (1202, 1, 1201, 2.00, '2026-03-05', 1202);
 INSERT IGNORE INTO gstpr_prod_certificado (id_certificado, asunto, linea, cantidad, fecha, id_not) VALUES (1201, 1, 1201, 10.00, '2026-03-06', 1201);
 INSERT IGNORE INTO gstpr_prod_previsto_a_fin (id_previsto_a_fin, asunto, linea, cantidad, fecha, id_not) VALUES (1201, 1, 1201, 10.00, '2026-03-06', 1201);
@@ -100,6 +104,8 @@ INSERT IGNORE INTO gstpr_prod_capitulos_tnp_zalreto (id_capitulo_tnp_zalreto, ca
 INSERT IGNORE INTO gstpr_prod_programacion_n1_n2 (id_not, fecha_carga, fecha_n1, fecha_n2, unidad) VALUES (1201, '2026-02-27', '2026-03-02', '2026-03-03', 'U12');
 INSERT IGNORE INTO gstpr_prod_partes_presencia_norravex (id_parte_presencia_norravex, id_not, nombre_excel, fecha, linea, hcl_N, hcl_E, id_supervisor, empresa_o_subcontrata, asignado, fecha_crear) VALUES
   (1201, 1201, 'PARTE-R12.xls', '2026-03-02', '1', 16.00, 0.00, 1, 'Solvirel', 0, '2026-03-02 18:00:00');
+INSERT IGNORE INTO gstpr_prod_partes_presencia_norravex (id_parte_presencia_norravex, id_not, nombre_excel, fecha, linea, hcl_N, hcl_E, id_supervisor, empresa_o_subcontrata, asignado, parte_presencia_norravex, estado_parte_norravex, fecha_crear) VALUES
+  (1202, 1202, 'PARTE-R12B.xls', '2026-03-03', '0', 0.00, 2.00, 1, 'Solvirel', 1, 'P-R12-0002', 'Aceptado', '2026-03-03 18:00:00');
 INSERT IGNORE INTO fechas (fecha) SELECT DATE_ADD('2026-01-01', INTERVAL n DAY) FROM (SELECT a.i + b.i * 10 + c.i * 100 AS n FROM
   (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3 UNION SELECT 4 UNION SELECT 5 UNION SELECT 6 UNION SELECT 7 UNION SELECT 8 UNION SELECT 9) a,
   (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3 UNION SELECT 4 UNION SELECT 5 UNION SELECT 6 UNION SELECT 7 UNION SELECT 8 UNION SELECT 9) b,

@@ -18,9 +18,9 @@ Partial Public Class Rendimientos
             sender.ForeColor = SystemColors.ControlText
             comp_btn_empleado = 1
             comp_btn_seleccionado = 1
-            cnslt_filtro = "id_empleado"
-            cnslt_filtro2 = "nombre_completo"
-            cnslt_filtro3 = " empleados as e on e.cod_empleado "
+            cnslt_comparar = "id_empleado"
+            cnslt_comparar2 = "e.nombre_completo as empleado"
+            cnslt_comparar3 = " empleados as e on e.cod_empleado "
         End If
         Dim dt_t As New DataTable
         dt_t.Columns.Clear()
@@ -173,9 +173,8 @@ Partial Public Class Rendimientos
             rdto_btn_consultaEconomica = 1
             cnslt_cert_ejec = "gstpr_prod_certificado"
         End If
-        Dim dt_t As New DataTable
-        dt_t = tabla_base()
-        GetLlenarDataGridView(DataGridView1, dt_t)
+        tb_resultado = tabla_base()
+        GetLlenarDataGridView(DataGridView1, tb_resultado)
 
     End Sub
 
@@ -196,9 +195,8 @@ Partial Public Class Rendimientos
             rdto_btn_consultaEconomica = 2
             cnslt_cert_ejec = "gstpr_prod_ejecutado"
         End If
-        Dim dt_t As New DataTable
-        dt_t = tabla_base()
-        GetLlenarDataGridView(DataGridView1, dt_t)
+        tb_resultado = tabla_base()
+        GetLlenarDataGridView(DataGridView1, tb_resultado)
 
     End Sub
 
@@ -649,7 +647,6 @@ WHERE p.fecha_elimina is NULL and p.id_asunto = " & id_asunto_ & " and " & funci
             ' columns from lingering.
             dbg.Columns.Clear()
             dbg.DataSource = Nothing
-            dbg.DataSource = ""
             sBinding.DataSource = dt1
             dbg.DataSource = sBinding
             ' Hides the blank new-row line, since the grid shows query results only.

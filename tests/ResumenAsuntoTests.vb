@@ -45,10 +45,10 @@ Public Class ResumenAsuntoTests
     Private Shared Function Pulsar(f As Form, boton As String) As List(Of String)
         Dim b = C(f, boton)
         Dim p = b.Parent
-        While Not TypeOf p Is TabPage
+        While p IsNot Nothing AndAlso Not TypeOf p Is TabPage
             p = p.Parent
         End While
-        CType(C(f, "TabControl1"), TabControl).SelectedTab = p
+        If p IsNot Nothing Then CType(C(f, "TabControl1"), TabControl).SelectedTab = p
         Return Contestando(Sub() CType(b, Button).PerformClick())
     End Function
 
@@ -170,6 +170,150 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button78")
         Assert.StartsWith("%PDF", IO.File.ReadAllText(carpeta & ".pdf"))
         Assert.Contains("<img", IO.File.ReadAllText(carpeta & ".doc"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Texts of the boxes a job builds or fills inside a container.
+    Private Shared Function Textos(f As Form, contenedor As String) As List(Of String)
+        Return VentanasTests.Todos(C(f, contenedor)).OfType(Of TextBox)().Select(Function(t) t.Text).ToList()
+    End Function
+
+    <Fact>
+    Public Sub R3_resumen_por_tipo_de_actividad_de_las_certificadas_y_de_las_terminadas_sin_certificar()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button2")
+        Assert.Contains("2026-3", Textos(ra, "Panel2"))
+        Assert.Contains("400,00 €", Textos(ra, "Panel2"))
+        Pulsar(ra, "Button3")
+        Assert.Contains("2,00", Textos(ra, "Panel2"))
+        Assert.DoesNotContain("400,00 €", Textos(ra, "Panel2"))
+        Pulsar(ra, "Button5")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R8_horas_extra_por_mes_piden_valor_y_precio()
+        Dim ra = Abrir("TC")
+        Assert.Empty(Pulsar(ra, "Button13"))
+        Assert.Equal("8", C(ra, "TextBox39").Text)
+        Assert.NotEmpty(Filas(C(ra, "DataGridView9")))
+        C(ra, "TextBox39").Text = ""
+        Assert.Equal({"Introduce un valor y un precio"}, Pulsar(ra, "Button13"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R13_horas_del_mes_dia_a_dia_por_empleado_y_sus_incidencias()
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker18") = New Date(2026, 3, 2)
+        Pulsar(ra, "Button30")
+        Dim amaia = Filas(C(ra, "DataGridView18")).Single(Function(r) CStr(r.Cells("nombre_completo").Value) = "Amaia Rendimiento")
+        Assert.Equal(8D, CDec(amaia.Cells("2").Value))
+        Pulsar(ra, "Button30")
+        Assert.Empty(Filas(C(ra, "DataGridView18")))
+        Pulsar(ra, "Button48")
+        Dim bruno = Filas(C(ra, "DataGridView18")).Single(Function(r) CStr(r.Cells("nombre_completo").Value) = "Bruno Jornada")
+        Assert.Equal("+IT", CStr(bruno.Cells("5").Value))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R15_improductivos_de_un_dia()
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker21") = New Date(2026, 3, 4)
+        Pulsar(ra, "Button44")
+        Dim fila = Filas(C(ra, "DataGridView21")).Single(Function(r) CStr(r.Cells("Numero_OT").Value) = "OT-R12C-1")
+        Assert.Equal(6D, CDec(fila.Cells("Hr").Value))
+        Assert.Contains("Espera de permiso", CStr(fila.Cells("Motivo_Impr").Value))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R16_P2_P4_P6_partes_de_presencia_control_para_certificar_y_horas_del_dia()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button49")
+        Assert.Contains("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
+        Assert.Contains("OT-R12B", Columna(C(ra, "DataGridView23"), "n_ot"))
+        Fecha(ra, "DateTimePicker24") = New Date(2026, 3, 2)
+        Pulsar(ra, "Button68")
+        Dim g = C(ra, "DataGridView22")
+        Assert.Equal({"Amaia Rendimiento", "Bruno Jornada"}, Filas(g).Where(Function(r) CStr(r.Cells("n_ot").Value) = "OT-R12A").Select(Function(r) CStr(r.Cells("empleado").Value)).OrderBy(Function(x) x))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub P3_P5_importa_el_libro_de_partes_y_numera_el_parte_del_dia_y_supervisor()
+        AccesoTests.Escalar("UPDATE gstpr_prod_partes_presencia_norravex SET parte_presencia_norravex = NULL, estado_parte_norravex = NULL, asignado = 0 WHERE id_parte_presencia_norravex = 1201")
+        Dim libro = IO.Path.Combine(IO.Path.GetTempPath(), "partes_r12.xlsx")
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim hoja = wb.CreateSheet("Partes")
+        Dim valores = {"P-R12-0001", "-", "-", "-", "-", "-", "Pendiente de Aceptación", "02/03/2026", "SUP-01"}
+        For i = 0 To 8
+            hoja.CreateRow(0).CreateCell(i).SetCellValue("c" & i)
+        Next
+        Dim fila = hoja.CreateRow(1)
+        For i = 0 To 8
+            fila.CreateCell(i).SetCellValue(valores(i))
+        Next
+        Using fs = IO.File.Create(libro)
+            wb.Write(fs)
+        End Using
+        Dim ra = Abrir("TC")
+        CType(C(ra, "TabControl1"), TabControl).SelectedIndex = 16
+        CType(ra.GetType().GetField("_OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ra), OpenFileDialog).FileName = libro
+        Dim b = CType(C(ra, "Button56"), Button)
+        Dim mensajes = Contestando(Sub() b.PerformClick(), Sub(d)
+                                                               If d.GetType().Name.Contains("MsgBox") OrElse d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then Responder(d, DialogResult.Yes)
+                                                               d.Close()
+                                                           End Sub)
+        Assert.Equal("El proceso ha terminado", mensajes.Last())
+        Assert.Equal("P-R12-0001|Pendiente de Aceptación|1", AccesoTests.Escalar(
+            "SELECT CONCAT_WS('|', parte_presencia_norravex, estado_parte_norravex, asignado) FROM gstpr_prod_partes_presencia_norravex WHERE id_parte_presencia_norravex = 1201"))
+        VentanasTests.Cerrar()
+        ra = Abrir("TC")
+        CType(C(ra, "TabControl1"), TabControl).SelectedIndex = 16
+        Dim partes = CType(C(ra, "ComboBox19"), ComboBox)
+        Assert.Contains("P-R12-0001", partes.Items.Cast(Of Object)().Select(Function(i) partes.GetItemText(i)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R18_mueve_lineas_de_una_OT_a_otro_subasunto()
+        AccesoTests.Escalar("DELETE FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201")
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET fecha_elimina = NULL WHERE id_produccion = 12001")
+        Dim ra = Abrir("TC")
+        CType(C(ra, "TabControl1"), TabControl).SelectedIndex = 17
+        CType(C(ra, "cb_mot_not_nueva"), ComboBox).SelectedValue = 1203
+        Dim g = CType(C(ra, "dtg_lineas_modificar"), DataGridView)
+        g.ClearSelection()
+        Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 12001).Selected = True
+        Dim boton = C(ra, "bt_mot_subasunto")
+        Evento(boton, "OnClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        CType(C(ra, "cb_mot_subasunto"), ComboBox).SelectedValue = 1201
+        Pulsar(ra, "bt_mot_modificar")
+        Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_elimina FROM gstpr_prod_produccion WHERE id_produccion = 12001"))
+        Assert.Equal("4.00|1201", AccesoTests.Escalar("SELECT CONCAT_WS('|', hr, id_empleado) FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201 AND fecha_elimina IS NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R17_Rendimientos_por_empleado_frente_a_jefes_de_equipo_del_certificado_con_detalle_y_exportacion()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button51")
+        Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
+        Dim b = Function(n As String) CType(C(r, n), Button)
+        Assert.Empty(Contestando(Sub() b("Button26").PerformClick()))
+        Assert.Empty(Filas(C(r, "DataGridView1")))
+        b("Button2").PerformClick()
+        Assert.Contains("Amaia Rendimiento", Columna(C(r, "DataGridView1"), "nombre"))
+        b("Button15").PerformClick()
+        Assert.Contains("Amaia Rendimiento", Columna(C(r, "DataGridView2"), "nombre"))
+        b("Button26").PerformClick()
+        Dim g = CType(C(r, "DataGridView1"), DataGridView)
+        Assert.NotEmpty(Filas(g))
+        Evento(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.NotEmpty(Filas(C(r, "DataGridView3")))
+        b("Button44").PerformClick()
         VentanasTests.Cerrar()
     End Sub
 
