@@ -348,7 +348,7 @@ Partial Public Class Resumen_Asunto
             fijar_partes_presencia_terminado = 0
             Button79.BackColor = SystemColors.Control
             Button79.ForeColor = SystemColors.ControlText
-            fijar_partes_presencia_todos = 0
+            fijar_partes_presencia_aceptado = 0
             ' Estado 0 means all, 1 aceptado, 2 pendiente de aceptación and 3 terminado, as set by
             ' the four buttons.
             fijar_partes_presencia_estado = 0

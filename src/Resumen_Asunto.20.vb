@@ -358,7 +358,7 @@ Partial Public Class Resumen_Asunto
     ''' Tag mirrors the green state: 1 when selected and 0 when not. Buttons other than the left one
     ''' only show a message and leave the state unchanged.
     ''' </summary>
-    Private Sub seleccionar_boton(ByVal sender As Button, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub seleccionar_boton(ByVal sender As Button, ByVal e As System.Windows.Forms.MouseEventArgs) Handles bt_mot_jefe_equipo.Click, bt_mot_subasunto.Click, bt_mot_supervisor.Click
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             If sender.BackColor = Color.PaleGreen Then
                 'Cambiamos el color del boton

@@ -26,6 +26,15 @@ Public Class ResumenAsuntoTests
         Return ra
     End Function
 
+    ' Closes the windows and lets the finalizers of what they left (default instances never shown)
+    ' run now: Mono's finalizer thread tearing down controls while the next test builds a window
+    ' crashes the test host.
+    Private Shared Sub Cerrar()
+        VentanasTests.Cerrar()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+
     Private Shared Function C(f As Control, nombre As String) As Control
         Return f.Controls.Find(nombre, True)(0)
     End Function
@@ -88,7 +97,7 @@ Public Class ResumenAsuntoTests
         Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox4")))
         Assert.Equal(Suma(g, "hr"), Numero(C(ra, "TextBox93")))
         Pulsar(ra, "Button55")
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -103,7 +112,7 @@ Public Class ResumenAsuntoTests
         Assert.Equal(Suma(g, "ejecutado"), Numero(C(ra, "TextBox8")))
         Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox17")))
         Pulsar(ra, "Button11")
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -113,7 +122,7 @@ Public Class ResumenAsuntoTests
         Dim fila = Filas(C(ra, "DataGridView3")).Single(Function(r) CStr(r.Cells("not_nueva").Value) = "OT-R12A-1")
         Assert.Equal(6D, CDec(fila.Cells("HN_directos").Value))
         Assert.Equal(8D, CDec(fila.Cells("HN_indirectos").Value))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -124,7 +133,7 @@ Public Class ResumenAsuntoTests
         Dim g = C(ra, "DataGridView4")
         Assert.Contains("2026-3", Columna(g, "PERIODO"))
         Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox51")))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -134,7 +143,7 @@ Public Class ResumenAsuntoTests
         Dim g = C(ra, "DataGridView6")
         Assert.Contains("2026-3", Columna(g, "PERIODO"))
         Assert.True(Suma(g, "Total_pte_acta") > 0)
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -156,7 +165,7 @@ Public Class ResumenAsuntoTests
         Dim id_ejecutado = AccesoTests.Escalar("SELECT cert_administracion FROM gstpr_prod_produccion WHERE id_produccion = 1203")
         Assert.Equal("1|1201|2.00|1202|1|" & Now.ToString("yyyy-MM-dd"), AccesoTests.Escalar(
             "SELECT CONCAT_WS('|', asunto, linea, cantidad, id_not, administracion, fecha) FROM gstpr_prod_ejecutado WHERE id_ejecutado = " & id_ejecutado))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -170,7 +179,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button78")
         Assert.StartsWith("%PDF", IO.File.ReadAllText(carpeta & ".pdf"))
         Assert.Contains("<img", IO.File.ReadAllText(carpeta & ".doc"))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     ' Texts of the boxes a job builds or fills inside a container.
@@ -188,7 +197,7 @@ Public Class ResumenAsuntoTests
         Assert.Contains("2,00", Textos(ra, "Panel2"))
         Assert.DoesNotContain("400,00 €", Textos(ra, "Panel2"))
         Pulsar(ra, "Button5")
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -199,7 +208,7 @@ Public Class ResumenAsuntoTests
         Assert.NotEmpty(Filas(C(ra, "DataGridView9")))
         C(ra, "TextBox39").Text = ""
         Assert.Equal({"Introduce un valor y un precio"}, Pulsar(ra, "Button13"))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -214,7 +223,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button48")
         Dim bruno = Filas(C(ra, "DataGridView18")).Single(Function(r) CStr(r.Cells("nombre_completo").Value) = "Bruno Jornada")
         Assert.Equal("+IT", CStr(bruno.Cells("5").Value))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -225,20 +234,26 @@ Public Class ResumenAsuntoTests
         Dim fila = Filas(C(ra, "DataGridView21")).Single(Function(r) CStr(r.Cells("Numero_OT").Value) = "OT-R12C-1")
         Assert.Equal(6D, CDec(fila.Cells("Hr").Value))
         Assert.Contains("Espera de permiso", CStr(fila.Cells("Motivo_Impr").Value))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
     Public Sub R16_P2_P4_P6_partes_de_presencia_control_para_certificar_y_horas_del_dia()
         Dim ra = Abrir("TC")
+        Pulsar(ra, "Button59")
+        Assert.DoesNotContain("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
         Pulsar(ra, "Button49")
         Assert.Contains("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
+        Pulsar(ra, "Button59")
+        Assert.DoesNotContain("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
+        Assert.Contains("OT-R12B", Columna(C(ra, "DataGridView22"), "n_ot"))
+        Pulsar(ra, "Button49")
         Assert.Contains("OT-R12B", Columna(C(ra, "DataGridView23"), "n_ot"))
         Fecha(ra, "DateTimePicker24") = New Date(2026, 3, 2)
         Pulsar(ra, "Button68")
         Dim g = C(ra, "DataGridView22")
         Assert.Equal({"Amaia Rendimiento", "Bruno Jornada"}, Filas(g).Where(Function(r) CStr(r.Cells("n_ot").Value) = "OT-R12A").Select(Function(r) CStr(r.Cells("empleado").Value)).OrderBy(Function(x) x))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -269,12 +284,12 @@ Public Class ResumenAsuntoTests
         Assert.Equal("El proceso ha terminado", mensajes.Last())
         Assert.Equal("P-R12-0001|Pendiente de Aceptación|1", AccesoTests.Escalar(
             "SELECT CONCAT_WS('|', parte_presencia_norravex, estado_parte_norravex, asignado) FROM gstpr_prod_partes_presencia_norravex WHERE id_parte_presencia_norravex = 1201"))
-        VentanasTests.Cerrar()
+        Cerrar()
         ra = Abrir("TC")
         CType(C(ra, "TabControl1"), TabControl).SelectedIndex = 16
         Dim partes = CType(C(ra, "ComboBox19"), ComboBox)
         Assert.Contains("P-R12-0001", partes.Items.Cast(Of Object)().Select(Function(i) partes.GetItemText(i)))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -282,18 +297,22 @@ Public Class ResumenAsuntoTests
         AccesoTests.Escalar("DELETE FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201")
         AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET fecha_elimina = NULL WHERE id_produccion = 12001")
         Dim ra = Abrir("TC")
-        CType(C(ra, "TabControl1"), TabControl).SelectedIndex = 17
+        Dim pestañas = CType(C(ra, "TabControl1"), TabControl)
+        pestañas.SelectedIndex = 17
+        pestañas.SelectedIndex = 0
+        pestañas.SelectedIndex = 17
         CType(C(ra, "cb_mot_not_nueva"), ComboBox).SelectedValue = 1203
         Dim g = CType(C(ra, "dtg_lineas_modificar"), DataGridView)
         g.ClearSelection()
         Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 12001).Selected = True
         Dim boton = C(ra, "bt_mot_subasunto")
         Evento(boton, "OnClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.Equal(Drawing.Color.PaleGreen, boton.BackColor)
         CType(C(ra, "cb_mot_subasunto"), ComboBox).SelectedValue = 1201
         Pulsar(ra, "bt_mot_modificar")
         Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_elimina FROM gstpr_prod_produccion WHERE id_produccion = 12001"))
         Assert.Equal("4.00|1201", AccesoTests.Escalar("SELECT CONCAT_WS('|', hr, id_empleado) FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201 AND fecha_elimina IS NULL"))
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
     <Fact>
@@ -314,7 +333,7 @@ Public Class ResumenAsuntoTests
         Evento(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
         Assert.NotEmpty(Filas(C(r, "DataGridView3")))
         b("Button44").PerformClick()
-        VentanasTests.Cerrar()
+        Cerrar()
     End Sub
 
 End Class
