@@ -148,7 +148,7 @@ Public Class ResumenAsuntoTests
 
     <Fact>
     Public Sub R10_certifica_horas_de_administracion_de_una_OT_y_no_de_dos()
-        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET cert_administracion = NULL WHERE id_produccion = 1203")
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET cert_administracion = NULL, administracion = 1 WHERE id_produccion IN (1203, 1204)")
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button22")
         Dim g = CType(C(ra, "DataGridView15"), DataGridView)
@@ -333,6 +333,121 @@ Public Class ResumenAsuntoTests
         Evento(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
         Assert.NotEmpty(Filas(C(r, "DataGridView3")))
         b("Button44").PerformClick()
+        Cerrar()
+    End Sub
+
+    Private Shared Function Fila(g As Control, columna As String, valor As String) As DataGridViewRow
+        Return Filas(g).First(Function(r) CStr(If(r.Cells(columna).Value, "").ToString()) = valor)
+    End Function
+
+    <Fact>
+    Public Sub R2_produccion_frente_a_ejecutado_por_dia()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button52")
+        Assert.Contains("OT-R12C-1", Columna(C(ra, "DataGridView2"), "not_nueva"))
+        Pulsar(ra, "Button53")
+        Dim g = C(ra, "DataGridView2")
+        Dim dia = Filas(g).Single(Function(r) CStr(r.Cells("not_nueva").Value) = "OT-R12A-1" AndAlso CDate(r.Cells("fecha").Value) = New Date(2026, 3, 6))
+        Assert.Equal(480D, CDec(dia.Cells("total").Value))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R6_R9_evolucion_mensual_frente_al_contrato_y_por_mes()
+        Dim ra = Abrir("TC")
+        Pulsar_hasta_el_grafico(ra, "Button8")
+        Assert.Equal(400D, CDec(Fila(C(ra, "DataGridView5"), "PERIODO", "2026-3").Cells("certificado").Value))
+        Pulsar_hasta_el_grafico(ra, "Button18")
+        Assert.NotNull(Fila(C(ra, "DataGridView11"), "PERIODO", "2026_3"))
+        Pulsar(ra, "Button17")
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R11_carga_de_trabajo_N1_N2_por_mes_de_carga()
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker14") = New Date(2026, 2, 1)
+        CType(C(ra, "RadioButton56"), RadioButton).Checked = True
+        Pulsar(ra, "Button20")
+        Dim g = CType(C(ra, "DataGridView13"), DataGridView)
+        Assert.True(CInt(Fila(g, "PERIODO", "2026-2").Cells("Total_OT_n1").Value) >= 1)
+        Evento(g, "OnCellClick", New DataGridViewCellEventArgs(0, Fila(g, "PERIODO", "2026-2").Index))
+        Assert.NotEmpty(Filas(C(ra, "DataGridView12")))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R12_produccion_frente_a_fichajes_de_un_dia()
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker17") = New Date(2026, 3, 2)
+        Pulsar(ra, "Button24")
+        Dim amaia = Fila(C(ra, "DataGridView17"), "nombre_completo", "Amaia Rendimiento")
+        Assert.Equal(8D, CDec(amaia.Cells("hr_Norlalor").Value))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R14_informe_diario_de_mantenimiento_y_su_libro_sin_produccion_avisa()
+        Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        plantilla.CreateSheet("Hoja1")
+        Using fs = IO.File.Create("C:\GESTION_DE_PPRODUCCION_SOLVIREL\CONTROL DIARIO MTO.xlsx")
+            plantilla.Write(fs)
+        End Using
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker19") = New Date(2026, 3, 1)
+        Assert.Equal({"No hay producción introducida para el día indicado"}, Pulsar(ra, "Button35"))
+        Fecha(ra, "DateTimePicker19") = New Date(2026, 3, 2)
+        C(ra, "TextBox193").Text = "10"
+        CType(C(ra, "CheckBox6"), CheckBox).Checked = True
+        Pulsar(ra, "Button35")
+        Dim mod_dia = Numero(C(ra, "TextBox187")), moi_dia = Numero(C(ra, "TextBox188"))
+        Assert.Equal((mod_dia + moi_dia) * 10, Numero(C(ra, "TextBox191")))
+        Dim libro = IO.Directory.GetFiles(".", "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORME_MTO\CONTROL DIARIO MTO_*").Single()
+        Using fs = IO.File.OpenRead(libro)
+            Dim hoja = New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheet("Hoja1")
+            Assert.Equal(CDbl(mod_dia), hoja.GetRow(3).GetCell(2).NumericCellValue)
+            Assert.Equal(CDbl(moi_dia), hoja.GetRow(4).GetCell(2).NumericCellValue)
+        End Using
+        IO.File.Delete(libro)
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R19_lineas_de_contrato_ejecutadas_y_certificadas()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button16")
+        Dim a = Fila(C(ra, "DataGridView10"), "not_nueva", "OT-R12A-1")
+        Assert.Equal("1201", CStr(a.Cells("linea").Value))
+        Assert.Equal(400D, CDec(a.Cells("total").Value))
+        Pulsar(ra, "Button15")
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R10_observaciones_jefe_de_equipo_y_desmarcar_administracion()
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET administracion = 1 WHERE id_produccion IN (1203, 1204)")
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button22")
+        Dim g = CType(C(ra, "DataGridView15"), DataGridView)
+        Dim fila = Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 1204)
+        g.ClearSelection()
+        fila.Selected = True
+        fila.Cells("observaciones").Value = "Revisar permiso R12"
+        CType(C(ra, "ComboBox5"), ComboBox).SelectedValue = 1202
+        Assert.Equal({"Se han añadido las observaciones indicadas"}, Pulsar(ra, "Button28"))
+        Pulsar(ra, "Button29")
+        Pulsar(ra, "Button27")
+        Assert.Equal("Revisar permiso R12|1202|0", AccesoTests.Escalar(
+            "SELECT CONCAT_WS('|', observaciones_administracion, id_jefeequipo, administracion) FROM gstpr_prod_produccion WHERE id_produccion = 1204"))
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET administracion = 1, id_jefeequipo = 1201 WHERE id_produccion = 1204")
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R20_doble_clic_en_el_fondo_cierra_la_ventana()
+        Dim ra = Abrir("TC")
+        Evento(ra, "OnDoubleClick", EventArgs.Empty)
+        Assert.True(ra.IsDisposed)
         Cerrar()
     End Sub
 
