@@ -451,4 +451,24 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub R17_Rendimientos_limitado_a_un_periodo()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button51")
+        Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
+        Dim b = Function(n As String) CType(C(r, n), Button)
+        b("Button2").PerformClick()
+        b("Button15").PerformClick()
+        Fecha(r, "DateTimePicker1") = New Date(2026, 4, 1)
+        Fecha(r, "DateTimePicker2") = New Date(2026, 4, 30)
+        b("Button6").PerformClick()
+        b("Button26").PerformClick()
+        Assert.Empty(Filas(C(r, "DataGridView1")))
+        Fecha(r, "DateTimePicker1") = New Date(2026, 3, 1)
+        Fecha(r, "DateTimePicker2") = New Date(2026, 3, 31)
+        b("Button26").PerformClick()
+        Assert.Contains("Amaia Rendimiento", Filas(C(r, "DataGridView1")).SelectMany(Function(f) f.Cells.Cast(Of DataGridViewCell)()).Select(Function(c) CStr(If(c.Value, "").ToString())))
+        Cerrar()
+    End Sub
+
 End Class
