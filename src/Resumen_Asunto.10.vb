@@ -232,8 +232,8 @@ COUNT(DISTINCT y.id_not) AS Cuenta_OT,
 sum(y.TC) AS TC,
 sum(y.total_pte_acta) AS Total_pte_acta,
 sum(y.total_acta) AS Total_acta,
-sum(y.hcl) as hcl,
-sum(y.hr) as hr
+IFNULL(sum(y.hcl), 0) as hcl,
+IFNULL(sum(y.hr), 0) as hr
 FROM
 (SELECT
 z.PERIODO,

@@ -140,9 +140,12 @@ Public Class ResumenAsuntoTests
     Public Sub R7_previsto_a_fin_de_contrato_por_mes()
         Dim ra = Abrir("TC")
         Pulsar_hasta_el_grafico(ra, "Button10")
-        Dim g = C(ra, "DataGridView6")
-        Assert.Contains("2026-3", Columna(g, "PERIODO"))
-        Assert.True(Suma(g, "Total_pte_acta") > 0)
+        Dim g = CType(C(ra, "DataGridView6"), DataGridView)
+        Dim marzo = Fila(g, "PERIODO", "2026-3")
+        Evento(g, "OnCellContentClick", New DataGridViewCellEventArgs(0, marzo.Index))
+        Dim acumulado = Filas(g).Where(Function(r) r.Index <= marzo.Index).Sum(Function(r) CDec(r.Cells("Total_pte_acta").Value))
+        Assert.True(acumulado > 0)
+        Assert.Equal(acumulado, Numero(C(ra, "TextBox25")))
         Cerrar()
     End Sub
 
