@@ -4463,9 +4463,9 @@ Partial Class Resumen_Asunto
         Me.Label78.AutoSize = True
         Me.Label78.Location = New System.Drawing.Point(678, 71)
         Me.Label78.Name = "Label78"
-        Me.Label78.Size = New System.Drawing.Size(80, 17)
+        Me.Label78.Size = New System.Drawing.Size(110, 17)
         Me.Label78.TabIndex = 22
-        Me.Label78.Text = "Selección:"
+        Me.Label78.Text = "Todas N/E/Total"
         '
         'Button26
         '
@@ -4550,7 +4550,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox79
         '
-        Me.TextBox79.Location = New System.Drawing.Point(371, 102)
+        Me.TextBox79.Location = New System.Drawing.Point(794, 71)
         Me.TextBox79.Name = "TextBox79"
         Me.TextBox79.Size = New System.Drawing.Size(100, 20)
         Me.TextBox79.TabIndex = 33
@@ -4569,7 +4569,7 @@ Partial Class Resumen_Asunto
         Me.Label79.Name = "Label79"
         Me.Label79.Size = New System.Drawing.Size(66, 17)
         Me.Label79.TabIndex = 18
-        Me.Label79.Text = "Cantidad"
+        Me.Label79.Text = "Observ."
         '
         'Button22
         '
@@ -4587,25 +4587,25 @@ Partial Class Resumen_Asunto
         Me.Label84.Name = "Label84"
         Me.Label84.Size = New System.Drawing.Size(73, 17)
         Me.Label84.TabIndex = 31
-        Me.Label84.Text = "Hcl total"
+        Me.Label84.Text = ""
         '
         'TextBox82
         '
-        Me.TextBox82.Location = New System.Drawing.Point(1094, 71)
+        Me.TextBox82.Location = New System.Drawing.Point(372, 102)
         Me.TextBox82.Name = "TextBox82"
         Me.TextBox82.Size = New System.Drawing.Size(100, 20)
         Me.TextBox82.TabIndex = 28
         '
         'TextBox83
         '
-        Me.TextBox83.Location = New System.Drawing.Point(80, 102)
+        Me.TextBox83.Location = New System.Drawing.Point(266, 102)
         Me.TextBox83.Name = "TextBox83"
         Me.TextBox83.Size = New System.Drawing.Size(100, 20)
         Me.TextBox83.TabIndex = 30
         '
         'TextBox84
         '
-        Me.TextBox84.Location = New System.Drawing.Point(265, 102)
+        Me.TextBox84.Location = New System.Drawing.Point(160, 102)
         Me.TextBox84.Name = "TextBox84"
         Me.TextBox84.Size = New System.Drawing.Size(100, 20)
         Me.TextBox84.TabIndex = 32
@@ -4615,9 +4615,9 @@ Partial Class Resumen_Asunto
         Me.Label83.AutoSize = True
         Me.Label83.Location = New System.Drawing.Point(8, 102)
         Me.Label83.Name = "Label83"
-        Me.Label83.Size = New System.Drawing.Size(66, 17)
+        Me.Label83.Size = New System.Drawing.Size(146, 17)
         Me.Label83.TabIndex = 29
-        Me.Label83.Text = "Hr total"
+        Me.Label83.Text = "Selección N/E/Total"
         '
         'Label82
         '
@@ -4626,11 +4626,11 @@ Partial Class Resumen_Asunto
         Me.Label82.Name = "Label82"
         Me.Label82.Size = New System.Drawing.Size(45, 17)
         Me.Label82.TabIndex = 27
-        Me.Label82.Text = "Filas"
+        Me.Label82.Text = ""
         '
         'TextBox81
         '
-        Me.TextBox81.Location = New System.Drawing.Point(937, 71)
+        Me.TextBox81.Location = New System.Drawing.Point(1006, 71)
         Me.TextBox81.Name = "TextBox81"
         Me.TextBox81.Size = New System.Drawing.Size(100, 20)
         Me.TextBox81.TabIndex = 26
@@ -4642,11 +4642,11 @@ Partial Class Resumen_Asunto
         Me.Label81.Name = "Label81"
         Me.Label81.Size = New System.Drawing.Size(31, 17)
         Me.Label81.TabIndex = 25
-        Me.Label81.Text = "Hcl"
+        Me.Label81.Text = ""
         '
         'TextBox80
         '
-        Me.TextBox80.Location = New System.Drawing.Point(794, 71)
+        Me.TextBox80.Location = New System.Drawing.Point(900, 71)
         Me.TextBox80.Name = "TextBox80"
         Me.TextBox80.Size = New System.Drawing.Size(100, 20)
         Me.TextBox80.TabIndex = 24
@@ -4658,34 +4658,34 @@ Partial Class Resumen_Asunto
         Me.Label80.Name = "Label80"
         Me.Label80.Size = New System.Drawing.Size(24, 17)
         Me.Label80.TabIndex = 23
-        Me.Label80.Text = "Hr"
+        Me.Label80.Text = ""
         '
         'Label85
         '
         Me.Label85.AutoSize = True
         Me.Label85.Location = New System.Drawing.Point(477, 102)
         Me.Label85.Name = "Label85"
-        Me.Label85.Size = New System.Drawing.Size(87, 17)
+        Me.Label85.Size = New System.Drawing.Size(146, 17)
         Me.Label85.TabIndex = 34
-        Me.Label85.Text = "Certificado"
+        Me.Label85.Text = "OT N/E/Total"
         '
         'TextBox85
         '
-        Me.TextBox85.Location = New System.Drawing.Point(570, 102)
+        Me.TextBox85.Location = New System.Drawing.Point(372, 128)
         Me.TextBox85.Name = "TextBox85"
         Me.TextBox85.Size = New System.Drawing.Size(100, 20)
         Me.TextBox85.TabIndex = 35
         '
         'TextBox86
         '
-        Me.TextBox86.Location = New System.Drawing.Point(676, 102)
+        Me.TextBox86.Location = New System.Drawing.Point(266, 128)
         Me.TextBox86.Name = "TextBox86"
         Me.TextBox86.Size = New System.Drawing.Size(100, 20)
         Me.TextBox86.TabIndex = 36
         '
         'TextBox87
         '
-        Me.TextBox87.Location = New System.Drawing.Point(782, 102)
+        Me.TextBox87.Location = New System.Drawing.Point(160, 128)
         Me.TextBox87.Name = "TextBox87"
         Me.TextBox87.Size = New System.Drawing.Size(100, 20)
         Me.TextBox87.TabIndex = 37
@@ -4710,7 +4710,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox88
         '
-        Me.TextBox88.Location = New System.Drawing.Point(970, 102)
+        Me.TextBox88.Location = New System.Drawing.Point(842, 102)
         Me.TextBox88.Name = "TextBox88"
         Me.TextBox88.Size = New System.Drawing.Size(100, 20)
         Me.TextBox88.TabIndex = 41
@@ -4722,11 +4722,11 @@ Partial Class Resumen_Asunto
         Me.Label88.Name = "Label88"
         Me.Label88.Size = New System.Drawing.Size(24, 17)
         Me.Label88.TabIndex = 40
-        Me.Label88.Text = "Hr"
+        Me.Label88.Text = ""
         '
         'TextBox89
         '
-        Me.TextBox89.Location = New System.Drawing.Point(1113, 102)
+        Me.TextBox89.Location = New System.Drawing.Point(736, 102)
         Me.TextBox89.Name = "TextBox89"
         Me.TextBox89.Size = New System.Drawing.Size(100, 20)
         Me.TextBox89.TabIndex = 43
@@ -4738,18 +4738,18 @@ Partial Class Resumen_Asunto
         Me.Label89.Name = "Label89"
         Me.Label89.Size = New System.Drawing.Size(31, 17)
         Me.Label89.TabIndex = 42
-        Me.Label89.Text = "Hcl"
+        Me.Label89.Text = ""
         '
         'TextBox90
         '
-        Me.TextBox90.Location = New System.Drawing.Point(80, 128)
+        Me.TextBox90.Location = New System.Drawing.Point(630, 102)
         Me.TextBox90.Name = "TextBox90"
         Me.TextBox90.Size = New System.Drawing.Size(100, 20)
         Me.TextBox90.TabIndex = 45
         '
         'TextBox91
         '
-        Me.TextBox91.Location = New System.Drawing.Point(186, 128)
+        Me.TextBox91.Location = New System.Drawing.Point(478, 128)
         Me.TextBox91.Name = "TextBox91"
         Me.TextBox91.Size = New System.Drawing.Size(100, 20)
         Me.TextBox91.TabIndex = 46
@@ -4759,9 +4759,9 @@ Partial Class Resumen_Asunto
         Me.Label90.AutoSize = True
         Me.Label90.Location = New System.Drawing.Point(8, 128)
         Me.Label90.Name = "Label90"
-        Me.Label90.Size = New System.Drawing.Size(66, 17)
+        Me.Label90.Size = New System.Drawing.Size(146, 17)
         Me.Label90.TabIndex = 44
-        Me.Label90.Text = "Cantidad"
+        Me.Label90.Text = "Selec. OT N/E/Total"
         '
         'TextBox92
         '
