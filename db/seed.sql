@@ -66,12 +66,12 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
--- Issue 12, Resumen_Asunto, Rendimientos and PartesPresenciaNorravex: two workers under contract, the hour types
--- 1 (N) and 2 (E), the labour types MOD/MOI, a price list line, three OTs of project 1 (one
--- certified and accepted, one finished without certification, one open) with their production,
--- executed, certified and forecast amounts, a retén, an unproductive code, the overtime chapters
--- 4-7, the N1/N2 workload, two attendance sheets (one still without number, one accepted), a
--- second sub-asunto to move lines to and the calendar of 2026.
+-- Issue 12, Resumen_Asunto, Rendimientos and PartesPresenciaNorravex: two workers under contract,
+-- the hour types 1 (N), 2 (E) and 7 (IT), the labour types MOD/MOI, a price list line, three OTs
+-- of project 1 (one certified and accepted, one finished without certification, one open) with
+-- their production, executed, certified and forecast amounts, a retén, an unproductive code, the
+-- overtime chapters 4-7, the N1/N2 workload, two attendance sheets (one still without number, one
+-- accepted), a second sub-asunto to move lines to and the calendar of 2026.
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo) VALUES
   (1201, 'Amaia', 'Rendimiento', 'Amaia Rendimiento'), (1202, 'Bruno', 'Jornada', 'Bruno Jornada');
 INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (1201, 1201, '2020-01-01'), (1202, 1202, '2020-01-01');
