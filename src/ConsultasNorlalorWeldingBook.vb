@@ -280,7 +280,8 @@ LEFT JOIN asuntos as a on a.id_asunto=i.id_asunto WHERE i.id_isometrico = " & id
         Dim revis2 As String
 
         ' The result is id_revision and revision joined by an underscore, for example "12_B".
-        sql = "SELECT max(fecha_revision) AS revis, id_revision, revision FROM gstpr_iso_revision WHERE id_isometrico= " & id_isometrico
+        ' The rows come oldest first, so the loop keeps the latest revision.
+        sql = "SELECT fecha_revision AS revis, id_revision, revision FROM gstpr_iso_revision WHERE id_isometrico= " & id_isometrico & " ORDER BY fecha_revision, id_revision"
         reader = c.consulta(sql)
 
         While reader.Read()

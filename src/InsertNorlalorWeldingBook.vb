@@ -56,7 +56,7 @@ Public Class InsertNorlalorWeldingBook
                     Return "El isometrico " & cod_isometrico & " ha sido creado"
 
                 Catch ex As Exception
-                    conexion.mytrans.Commit()
+                    conexion.mytrans.Rollback()
                     conexion.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & Err.Description)
                 End Try
@@ -95,7 +95,7 @@ Public Class InsertNorlalorWeldingBook
                     Return "El isometrico " & cod_isometrico & " ha sido modificado"
 
                 Catch ex As Exception
-                    conexion.mytrans.Commit()
+                    conexion.mytrans.Rollback()
                     conexion.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & Err.Description)
                 End Try
@@ -114,7 +114,7 @@ Public Class InsertNorlalorWeldingBook
                     Return "El isometrico " & cod_isometrico & " ha sido anulado"
 
                 Catch ex As Exception
-                    conexion.mytrans.Commit()
+                    conexion.mytrans.Rollback()
                     conexion.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & Err.Description)
                 End Try
@@ -131,7 +131,7 @@ Public Class InsertNorlalorWeldingBook
 
                     Return "El isometrico " & cod_isometrico & " ha sido eliminado"
                 Catch ex As Exception
-                    conexion.mytrans.Commit()
+                    conexion.mytrans.Rollback()
                     conexion.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & Err.Description)
                 End Try
@@ -169,7 +169,7 @@ Public Class InsertNorlalorWeldingBook
                     Return "El isometrico " & cod_isometrico & " ha sido desanulado"
 
                 Catch ex As Exception
-                    conexion.mytrans.Commit()
+                    conexion.mytrans.Rollback()
                     conexion.cerrarConexion()
                     descrip = "Error numero: " & Err.Number & Err.Description
                 End Try
@@ -226,7 +226,7 @@ Public Class InsertNorlalorWeldingBook
                         "id_isometrico, " & IIf(id_diametro = -1, "id_diametro", id_diametro) & ", " & IIf(IsNothing(observaciones), "Observaciones", "'" & observaciones & "'") & ", " & IIf(id_tipo_union = -1, "id_tipo_union", id_tipo_union) & ", " & vbCrLf &
                         "" & IIf(id_zona_trabajo = -1, "id_zona_trabajo", id_zona_trabajo) & ", " & IIf(id_schedule = -1, "id_schedule", id_schedule) & ", " & IIf(id_rating = -1, "id_rating", id_rating) & ", " & vbCrLf &
                         "" & IIf(id_material = -1, "id_material", id_material) & ", " & IIf(id_circuito = -1, "id_circuito", id_circuito) & ", " & IIf(spool = -1, "spool", spool) & ", " & IIf(pieza1 = -1, "Pieza1", pieza1) & ", " & IIf(pieza2 = -1, "Pieza2", pieza2) & ", " & vbCrLf &
-                        "" & IIf(IsNothing(Tie_in), "Tie_in", Tie_in) & ", " & pulgadas_equiv.ToString.Replace(",", ".") & ", " & IIf(revision_modificar = -1, "Null", revision_modificar) & ", " & _auth_id & ", Now(), id_cod_repeticion, " & vbCrLf &
+                        "" & IIf(IsNothing(Tie_in), "Tie_in", "'" & Tie_in & "'") & ", " & pulgadas_equiv.ToString.Replace(",", ".") & ", " & IIf(revision_modificar = -1, "Null", revision_modificar) & ", " & _auth_id & ", Now(), id_cod_repeticion, " & vbCrLf &
                         "" & IIf(union_critica = -1, "id_union_critica", union_critica) & ", " & IIf(tipo_conexion = -1, "id_tipo_conexion", tipo_conexion) & " FROM gstpr_iso_union " &
                             "WHERE id_union = " & id_union
                     conexion.manipuladorDatos(sql)
@@ -632,7 +632,7 @@ Public Class InsertNorlalorWeldingBook
 
             Return ultimo_id
         Catch ex As Exception
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try
@@ -662,7 +662,7 @@ Public Class InsertNorlalorWeldingBook
 
             Return ultimo_id
         Catch ex As Exception
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try
@@ -686,7 +686,7 @@ Public Class InsertNorlalorWeldingBook
 
             Return ultimo_id
         Catch ex As Exception
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try
@@ -974,7 +974,7 @@ Public Class InsertNorlalorWeldingBook
             Return ultimo_id
 
         Catch ex As Exception
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try
@@ -995,7 +995,7 @@ Public Class InsertNorlalorWeldingBook
             conexion.cerrarConexion()
             Return id_resultado_ensayo
         Catch ex As Exception
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try
@@ -1026,7 +1026,7 @@ Public Class InsertNorlalorWeldingBook
             conexion.cerrarConexion()
 
         Catch ex As Exception
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try
@@ -1393,7 +1393,7 @@ Public Class InsertNorlalorWeldingBook
             conexion.cerrarConexion()
         Catch ex As Exception
             id = -1
-            conexion.mytrans.Commit()
+            conexion.mytrans.Rollback()
             conexion.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & Err.Description)
         End Try

@@ -93,15 +93,14 @@ Partial Public Class NorlalorWeldingBook
     Private Sub Button27_Click(sender As Object, e As EventArgs) Handles Button27.Click
         Dim Conexion = New Conexion
 
-        ' TextBox4 must hold an integer. Both the drawing id and the revision number are taken
-        ' from it.
+        ' TextBox4 must hold the drawing id and TextBox10 the revision number, both integers.
         If TextBox4.Text = "" Then
             MsgBox("Indicar numero de revisión")
             Exit Sub
         End If
         Dim isometrico As Long = TextBox4.Text
         Dim fecha_revision As String = DateTimePicker1.Value.ToString("yyyy-MM-dd")
-        Dim revision As Long = TextBox4.Text
+        Dim revision As Long = TextBox10.Text
         Dim observaciones As String = TextBox12.Text
         Try
             If Not Conexion.isOpen Then
@@ -110,13 +109,13 @@ Partial Public Class NorlalorWeldingBook
             ' The two numbers are Long, so they concatenate as digits only. In the note,
             ' backslashes are doubled so MySQL reads them literally, and single quotes are doubled
             ' so the text stays inside its quoted literal.
-            Dim query As String = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & revision & ", " & isometrico & ", '" & fecha_revision & "', '" & observaciones.Replace("\", "\\").Replace("'", "''") & "')"
+            Dim query As String = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & isometrico & ", " & revision & ", '" & fecha_revision & "', '" & observaciones.Replace("\", "\\").Replace("'", "''") & "')"
 
             Conexion.manipuladorDatos(query)
             Dim consultas_norlalor_ As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
             ' The stored revision text must contain "_". The part after the first underscore is
             ' shown, and a value without one throws into the Catch below.
-            TextBox8.Text = consultas_norlalor_.GetUltimaRevision(CInt(revision)).ToString.Split("_")(1)
+            TextBox8.Text = consultas_norlalor_.GetUltimaRevision(CInt(isometrico)).ToString.Split("_")(1)
 
 
             Conexion.cerrarConexion()

@@ -200,8 +200,8 @@ Partial Public Class NorlalorWeldingBook
                     ComboBox7.SelectedValue = fila("id_schedule")
                     ComboBox8.SelectedValue = fila("id_rating")
 
-                    ComboBox10.SelectedValue = fila("colada1")
-                    ComboBox11.SelectedValue = fila("colada2")
+                    ComboBox10.SelectedValue = fila("Pieza1")
+                    ComboBox11.SelectedValue = fila("Pieza2")
                     ComboBox12.SelectedValue = fila("id_material")
 
                     ' A non-null fecha_anular marks the joint voided and shows Button10; otherwise
@@ -269,7 +269,7 @@ Partial Public Class NorlalorWeldingBook
                     cofigurar_TipoConexionUnion = -1
                 ElseIf btn_Conf.Name.Contains("UnionCritica") Then
                     cofigurar_UnionCritica = -1
-                ElseIf btn_Conf.Name.Contains("observaciones") Then
+                ElseIf btn_Conf.Name.Contains("Observaciones") Then
                     cofigurar_observaciones = -1
                 End If
             Else

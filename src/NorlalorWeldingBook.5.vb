@@ -420,7 +420,7 @@ Partial Public Class NorlalorWeldingBook
 
                 SplitContainer27.Visible = True
                 Dim btn_tie_in As New Button
-                btn_tie_in.Name = "Configurar_Uniones_bt1_0"
+                btn_tie_in.Name = "Configurar_Uniones_Tie_in_0"
                 btn_tie_in.Text = "Tie_in"
                 btn_tie_in.Dock = DockStyle.Fill
                 btn_tie_in.Margin = New System.Windows.Forms.Padding(1)

@@ -425,6 +425,7 @@ Partial Public Class NorlalorWeldingBook
 
     Private Sub Boton_configurar_union_Click(sender As System.Windows.Forms.Button, e As System.EventArgs)
         resetear_configurar_uniones(TableLayoutPanel2)
+        Btn_Configurar_union = 1
     End Sub
 
     ''' <summary>
@@ -500,7 +501,7 @@ Partial Public Class NorlalorWeldingBook
                 cofigurar_TipoConexionUnion = -1
             ElseIf sender.Name.Contains("UnionCritica") Then
                 cofigurar_UnionCritica = -1
-            ElseIf sender.Name.Contains("observaciones") Then
+            ElseIf sender.Name.Contains("Observaciones") Then
                 cofigurar_observaciones = -1
             End If
         End If

@@ -1,0 +1,214 @@
+Imports Xunit
+
+''' <summary>
+''' The jobs of the Welding Book window (NorlalorWeldingBook) as the start form opens it for the
+''' seed project OBRA-PRUEBA, each read back from the database or the saved file.
+''' </summary>
+Public Class NorlalorWeldingBookTests
+
+    Private Shared Function Abrir() As NorlalorWeldingBook
+        Return VentanasTests.Abrir(Of NorlalorWeldingBook)("Button2")
+    End Function
+
+    Private Shared Function C(v As Form, nombre As String) As Control
+        Return AccesoTests.Control(v, nombre)
+    End Function
+
+    Private Shared Sub Clic(v As Form, nombre As String)
+        CType(C(v, nombre), Button).PerformClick()
+    End Sub
+
+    ' The texts of the message boxes a click on the button opens.
+    Private Shared Function Mensajes(v As Form, nombre As String) As List(Of String)
+        Return Contestando(Sub() Clic(v, nombre))
+    End Function
+
+    Private Shared Function Rejilla(v As Form, nombre As String) As DataGridView
+        Return VentanasTests.Todos(v).OfType(Of DataGridView)().First(Function(g) g.Name = nombre)
+    End Function
+
+    ' The full joint grid of the open isometric.
+    Private Shared Function Completa(v As Form) As DataGridView
+        Return C(v, "TableLayoutPanel9").Controls.OfType(Of DataGridView)().Last()
+    End Function
+
+    ' Double-clicks the row of the summary grid whose second cell holds the code.
+    Private Shared Sub Desplegar(v As Form, codigo As String)
+        Dim g = Rejilla(v, "dtg_isometrico")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = codigo).Index
+        Dim args As New DataGridViewCellMouseEventArgs(1, fila, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {args})
+    End Sub
+
+    Private Shared Function Escalar(sql As String) As Object
+        Return AccesoTests.Escalar(sql)
+    End Function
+
+    ' Creates an isometric of the project through the window in mode Isométrico and returns its id.
+    Private Shared Function Crear_isometrico(v As Form, codigo As String) As Integer
+        C(v, "TextBox5").Text = codigo
+        C(v, "TextBox8").Text = "0"
+        CType(C(v, "ComboBox2"), ComboBox).SelectedIndex = 1
+        Assert.Contains("El isometrico " & codigo & " ha sido creado", Mensajes(v, "Button15"))
+        Return CInt(Escalar("SELECT id_isometrico FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = '" & codigo & "'"))
+    End Function
+
+    <Fact>
+    Public Sub N1_cada_modo_lista_lo_suyo_del_asunto()
+        Dim v = Abrir()
+        Assert.Contains("ISO-001", Rejilla(v, "dtg_isometrico").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+        Clic(v, "Button17")
+        Assert.True(Rejilla(v, "dtg_isometrico").Columns.Contains("id_circuito"))
+        Clic(v, "Button5")
+        Assert.Equal(CStr(Rejilla(v, "dtg_isometrico").Rows(0).Cells(0).Value), C(v, "TextBox4").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N2_N3_crea_despliega_modifica_anula_y_borra_un_isometrico()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-A")
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT revision FROM gstpr_iso_revision WHERE id_isometrico = " & id)))
+        Clic(v, "Button1")
+        Desplegar(v, "ISO-I7-A")
+        Assert.Equal(id.ToString(), C(v, "TextBox4").Text)
+        Assert.Equal("ISO-I7-A", C(v, "TextBox5").Text)
+
+        C(v, "TextBox7").Text = "Obs I7"
+        Mensajes(v, "Button14")
+        Dim nuevo = CInt(Escalar("SELECT id_isometrico FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = 'ISO-I7-A'"))
+        Assert.NotEqual(id, nuevo)
+        Assert.Equal("Obs I7", Escalar("SELECT Observaciones FROM gstpr_iso_isometricos WHERE id_isometrico = " & nuevo))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N4_el_mas_anade_la_linea_escrita_y_la_elige()
+        Dim v = Abrir()
+        Dim linea = CType(C(v, "ComboBox6"), ComboBox)
+        linea.Text = "L-I7-100"
+        Clic(v, "Button31")
+        Dim id = Escalar("SELECT id_linea FROM gstpr_iso_linea WHERE linea = 'L-I7-100' AND id_asunto = 1")
+        Assert.Equal(CInt(id), CInt(linea.SelectedValue))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N5_duplica_el_isometrico_con_sus_uniones()
+        Dim v = Abrir()
+        Desplegar(v, "ISO-001")
+        C(v, "TextBox11").Text = "ISO-I7-DUP"
+        Assert.Contains("El isométrico ISO-I7-DUP se ha generado correctamente", Mensajes(v, "Button8"))
+        Assert.Equal(3L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_isometricos i ON i.id_isometrico = u.id_isometrico WHERE i.cod_isometrico = 'ISO-I7-DUP'")))
+        ' Without a new code it only says what is missing.
+        Assert.StartsWith("No se cumplen los requisitos", Mensajes(v, "Button8").Single())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N6_nueva_revision_del_isometrico_elegido()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-REV")
+        Clic(v, "Button1")
+        Desplegar(v, "ISO-I7-REV")
+        C(v, "TextBox10").Text = "1"
+        CType(C(v, "DateTimePicker1"), DateTimePicker).Value = Today.AddDays(1)
+        C(v, "TextBox12").Text = "Cambio de trazado I7"
+        Mensajes(v, "Button27")
+        Assert.Equal("1", C(v, "TextBox8").Text)
+        Assert.Equal("Cambio de trazado I7", Escalar("SELECT observaciones FROM gstpr_iso_revision WHERE revision = 1 AND id_isometrico = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+    ' Opens the isometric in mode Unión.
+    Private Shared Sub Modo_union(v As Form, codigo As String)
+        Clic(v, "Button5")
+        Desplegar(v, codigo)
+    End Sub
+
+    Private Shared Function Boton(v As Form, nombre As String) As Button
+        Return VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name = nombre)
+    End Function
+
+    Private Shared Sub Perder_foco(t As Control)
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Uniones(id_isometrico As Integer, columna As String) As String
+        Return CStr(Escalar("SELECT GROUP_CONCAT(CONCAT(cod_union, '=', IFNULL(" & columna & ", '-')) ORDER BY cod_union) FROM gstpr_iso_union WHERE fecha_eliminar IS NULL AND id_isometrico = " & id_isometrico))
+    End Function
+
+    <Fact>
+    Public Sub N7_N11_crea_modifica_y_lee_una_union()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-UNI")
+        Modo_union(v, "ISO-I7-UNI")
+        C(v, "TextBox5").Text = "I7-U1"
+        C(v, "TextBox6").Text = ""
+        Assert.Contains("La Unión I7-U1 ha sido creada", Mensajes(v, "Button15"))
+        Dim id_union = C(v, "TextBox6").Text
+        C(v, "TextBox9").Text = "TI-7"
+        C(v, "TextBox7").Text = "Obs union I7"
+        Completa(v).ClearSelection()
+        Assert.Contains("La Unión I7-U1 ha sido modificada", Mensajes(v, "Button14"))
+        Assert.Equal("I7-U1=TI-7", Uniones(id, "Tie_in"))
+        Assert.Equal("I7-U1=Obs union I7", Uniones(id, "Observaciones"))
+        C(v, "TextBox5").Text = ""
+        C(v, "TextBox6").Text = C(v, "TextBox6").Text
+        Boton(v, "btn_ID").PerformClick()
+        Assert.Equal("I7-U1", C(v, "TextBox5").Text)
+        Assert.Equal("TI-7", C(v, "TextBox9").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N8_N9_N10_crea_varias_uniones_y_les_pone_los_campos_marcados()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-MAS")
+        Modo_union(v, "ISO-I7-MAS")
+        Dim cantidad = VentanasTests.Todos(v).First(Function(t) t.Name = "uniones_a_crear")
+        cantidad.Text = "3"
+        Perder_foco(cantidad)
+        Dim inicial = VentanasTests.Todos(v).First(Function(t) t.Name = "num_inicial")
+        inicial.Text = "10"
+        Perder_foco(inicial)
+        Contestando(Sub() Boton(v, "Crear_Uniones").PerformClick())
+        Assert.Equal("10=-,11=-,12=-", Uniones(id, "Tie_in"))
+
+        ' Bulk edit: the Tie-in label switched on, two joints selected.
+        Clic(v, "Button1")
+        Modo_union(v, "ISO-I7-MAS")
+        Boton(v, "Configurar_Uniones_Tie_in_0").PerformClick()
+        C(v, "TextBox9").Text = "TI-MAS"
+        Dim g = Completa(v)
+        g.ClearSelection()
+        g.Rows(0).Selected = True
+        g.Rows(1).Selected = True
+        Mensajes(v, "Button14")
+        Assert.Equal("10=TI-MAS,11=TI-MAS,12=-", Uniones(id, "Tie_in"))
+
+        ' After "Reset Etiquetas", "Cód Unión / Guardar" writes the switched-on observations onto the selected joints.
+        Boton(v, "Configurar_Uniones").PerformClick()
+        Boton(v, "btn_Observaciones_0").PerformClick()
+        C(v, "TextBox7").Text = "Obs masiva"
+        g = Completa(v)
+        g.ClearSelection()
+        g.Rows(2).Selected = True
+        Contestando(Sub() Boton(v, "btn_cod_union").PerformClick())
+        Assert.Equal("10=-,11=-,12=Obs masiva", Uniones(id, "Observaciones"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N12_crea_un_circuito_de_prueba_aceptado()
+        Dim v = Abrir()
+        Clic(v, "Button17")
+        Assert.Contains("Seleccione un circuito", Contestando(Sub() Boton(v, "btn_prueba_pasada").PerformClick()))
+        C(v, "TextBox5").Text = "I7-CIR-1"
+        C(v, "TextBox6").Text = "0"
+        Boton(v, "btn_prueba_pasada").PerformClick()
+        C(v, "TextBox9").Text = "25 bar"
+        Assert.Contains("El circuito I7-CIR-1 ha sido creado", Mensajes(v, "Button15"))
+        Assert.Equal("1|25 bar", Escalar("SELECT CONCAT(prueba_realizada, '|', presion) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'I7-CIR-1'"))
+        VentanasTests.Cerrar()
+    End Sub
+End Class
