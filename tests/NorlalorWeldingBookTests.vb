@@ -211,4 +211,69 @@ Public Class NorlalorWeldingBookTests
         Assert.Equal("1|25 bar", Escalar("SELECT CONCAT(prueba_realizada, '|', presion) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'I7-CIR-1'"))
         VentanasTests.Cerrar()
     End Sub
+    Private Shared Function Miembro(v As Form, nombre As String) As Object
+        Return v.GetType().GetProperty(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(v)
+    End Function
+
+    ' Opens the file whose name the file dialog shows; closes any other dialog.
+    Private Shared Sub Abrir_fichero(d As Form)
+        Dim abrir = VentanasTests.Todos(d).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
+        If abrir Is Nothing Then d.Close() Else abrir.PerformClick()
+    End Sub
+
+    Private Shared Function Panel_lateral(v As Form) As SplitContainer
+        Return CType(C(v, "SplitContainer30"), SplitContainer)
+    End Function
+
+    <Fact>
+    Public Sub N21_el_ensayo_par_de_apriete_abre_las_uniones_bridadas()
+        Dim v = Abrir()
+        Modo_union(v, "ISO-001")
+        Dim par = VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Text = "Par de apriete")
+        par.PerformClick()
+        Dim f = Panel_lateral(v).Panel2.Controls.OfType(Of ParDeApriete)().Single()
+        Dim g = VentanasTests.Todos(f).OfType(Of DataGridView)().Single()
+        Assert.Equal({"3"}, g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells(0).Value) = "ISO-001").Select(Function(r) CStr(r.Cells(1).Value)))
+        ' Another test type closes the torque form and folds the side panel.
+        VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Text = "RxATT").PerformClick()
+        Assert.True(Panel_lateral(v).Panel2Collapsed)
+        Assert.Empty(Panel_lateral(v).Panel2.Controls)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N22_sube_ve_y_descarga_el_documento_del_isometrico()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-DOC")
+        Clic(v, "Button1")
+        Desplegar(v, "ISO-I7-DOC")
+        Assert.Contains("No hay documento para mostrar", Mensajes(v, "btnvisor_1"))
+        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), "plano-i7-" & Now.Ticks & ".pdf")
+        IO.File.WriteAllText(ruta, "%PDF-1.4 plano ISO-I7-DOC " & Now.Ticks)
+        CType(Miembro(v, "OpenFileDialog1"), OpenFileDialog).FileName = ruta
+        Dim m = Contestando(Sub() Clic(v, "btndoc_1"), AddressOf Abrir_fichero)
+        Assert.Equal("Documento subido", String.Join("|", m))
+        Dim id_upload = Escalar("SELECT id_upload FROM gstpr_gestor_documental WHERE fecha_eliminar IS NULL AND fecha_historico IS NULL AND id_elemento_general = 1 AND id_tabla = " & id)
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
+
+        Clic(v, "btnvisor_1")
+        Dim visor = VentanasTests.Todos(Panel_lateral(v).Panel2).OfType(Of AxAcroPDFLib.AxAcroPDF)().Single()
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(visor.src))
+        Dim descargado = Mensajes(v, "btndown_1").Single()
+        Assert.StartsWith("Documento descargado: ", descargado)
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(descargado.Substring("Documento descargado: ".Length)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N23_cerrar_vacia_y_pliega_el_panel_lateral()
+        Dim v = Abrir()
+        Modo_union(v, "ISO-001")
+        VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Text = "Par de apriete").PerformClick()
+        Assert.False(Panel_lateral(v).Panel2Collapsed)
+        Clic(v, "Button12")
+        Assert.True(Panel_lateral(v).Panel2Collapsed)
+        Assert.Empty(Panel_lateral(v).Panel2.Controls)
+        VentanasTests.Cerrar()
+    End Sub
 End Class
