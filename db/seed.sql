@@ -66,3 +66,7 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- NorlalorWeldingBook (issue 7): a welder with a contract, whom the production panel lists among
+-- the welders of a day (GetEmpleados2 keeps employees with a welder code).
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES (7071, 'Soldador', 'Prueba', 'Soldador Prueba', 'S-7071');
+INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (7071, 7071, '2020-01-01');

@@ -72,6 +72,7 @@ Partial Public Class NorlalorWeldingBook
                 TextBox6.Text = id_union
 
                 If e.ColumnIndex = 1 Then
+                    TodosFechasEnd = realizarConsulta.calculo_de_fechas_end(id_union, -1)
 
                     'insicio fechas por debajo del fecha Fin
                     If Not (pr_tubero = -1) Or Not (pr_soldador1 = -1) Or Not (pr_soldador2 = -1) Then
@@ -104,7 +105,6 @@ Partial Public Class NorlalorWeldingBook
 
 
                     Dim id_produccion_union As Integer = realizarConsulta.Comprobar_union_fabricada(id_union)
-                    TodosFechasEnd = realizarConsulta.calculo_de_fechas_end(id_union, -1)
                     Dim rt_produccion As Integer
 
                     If id_produccion_union = -1 Then

@@ -276,4 +276,54 @@ Public Class NorlalorWeldingBookTests
         Assert.Empty(Panel_lateral(v).Panel2.Controls)
         VentanasTests.Cerrar()
     End Sub
+    Private Shared Function Nombrado(Of T As Control)(v As Form, nombre As String) As T
+        Return VentanasTests.Todos(v).OfType(Of T)().First(Function(x) x.Name = nombre)
+    End Function
+
+    ' Mode Unión with the isometric open and the "Fabricación" panel shown.
+    Private Shared Sub Fabricacion(v As Form, codigo As String)
+        Modo_union(v, codigo)
+        Boton(v, "btn1_produccion").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub N19_crea_una_colada_si_se_confirma()
+        Dim v = Abrir()
+        Fabricacion(v, "ISO-001")
+        Nombrado(Of ComboBox)(v, "cb_produccion_Colada1").Text = "I7-COL-1"
+        Contestando(Sub() Boton(v, "btn_crear_colada").PerformClick(), Sub(d) Responder(d, DialogResult.No))
+        Assert.Null(Escalar("SELECT id_colada FROM gstpr_calidad_coladas WHERE colada = 'I7-COL-1'"))
+        Contestando(Sub() Boton(v, "btn_crear_colada").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Dim id = Escalar("SELECT id_colada FROM gstpr_calidad_coladas WHERE tipo_colada = 0 AND asunto = 1 AND colada = 'I7-COL-1'")
+        Assert.Equal(CInt(id), CInt(Nombrado(Of ComboBox)(v, "cb_produccion_Colada1").SelectedValue))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N18_guarda_tubero_soldador_y_colada_de_una_union()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-FAB")
+        Modo_union(v, "ISO-I7-FAB")
+        C(v, "TextBox5").Text = "F1"
+        C(v, "TextBox6").Text = ""
+        Mensajes(v, "Button15")
+        Dim id_union = CInt(C(v, "TextBox6").Text)
+        Clic(v, "Button1")
+        Fabricacion(v, "ISO-I7-FAB")
+        ' Fitter (the log-in employee) and welder (the seed welder 7071) of 2 March 2026.
+        For Each nombre In {"tubero", "soldador1"}
+            Dim fecha = Nombrado(Of DateTimePicker)(v, If(nombre = "tubero", "dtp_fecha_tubero", "dtp_fecha_soldador"))
+            fecha.Value = New Date(2026, 3, 2)
+            Perder_foco(fecha)
+            Dim cb = Nombrado(Of ComboBox)(v, "cb1_produccion_" & nombre)
+            VentanasTests.Esperar(Function() cb.Items.Count > 0)
+            cb.SelectedValue = If(nombre = "tubero", 1, 7071)
+            Boton(v, "btn_" & nombre & "_0").PerformClick()
+        Next
+        Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_produccion")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells(11).Value) = id_union).Index
+        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)}))
+        Assert.Equal("1|7071|2026-03-02", Escalar("SELECT CONCAT(armado1, '|', soldado1, '|', DATE(fecha_armado)) FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = " & id_union))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
