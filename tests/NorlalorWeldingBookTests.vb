@@ -326,4 +326,35 @@ Public Class NorlalorWeldingBookTests
         Assert.Equal("1|7071|2026-03-02", Escalar("SELECT CONCAT(armado1, '|', soldado1, '|', DATE(fecha_armado)) FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = " & id_union))
         VentanasTests.Cerrar()
     End Sub
+    ' The texts of every cell of every sheet of the workbook.
+    Private Shared Function Celdas(ruta As String) As List(Of String)
+        Dim libro As NPOI.SS.UserModel.IWorkbook
+        Using f = IO.File.OpenRead(ruta)
+            libro = NPOI.SS.UserModel.WorkbookFactory.Create(f)
+        End Using
+        Dim textos As New List(Of String)
+        For h = 0 To libro.NumberOfSheets - 1
+            For Each fila As NPOI.SS.UserModel.IRow In libro.GetSheetAt(h)
+                For Each celda In fila.Cells
+                    textos.Add(celda.ToString())
+                Next
+            Next
+        Next
+        Return textos
+    End Function
+
+    <Fact>
+    Public Sub N20_imprime_el_welding_book_reducido_del_isometrico()
+        Dim v = Abrir()
+        Desplegar(v, "ISO-001")
+        Clic(v, "Button11")
+        Boton(v, "btn1_imprimir_normal_reducido").PerformClick()
+        Dim ruta = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\Welding Book- Bilingue_reducido_asunto_OBRA-PRUEBAisometrico_ISO-001.xlsx"
+        IO.File.Delete(ruta)
+        Dim m = Contestando(Sub() Boton(v, "btn3_imprimir").PerformClick())
+        Assert.Equal("El WeldingBook ya está disponible en mis documentos con el nombre Welding Book- Bilingue_reducido_asunto_OBRA-PRUEBAisometrico_ISO-001.xlsx", m.Last())
+        Dim textos = Celdas(ruta)
+        Assert.Contains("Isométrico: ISO-001", textos)
+        VentanasTests.Cerrar()
+    End Sub
 End Class
