@@ -70,3 +70,7 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
 -- the welders of a day (GetEmpleados2 keeps employees with a welder code).
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES (7071, 'Soldador', 'Prueba', 'Soldador Prueba', 'S-7071');
 INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (7071, 7071, '2020-01-01');
+-- NorlalorWeldingBook (issue 7): the NDT material groups of the joint summary matrix (rows
+-- 1 carbon steel, 2 stainless, 3 alloy, as its material buttons read them).
+INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
+  WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);

@@ -45,7 +45,7 @@ Partial Public Class NorlalorWeldingBook
                                     ' The pending batch is found by the text "requerido " plus the
                                     ' subject and is created on first use.
                                     Dim Especificacion As String = "requerido " & asunto_
-                                    Dim fecha_actual As String = Date.Now.ToString("yyyy-MM-dd hh:mm:ss")
+                                    Dim fecha_actual As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
                                     Dim id_remesa As Integer = Spec_funtions_Produccion.GetConsultaRemesa(Especificacion)
                                     If id_remesa = -1 Then
                                         id_remesa = PSO_functions_Produccion.Añadir_Remesa_Calidad(Especificacion, fecha_actual, "#", -1)
@@ -90,7 +90,7 @@ Partial Public Class NorlalorWeldingBook
                         Case 0 'Programar
                             If dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "No Req" Then
                                 Dim Especificacion As String = "requerido " & asunto_
-                                Dim fecha_actual As String = Date.Now.ToString("yyyy-MM-dd hh:mm:ss")
+                                Dim fecha_actual As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
                                 Dim id_remesa As Integer = Spec_funtions_Produccion.GetConsultaRemesa(Especificacion)
                                 If id_remesa = -1 Then
                                     id_remesa = PSO_functions_Produccion.Añadir_Remesa_Calidad(Especificacion, fecha_actual, "#", -1)

@@ -357,4 +357,58 @@ Public Class NorlalorWeldingBookTests
         Assert.Contains("Isométrico: ISO-001", textos)
         VentanasTests.Cerrar()
     End Sub
+    ' A copy of ISO-001 (joints 1 and 2 of type 1, joint 3 flanged of type 15, all in zone 1)
+    ' opened in mode Unión; returns its id.
+    Private Shared Function Copia_abierta(v As Form, codigo As String) As Integer
+        Desplegar(v, "ISO-001")
+        C(v, "TextBox11").Text = codigo
+        Mensajes(v, "Button8")
+        Clic(v, "Button1")
+        Modo_union(v, codigo)
+        Return CInt(Escalar("SELECT id_isometrico FROM gstpr_iso_isometricos WHERE cod_isometrico = '" & codigo & "'"))
+    End Function
+
+    Private Shared Function Casilla(v As Form, nombre As String) As String
+        Dim t = VentanasTests.Todos(v).FirstOrDefault(Function(x) x.Name = nombre)
+        Return If(t Is Nothing, Nothing, t.Text)
+    End Function
+
+    Private Shared Sub Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer)
+        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(columna, fila)}))
+    End Sub
+
+    <Fact>
+    Public Sub N14_el_resumen_cuenta_las_uniones_por_tipo_y_material_y_filtra_por_zona()
+        Dim v = Abrir()
+        Copia_abierta(v, "ISO-I7-RES")
+        Boton(v, "btn1_0_marcar_end").PerformClick()
+        Assert.Equal("2", Casilla(v, "tlp_uniones_1_1tb_total"))
+        Assert.Equal("1", Casilla(v, "tlp_uniones_15_1tb_total"))
+        Clic(v, "Button29")
+        CType(C(v, "rb_3"), RadioButton).Checked = True
+        Assert.Null(Casilla(v, "tlp_uniones_1_1tb_total"))
+        CType(C(v, "rb_1"), RadioButton).Checked = True
+        Assert.Equal("2", Casilla(v, "tlp_uniones_1_1tb_total"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub N15_marca_y_desmarca_un_ensayo_requerido_y_el_par_de_apriete_solo_en_bridas()
+        Dim v = Abrir()
+        Dim id = Copia_abierta(v, "ISO-I7-END")
+        Boton(v, "btn1_0_marcar_end").PerformClick()
+        Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "1").Index
+        Pulsar_celda(g, 2, fila)
+        Dim sql = "SELECT CONCAT(r.remesa, '|', d.requerida) FROM gstpr_calidad_datos_remesa d JOIN gstpr_calidad_remesas r ON r.id_remesa = d.remesa JOIN gstpr_iso_union u ON u.id_union = d.id_union WHERE d.fecha_eliminacion IS NULL AND d.id_tipo_ensayo = 1 AND u.cod_union = '1' AND d.id_isometrico = " & id
+        Assert.Equal("requerido OBRA-PRUEBA|1", Escalar(sql))
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Assert.Equal("Requerido", g.Rows(fila).Cells(2).Value)
+        Pulsar_celda(g, 2, fila)
+        Assert.Null(Escalar(sql))
+        ' Bolt torque (test 11, column 12) on a joint that is not flanged.
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(12, fila)})))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
