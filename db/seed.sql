@@ -74,3 +74,5 @@ INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_a
 -- 1 carbon steel, 2 stainless, 3 alloy, as its material buttons read them).
 INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
   WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);
+-- NorlalorWeldingBook (issue 7): a second laboratory to pick in the batch panel.
+INSERT IGNORE INTO gstpr_calidad_laboratorios (id_laboratorio, laboratorio) VALUES (7071, 'Norte Ensayos');

@@ -411,4 +411,53 @@ Public Class NorlalorWeldingBookTests
         Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(12, fila)})))
         VentanasTests.Cerrar()
     End Sub
+    ' Marks RxATT (column 2) of joint 1 of the open copy as required and shows the quality panel
+    ' the button opens; returns the row of joint 1.
+    Private Shared Function Requerir_rx_union_1(v As Form, panel As String) As Integer
+        Boton(v, "btn1_0_marcar_end").PerformClick()
+        Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "1").Index
+        Pulsar_celda(g, 2, fila)
+        Boton(v, panel).PerformClick()
+        Return fila
+    End Function
+
+    ' Picks a laboratory, the afternoon window and the test date, and creates the batch.
+    Private Shared Sub Crear_remesa(v As Form, fecha As Date)
+        Dim lab = Nombrado(Of ComboBox)(v, "remesa_cb_laboratorio")
+        lab.SelectedValue = 7071
+        Nombrado(Of DateTimePicker)(v, "dtp_fecha_ensayo").Value = fecha
+        Boton(v, "btn_vent_tarde").PerformClick()
+        Boton(v, "btn_remesa_crear").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub N16_crea_una_remesa_le_asigna_el_ensayo_y_la_imprime()
+        Dim v = Abrir()
+        Dim id = Copia_abierta(v, "ISO-I7-REM")
+        Dim fila = Requerir_rx_union_1(v, "btn1_1_remesa")
+        Assert.Contains("Seleccione una ventana para ensayo", Contestando(Sub() Boton(v, "btn_remesa_crear").PerformClick()))
+        Crear_remesa(v, New Date(2026, 5, 4))
+        Assert.Equal("Nor260504_Tarde", Nombrado(Of ComboBox)(v, "remesa_cb_remesas").Text)
+        Assert.Equal("7071|2026-05-04", Escalar("SELECT CONCAT(id_laboratorio, '|', DATE(fecha_ensayo)) FROM gstpr_calidad_remesas WHERE id_asunto = 1 AND remesa = 'Nor260504_Tarde' ORDER BY id_remesa DESC LIMIT 1"))
+        Pulsar_celda(Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"), 2, fila)
+        Assert.Equal("Nor260504_Tarde", Escalar("SELECT r.remesa FROM gstpr_calidad_datos_remesa d JOIN gstpr_calidad_remesas r ON r.id_remesa = d.remesa JOIN gstpr_iso_union u ON u.id_union = d.id_union WHERE d.fecha_eliminacion IS NULL AND d.id_tipo_ensayo = 1 AND u.cod_union = '1' AND d.id_isometrico = " & id))
+
+        ' The batch sheet is filled into the user's template remesa_calidad.xlsx of My Documents;
+        ' the saved grid click redrew the joints, so the batch panel is opened again and the batch picked.
+        Boton(v, "btn1_1_remesa").PerformClick()
+        Nombrado(Of ComboBox)(v, "remesa_cb_remesas").SelectedValue = CInt(Escalar("SELECT MAX(id_remesa) FROM gstpr_calidad_remesas WHERE id_asunto = 1 AND remesa = 'Nor260504_Tarde'"))
+        Dim documentos = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        plantilla.CreateSheet("Remesa")
+        Using f = IO.File.Create(documentos & "\remesa_calidad.xlsx")
+            plantilla.Write(f)
+        End Using
+        Dim m = Contestando(Sub() Boton(v, "btn_remesa_imprimir").PerformClick())
+        Assert.StartsWith("La remesa ya está disponible en mis documentos", m.Single())
+        Dim textos = Celdas(documentos & "\remesa_calidad_Nor260504_Tarde_1.xlsx")
+        Assert.Contains("OBRA-PRUEBA - Nor260504_Tarde", textos)
+        Assert.Contains("ISO-I7-REM", textos)
+        VentanasTests.Cerrar()
+    End Sub
 End Class
