@@ -460,4 +460,35 @@ Public Class NorlalorWeldingBookTests
         Assert.Contains("ISO-I7-REM", textos)
         VentanasTests.Cerrar()
     End Sub
+    <Fact>
+    Public Sub N17_crea_un_informe_registra_el_resultado_y_lo_borra()
+        Dim v = Abrir()
+        Dim id = Copia_abierta(v, "ISO-I7-INF")
+        Dim fila = Requerir_rx_union_1(v, "btn1_1_remesa")
+        Crear_remesa(v, New Date(2026, 6, 8))
+        Pulsar_celda(Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"), 2, fila)
+        Dim id_remesa = CInt(Escalar("SELECT MAX(id_remesa) FROM gstpr_calidad_remesas WHERE id_asunto = 1 AND remesa = 'Nor260608_Tarde'"))
+
+        Boton(v, "btn1_2_informe").PerformClick()
+        Nombrado(Of ComboBox)(v, "remesa_cb_laboratorio").SelectedValue = 7071
+        Nombrado(Of ComboBox)(v, "remesa_cb_remesas").SelectedValue = id_remesa
+        Nombrado(Of ComboBox)(v, "remesa_cb_informes").Text = "I7-INF-1"
+        Nombrado(Of DateTimePicker)(v, "dtp_fecha_informe").Value = New Date(2026, 6, 9)
+        Boton(v, "btn_remesa_crear").PerformClick()
+        Assert.Equal("7071|" & id_remesa & "|2026-06-09", Escalar("SELECT CONCAT(id_laboratorio, '|', id_remesa, '|', DATE(fecha)) FROM gstpr_iso_informe WHERE informe = 'I7-INF-1'"))
+
+        ' A test that is not in a laboratory batch takes no result.
+        Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Dim fila2 = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "2").Index
+        Assert.Contains("Este ensayo no está programado o ya se ha realizado", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, fila2)})))
+
+        Dim resultado = "SELECT CONCAT(d.realizado, '|', COUNT(r.id_resultado_ensayo)) FROM gstpr_calidad_datos_remesa d JOIN gstpr_iso_union u ON u.id_union = d.id_union LEFT JOIN gstpr_calidad_resultados_ensayos r ON r.id_union = u.id_union AND r.id_ensayo = 1 AND r.fecha_eliminar IS NULL JOIN gstpr_iso_informe i ON i.informe = 'I7-INF-1' AND r.id_informe = i.id_informe WHERE d.fecha_eliminacion IS NULL AND d.id_tipo_ensayo = 1 AND u.cod_union = '1' AND d.id_isometrico = " & id & " GROUP BY d.realizado"
+        Pulsar_celda(Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"), 2, fila)
+        Assert.Equal("1|1", Escalar(resultado))
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Assert.Equal("Realizado", g.Rows(fila).Cells(2).Value)
+        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Null(Escalar(resultado))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
