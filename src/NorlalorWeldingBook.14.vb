@@ -43,7 +43,7 @@ Partial Public Class NorlalorWeldingBook
                                 TextBox4.Text,
                                 TextBox5.Text,
                                 IIf(TextBox8.Text = "", "Null", TextBox8.Text),
-                                IIf(TextBox7.Text = "", "Null", TextBox7.Text),
+                                TextBox7.Text,
                                 IIf(ComboBox2.Text = "", -1, ComboBox2.SelectedValue),
                                 IIf(ComboBox3.Text = "", -1, ComboBox3.SelectedValue),
                                 IIf(ComboBox4.Text = "", -1, ComboBox4.SelectedValue),

@@ -79,6 +79,22 @@ Public Class NorlalorWeldingBookTests
         Dim nuevo = CInt(Escalar("SELECT id_isometrico FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = 'ISO-I7-A'"))
         Assert.NotEqual(id, nuevo)
         Assert.Equal("Obs I7", Escalar("SELECT Observaciones FROM gstpr_iso_isometricos WHERE id_isometrico = " & nuevo))
+
+        ' Emptied observations are stored as no observation.
+        C(v, "TextBox7").Text = ""
+        Mensajes(v, "Button14")
+        Assert.IsType(Of DBNull)(Escalar("SELECT Observaciones FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = 'ISO-I7-A'"))
+
+        Dim vigente = "SELECT CONCAT(id_isometrico, '|', IF(fecha_anular IS NULL, 'vigente', 'anulado')) FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = 'ISO-I7-A'"
+        Mensajes(v, "Button19")
+        Assert.EndsWith("|anulado", Escalar(vigente))
+        Assert.Equal("ANULADO", C(v, "TextBox2").Text)
+        Mensajes(v, "Button10")
+        Assert.EndsWith("|vigente", Escalar(vigente))
+        Clic(v, "Button1")
+        Desplegar(v, "ISO-I7-A")
+        Mensajes(v, "Button18")
+        Assert.Null(Escalar(vigente))
         VentanasTests.Cerrar()
     End Sub
 
