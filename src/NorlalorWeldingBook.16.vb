@@ -315,6 +315,7 @@ Partial Public Class NorlalorWeldingBook
         For Each control_tlp_masters As Control In sender.Parent.Controls
 
             Dim sector As String = Nothing
+            aceptado = 0
             If TypeOf control_tlp_masters Is TableLayoutPanel Then
 
                 Dim tlp As TableLayoutPanel = CType(control_tlp_masters, TableLayoutPanel)

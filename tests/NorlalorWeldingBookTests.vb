@@ -507,4 +507,41 @@ Public Class NorlalorWeldingBookTests
         Assert.Null(Escalar(resultado))
         VentanasTests.Cerrar()
     End Sub
+    <Fact>
+    Public Sub N17_un_rx_no_aceptado_guarda_el_resultado_de_cada_sector()
+        Dim v = Abrir()
+        Copia_abierta(v, "ISO-I7-RX")
+        ' A butt joint R1 of 6" (three plates): RxATT required, put in a batch, and a report made.
+        C(v, "TextBox5").Text = "R1"
+        C(v, "TextBox6").Text = ""
+        CType(C(v, "ComboBox2"), ComboBox).SelectedValue = 3
+        CType(C(v, "ComboBox4"), ComboBox).SelectedValue = 1
+        Mensajes(v, "Button15")
+        Clic(v, "Button1")
+        Modo_union(v, "ISO-I7-RX")
+        Boton(v, "btn1_0_marcar_end").PerformClick()
+        Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "R1").Index
+        Pulsar_celda(g, 2, fila)
+        Boton(v, "btn1_1_remesa").PerformClick()
+        Crear_remesa(v, New Date(2026, 7, 6))
+        Pulsar_celda(Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"), 2, fila)
+        Boton(v, "btn1_2_informe").PerformClick()
+        Nombrado(Of ComboBox)(v, "remesa_cb_laboratorio").SelectedValue = 7071
+        Nombrado(Of ComboBox)(v, "remesa_cb_remesas").SelectedValue = CInt(Escalar("SELECT MAX(id_remesa) FROM gstpr_calidad_remesas WHERE id_asunto = 1 AND remesa = 'Nor260706_Tarde'"))
+        Nombrado(Of ComboBox)(v, "remesa_cb_informes").Text = "I7-INF-RX"
+        Boton(v, "btn_remesa_crear").PerformClick()
+
+        ' Not accepted, with the batch shown ("Ver") so that the sector panel stays.
+        Boton(v, "btn_noaceptado_0").PerformClick()
+        Boton(v, "btn_remesa_ver").PerformClick()
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Pulsar_celda(g, 2, g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "R1").Index)
+        ' The first sector accepted, the second left without a result.
+        Boton(v, "btnaceptado_1_Sector 0 - 1").PerformClick()
+        Dim guardar = VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name.StartsWith("btnGuardar_"))
+        Assert.Contains("Rechazo guardado", Contestando(Sub() guardar.PerformClick()))
+        Assert.Equal("Sector 0 - 1=1,Sector 1 - 2=0,Sector 2 - 0=0", Escalar("SELECT GROUP_CONCAT(CONCAT(r.Sector, '=', r.Resultado) ORDER BY r.Sector) FROM gstpr_calidad_resultados_ensayos r JOIN gstpr_iso_informe i ON i.id_informe = r.id_informe WHERE i.informe = 'I7-INF-RX'"))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
