@@ -23,9 +23,8 @@ Partial Public Class NorlalorWeldingBook
 
             Case 1
                 ' IIf evaluates both branches, so SelectedValue is read even when the combo is
-                ' empty. An empty combo text sends -1, while an empty TextBox8 sends the literal
-                ' string "Null".
-                mensaje = cnx.isometrico(1, -1, TextBox5.Text, IIf(TextBox8.Text = "", "Null", TextBox8.Text), TextBox7.Text,
+                ' empty. An empty combo text sends -1, and an empty TextBox8 revision 0.
+                mensaje = cnx.isometrico(1, -1, TextBox5.Text, IIf(TextBox8.Text = "", 0, TextBox8.Text), TextBox7.Text,
                               IIf(ComboBox2.Text = "", -1, ComboBox2.SelectedValue),
                               IIf(ComboBox3.Text = "", -1, ComboBox3.SelectedValue),
                               IIf(ComboBox4.Text = "", -1, ComboBox4.SelectedValue),

@@ -44,10 +44,10 @@ Public Class NorlalorWeldingBookTests
         Return AccesoTests.Escalar(sql)
     End Function
 
-    ' Creates an isometric of the project through the window in mode Isométrico and returns its id.
+    ' Creates an isometric of the project through the window in mode Isométrico, with no revision
+    ' typed, and returns its id.
     Private Shared Function Crear_isometrico(v As Form, codigo As String) As Integer
         C(v, "TextBox5").Text = codigo
-        C(v, "TextBox8").Text = "0"
         CType(C(v, "ComboBox2"), ComboBox).SelectedIndex = 1
         Assert.Contains("El isometrico " & codigo & " ha sido creado", Mensajes(v, "Button15"))
         Return CInt(Escalar("SELECT id_isometrico FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = '" & codigo & "'"))
