@@ -37,6 +37,7 @@ Partial Public Class NorlalorWeldingBook
                               IIf(ComboBox11.Text = "", -1, ComboBox11.SelectedValue),
                               IIf(ComboBox12.Text = "", -1, ComboBox12.SelectedValue), TextBox5.Text,
                               -1, "#")
+                quitar_objetos_de_uniones(0, 0, 0, 0, 1, 0, 0)
                 dtg_resumen_iso_por_asunto(TableLayoutPanel7, 0, 0, 1, 1)
 
 
@@ -78,6 +79,7 @@ Partial Public Class NorlalorWeldingBook
                 mensaje = cnx.circuito(1, IIf(Val(TextBox6.Text) > 0, TextBox6.Text, -1), TextBox5.Text, IIf(ComboBox3.Text = "", -1, ComboBox3.SelectedValue), IIf(ComboBox7.Text = "", -1, ComboBox7.SelectedValue), TextBox7.Text,
                                IIf(TextBox9.Text = "", "#", TextBox9.Text), IIf(ComboBox2.Text = "", -1, ComboBox2.SelectedValue), DateTimePicker3.Value.ToString("yyyy-MM-dd"), resultado_prueba_circuito,
                               -1, "#")
+                quitar_objetos_de_uniones(0, 0, 0, 0, 1, 0, 0)
                 dtg_resumen_iso_por_asunto(TableLayoutPanel7, 0, 0, 1, 1)
         End Select
 

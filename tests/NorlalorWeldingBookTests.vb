@@ -69,6 +69,8 @@ Public Class NorlalorWeldingBookTests
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-A")
         Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT revision FROM gstpr_iso_revision WHERE id_isometrico = " & id)))
+        ' The list of isometrics is drawn anew, not stacked under the old one.
+        Assert.Single(C(v, "TableLayoutPanel7").Controls.OfType(Of DataGridView)())
         Clic(v, "Button1")
         Desplegar(v, "ISO-I7-A")
         Assert.Equal(id.ToString(), C(v, "TextBox4").Text)
