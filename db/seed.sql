@@ -195,3 +195,13 @@ INSERT IGNORE INTO fechas (fecha) SELECT DATE_ADD('2026-01-01', INTERVAL n DAY) 
   (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3 UNION SELECT 4 UNION SELECT 5 UNION SELECT 6 UNION SELECT 7 UNION SELECT 8 UNION SELECT 9) b,
   (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3) c) d WHERE n < 365 AND NOT EXISTS (SELECT 1 FROM fechas WHERE YEAR(fecha) = 2026);
 UPDATE gstpr_prod_contrato_cliente SET inicio_contrato = '2026-01-01', fin_contrato = '2026-12-31' WHERE id_asunto = 1;
+-- NorlalorWeldingBook (issue 7): a welder with a contract, whom the production panel lists among
+-- the welders of a day (GetEmpleados2 keeps employees with a welder code).
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES (7071, 'Soldador', 'Prueba', 'Soldador Prueba', 'S-7071');
+INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (7071, 7071, '2020-01-01');
+-- NorlalorWeldingBook (issue 7): the NDT material groups of the joint summary matrix (rows
+-- 1 carbon steel, 2 stainless, 3 alloy, as its material buttons read them).
+INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
+  WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);
+-- NorlalorWeldingBook (issue 7): a second laboratory to pick in the batch panel.
+INSERT IGNORE INTO gstpr_calidad_laboratorios (id_laboratorio, laboratorio) VALUES (7071, 'Norte Ensayos');

@@ -23,9 +23,8 @@ Partial Public Class NorlalorWeldingBook
 
             Case 1
                 ' IIf evaluates both branches, so SelectedValue is read even when the combo is
-                ' empty. An empty combo text sends -1, while an empty TextBox8 sends the literal
-                ' string "Null".
-                mensaje = cnx.isometrico(1, -1, TextBox5.Text, IIf(TextBox8.Text = "", "Null", TextBox8.Text), TextBox7.Text,
+                ' empty. An empty combo text sends -1, and an empty TextBox8 revision 0.
+                mensaje = cnx.isometrico(1, -1, TextBox5.Text, IIf(TextBox8.Text = "", 0, TextBox8.Text), TextBox7.Text,
                               IIf(ComboBox2.Text = "", -1, ComboBox2.SelectedValue),
                               IIf(ComboBox3.Text = "", -1, ComboBox3.SelectedValue),
                               IIf(ComboBox4.Text = "", -1, ComboBox4.SelectedValue),
@@ -38,6 +37,7 @@ Partial Public Class NorlalorWeldingBook
                               IIf(ComboBox11.Text = "", -1, ComboBox11.SelectedValue),
                               IIf(ComboBox12.Text = "", -1, ComboBox12.SelectedValue), TextBox5.Text,
                               -1, "#")
+                quitar_objetos_de_uniones(0, 0, 0, 0, 1, 0, 0)
                 dtg_resumen_iso_por_asunto(TableLayoutPanel7, 0, 0, 1, 1)
 
 
@@ -79,6 +79,7 @@ Partial Public Class NorlalorWeldingBook
                 mensaje = cnx.circuito(1, IIf(Val(TextBox6.Text) > 0, TextBox6.Text, -1), TextBox5.Text, IIf(ComboBox3.Text = "", -1, ComboBox3.SelectedValue), IIf(ComboBox7.Text = "", -1, ComboBox7.SelectedValue), TextBox7.Text,
                                IIf(TextBox9.Text = "", "#", TextBox9.Text), IIf(ComboBox2.Text = "", -1, ComboBox2.SelectedValue), DateTimePicker3.Value.ToString("yyyy-MM-dd"), resultado_prueba_circuito,
                               -1, "#")
+                quitar_objetos_de_uniones(0, 0, 0, 0, 1, 0, 0)
                 dtg_resumen_iso_por_asunto(TableLayoutPanel7, 0, 0, 1, 1)
         End Select
 

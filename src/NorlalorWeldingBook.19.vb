@@ -72,6 +72,7 @@ Partial Public Class NorlalorWeldingBook
                 TextBox6.Text = id_union
 
                 If e.ColumnIndex = 1 Then
+                    TodosFechasEnd = realizarConsulta.calculo_de_fechas_end(id_union, -1)
 
                     'insicio fechas por debajo del fecha Fin
                     If Not (pr_tubero = -1) Or Not (pr_soldador1 = -1) Or Not (pr_soldador2 = -1) Then
@@ -104,7 +105,6 @@ Partial Public Class NorlalorWeldingBook
 
 
                     Dim id_produccion_union As Integer = realizarConsulta.Comprobar_union_fabricada(id_union)
-                    TodosFechasEnd = realizarConsulta.calculo_de_fechas_end(id_union, -1)
                     Dim rt_produccion As Integer
 
                     If id_produccion_union = -1 Then
@@ -200,8 +200,8 @@ Partial Public Class NorlalorWeldingBook
                     ComboBox7.SelectedValue = fila("id_schedule")
                     ComboBox8.SelectedValue = fila("id_rating")
 
-                    ComboBox10.SelectedValue = fila("colada1")
-                    ComboBox11.SelectedValue = fila("colada2")
+                    ComboBox10.SelectedValue = fila("Pieza1")
+                    ComboBox11.SelectedValue = fila("Pieza2")
                     ComboBox12.SelectedValue = fila("id_material")
 
                     ' A non-null fecha_anular marks the joint voided and shows Button10; otherwise
@@ -269,7 +269,7 @@ Partial Public Class NorlalorWeldingBook
                     cofigurar_TipoConexionUnion = -1
                 ElseIf btn_Conf.Name.Contains("UnionCritica") Then
                     cofigurar_UnionCritica = -1
-                ElseIf btn_Conf.Name.Contains("observaciones") Then
+                ElseIf btn_Conf.Name.Contains("Observaciones") Then
                     cofigurar_observaciones = -1
                 End If
             Else
