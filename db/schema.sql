@@ -1019,7 +1019,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_hora_firma_permisos` (
   `f_creacion` DATETIME,
   `f_modifica` DATETIME,
   `fecha` DATE,
-  `hora` DATETIME,
+  `hora` TIME,
   `id_asunto` INT,
   `id_not` INT,
   `no_registrar` VARCHAR(255)

@@ -66,3 +66,34 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Issue 11, Form_Produccion (with Cybenor and Tipo_mo_solvirel): employees with an open contract
+-- (1101 and 1102 classified for obra genérica 1, 1103 not yet, so choosing him opens
+-- Tipo_mo_solvirel), the client's categories (one indirect), the Solvirel labour types, the hour
+-- types 1-17 the hours entry resolves to, a client hour type and an unproductive code, two OTs of
+-- project 1 (one preventive) with a contract line each, and a pending daily part of the log-in user
+-- for Cybenor.
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo) VALUES
+  (1101, 'Iker', 'Zubiaurre', 'Iker Zubiaurre'), (1102, 'Julia', 'Olaberri', 'Julia Olaberri'), (1103, 'Koldo', 'Arrieta', 'Koldo Arrieta');
+INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES
+  (1101, 1101, '2020-01-01'), (1102, 1102, '2020-01-01'), (1103, 1103, '2020-01-01');
+INSERT IGNORE INTO gstpr_prod_categorias_clientes (id_categoria_cliente, categoria_cliente, tipo_m_obra, id_cliente) VALUES
+  (1101, 'Tubero', 'Directo', 1), (1102, 'Vigilante', 'Indirecto', 1);
+INSERT IGNORE INTO gstpr_prod_tipo_mano_obra_solvirel (id_tipo_mo_solvirel, tipo_mo_solvirel, mod_moi) VALUES
+  (1, 'Oficial', 'MOD'), (2, 'Encargado', 'MOI');
+INSERT IGNORE INTO gstpr_prod_empleadosmeisa (id_empleados_produccion, id_empleados, Categoria_zalreto, tipo_mo_solvirel, grabar_norravex, obra_generica, entra_listado_zalreto) VALUES
+  (1101, 1101, 1101, 1, 'S', 1, '2020-01-01'), (1102, 1102, 1101, 1, 'S', 1, '2020-01-01');
+INSERT IGNORE INTO gstpr_prod_tipo_hora (id_tipo_hora, iniciales, tipo_hora) VALUES
+  (1, 'N', 'Normal'), (2, 'E', 'Extra'), (3, 'F', 'Festiva'), (4, 'EM', 'Extra mantenimiento'), (5, 'EN', 'Extra nocturna'),
+  (6, 'NN', 'Normal nocturna'), (16, 'FM', 'Festiva mantenimiento'), (17, 'ENM', 'Extra nocturna mantenimiento');
+INSERT IGNORE INTO gstpr_prod_tipo_hora_cliente (id_tipo_hora_cliente, tipo_hora_cliente, id_cliente) VALUES (1101, 1.00, 1);
+INSERT IGNORE INTO gstpr_prod_codigo_improductivo (id_cod_improductivo, codigo_improd, definicion, id_cliente) VALUES (1101, 11.00, 'Espera de andamio', 1);
+INSERT IGNORE INTO gstpr_prod_not (id_not, n_ot, orden, not_nueva, fecha, id_asunto, contrato, id_subasunto, descripcion, tag, id_tipo_not) VALUES
+  (1101, 'OT-I11A', 1, 'OT-I11A-1', '2026-02-02', 1, 'C-0001', 1, 'Cambio de válvulas I11', 'V11-001', 1),
+  (1102, 'OT-I11P', 1, 'OT-I11P-1', '2026-02-03', 1, 'C-0001', 1, 'Revisión preventiva I11', 'P11-001', 9);
+INSERT IGNORE INTO gstpr_prod_preciario (id_preciario, id_asunto, linea, descripcion, precio_unitario, unidad, tiempo_estimado_dorranix, cuenta_equipos_dorranix, clas_linea) VALUES
+  (1101, 1, '1101', 'Desmontaje de válvula I11', 40.00, 'ud', 2.00, 1.00, '0');
+INSERT IGNORE INTO gstpr_prod_partes_horas (id_prod_parte, responsable, fecha, empleado_conforma) VALUES (1101, 1101, '2026-02-04', 1);
+INSERT IGNORE INTO gstpr_prod_partes_horas_asuntos (id_prod_parte, id_asunto) VALUES (1101, 1);
+INSERT IGNORE INTO gstpr_prod_datos_partes_horas (id_prod_datos_parte, id_prod_parte, cod_empleado, id_subasunto, id_not, id_tipo_hora, normales, observaciones) VALUES
+  (1101, 1101, 1101, 1, 1101, 1, 6.00, 'Parte I11'), (1102, 1101, 1102, 1, 1101, 1, 7.50, 'Parte I11');
+UPDATE asuntos SET mtto_cybenor = 0 WHERE id_asunto = 1 AND mtto_cybenor IS NULL;

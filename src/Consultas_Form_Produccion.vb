@@ -1089,13 +1089,12 @@ WHERE em.obra_generica= " & obra_generica & " ORDER BY nombre"
     Function GetTotal_Horas_Empleados(ByVal empleado As Integer, ByVal fecha As String) As DataTable
         Dim conexionBD As Conexion = New Conexion
         If conexionBD.isOpen = False Then conexionBD.abrirConexion()
-        ' The query has no GROUP BY, so it always returns one row. For an employee with no entries
-        ' that day all four columns are 0.
+        ' One row: the day's normal and extra hours of the employee, 0 when he has none.
         Dim sql As String = "SELECT 
-IF(id_tipohora=1 or id_tipohora=6, SUM(hr), 0) AS hr_N,
-IF(id_tipohora=1 or id_tipohora=6, SUM(hcl), 0) AS hcl_N,
-IF(id_tipohora=2 or id_tipohora=3 or id_tipohora=4 or id_tipohora=5, SUM(hr), 0) AS hr_E,
-IF(id_tipohora=2 or id_tipohora=3 or id_tipohora=4 or id_tipohora=5, SUM(hcl), 0) AS hcl_E
+COALESCE(SUM(IF(id_tipohora=1 or id_tipohora=6, hr, 0)), 0) AS hr_N,
+COALESCE(SUM(IF(id_tipohora=1 or id_tipohora=6, hcl, 0)), 0) AS hcl_N,
+COALESCE(SUM(IF(id_tipohora=2 or id_tipohora=3 or id_tipohora=4 or id_tipohora=5, hr, 0)), 0) AS hr_E,
+COALESCE(SUM(IF(id_tipohora=2 or id_tipohora=3 or id_tipohora=4 or id_tipohora=5, hcl, 0)), 0) AS hcl_E
 FROM gstpr_prod_produccion 
 WHERE fecha= @fecha AND id_empleado= " & empleado & " AND fecha_elimina IS NULL"
         Dim adaptador As New MySqlDataAdapter(sql, conexionBD.conexion)

@@ -36,7 +36,7 @@ Partial Public Class Form_Produccion
 	s.estado_norravex,
 	s.hr,
 	s.hcl,
-	SUM( s.Total_c) as Total_C 
+	SUM( s.Total_c) as Total_c 
 from(
 SELECT
 	n.id_not,
@@ -139,7 +139,7 @@ FROM
 	s.estado_norravex,
 	s.hr,
 	s.hcl,
-	SUM( s.Total_c) as Total_C,
+	SUM( s.Total_c) as Total_c,
     s.descripcion
 from(
 SELECT
@@ -237,7 +237,7 @@ FROM
 	s.estado_norravex,
 	s.hr,
 	s.hcl,
-	SUM( s.Total_c) as Total_C
+	SUM( s.Total_c) as Total_c
 from(
 SELECT
 	n.id_not,

@@ -430,9 +430,10 @@ Partial Public Class Form_Produccion
                 " & IIf(IsNothing(loto), "Null", loto) & ", " & _auth_id & ", Now())"
 
         conexionbasedatos.manipuladorDatos(insert_command)
+        insertar_produccion = conexionbasedatos.ultimo_id("gstpr_prod_produccion")
         conexionbasedatos.cerrarConexion()
 
-        ultimo_responsable()
+        ultimo_responsable(id_empleado, id_jefeequipo, Date.ParseExact(fecha, "yyyy-MM-dd", Nothing))
 
         'Se añade id_empleado a la cuenta de empleados en el reporte si no existe aun'
 

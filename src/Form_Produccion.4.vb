@@ -78,7 +78,7 @@ Partial Public Class Form_Produccion
         Dim cuenta_empleados As Integer = 1
         Dim num_lin_tar As Integer = 0
 
-        hora_firma_permisos(ComboBox5.SelectedValue, DateTimePicker1.Value.ToString("yyyy-MM-dd"))
+        hora_firma_permisos(not_parte, fecha)
         Dim c4 As New Consultas_Form_Produccion(asunto, _auth_id, id_cliente)
 
         ' Hours already stored for this employee on this date, added to the new hours to test the
@@ -131,15 +131,11 @@ Partial Public Class Form_Produccion
             If hr_n_imp > 0 Then
                 ' The unproductive row stores the same value as worked and client hours and
                 ' carries the unproductive code; the productive row passes -1 instead.
-                insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_n_imp, hr_n_imp, id_codigo_improductivo, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
-                ' id_produccion is read after each insert, so when both rows are written the reten
-                ' row points at the productive one.
-                id_produccion = c.ultimo_id("gstpr_prod_produccion")
+                id_produccion = insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_n_imp, hr_n_imp, id_codigo_improductivo, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
             End If
 
             If hr_n > 0 Or hcl_n > 0 Then
-                insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_n, hcl_n, -1, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
-                id_produccion = c.ultimo_id("gstpr_prod_produccion")
+                id_produccion = insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_n, hcl_n, -1, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
             End If
 
             If guardar_Cybenor = 1 And (hr_n_imp > 0 Or hr_n > 0) Then
@@ -162,7 +158,7 @@ Partial Public Class Form_Produccion
                 ' Decimal commas become dots so the SQL number parses under a comma-decimal
                 ' culture, e.g. 7,5 becomes 7.5.
                 consulta = "INSERT INTO gstpr_prod_reten (id_not, fecha_reten, cuenta_empleados, hr, " & vbCrLf &
-                                            "hcl, id_tipohora, id_produccion) VALUES (" & n_ot & ", '" & fecha & "', " & cuenta_empleados & ", " & hr_n_acumuladas.ToString.Replace(",", ".") &
+                                            "hcl, id_tipohora, id_produccion) VALUES (" & not_parte & ", '" & fecha & "', " & cuenta_empleados & ", " & hr_n_acumuladas.ToString.Replace(",", ".") &
                                              ", " & vbCrLf & hcl_n_acumuladas.ToString.Replace(",", ".") & ", " & tipohoraRet & ", " & id_produccion & ")"
                 c2.manipuladorDatos(consulta)
                 c2.cerrarConexion()
@@ -177,7 +173,7 @@ Partial Public Class Form_Produccion
             grabar_cybenor = 0
         Else
             If hre_tot > hce_max Or hcle_tot > hre_max Then
-                If MsgBox(NombreEmpleado & " tiene " & hrn_emp & "/" & hre_emp & " horas  normales en base de datos, si introduce " & hr_n & " horas mas, supera las horas maximas establecidas para la fecha indicada", vbYesNo, "Horas Solvirel") <> vbYes Then
+                If MsgBox(NombreEmpleado & " tiene " & hrn_emp & "/" & hre_emp & " horas  extras en base de datos, si introduce " & hr_e & " horas mas, supera las horas maximas establecidas para la fecha indicada", vbYesNo, "Horas Solvirel") <> vbYes Then
                     grabar_cybenor = 0
                 End If
             End If
@@ -190,14 +186,12 @@ Partial Public Class Form_Produccion
             num_lin_tar = c4.GetNum_linea_tarragona(not_parte, tipo_hora, hcl_e + hr_e_imp)
 
             If hr_e_imp > 0 Then
-                insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_e_imp, hr_e_imp, id_codigo_improductivo, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
-                id_produccion = c.ultimo_id("gstpr_prod_produccion")
+                id_produccion = insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_e_imp, hr_e_imp, id_codigo_improductivo, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
             End If
 
 
             If hr_e > 0 Or hcl_e > 0 Then
-                insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_e, hcl_e, -1, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
-                id_produccion = c.ultimo_id("gstpr_prod_produccion")
+                id_produccion = insertar_produccion(not_parte, asunto_parte, fecha, id_tipo_subunidad, subasunto_parte, id_empleado, tipo_hora, hr_e, hcl_e, -1, taller, nocturna, administracion, trat_termico, festivo, id_jefeequipo, id_tipo_hora_cliente, grabar, observ_admin, id_tnp, num_lin_tar)
             End If
 
             If guardar_Cybenor = 1 And (hr_e_imp > 0 Or hr_e > 0) Then
@@ -216,7 +210,7 @@ Partial Public Class Form_Produccion
                 Dim consulta As String
 
                 consulta = "INSERT INTO gstpr_prod_reten (id_not, fecha_reten, cuenta_empleados, hr, " & vbCrLf &
-                                            "hcl, id_tipohora, id_produccion) VALUES (" & n_ot & ", '" & fecha & "', " & cuenta_empleados & ", " & hr_e_acumuladas.ToString.Replace(",", ".") &
+                                            "hcl, id_tipohora, id_produccion) VALUES (" & not_parte & ", '" & fecha & "', " & cuenta_empleados & ", " & hr_e_acumuladas.ToString.Replace(",", ".") &
                                              ", " & vbCrLf & hcl_e_acumuladas.ToString.Replace(",", ".") & ", " & tipohoraRet & ", " & id_produccion & ")"
                 c2.manipuladorDatos(consulta)
                 c2.cerrarConexion()
@@ -225,7 +219,7 @@ Partial Public Class Form_Produccion
         End If
 
         ' Refreshes the form-level table of this team leader's employees for the order and date.
-        TodosEmpleadosJefeEquipoDia = c4.GetEmpleados_JefeEquipo_dia_not(n_ot, id_jefeequipo, fecha)
+        TodosEmpleadosJefeEquipoDia = c4.GetEmpleados_JefeEquipo_dia_not(not_parte, id_jefeequipo, fecha)
 
         ' In grid mode this is called once per employee, so the question repeats for each row.
         If CheckBox7.Checked = True Then
@@ -356,14 +350,11 @@ Partial Public Class Form_Produccion
     ''' Keeps one last-supervisor row per employee: inserts when none exists, otherwise updates it.
     ''' The date is written only on insert.
     ''' </summary>
-    Private Sub ultimo_responsable()
+    Private Sub ultimo_responsable(cod_empleado As Integer, cod_ultimo_responsable As Integer, fecha As Date)
         Dim c As New Conexion
         Dim c1 As New Conexion
         Dim dr As MySqlDataReader
-        Dim cod_empleado As Integer = ComboBox16.SelectedValue
-        Dim cod_ultimo_responsable As Integer = ComboBox1.SelectedValue
         Dim id_ultimo_responsable As Integer
-        Dim fecha As Date = DateTimePicker1.Value
 
         If c.isOpen = Nothing Then
             c.abrirConexion()

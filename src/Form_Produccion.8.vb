@@ -239,7 +239,7 @@ s.id_not,
 	s.estado_norravex,
 	s.hr,
 	s.hcl,
-	SUM( s.Total_c) as Total_C 
+	SUM( s.Total_c) as Total_c 
 from(
 SELECT
 	n.id_not,

@@ -59,6 +59,7 @@ Public Class Tipo_mo_solvirel
     End Sub
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim id_categoria_cliente As Integer = ComboBox1.SelectedValue
+        Dim tipo_mo As String = IIf(IsNothing(ComboBox3.SelectedValue), "Null", ComboBox3.SelectedValue)
         Dim grabar As String
         ' A second connection is needed because lect keeps a reader open on cnx while the insert
         ' or update runs, and a connection with an open reader cannot run another command.
@@ -96,12 +97,12 @@ AND obra_generica = " & Me.obra_generica
             ' entra_en_obra uses the same threshold.
             If ComboBox2.SelectedValue > 1000000 Then
                 consulta_insertar = "INSERT INTO gstpr_prod_empleadosmeisa (id_empleado_no_solvirel, Categoria_zalreto, obra_generica,
-origen, grabar_norravex) VALUES (" & ComboBox2.SelectedValue & ", " & id_categoria_cliente & ", " & Me.obra_generica & ", 'SOLVIREL',
-'" & grabar & "')"
+origen, grabar_norravex, tipo_mo_solvirel) VALUES (" & ComboBox2.SelectedValue & ", " & id_categoria_cliente & ", " & Me.obra_generica & ", 'SOLVIREL',
+'" & grabar & "', " & tipo_mo & ")"
             Else
                 consulta_insertar = "INSERT INTO gstpr_prod_empleadosmeisa (id_empleados, Categoria_zalreto, obra_generica, origen,
-grabar_norravex) VALUES (" & ComboBox2.SelectedValue & ", " & id_categoria_cliente & ", " & Me.obra_generica & ", 'SOLVIREL',
-'" & grabar & "')"
+grabar_norravex, tipo_mo_solvirel) VALUES (" & ComboBox2.SelectedValue & ", " & id_categoria_cliente & ", " & Me.obra_generica & ", 'SOLVIREL',
+'" & grabar & "', " & tipo_mo & ")"
             End If
             conexion2.manipuladorDatos(consulta_insertar)
         Else
@@ -110,11 +111,11 @@ grabar_norravex) VALUES (" & ComboBox2.SelectedValue & ", " & id_categoria_clien
                 Dim consulta_actualizar As String
                 If lect("tipo") = 1 Then
                     consulta_actualizar = "UPDATE gstpr_prod_empleadosmeisa SET Categoria_zalreto= " & id_categoria_cliente & ",
-grabar_norravex= '" & grabar & "' WHERE id_empleado_no_solvirel= " & ComboBox2.SelectedValue & " AND
+grabar_norravex= '" & grabar & "', tipo_mo_solvirel= " & tipo_mo & " WHERE id_empleado_no_solvirel= " & ComboBox2.SelectedValue & " AND
 obra_generica = " & Me.obra_generica
                 Else
                     consulta_actualizar = "UPDATE gstpr_prod_empleadosmeisa SET Categoria_zalreto= " & id_categoria_cliente & ",
-grabar_norravex= '" & grabar & "' WHERE id_empleados= " & ComboBox2.SelectedValue & " AND obra_generica = " & Me.obra_generica
+grabar_norravex= '" & grabar & "', tipo_mo_solvirel= " & tipo_mo & " WHERE id_empleados= " & ComboBox2.SelectedValue & " AND obra_generica = " & Me.obra_generica
                 End If
                 conexion2.manipuladorDatos(consulta_actualizar)
 
@@ -155,13 +156,9 @@ grabar_norravex= '" & grabar & "' WHERE id_empleados= " & ComboBox2.SelectedValu
     End Sub
     Private Sub entra_en_obra()
         Dim id_empleado As Integer = ComboBox2.SelectedValue
-        Dim separar_fecha = Me.fecha.Split("/")
-        Dim ano As String = Me.fecha.Split("/")(0)
-        Dim mes As String = Format(Me.fecha.Split("/")(1), "00")
-        Dim dia As String = Format(Me.fecha.Split("/")(2), "00")
         ' ToShortDateString is parsed with '%d/%m/%Y', so the current culture's short date must be
         ' day/month/year.
-        Dim fecha_des As Date = CDate(Me.fecha)
+        Dim fecha_des As Date = DateTimePicker9.Value
         If Not cnx.isOpen Then cnx.abrirConexion()
         If id_empleado > 1000000 Then 'Externo
             Dim consulta As String = "UPDATE gstpr_prod_empleadosmeisa SET listado_zalreto = 1, entra_listado_zalreto= (STR_TO_DATE('" & fecha_des.ToShortDateString & "', '%d/%m/%Y')) WHERE id_empleado_no_solvirel = " & id_empleado & " AND obra_generica = " & Me.obra_generica
