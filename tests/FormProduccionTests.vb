@@ -87,4 +87,70 @@ Public Class FormProduccionTests
         Assert.Equal(1L, Convert.ToInt64(Valor("SELECT cod_ultimo_responsable FROM gstpr_prod_ultimo_responsable WHERE cod_empleado = 1102")))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Empleado_sin_clasificar_abre_Tipo_mo_solvirel_y_queda_clasificado_con_su_entrada()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-02-16#, 1102)
+        Dim dialogos = 0
+        Contestando(Sub() C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1103,
+                    Sub(d)
+                        dialogos += 1
+                        C(Of ComboBox)(d, "ComboBox2").SelectedValue = 1103
+                        C(Of ComboBox)(d, "ComboBox1").SelectedValue = 1102
+                        C(Of ComboBox)(d, "ComboBox3").SelectedValue = 2
+                        C(Of CheckBox)(d, "CheckBox1").Checked = True
+                        C(Of Button)(d, "Button1").PerformClick()
+                    End Sub)
+        Assert.Equal(1, dialogos)
+        Assert.Equal("Vigilante", VentanasTests.Texto(v, "TextBox34"))
+        Assert.Equal("Encargado", VentanasTests.Texto(v, "TextBox35"))
+        Assert.Equal("N", Valor("SELECT grabar_norravex FROM gstpr_prod_empleadosmeisa WHERE id_empleados = 1103 AND obra_generica = 1"))
+        Assert.Equal(#2026-02-16#, Valor("SELECT entra_listado_zalreto FROM gstpr_prod_empleadosmeisa WHERE id_empleados = 1103 AND obra_generica = 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Horas_del_dia_en_obra_lista_cada_empleado_y_tipo_de_hora()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-02-17#, 1101)
+        Horas(v, 5, 1)
+        Guardar(v)
+        C(Of Button)(v, "Button14").PerformClick()
+        Dim filas = From r In C(Of DataGridView)(v, "DataGridView3").Rows.Cast(Of DataGridViewRow)()
+                    Where r.Cells("nombre_completo").Value.ToString() = "Iker Zubiaurre"
+                    Select r.Cells("tipo_hora").Value.ToString() & " " & Convert.ToDecimal(r.Cells("hr").Value).ToString("0.##")
+        Dim tipo = Function(id As Integer) CStr(Valor("SELECT tipo_hora FROM gstpr_prod_tipo_hora WHERE id_tipo_hora = " & id))
+        Assert.Equal({tipo(1) & " 5", tipo(2) & " 1"}.OrderBy(Function(x) x), filas.OrderBy(Function(x) x))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Inicio_de_la_OT_pasa_a_la_fecha_elegida_y_sin_OT_lo_dice()
+        Dim v = Abrir()
+        Elegir(v, 1102, #2026-02-18#)
+        Assert.Equal({"Fecha de Inicio modificada"}, Contestando(Sub() C(Of Button)(v, "Button1").PerformClick()))
+        Assert.Equal(#2026-02-18#, Valor("SELECT fecha FROM gstpr_prod_not WHERE id_not = 1102"))
+        C(Of ComboBox)(v, "ComboBox5").Text = ""
+        Assert.Equal({"No se ha indicado OT para modificar fecha de Inicio"}, Contestando(Sub() C(Of Button)(v, "Button1").PerformClick()))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Cybenor_lista_los_partes_pendientes_del_usuario_y_abre_sus_empleados_y_OT()
+        Dim v = Abrir()
+        Dim empleados As New List(Of String), ots As New List(Of String)
+        Contestando(Sub() C(Of Button)(v, "Button48").PerformClick(),
+                    Sub(d)
+                        Dim parte = VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Parent.Name = "1101")
+                        Assert.Equal("2026-02-04_Iker Zubiaurre", parte.Text)
+                        parte.PerformClick()
+                        empleados.AddRange(C(Of TableLayoutPanel)(d, "TLP_nombres").Controls.OfType(Of Button)().Select(Function(b) b.Text))
+                        ots.AddRange(C(Of TableLayoutPanel)(d, "TLP_subasuntos").Controls.OfType(Of Button)().Select(Function(b) b.Text))
+                        d.Close()
+                    End Sub)
+        Assert.Equal({"Iker Zubiaurre", "Julia Olaberri"}, empleados.OrderBy(Function(x) x))
+        Assert.Contains("OT-I11A-1", ots)
+        VentanasTests.Cerrar()
+    End Sub
 End Class
