@@ -964,7 +964,8 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_documentacion_gestion` (
   `id_documento` INT,
   `id_not` INT,
   `id_upload` INT,
-  `requerido` VARCHAR(255)
+  `requerido` VARCHAR(255),
+  UNIQUE KEY (`id_not`, `id_documento`)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_documento_ot` (
   `asunto` INT,

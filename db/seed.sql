@@ -97,3 +97,7 @@ INSERT IGNORE INTO gstpr_prod_partes_horas_asuntos (id_prod_parte, id_asunto) VA
 INSERT IGNORE INTO gstpr_prod_datos_partes_horas (id_prod_datos_parte, id_prod_parte, cod_empleado, id_subasunto, id_not, id_tipo_hora, normales, observaciones) VALUES
   (1101, 1101, 1101, 1, 1101, 1, 6.00, 'Parte I11'), (1102, 1101, 1102, 1, 1101, 1, 7.50, 'Parte I11');
 UPDATE asuntos SET mtto_cybenor = 0 WHERE id_asunto = 1 AND mtto_cybenor IS NULL;
+-- Issue 11, Form_Produccion documents: a quality document of project 1 whose notice goes to two
+-- addresses.
+INSERT IGNORE INTO gstpr_prod_documento_ot (id_documento, nombre_documento, asunto, requerido, calidad, correo) VALUES
+  (1101, 'Certificado de calibración I11', 1, 1, '1', 'calidad.i11@empresa.example;obra.i11@empresa.example');

@@ -153,4 +153,29 @@ Public Class FormProduccionTests
         Assert.Contains("OT-I11A-1", ots)
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Documento_requerido_en_la_OT_avisa_por_correo_a_sus_direcciones()
+        ' The mail goes out as the user of the program's start form, its default instance.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Dim formularios = GetType(Formulario_Acceso).Assembly.GetType("NorlaLor.My.MyProject").
+            GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim acceso = CType(formularios.GetType().GetProperty("Formulario_Acceso").GetValue(formularios), Formulario_Acceso)
+        AccesoTests.Entrar(acceso, "tecnico", "norlalor")
+        C(Of Button)(acceso, "Button4").PerformClick()
+        Dim v = Application.OpenForms.OfType(Of Form_Produccion)().Last()
+        VentanasTests.Esperar(Function() C(Of ComboBox)(v, "ComboBox16").Items.Count > 0)
+        Elegir(v, 1101, #2026-02-19#)
+        Dim antes = Now.AddSeconds(-1)
+        Dim documento = C(Of CheckBox)(v, "1101_ck")
+        Dim mensajes = Contestando(Sub() GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(documento, {EventArgs.Empty}),
+                                   Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal({"Añadido documento a OT", "¿Desea informar a calidad del documento pendiente de gestionar"}, mensajes)
+        Assert.Equal("1", Valor("SELECT requerido FROM gstpr_prod_documentacion_gestion WHERE id_not = 1101 AND id_documento = 1101"))
+        Dim correo = IO.Directory.GetFiles("/tmp/norlalor-mail", "*.eml").Where(Function(f) IO.File.GetLastWriteTime(f) >= antes).
+            Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("calidad.i11@empresa.example"))
+        Assert.Contains("obra.i11@empresa.example", correo)
+        Assert.Contains("tecnico@empresa.example", correo)
+        VentanasTests.Cerrar()
+    End Sub
 End Class
