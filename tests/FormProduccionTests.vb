@@ -178,4 +178,30 @@ Public Class FormProduccionTests
         Assert.Contains("tecnico@empresa.example", correo)
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Documento_de_la_OT_se_sube_por_SFTP_con_el_id_de_su_upload()
+        Dim v = Abrir()
+        Elegir(v, 1102, #2026-02-20#)
+        Dim documento = C(Of CheckBox)(v, "1101_ck")
+        Contestando(Sub() GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(documento, {EventArgs.Empty}),
+                    Sub(d) Responder(d, DialogResult.No))
+        Dim fichero = IO.Path.Combine(IO.Path.GetTempPath(), "i11-calibracion.pdf")
+        IO.File.WriteAllText(fichero, "Calibración I11")
+        Dim subir = C(Of Button)(v, "1101_bt1")
+        Dim mensajes = Contestando(Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(subir, {EventArgs.Empty}),
+                                   Sub(d)
+                                       If d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then d.Close() : Return
+                                       VentanasTests.Todos(d).OfType(Of ComboBox)().First(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown).Text = fichero
+                                       VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) {"Abrir", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                                   End Sub)
+        Assert.Equal({"Documento subido"}, mensajes)
+        Dim id_upload = Valor("SELECT id_upload FROM gstpr_prod_documentacion_gestion WHERE id_not = 1102 AND id_documento = 1101")
+        Dim ajustes = GetType(Conexion).Assembly.GetType("NorlaLor.My.MySettings").GetProperty("Default").GetValue(Nothing)
+        Using sftp As New Renci.SshNet.SftpClient(CStr(ajustes.GetType().GetProperty("ServidorSFTP").GetValue(ajustes)), 222, "usuario_sftp", "<SFTP_PASSWORD>")
+            sftp.Connect()
+            Assert.Equal("Calibración I11", sftp.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
+        End Using
+        VentanasTests.Cerrar()
+    End Sub
 End Class
