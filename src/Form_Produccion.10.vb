@@ -30,10 +30,10 @@ Partial Public Class Form_Produccion
     IF(s.ejecutante IS NULL, s.cod_supervisor, s.ejecutante) AS ejecutante
 FROM
 	gstpr_prod_not AS n
-	LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not
+	LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not AND p.fecha_elimina IS NULL
 	LEFT JOIN gstpr_prod_supervisores AS s ON s.id_supervisor = n.id_supervisor
 WHERE
-	n.fecha_eliminacion IS NULL AND p.fecha_elimina IS NULL AND n.id_not = @id_not"
+	n.fecha_eliminacion IS NULL AND n.id_not = @id_not"
 
         Dim da As New MySqlDataAdapter(CONSULTA, conex.conexion)
         Dim cmd As New MySqlCommand(CONSULTA, conex.conexion)

@@ -189,12 +189,22 @@ Public Class FormProduccionTests
         Dim fichero = IO.Path.Combine(IO.Path.GetTempPath(), "i11-calibracion.pdf")
         IO.File.WriteAllText(fichero, "Calibración I11")
         Dim subir = C(Of Button)(v, "1101_bt1")
+        ' The file dialog is answered with the file once its controls are there.
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim nombre = VentanasTests.Todos(d).OfType(Of ComboBox)().FirstOrDefault(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown AndAlso x.Parent Is d)
+                                   Dim abrir = VentanasTests.Todos(d).OfType(Of Button)().FirstOrDefault(Function(b) {"Abrir", "Open"}.Contains(b.Text.Replace("&", "")))
+                                   If d.Modal AndAlso nombre IsNot Nothing AndAlso abrir IsNot Nothing Then
+                                       t.Stop()
+                                       nombre.Text = fichero
+                                       abrir.PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
         Dim mensajes = Contestando(Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(subir, {EventArgs.Empty}),
-                                   Sub(d)
-                                       If d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then d.Close() : Return
-                                       VentanasTests.Todos(d).OfType(Of ComboBox)().First(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown).Text = fichero
-                                       VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) {"Abrir", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
-                                   End Sub)
+                                   Sub(d) If d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then d.Close())
         Assert.Equal({"Documento subido"}, mensajes)
         Dim id_upload = Valor("SELECT id_upload FROM gstpr_prod_documentacion_gestion WHERE id_not = 1102 AND id_documento = 1101")
         Dim ajustes = GetType(Conexion).Assembly.GetType("NorlaLor.My.MySettings").GetProperty("Default").GetValue(Nothing)
@@ -202,6 +212,45 @@ Public Class FormProduccionTests
             sftp.Connect()
             Assert.Equal("Calibración I11", sftp.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
         End Using
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Horas_guardadas_se_corrigen_en_la_rejilla_y_se_eliminan()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-02-23#, 1102)
+        Horas(v, 7)
+        Guardar(v)
+        ' The employee's day is listed again when he is chosen.
+        C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1101
+        C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1102
+        Dim dia = C(Of DataGridView)(v, "DataGridView3")
+        Dim fila = dia.Rows(0)
+        Dim id = fila.Cells(6).Value
+        fila.Cells(5).Value = "X"
+        fila.Selected = True
+        Assert.Equal("Grabar solo puede ser S o N, no se ha modificado el empleado", Contestando(Sub() C(Of Button)(v, "Button12").PerformClick(), Sub(d) Responder(d, DialogResult.Yes)).Last())
+        fila.Cells(5).Value = "N"
+        fila.Cells(2).Value = 6.5D
+        Contestando(Sub() C(Of Button)(v, "Button12").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal(6.5D, CDec(Valor("SELECT hr FROM gstpr_prod_produccion WHERE grabar_cliente = 'N' AND id_produccion = " & id)))
+        dia.Rows(0).Selected = True
+        Contestando(Sub() C(Of Button)(v, "Button13").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.IsType(Of Date)(Valor("SELECT fecha_elimina FROM gstpr_prod_produccion WHERE id_produccion = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Cantidad_ejecutada_de_una_linea_de_contrato_se_anade_a_la_OT_y_sin_linea_lo_dice()
+        Dim v = Abrir()
+        Elegir(v, 1102, #2026-02-24#)
+        Assert.Equal({"Falta introducir linea de contrato"}, Contestando(Sub() C(Of Button)(v, "Button6").PerformClick()))
+        C(Of ComboBox)(v, "ComboBox12").Text = "1101 - Desmontaje de válvula I11"
+        C(Of NumericUpDown)(v, "NumericUpDown7").Value = 2.5D
+        Assert.Equal({"Se ha añadido una linea de contrato"}, Contestando(Sub() C(Of Button)(v, "Button6").PerformClick()))
+        Assert.Equal(2.5D, CDec(Valor("SELECT SUM(cantidad) FROM gstpr_prod_ejecutado WHERE id_not = 1102 AND linea = 1101 AND asunto = 1 AND fecha = '2026-02-24'")))
+        Dim lineas = C(Of DataGridView)(v, "DataGridView2").Rows.Cast(Of DataGridViewRow)()
+        Assert.Contains(lineas, Function(r) CStr(r.Cells("Linea").Value) = "1101")
         VentanasTests.Cerrar()
     End Sub
 End Class
