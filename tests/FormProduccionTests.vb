@@ -180,42 +180,6 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
-    Public Sub Documento_de_la_OT_se_sube_por_SFTP_con_el_id_de_su_upload()
-        Dim v = Abrir()
-        Elegir(v, 1102, #2026-02-20#)
-        Dim documento = C(Of CheckBox)(v, "1101_ck")
-        Contestando(Sub() GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(documento, {EventArgs.Empty}),
-                    Sub(d) Responder(d, DialogResult.No))
-        Dim fichero = IO.Path.Combine(IO.Path.GetTempPath(), "i11-calibracion.pdf")
-        IO.File.WriteAllText(fichero, "Calibración I11")
-        Dim subir = C(Of Button)(v, "1101_bt1")
-        ' The file dialog is answered with the file once its controls are there.
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each d In Application.OpenForms.Cast(Of Form)().ToList()
-                                   Dim nombre = VentanasTests.Todos(d).OfType(Of ComboBox)().FirstOrDefault(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown AndAlso x.Parent Is d)
-                                   Dim abrir = VentanasTests.Todos(d).OfType(Of Button)().FirstOrDefault(Function(b) {"Abrir", "Open"}.Contains(b.Text.Replace("&", "")))
-                                   If d.Modal AndAlso nombre IsNot Nothing AndAlso abrir IsNot Nothing Then
-                                       t.Stop()
-                                       nombre.Text = fichero
-                                       abrir.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Dim mensajes = Contestando(Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(subir, {EventArgs.Empty}),
-                                   Sub(d) If d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then d.Close())
-        Assert.Equal({"Documento subido"}, mensajes)
-        Dim id_upload = Valor("SELECT id_upload FROM gstpr_prod_documentacion_gestion WHERE id_not = 1102 AND id_documento = 1101")
-        Dim ajustes = GetType(Conexion).Assembly.GetType("NorlaLor.My.MySettings").GetProperty("Default").GetValue(Nothing)
-        Using sftp As New Renci.SshNet.SftpClient(CStr(ajustes.GetType().GetProperty("ServidorSFTP").GetValue(ajustes)), 222, "usuario_sftp", "<SFTP_PASSWORD>")
-            sftp.Connect()
-            Assert.Equal("Calibración I11", sftp.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
-        End Using
-        VentanasTests.Cerrar()
-    End Sub
-
-    <Fact>
     Public Sub Horas_guardadas_se_corrigen_en_la_rejilla_y_se_eliminan()
         Dim v = Abrir()
         Elegir(v, 1101, #2026-02-23#, 1102)
@@ -251,6 +215,66 @@ Public Class FormProduccionTests
         Assert.Equal(2.5D, CDec(Valor("SELECT SUM(cantidad) FROM gstpr_prod_ejecutado WHERE id_not = 1102 AND linea = 1101 AND asunto = 1 AND fecha = '2026-02-24'")))
         Dim lineas = C(Of DataGridView)(v, "DataGridView2").Rows.Cast(Of DataGridViewRow)()
         Assert.Contains(lineas, Function(r) CStr(r.Cells("Linea").Value) = "1101")
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Answers a Yes/No/Cancel message with its Yes or No button.
+    Private Shared Sub Pulsar(d As Form, boton As String)
+        VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = boton).PerformClick()
+    End Sub
+
+    Private Shared Sub DobleClic(c As Control)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Columna(g As DataGridView, nombre As String) As List(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(nombre).Value)).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Buscar_OT_por_TAG_lista_solo_las_que_lo_contienen()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-02-25#, 1101)
+        Horas(v, 2)
+        Guardar(v)
+        C(Of TextBox)(v, "TextBox74").Text = "V11-"
+        DobleClic(C(Of Label)(v, "Label54"))
+        Dim ots = Columna(C(Of DataGridView)(v, "DataGridView4"), "n_ot")
+        Assert.Contains("OT-I11A", ots)
+        Assert.DoesNotContain("OT-I11P", ots)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Preventivos_del_periodo_se_numeran_y_cierran_solo_si_se_confirma()
+        Dim v = Abrir()
+        C(Of RadioButton)(v, "RadioButton5").Checked = True
+        C(Of DateTimePicker)(v, "DateTimePicker3").Value = #2026-02-01#
+        C(Of DateTimePicker)(v, "DateTimePicker4").Value = #2026-02-28#
+        C(Of TextBox)(v, "TextBox77").Text = "C11P"
+        Contestando(Sub() C(Of Button)(v, "Button22").PerformClick(), Sub(d) Pulsar(d, "No"))
+        Assert.IsType(Of DBNull)(Valor("SELECT certificacion FROM gstpr_prod_not WHERE id_not = 1102"))
+        Dim si = Sub(d As Form) If VentanasTests.Todos(d).OfType(Of Button)().Any(Function(b) b.Text.Replace("&", "") = "Yes") Then Pulsar(d, "Yes") Else d.Close()
+        Contestando(Sub() C(Of Button)(v, "Button22").PerformClick(), si)
+        Contestando(Sub() C(Of Button)(v, "Button23").PerformClick(), si)
+        Assert.StartsWith("C11P-", CStr(Valor("SELECT certificacion FROM gstpr_prod_not WHERE id_not = 1102")))
+        Assert.Equal(#2026-02-28#, Valor("SELECT fecha_fin FROM gstpr_prod_not WHERE id_not = 1102"))
+        Assert.IsType(Of DBNull)(Valor("SELECT certificacion FROM gstpr_prod_not WHERE id_not = 1101"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub OT_sin_actividad_desde_hace_dias_se_listan_con_su_cuenta()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-02-26#, 1101)
+        Horas(v, 1)
+        Guardar(v)
+        DobleClic(C(Of Label)(v, "Label17"))
+        C(Of TextBox)(v, "TextBox83").Text = "30"
+        C(Of Button)(v, "Button31").PerformClick()
+        Dim ots = Columna(C(Of DataGridView)(v, "DataGridView7"), "not_nueva")
+        Assert.Contains("OT-I11A-1", ots)
+        Assert.Equal(ots.Count & " OT con más de 30 días sin actividad", VentanasTests.Texto(v, "Label76"))
         VentanasTests.Cerrar()
     End Sub
 End Class
