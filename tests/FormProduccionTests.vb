@@ -277,4 +277,30 @@ Public Class FormProduccionTests
         Assert.Equal(ots.Count & " OT con más de 30 días sin actividad", VentanasTests.Texto(v, "Label76"))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Horas_del_preciario_de_la_OT_se_leen_de_lo_ejecutado_o_lo_previsto()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-02-27#)
+        C(Of ComboBox)(v, "ComboBox12").Text = "1101 - Desmontaje de válvula I11"
+        C(Of NumericUpDown)(v, "NumericUpDown7").Value = 3
+        Contestando(Sub() C(Of Button)(v, "Button6").PerformClick())
+        C(Of RadioButton)(v, "RadioButton14").Checked = True
+        Assert.Equal("0,00", VentanasTests.Texto(v, "TextBox87"))
+        C(Of RadioButton)(v, "RadioButton13").Checked = True
+        Assert.Equal("6,00", VentanasTests.Texto(v, "TextBox87"))
+        Assert.Equal("3,00", VentanasTests.Texto(v, "TextBox88"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_se_abre_con_la_OT_elegida()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-02#)
+        C(Of Button)(v, "Button25").PerformClick()
+        Dim s = Application.OpenForms.OfType(Of Subcontratas_Mantenimiento)().Single()
+        Assert.Equal(1101, s.N_ot_)
+        Assert.Equal("1", CStr(s.asunto_))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
