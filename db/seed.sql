@@ -94,8 +94,8 @@ INSERT IGNORE INTO gstpr_prod_preciario (id_preciario, id_asunto, linea, descrip
   (1101, 1, '1101', 'Desmontaje de válvula I11', 40.00, 'ud', 2.00, 1.00, '0');
 INSERT IGNORE INTO gstpr_prod_partes_horas (id_prod_parte, responsable, fecha, empleado_conforma) VALUES (1101, 1101, '2026-02-04', 1);
 INSERT IGNORE INTO gstpr_prod_partes_horas_asuntos (id_prod_parte, id_asunto) VALUES (1101, 1);
-INSERT IGNORE INTO gstpr_prod_datos_partes_horas (id_prod_datos_parte, id_prod_parte, cod_empleado, id_subasunto, id_not, id_tipo_hora, normales, observaciones) VALUES
-  (1101, 1101, 1101, 1, 1101, 1, 6.00, 'Parte I11'), (1102, 1101, 1102, 1, 1101, 1, 7.50, 'Parte I11');
+INSERT IGNORE INTO gstpr_prod_datos_partes_horas (id_prod_datos_parte, id_prod_parte, cod_empleado, id_subasunto, id_not, id_tipo_hora, normales, observaciones, dato_parte) VALUES
+  (1101, 1101, 1101, 1, 1101, 1, 6.00, 'Parte I11', '6_1_0_0_0_0_0_0_0_0_0_-1_0_0'), (1102, 1101, 1102, 1, 1101, 1, 7.50, 'Parte I11', '7,5_1_0_0_0_0_0_0_0_0_0_-1_0_0');
 UPDATE asuntos SET mtto_cybenor = 0 WHERE id_asunto = 1 AND mtto_cybenor IS NULL;
 -- Issue 11, Form_Produccion documents: a quality document of project 1 whose notice goes to two
 -- addresses.

@@ -303,4 +303,30 @@ Public Class FormProduccionTests
         Assert.Equal("1", CStr(s.asunto_))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Resumen_del_asunto_valora_las_horas_al_precio_por_hora_escrito()
+        Dim v = Abrir()
+        VentanasTests.Esperar(Function() VentanasTests.Texto(v, "TextBox41") <> "")
+        C(Of RadioButton)(v, "RadioButton3").Checked = True
+        C(Of TextBox)(v, "TextBox8").Text = "40"
+        Dim horas_tc = Decimal.Parse(VentanasTests.Texto(v, "TextBox41"))
+        Assert.Equal(Format(horas_tc * 40, "N"), VentanasTests.Texto(v, "TextBox28"))
+        Assert.Equal(Format(Decimal.Parse(VentanasTests.Texto(v, "TextBox28")) + Decimal.Parse(VentanasTests.Texto(v, "TextBox30")), "N"), VentanasTests.Texto(v, "TextBox25"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_pendiente_se_conforma_en_horas_de_produccion()
+        Dim v = Abrir()
+        C(Of Button)(v, "Button43").PerformClick()
+        Dim partes = C(Of SplitContainer)(v, "SplitContainer5")
+        CType(partes.Panel1.Controls.Find("1101_1101", True)(0), Button).PerformClick()
+        CType(VentanasTests.Todos(partes.Panel2).OfType(Of Button)().First(Function(b) b.Name.StartsWith("ot_1101_")), Button).PerformClick()
+        Assert.Equal(2, C(Of DataGridView)(v, "DataGridView11").Rows.Count)
+        Contestando(Sub() C(Of Button)(v, "Button47").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal(13.5D, CDec(Valor("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_not = 1101 AND fecha = '2026-02-04' AND id_empleado IN (1101, 1102) AND id_jefeequipo = 1101")))
+        Assert.Equal("1", Valor("SELECT conformado FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = 1101 AND id_asunto = 1"))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
