@@ -172,7 +172,7 @@ Public Class FormProduccionTests
                                    Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal({"Añadido documento a OT", "¿Desea informar a calidad del documento pendiente de gestionar"}, mensajes)
         Assert.Equal("1", Valor("SELECT requerido FROM gstpr_prod_documentacion_gestion WHERE id_not = 1101 AND id_documento = 1101"))
-        Dim correo = IO.Directory.GetFiles("/tmp/norlalor-mail", "*.eml").Where(Function(f) IO.File.GetLastWriteTime(f) >= antes).
+        Dim correo = IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetTempPath(), "norlalor-mail"), "*.eml").Where(Function(f) IO.File.GetLastWriteTime(f) >= antes).
             Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("calidad.i11@empresa.example"))
         Assert.Contains("obra.i11@empresa.example", correo)
         Assert.Contains("tecnico@empresa.example", correo)
