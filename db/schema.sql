@@ -964,7 +964,8 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_documentacion_gestion` (
   `id_documento` INT,
   `id_not` INT,
   `id_upload` INT,
-  `requerido` VARCHAR(255)
+  `requerido` VARCHAR(255),
+  UNIQUE KEY (`id_not`, `id_documento`)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_documento_ot` (
   `asunto` INT,
@@ -1019,7 +1020,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_hora_firma_permisos` (
   `f_creacion` DATETIME,
   `f_modifica` DATETIME,
   `fecha` DATE,
-  `hora` DATETIME,
+  `hora` TIME,
   `id_asunto` INT,
   `id_not` INT,
   `no_registrar` VARCHAR(255)
