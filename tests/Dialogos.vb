@@ -13,6 +13,8 @@ Friend Module Dialogos
         AddHandler t.Tick, Sub()
                                For Each abierto In Application.OpenForms.Cast(Of Form)().ToList()
                                    If abierto.Modal AndAlso vistos.Add(abierto) Then
+                                       ' A default instance may be shown again by the same click.
+                                       AddHandler abierto.FormClosed, Sub() vistos.Remove(abierto)
                                        Dim texto = abierto.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                        If texto IsNot Nothing Then mensajes.Add(texto.GetValue(abierto))
                                        If contestar Is Nothing Then abierto.Close() Else contestar(abierto)
