@@ -7,6 +7,8 @@ cd "$(dirname "$0")"
 ./servers.sh
 dotnet build src/NorlaLor.vbproj -nologo -v q
 mkdir -p run && cd run
+# The blank templates of db/plantillas where the code opens them (C:\GESTION_DE_PPRODUCCION_SOLVIREL\...), unless there.
+(cd ../db/plantillas && find . -type f) | while read -r f; do t="C:\\$(echo "${f#./}" | tr / '\\')"; [ -e "$t" ] || cp "../db/plantillas/$f" "$t"; done
 export LANG=es_ES.UTF-8
 if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99

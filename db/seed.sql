@@ -66,3 +66,18 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Issue 14, CertificacionesNorravex and Exportar (called from Form_Produccion): the contractor code of
+-- the project's contract, two price lines (one for preventive work), two orders ended on 2026-03-17
+-- with certified lines and client hours, and a preventive order (type 9) ended on 2026-04-10.
+UPDATE gstpr_prod_contrato_cliente SET cod_contratista = 'CT-I14' WHERE id_asunto = 1 AND cod_contratista IS NULL;
+INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, sumar_horas_certif) VALUES
+  (1, 'L-I14-01', 'Montaje de soporte I14', 'ud', 25.50, 1), (1, 'L-I14-PRV', 'Preventivo mensual I14', 'h', 30.00, 1);
+INSERT INTO gstpr_prod_not (n_ot, orden, fecha, fecha_fin, id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not) VALUES
+  ('OT-I14-A', 1, '2026-03-02', '2026-03-17', 1, 'C-0001', 1, 'Cambio de válvula I14', 'TAG-I14-A', 1, 1, 1),
+  ('OT-I14-B', 1, '2026-03-03', '2026-03-17', 1, 'C-0001', 1, 'Soporte de línea I14', 'TAG-I14-B', 1, 2, 1),
+  ('OT-I14-P', 1, '2026-04-01', '2026-04-10', 1, 'C-0001', 1, 'Revisión preventiva I14', 'TAG-I14-P', 1, 1, 9);
+INSERT INTO gstpr_prod_certificado (asunto, id_not, linea, cantidad, fecha)
+  SELECT 1, n.id_not, p.id_preciario, IF(n.n_ot = 'OT-I14-A', 4, 2), n.fecha_fin FROM gstpr_prod_not n JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01'
+  WHERE n.n_ot IN ('OT-I14-A', 'OT-I14-B');
+INSERT INTO gstpr_prod_produccion (id_not, fecha, hcl, grabar_cliente)
+  SELECT id_not, fecha_fin, IF(n_ot = 'OT-I14-P', 12, 6.5), 'S' FROM gstpr_prod_not WHERE n_ot IN ('OT-I14-A', 'OT-I14-B', 'OT-I14-P');

@@ -102,6 +102,7 @@ WHERE cc.id_asunto= " & asunto
         If rbuton2 = "Fecha Fin" Then
 
             mensaje = "Se van a generar las certificaciones de las OT's con fecha de fin " & f_parteNorravex & " y con importe mayor que 0."
+            MsgBox(mensaje)
             ' TablaCertificaciones must be filled before the save call, because that call iterates
             ' its rows.
             TablaCertificaciones = listado_certif_fecha_fin(f_parteNorravex)
@@ -110,6 +111,7 @@ WHERE cc.id_asunto= " & asunto
             guardar_certificacion_norravex(contrato, f_parteNorravex, cod_contratista)
         ElseIf rbuton2 = "Nº OT" Then
             mensaje = "Se va a generar la certificación de la OT " & ot
+            MsgBox(mensaje)
             TablaCertificaciones = listado_certif_ot(id_not)
             listado_certificaciones(contrato, f_parteNorravex)
             guardar_certificacion_norravex(contrato, f_parteNorravex, cod_contratista)

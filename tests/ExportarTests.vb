@@ -1,0 +1,85 @@
+Imports NPOI.SS.UserModel
+Imports Xunit
+
+''' <summary>
+''' The Excel and Word exports of Exportar and CertificacionesNorravex, run from the windows that
+''' call them, each reading the workbook it saves. The blank templates of db/plantillas are put
+''' where the code opens them (C:\GESTION_DE_PPRODUCCION_SOLVIREL\..., a file name in the working
+''' folder here), as start.sh does.
+''' </summary>
+Public Class ExportarTests
+
+    Private Const Raiz = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\"
+
+    Public Sub New()
+        Dim repo = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.Directory.Exists(IO.Path.Combine(repo.FullName, "db", "plantillas"))
+            repo = repo.Parent
+        End While
+        Dim plantillas = IO.Path.Combine(repo.FullName, "db", "plantillas")
+        For Each f In IO.Directory.GetFiles(plantillas, "*", IO.SearchOption.AllDirectories)
+            IO.File.Copy(f, "C:\" & f.Substring(plantillas.Length + 1).Replace("/", "\"), True)
+        Next
+    End Sub
+
+    ' The texts of the cells of one sheet of a saved workbook.
+    Private Shared Function Celdas(ruta As String, hoja As String) As List(Of String)
+        Using f = IO.File.OpenRead(ruta)
+            Dim s = WorkbookFactory.Create(f).GetSheet(hoja)
+            Return (From r In s.Cast(Of IRow)() From c In r.Cells Select t = c.ToString()).ToList()
+        End Using
+    End Function
+
+    ' Opens Producción and, once its workers have filled the combos, picks the first person in
+    ' charge, which the window reads when the date changes.
+    Private Shared Function Produccion() As Form_Produccion
+        Dim v = VentanasTests.Abrir(Of Form_Produccion)("Button4")
+        Dim responsable = CType(AccesoTests.Control(v, "ComboBox1"), ComboBox)
+        VentanasTests.Esperar(Function() responsable.Items.Count > 0)
+        responsable.SelectedIndex = 0
+        Return v
+    End Function
+
+    Private Shared Sub Pulsar(v As Form, boton As String)
+        CType(AccesoTests.Control(v, boton), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub C1_certifica_las_OT_de_la_fecha_fin_una_por_libro_y_su_listado()
+        Dim v = Produccion()
+        CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
+        CType(AccesoTests.Control(v, "RadioButton9"), RadioButton).Checked = True
+        Dim m = Contestando(Sub() Pulsar(v, "Button10"))
+        Assert.Contains("Se van a generar las certificaciones de las OT's con fecha de fin 2026-03-17 y con importe mayor que 0.", m)
+        Dim a = Celdas(Raiz & "CERTIFICACIONES\C-0001\C-0001_OT-I14-A_SUP-01.xls", "Imputaciones")
+        Assert.Contains("OT-I14-A", a)
+        Assert.Contains("CT-I14", a)
+        Assert.Contains("Cambio de válvula I14", a)
+        Assert.Contains("Montaje de soporte I14", a)
+        Assert.Contains("102", a)
+        Assert.Contains("OT-I14-B", Celdas(Raiz & "CERTIFICACIONES\C-0001\C-0001_OT-I14-B_SUP-01.xls", "Imputaciones"))
+        Dim listado = Celdas(Raiz & "CERTIFICACIONES\C-0001\2026-03-17.xls", "Hoja1")
+        Assert.Contains("OT-I14-A", listado)
+        Assert.Contains("OT-I14-B", listado)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub C2_certifica_el_preventivo_del_periodo_reparte_las_horas_y_lo_guarda()
+        Dim v = Produccion()
+        CType(AccesoTests.Control(v, "RadioButton5"), RadioButton).Checked = True
+        CType(AccesoTests.Control(v, "DateTimePicker3"), DateTimePicker).Value = New Date(2026, 4, 1)
+        CType(AccesoTests.Control(v, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 4, 30)
+        AccesoTests.Control(v, "TextBox79").Text = "17516.2"
+        AccesoTests.Control(v, "TextBox80").Text = "L-I14-PRV"
+        Dim m = Contestando(Sub() Pulsar(v, "Button10"))
+        Assert.Contains("Se va a generar la certificación de trabajos de Preventivo del periodo comprendido entre el 01-04-2026 y el 30-04-2026", m)
+        Assert.Equal("2.00|2026-04-10", AccesoTests.Escalar("SELECT CONCAT(c.cantidad, '|', c.fecha) FROM gstpr_prod_certificado c JOIN gstpr_prod_not n ON n.id_not = c.id_not JOIN gstpr_prod_preciario p ON p.id_preciario = c.linea WHERE n.n_ot = 'OT-I14-P' AND p.linea = 'L-I14-PRV' ORDER BY c.id_certificado DESC LIMIT 1"))
+        Dim hoja = Celdas(Raiz & "CERTIFICACIONES\C-0001\2026-04-01_PREVENTIVO.xls", "Imputaciones")
+        Assert.Contains("PREVENTIVO", hoja)
+        Assert.Contains("OT-I14-P", hoja)
+        Assert.Contains("Preventivo mensual I14", hoja)
+        Assert.Contains("60", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+End Class
