@@ -81,3 +81,10 @@ INSERT INTO gstpr_prod_certificado (asunto, id_not, linea, cantidad, fecha)
   WHERE n.n_ot IN ('OT-I14-A', 'OT-I14-B');
 INSERT INTO gstpr_prod_produccion (id_not, fecha, hcl, grabar_cliente)
   SELECT id_not, fecha_fin, IF(n_ot = 'OT-I14-P', 12, 6.5), 'S' FROM gstpr_prod_not WHERE n_ot IN ('OT-I14-A', 'OT-I14-B', 'OT-I14-P');
+-- Issue 14, Exportar (called from NOT_Cliente): a valuation of OT-I14-A with one revision and one
+-- valued price line, for the valuation and TNP workbooks.
+INSERT INTO gstpr_prod_valoraciones (id_asunto, id_not, nombre, fecha) SELECT 1, id_not, 'TNP-I14', '2026-03-20' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';
+INSERT INTO gstpr_prod_revision_valoraciones (id_valoracion, revision, fecha, texto) SELECT id_valoracion, 1, '2026-03-20', 'Reparación de bomba I14' FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14';
+INSERT INTO gstpr_lineas_valoracion (id_not, id_revision_valoracion, id_linea_preciario, cantidad, horas, clasificacion_trabajos)
+  SELECT v.id_not, r.id_revision_valoracion, p.id_preciario, 3, 5, 'Precios Unitarios' FROM gstpr_prod_valoraciones v
+  JOIN gstpr_prod_revision_valoraciones r ON r.id_valoracion = v.id_valoracion JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01' WHERE v.nombre = 'TNP-I14';

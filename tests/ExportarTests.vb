@@ -22,11 +22,12 @@ Public Class ExportarTests
         Next
     End Sub
 
-    ' The texts of the cells of one sheet of a saved workbook.
+    ' The texts of the cells of one sheet of a saved workbook, numbers with a decimal point.
     Private Shared Function Celdas(ruta As String, hoja As String) As List(Of String)
         Using f = IO.File.OpenRead(ruta)
             Dim s = WorkbookFactory.Create(f).GetSheet(hoja)
-            Return (From r In s.Cast(Of IRow)() From c In r.Cells Select t = c.ToString()).ToList()
+            Return (From r In s.Cast(Of IRow)() From c In r.Cells
+                    Select t = If(c.CellType = CellType.Numeric, c.NumericCellValue.ToString(Globalization.CultureInfo.InvariantCulture), c.ToString())).ToList()
         End Using
     End Function
 
@@ -80,6 +81,50 @@ Public Class ExportarTests
         Assert.Contains("OT-I14-P", hoja)
         Assert.Contains("Preventivo mensual I14", hoja)
         Assert.Contains("60", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Opens NOT_Cliente from Producción, as its label does, on the valuation page.
+    Private Shared Function Valoraciones() As NOT_Cliente
+        Dim v = Produccion()
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label7"), {EventArgs.Empty})
+        Dim n = Application.OpenForms.OfType(Of NOT_Cliente)().Last()
+        CType(AccesoTests.Control(n, "TabControl1"), TabControl).SelectedIndex = 2
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub E15_valoracion_de_la_OT_en_su_libro()
+        Dim n = Valoraciones()
+        CType(AccesoTests.Control(n, "ComboBox5_1"), ComboBox).SelectedValue = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A'"))
+        CType(AccesoTests.Control(n, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 3, 20)
+        AccesoTests.Control(n, "TextBox2").Text = "C-0001"
+        AccesoTests.Control(n, "TextBox4").Text = "TAG-I14-A"
+        AccesoTests.Control(n, "TextBox17").Text = "Valoración de la válvula I14"
+        AccesoTests.Control(n, "TextBox23").Text = "8,5"
+        Contestando(Sub() Pulsar(n, "Button16"))
+        Dim hoja = Celdas(Raiz & "VALORACIONES\C-0001\C-0001.xls", "Imputaciones")
+        Assert.Contains("2026-03-20", hoja)
+        Assert.Contains("TAG-I14-A", hoja)
+        Assert.Contains("Valoración de la válvula I14", hoja)
+        Assert.Contains("Montaje de soporte I14", hoja)
+        Assert.Contains("76.5", hoja)
+        Assert.Contains("8.5", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E15_TNP_de_la_valoracion_con_su_ultima_revision()
+        Dim n = Valoraciones()
+        Dim valoracion = CType(AccesoTests.Control(n, "ComboBox9"), ComboBox)
+        valoracion.SelectedValue = CInt(AccesoTests.Escalar("SELECT id_valoracion FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14'"))
+        Contestando(Sub() Pulsar(n, "Button18"))
+        Dim hoja = Celdas(Raiz & "TNP\C-0001\OT-I14-A_TNP-I14_REV_1.xlsx", "TNP")
+        Assert.Contains("TNP-I14", hoja)
+        Assert.Contains("20-03-2026", hoja)
+        Assert.Contains("Reparación de bomba I14", hoja)
+        Assert.Contains("5", hoja)
+        Assert.Contains("76.5", hoja)
         VentanasTests.Cerrar()
     End Sub
 End Class
