@@ -68,8 +68,8 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
 -- Issue 14, CertificacionesNorravex and Exportar (called from Form_Produccion): the contractor code of
 -- the project's contract, two price lines (one for preventive work), two orders ended on 2026-03-17
--- with certified lines and client hours, and a preventive order (type 9) ended on 2026-04-10.
-UPDATE gstpr_prod_contrato_cliente SET cod_contratista = 'CT-I14' WHERE id_asunto = 1 AND cod_contratista IS NULL;
+-- with certified lines and the client hours of the seed user, and a preventive order (type 9) ended on 2026-04-10.
+UPDATE gstpr_prod_contrato_cliente SET cod_contratista = '1014', id_contrato = 14 WHERE id_asunto = 1 AND cod_contratista IS NULL;
 INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, sumar_horas_certif) VALUES
   (1, 'L-I14-01', 'Montaje de soporte I14', 'ud', 25.50, 1), (1, 'L-I14-PRV', 'Preventivo mensual I14', 'h', 30.00, 1);
 INSERT INTO gstpr_prod_not (n_ot, orden, fecha, fecha_fin, id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not) VALUES
@@ -79,8 +79,8 @@ INSERT INTO gstpr_prod_not (n_ot, orden, fecha, fecha_fin, id_asunto, contrato, 
 INSERT INTO gstpr_prod_certificado (asunto, id_not, linea, cantidad, fecha)
   SELECT 1, n.id_not, p.id_preciario, IF(n.n_ot = 'OT-I14-A', 4, 2), n.fecha_fin FROM gstpr_prod_not n JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01'
   WHERE n.n_ot IN ('OT-I14-A', 'OT-I14-B');
-INSERT INTO gstpr_prod_produccion (id_not, fecha, hcl, grabar_cliente)
-  SELECT id_not, fecha_fin, IF(n_ot = 'OT-I14-P', 12, 6.5), 'S' FROM gstpr_prod_not WHERE n_ot IN ('OT-I14-A', 'OT-I14-B', 'OT-I14-P');
+INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, grabar_cliente)
+  SELECT 1, 1, 1, id_not, fecha_fin, IF(n_ot = 'OT-I14-P', 12, 6.5), 'S' FROM gstpr_prod_not WHERE n_ot IN ('OT-I14-A', 'OT-I14-B', 'OT-I14-P');
 -- Issue 14, Exportar (called from NOT_Cliente): a valuation of OT-I14-A with one revision and one
 -- valued price line, for the valuation and TNP workbooks.
 INSERT INTO gstpr_prod_valoraciones (id_asunto, id_not, nombre, fecha) SELECT 1, id_not, 'TNP-I14', '2026-03-20' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';

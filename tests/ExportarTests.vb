@@ -54,7 +54,7 @@ Public Class ExportarTests
         Assert.Contains("Se van a generar las certificaciones de las OT's con fecha de fin 2026-03-17 y con importe mayor que 0.", m)
         Dim a = Celdas(Raiz & "CERTIFICACIONES\C-0001\C-0001_OT-I14-A_SUP-01.xls", "Imputaciones")
         Assert.Contains("OT-I14-A", a)
-        Assert.Contains("CT-I14", a)
+        Assert.Contains("1014", a)
         Assert.Contains("Cambio de válvula I14", a)
         Assert.Contains("Montaje de soporte I14", a)
         Assert.Contains("102", a)
@@ -125,6 +125,23 @@ Public Class ExportarTests
         Assert.Contains("Reparación de bomba I14", hoja)
         Assert.Contains("5", hoja)
         Assert.Contains("76.5", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E9_parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()
+        Dim v = Produccion()
+        CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
+        CType(AccesoTests.Control(v, "RadioButton2"), RadioButton).Checked = True
+        Contestando(Sub() Pulsar(v, "Button7"))
+        Dim libro = Raiz & "PARTES NORRAVEX\C-0001\marzo-2026\2026-03-17\C-0001-SUP-01-1014-2026-03-17-1.xls"
+        Dim personal = Celdas(libro, "Personal")
+        Assert.Contains("Tecnico Prueba", personal)
+        Assert.Contains("SUP-01", personal)
+        Assert.Contains("2026-03-17", personal)
+        Assert.Contains("OT-I14-A", Celdas(libro, "OT1"))
+        Assert.Contains("Soporte de línea I14", Celdas(libro, "OT2"))
+        Assert.Equal(2L, AccesoTests.Escalar("SELECT COUNT(DISTINCT id_not) FROM gstpr_prod_partes_presencia_norravex WHERE nombre_excel LIKE '%C-0001-SUP-01-1014-2026-03-17-1.xls'"))
         VentanasTests.Cerrar()
     End Sub
 End Class
