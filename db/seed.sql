@@ -88,3 +88,7 @@ INSERT INTO gstpr_prod_revision_valoraciones (id_valoracion, revision, fecha, te
 INSERT INTO gstpr_lineas_valoracion (id_not, id_revision_valoracion, id_linea_preciario, cantidad, horas, clasificacion_trabajos)
   SELECT v.id_not, r.id_revision_valoracion, p.id_preciario, 3, 5, 'Precios Unitarios' FROM gstpr_prod_valoraciones v
   JOIN gstpr_prod_revision_valoraciones r ON r.id_valoracion = v.id_valoracion JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01' WHERE v.nombre = 'TNP-I14';
+-- Issue 14, Exportar (Form_Produccion's certification and workload imports): OT-I14-B carries the client's
+-- certification number and has no record (acta) yet; OT-I14-P is in progress.
+UPDATE gstpr_prod_not SET certificacion = 'CI14-7-1' WHERE n_ot = 'OT-I14-B';
+UPDATE gstpr_prod_not SET estado_ot = 'EC' WHERE n_ot = 'OT-I14-P';

@@ -41,6 +41,37 @@ Public Class ExportarTests
         Return v
     End Function
 
+    ' A workbook as the client's platform sends it: one sheet of rows of texts, the first the header.
+    Private Shared Function Libro_del_cliente(hoja As String, ParamArray filas As String()()) As String
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim s = wb.CreateSheet(hoja)
+        For r = 0 To filas.Length - 1
+            Dim fila = s.CreateRow(r)
+            For c = 0 To filas(r).Length - 1
+                fila.CreateCell(c).SetCellValue(filas(r)(c))
+            Next
+        Next
+        Dim ruta = IO.Path.GetFullPath("cliente_" & hoja & ".xlsx")
+        Using f = IO.File.Create(ruta)
+            wb.Write(f)
+        End Using
+        Return ruta
+    End Function
+
+    ' Clicks a Producción button that asks first and then opens the user's file: answers Yes and
+    ' picks the file.
+    Private Shared Function Leer(v As Form_Produccion, boton As String, ruta As String) As List(Of String)
+        Dim dialogo = v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        CType(dialogo.GetValue(v), OpenFileDialog).FileName = ruta
+        Return Contestando(Sub() Pulsar(v, boton), Sub(f)
+                                                       If f.GetType().Name.Contains("FileDialog") Then
+                                                           f.Close()
+                                                       Else
+                                                           Responder(f, DialogResult.Yes)
+                                                       End If
+                                                   End Sub)
+    End Function
+
     Private Shared Sub Pulsar(v As Form, boton As String)
         CType(AccesoTests.Control(v, boton), Button).PerformClick()
     End Sub
@@ -142,6 +173,34 @@ Public Class ExportarTests
         Assert.Contains("OT-I14-A", Celdas(libro, "OT1"))
         Assert.Contains("Soporte de línea I14", Celdas(libro, "OT2"))
         Assert.Equal(2L, AccesoTests.Escalar("SELECT COUNT(DISTINCT id_not) FROM gstpr_prod_partes_presencia_norravex WHERE nombre_excel LIKE '%C-0001-SUP-01-1014-2026-03-17-1.xls'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E10_lee_las_certificaciones_del_cliente_y_pone_estado_y_acta_a_sus_OT()
+        Dim v = Produccion()
+        Dim ruta = Libro_del_cliente("Certificaciones",
+            {"Certificación", "Nº", "Descripción", "", "", "", "", "Estado", "", "", "", "Acta", "Estado acta", ""},
+            {"CI14", "7", "Soporte de línea I14", "", "", "", "", "Aprobada I14", "", "", "", "ACTA-I14", "Firmada", ""})
+        Dim m = Leer(v, "Button11", ruta)
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("Aprobada I14|ACTA-I14", AccesoTests.Escalar("SELECT CONCAT(estado_norravex, '|', acta) FROM gstpr_prod_not WHERE n_ot = 'OT-I14-B'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E12_lee_la_carga_de_trabajo_y_pone_descripcion_tipo_y_estado_a_sus_OT()
+        Dim v = Produccion()
+        Dim cabecera = Enumerable.Range(1, 35).Select(Function(i) "C" & i).ToArray()
+        Dim fila = Enumerable.Repeat("", 35).ToArray()
+        fila(0) = "1"
+        fila(27) = "OT-I14-P"
+        fila(8) = "Revisión preventiva anual I14"
+        fila(29) = "Eléctrica"
+        fila(18) = "TT"
+        Dim m = Leer(v, "Button18", Libro_del_cliente("Hoja1", cabecera, fila))
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("Revisión preventiva anual I14|Eléctrica|TT", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', t.tipo_Actividad_cliente, '|', n.estado_ot) FROM gstpr_prod_not n JOIN gstpr_prod_tipo_actividad_cliente t ON t.id_tipo_actividad_cliente = n.tipo_actividad WHERE n.n_ot = 'OT-I14-P'"))
         VentanasTests.Cerrar()
     End Sub
 End Class
