@@ -59,13 +59,17 @@ Public Class ExportarTests
     End Function
 
     ' Clicks a Producción button that asks first and then opens the user's file: answers Yes and
-    ' picks the file.
-    Private Shared Function Leer(v As Form_Produccion, boton As String, ruta As String) As List(Of String)
+    ' picks the file (and types the answer to the question it asks then, if any).
+    Private Shared Function Leer(v As Form_Produccion, boton As String, ruta As String, Optional respuesta As String = Nothing) As List(Of String)
         Dim dialogo = v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         CType(dialogo.GetValue(v), OpenFileDialog).FileName = ruta
         Return Contestando(Sub() Pulsar(v, boton), Sub(f)
+                                                       Dim texto = VentanasTests.Todos(f).OfType(Of TextBox)().FirstOrDefault()
                                                        If f.GetType().Name.Contains("FileDialog") Then
                                                            f.Close()
+                                                       ElseIf texto IsNot Nothing Then
+                                                           texto.Text = respuesta
+                                                           VentanasTests.Todos(f).OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.OK).PerformClick()
                                                        Else
                                                            Responder(f, DialogResult.Yes)
                                                        End If
@@ -201,6 +205,39 @@ Public Class ExportarTests
         Dim m = Leer(v, "Button18", Libro_del_cliente("Hoja1", cabecera, fila))
         Assert.Contains("El proceso ha terminado", m)
         Assert.Equal("Revisión preventiva anual I14|Eléctrica|TT", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', t.tipo_Actividad_cliente, '|', n.estado_ot) FROM gstpr_prod_not n JOIN gstpr_prod_tipo_actividad_cliente t ON t.id_tipo_actividad_cliente = n.tipo_actividad WHERE n.n_ot = 'OT-I14-P'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E13_lee_la_programacion_N1_N2_de_OT_existentes_y_crea_las_nuevas()
+        Dim v = Produccion()
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim s = wb.CreateSheet("Programación")
+        Dim fecha = wb.CreateCellStyle()
+        fecha.DataFormat = wb.CreateDataFormat().GetFormat("dd/mm/yyyy")
+        Dim filas = {({"COORDINADOR", "NUM. ST", "DESCRIPCION", "TAG", "FECHA INICIO PROGR.", "T. ACT.", "UNIDAD"}),
+                     ({"SUP-01", "OT-I14-A", "Cambio SOLVIREL", "TAG-I14-A", "2026-05-05", "Mecánica", "U-I14"}),
+                     ({"SUP-01", "ST-I14-N", "Bomba nueva SOLVIREL", "TAG-I14-N", "2026-05-06", "Mecánica", "U-I14"})}
+        s.CreateRow(0).CreateCell(0).SetCellValue("Programación N+1 N+2")
+        For r = 0 To 2
+            Dim fila = s.CreateRow(r + 1)
+            For c = 0 To 6
+                If c = 4 AndAlso r > 0 Then
+                    fila.CreateCell(c).SetCellValue(Date.Parse(filas(r)(c)))
+                    fila.GetCell(c).CellStyle = fecha
+                Else
+                    fila.CreateCell(c).SetCellValue(filas(r)(c))
+                End If
+            Next
+        Next
+        Dim ruta = IO.Path.GetFullPath("cliente_programacion.xlsx")
+        Using f = IO.File.Create(ruta)
+            wb.Write(f)
+        End Using
+        Dim m = Leer(v, "Button27", ruta, "2026-05-04")
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("2026-05-05|U-I14", AccesoTests.Escalar("SELECT CONCAT(g.fecha_n1, '|', g.unidad) FROM gstpr_prod_programacion_n1_n2 g JOIN gstpr_prod_not n ON n.id_not = g.id_not WHERE n.n_ot = 'OT-I14-A' AND g.fecha_carga = '2026-05-04'"))
+        Assert.Equal("TAG-I14-N Bomba nueva SOLVIREL|2026-05-06", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', g.fecha_n2) FROM gstpr_prod_not n JOIN gstpr_prod_programacion_n1_n2 g ON g.id_not = n.id_not WHERE n.n_ot = 'ST-I14-N' AND n.id_asunto = 1 ORDER BY n.id_not DESC LIMIT 1"))
         VentanasTests.Cerrar()
     End Sub
 End Class
