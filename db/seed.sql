@@ -92,3 +92,11 @@ INSERT INTO gstpr_lineas_valoracion (id_not, id_revision_valoracion, id_linea_pr
 -- certification number and has no record (acta) yet; OT-I14-P is in progress.
 UPDATE gstpr_prod_not SET certificacion = 'CI14-7-1' WHERE n_ot = 'OT-I14-B';
 UPDATE gstpr_prod_not SET estado_ot = 'EC' WHERE n_ot = 'OT-I14-P';
+-- Issue 14, Exportar (called from Resumen_Asunto's daily JR report): a direct-labour worker of the
+-- project's generic works with 8 hours on OT-I14-A on 2026-03-18.
+INSERT INTO gstpr_prod_tipo_mano_obra_solvirel (id_tipo_mo_solvirel, tipo_mo_solvirel, mod_moi)
+  SELECT 1, 'Oficial', 'MOD' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM gstpr_prod_tipo_mano_obra_solvirel WHERE id_tipo_mo_solvirel = 1);
+INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, dni_sf) VALUES (1401, 'Operario', 'I14', 'Operario I14', '14000001I');
+INSERT INTO gstpr_prod_empleadosmeisa (id_empleados, obra_generica, tipo_mo_solvirel, entra_listado_zalreto) VALUES (1401, 1, 1, '2026-03-01');
+INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, hr, grabar_cliente)
+  SELECT 1, 1401, 1, id_not, '2026-03-18', 8, 8, 'S' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';

@@ -240,4 +240,21 @@ Public Class ExportarTests
         Assert.Equal("TAG-I14-N Bomba nueva SOLVIREL|2026-05-06", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', g.fecha_n2) FROM gstpr_prod_not n JOIN gstpr_prod_programacion_n1_n2 g ON g.id_not = n.id_not WHERE n.n_ot = 'ST-I14-N' AND n.id_asunto = 1 ORDER BY n.id_not DESC LIMIT 1"))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub E8_informe_diario_JR_del_resumen_en_su_libro()
+        Dim v = Produccion()
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label21"), {EventArgs.Empty})
+        Dim r = Application.OpenForms.OfType(Of Resumen_Asunto)().Last()
+        CType(AccesoTests.Control(r, "TabControl1"), TabControl).SelectedTab = CType(AccesoTests.Control(r, "TabPage15"), TabPage)
+        CType(AccesoTests.Control(r, "DateTimePicker19"), DateTimePicker).Value = New Date(2026, 3, 18)
+        CType(AccesoTests.Control(r, "CheckBox6"), CheckBox).Checked = True
+        Assert.Empty(Contestando(Sub() Pulsar(r, "Button35")))
+        Using f = IO.File.OpenRead(Raiz & "INFORME_MTO\CONTROL DIARIO MTO_OBRA-PRUEBA_2026-03-18.xlsx")
+            Dim hoja = WorkbookFactory.Create(f).GetSheet("Hoja1")
+            Assert.StartsWith("OBRA-PRUEBA - ", hoja.GetRow(0).GetCell(4).StringCellValue)
+            Assert.Equal(8, hoja.GetRow(3).GetCell(2).NumericCellValue)
+        End Using
+        VentanasTests.Cerrar()
+    End Sub
 End Class
