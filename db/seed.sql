@@ -100,3 +100,7 @@ INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, dni_sf)
 INSERT INTO gstpr_prod_empleadosmeisa (id_empleados, obra_generica, tipo_mo_solvirel, entra_listado_zalreto) VALUES (1401, 1, 1, '2026-03-01');
 INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, hr, grabar_cliente)
   SELECT 1, 1401, 1, id_not, '2026-03-18', 8, 8, 'S' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';
+-- Issue 14, Exportar (Form_Produccion's matching of unique certifications): OT-I14-C exists only as
+-- its second order, open and without certification.
+INSERT INTO gstpr_prod_not (n_ot, orden, not_nueva, fecha, id_asunto, contrato, id_subasunto, descripcion, id_supervisor) VALUES
+  ('OT-I14-C', 2, 'OT-I14-C-2', '2026-03-05', 1, 'C-0001', 1, 'Segunda orden I14', 1);

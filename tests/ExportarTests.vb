@@ -257,4 +257,26 @@ Public Class ExportarTests
         End Using
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub E11_casa_las_certificaciones_unicas_y_ofrece_las_demas_a_sus_ordenes()
+        Dim v = Produccion()
+        Dim cabecera = Enumerable.Range(1, 14).Select(Function(i) "C" & i).ToArray()
+        Dim unica = Enumerable.Repeat("-", 14).ToArray()
+        unica(0) = "CI14-U"
+        unica(12) = "OT-I14-A"
+        Dim otra = Enumerable.Repeat("-", 14).ToArray()
+        otra(0) = "CI14-W"
+        otra(12) = "OT-I14-C"
+        AccesoTests.Escalar("UPDATE gstpr_prod_not SET certificacion = NULL WHERE n_ot IN ('OT-I14-A', 'OT-I14-C') AND orden IN (1, 2) AND id_asunto = 1")
+        Dim m = Leer(v, "Button17", Libro_del_cliente("Certificaciones", cabecera, unica, otra))
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("CI14-U", AccesoTests.Escalar("SELECT certificacion FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A' AND orden = 1"))
+        Dim panel = AccesoTests.Control(v, "Panel7")
+        Assert.Contains(panel.Controls.OfType(Of Label)(), Function(l) l.Text = "CI14-W OT-I14-C")
+        Dim orden = panel.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "OT-I14-C-2")
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(orden, {EventArgs.Empty})
+        Assert.Equal("CI14-W", AccesoTests.Escalar("SELECT certificacion FROM gstpr_prod_not WHERE not_nueva = 'OT-I14-C-2'"))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
