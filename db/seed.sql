@@ -238,3 +238,41 @@ UPDATE asuntos SET mtto_cybenor = 0 WHERE id_asunto = 1 AND mtto_cybenor IS NULL
 -- addresses.
 INSERT IGNORE INTO gstpr_prod_documento_ot (id_documento, nombre_documento, asunto, requerido, calidad, correo) VALUES
   (1101, 'Certificado de calibración I11', 1, 1, '1', 'calidad.i11@empresa.example;obra.i11@empresa.example');
+-- Issue 14, CertificacionesNorravex and Exportar (called from Form_Produccion): the contractor code of
+-- the project's contract, two price lines (one for preventive work), two orders ended on 2026-03-17
+-- with certified lines and the client hours of the seed user, and a preventive order (type 9) ended on 2026-04-10.
+UPDATE gstpr_prod_contrato_cliente SET cod_contratista = '1014', id_contrato = 14 WHERE id_asunto = 1 AND cod_contratista IS NULL;
+INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, sumar_horas_certif) VALUES
+  (1, 'L-I14-01', 'Montaje de soporte I14', 'ud', 25.50, 1), (1, 'L-I14-PRV', 'Preventivo mensual I14', 'h', 30.00, 1);
+INSERT INTO gstpr_prod_not (n_ot, orden, fecha, fecha_fin, id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not) VALUES
+  ('OT-I14-A', 1, '2026-03-02', '2026-03-17', 1, 'C-0001', 1, 'Cambio de válvula I14', 'TAG-I14-A', 1, 1, 1),
+  ('OT-I14-B', 1, '2026-03-03', '2026-03-17', 1, 'C-0001', 1, 'Soporte de línea I14', 'TAG-I14-B', 1, 2, 1),
+  ('OT-I14-P', 1, '2026-04-01', '2026-04-10', 1, 'C-0001', 1, 'Revisión preventiva I14', 'TAG-I14-P', 1, 1, 9);
+INSERT INTO gstpr_prod_certificado (asunto, id_not, linea, cantidad, fecha)
+  SELECT 1, n.id_not, p.id_preciario, IF(n.n_ot = 'OT-I14-A', 4, 2), n.fecha_fin FROM gstpr_prod_not n JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01'
+  WHERE n.n_ot IN ('OT-I14-A', 'OT-I14-B');
+INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, grabar_cliente)
+  SELECT 1, 1, 1, id_not, fecha_fin, IF(n_ot = 'OT-I14-P', 12, 6.5), 'S' FROM gstpr_prod_not WHERE n_ot IN ('OT-I14-A', 'OT-I14-B', 'OT-I14-P');
+-- Issue 14, Exportar (called from NOT_Cliente): a valuation of OT-I14-A with one revision and one
+-- valued price line, for the valuation and TNP workbooks.
+INSERT INTO gstpr_prod_valoraciones (id_asunto, id_not, nombre, fecha) SELECT 1, id_not, 'TNP-I14', '2026-03-20' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';
+INSERT INTO gstpr_prod_revision_valoraciones (id_valoracion, revision, fecha, texto) SELECT id_valoracion, 1, '2026-03-20', 'Reparación de bomba I14' FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14';
+INSERT INTO gstpr_lineas_valoracion (id_not, id_revision_valoracion, id_linea_preciario, cantidad, horas, clasificacion_trabajos)
+  SELECT v.id_not, r.id_revision_valoracion, p.id_preciario, 3, 5, 'Precios Unitarios' FROM gstpr_prod_valoraciones v
+  JOIN gstpr_prod_revision_valoraciones r ON r.id_valoracion = v.id_valoracion JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01' WHERE v.nombre = 'TNP-I14';
+-- Issue 14, Exportar (Form_Produccion's certification and workload imports): OT-I14-B carries the client's
+-- certification number and has no record (acta) yet; OT-I14-P is in progress.
+UPDATE gstpr_prod_not SET certificacion = 'CI14-7-1' WHERE n_ot = 'OT-I14-B';
+UPDATE gstpr_prod_not SET estado_ot = 'EC' WHERE n_ot = 'OT-I14-P';
+-- Issue 14, Exportar (called from Resumen_Asunto's daily JR report): a direct-labour worker of the
+-- project's generic works with 8 hours on OT-I14-A on 2026-03-18.
+INSERT INTO gstpr_prod_tipo_mano_obra_solvirel (id_tipo_mo_solvirel, tipo_mo_solvirel, mod_moi)
+  SELECT 1, 'Oficial', 'MOD' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM gstpr_prod_tipo_mano_obra_solvirel WHERE id_tipo_mo_solvirel = 1);
+INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, dni_sf) VALUES (1401, 'Operario', 'I14', 'Operario I14', '14000001I');
+INSERT INTO gstpr_prod_empleadosmeisa (id_empleados, obra_generica, tipo_mo_solvirel, entra_listado_zalreto) VALUES (1401, 1, 1, '2026-03-01');
+INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, hr, grabar_cliente)
+  SELECT 1, 1401, 1, id_not, '2026-03-18', 8, 8, 'S' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';
+-- Issue 14, Exportar (Form_Produccion's matching of unique certifications): OT-I14-C exists only as
+-- its second order, open and without certification.
+INSERT INTO gstpr_prod_not (n_ot, orden, not_nueva, fecha, id_asunto, contrato, id_subasunto, descripcion, id_supervisor) VALUES
+  ('OT-I14-C', 2, 'OT-I14-C-2', '2026-03-05', 1, 'C-0001', 1, 'Segunda orden I14', 1);

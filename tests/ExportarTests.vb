@@ -1,0 +1,282 @@
+Imports NPOI.SS.UserModel
+Imports Xunit
+
+''' <summary>
+''' The Excel and Word exports of Exportar and CertificacionesNorravex, run from the windows that
+''' call them, each reading the workbook it saves. The blank templates of db/plantillas are put
+''' where the code opens them (C:\GESTION_DE_PPRODUCCION_SOLVIREL\..., a file name in the working
+''' folder here), as start.sh does.
+''' </summary>
+Public Class ExportarTests
+
+    Private Const Raiz = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\"
+
+    Public Sub New()
+        Dim repo = New IO.DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not IO.Directory.Exists(IO.Path.Combine(repo.FullName, "db", "plantillas"))
+            repo = repo.Parent
+        End While
+        Dim plantillas = IO.Path.Combine(repo.FullName, "db", "plantillas")
+        For Each f In IO.Directory.GetFiles(plantillas, "*", IO.SearchOption.AllDirectories)
+            IO.File.Copy(f, "C:\" & f.Substring(plantillas.Length + 1).Replace("/", "\"), True)
+        Next
+    End Sub
+
+    ' The texts of the cells of one sheet of a saved workbook, numbers with a decimal point.
+    Private Shared Function Celdas(ruta As String, hoja As String) As List(Of String)
+        Using f = IO.File.OpenRead(ruta)
+            Dim s = WorkbookFactory.Create(f).GetSheet(hoja)
+            Return (From r In s.Cast(Of IRow)() From c In r.Cells
+                    Select t = If(c.CellType = CellType.Numeric, c.NumericCellValue.ToString(Globalization.CultureInfo.InvariantCulture), c.ToString())).ToList()
+        End Using
+    End Function
+
+    ' Opens Producción and, once its workers have filled the combos, picks the first person in
+    ' charge, which the window reads when the date changes.
+    Private Shared Function Produccion() As Form_Produccion
+        Dim v = VentanasTests.Abrir(Of Form_Produccion)("Button4")
+        Dim responsable = CType(AccesoTests.Control(v, "ComboBox1"), ComboBox)
+        VentanasTests.Esperar(Function() responsable.Items.Count > 0)
+        responsable.SelectedIndex = 0
+        Return v
+    End Function
+
+    ' A workbook as the client's platform sends it: one sheet of rows of texts, the first the header.
+    Private Shared Function Libro_del_cliente(hoja As String, ParamArray filas As String()()) As String
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim s = wb.CreateSheet(hoja)
+        For r = 0 To filas.Length - 1
+            Dim fila = s.CreateRow(r)
+            For c = 0 To filas(r).Length - 1
+                fila.CreateCell(c).SetCellValue(filas(r)(c))
+            Next
+        Next
+        Dim ruta = IO.Path.GetFullPath("cliente_" & hoja & ".xlsx")
+        Using f = IO.File.Create(ruta)
+            wb.Write(f)
+        End Using
+        Return ruta
+    End Function
+
+    ' Clicks a Producción button that asks first and then opens the user's file: answers Yes and
+    ' picks the file (and types the answer to the question it asks then, if any).
+    Private Shared Function Leer(v As Form_Produccion, boton As String, ruta As String, Optional respuesta As String = Nothing) As List(Of String)
+        Dim dialogo = v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        CType(dialogo.GetValue(v), OpenFileDialog).FileName = ruta
+        Return Contestando(Sub() Pulsar(v, boton), Sub(f)
+                                                       Dim texto = VentanasTests.Todos(f).OfType(Of TextBox)().FirstOrDefault()
+                                                       If f.GetType().Name.Contains("FileDialog") Then
+                                                           f.Close()
+                                                       ElseIf texto IsNot Nothing Then
+                                                           texto.Text = respuesta
+                                                           VentanasTests.Todos(f).OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.OK).PerformClick()
+                                                       Else
+                                                           Responder(f, DialogResult.Yes)
+                                                       End If
+                                                   End Sub)
+    End Function
+
+    Private Shared Sub Pulsar(v As Form, boton As String)
+        CType(AccesoTests.Control(v, boton), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub C1_certifica_las_OT_de_la_fecha_fin_una_por_libro_y_su_listado()
+        Dim v = Produccion()
+        CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
+        CType(AccesoTests.Control(v, "RadioButton9"), RadioButton).Checked = True
+        Dim m = Contestando(Sub() Pulsar(v, "Button10"))
+        Assert.Contains("Se van a generar las certificaciones de las OT's con fecha de fin 2026-03-17 y con importe mayor que 0.", m)
+        Dim a = Celdas(Raiz & "CERTIFICACIONES\C-0001\C-0001_OT-I14-A_SUP-01.xls", "Imputaciones")
+        Assert.Contains("OT-I14-A", a)
+        Assert.Contains("1014", a)
+        Assert.Contains("Cambio de válvula I14", a)
+        Assert.Contains("Montaje de soporte I14", a)
+        Assert.Contains("102", a)
+        Assert.Contains("OT-I14-B", Celdas(Raiz & "CERTIFICACIONES\C-0001\C-0001_OT-I14-B_SUP-01.xls", "Imputaciones"))
+        Dim listado = Celdas(Raiz & "CERTIFICACIONES\C-0001\2026-03-17.xls", "Hoja1")
+        Assert.Contains("OT-I14-A", listado)
+        Assert.Contains("OT-I14-B", listado)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub C2_certifica_el_preventivo_del_periodo_reparte_las_horas_y_lo_guarda()
+        Dim v = Produccion()
+        CType(AccesoTests.Control(v, "RadioButton5"), RadioButton).Checked = True
+        CType(AccesoTests.Control(v, "DateTimePicker3"), DateTimePicker).Value = New Date(2026, 4, 1)
+        CType(AccesoTests.Control(v, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 4, 30)
+        AccesoTests.Control(v, "TextBox79").Text = "17516.2"
+        AccesoTests.Control(v, "TextBox80").Text = "L-I14-PRV"
+        Dim m = Contestando(Sub() Pulsar(v, "Button10"))
+        Assert.Contains("Se va a generar la certificación de trabajos de Preventivo del periodo comprendido entre el 01-04-2026 y el 30-04-2026", m)
+        Assert.Equal("2.00|2026-04-10", AccesoTests.Escalar("SELECT CONCAT(c.cantidad, '|', c.fecha) FROM gstpr_prod_certificado c JOIN gstpr_prod_not n ON n.id_not = c.id_not JOIN gstpr_prod_preciario p ON p.id_preciario = c.linea WHERE n.n_ot = 'OT-I14-P' AND p.linea = 'L-I14-PRV' ORDER BY c.id_certificado DESC LIMIT 1"))
+        Dim hoja = Celdas(Raiz & "CERTIFICACIONES\C-0001\2026-04-01_PREVENTIVO.xls", "Imputaciones")
+        Assert.Contains("PREVENTIVO", hoja)
+        Assert.Contains("OT-I14-P", hoja)
+        Assert.Contains("Preventivo mensual I14", hoja)
+        Assert.Contains("60", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Opens NOT_Cliente from Producción, as its label does, on the valuation page.
+    Private Shared Function Valoraciones() As NOT_Cliente
+        Dim v = Produccion()
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label7"), {EventArgs.Empty})
+        Dim n = Application.OpenForms.OfType(Of NOT_Cliente)().Last()
+        CType(AccesoTests.Control(n, "TabControl1"), TabControl).SelectedIndex = 2
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub E15_valoracion_de_la_OT_en_su_libro()
+        Dim n = Valoraciones()
+        CType(AccesoTests.Control(n, "ComboBox5_1"), ComboBox).SelectedValue = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A'"))
+        CType(AccesoTests.Control(n, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 3, 20)
+        AccesoTests.Control(n, "TextBox2").Text = "C-0001"
+        AccesoTests.Control(n, "TextBox4").Text = "TAG-I14-A"
+        AccesoTests.Control(n, "TextBox17").Text = "Valoración de la válvula I14"
+        AccesoTests.Control(n, "TextBox23").Text = "8,5"
+        Contestando(Sub() Pulsar(n, "Button16"))
+        Dim hoja = Celdas(Raiz & "VALORACIONES\C-0001\C-0001.xls", "Imputaciones")
+        Assert.Contains("2026-03-20", hoja)
+        Assert.Contains("TAG-I14-A", hoja)
+        Assert.Contains("Valoración de la válvula I14", hoja)
+        Assert.Contains("Montaje de soporte I14", hoja)
+        Assert.Contains("76.5", hoja)
+        Assert.Contains("8.5", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E15_TNP_de_la_valoracion_con_su_ultima_revision()
+        Dim n = Valoraciones()
+        Dim valoracion = CType(AccesoTests.Control(n, "ComboBox9"), ComboBox)
+        valoracion.SelectedValue = CInt(AccesoTests.Escalar("SELECT id_valoracion FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14'"))
+        Contestando(Sub() Pulsar(n, "Button18"))
+        Dim hoja = Celdas(Raiz & "TNP\C-0001\OT-I14-A_TNP-I14_REV_1.xlsx", "TNP")
+        Assert.Contains("TNP-I14", hoja)
+        Assert.Contains("20-03-2026", hoja)
+        Assert.Contains("Reparación de bomba I14", hoja)
+        Assert.Contains("5", hoja)
+        Assert.Contains("76.5", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E9_parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()
+        Dim v = Produccion()
+        CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
+        CType(AccesoTests.Control(v, "RadioButton2"), RadioButton).Checked = True
+        Contestando(Sub() Pulsar(v, "Button7"))
+        Dim libro = Raiz & "PARTES NORRAVEX\C-0001\marzo-2026\2026-03-17\C-0001-SUP-01-1014-2026-03-17-1.xls"
+        Dim personal = Celdas(libro, "Personal")
+        Assert.Contains("Tecnico Prueba", personal)
+        Assert.Contains("SUP-01", personal)
+        Assert.Contains("2026-03-17", personal)
+        Assert.Contains("OT-I14-A", Celdas(libro, "OT1"))
+        Assert.Contains("Soporte de línea I14", Celdas(libro, "OT2"))
+        Assert.Equal(2L, AccesoTests.Escalar("SELECT COUNT(DISTINCT id_not) FROM gstpr_prod_partes_presencia_norravex WHERE nombre_excel LIKE '%C-0001-SUP-01-1014-2026-03-17-1.xls'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E10_lee_las_certificaciones_del_cliente_y_pone_estado_y_acta_a_sus_OT()
+        Dim v = Produccion()
+        Dim ruta = Libro_del_cliente("Certificaciones",
+            {"Certificación", "Nº", "Descripción", "", "", "", "", "Estado", "", "", "", "Acta", "Estado acta", ""},
+            {"CI14", "7", "Soporte de línea I14", "", "", "", "", "Aprobada I14", "", "", "", "ACTA-I14", "Firmada", ""})
+        Dim m = Leer(v, "Button11", ruta)
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("Aprobada I14|ACTA-I14", AccesoTests.Escalar("SELECT CONCAT(estado_norravex, '|', acta) FROM gstpr_prod_not WHERE n_ot = 'OT-I14-B'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E12_lee_la_carga_de_trabajo_y_pone_descripcion_tipo_y_estado_a_sus_OT()
+        Dim v = Produccion()
+        Dim cabecera = Enumerable.Range(1, 35).Select(Function(i) "C" & i).ToArray()
+        Dim fila = Enumerable.Repeat("", 35).ToArray()
+        fila(0) = "1"
+        fila(27) = "OT-I14-P"
+        fila(8) = "Revisión preventiva anual I14"
+        fila(29) = "Eléctrica"
+        fila(18) = "TT"
+        Dim m = Leer(v, "Button18", Libro_del_cliente("Hoja1", cabecera, fila))
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("Revisión preventiva anual I14|Eléctrica|TT", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', t.tipo_Actividad_cliente, '|', n.estado_ot) FROM gstpr_prod_not n JOIN gstpr_prod_tipo_actividad_cliente t ON t.id_tipo_actividad_cliente = n.tipo_actividad WHERE n.n_ot = 'OT-I14-P'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E13_lee_la_programacion_N1_N2_de_OT_existentes_y_crea_las_nuevas()
+        Dim v = Produccion()
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim s = wb.CreateSheet("Programación")
+        Dim fecha = wb.CreateCellStyle()
+        fecha.DataFormat = wb.CreateDataFormat().GetFormat("dd/mm/yyyy")
+        Dim filas = {({"COORDINADOR", "NUM. ST", "DESCRIPCION", "TAG", "FECHA INICIO PROGR.", "T. ACT.", "UNIDAD"}),
+                     ({"SUP-01", "OT-I14-A", "Cambio SOLVIREL", "TAG-I14-A", "2026-05-05", "Mecánica", "U-I14"}),
+                     ({"SUP-01", "ST-I14-N", "Bomba nueva SOLVIREL", "TAG-I14-N", "2026-05-06", "Mecánica", "U-I14"})}
+        s.CreateRow(0).CreateCell(0).SetCellValue("Programación N+1 N+2")
+        For r = 0 To 2
+            Dim fila = s.CreateRow(r + 1)
+            For c = 0 To 6
+                If c = 4 AndAlso r > 0 Then
+                    fila.CreateCell(c).SetCellValue(Date.Parse(filas(r)(c)))
+                    fila.GetCell(c).CellStyle = fecha
+                Else
+                    fila.CreateCell(c).SetCellValue(filas(r)(c))
+                End If
+            Next
+        Next
+        Dim ruta = IO.Path.GetFullPath("cliente_programacion.xlsx")
+        Using f = IO.File.Create(ruta)
+            wb.Write(f)
+        End Using
+        Dim m = Leer(v, "Button27", ruta, "2026-05-04")
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("2026-05-05|U-I14", AccesoTests.Escalar("SELECT CONCAT(g.fecha_n1, '|', g.unidad) FROM gstpr_prod_programacion_n1_n2 g JOIN gstpr_prod_not n ON n.id_not = g.id_not WHERE n.n_ot = 'OT-I14-A' AND g.fecha_carga = '2026-05-04'"))
+        Assert.Equal("TAG-I14-N Bomba nueva SOLVIREL|2026-05-06", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', g.fecha_n2) FROM gstpr_prod_not n JOIN gstpr_prod_programacion_n1_n2 g ON g.id_not = n.id_not WHERE n.n_ot = 'ST-I14-N' AND n.id_asunto = 1 ORDER BY n.id_not DESC LIMIT 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E8_informe_diario_JR_del_resumen_en_su_libro()
+        Dim v = Produccion()
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label21"), {EventArgs.Empty})
+        Dim r = Application.OpenForms.OfType(Of Resumen_Asunto)().Last()
+        CType(AccesoTests.Control(r, "TabControl1"), TabControl).SelectedTab = CType(AccesoTests.Control(r, "TabPage15"), TabPage)
+        CType(AccesoTests.Control(r, "DateTimePicker19"), DateTimePicker).Value = New Date(2026, 3, 18)
+        CType(AccesoTests.Control(r, "CheckBox6"), CheckBox).Checked = True
+        Assert.Empty(Contestando(Sub() Pulsar(r, "Button35")))
+        Using f = IO.File.OpenRead(Raiz & "INFORME_MTO\CONTROL DIARIO MTO_OBRA-PRUEBA_2026-03-18.xlsx")
+            Dim hoja = WorkbookFactory.Create(f).GetSheet("Hoja1")
+            Assert.StartsWith("OBRA-PRUEBA - ", hoja.GetRow(0).GetCell(4).StringCellValue)
+            Assert.Equal(8, hoja.GetRow(3).GetCell(2).NumericCellValue)
+        End Using
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E11_casa_las_certificaciones_unicas_y_ofrece_las_demas_a_sus_ordenes()
+        Dim v = Produccion()
+        Dim cabecera = Enumerable.Range(1, 14).Select(Function(i) "C" & i).ToArray()
+        Dim unica = Enumerable.Repeat("-", 14).ToArray()
+        unica(0) = "CI14-U"
+        unica(12) = "OT-I14-A"
+        Dim otra = Enumerable.Repeat("-", 14).ToArray()
+        otra(0) = "CI14-W"
+        otra(12) = "OT-I14-C"
+        AccesoTests.Escalar("UPDATE gstpr_prod_not SET certificacion = NULL WHERE n_ot IN ('OT-I14-A', 'OT-I14-C') AND orden IN (1, 2) AND id_asunto = 1")
+        Dim m = Leer(v, "Button17", Libro_del_cliente("Certificaciones", cabecera, unica, otra))
+        Assert.Contains("El proceso ha terminado", m)
+        Assert.Equal("CI14-U", AccesoTests.Escalar("SELECT certificacion FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A' AND orden = 1"))
+        Dim panel = AccesoTests.Control(v, "Panel7")
+        Assert.Contains(panel.Controls.OfType(Of Label)(), Function(l) l.Text = "CI14-W OT-I14-C")
+        Dim orden = panel.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "OT-I14-C-2")
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(orden, {EventArgs.Empty})
+        Assert.Equal("CI14-W", AccesoTests.Escalar("SELECT certificacion FROM gstpr_prod_not WHERE not_nueva = 'OT-I14-C-2'"))
+        VentanasTests.Cerrar()
+    End Sub
+End Class
