@@ -2029,6 +2029,62 @@ CREATE TABLE IF NOT EXISTS `gstpr_wm_uniones` (
   `id_isometrico` INT,
   `id_tramo` INT
 );
+-- Issue 6, welding-book shell norlalor_evolution: the columns and keys its gstpr_wm_* SQL reads
+-- and writes that the tables above lack. Characteristic values are text (codes, yyyy-MM-dd dates,
+-- 0/1), each values and secondary-state table has the key the code names after campo_id, and the
+-- rows the code inserts without an id get one.
+ALTER TABLE gstpr_wm_caracteristicas ADD COLUMN IF NOT EXISTS `id_cuadro_herramienta` INT,
+  ADD COLUMN IF NOT EXISTS `campo_nombre` VARCHAR(255), ADD COLUMN IF NOT EXISTS `filtro_asunto` INT NOT NULL DEFAULT 0,
+  ADD COLUMN IF NOT EXISTS `filtro_isometrico` INT NOT NULL DEFAULT 0, ADD COLUMN IF NOT EXISTS `addhandler` VARCHAR(255),
+  ADD COLUMN IF NOT EXISTS `elemento_general_secundario` INT, MODIFY `orden` INT;
+ALTER TABLE gstpr_wm_elementos_generales MODIFY `elemento_general_del_secundario` VARCHAR(64);
+ALTER TABLE gstpr_wm_isometricos ADD COLUMN IF NOT EXISTS `f_eliminar` DATETIME, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_circuitos ADD COLUMN IF NOT EXISTS `f_eliminar` DATETIME, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_uniones ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_tramos ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_ordenes_fabricacion MODIFY `id_orden_fabricacion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_end_informes MODIFY `id_end_informe` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_end_remesas ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT,
+  ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_listas_materiales ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT,
+  ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_reserva_materiales ADD COLUMN IF NOT EXISTS `id_reserva_material` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST;
+ALTER TABLE gstpr_wm_datos_caracteristicas_isometrico ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_isometrico` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_circuito ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_circuito` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_union ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_union` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_tramo
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_orden_fabricacion ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_orden_fabricacion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_pintura ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_pintura` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_tratamiento_termico ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_tratamiento_termico` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_ddcc ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_ddcc` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_lista_ddcc ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_lista_ddcc` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_end_remesa ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_end_remesa` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_end_informe ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_end_informe` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_material ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_material` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_lista_material ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_lista_material` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_MTO ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_MTO` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT;
+ALTER TABLE gstpr_wm_datos_estados_pintura MODIFY `id_dato_estado_pintura` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  ADD COLUMN IF NOT EXISTS `f_estado_pintura` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_estados_tratamiento_termico ADD COLUMN IF NOT EXISTS `id_dato_estado_tratamiento_termico` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  ADD COLUMN IF NOT EXISTS `f_estado_tratamiento_termico` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+ALTER TABLE gstpr_wm_datos_estados_ddcc ADD COLUMN IF NOT EXISTS `id_dato_estado_ddcc` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  ADD COLUMN IF NOT EXISTS `f_estado_ddcc` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
 CREATE TABLE IF NOT EXISTS `historico_contratos` (
   `id_historico_contrato` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `cod_empleado` INT,

@@ -66,3 +66,76 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+
+-- Issue 6, welding-book shell norlalor_evolution: its menu ribbon (one button per cod_submenu the
+-- shell handles; tag = the element a panel button opens), the elements it lists (tag_texto is a tab
+-- caption, so no spaces), their characteristics (the codes and ids the code names), the state
+-- catalogs, the visible union columns, the document types of its lists and one isometric with a
+-- union of the seed project.
+INSERT INTO gstpr_wm_menu_principal_form (id_menu, cod_menu, tag_visibles) VALUES
+  (1, 'General', '1,2,3,4,5,7,9,10,11,12,13,14,16,17'), (2, 'Fabricacion', '0,1,2,3,7,9,10'),
+  (3, 'Calidad', '0,3,13,14,16,17'), (4, 'Materiales', '0,3,4,5');
+INSERT INTO gstpr_wm_menu_submenu_form (id_menu, ordinal, cod_submenu, tag, image_button) VALUES
+  (1, 0, 'Refresh', 0, 'actualizar'), (1, 1, 'Editar', 0, 'carpeta'), (1, 2, 'Duplicar', 0, 'carpeta'),
+  (1, 3, 'Cerrar Hoja', 0, 'cerrar'), (1, 4, 'Cerrar Asunto', 0, 'cubo_basura'), (1, 5, 'Subir Documento', 0, 'boton_up1'),
+  (1, 6, 'Ver Documento', 0, 'carpeta'), (1, 7, 'Descargar Documento', 0, 'boton_down'), (1, 8, 'Cerrar Visor', 0, 'cerrar'),
+  (2, 0, 'Orden de Fabricacion', 7, 'carpeta'), (2, 1, 'Fabricar', 0, 'boton_0'), (2, 2, 'Gestion Ord. Fabric.', 10, 'boton_0'),
+  (2, 3, 'Tramear', 9, 'boton_0'), (2, 4, 'Pintura', 11, 'boton_0'), (2, 5, 'Tratamiento Termico', 12, 'boton_0'),
+  (3, 0, 'Listado_DDCC', 14, 'carpeta'), (3, 1, 'DDCC', 13, 'carpeta'), (3, 2, 'Marcar Requerido', 15, 'checkverde'),
+  (3, 3, 'Abrir Remesa', 16, 'carpeta'), (3, 4, 'Abrir Informe', 17, 'carpeta'), (3, 5, 'Uniones Bridadas', 18, 'carpeta'),
+  (4, 0, 'Materiales', 4, 'carpeta'), (4, 1, 'Lista Material', 5, 'carpeta'), (4, 2, 'MTO', 19, 'carpeta');
+INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_elemento_general, campo_id, tabla_caracteristicas,
+  tabla_estados, campo_id_estados, cod_elemento_general, elemento_general_del_secundario, id_elemento_general_del_secundario,
+  addhandler_metodo, addhandler_clase, formato_dtg_metodo, formato_dtg_clase) VALUES
+  (1, 'Isometricos', 'gstpr_wm_isometricos', 'id_isometrico', 'gstpr_wm_datos_caracteristicas_isometrico', 'gstpr_wm_datos_estados_isometrico', 'id_estado_isometrico', 'isometrico', NULL, NULL, NULL, NULL, 1, 1),
+  (2, 'Circuitos', 'gstpr_wm_circuitos', 'id_circuito', 'gstpr_wm_datos_caracteristicas_circuito', 'gstpr_wm_datos_estados_circuito', 'id_estado_circuito', 'circuito', NULL, NULL, NULL, NULL, 1, 1),
+  (3, 'Uniones', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', 'id_estado_union', 'union', NULL, NULL, NULL, NULL, 1, 1),
+  (4, 'Materiales', 'gstpr_wm_materiales', 'id_material', 'gstpr_wm_datos_caracteristicas_material', NULL, NULL, 'material', NULL, NULL, 'wm_caracteristicas_de_materiales', 'wm_caracteristicas_de_materiales', 4, 4),
+  (5, 'Listas_Material', 'gstpr_wm_listas_materiales', 'id_lista_material', 'gstpr_wm_datos_caracteristicas_lista_material', NULL, NULL, 'lista_material', NULL, 0, 'wm_caracteristicas_de_Listas_materiales', 'wm_caracteristicas_de_Listas_materiales', 3, 3),
+  (6, 'Lista_Material', 'gstpr_wm_desglose_listas_materiales', 'id_materiales_de_lista', 'gstpr_wm_datos_caracteristicas_lista_material', 'gstpr_wm_datos_estados_materiales_de_lista', NULL, 'materiales_de_lista', NULL, NULL, 'wm_caracteristicas_de_materiales_de_lista', 'wm_caracteristicas_de_materiales_de_lista', 5, 5),
+  (7, 'Ordenes_Fabricacion', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
+  (9, 'Tramos', 'gstpr_wm_tramos', 'id_tramo', 'gstpr_wm_datos_caracteristicas_tramo', 'gstpr_wm_datos_estados_tramo', 'id_estado_tramo', 'tramo', NULL, NULL, NULL, NULL, 1, 1),
+  (10, 'Orden', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
+  (11, 'Pintura', 'gstpr_wm_pintura', 'id_pintura', 'gstpr_wm_datos_caracteristicas_pintura', 'gstpr_wm_datos_estados_pintura', NULL, 'pintura', 'id_tramo', 9, 'wm_caracteristicas_de_pintura', 'wm_caracteristicas_de_pintura', 4, 4),
+  (12, 'Tratamiento_Termico', 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'gstpr_wm_datos_caracteristicas_tratamiento_termico', 'gstpr_wm_datos_estados_tratamiento_termico', NULL, 'tratamiento_termico', 'id_tramo', 9, 'wm_caracteristicas_de_tratamiento_termico', 'wm_caracteristicas_de_tratamiento_termico', 4, 4),
+  (13, 'DDCC', 'gstpr_wm_ddcc', 'id_ddcc', 'gstpr_wm_datos_caracteristicas_ddcc', 'gstpr_wm_datos_estados_ddcc', NULL, 'ddcc', 'id_ddcc', NULL, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_ddcc', 1, 4),
+  (14, 'Listas_DDCC', 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'gstpr_wm_datos_caracteristicas_lista_ddcc', NULL, NULL, 'lista_ddcc', NULL, 13, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_Listas_ddcc', 1, 4),
+  (15, 'END_Requeridos', 'gstpr_wm_end_requeridos', 'id_end_requerido', NULL, 'gstpr_wm_datos_estados_end_requerido', NULL, 'end_requerido', 'id_end_requerido', NULL, NULL, NULL, 4, 4),
+  (16, 'Remesas_END', 'gstpr_wm_end_remesas', 'id_end_remesa', 'gstpr_wm_datos_caracteristicas_end_remesa', NULL, NULL, 'end_remesa', NULL, NULL, 'wm_datos_requeridos', 'wm_caracteristicas_de_end_remesa', 4, 4),
+  (17, 'Informes_END', 'gstpr_wm_end_informes', 'id_end_informe', 'gstpr_wm_datos_caracteristicas_end_informe', NULL, NULL, 'end_informe', NULL, NULL, 'wm_datos_remesas', 'wm_caracteristicas_de_end_informe', 4, 4),
+  (18, 'Uniones_Bridadas', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', NULL, 'union', NULL, NULL, 'wm_datos_requeridos', 'wm_datos_remesas', 4, 4),
+  (19, 'MTO', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_MTO', 'gstpr_wm_datos_estados_MTO', NULL, 'suministro', 'id_union', 3, 'wm_caracteristicas_de_MTO', 'wm_caracteristicas_de_Listas_materiales', 4, 3);
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (1, 1, 1, 'Linea', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (2, 1, 1, 'Delineante', 2, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (3, 1, 1, 'Fecha_Emision', 3, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (4, 2, 1, 'Sistema', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (17, 3, 1, 'diametro', 1, 1, 'gstpr_iso_diametros', 'id_diametro', 'diametro_pulgadas', 0, 0, NULL, NULL),
+  (18, 3, 1, 'tipo_union', 2, 1, 'gstpr_iso_tipo_union', 'id_tipo_union', 'tipo_union', 0, 0, NULL, NULL),
+  (19, 3, 1, 'zona_trabajo', 3, 1, 'gstpr_iso_zonas_trabajo', 'id_zona_trabajo', 'zona_trabajo', 0, 0, NULL, NULL),
+  (20, 3, 1, 'schedule', 4, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (21, 3, 1, 'rating', 5, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (22, 3, 1, 'material', 6, 1, 'gstpr_iso_material', 'id_material', 'material', 0, 0, NULL, NULL),
+  (23, 3, 5, 'Tramo', 7, 1, 'gstpr_wm_tramos', 'id_tramo', 'cod_tramo', 0, 1, NULL, NULL),
+  (24, 3, 5, 'Circuito', 8, 1, 'gstpr_wm_circuitos', 'id_circuito', 'cod_circuito', 1, 0, NULL, NULL),
+  (43, 7, 1, 'Fecha_Fabricacion', 1, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (44, 7, 1, 'Responsable_Fabricacion', 2, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (50, 9, 1, 'Responsable_Trameado', 1, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (51, 9, 1, 'Fecha_Trameado', 2, 3, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_estados_activos (id_estado_activo, cod_estado_activo) VALUES (1, 'activo'), (2, 'eliminado'), (3, 'anulado');
+INSERT INTO gstpr_wm_estados_fabricacion (id_estado_fabricacion, cod_estado_fabricacion, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (1, 'inicial', '2,3', '', ''), (2, 'prefabricacion', '2,3', '', ''), (3, 'montad@', '2,3', '', ''), (4, 'soldad@', '2,3', '', ''),
+  (6, 'tratad@', '2,3', '', ''), (7, 'pintad@', '2,3', '', '');
+INSERT INTO gstpr_wm_estados_ensayos (id_estado_ensayo, cod_estado_ensayo, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (1, 'sin ensayo', '2,3', '', ''), (2, 'requerido', '2,3', '', ''), (3, 'en remesa', '2,3', '', ''), (5, 'repetir', '2,3', '', ''), (6, 'informado', '2,3', '', '');
+INSERT INTO gstpr_wm_col_visibles (cod_col_visible, opcion_visible_isometrico, opcion_visible_circuito, opcion_visible_union) VALUES ('cod_union', '0', '0', '1');
+INSERT INTO gstpr_calidad_documentacion (id_tabla_documentacion, tabla, campo_id, campo_nombre, id_tipo_fichero) VALUES
+  (101, 'gstpr_wm_isometricos', 'id_isometrico', 'cod_isometrico', 1), (102, 'gstpr_wm_circuitos', 'id_circuito', 'cod_circuito', 1),
+  (103, 'gstpr_wm_uniones', 'id_union', 'cod_union', 1), (109, 'gstpr_wm_tramos', 'id_tramo', 'cod_tramo', 1);
+INSERT INTO gstpr_wm_isometricos (id_isometrico, cod_isometrico, id_asunto, f_crear, e_crear) VALUES (1, 'I6-ISO-100', 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_estados_isometrico (id_isometrico, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (1, 1, 1, 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_caracteristicas_isometrico (id_isometrico, id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (1, 1, 0, 'L-100', '2024-01-10', 1);
+INSERT INTO gstpr_wm_uniones (id_union, cod_union, id_isometrico, f_crear, e_crear) VALUES (1, 'I6-U1', 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_estados_union (id_union, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (1, 1, 1, 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (1, 17, 2, '2', '2024-01-10', 1);

@@ -3,7 +3,7 @@ Imports DataGridViewAutoFilter
 Partial Public Class norlalor_evolution
     Inherits System.Windows.Forms.Form
 
-    Sub crear_panel_submenu_sin_tabpage(sender As Button, e As EventArgs)
+    Sub asignar_evento_dinamico_submenu_sin_tabpage(sender As Button, e As EventArgs)
         Dim id_elemento_general As Int32 = sender.Tag
 
         Dim Repository_OF As Consultas_OrdenFabricacion = New Consultas_OrdenFabricacion(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)

@@ -156,12 +156,12 @@ Partial Public Class norlalor_evolution
 
             For Each _dr In _dgv.SelectedRows
                 Dim fila As Integer = CInt(_dgv.Rows(_dr.Index).Cells(filtro_id).Value)
-                insertar.wm_anadir_estado(filtro_asociar_id, fila, 2)
+                insertar.wm_anadir_estado(filtro_asociar_id, fila, 2, -1, -1, -1)
                 If filtro_asociar_id = 1 Then 'isometricos
                     'modificar todas las uniones del isometrico como eliminadas
                     Dim dt As DataTable = consulta.consulta_datatable(consulta.wm_caracteristicas_de_uniones(filtro_asociar_id, fila))
                     For Each _dr2 In dt.Rows
-                        insertar.wm_anadir_estado(3, _dr2("id_union"), 2)
+                        insertar.wm_anadir_estado(3, _dr2("id_union"), 2, -1, -1, -1)
                     Next
 
 
@@ -215,12 +215,12 @@ Partial Public Class norlalor_evolution
 
         For Each _dr In _dgv.SelectedRows
             Dim fila As Integer = CInt(_dgv.Rows(_dr.Index).Cells(filtro_id).Value)
-            insertar.wm_anadir_estado(filtro_asociar_id, fila, 3)
+            insertar.wm_anadir_estado(filtro_asociar_id, fila, 3, -1, -1, -1)
             If filtro_asociar_id = 1 Then 'isometricos
                 'modificar todas las uniones del isometrico como anuladas
                 Dim dt As DataTable = consulta.consulta_datatable(consulta.wm_caracteristicas_de_uniones(filtro_asociar_id, fila))
                 For Each _dr2 In dt.Rows
-                    insertar.wm_anadir_estado(3, _dr2("id_union"), 3)
+                    insertar.wm_anadir_estado(3, _dr2("id_union"), 3, -1, -1, -1)
                 Next
             ElseIf filtro_asociar_id = 2 Then 'circuitos
                 'modificar unicamente las uniones que tenga, el circuito que contiene vía de codigo

@@ -20,7 +20,7 @@ Partial Public Class norlalor_evolution
 #Region "ELEMENTOS GENERALES"
 
 
-    Public Sub crear_panel_submenu_con_tabpage(sender As Button, e As EventArgs)
+    Public Sub asignar_evento_dinamico_submenu_con_tabpage(sender As Button, e As EventArgs)
         ' The sender's Tag must hold the integer element id that every query below filters on.
         Dim id As Integer = CType(sender.Tag, Integer)
         Dim consultas_OF As New Consultas_OrdenFabricacion(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
