@@ -53,6 +53,20 @@ Public Class NorlalorEvolutionTests
         Hallar(Of Button)(v, "Button1").PerformClick()
     End Sub
 
+    ' Answers a dialog as a user would: types texto in its text box, if it has one, and accepts.
+    Private Shared Function Escribiendo(texto As String) As Action(Of Form)
+        Return Sub(d)
+                   For Each t In VentanasTests.Todos(d).OfType(Of TextBox)()
+                       t.Text = texto
+                   Next
+                   Responder(d, DialogResult.OK)
+               End Sub
+    End Function
+
+    Private Shared Function Escalar(sql As String) As Object
+        Return AccesoTests.Escalar(sql)
+    End Function
+
     <Fact>
     Public Sub S1_la_cinta_de_menus_se_activa_segun_la_pestaña()
         Dim v = Abrir()
@@ -86,6 +100,100 @@ Public Class NorlalorEvolutionTests
         Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
         Assert.Equal("OBRA-PRUEBA Uniones I6-ISO-100", Pestañas(v).SelectedTab.Text)
         Assert.Equal("2", Fila(Lista(v), "cod_union", "I6-U1").Cells("diametro").Value.ToString())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S4_refresca_cierra_la_hoja_y_cierra_el_asunto()
+        Dim v = Abrir()
+        Abrir_isometricos(v)
+        Pestañas(v).SelectedIndex = 0
+        Hallar(Of Button)(v, "Button2").PerformClick()
+        Assert.Equal("OBRA-PRUEBA Circuitos", Pestañas(v).SelectedTab.Text)
+        Menu(v, "Cerrar Hoja")
+        Assert.Equal("OBRA-PRUEBA Isometricos", Pestañas(v).SelectedTab.Text)
+        Escalar("UPDATE gstpr_wm_datos_caracteristicas_isometrico SET valor = 'L-I6-REFRESCO' WHERE id_isometrico = 1 AND id_caracteristica = 1 AND f_eliminar IS NULL")
+        Menu(v, "Refresh")
+        Assert.Equal("L-I6-REFRESCO", Fila(Lista(v), "cod_isometrico", "I6-ISO-100").Cells("Linea").Value)
+        Escalar("UPDATE gstpr_wm_datos_caracteristicas_isometrico SET valor = 'L-100' WHERE id_isometrico = 1 AND id_caracteristica = 1 AND f_eliminar IS NULL")
+        Menu(v, "Cerrar Asunto")
+        Assert.Equal({"Inicio"}, Pestañas(v).TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S5_el_editor_añade_un_isometrico_con_la_caracteristica_marcada()
+        Dim v = Abrir()
+        Abrir_isometricos(v)
+        Menu(v, "Editar")
+        Hallar(Of Button)(v, "btLinea").PerformClick()
+        Hallar(Of TextBox)(v, "cbLinea").Text = "L-I6-205"
+        Contestando(Sub() Hallar(Of Button)(v, "btn_nuevo").PerformClick(), Escribiendo("I6-ISO-205"))
+        Assert.Equal("L-I6-205", Escalar("SELECT d.valor FROM gstpr_wm_datos_caracteristicas_isometrico AS d JOIN gstpr_wm_isometricos AS i ON i.id_isometrico = d.id_isometrico WHERE i.cod_isometrico = 'I6-ISO-205' AND i.id_asunto = 1 AND d.id_caracteristica = 1 AND d.f_eliminar IS NULL ORDER BY d.id_datos_caracteristicas_isometrico DESC LIMIT 1"))
+        Assert.Equal("L-I6-205", Fila(Lista(v), "cod_isometrico", "I6-ISO-205").Cells("Linea").Value)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S5_sin_nombre_no_añade_nada_y_lo_dice()
+        Dim v = Abrir()
+        Abrir_isometricos(v)
+        Menu(v, "Editar")
+        Dim antes = Escalar("SELECT COUNT(*) FROM gstpr_wm_isometricos")
+        Dim m = Contestando(Sub() Hallar(Of Button)(v, "btn_nuevo").PerformClick(), Escribiendo(""))
+        Assert.Contains("El nombre introducido no es válido, proceso cancelado", m)
+        Assert.Equal(antes, Escalar("SELECT COUNT(*) FROM gstpr_wm_isometricos"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S5_anular_un_isometrico_anula_tambien_sus_uniones()
+        Dim v = Abrir()
+        Escalar("INSERT INTO gstpr_wm_isometricos (cod_isometrico, id_asunto, f_crear, e_crear) VALUES ('I6-ISO-ANULAR', 1, Now(), 1)")
+        Dim id = Escalar("SELECT MAX(id_isometrico) FROM gstpr_wm_isometricos WHERE cod_isometrico = 'I6-ISO-ANULAR'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_isometrico (id_isometrico, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & id & ", 1, 1, 1)")
+        Escalar("INSERT INTO gstpr_wm_uniones (cod_union, id_isometrico) VALUES ('I6-U-ANULAR', " & id & ")")
+        Dim u = Escalar("SELECT MAX(id_union) FROM gstpr_wm_uniones WHERE id_isometrico = " & id)
+        Escalar("INSERT INTO gstpr_wm_datos_estados_union (id_union, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & u & ", 1, 1, 1)")
+        Abrir_isometricos(v)
+        Menu(v, "Editar")
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-ANULAR"))
+        Hallar(Of Button)(v, "btn_anular").PerformClick()
+        Assert.Equal(3, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_isometrico WHERE f_eliminar IS NULL AND id_isometrico = " & id))
+        Assert.Equal(1, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_isometrico WHERE f_eliminar IS NULL AND id_isometrico = " & id))
+        Assert.Equal(3, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S6_duplicar_copia_el_isometrico_con_sus_caracteristicas()
+        Dim v = Abrir()
+        Abrir_isometricos(v)
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
+        Dim m = Contestando(Sub() Menu(v, "Duplicar"), Escribiendo("I6-ISO-DUP"))
+        Assert.Contains("El isométrico I6-ISO-DUP se ha generado correctamente", m)
+        Assert.Equal("L-100", Escalar("SELECT d.valor FROM gstpr_wm_datos_caracteristicas_isometrico AS d JOIN gstpr_wm_isometricos AS i ON i.id_isometrico = d.id_isometrico WHERE i.cod_isometrico = 'I6-ISO-DUP' AND i.id_asunto = 1 AND d.id_caracteristica = 1 AND d.f_eliminar IS NULL ORDER BY d.id_datos_caracteristicas_isometrico DESC LIMIT 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S7_revision_isometrico_crea_la_siguiente_revision()
+        Dim v = Abrir()
+        Abrir_isometricos(v)
+        Menu(v, "Editar")
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
+        Dim siguiente = Escalar("SELECT IFNULL(MAX(revision) + 1, 0) FROM gstpr_iso_revision WHERE id_isometrico = 1")
+        Dim m = Contestando(Sub() Hallar(Of Button)(v, "btn_revision").PerformClick(),
+                            Sub(d)
+                                If TypeOf d Is NuevaRevisionIsometrico Then
+                                    Hallar(Of TextBox)(d, "TextBox1").Text = "I6 cambio de trazado"
+                                    d.BeginInvoke(Sub() Hallar(Of Button)(d, "Button1").PerformClick())
+                                Else
+                                    d.Close()
+                                End If
+                            End Sub)
+        Assert.Equal("Revisión " & siguiente & " del isométrico I6-ISO-100 creada", m.Single())
+        Assert.Equal("I6 cambio de trazado", Escalar("SELECT observaciones FROM gstpr_iso_revision WHERE id_isometrico = 1 AND revision = " & siguiente))
         VentanasTests.Cerrar()
     End Sub
 
