@@ -49,6 +49,22 @@ Public Class NorlalorEvolutionTests
         Lanzar(g, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
     End Sub
 
+    ' A union of I6-ISO-100 of its own for a test that changes its state.
+    Private Shared Function Nueva_union(cod As String) As Object
+        Escalar("INSERT INTO gstpr_wm_uniones (cod_union, id_isometrico, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
+        Dim u = Escalar("SELECT MAX(id_union) FROM gstpr_wm_uniones WHERE cod_union = '" & cod & "'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_union (id_union, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (" & u & ", 1, 1, 1, Now(), 1)")
+        Return u
+    End Function
+
+    ' The unions tab of I6-ISO-100, opened by double-clicking it in the isometric list.
+    Private Shared Sub Abrir_uniones(v As norlalor_evolution)
+        Abrir_isometricos(v)
+        Dim g = Lista(v)
+        Dim r = Fila(g, "cod_isometrico", "I6-ISO-100")
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+    End Sub
+
     Private Shared Sub Abrir_isometricos(v As norlalor_evolution)
         Hallar(Of Button)(v, "Button1").PerformClick()
     End Sub
@@ -195,6 +211,53 @@ Public Class NorlalorEvolutionTests
                             End Sub)
         Assert.Equal("Revisión " & siguiente & " del isométrico I6-ISO-100 creada", m.Single())
         Assert.Equal("I6 cambio de trazado", Escalar("SELECT observaciones FROM gstpr_iso_revision WHERE id_isometrico = 1 AND revision = " & siguiente))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S8_crea_una_orden_de_fabricacion_con_fecha_y_responsable()
+        Dim v = Abrir()
+        Menu(v, "Orden de Fabricacion")
+        Assert.Equal("OBRA-PRUEBA Ordenes_Fabricacion", Pestañas(v).SelectedTab.Text)
+        Hallar(Of Button)(v, "btFecha_Fabricacion").PerformClick()
+        Hallar(Of Button)(v, "btResponsable_Fabricacion").PerformClick()
+        Hallar(Of DateTimePicker)(v, "dtFecha_Fabricacion").Value = New Date(2024, 5, 10)
+        Dim responsable = Hallar(Of ComboBox)(v, "cbResponsable_Fabricacion")
+        Assert.Contains("Prueba, Tecnico_1", responsable.Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        responsable.SelectedValue = 1
+        Contestando(Sub() Hallar(Of Button)(v, "btn_nuevo").PerformClick(), Escribiendo("I6-OF-01"))
+        Dim id = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = 'I6-OF-01' AND id_asunto = 1")
+        Assert.Equal("2024-05-10", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_orden_fabricacion WHERE f_eliminar IS NULL AND id_caracteristica = 43 AND id_orden_fabricacion = " & id))
+        Assert.Equal(1, Escalar("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_orden_fabricacion WHERE f_eliminar IS NULL AND id_caracteristica = 44 AND id_orden_fabricacion = " & id))
+        Assert.Equal(1, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_orden_fabricacion WHERE f_eliminar IS NULL AND id_orden_fabricacion = " & id))
+        Fila(Lista(v), "cod_orden_fabricacion", "I6-OF-01")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S9_fabricar_pone_la_union_en_la_orden()
+        Dim v = Abrir()
+        Dim u = Nueva_union("I6-UF-" & Now.ToString("HHmmssfff"))
+        Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('I6-OF-FAB', 1, Now(), 1)")
+        Dim orden = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = 'I6-OF-FAB'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & orden & ", 1, 1, 1)")
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_orden_fabricacion (id_orden_fabricacion, id_caracteristica, id_valor, valor) VALUES (" & orden & ", 43, 0, '2024-05-10')")
+        Abrir_uniones(v)
+        Menu(v, "Fabricar")
+        Hallar(Of ComboBox)(v, "cborden_fabricacion").SelectedValue = orden
+        Hallar(Of ComboBox)(v, "emp_cbtubero1").SelectedValue = 1
+        Dim g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Dim m = Contestando(Sub() Hallar(Of Button)(v, "btguardar").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal({"No ha seleccionado soldadores, continuar?"}, m)
+        Assert.Equal(orden, Escalar("SELECT id_orden_fabricacion FROM gstpr_wm_datos_produccion_union WHERE f_eliminar IS NULL AND tubero1 = 1 AND id_union = " & u))
+        Assert.Equal(2, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        m = Contestando(Sub() Hallar(Of Button)(v, "btguardar").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Contains("La union " & u & " ya esta incluida en la orden de fabricacion " & orden, m)
         VentanasTests.Cerrar()
     End Sub
 
