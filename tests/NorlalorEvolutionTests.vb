@@ -261,4 +261,48 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub S10_gestion_de_la_orden_marca_la_union_montada_y_pide_soldador_para_fabricada()
+        Dim v = Abrir()
+        Dim cod = "I6-OF-G" & Now.ToString("HHmmssfff")
+        Dim u = Nueva_union("I6-UG-" & Now.ToString("HHmmssfff"))
+        Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
+        Dim orden = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = '" & cod & "'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & orden & ", 1, 1, 1)")
+        Escalar("INSERT INTO gstpr_wm_datos_produccion_union (id_union, id_orden_fabricacion, tubero1, material_aporte, wps, f_crear, e_crear) VALUES (" & u & ", " & orden & ", 1, 0, 1, Now(), 1)")
+        Menu(v, "Orden de Fabricacion")
+        Dim g = Lista(v)
+        Dim r = Fila(g, "cod_orden_fabricacion", cod)
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+        Assert.Equal("Orden " & cod, Pestañas(v).SelectedTab.Text)
+        Menu(v, "Gestion Ord. Fabric.")
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Hallar(Of Button)(v, "btunion_montada").PerformClick()
+        Assert.Equal(3, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Dim m = Contestando(Sub() Hallar(Of Button)(v, "btunion_fabricada").PerformClick())
+        Assert.Equal({"Introduzca al menos un soldador. Proceso cancelado"}, m)
+        Assert.Equal(3, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S11_tramear_corta_un_tramo_del_isometrico_con_su_responsable()
+        Dim v = Abrir()
+        Dim cod = "I6-TR-" & Now.ToString("HHmmssfff")
+        Abrir_isometricos(v)
+        Menu(v, "Tramear")
+        Hallar(Of ComboBox)(v, "cbResponsable_Trameado").SelectedValue = 1
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
+        Contestando(Sub() Hallar(Of Button)(v, "btn_tramear").PerformClick(), Escribiendo(cod))
+        Dim tramo = Escalar("SELECT id_tramo FROM gstpr_wm_tramos WHERE id_isometrico = 1 AND cod_tramo = '" & cod & "'")
+        Assert.Equal(1, Escalar("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_tramo WHERE f_eliminar IS NULL AND id_caracteristica = 50 AND id_tramo = " & tramo))
+        Assert.Equal(1, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_tramo WHERE f_eliminar IS NULL AND id_tramo = " & tramo))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
