@@ -305,4 +305,39 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' Picks fichero in the file dialog, as a user types its path and opens it; other dialogs are accepted.
+    Private Shared Function Eligiendo(fichero As String) As Action(Of Form)
+        Return Sub(d)
+                   Dim nombre = VentanasTests.Todos(d).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                   If nombre Is Nothing Then
+                       Responder(d, DialogResult.OK)
+                   Else
+                       nombre.Text = fichero
+                       Dim abrir = CType(d.AcceptButton, Button)
+                       d.BeginInvoke(Sub() abrir.PerformClick())
+                   End If
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub S21_sube_ve_y_descarga_el_documento_del_isometrico()
+        Dim v = Abrir()
+        Dim fichero = IO.Path.Combine(IO.Path.GetTempPath(), "i6-plano-" & Now.ToString("HHmmssfff") & ".pdf")
+        IO.File.WriteAllText(fichero, "plano I6 " & Now.Ticks)
+        Abrir_isometricos(v)
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
+        Dim m = Contestando(Sub() Menu(v, "Subir Documento"), Eligiendo(fichero))
+        Assert.Equal({"Documento subido"}, m)
+        Dim id_upload = Escalar("SELECT id_upload FROM gstpr_gestor_documental WHERE fecha_eliminar IS NULL AND fecha_historico IS NULL AND id_elemento_general = 101 AND id_tabla = 1 ORDER BY id_gestor_documentacion DESC LIMIT 1")
+        Assert.Equal(IO.Path.GetFileNameWithoutExtension(fichero), Escalar("SELECT nombre_fichero FROM uploads WHERE id_upload = " & id_upload))
+        m = Contestando(Sub() Menu(v, "Descargar Documento"))
+        Dim ruta = m.Single().Replace("Documento descargado: ", "")
+        Assert.Equal(IO.File.ReadAllText(fichero), IO.File.ReadAllText(ruta))
+        Menu(v, "Ver Documento")
+        Assert.Equal(1, Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2.Controls.Count)
+        Menu(v, "Cerrar Visor")
+        Assert.True(Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2Collapsed)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
