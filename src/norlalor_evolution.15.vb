@@ -60,9 +60,9 @@ Partial Public Class norlalor_evolution
             End If
         End If
 
-        ' The unions are the tab's list grid, named like the tab; the orders grid of the panel is not.
+        ' If the tab holds several grids, the last one found is used.
         For Each datagrid_control As Control In ObtenerControles(Of DataGridView)(TCInicio.TabPages(TCInicio.SelectedIndex))
-            If TypeOf datagrid_control Is DataGridView And datagrid_control.Name = TCInicio.TabPages(TCInicio.SelectedIndex).Name Then
+            If TypeOf datagrid_control Is DataGridView Then
                 DGV_prefabricacion = datagrid_control
             End If
         Next

@@ -110,7 +110,8 @@ Partial Public Class norlalor_evolution
     Public Function ObtenerControles(Of T As Control)(ByVal contenedor As Control) As List(Of T)
         Dim lista As List(Of T) = New List(Of T)
 
-        For Each c As Control In contenedor.Controls
+        ' Mono lists a SplitContainer's Panel2 before its Panel1; the callers take Panel1 first.
+        For Each c As Control In contenedor.Controls.Cast(Of Control)().OrderBy(Function(h) If(TypeOf contenedor Is SplitContainer AndAlso h Is CType(contenedor, SplitContainer).Panel2, 1, 0))
             If TypeOf c Is T Then
                 lista.Add(CType(c, T))
             End If
