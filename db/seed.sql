@@ -96,11 +96,11 @@ INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_
   (7, 'Ordenes_Fabricacion', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
   (9, 'Tramos', 'gstpr_wm_tramos', 'id_tramo', 'gstpr_wm_datos_caracteristicas_tramo', 'gstpr_wm_datos_estados_tramo', 'id_estado_tramo', 'tramo', NULL, NULL, NULL, NULL, 1, 1),
   (10, 'Orden', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
-  (11, 'Pintura', 'gstpr_wm_pintura', 'id_pintura', 'gstpr_wm_datos_caracteristicas_pintura', 'gstpr_wm_datos_estados_pintura', NULL, 'pintura', 'id_tramo', 9, 'wm_caracteristicas_de_pintura', 'wm_caracteristicas_de_pintura', 4, 4),
-  (12, 'Tratamiento_Termico', 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'gstpr_wm_datos_caracteristicas_tratamiento_termico', 'gstpr_wm_datos_estados_tratamiento_termico', NULL, 'tratamiento_termico', 'id_tramo', 9, 'wm_caracteristicas_de_tratamiento_termico', 'wm_caracteristicas_de_tratamiento_termico', 4, 4),
-  (13, 'DDCC', 'gstpr_wm_ddcc', 'id_ddcc', 'gstpr_wm_datos_caracteristicas_ddcc', 'gstpr_wm_datos_estados_ddcc', NULL, 'ddcc', 'id_ddcc', NULL, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_ddcc', 1, 4),
+  (11, 'Pintura', 'gstpr_wm_pintura', 'id_pintura', 'gstpr_wm_datos_caracteristicas_pintura', 'gstpr_wm_datos_estados_pintura', 'id_dato_estado_pintura', 'pintura', 'id_tramo', 9, 'wm_caracteristicas_de_pintura', 'wm_caracteristicas_de_pintura', 4, 4),
+  (12, 'Tratamiento_Termico', 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'gstpr_wm_datos_caracteristicas_tratamiento_termico', 'gstpr_wm_datos_estados_tratamiento_termico', 'id_dato_estado_tratamiento_termico', 'tratamiento_termico', 'id_tramo', 9, 'wm_caracteristicas_de_tratamiento_termico', 'wm_caracteristicas_de_tratamiento_termico', 4, 4),
+  (13, 'DDCC', 'gstpr_wm_ddcc', 'id_ddcc', 'gstpr_wm_datos_caracteristicas_ddcc', 'gstpr_wm_datos_estados_ddcc', 'id_dato_estado_ddcc', 'ddcc', 'id_ddcc', NULL, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_ddcc', 1, 4),
   (14, 'Listas_DDCC', 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'gstpr_wm_datos_caracteristicas_lista_ddcc', NULL, NULL, 'lista_ddcc', NULL, 13, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_Listas_ddcc', 1, 4),
-  (15, 'END_Requeridos', 'gstpr_wm_end_requeridos', 'id_end_requerido', NULL, 'gstpr_wm_datos_estados_end_requerido', NULL, 'end_requerido', 'id_end_requerido', NULL, NULL, NULL, 4, 4),
+  (15, 'END_Requeridos', 'gstpr_wm_end_requeridos', 'id_end_requerido', NULL, 'gstpr_wm_datos_estados_end_requerido', 'id_dato_estado_end_requerido', 'end_requerido', 'id_end_requerido', NULL, NULL, NULL, 4, 4),
   (16, 'Remesas_END', 'gstpr_wm_end_remesas', 'id_end_remesa', 'gstpr_wm_datos_caracteristicas_end_remesa', NULL, NULL, 'end_remesa', NULL, NULL, 'wm_datos_requeridos', 'wm_caracteristicas_de_end_remesa', 4, 4),
   (17, 'Informes_END', 'gstpr_wm_end_informes', 'id_end_informe', 'gstpr_wm_datos_caracteristicas_end_informe', NULL, NULL, 'end_informe', NULL, NULL, 'wm_datos_remesas', 'wm_caracteristicas_de_end_informe', 4, 4),
   (18, 'Uniones_Bridadas', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', NULL, 'union', NULL, NULL, 'wm_datos_requeridos', 'wm_datos_remesas', 4, 4),
@@ -139,3 +139,34 @@ INSERT INTO gstpr_wm_datos_caracteristicas_isometrico (id_isometrico, id_caracte
 INSERT INTO gstpr_wm_uniones (id_union, cod_union, id_isometrico, f_crear, e_crear) VALUES (1, 'I6-U1', 1, '2024-01-10', 1);
 INSERT INTO gstpr_wm_datos_estados_union (id_union, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (1, 1, 1, 1, '2024-01-10', 1);
 INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (1, 17, 2, '2', '2024-01-10', 1);
+-- Issue 6, shell paint and heat-treatment panels (on a tramo list): the batch name combo (a code with
+-- "Nombre"), one more field, the panel buttons (name_button = the state the action writes), and the
+-- paint and heat-treatment states with what locks them.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (60, 11, 1, 'Nombre', 1, 1, 'gstpr_wm_pintura', 'id_pintura', 'cod_pintura', 1, 0, NULL, NULL),
+  (61, 11, 1, 'Pintor', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (62, 12, 1, 'Nombre', 1, 1, 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'cod_tratamiento_termico', 1, 0, NULL, NULL),
+  (63, 12, 1, 'Horno', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (11, 'bt_remesa_pintura', 'CREAR REMESA PINTURA', 'remesa_pintura', 0, 0), (11, 'enviar_a_pintura', 'ENVIAR A PINTURA', 'acciones_pintura', 0, 1),
+  (11, 'recogido_pintura', 'RECOGIDO DE PINTURA', 'acciones_pintura', 1, 0), (11, 'pintar_en_obra', 'PINTAR EN OBRA', 'acciones_pintura', 1, 1),
+  (12, 'bt_remesa_tratamiento_termico', 'CREAR REMESA TRATAMIENTO', 'remesa_tratamiento_termico', 0, 0),
+  (12, 'enviar_a_tratamiento_termico', 'ENVIAR A TRATAMIENTO', 'acciones_tratamiento_termico', 0, 1),
+  (12, 'recogido_tratamiento_termico', 'RECOGIDO DE TRATAMIENTO', 'acciones_tratamiento_termico', 1, 0),
+  (12, 'tratar_en_obra', 'TRATAR EN OBRA', 'acciones_tratamiento_termico', 1, 1);
+INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_pintura) VALUES
+  (3, 'enviado a pintura', '2,3', '', '', '3'), (4, 'recogido de pintura', '2,3', '', '', '4,5'), (5, 'pintado en obra', '2,3', '', '', '4,5'),
+  (6, 'liberado', '2,3', '', '', '');
+INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
+  (3, 'enviado a tratamiento', '2,3', '', '', '3'), (4, 'recogido de tratamiento', '2,3', '', '', '4,5'), (5, 'tratado en obra', '2,3', '', '', '4,5');
+-- Issue 6: a tramo cut with "Sub_pintura"/"Sub_tratamiento_termico" checked waits in state 1 of the
+-- paint/heat-treatment batches, the state the batch actions move on from.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (52, 9, 6, 'Sub_pintura', 3, 4, NULL, NULL, NULL, 0, 0, NULL, 11),
+  (53, 9, 6, 'Sub_tratamiento_termico', 4, 4, NULL, NULL, NULL, 0, 0, NULL, 12);
+INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_pintura) VALUES
+  (1, 'pendiente de pintura', '2,3', '', '', '');
+INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
+  (1, 'pendiente de tratamiento', '2,3', '', '', '');

@@ -60,9 +60,7 @@ Partial Public Class norlalor_evolution
         Dim c As Control
         Select Case tipo
             Case tipos.combobox
-                Dim cb As New ComboBox
-                cb.DropDownStyle = ComboBoxStyle.DropDownList
-                c = cb
+                c = New ComboBox
             Case tipos.textbox
                 c = New TextBox
             Case tipos.datetimepicker

@@ -57,6 +57,41 @@ Public Class NorlalorEvolutionTests
         Return u
     End Function
 
+    ' A tramo of I6-ISO-100 of its own, with one union of its own in it, cut as waiting for paint and
+    ' heat treatment.
+    Private Shared Function Nuevo_tramo(cod As String) As Object
+        Escalar("INSERT INTO gstpr_wm_tramos (cod_tramo, id_isometrico, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
+        Dim t = Escalar("SELECT MAX(id_tramo) FROM gstpr_wm_tramos WHERE cod_tramo = '" & cod & "'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_tramo (id_tramo, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (" & t & ", 1, 1, 1, Now(), 1)")
+        Dim u = Nueva_union(cod & "-U")
+        Escalar("UPDATE gstpr_wm_uniones SET id_tramo = " & t & " WHERE id_union = " & u)
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_tramo (id_tramo, id_caracteristica, id_valor, valor) VALUES (" & t & ", 52, 0, '1'), (" & t & ", 53, 0, '1')")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_pintura (id_tramo, id_estado_pintura, f_estado_pintura) VALUES (" & t & ", 1, Now())")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_tratamiento_termico (id_tramo, id_estado_tratamiento_termico, f_estado_tratamiento_termico) VALUES (" & t & ", 1, Now())")
+        Return t
+    End Function
+
+    Private Shared Sub Abrir_tramos(v As norlalor_evolution)
+        Pestañas(v).SelectedIndex = 0
+        Hallar(Of Button)(v, "Button3").PerformClick()
+    End Sub
+
+    ' Creates the batch named nombre in the paint or heat-treatment panel, then moves tramo t with
+    ' the action button; returns the messages of a second, repeated action.
+    Private Shared Function Remesa_y_accion(v As norlalor_evolution, crear As String, accion As String, nombre As String, t As Object) As List(Of String)
+        Hallar(Of ComboBox)(v, "cbNombre").Text = nombre
+        Dim m = Contestando(Sub() Hallar(Of Button)(v, crear).PerformClick())
+        Dim g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_tramo", t.ToString()).Selected = True
+        m.AddRange(Contestando(Sub() Hallar(Of Button)(v, accion).PerformClick()))
+        Assert.Empty(m)
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_tramo", t.ToString()).Selected = True
+        Return Contestando(Sub() Hallar(Of Button)(v, accion).PerformClick())
+    End Function
+
     ' The unions tab of I6-ISO-100, opened by double-clicking it in the isometric list.
     Private Shared Sub Abrir_uniones(v As norlalor_evolution)
         Abrir_isometricos(v)
@@ -337,6 +372,36 @@ Public Class NorlalorEvolutionTests
         Assert.Equal(1, Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2.Controls.Count)
         Menu(v, "Cerrar Visor")
         Assert.True(Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2Collapsed)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S12_remesa_de_pintura_envia_el_tramo_y_no_dos_veces()
+        Dim v = Abrir()
+        Dim cod = "I6-TP-" & Now.ToString("HHmmssfff")
+        Dim t = Nuevo_tramo(cod)
+        Abrir_tramos(v)
+        Menu(v, "Pintura")
+        Dim m = Remesa_y_accion(v, "bt_remesa_pintura", "enviar_a_pintura", "I6-PIN-" & cod, t)
+        Assert.Equal(1L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_pintura WHERE id_asunto = 1 AND cod_pintura = 'I6-PIN-" & cod & "'")))
+        Assert.Equal(3, Escalar("SELECT id_estado_pintura FROM gstpr_wm_datos_estados_pintura WHERE f_eliminar IS NULL AND id_tramo = " & t))
+        Assert.Equal(7, Escalar("SELECT e.id_estado_fabricacion FROM gstpr_wm_datos_estados_union AS e JOIN gstpr_wm_uniones AS u ON u.id_union = e.id_union WHERE e.f_eliminar IS NULL AND u.id_tramo = " & t))
+        Assert.Equal({"bloqueo_estados_pintura"}, m)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S13_remesa_de_tratamiento_termico_envia_el_tramo_y_no_dos_veces()
+        Dim v = Abrir()
+        Dim cod = "I6-TT-" & Now.ToString("HHmmssfff")
+        Dim t = Nuevo_tramo(cod)
+        Abrir_tramos(v)
+        Menu(v, "Tratamiento Termico")
+        Dim m = Remesa_y_accion(v, "bt_remesa_tratamiento_termico", "enviar_a_tratamiento_termico", "I6-TRT-" & cod, t)
+        Assert.Equal(1L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_tratamiento_termico WHERE id_asunto = 1 AND cod_tratamiento_termico = 'I6-TRT-" & cod & "'")))
+        Assert.Equal(3, Escalar("SELECT id_estado_tratamiento_termico FROM gstpr_wm_datos_estados_tratamiento_termico WHERE f_eliminar IS NULL AND id_tramo = " & t))
+        Assert.Equal(6, Escalar("SELECT e.id_estado_fabricacion FROM gstpr_wm_datos_estados_union AS e JOIN gstpr_wm_uniones AS u ON u.id_union = e.id_union WHERE e.f_eliminar IS NULL AND u.id_tramo = " & t))
+        Assert.Equal({"bloqueo_estados_tratamiento_termico"}, m)
         VentanasTests.Cerrar()
     End Sub
 
