@@ -2085,6 +2085,11 @@ ALTER TABLE gstpr_wm_datos_estados_tratamiento_termico ADD COLUMN IF NOT EXISTS 
   ADD COLUMN IF NOT EXISTS `f_estado_tratamiento_termico` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
 ALTER TABLE gstpr_wm_datos_estados_ddcc ADD COLUMN IF NOT EXISTS `id_dato_estado_ddcc` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
   ADD COLUMN IF NOT EXISTS `f_estado_ddcc` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
+-- The NDT requirement states are keyed per state row, not per requirement (a requirement gets a
+-- new state row at each change).
+ALTER TABLE gstpr_wm_datos_estados_end_requerido MODIFY `id_end_requerido` INT, DROP PRIMARY KEY,
+  ADD COLUMN `id_dato_estado_end_requerido` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT;
 CREATE TABLE IF NOT EXISTS `historico_contratos` (
   `id_historico_contrato` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `cod_empleado` INT,

@@ -170,3 +170,5 @@ INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, blo
   (1, 'pendiente de pintura', '2,3', '', '', '');
 INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
   (1, 'pendiente de tratamiento', '2,3', '', '', '');
+-- Issue 6, shell NDT (Marcar Requerido, batches, reports): the test types, one button each.
+INSERT INTO gstpr_wm_end (id_end, cod_end) VALUES (1, 'RX'), (2, 'LP'), (3, 'PM'), (4, 'US'), (5, 'VT');

@@ -272,7 +272,7 @@ Partial Public Class norlalor_evolution
 
 
                                 ' REPORTE
-                                bloq_10 = ConsultaBloqueo(15, id_end, 2, "gstpr_wm_estados_end_requerido", "id_estado_end_requerido")
+                                bloq_10 = ConsultaBloqueo(15, id_end_requerido, 2, "gstpr_wm_estados_end_requerido", "id_estado_end_requerido")
                                 If bloq_10 = "" Then
 
                                     insert.wm_anadir_estado_secundario(15, id_end_requerido, 2, 0)

@@ -405,4 +405,27 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub S15_marcar_requerido_pide_el_ensayo_a_la_union_y_desmarcar_lo_quita()
+        Dim v = Abrir()
+        Dim u = Nueva_union("I6-UR-" & Now.ToString("HHmmssfff"))
+        Abrir_uniones(v)
+        Menu(v, "Marcar Requerido")
+        Hallar(Of Button)(v, "bt1").PerformClick()
+        Dim g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btbt_marcar").PerformClick()))
+        Dim req = Escalar("SELECT id_end_requerido FROM gstpr_wm_end_requeridos WHERE f_eliminar IS NULL AND id_end = 1 AND id_union = " & u)
+        Assert.Equal(2, Escalar("SELECT id_estado_end_requerido FROM gstpr_wm_datos_estados_end_requerido WHERE f_eliminar IS NULL AND id_end_requerido = " & req))
+        Assert.Equal(2, Escalar("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btbt_desmarcar").PerformClick()))
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_end_requeridos WHERE f_eliminar IS NULL AND id_union = " & u)))
+        Assert.Equal(1, Escalar("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
