@@ -172,3 +172,20 @@ INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico,
   (1, 'pendiente de tratamiento', '2,3', '', '', '');
 -- Issue 6, shell NDT (Marcar Requerido, batches, reports): the test types, one button each.
 INSERT INTO gstpr_wm_end (id_end, cod_end) VALUES (1, 'RX'), (2, 'LP'), (3, 'PM'), (4, 'US'), (5, 'VT');
+-- Issue 6, shell NDT batches (Abrir Remesa) and reports (Abrir Informe): the name combo, one field,
+-- the panel buttons (name_button picks what the view buttons list), and X-ray sectors per plate count.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (70, 16, 1, 'Nombre', 1, 1, 'gstpr_wm_end_remesas', 'id_end_remesa', 'cod_end_remesa', 1, 0, NULL, NULL),
+  (71, 16, 1, 'Laboratorio', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (72, 17, 1, 'Nombre', 1, 1, 'gstpr_wm_end_informes', 'id_end_informe', 'cod_end_informe', 1, 0, NULL, NULL),
+  (73, 17, 1, 'Remesa', 2, 1, 'gstpr_wm_end_remesas', 'id_end_remesa', 'cod_end_remesa', 1, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (16, 'bt_crear_remesa', 'CREAR REMESA', 'crear_remesa_end', 0, 0), (16, 'ver_marcados', 'VER MARCADOS', 'end_ver_remesas', 0, 1),
+  (16, 'ver_remesas', 'VER REMESAS', 'end_ver_remesas', 1, 0), (16, 'ver_remesas+marcados', 'VER REMESAS Y MARCADOS', 'end_ver_remesas', 1, 1),
+  (16, 'bt_anadir_a_remesa', 'AÑADIR A REMESA', 'añadir_a_remesa', 2, 0), (16, 'bt_quitar_de_remesa', 'QUITAR DE REMESA', 'quitar_de_remesa', 2, 1),
+  (17, 'bt_crear_informe', 'CREAR INFORME', 'crear_remesa_end', 0, 0), (17, 'ver_remesas', 'VER REMESAS SIN INFORME', 'end_ver_informes', 0, 1),
+  (17, 'ver_informes', 'VER INFORMES', 'end_ver_informes', 1, 0), (17, 'ver_informes+remesas', 'VER INFORMES Y REMESAS', 'end_ver_informes', 1, 1),
+  (17, 'bt_aceptar_end', 'ACEPTAR', 'aceptar_end', 2, 0), (17, 'bt_rechazar_end', 'RECHAZAR', 'rechazar_end', 2, 1),
+  (17, 'bt_cambiar_informe_end', 'CAMBIAR DE INFORME', 'cambiar_informe_end', 3, 0);
+INSERT INTO gstpr_wm_sectores_rx (id_sector_rx, cod_sector_rx, placas) VALUES (1, '0-1', 1), (2, '0-1', 2), (3, '1-2', 2);

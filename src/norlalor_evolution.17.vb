@@ -125,13 +125,12 @@ Partial Public Class norlalor_evolution
                     ' and id_end. The test stays required but belongs to no batch. The copying
                     ' SELECT has no f_eliminar filter, so it can still read the row deleted just
                     ' before it.
-                    insert.ejecutar_update("UPDATE gstpr_wm_end_requeridos " &
+                    id_end_requerido = insert.ejecutar_insert("UPDATE gstpr_wm_end_requeridos " &
                                         "SET f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE id_end_requerido = " & id_end_requerido & "; " & vbCrLf &
                                         "INSERT INTO gstpr_wm_end_requeridos (id_union, id_end, f_crear, e_crear) " &
                                         "SELECT id_union, id_end, Now(), " & _auth_id & " FROM gstpr_wm_end_requeridos " &
-                                        "WHERE id_end_requerido = " & id_end_requerido & ";")
-                    ' State 2 is recorded against the old, now deleted id_end_requerido, not
-                    ' against the new copy.
+                                        "WHERE id_end_requerido = " & id_end_requerido & ";", "gstpr_wm_end_requeridos")
+                    ' State 2 is recorded against the new copy.
                     insert.wm_anadir_estado_secundario(15, id_end_requerido, 2, 0)
                     If id_union <> id_union_actualizar Then
                         join.estado_padre_end(id_union)

@@ -79,7 +79,7 @@ Public Class NorlalorEvolutionTests
     ' Creates the batch named nombre in the paint or heat-treatment panel, then moves tramo t with
     ' the action button; returns the messages of a second, repeated action.
     Private Shared Function Remesa_y_accion(v As norlalor_evolution, crear As String, accion As String, nombre As String, t As Object) As List(Of String)
-        Hallar(Of ComboBox)(v, "cbNombre").Text = nombre
+        Nombre_nuevo(v, nombre)
         Dim m = Contestando(Sub() Hallar(Of Button)(v, crear).PerformClick())
         Dim g = Lista(v)
         g.ClearSelection()
@@ -91,6 +91,29 @@ Public Class NorlalorEvolutionTests
         Fila(g, "id_tramo", t.ToString()).Selected = True
         Return Contestando(Sub() Hallar(Of Button)(v, accion).PerformClick())
     End Function
+
+    ' An RX test required on a union of its own, as Marcar Requerido leaves it (state 2).
+    Private Shared Function Nuevo_requerido(cod As String) As Object
+        Dim u = Nueva_union(cod)
+        Escalar("INSERT INTO gstpr_wm_end_requeridos (id_union, id_end, f_crear, e_crear) VALUES (" & u & ", 1, Now(), 1)")
+        Dim r = Escalar("SELECT MAX(id_end_requerido) FROM gstpr_wm_end_requeridos WHERE id_union = " & u)
+        Escalar("INSERT INTO gstpr_wm_datos_estados_end_requerido (id_end_requerido, id_estado_end_requerido, f_estado_end_requerido) VALUES (" & r & ", 2, Now())")
+        Escalar("UPDATE gstpr_wm_datos_estados_union SET id_estado_ensayo = 2 WHERE f_eliminar IS NULL AND id_union = " & u)
+        Return r
+    End Function
+
+    ' Types a new batch name in the panel's name combo.
+    Private Shared Sub Nombre_nuevo(v As norlalor_evolution, nombre As String)
+        Dim cb = Hallar(Of ComboBox)(v, "cbNombre")
+        cb.SelectedIndex = -1
+        cb.Text = nombre
+    End Sub
+
+    Private Shared Sub Elegir_fila(v As norlalor_evolution, columna As String, valor As Object)
+        Dim g = Lista(v)
+        g.ClearSelection()
+        Fila(g, columna, valor.ToString()).Selected = True
+    End Sub
 
     ' The unions tab of I6-ISO-100, opened by double-clicking it in the isometric list.
     Private Shared Sub Abrir_uniones(v As norlalor_evolution)
@@ -425,6 +448,28 @@ Public Class NorlalorEvolutionTests
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btbt_desmarcar").PerformClick()))
         Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_end_requeridos WHERE f_eliminar IS NULL AND id_union = " & u)))
         Assert.Equal(1, Escalar("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S16_remesa_de_ensayos_recibe_y_devuelve_el_requerido()
+        Dim v = Abrir()
+        Dim cod = "I6-REM-" & Now.ToString("HHmmssfff")
+        Dim r = Nuevo_requerido(cod)
+        Menu(v, "Abrir Remesa")
+        Assert.Equal("OBRA-PRUEBA Remesas_END", Pestañas(v).SelectedTab.Text)
+        Nombre_nuevo(v, cod)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_crear_remesa").PerformClick(), Sub(d) Responder(d, DialogResult.Yes)).Skip(1))
+        Dim remesa = Escalar("SELECT id_end_remesa FROM gstpr_wm_end_remesas WHERE id_asunto = 1 AND cod_end_remesa = '" & cod & "'")
+        Elegir_fila(v, "id_end_requerido", r)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_anadir_a_remesa").PerformClick()))
+        Assert.Equal(remesa, Escalar("SELECT id_end_remesa FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r))
+        Assert.Equal(3, Escalar("SELECT id_estado_end_requerido FROM gstpr_wm_datos_estados_end_requerido WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
+        Elegir_fila(v, "id_end_requerido", r)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_quitar_de_remesa").PerformClick()))
+        Dim copia = Escalar("SELECT r2.id_end_requerido FROM gstpr_wm_end_requeridos AS r1 JOIN gstpr_wm_end_requeridos AS r2 ON r2.id_union = r1.id_union AND r2.f_eliminar IS NULL WHERE r1.id_end_requerido = " & r)
+        Assert.IsType(Of DBNull)(Escalar("SELECT id_end_remesa FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & copia))
+        Assert.Equal(2, Escalar("SELECT id_estado_end_requerido FROM gstpr_wm_datos_estados_end_requerido WHERE f_eliminar IS NULL AND id_end_requerido = " & copia))
         VentanasTests.Cerrar()
     End Sub
 
