@@ -473,4 +473,26 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub S17_informe_acepta_el_ensayo_de_la_remesa()
+        Dim v = Abrir()
+        Dim cod = "I6-INF-" & Now.ToString("HHmmssfff")
+        Dim r = Nuevo_requerido(cod)
+        Escalar("INSERT INTO gstpr_wm_end_remesas (cod_end_remesa, id_asunto) VALUES ('" & cod & "', 1)")
+        Escalar("UPDATE gstpr_wm_end_requeridos SET id_end_remesa = (SELECT MAX(id_end_remesa) FROM gstpr_wm_end_remesas) WHERE id_end_requerido = " & r)
+        Escalar("UPDATE gstpr_wm_datos_estados_end_requerido SET id_estado_end_requerido = 3 WHERE id_end_requerido = " & r)
+        Menu(v, "Abrir Informe")
+        Assert.Equal("OBRA-PRUEBA Informes_END", Pestañas(v).SelectedTab.Text)
+        Nombre_nuevo(v, cod)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_crear_informe").PerformClick(), Sub(d) Responder(d, DialogResult.Yes)).Skip(1))
+        Dim informe = Escalar("SELECT id_end_informe FROM gstpr_wm_end_informes WHERE id_asunto = 1 AND cod_end_informe = '" & cod & "'")
+        Elegir_fila(v, "id_end_requerido", r)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_aceptar_end").PerformClick()))
+        Assert.Equal(informe, Escalar("SELECT id_end_informe FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r))
+        Assert.Equal(1, Escalar("SELECT resultado FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
+        Assert.Equal(6, Escalar("SELECT id_estado_end_requerido FROM gstpr_wm_datos_estados_end_requerido WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
+        Assert.Equal(6, Escalar("SELECT e.id_estado_ensayo FROM gstpr_wm_datos_estados_union AS e JOIN gstpr_wm_end_requeridos AS q ON q.id_union = e.id_union WHERE e.f_eliminar IS NULL AND q.id_end_requerido = " & r))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
