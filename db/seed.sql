@@ -98,7 +98,7 @@ INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_
   (10, 'Orden', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
   (11, 'Pintura', 'gstpr_wm_pintura', 'id_pintura', 'gstpr_wm_datos_caracteristicas_pintura', 'gstpr_wm_datos_estados_pintura', 'id_dato_estado_pintura', 'pintura', 'id_tramo', 9, 'wm_caracteristicas_de_pintura', 'wm_caracteristicas_de_pintura', 4, 4),
   (12, 'Tratamiento_Termico', 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'gstpr_wm_datos_caracteristicas_tratamiento_termico', 'gstpr_wm_datos_estados_tratamiento_termico', 'id_dato_estado_tratamiento_termico', 'tratamiento_termico', 'id_tramo', 9, 'wm_caracteristicas_de_tratamiento_termico', 'wm_caracteristicas_de_tratamiento_termico', 4, 4),
-  (13, 'DDCC', 'gstpr_wm_ddcc', 'id_ddcc', 'gstpr_wm_datos_caracteristicas_ddcc', 'gstpr_wm_datos_estados_ddcc', 'id_dato_estado_ddcc', 'ddcc', 'id_ddcc', NULL, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_ddcc', 1, 4),
+  (13, 'DDCC', 'gstpr_wm_ddcc', 'id_ddcc', 'gstpr_wm_datos_caracteristicas_ddcc', 'gstpr_wm_datos_estados_ddcc', 'id_dato_estado_ddcc', 'ddcc', 'id_ddcc', NULL, 'wm_caracteristicas_de_ddcc', 'wm_caracteristicas_de_Listas_ddcc', 4, 4),
   (14, 'Listas_DDCC', 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'gstpr_wm_datos_caracteristicas_lista_ddcc', NULL, NULL, 'lista_ddcc', NULL, 13, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_Listas_ddcc', 1, 4),
   (15, 'END_Requeridos', 'gstpr_wm_end_requeridos', 'id_end_requerido', NULL, 'gstpr_wm_datos_estados_end_requerido', 'id_dato_estado_end_requerido', 'end_requerido', 'id_end_requerido', NULL, NULL, NULL, 4, 4),
   (16, 'Remesas_END', 'gstpr_wm_end_remesas', 'id_end_remesa', 'gstpr_wm_datos_caracteristicas_end_remesa', NULL, NULL, 'end_remesa', NULL, NULL, 'wm_datos_requeridos', 'wm_caracteristicas_de_end_remesa', 4, 4),
@@ -189,3 +189,31 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (17, 'bt_aceptar_end', 'ACEPTAR', 'aceptar_end', 2, 0), (17, 'bt_rechazar_end', 'RECHAZAR', 'rechazar_end', 2, 1),
   (17, 'bt_cambiar_informe_end', 'CAMBIAR DE INFORME', 'cambiar_informe_end', 3, 0);
 INSERT INTO gstpr_wm_sectores_rx (id_sector_rx, cod_sector_rx, placas) VALUES (1, '0-1', 1), (2, '0-1', 2), (3, '1-2', 2);
+-- Issue 6, shell DDCC tab (DDCC) and its list panel (Listado_DDCC): names, the list of a DDCC, the
+-- authorisation fields acciones_ddcc asks for, the buttons, the DDCC states with their locks and the
+-- checklist of the DDCC checklist button.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (80, 13, 1, 'Nombre', 1, 1, 'gstpr_wm_ddcc', 'id_ddcc', 'cod_ddcc', 0, 0, NULL, NULL),
+  (81, 13, 1, 'lista_ddcc', 2, 1, 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'cod_lista_ddcc', 1, 0, NULL, NULL),
+  (82, 13, 1, 'Fecha_autoriza_colocacion', 3, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (83, 13, 1, 'Supervisor_autoriza_colocacion', 4, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (84, 13, 1, 'Ejecutante_coloca', 5, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (85, 13, 1, 'Supervisor_colocacion', 6, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (86, 13, 1, 'Fecha_autoriza_retirada', 7, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (87, 13, 1, 'Supervisor_autoriza_retirada_ddcc', 8, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (88, 13, 1, 'Ejecutante_retira', 9, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (89, 13, 1, 'Supervisor_retirada', 10, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (90, 14, 1, 'Nombre', 1, 1, 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'cod_lista_ddcc', 1, 0, NULL, NULL),
+  (91, 14, 1, 'Zona', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_button, id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (60, 14, 'bt_crear_lista_ddcc', 'CREAR LISTA DDCC', 'crear_lista_ddcc', 0, 0),
+  (61, 13, 'bt_crear_ddcc', 'CREAR DDCC', 'crear_ddcc', 0, 0), (62, 13, 'ddcc_autorizado_colocacion', 'AUTORIZAR COLOCACION', 'acciones_ddcc', 0, 1),
+  (63, 13, 'ddcc_colocado', 'COLOCADO', 'acciones_ddcc', 1, 0), (64, 13, 'ddcc_autorizado_retirada', 'AUTORIZAR RETIRADA', 'acciones_ddcc', 1, 1),
+  (65, 13, 'ddcc_retirado', 'RETIRADO', 'acciones_ddcc', 2, 0), (66, 13, 'bt_check_control', 'CHECK CONTROL DDCC', 'check_control', 2, 1);
+INSERT INTO gstpr_wm_estados_ddcc (id_estado_ddcc, cod_estado_ddcc, bloqueo_estados_ddcc) VALUES
+  (1, 'creado', ''), (2, 'autorizada colocacion', '2,3,4,5'), (3, 'colocado', '1,3,4,5'), (4, 'autorizada retirada', '1,2,4,5'), (5, 'retirado', '1,2,3,5');
+INSERT INTO gstpr_wm_check_control (id_check_control, id_button) VALUES (1, 66);
+INSERT INTO gstpr_wm_check_control_capitulos (id_capitulo_check_control, id_check_control, cod_capitulo_check_control) VALUES (1, 1, 'Colocacion');
+INSERT INTO gstpr_wm_check_control_preguntas (id_pregunta_check_control, id_capitulo_check_control, cod_pregunta_check_control) VALUES
+  (1, 1, 'Superficie limpia'), (2, 1, 'Soporte fijado');

@@ -315,9 +315,8 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         Dim campos_extra As String = "SELECT d.id_ddcc, d.cod_ddcc, c.cod_circuito, cr.cod_caracteristica, car.id_valor, 
 FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         Dim campos_extraX As String = Nothing
-        ' c is LEFT JOINed, so this test also drops checks whose template has no matching circuit
-        ' row.
-        Dim filtro As String = " WHERE c.id_asunto = " & id_asunto
+        ' The project is the one of the DDCC's list.
+        Dim filtro As String = " WHERE ld.id_asunto = " & id_asunto
         Dim _fromX As String =
                                     " FROM gstpr_wm_ddcc as d " &
                                     " LEFT JOIN gstpr_wm_datos_estados_ddcc AS est ON est.id_ddcc = d.id_ddcc AND est.f_eliminar IS NULL 

@@ -495,4 +495,31 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub S14_lista_de_ddcc_ddcc_y_autorizacion_de_colocacion()
+        Dim v = Abrir()
+        Dim cod = "I6-DD-" & Now.ToString("HHmmssfff")
+        Menu(v, "DDCC")
+        Assert.Equal("OBRA-PRUEBA DDCC", Pestañas(v).SelectedTab.Text)
+        Menu(v, "Listado_DDCC")
+        Nombre_nuevo(v, "L" & cod)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_crear_lista_ddcc").PerformClick()))
+        Dim lista = Escalar("SELECT id_lista_ddcc FROM gstpr_wm_listas_ddcc WHERE id_asunto = 1 AND cod_lista_ddcc = 'L" & cod & "'")
+        Menu(v, "DDCC")
+        Nombre_nuevo(v, cod)
+        Hallar(Of ComboBox)(v, "cblista_ddcc").SelectedValue = lista
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_crear_ddcc").PerformClick(), Sub(d) Responder(d, DialogResult.Yes)).Skip(1))
+        Dim ddcc = Escalar("SELECT id_ddcc FROM gstpr_wm_ddcc WHERE id_lista_ddcc = " & lista & " AND cod_ddcc = '" & cod & "'")
+        Assert.Equal(1, Escalar("SELECT id_estado_ddcc FROM gstpr_wm_datos_estados_ddcc WHERE f_eliminar IS NULL AND id_ddcc = " & ddcc))
+        Menu(v, "Refresh")
+        Elegir_fila(v, "id_ddcc", ddcc)
+        Assert.Equal({"Indicar fecha y supervisor que autoriza la colocacion de los ddcc"}, Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
+        Hallar(Of Button)(v, "btFecha_autoriza_colocacion").PerformClick()
+        Hallar(Of DateTimePicker)(v, "cbFecha_autoriza_colocacion").Value = New Date(2024, 6, 3)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
+        Assert.Equal(2, Escalar("SELECT id_estado_ddcc FROM gstpr_wm_datos_estados_ddcc WHERE f_eliminar IS NULL AND id_ddcc = " & ddcc))
+        Assert.Equal("2024-06-03", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_ddcc WHERE f_eliminar IS NULL AND id_caracteristica = 82 AND id_ddcc = " & ddcc))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
