@@ -91,7 +91,7 @@ INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_
   (2, 'Circuitos', 'gstpr_wm_circuitos', 'id_circuito', 'gstpr_wm_datos_caracteristicas_circuito', 'gstpr_wm_datos_estados_circuito', 'id_estado_circuito', 'circuito', NULL, NULL, NULL, NULL, 1, 1),
   (3, 'Uniones', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', 'id_estado_union', 'union', NULL, NULL, NULL, NULL, 1, 1),
   (4, 'Materiales', 'gstpr_wm_materiales', 'id_material', 'gstpr_wm_datos_caracteristicas_material', NULL, NULL, 'material', NULL, NULL, 'wm_caracteristicas_de_materiales', 'wm_caracteristicas_de_materiales', 4, 4),
-  (5, 'Listas_Material', 'gstpr_wm_listas_materiales', 'id_lista_material', 'gstpr_wm_datos_caracteristicas_lista_material', NULL, NULL, 'lista_material', NULL, 0, 'wm_caracteristicas_de_Listas_materiales', 'wm_caracteristicas_de_Listas_materiales', 3, 3),
+  (5, 'Listas_Material', 'gstpr_wm_listas_materiales', 'id_lista_material', 'gstpr_wm_datos_caracteristicas_lista_material', NULL, NULL, 'lista_material', NULL, 4, 'wm_caracteristicas_de_Listas_materiales', 'wm_caracteristicas_de_Listas_materiales', 3, 3),
   (6, 'Lista_Material', 'gstpr_wm_desglose_listas_materiales', 'id_materiales_de_lista', 'gstpr_wm_datos_caracteristicas_lista_material', 'gstpr_wm_datos_estados_materiales_de_lista', NULL, 'materiales_de_lista', NULL, NULL, 'wm_caracteristicas_de_materiales_de_lista', 'wm_caracteristicas_de_materiales_de_lista', 5, 5),
   (7, 'Ordenes_Fabricacion', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
   (9, 'Tramos', 'gstpr_wm_tramos', 'id_tramo', 'gstpr_wm_datos_caracteristicas_tramo', 'gstpr_wm_datos_estados_tramo', 'id_estado_tramo', 'tramo', NULL, NULL, NULL, NULL, 1, 1),
@@ -217,3 +217,23 @@ INSERT INTO gstpr_wm_check_control (id_check_control, id_button) VALUES (1, 66);
 INSERT INTO gstpr_wm_check_control_capitulos (id_capitulo_check_control, id_check_control, cod_capitulo_check_control) VALUES (1, 1, 'Colocacion');
 INSERT INTO gstpr_wm_check_control_preguntas (id_pregunta_check_control, id_capitulo_check_control, cod_pregunta_check_control) VALUES
   (1, 1, 'Superficie limpia'), (2, 1, 'Soporte fijado');
+-- Issue 6, shell materials tab (Materiales) and its material-list panel (Lista Material): fields, the
+-- buttons acciones_material tells apart by caption, the list name combo and its button.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (100, 4, 1, 'Descripcion', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (101, 4, 1, 'Diametro_material', 2, 1, 'gstpr_iso_diametros', 'id_diametro', 'diametro_pulgadas', 0, 0, NULL, NULL),
+  (110, 5, 1, 'Nombre', 1, 1, 'gstpr_wm_listas_materiales', 'id_lista_material', 'cod_lista_material', 1, 0, NULL, NULL),
+  (111, 5, 1, 'Proveedor', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (4, 'bt_anadir_material', 'Añadir Material', 'acciones_material', 0, 0), (4, 'bt_modificar_material', 'Modificar Material', 'acciones_material', 0, 1),
+  (4, 'bt_eliminar_material', 'Eliminar Material', 'acciones_material', 1, 0),
+  (5, 'bt_crear_lista_material', 'CREAR LISTA', 'crear_lista_materiales', 0, 0);
+-- Issue 6, shell material-list tab (double-click on a list): one field of its items and its buttons.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (120, 6, 1, 'Cantidad', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (6, 'bt_acciones_materiales_de_lista', 'ACCIONES', 'acciones_materiales_de_lista', 0, 0),
+  (6, 'bt_reservar_materiales_de_lista', 'RESERVAR', 'reservar_materiales_de_lista', 0, 1),
+  (6, 'bt_anadir_materiales_de_lista', 'AÑADIR MATERIAL', 'añadir_materiales_de_lista', 1, 0);

@@ -238,16 +238,16 @@ id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tram
 
         If Not existe_lista_material(nombre, tab) Then
             'crear lista de material
-            id_lista_nueva = acciones.ejecutar_insert("INSERT INTO gstpr_wm_listas_material (cod_lista_material, id_asunto, f_crear, e_crear) VALUES ('" & Replace(Replace(nombre, "\", "\\"), "'", "''") & "', " & tab & ", Now(), " & _auth_id & ");", "gstpr_wm_listas_materiales")
+            id_lista_nueva = acciones.ejecutar_insert("INSERT INTO gstpr_wm_listas_materiales (cod_lista_material, id_asunto, f_crear, e_crear) VALUES ('" & Replace(Replace(nombre, "\", "\\"), "'", "''") & "', " & tab & ", Now(), " & _auth_id & ");", "gstpr_wm_listas_materiales")
             'recargar combo
-            cargar_combobox(combo, consultas.consulta_datatable("SELECT l.id_lista_material as codigo, l.cod_lista_matereial as nombre FROM gstpr_wm_listas_materiales as l WHERE l.f_eliminar IS NULL AND l.id_asunto = " & tab))
+            cargar_combobox(combo, consultas.consulta_datatable("SELECT l.id_lista_material as codigo, l.cod_lista_material as nombre FROM gstpr_wm_listas_materiales as l WHERE l.f_eliminar IS NULL AND l.id_asunto = " & tab))
             combo.SelectedValue = id_lista_nueva
 
         End If
 
         'poner caracteristicas
         Dim tabla_caracteristicas As New DataTable
-        tabla_caracteristicas = consultas.GetCaracteristicas(14, "1,2,3,4,5,6")
+        tabla_caracteristicas = consultas.GetCaracteristicas(5, "1,2,3,4,5,6")
 
         For Each row As Object In tabla_caracteristicas.Rows
             Dim id_carac As Integer = row("id_caracteristica")

@@ -137,6 +137,18 @@ Public Class NorlalorEvolutionTests
                End Sub
     End Function
 
+    ' Answers the dialogs that open one after another with textos, in order.
+    Private Shared Function Escribiendo_en_orden(ParamArray textos() As String) As Action(Of Form)
+        Dim cola As New Queue(Of String)(textos)
+        Return Sub(d)
+                   If VentanasTests.Todos(d).OfType(Of TextBox)().Any() Then
+                       Escribiendo(cola.Dequeue())(d)
+                   Else
+                       Responder(d, DialogResult.OK)
+                   End If
+               End Sub
+    End Function
+
     Private Shared Function Escalar(sql As String) As Object
         Return AccesoTests.Escalar(sql)
     End Function
@@ -519,6 +531,42 @@ Public Class NorlalorEvolutionTests
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
         Assert.Equal(2, Escalar("SELECT id_estado_ddcc FROM gstpr_wm_datos_estados_ddcc WHERE f_eliminar IS NULL AND id_ddcc = " & ddcc))
         Assert.Equal("2024-06-03", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_ddcc WHERE f_eliminar IS NULL AND id_caracteristica = 82 AND id_ddcc = " & ddcc))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S18_materiales_añade_y_elimina_un_material()
+        Dim v = Abrir()
+        Dim cod = "I6-MAT-" & Now.ToString("HHmmssfff")
+        Menu(v, "Materiales")
+        Assert.Equal("OBRA-PRUEBA Materiales", Pestañas(v).SelectedTab.Text)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_anadir_material").PerformClick(), Escribiendo_en_orden(cod, "CLI-" & cod)))
+        Dim id = Escalar("SELECT id_material FROM gstpr_wm_materiales WHERE f_eliminar IS NULL AND cod_material = '" & cod & "' AND cod_material_cliente = 'CLI-" & cod & "'")
+        Elegir_fila(v, "id_material", id)
+        Hallar(Of Button)(v, "bt_eliminar_material").PerformClick()
+        Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_wm_materiales WHERE id_material = " & id))
+        Assert.DoesNotContain(id.ToString(), Lista(v).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("id_material").Value.ToString()))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S19_crea_una_lista_de_material_y_la_abre_en_su_pestaña()
+        Dim v = Abrir()
+        Dim cod = "I6-LM-" & Now.ToString("HHmmssfff")
+        Menu(v, "Materiales")
+        Menu(v, "Lista Material")
+        Nombre_nuevo(v, cod)
+        Hallar(Of Button)(v, "btProveedor").PerformClick()
+        Hallar(Of TextBox)(v, "cbProveedor").Text = "Prov I6"
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_crear_lista_material").PerformClick()))
+        Dim lista = Escalar("SELECT id_lista_material FROM gstpr_wm_listas_materiales WHERE id_asunto = 1 AND cod_lista_material = '" & cod & "'")
+        Assert.Equal("Prov I6", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_lista_material WHERE f_eliminar IS NULL AND id_caracteristica = 111 AND id_lista_material = " & lista))
+        Assert.Equal(lista, Hallar(Of ComboBox)(v, "cbNombre").SelectedValue)
+        Menu(v, "Lista Material")
+        Dim g = VentanasTests.Todos(Pestañas(v).SelectedTab).OfType(Of DataGridView)().First(Function(x) x.Name.EndsWith("crear_panel"))
+        Dim r = Fila(g, "cod_lista_material", cod)
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+        Assert.Equal("OBRA-PRUEBA Lista_Material " & cod, Pestañas(v).SelectedTab.Text)
         VentanasTests.Cerrar()
     End Sub
 
