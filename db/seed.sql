@@ -103,7 +103,7 @@ INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_
   (15, 'END_Requeridos', 'gstpr_wm_end_requeridos', 'id_end_requerido', NULL, 'gstpr_wm_datos_estados_end_requerido', 'id_dato_estado_end_requerido', 'end_requerido', 'id_end_requerido', NULL, NULL, NULL, 4, 4),
   (16, 'Remesas_END', 'gstpr_wm_end_remesas', 'id_end_remesa', 'gstpr_wm_datos_caracteristicas_end_remesa', NULL, NULL, 'end_remesa', NULL, NULL, 'wm_datos_requeridos', 'wm_caracteristicas_de_end_remesa', 4, 4),
   (17, 'Informes_END', 'gstpr_wm_end_informes', 'id_end_informe', 'gstpr_wm_datos_caracteristicas_end_informe', NULL, NULL, 'end_informe', NULL, NULL, 'wm_datos_remesas', 'wm_caracteristicas_de_end_informe', 4, 4),
-  (18, 'Uniones_Bridadas', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', NULL, 'union', NULL, NULL, 'wm_datos_requeridos', 'wm_datos_remesas', 4, 4),
+  (18, 'Uniones_Bridadas', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', NULL, 'union', NULL, NULL, 'wm_datos_requeridos', 'wm_datos_informes', 4, 4),
   (19, 'MTO', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_MTO', 'gstpr_wm_datos_estados_MTO', NULL, 'suministro', 'id_union', 3, 'wm_caracteristicas_de_MTO', 'wm_caracteristicas_de_Listas_materiales', 4, 3);
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
   id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
@@ -237,3 +237,10 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (6, 'bt_acciones_materiales_de_lista', 'ACCIONES', 'acciones_materiales_de_lista', 0, 0),
   (6, 'bt_reservar_materiales_de_lista', 'RESERVAR', 'reservar_materiales_de_lista', 0, 1),
   (6, 'bt_anadir_materiales_de_lista', 'AÑADIR MATERIAL', 'añadir_materiales_de_lista', 1, 0);
+-- Issue 6: the AÑADIR REFERENCIA buttons read the look-up table of every field, so fields without one
+-- carry empty names; the paint panel gets that button (bt_añadir_referencia2), and Uniones Bridadas
+-- lists the tests required on the unions with a panel button to show the marked ones.
+UPDATE gstpr_wm_caracteristicas SET tabla_caracteristica = '', campoid = '', campo_nombre = '' WHERE tabla_caracteristica IS NULL;
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (11, 'bt_anadir_referencia', 'AÑADIR REFERENCIA', 'bt_añadir_referencia2', 2, 0),
+  (18, 'ver_marcados', 'VER MARCADOS SIN REMESA', 'end_ver_remesas', 0, 0);

@@ -570,4 +570,31 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub S22_uniones_bridadas_lista_los_ensayos_requeridos()
+        Dim v = Abrir()
+        Dim r = Nuevo_requerido("I6-UB-" & Now.ToString("HHmmssfff"))
+        Menu(v, "Uniones Bridadas")
+        Assert.Equal("OBRA-PRUEBA Uniones_Bridadas", Pestañas(v).SelectedTab.Text)
+        Assert.Equal("RX", Fila(Lista(v), "id_end_requerido", r.ToString()).Cells("cod_end").Value)
+        Hallar(Of Button)(v, "ver_marcados").PerformClick()
+        Fila(Lista(v), "id_end_requerido", r.ToString())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S24_añadir_referencia_añade_el_valor_a_la_lista_del_campo()
+        Dim v = Abrir()
+        Dim cod = "I6-REF-" & Now.ToString("HHmmssfff")
+        Nuevo_tramo(cod)
+        Abrir_tramos(v)
+        Menu(v, "Pintura")
+        Hallar(Of Button)(v, "btNombre").PerformClick()
+        Nombre_nuevo(v, cod)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_anadir_referencia").PerformClick()))
+        Assert.NotNull(Escalar("SELECT id_pintura FROM gstpr_wm_pintura WHERE id_asunto = 1 AND cod_pintura = '" & cod & "'"))
+        Assert.Contains(cod, Hallar(Of ComboBox)(v, "cbNombre").Items.Cast(Of DataRowView)().Select(Function(x) CStr(x("nombre"))))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
