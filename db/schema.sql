@@ -2077,8 +2077,10 @@ ALTER TABLE gstpr_wm_datos_caracteristicas_material ADD COLUMN IF NOT EXISTS `id
   MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
 ALTER TABLE gstpr_wm_datos_caracteristicas_lista_material ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_lista_material` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
   MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
-ALTER TABLE gstpr_wm_datos_caracteristicas_MTO ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_MTO` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
-  MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT;
+ALTER TABLE gstpr_wm_datos_caracteristicas_MTO ADD COLUMN IF NOT EXISTS `id_datos_caracteristicas_union` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  ADD COLUMN IF NOT EXISTS `id_union` INT, MODIFY `valor` VARCHAR(255), ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT;
+ALTER TABLE gstpr_wm_datos_estados_MTO ADD COLUMN IF NOT EXISTS `id_dato_estado_union` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,
+  ADD COLUMN IF NOT EXISTS `f_estado_suministro` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT;
 ALTER TABLE gstpr_wm_datos_estados_pintura MODIFY `id_dato_estado_pintura` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   ADD COLUMN IF NOT EXISTS `f_estado_pintura` DATETIME, ADD COLUMN IF NOT EXISTS `f_crear` DATETIME, ADD COLUMN IF NOT EXISTS `e_crear` INT, ADD COLUMN IF NOT EXISTS `e_eliminar` INT;
 ALTER TABLE gstpr_wm_datos_estados_tratamiento_termico ADD COLUMN IF NOT EXISTS `id_dato_estado_tratamiento_termico` INT NOT NULL AUTO_INCREMENT PRIMARY KEY FIRST,

@@ -104,7 +104,7 @@ INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_
   (16, 'Remesas_END', 'gstpr_wm_end_remesas', 'id_end_remesa', 'gstpr_wm_datos_caracteristicas_end_remesa', NULL, NULL, 'end_remesa', NULL, NULL, 'wm_datos_requeridos', 'wm_caracteristicas_de_end_remesa', 4, 4),
   (17, 'Informes_END', 'gstpr_wm_end_informes', 'id_end_informe', 'gstpr_wm_datos_caracteristicas_end_informe', NULL, NULL, 'end_informe', NULL, NULL, 'wm_datos_remesas', 'wm_caracteristicas_de_end_informe', 4, 4),
   (18, 'Uniones_Bridadas', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', NULL, 'union', NULL, NULL, 'wm_datos_requeridos', 'wm_datos_informes', 4, 4),
-  (19, 'MTO', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_MTO', 'gstpr_wm_datos_estados_MTO', NULL, 'suministro', 'id_union', 3, 'wm_caracteristicas_de_MTO', 'wm_caracteristicas_de_Listas_materiales', 4, 3);
+  (19, 'MTO', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_MTO', 'gstpr_wm_datos_estados_MTO', 'id_dato_estado_union', 'suministro', 'id_union', 3, 'wm_caracteristicas_de_MTO', 'wm_caracteristicas_de_materiales', 4, 5);
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
   id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
   (1, 1, 1, 'Linea', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
@@ -244,3 +244,16 @@ UPDATE gstpr_wm_caracteristicas SET tabla_caracteristica = '', campoid = '', cam
 INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
   (11, 'bt_anadir_referencia', 'AÑADIR REFERENCIA', 'bt_añadir_referencia2', 2, 0),
   (18, 'ver_marcados', 'VER MARCADOS SIN REMESA', 'end_ver_remesas', 0, 0);
+-- Issue 6, shell MTO panel (on a union tab): the material picked from the catalogue, its length
+-- (characteristic 128, which the scrap and list actions read by id), whole piece, the search box that
+-- filters the catalogue, the button, and the supply states.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (126, 19, 1, 'Material_Seleccionado', 1, 1, 'gstpr_wm_materiales', 'id_material', 'cod_material', 0, 0, NULL, NULL),
+  (127, 19, 1, 'Pieza_entera', 3, 4, '', '', '', 0, 0, NULL, NULL),
+  (128, 19, 1, 'Longitud', 2, 2, '', '', '', 0, 0, NULL, NULL),
+  (129, 19, 2, 'Buscador', 4, 2, '', '', '', 0, 0, 'filtro_buscador_materiales', NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (19, 'bt_anadir_mto', 'AÑADIR MTO', 'anadir_mto', 0, 0);
+INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (1, 'material asignado', '', ''), (6, 'chatarra', '', '');

@@ -597,4 +597,27 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub S20_mto_asigna_a_la_union_el_material_buscado_con_su_longitud()
+        Dim v = Abrir()
+        Dim cod = "I6-MTO-" & Now.ToString("HHmmssfff")
+        Escalar("INSERT INTO gstpr_wm_materiales (cod_material, cod_material_cliente, id_cliente) VALUES ('" & cod & "', 'C-" & cod & "', 1)")
+        Dim material = Escalar("SELECT id_material FROM gstpr_wm_materiales WHERE cod_material = '" & cod & "'")
+        Dim u = Nueva_union(cod)
+        Abrir_uniones(v)
+        Menu(v, "MTO")
+        Hallar(Of TextBox)(v, "cbBuscador").Text = cod
+        Dim material_elegido = Hallar(Of ComboBox)(v, "cbMaterial_Seleccionado")
+        Assert.Equal({cod}, material_elegido.Items.Cast(Of DataRowView)().Select(Function(x) CStr(x("nombre"))).ToArray())
+        material_elegido.SelectedValue = material
+        Hallar(Of TextBox)(v, "cbLongitud").Text = "1200"
+        Elegir_fila(v, "id_union", u)
+        Dim m = Contestando(Sub() Hallar(Of Button)(v, "bt_anadir_mto").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.All(m, Sub(x) Assert.Equal("es correcto el valor introducido en el campo logitud", x))
+        Assert.Equal(material, Escalar("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE f_eliminar IS NULL AND id_caracteristica = 126 AND id_union = " & u))
+        Assert.Equal("1200", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE f_eliminar IS NULL AND id_caracteristica = 128 AND id_union = " & u))
+        Assert.Equal(1, Escalar("SELECT id_estado_suministro FROM gstpr_wm_datos_estados_MTO WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
