@@ -531,6 +531,9 @@ Public Class NorlalorEvolutionTests
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
         Assert.Equal(2, Escalar("SELECT id_estado_ddcc FROM gstpr_wm_datos_estados_ddcc WHERE f_eliminar IS NULL AND id_ddcc = " & ddcc))
         Assert.Equal("2024-06-03", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_ddcc WHERE f_eliminar IS NULL AND id_caracteristica = 82 AND id_ddcc = " & ddcc))
+        Hallar(Of Button)(v, "bt_check_control").PerformClick()
+        Dim preguntas = VentanasTests.Todos(Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.OfType(Of ToolStripLabel)()).Select(Function(l) l.Text)
+        Assert.Equal({"Superficie limpia", "Soporte fijado"}, preguntas.Where(Function(x) x <> "").ToArray())
         VentanasTests.Cerrar()
     End Sub
 
