@@ -485,10 +485,8 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub S17_informe_acepta_el_ensayo_de_la_remesa()
-        Dim v = Abrir()
-        Dim cod = "I6-INF-" & Now.ToString("HHmmssfff")
+    ' A test in a batch (state 3) and a new report for it, chosen in the Abrir Informe panel.
+    Private Shared Function Informe_de_remesa(v As norlalor_evolution, cod As String, ByRef informe As Object) As Object
         Dim r = Nuevo_requerido(cod)
         Escalar("INSERT INTO gstpr_wm_end_remesas (cod_end_remesa, id_asunto) VALUES ('" & cod & "', 1)")
         Escalar("UPDATE gstpr_wm_end_requeridos SET id_end_remesa = (SELECT MAX(id_end_remesa) FROM gstpr_wm_end_remesas) WHERE id_end_requerido = " & r)
@@ -497,8 +495,16 @@ Public Class NorlalorEvolutionTests
         Assert.Equal("OBRA-PRUEBA Informes_END", Pestañas(v).SelectedTab.Text)
         Nombre_nuevo(v, cod)
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_crear_informe").PerformClick(), Sub(d) Responder(d, DialogResult.Yes)).Skip(1))
-        Dim informe = Escalar("SELECT id_end_informe FROM gstpr_wm_end_informes WHERE id_asunto = 1 AND cod_end_informe = '" & cod & "'")
+        informe = Escalar("SELECT id_end_informe FROM gstpr_wm_end_informes WHERE id_asunto = 1 AND cod_end_informe = '" & cod & "'")
         Elegir_fila(v, "id_end_requerido", r)
+        Return r
+    End Function
+
+    <Fact>
+    Public Sub S17_informe_acepta_el_ensayo_de_la_remesa()
+        Dim v = Abrir()
+        Dim informe As Object = Nothing
+        Dim r = Informe_de_remesa(v, "I6-INF-" & Now.ToString("HHmmssfff"), informe)
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_aceptar_end").PerformClick()))
         Assert.Equal(informe, Escalar("SELECT id_end_informe FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r))
         Assert.Equal(1, Escalar("SELECT resultado FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
@@ -620,6 +626,22 @@ Public Class NorlalorEvolutionTests
         Assert.Equal(material, Escalar("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE f_eliminar IS NULL AND id_caracteristica = 126 AND id_union = " & u))
         Assert.Equal("1200", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE f_eliminar IS NULL AND id_caracteristica = 128 AND id_union = " & u))
         Assert.Equal(1, Escalar("SELECT id_estado_suministro FROM gstpr_wm_datos_estados_MTO WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S17_rechazo_no_aceptable_reabre_la_union_para_soldar()
+        Dim v = Abrir()
+        Dim informe As Object = Nothing
+        Dim r = Informe_de_remesa(v, "I6-RCH-" & Now.ToString("HHmmssfff"), informe)
+        Dim u = Escalar("SELECT id_union FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_rechazar_end").PerformClick()))
+        Assert.Equal(0, Escalar("SELECT resultado FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
+        Hallar(Of Button)(v, "tbna_1").PerformClick()
+        Assert.Equal(0, Escalar("SELECT z.resultado FROM gstpr_wm_end_rechazos AS z JOIN gstpr_wm_end_resultados AS s ON s.id_end_resultado = z.id_end_resultado WHERE s.id_end_requerido = " & r))
+        Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r))
+        Assert.Equal(1, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        Assert.Equal(5, Escalar("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
         VentanasTests.Cerrar()
     End Sub
 
