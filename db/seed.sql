@@ -68,22 +68,24 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
 
 -- Issue 6, welding-book shell norlalor_evolution: its menu ribbon (one button per cod_submenu the
--- shell handles; tag = the element a panel button opens), the elements it lists (tag_texto is a tab
+-- shell handles; tag = the element a panel button opens; only the Listas menu, which opens the
+-- project's lists, is live on the home page), the elements it lists (tag_texto is a tab
 -- caption, so no spaces), their characteristics (the codes and ids the code names), the state
 -- catalogs, the visible union columns, the document types of its lists and one isometric with a
 -- union of the seed project.
 INSERT INTO gstpr_wm_menu_principal_form (id_menu, cod_menu, tag_visibles) VALUES
-  (1, 'General', '1,2,3,4,5,7,9,10,11,12,13,14,16,17'), (2, 'Fabricacion', '0,1,2,3,7,9,10'),
-  (3, 'Calidad', '0,3,13,14,16,17'), (4, 'Materiales', '0,3,4,5');
+  (1, 'General', '1,2,3,4,5,7,9,10,11,12,13,14,16,17,18'), (2, 'Listas', '0'), (3, 'Fabricacion', '1,2,3,7,9,10'),
+  (4, 'Calidad', '3,13'), (5, 'Materiales', '3,4');
 INSERT INTO gstpr_wm_menu_submenu_form (id_menu, ordinal, cod_submenu, tag, image_button) VALUES
   (1, 0, 'Refresh', 0, 'actualizar'), (1, 1, 'Editar', 0, 'carpeta'), (1, 2, 'Duplicar', 0, 'carpeta'),
   (1, 3, 'Cerrar Hoja', 0, 'cerrar'), (1, 4, 'Cerrar Asunto', 0, 'cubo_basura'), (1, 5, 'Subir Documento', 0, 'boton_up1'),
   (1, 6, 'Ver Documento', 0, 'carpeta'), (1, 7, 'Descargar Documento', 0, 'boton_down'), (1, 8, 'Cerrar Visor', 0, 'cerrar'),
-  (2, 0, 'Orden de Fabricacion', 7, 'carpeta'), (2, 1, 'Fabricar', 0, 'boton_0'), (2, 2, 'Gestion Ord. Fabric.', 10, 'boton_0'),
-  (2, 3, 'Tramear', 9, 'boton_0'), (2, 4, 'Pintura', 11, 'boton_0'), (2, 5, 'Tratamiento Termico', 12, 'boton_0'),
-  (3, 0, 'Listado_DDCC', 14, 'carpeta'), (3, 1, 'DDCC', 13, 'carpeta'), (3, 2, 'Marcar Requerido', 15, 'checkverde'),
-  (3, 3, 'Abrir Remesa', 16, 'carpeta'), (3, 4, 'Abrir Informe', 17, 'carpeta'), (3, 5, 'Uniones Bridadas', 18, 'carpeta'),
-  (4, 0, 'Materiales', 4, 'carpeta'), (4, 1, 'Lista Material', 5, 'carpeta'), (4, 2, 'MTO', 19, 'carpeta');
+  (2, 0, 'Orden de Fabricacion', 7, 'carpeta'), (2, 1, 'DDCC', 13, 'carpeta'), (2, 2, 'Abrir Remesa', 16, 'carpeta'),
+  (2, 3, 'Abrir Informe', 17, 'carpeta'), (2, 4, 'Uniones Bridadas', 18, 'carpeta'), (2, 5, 'Materiales', 4, 'carpeta'),
+  (3, 0, 'Fabricar', 0, 'boton_0'), (3, 1, 'Gestion Ord. Fabric.', 10, 'boton_0'), (3, 2, 'Tramear', 9, 'boton_0'),
+  (3, 3, 'Pintura', 11, 'boton_0'), (3, 4, 'Tratamiento Termico', 12, 'boton_0'),
+  (4, 0, 'Listado_DDCC', 14, 'carpeta'), (4, 1, 'Marcar Requerido', 15, 'checkverde'),
+  (5, 0, 'Lista Material', 5, 'carpeta'), (5, 1, 'MTO', 19, 'carpeta');
 INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_elemento_general, campo_id, tabla_caracteristicas,
   tabla_estados, campo_id_estados, cod_elemento_general, elemento_general_del_secundario, id_elemento_general_del_secundario,
   addhandler_metodo, addhandler_clase, formato_dtg_metodo, formato_dtg_clase) VALUES

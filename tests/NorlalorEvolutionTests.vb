@@ -27,6 +27,7 @@ Public Class NorlalorEvolutionTests
     Private Shared Sub Menu(v As norlalor_evolution, cod_submenu As String)
         Dim bt = Hallar(Of Button)(Menus(v), cod_submenu)
         Menus(v).SelectedTab = bt.Parent.Parent
+        Assert.True(bt.Enabled, cod_submenu & " no está activo en " & Pestañas(v).SelectedTab.Text)
         Lanzar(bt, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
     End Sub
 
@@ -156,11 +157,14 @@ Public Class NorlalorEvolutionTests
     <Fact>
     Public Sub S1_la_cinta_de_menus_se_activa_segun_la_pestaña()
         Dim v = Abrir()
-        Assert.Equal({"General", "Fabricacion", "Calidad", "Materiales"}, Menus(v).TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
+        Assert.Equal({"General", "Listas", "Fabricacion", "Calidad", "Materiales"}, Menus(v).TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
         Assert.False(Hallar(Of Button)(Menus(v), "Refresh").Enabled)
         Menus(v).SelectedIndex = 1
-        Assert.True(Hallar(Of Button)(Menus(v), "Fabricar").Enabled)
+        Assert.True(Hallar(Of Button)(Menus(v), "Orden de Fabricacion").Enabled)
+        Menus(v).SelectedIndex = 2
+        Assert.False(Hallar(Of Button)(Menus(v), "Fabricar").Enabled)
         Abrir_isometricos(v)
+        Assert.True(Hallar(Of Button)(Menus(v), "Tramear").Enabled)
         Menus(v).SelectedIndex = 0
         Assert.True(Hallar(Of Button)(Menus(v), "Refresh").Enabled)
         VentanasTests.Cerrar()
