@@ -92,7 +92,7 @@ Partial Public Class norlalor_evolution
         Else
             For Each page_tab As TabPage In TCInicio.TabPages
                 With page_tab
-                    If (.Text = nombre_asunto_ & " " & nombre_elemento_general) Then
+                    If (.Text = nombre_conjunto) Then
                         Dim indice_pestaña As String = .TabIndex
                         TCInicio.SelectedIndex = indice_pestaña
                         If (LST_panel_principal.Panel1Collapsed) Then Exit Sub

@@ -305,10 +305,10 @@ Partial Public Class norlalor_evolution
 
             llenar_datagridview(table, splitcontainer, tabpage_tag, 1)
         Else
-            'si ya existe el tabpage, seleccione el existente y comparelo con tabpage.name y recupere su index(tabpageid)
+            'si ya existe el tabpage, seleccione el existente y comparelo con tabpage.text y recupere su index(tabpageid)
             For Each tp As TabPage In TCInicio.TabPages
                 Dim tabpage As TabPage = tp
-                If tabpage.Name = nombre_item & " " & tagorig Then
+                If tabpage.Text = tabpage_name Then
                     Dim Tabid As String = tabpage.TabIndex
                     'seleccionaremos el tabpage
                     TCInicio.SelectedIndex = Tabid
@@ -342,7 +342,7 @@ Partial Public Class norlalor_evolution
         Else
             For Each tp As TabPage In TCInicio.TabPages
                 Dim tabpage As TabPage = tp
-                If tabpage.Name = label_tag & " " & cod_orden_fabricacion Then
+                If tabpage.Text = tabpage_name Then
                     Dim Tabid As String = tabpage.TabIndex
                     TCInicio.SelectedIndex = Tabid
                 End If

@@ -124,6 +124,12 @@ Public Class NorlalorEvolutionTests
         Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
     End Sub
 
+    ' From the home page again, as a user does to go back to an open list.
+    Private Shared Sub Abrir_isometricos_otra_vez(v As norlalor_evolution)
+        Pestañas(v).SelectedIndex = 0
+        Abrir_isometricos(v)
+    End Sub
+
     Private Shared Sub Abrir_isometricos(v As norlalor_evolution)
         Hallar(Of Button)(v, "Button1").PerformClick()
     End Sub
@@ -178,6 +184,9 @@ Public Class NorlalorEvolutionTests
         Abrir_isometricos(v)
         Assert.Equal("OBRA-PRUEBA Isometricos", Pestañas(v).SelectedTab.Text)
         Assert.Equal("L-100", Fila(Lista(v), "cod_isometrico", "I6-ISO-100").Cells("Linea").Value)
+        Abrir_isometricos_otra_vez(v)
+        Assert.Equal("OBRA-PRUEBA Isometricos", Pestañas(v).SelectedTab.Text)
+        Assert.Equal(2, Pestañas(v).TabCount)
         VentanasTests.Cerrar()
     End Sub
 
@@ -349,6 +358,10 @@ Public Class NorlalorEvolutionTests
         Dim r = Fila(g, "cod_orden_fabricacion", cod)
         Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
         Assert.Equal("Orden " & cod, Pestañas(v).SelectedTab.Text)
+        Pestañas(v).SelectedIndex = 1
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+        Assert.Equal("Orden " & cod, Pestañas(v).SelectedTab.Text)
+        Assert.Equal(3, Pestañas(v).TabCount)
         Menu(v, "Gestion Ord. Fabric.")
         g = Lista(v)
         g.ClearSelection()
@@ -580,6 +593,10 @@ Public Class NorlalorEvolutionTests
         Dim r = Fila(g, "cod_lista_material", cod)
         Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
         Assert.Equal("OBRA-PRUEBA Lista_Material " & cod, Pestañas(v).SelectedTab.Text)
+        Pestañas(v).SelectedIndex = 1
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, r.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+        Assert.Equal("OBRA-PRUEBA Lista_Material " & cod, Pestañas(v).SelectedTab.Text)
+        Assert.Equal(3, Pestañas(v).TabCount)
         VentanasTests.Cerrar()
     End Sub
 
