@@ -395,22 +395,32 @@ Public Class NorlalorEvolutionTests
     ' Picks fichero in the file dialog, as a user types its path and opens it; other dialogs are accepted.
     Private Shared Function Eligiendo(fichero As String) As Action(Of Form)
         Return Sub(d)
-                   Dim nombre = VentanasTests.Todos(d).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                   If nombre Is Nothing Then
-                       Responder(d, DialogResult.OK)
-                   Else
-                       nombre.Text = fichero
-                       Dim abrir = CType(d.AcceptButton, Button)
-                       d.BeginInvoke(Sub() abrir.PerformClick())
-                   End If
+                   ' The file dialog fills itself in after it shows: wait until it has its name box.
+                   Dim t As New Timer With {.Interval = 200}
+                   AddHandler t.Tick, Sub()
+                                          Dim cajas = VentanasTests.Todos(d).OfType(Of ComboBox)().ToList()
+                                          Dim nombre = cajas.FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                          If cajas.Count = 0 Then
+                                              t.Stop()
+                                              Responder(d, DialogResult.OK)
+                                          ElseIf nombre IsNot Nothing AndAlso d.AcceptButton IsNot Nothing Then
+                                              t.Stop()
+                                              nombre.Text = fichero
+                                              CType(d.AcceptButton, Button).PerformClick()
+                                          End If
+                                      End Sub
+                   t.Start()
                End Sub
     End Function
 
     <Fact>
     Public Sub S21_sube_ve_y_descarga_el_documento_del_isometrico()
         Dim v = Abrir()
-        Dim fichero = IO.Path.Combine(IO.Path.GetTempPath(), "i6-plano-" & Now.ToString("HHmmssfff") & ".pdf")
+        Dim carpeta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "i6-documentos-" & Now.Ticks)).FullName
+        Dim fichero = IO.Path.Combine(carpeta, "i6-plano-" & Now.ToString("HHmmssfff") & ".pdf")
         IO.File.WriteAllText(fichero, "plano I6 " & Now.Ticks)
+        ' The dialog opens in the folder of the file, as a user goes there first.
+        CType(v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(v), OpenFileDialog).InitialDirectory = carpeta
         Abrir_isometricos(v)
         Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
         Dim m = Contestando(Sub() Menu(v, "Subir Documento"), Eligiendo(fichero))
@@ -420,7 +430,7 @@ Public Class NorlalorEvolutionTests
         m = Contestando(Sub() Menu(v, "Descargar Documento"))
         Dim ruta = m.Single().Replace("Documento descargado: ", "")
         Assert.Equal(IO.File.ReadAllText(fichero), IO.File.ReadAllText(ruta))
-        Menu(v, "Ver Documento")
+        Assert.Empty(Contestando(Sub() Menu(v, "Ver Documento")))
         Assert.Equal(1, Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2.Controls.Count)
         Menu(v, "Cerrar Visor")
         Assert.True(Hallar(Of SplitContainer)(v, "SplitContainer2").Panel2Collapsed)
