@@ -276,3 +276,196 @@ INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, 
 -- its second order, open and without certification.
 INSERT INTO gstpr_prod_not (n_ot, orden, not_nueva, fecha, id_asunto, contrato, id_subasunto, descripcion, id_supervisor) VALUES
   ('OT-I14-C', 2, 'OT-I14-C-2', '2026-03-05', 1, 'C-0001', 1, 'Segunda orden I14', 1);
+
+-- Issue 6, welding-book shell norlalor_evolution: its menu ribbon (one button per cod_submenu the
+-- shell handles; tag = the element a panel button opens; only the Listas menu, which opens the
+-- project's lists, is live on the home page), the elements it lists (tag_texto is a tab
+-- caption, so no spaces), their characteristics (the codes and ids the code names), the state
+-- catalogs, the visible union columns, the document types of its lists and one isometric with a
+-- union of the seed project.
+INSERT INTO gstpr_wm_menu_principal_form (id_menu, cod_menu, tag_visibles) VALUES
+  (1, 'General', '1,2,3,4,5,7,9,10,11,12,13,14,16,17,18'), (2, 'Listas', '0'), (3, 'Fabricacion', '1,2,3,7,9,10'),
+  (4, 'Calidad', '3,13'), (5, 'Materiales', '3,4');
+INSERT INTO gstpr_wm_menu_submenu_form (id_menu, ordinal, cod_submenu, tag, image_button) VALUES
+  (1, 0, 'Refresh', 0, 'actualizar'), (1, 1, 'Editar', 0, 'carpeta'), (1, 2, 'Duplicar', 0, 'carpeta'),
+  (1, 3, 'Cerrar Hoja', 0, 'cerrar'), (1, 4, 'Cerrar Asunto', 0, 'cubo_basura'), (1, 5, 'Subir Documento', 0, 'boton_up1'),
+  (1, 6, 'Ver Documento', 0, 'carpeta'), (1, 7, 'Descargar Documento', 0, 'boton_down'), (1, 8, 'Cerrar Visor', 0, 'cerrar'),
+  (2, 0, 'Orden de Fabricacion', 7, 'carpeta'), (2, 1, 'DDCC', 13, 'carpeta'), (2, 2, 'Abrir Remesa', 16, 'carpeta'),
+  (2, 3, 'Abrir Informe', 17, 'carpeta'), (2, 4, 'Uniones Bridadas', 18, 'carpeta'), (2, 5, 'Materiales', 4, 'carpeta'),
+  (3, 0, 'Fabricar', 0, 'boton_0'), (3, 1, 'Gestion Ord. Fabric.', 10, 'boton_0'), (3, 2, 'Tramear', 9, 'boton_0'),
+  (3, 3, 'Pintura', 11, 'boton_0'), (3, 4, 'Tratamiento Termico', 12, 'boton_0'),
+  (4, 0, 'Listado_DDCC', 14, 'carpeta'), (4, 1, 'Marcar Requerido', 15, 'checkverde'),
+  (5, 0, 'Lista Material', 5, 'carpeta'), (5, 1, 'MTO', 19, 'carpeta');
+INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_elemento_general, campo_id, tabla_caracteristicas,
+  tabla_estados, campo_id_estados, cod_elemento_general, elemento_general_del_secundario, id_elemento_general_del_secundario,
+  addhandler_metodo, addhandler_clase, formato_dtg_metodo, formato_dtg_clase) VALUES
+  (1, 'Isometricos', 'gstpr_wm_isometricos', 'id_isometrico', 'gstpr_wm_datos_caracteristicas_isometrico', 'gstpr_wm_datos_estados_isometrico', 'id_estado_isometrico', 'isometrico', NULL, NULL, NULL, NULL, 1, 1),
+  (2, 'Circuitos', 'gstpr_wm_circuitos', 'id_circuito', 'gstpr_wm_datos_caracteristicas_circuito', 'gstpr_wm_datos_estados_circuito', 'id_estado_circuito', 'circuito', NULL, NULL, NULL, NULL, 1, 1),
+  (3, 'Uniones', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', 'id_estado_union', 'union', NULL, NULL, NULL, NULL, 1, 1),
+  (4, 'Materiales', 'gstpr_wm_materiales', 'id_material', 'gstpr_wm_datos_caracteristicas_material', NULL, NULL, 'material', NULL, NULL, 'wm_caracteristicas_de_materiales', 'wm_caracteristicas_de_materiales', 4, 4),
+  (5, 'Listas_Material', 'gstpr_wm_listas_materiales', 'id_lista_material', 'gstpr_wm_datos_caracteristicas_lista_material', NULL, NULL, 'lista_material', NULL, 4, 'wm_caracteristicas_de_Listas_materiales', 'wm_caracteristicas_de_Listas_materiales', 3, 3),
+  (6, 'Lista_Material', 'gstpr_wm_desglose_listas_materiales', 'id_materiales_de_lista', 'gstpr_wm_datos_caracteristicas_lista_material', 'gstpr_wm_datos_estados_materiales_de_lista', NULL, 'materiales_de_lista', NULL, NULL, 'wm_caracteristicas_de_materiales_de_lista', 'wm_caracteristicas_de_materiales_de_lista', 5, 5),
+  (7, 'Ordenes_Fabricacion', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
+  (9, 'Tramos', 'gstpr_wm_tramos', 'id_tramo', 'gstpr_wm_datos_caracteristicas_tramo', 'gstpr_wm_datos_estados_tramo', 'id_estado_tramo', 'tramo', NULL, NULL, NULL, NULL, 1, 1),
+  (10, 'Orden', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
+  (11, 'Pintura', 'gstpr_wm_pintura', 'id_pintura', 'gstpr_wm_datos_caracteristicas_pintura', 'gstpr_wm_datos_estados_pintura', 'id_dato_estado_pintura', 'pintura', 'id_tramo', 9, 'wm_caracteristicas_de_pintura', 'wm_caracteristicas_de_pintura', 4, 4),
+  (12, 'Tratamiento_Termico', 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'gstpr_wm_datos_caracteristicas_tratamiento_termico', 'gstpr_wm_datos_estados_tratamiento_termico', 'id_dato_estado_tratamiento_termico', 'tratamiento_termico', 'id_tramo', 9, 'wm_caracteristicas_de_tratamiento_termico', 'wm_caracteristicas_de_tratamiento_termico', 4, 4),
+  (13, 'DDCC', 'gstpr_wm_ddcc', 'id_ddcc', 'gstpr_wm_datos_caracteristicas_ddcc', 'gstpr_wm_datos_estados_ddcc', 'id_dato_estado_ddcc', 'ddcc', 'id_ddcc', NULL, 'wm_caracteristicas_de_ddcc', 'wm_caracteristicas_de_Listas_ddcc', 4, 4),
+  (14, 'Listas_DDCC', 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'gstpr_wm_datos_caracteristicas_lista_ddcc', NULL, NULL, 'lista_ddcc', NULL, 13, 'wm_caracteristicas_de_Listas_ddcc', 'wm_caracteristicas_de_Listas_ddcc', 1, 4),
+  (15, 'END_Requeridos', 'gstpr_wm_end_requeridos', 'id_end_requerido', NULL, 'gstpr_wm_datos_estados_end_requerido', 'id_dato_estado_end_requerido', 'end_requerido', 'id_end_requerido', NULL, NULL, NULL, 4, 4),
+  (16, 'Remesas_END', 'gstpr_wm_end_remesas', 'id_end_remesa', 'gstpr_wm_datos_caracteristicas_end_remesa', NULL, NULL, 'end_remesa', NULL, NULL, 'wm_datos_requeridos', 'wm_caracteristicas_de_end_remesa', 4, 4),
+  (17, 'Informes_END', 'gstpr_wm_end_informes', 'id_end_informe', 'gstpr_wm_datos_caracteristicas_end_informe', NULL, NULL, 'end_informe', NULL, NULL, 'wm_datos_remesas', 'wm_caracteristicas_de_end_informe', 4, 4),
+  (18, 'Uniones_Bridadas', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', NULL, 'union', NULL, NULL, 'wm_datos_requeridos', 'wm_datos_informes', 4, 4),
+  (19, 'MTO', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_MTO', 'gstpr_wm_datos_estados_MTO', 'id_dato_estado_union', 'suministro', 'id_union', 3, 'wm_caracteristicas_de_MTO', 'wm_caracteristicas_de_materiales', 4, 5);
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (1, 1, 1, 'Linea', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (2, 1, 1, 'Delineante', 2, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (3, 1, 1, 'Fecha_Emision', 3, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (4, 2, 1, 'Sistema', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (17, 3, 1, 'diametro', 1, 1, 'gstpr_iso_diametros', 'id_diametro', 'diametro_pulgadas', 0, 0, NULL, NULL),
+  (18, 3, 1, 'tipo_union', 2, 1, 'gstpr_iso_tipo_union', 'id_tipo_union', 'tipo_union', 0, 0, NULL, NULL),
+  (19, 3, 1, 'zona_trabajo', 3, 1, 'gstpr_iso_zonas_trabajo', 'id_zona_trabajo', 'zona_trabajo', 0, 0, NULL, NULL),
+  (20, 3, 1, 'schedule', 4, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (21, 3, 1, 'rating', 5, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (22, 3, 1, 'material', 6, 1, 'gstpr_iso_material', 'id_material', 'material', 0, 0, NULL, NULL),
+  (23, 3, 5, 'Tramo', 7, 1, 'gstpr_wm_tramos', 'id_tramo', 'cod_tramo', 0, 1, NULL, NULL),
+  (24, 3, 5, 'Circuito', 8, 1, 'gstpr_wm_circuitos', 'id_circuito', 'cod_circuito', 1, 0, NULL, NULL),
+  (43, 7, 1, 'Fecha_Fabricacion', 1, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (44, 7, 1, 'Responsable_Fabricacion', 2, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (50, 9, 1, 'Responsable_Trameado', 1, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (51, 9, 1, 'Fecha_Trameado', 2, 3, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_estados_activos (id_estado_activo, cod_estado_activo) VALUES (1, 'activo'), (2, 'eliminado'), (3, 'anulado');
+INSERT INTO gstpr_wm_estados_fabricacion (id_estado_fabricacion, cod_estado_fabricacion, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (1, 'inicial', '2,3', '', ''), (2, 'prefabricacion', '2,3', '', ''), (3, 'montad@', '2,3', '', ''), (4, 'soldad@', '2,3', '', ''),
+  (6, 'tratad@', '2,3', '', ''), (7, 'pintad@', '2,3', '', '');
+INSERT INTO gstpr_wm_estados_ensayos (id_estado_ensayo, cod_estado_ensayo, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (1, 'sin ensayo', '2,3', '', ''), (2, 'requerido', '2,3', '', ''), (3, 'en remesa', '2,3', '', ''), (5, 'repetir', '2,3', '', ''), (6, 'informado', '2,3', '', '');
+INSERT INTO gstpr_wm_col_visibles (cod_col_visible, opcion_visible_isometrico, opcion_visible_circuito, opcion_visible_union) VALUES ('cod_union', '0', '0', '1');
+INSERT INTO gstpr_calidad_documentacion (id_tabla_documentacion, tabla, campo_id, campo_nombre, id_tipo_fichero) VALUES
+  (101, 'gstpr_wm_isometricos', 'id_isometrico', 'cod_isometrico', 1), (102, 'gstpr_wm_circuitos', 'id_circuito', 'cod_circuito', 1),
+  (103, 'gstpr_wm_uniones', 'id_union', 'cod_union', 1), (109, 'gstpr_wm_tramos', 'id_tramo', 'cod_tramo', 1);
+INSERT INTO gstpr_wm_isometricos (id_isometrico, cod_isometrico, id_asunto, f_crear, e_crear) VALUES (1, 'I6-ISO-100', 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_estados_isometrico (id_isometrico, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (1, 1, 1, 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_caracteristicas_isometrico (id_isometrico, id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (1, 1, 0, 'L-100', '2024-01-10', 1);
+INSERT INTO gstpr_wm_uniones (id_union, cod_union, id_isometrico, f_crear, e_crear) VALUES (1, 'I6-U1', 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_estados_union (id_union, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (1, 1, 1, 1, '2024-01-10', 1);
+INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (1, 17, 2, '2', '2024-01-10', 1);
+-- Issue 6, shell paint and heat-treatment panels (on a tramo list): the batch name combo (a code with
+-- "Nombre"), one more field, the panel buttons (name_button = the state the action writes), and the
+-- paint and heat-treatment states with what locks them.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (60, 11, 1, 'Nombre', 1, 1, 'gstpr_wm_pintura', 'id_pintura', 'cod_pintura', 1, 0, NULL, NULL),
+  (61, 11, 1, 'Pintor', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (62, 12, 1, 'Nombre', 1, 1, 'gstpr_wm_tratamiento_termico', 'id_tratamiento_termico', 'cod_tratamiento_termico', 1, 0, NULL, NULL),
+  (63, 12, 1, 'Horno', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (11, 'bt_remesa_pintura', 'CREAR REMESA PINTURA', 'remesa_pintura', 0, 0), (11, 'enviar_a_pintura', 'ENVIAR A PINTURA', 'acciones_pintura', 0, 1),
+  (11, 'recogido_pintura', 'RECOGIDO DE PINTURA', 'acciones_pintura', 1, 0), (11, 'pintar_en_obra', 'PINTAR EN OBRA', 'acciones_pintura', 1, 1),
+  (12, 'bt_remesa_tratamiento_termico', 'CREAR REMESA TRATAMIENTO', 'remesa_tratamiento_termico', 0, 0),
+  (12, 'enviar_a_tratamiento_termico', 'ENVIAR A TRATAMIENTO', 'acciones_tratamiento_termico', 0, 1),
+  (12, 'recogido_tratamiento_termico', 'RECOGIDO DE TRATAMIENTO', 'acciones_tratamiento_termico', 1, 0),
+  (12, 'tratar_en_obra', 'TRATAR EN OBRA', 'acciones_tratamiento_termico', 1, 1);
+INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_pintura) VALUES
+  (3, 'enviado a pintura', '2,3', '', '', '3'), (4, 'recogido de pintura', '2,3', '', '', '4,5'), (5, 'pintado en obra', '2,3', '', '', '4,5'),
+  (6, 'liberado', '2,3', '', '', '');
+INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
+  (3, 'enviado a tratamiento', '2,3', '', '', '3'), (4, 'recogido de tratamiento', '2,3', '', '', '4,5'), (5, 'tratado en obra', '2,3', '', '', '4,5');
+-- Issue 6: a tramo cut with "Sub_pintura"/"Sub_tratamiento_termico" checked waits in state 1 of the
+-- paint/heat-treatment batches, the state the batch actions move on from.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (52, 9, 6, 'Sub_pintura', 3, 4, NULL, NULL, NULL, 0, 0, NULL, 11),
+  (53, 9, 6, 'Sub_tratamiento_termico', 4, 4, NULL, NULL, NULL, 0, 0, NULL, 12);
+INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_pintura) VALUES
+  (1, 'pendiente de pintura', '2,3', '', '', '');
+INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
+  (1, 'pendiente de tratamiento', '2,3', '', '', '');
+-- Issue 6, shell NDT (Marcar Requerido, batches, reports): the test types, one button each.
+INSERT INTO gstpr_wm_end (id_end, cod_end) VALUES (1, 'RX'), (2, 'LP'), (3, 'PM'), (4, 'US'), (5, 'VT');
+-- Issue 6, shell NDT batches (Abrir Remesa) and reports (Abrir Informe): the name combo, one field,
+-- the panel buttons (name_button picks what the view buttons list), and X-ray sectors per plate count.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (70, 16, 1, 'Nombre', 1, 1, 'gstpr_wm_end_remesas', 'id_end_remesa', 'cod_end_remesa', 1, 0, NULL, NULL),
+  (71, 16, 1, 'Laboratorio', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (72, 17, 1, 'Nombre', 1, 1, 'gstpr_wm_end_informes', 'id_end_informe', 'cod_end_informe', 1, 0, NULL, NULL),
+  (73, 17, 1, 'Remesa', 2, 1, 'gstpr_wm_end_remesas', 'id_end_remesa', 'cod_end_remesa', 1, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (16, 'bt_crear_remesa', 'CREAR REMESA', 'crear_remesa_end', 0, 0), (16, 'ver_marcados', 'VER MARCADOS', 'end_ver_remesas', 0, 1),
+  (16, 'ver_remesas', 'VER REMESAS', 'end_ver_remesas', 1, 0), (16, 'ver_remesas+marcados', 'VER REMESAS Y MARCADOS', 'end_ver_remesas', 1, 1),
+  (16, 'bt_anadir_a_remesa', 'AÑADIR A REMESA', 'añadir_a_remesa', 2, 0), (16, 'bt_quitar_de_remesa', 'QUITAR DE REMESA', 'quitar_de_remesa', 2, 1),
+  (17, 'bt_crear_informe', 'CREAR INFORME', 'crear_remesa_end', 0, 0), (17, 'ver_remesas', 'VER REMESAS SIN INFORME', 'end_ver_informes', 0, 1),
+  (17, 'ver_informes', 'VER INFORMES', 'end_ver_informes', 1, 0), (17, 'ver_informes+remesas', 'VER INFORMES Y REMESAS', 'end_ver_informes', 1, 1),
+  (17, 'bt_aceptar_end', 'ACEPTAR', 'aceptar_end', 2, 0), (17, 'bt_rechazar_end', 'RECHAZAR', 'rechazar_end', 2, 1),
+  (17, 'bt_cambiar_informe_end', 'CAMBIAR DE INFORME', 'cambiar_informe_end', 3, 0);
+INSERT INTO gstpr_wm_sectores_rx (id_sector_rx, cod_sector_rx, placas) VALUES (1, '0-1', 1), (2, '0-1', 2), (3, '1-2', 2);
+-- Issue 6, shell DDCC tab (DDCC) and its list panel (Listado_DDCC): names, the list of a DDCC, the
+-- authorisation fields acciones_ddcc asks for, the buttons, the DDCC states with their locks and the
+-- checklist of the DDCC checklist button.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (80, 13, 1, 'Nombre', 1, 1, 'gstpr_wm_ddcc', 'id_ddcc', 'cod_ddcc', 0, 0, NULL, NULL),
+  (81, 13, 1, 'lista_ddcc', 2, 1, 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'cod_lista_ddcc', 1, 0, NULL, NULL),
+  (82, 13, 1, 'Fecha_autoriza_colocacion', 3, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (83, 13, 1, 'Supervisor_autoriza_colocacion', 4, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (84, 13, 1, 'Ejecutante_coloca', 5, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (85, 13, 1, 'Supervisor_colocacion', 6, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (86, 13, 1, 'Fecha_autoriza_retirada', 7, 3, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (87, 13, 1, 'Supervisor_autoriza_retirada_ddcc', 8, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (88, 13, 1, 'Ejecutante_retira', 9, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (89, 13, 1, 'Supervisor_retirada', 10, 1, 'empleados', 'cod_empleado', 'nombre_completo', 0, 0, NULL, NULL),
+  (90, 14, 1, 'Nombre', 1, 1, 'gstpr_wm_listas_ddcc', 'id_lista_ddcc', 'cod_lista_ddcc', 1, 0, NULL, NULL),
+  (91, 14, 1, 'Zona', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_button, id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (60, 14, 'bt_crear_lista_ddcc', 'CREAR LISTA DDCC', 'crear_lista_ddcc', 0, 0),
+  (61, 13, 'bt_crear_ddcc', 'CREAR DDCC', 'crear_ddcc', 0, 0), (62, 13, 'ddcc_autorizado_colocacion', 'AUTORIZAR COLOCACION', 'acciones_ddcc', 0, 1),
+  (63, 13, 'ddcc_colocado', 'COLOCADO', 'acciones_ddcc', 1, 0), (64, 13, 'ddcc_autorizado_retirada', 'AUTORIZAR RETIRADA', 'acciones_ddcc', 1, 1),
+  (65, 13, 'ddcc_retirado', 'RETIRADO', 'acciones_ddcc', 2, 0), (66, 13, 'bt_check_control', 'CHECK CONTROL DDCC', 'check_control', 2, 1);
+INSERT INTO gstpr_wm_estados_ddcc (id_estado_ddcc, cod_estado_ddcc, bloqueo_estados_ddcc) VALUES
+  (1, 'creado', ''), (2, 'autorizada colocacion', '2,3,4,5'), (3, 'colocado', '1,3,4,5'), (4, 'autorizada retirada', '1,2,4,5'), (5, 'retirado', '1,2,3,5');
+INSERT INTO gstpr_wm_check_control (id_check_control, id_button) VALUES (1, 66);
+INSERT INTO gstpr_wm_check_control_capitulos (id_capitulo_check_control, id_check_control, cod_capitulo_check_control) VALUES (1, 1, 'Colocacion');
+INSERT INTO gstpr_wm_check_control_preguntas (id_pregunta_check_control, id_capitulo_check_control, cod_pregunta_check_control) VALUES
+  (1, 1, 'Superficie limpia'), (2, 1, 'Soporte fijado');
+-- Issue 6, shell materials tab (Materiales) and its material-list panel (Lista Material): fields, the
+-- buttons acciones_material tells apart by caption, the list name combo and its button.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (100, 4, 1, 'Descripcion', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL),
+  (101, 4, 1, 'Diametro_material', 2, 1, 'gstpr_iso_diametros', 'id_diametro', 'diametro_pulgadas', 0, 0, NULL, NULL),
+  (110, 5, 1, 'Nombre', 1, 1, 'gstpr_wm_listas_materiales', 'id_lista_material', 'cod_lista_material', 1, 0, NULL, NULL),
+  (111, 5, 1, 'Proveedor', 2, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (4, 'bt_anadir_material', 'Añadir Material', 'acciones_material', 0, 0), (4, 'bt_modificar_material', 'Modificar Material', 'acciones_material', 0, 1),
+  (4, 'bt_eliminar_material', 'Eliminar Material', 'acciones_material', 1, 0),
+  (5, 'bt_crear_lista_material', 'CREAR LISTA', 'crear_lista_materiales', 0, 0);
+-- Issue 6, shell material-list tab (double-click on a list): one field of its items and its buttons.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (120, 6, 1, 'Cantidad', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (6, 'bt_acciones_materiales_de_lista', 'ACCIONES', 'acciones_materiales_de_lista', 0, 0),
+  (6, 'bt_reservar_materiales_de_lista', 'RESERVAR', 'reservar_materiales_de_lista', 0, 1),
+  (6, 'bt_anadir_materiales_de_lista', 'AÑADIR MATERIAL', 'añadir_materiales_de_lista', 1, 0);
+-- Issue 6: the AÑADIR REFERENCIA buttons read the look-up table of every field, so fields without one
+-- carry empty names; the paint panel gets that button (bt_añadir_referencia2), and Uniones Bridadas
+-- lists the tests required on the unions with a panel button to show the marked ones.
+UPDATE gstpr_wm_caracteristicas SET tabla_caracteristica = '', campoid = '', campo_nombre = '' WHERE tabla_caracteristica IS NULL;
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (11, 'bt_anadir_referencia', 'AÑADIR REFERENCIA', 'bt_añadir_referencia2', 2, 0),
+  (18, 'ver_marcados', 'VER MARCADOS SIN REMESA', 'end_ver_remesas', 0, 0);
+-- Issue 6, shell MTO panel (on a union tab): the material picked from the catalogue, its length
+-- (characteristic 128, which the scrap and list actions read by id), whole piece, the search box that
+-- filters the catalogue, the button, and the supply states.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (126, 19, 1, 'Material_Seleccionado', 1, 1, 'gstpr_wm_materiales', 'id_material', 'cod_material', 0, 0, NULL, NULL),
+  (127, 19, 1, 'Pieza_entera', 3, 4, '', '', '', 0, 0, NULL, NULL),
+  (128, 19, 1, 'Longitud', 2, 2, '', '', '', 0, 0, NULL, NULL),
+  (129, 19, 2, 'Buscador', 4, 2, '', '', '', 0, 0, 'filtro_buscador_materiales', NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (19, 'bt_anadir_mto', 'AÑADIR MTO', 'anadir_mto', 0, 0);
+INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (1, 'material asignado', '', ''), (6, 'chatarra', '', '');
