@@ -114,7 +114,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click  'generar en excel una remesa
-        _id_imprimir_remesa = ComboBox22.SelectedValue
+        _id_imprimir = ComboBox22.SelectedValue
         _id_imprimir_nombre_archivo = ComboBox22.Text
         Dim exportar_excel = New Exportar(_asunto, _auth_id, id_cliente)
         exportar_excel.imprimir_remesa(ComboBox22.Text, ComboBox22.SelectedValue)

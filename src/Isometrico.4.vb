@@ -147,7 +147,7 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
             AddHandler ComboBox49.SelectedIndexChanged, AddressOf ComboBox49_SelectedIndexChanged
 
         Catch ex As Exception
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " - " & Err.Description)
             cnx.cerrarConexion()
         End Try
     End Sub
@@ -172,7 +172,7 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
                 cnx.cerrarConexion()
             End If
         Catch ex As Exception
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " - " & Err.Description)
         End Try
 
     End Sub
@@ -217,10 +217,10 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
             Next
             tabla30.Clear()
             adaptador.Fill(tabla30)
-            ComboBox1.DataSource = tabla30
-            cnx.cerrarConexion()
             ComboBox1.DisplayMember = "cod_isometrico"
             ComboBox1.ValueMember = "id_isometrico"
+            ComboBox1.DataSource = tabla30
+            cnx.cerrarConexion()
         ElseIf Vacio = 1 Then
             Try
                 ComboBox1.ResetText()
@@ -270,7 +270,7 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
                 End If
             Catch ex As Exception
                 cnx.cerrarConexion()
-                MsgBox("Error numero: ", Err.Number, Err.Description)
+                MsgBox("Error numero: " & Err.Number & " - " & Err.Description)
             End Try
 
         End If
@@ -406,7 +406,7 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " - " & Err.Description)
         End Try
     End Sub
 

@@ -13,10 +13,9 @@ Partial Public Class Isometrico
             ' Stays -1 when the isometric has no revision row, and -1 is then written as Null.
             Dim rev As Integer = -1
             If Not cnx.isOpen Then cnx.abrirConexion()
-            Dim consultarevision As String = "SELECT max(revision) AS revis, id_revision FROM gstpr_iso_revision WHERE id_isometrico= " & ComboBox1.SelectedValue
+            Dim consultarevision As String = "SELECT revision AS revis, id_revision FROM gstpr_iso_revision WHERE id_isometrico= " & ComboBox1.SelectedValue & " ORDER BY revision DESC LIMIT 1"
             Dim consultarevisionreader As MySqlDataReader = cnx.consulta(consultarevision)
             Dim contadorrevisiones As Integer = 0
-            ' If several rows come back, the id_revision of the last row read is the one kept.
             Do While consultarevisionreader.Read()
                 rev = consultarevisionreader.Item("id_revision")
             Loop
@@ -45,7 +44,6 @@ Partial Public Class Isometrico
                 ' update below.
                 Dim consultaexist As String = "SELECT id_union FROM gstpr_iso_union WHERE id_isometrico = " & ComboBox1.SelectedValue & " AND cod_union = '" & MySqlHelper.EscapeString(cod_union) & "'"
                 Dim consultaexistreader As MySqlDataReader = cnx.consulta(consultaexist)
-                cnx.cerrarConexion()
 
                 'CODIGO INTRODUCIDO PARA REALIZAR LA OPERACION DE PULGADAS EQUIVALENTES SI EL CASO LO REQUIRIESE
                 Dim conn As New Conexion

@@ -17,10 +17,8 @@ Partial Public Class Isometrico
                 ' Stays -1 when the isometric has no revision, and is then written as Null.
                 Dim revision As Integer = -1
                 Dim lect As MySqlDataReader
-                ' The aggregate without GROUP BY returns at most one row, and only id_revision is
-                ' read from it.
-                Dim jjj As String = "SELECT max(revision) AS revis, id_revision FROM gstpr_iso_revision WHERE 
-id_isometrico= " & ComboBox1.SelectedValue
+                Dim jjj As String = "SELECT revision AS revis, id_revision FROM gstpr_iso_revision WHERE 
+id_isometrico= " & ComboBox1.SelectedValue & " ORDER BY revision DESC LIMIT 1"
                 lect = cnx.consulta(jjj)
                 Dim n As Integer = 0
                 While lect.Read()
@@ -31,7 +29,7 @@ id_isometrico= " & ComboBox1.SelectedValue
                 For Each row In DataGridView1.SelectedRows
                     ' Cell 17 holds id_union; it is empty for joints not yet stored, which are
                     ' skipped with a message while the other selected rows are still processed.
-                    If IsNothing(DataGridView1.Rows(row.index).Cells(17).Value) Then
+                    If IsNothing(DataGridView1.Rows(row.index).Cells(17).Value) OrElse IsDBNull(DataGridView1.Rows(row.index).Cells(17).Value) Then
                         MsgBox("La union aun no ha sido creada, tiene que utilizar el botón de borrar")
                     Else
                         Dim id_union As Long = DataGridView1.Rows(row.index).Cells(17).Value
@@ -53,7 +51,7 @@ fecha_eliminar = STR_TO_DATE('" & fecha_ele.ToShortDateString & "', '%d/%m/%Y') 
             ' Closes the connection whatever step failed, so the next handler's isOpen check
             ' starts clean.
             cnx.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description) 'se muestra el mensaje de error
+            MsgBox("Error numero: " & Err.Number & " - " & Err.Description) 'se muestra el mensaje de error
         End Try
     End Sub
     ''' <summary>
@@ -230,14 +228,14 @@ WHERE s.id_spool= " & ComboBox47.SelectedValue
             ' Only the name is escaped, because the other values are integers taken from the
             ' combos.
             Dim ji As String = "INSERT INTO gstpr_iso_spool (spool, id_isometrico, fecha_trameado, empleado_tramear, responsable_ejecucion, id_usuario_crear, fecha_crear) 
-VALUES ('" & MySqlHelper.EscapeString(nombre) & "', " & id_ortho & ", STR_TO_DATE('" & Now.ToShortDateString & "', '%d/%m/%Y'), " & empleado_tramear & ", " & responsable_ejecucion & ", " & _auth_id & ", STR_TO_DATE('" & Now.ToShortDateString & "', '%d/%m/%Y'))"
+VALUES ('" & MySqlHelper.EscapeString(nombre) & "', " & id_ortho & ", STR_TO_DATE('" & fecha_spool.ToShortDateString & "', '%d/%m/%Y'), " & empleado_tramear & ", " & responsable_ejecucion & ", " & _auth_id & ", STR_TO_DATE('" & Now.ToShortDateString & "', '%d/%m/%Y'))"
             cnx.manipuladorDatos(ji)
             ' Read while the connection is still open, before cerrarConexion.
             id_spool = cnx.ultimo_id("gstpr_iso_spool")
             cnx.cerrarConexion()
         Catch ex As Exception  'si se produce un error
             cnx.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description) 'se muestra el mensaje de error
+            MsgBox("Error numero: " & Err.Number & " - " & Err.Description) 'se muestra el mensaje de error
         End Try
         ' On failure id_spool stays 0, and the lists are reloaded anyway.
         contar_uniones_por_spool()
@@ -310,7 +308,7 @@ WHERE s.id_isometrico= " & ComboBox1.SelectedValue & " GROUP BY s.id_spool"
         Try
             TabControl2.Visible = False
         Catch ex As Exception  'si se produce un error
-            MsgBox("Error numero: ", Err.Number, Err.Description) 'se muestra el mensaje de error
+            MsgBox("Error numero: " & Err.Number & " - " & Err.Description) 'se muestra el mensaje de error
         End Try
     End Sub
 
@@ -355,7 +353,7 @@ WHERE s.id_isometrico= " & ComboBox1.SelectedValue & " GROUP BY s.id_spool"
                         cnx.cerrarConexion()
                     Catch ex As Exception  'si se produce un error
                         cnx.cerrarConexion()
-                        MsgBox("Error numero: ", Err.Number, Err.Description) 'se muestra el mensaje de error
+                        MsgBox("Error numero: " & Err.Number & " - " & Err.Description) 'se muestra el mensaje de error
                         lect.Close()
                     End Try
                 End If
