@@ -66,3 +66,8 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Isometrico, jobs 1-37 (issue 8): a fitter and a welder (with welder code) for the production page,
+-- and the material classes 1 (AC), 2 (Aleado) and 3 (Inox) the NDT-percentage page reads.
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
+  (8801, 'Tubero', 'I8A', 'Tubero I8A', NULL), (8802, 'Soldador', 'I8A', 'Soldador I8A', 'S-8802');
+INSERT IGNORE INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) VALUES (1), (2), (3);

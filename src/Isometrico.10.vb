@@ -161,6 +161,7 @@ WHERE system = '" & system & "' AND cliente = " & cliente & " AND id_asunto = " 
         lect = cnx.consulta(sql)
 
         If lect.HasRows = False Then
+            lect.Close()
             If cnx.isOpen = False Then
                 cnx.abrirConexion()
             End If
@@ -262,7 +263,6 @@ WHERE modulo = '" & modulo & "' AND cliente = " & cliente & " AND id_asunto = " 
         sql = "SELECT id_linea FROM gstpr_iso_linea
 WHERE linea = '" & linea & "' AND cliente = " & cliente & " AND id_asunto = " & id_asunto & " AND centro = " & id_obra_generica
         lect = cnx.consulta(sql)
-        cnx.cerrarConexion()
         If lect.HasRows = False Then
             lect.Close()
             If cnx.isOpen = False Then
@@ -273,6 +273,7 @@ WHERE linea = '" & linea & "' AND cliente = " & cliente & " AND id_asunto = " & 
             cnx.manipuladorDatos(query)
             cnx.cerrarConexion()
         End If
+        cnx.cerrarConexion()
 
         cargar_linea(ComboBox7, tabla4)
     End Sub
@@ -289,7 +290,6 @@ WHERE linea = '" & linea & "' AND cliente = " & cliente & " AND id_asunto = " & 
         Dim sql As String = "SELECT id_hoja FROM gstpr_iso_hoja
 WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
         lect = cnx.consulta(sql)
-        cnx.cerrarConexion()
 
         If lect.HasRows = False Then
             lect.Close()
@@ -301,6 +301,7 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
             cnx.manipuladorDatos(query)
             cnx.cerrarConexion()
         End If
+        cnx.cerrarConexion()
         cargar_hoja(ComboBox6)
     End Sub
 
@@ -317,7 +318,6 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
         Dim sql As String = "SELECT id_categoria FROM gstpr_iso_categoria
     WHERE categoria = '" & categoria & "'"
         lect = cnx.consulta(sql)
-        cnx.cerrarConexion()
 
         If lect.HasRows = False Then
             lect.Close()
@@ -329,6 +329,7 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
             cnx.manipuladorDatos(query)
             cnx.cerrarConexion()
         End If
+        cnx.cerrarConexion()
         cargar_categoria(ComboBox58, tabla25)
     End Sub
 
@@ -345,7 +346,6 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
         Dim sql As String = "SELECT id_servicio FROM gstpr_iso_servicio
     WHERE servicio = '" & servicio & "'"
         lect = cnx.consulta(sql)
-        cnx.cerrarConexion()
 
         If lect.HasRows = False Then
             lect.Close()
@@ -356,6 +356,7 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
                 "('" & servicio & "')"
             cnx.manipuladorDatos(query)
         End If
+        cnx.cerrarConexion()
         cargar_servicio(ComboBox55, tabla26)
     End Sub
 
@@ -372,7 +373,6 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
         Dim sql As String = "SELECT id_material FROM gstpr_iso_material
     WHERE material = '" & material & "'"
         lect = cnx.consulta(sql)
-        cnx.cerrarConexion()
 
         If lect.HasRows = False Then
             lect.Close()
@@ -384,6 +384,7 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
             cnx.manipuladorDatos(query)
             cnx.cerrarConexion()
         End If
+        cnx.cerrarConexion()
         cargar_material(ComboBox56, tabla28)
     End Sub
 
@@ -400,7 +401,6 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
         Dim sql As String = "SELECT id_especificacion FROM gstpr_iso_especificacion
     WHERE especificacion = '" & especificacion & "'"
         lect = cnx.consulta(sql)
-        cnx.cerrarConexion()
 
         If lect.HasRows = False Then
             lect.Close()
@@ -412,6 +412,7 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
             cnx.manipuladorDatos(query)
             cnx.cerrarConexion()
         End If
+        cnx.cerrarConexion()
 
         cargar_especificacion(ComboBox57, tabla27)
     End Sub
@@ -419,11 +420,11 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
 
     Private Sub Label46_DoubleClick(sender As Object, e As EventArgs) Handles Label46.DoubleClick, Label41.DoubleClick, Label45.DoubleClick 'colada
         Dim colada As String
-        If sender.text Like "*41*" Then
+        If sender.Name Like "*41*" Then
             colada = ComboBox31.Text
-        ElseIf sender.text Like "*45*" Then
+        ElseIf sender.Name Like "*45*" Then
             colada = ComboBox32.Text
-        ElseIf sender.text Like "*46*" Then
+        ElseIf sender.Name Like "*46*" Then
             colada = ComboBox33.Text
         End If
         If colada <> "" Then

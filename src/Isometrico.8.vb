@@ -58,7 +58,7 @@ Partial Public Class Isometrico
                             ' id_union, 8-9 first-set ids, 10-11 second-set ids, 12 repetition id.
                             ' Only the first set is filled here, and ids are stored even when the
                             ' text is empty.
-                            DataGridView17.Rows.Add(id_enstot, ComboBox61.Text, ComboBox27.Text, DateTimePicker24.Value.ToShortDateString, "", "", "", id_union, ComboBox61.SelectedValue, ComboBox27.SelectedValue, "", "", id_cod)
+                            DataGridView17.Rows.Add(id_enstot, ComboBox61.Text, ComboBox27.Text, DateTimePicker24.Value.ToShortDateString, "", "", "", id_union, IIf(ComboBox61.Text = "", -1, ComboBox61.SelectedValue), IIf(ComboBox27.Text = "", -1, ComboBox27.SelectedValue), "", "", id_cod)
                             ' After the first added row, the grid no longer offers a blank new
                             ' row.
                             DataGridView17.AllowUserToAddRows = False
@@ -118,7 +118,7 @@ WHERE re.id_union= " & id_union & " AND re.id_repeticion = ( SELECT max( s.id_re
                         Next
                         If boss = 0 Then
                             ' The first-set columns get empty strings, not -1.
-                            DataGridView17.Rows.Add(id_enstot, "", "", "", ComboBox62.Text, ComboBox28.Text, DateTimePicker25.Value.ToShortDateString, id_union, "", "", ComboBox62.SelectedValue, ComboBox28.SelectedValue, id_cod)
+                            DataGridView17.Rows.Add(id_enstot, "", "", "", ComboBox62.Text, ComboBox28.Text, DateTimePicker25.Value.ToShortDateString, id_union, "", "", IIf(ComboBox62.Text = "", -1, ComboBox62.SelectedValue), IIf(ComboBox28.Text = "", -1, ComboBox28.SelectedValue), id_cod)
                             DataGridView17.AllowUserToAddRows = False
                         End If
                     End If

@@ -106,26 +106,26 @@ WHERE p.id_union= " & idu & ww
                         If reps1 = 1 And reps2 = 0 Then
                             If MsgBox("La union " & dis1 & codrep & " ya está armada, antes de continuar comprueba que estan rellenos los campos de armado. ¿desea modificarlo?", MsgBoxStyle.YesNoCancel, "MODIFICAR PRODUCCION") = vbYes Then
                                 If Not cnx.isOpen Then cnx.abrirConexion()
-                                dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                                dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                                 cnx.manipuladorDatos(dt1)
                                 cnx.cerrarConexion()
                             End If
                         ElseIf reps1 = 0 And reps2 = 1 Then
                             If Not cnx.isOpen Then cnx.abrirConexion()
-                            dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                            dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                             cnx.manipuladorDatos(dt1)
                             cnx.cerrarConexion()
                         ElseIf reps1 = 0 And reps2 = 0 Then
                             If Not cnx.isOpen Then cnx.abrirConexion()
                             ' Welding data is saved before the question, so answering No to the
                             ' fit-up still keeps it.
-                            dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                            dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                             cnx.manipuladorDatos(dt1)
                             cnx.cerrarConexion()
 
                             If MsgBox("La union " & dis1 & codrep & " ya está armada, antes de continuar comprueba que estan rellenos los campos de armado. ¿desea modificarlo?", MsgBoxStyle.YesNoCancel, "MODIFICAR PRODUCCION") = vbYes Then
                                 If Not cnx.isOpen Then cnx.abrirConexion()
-                                dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                                dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                                 cnx.manipuladorDatos(dt1)
                                 cnx.cerrarConexion()
 
@@ -139,26 +139,26 @@ WHERE p.id_union= " & idu & ww
                         If reps2 = 1 And reps1 = 0 Then
                             If MsgBox("La union " & dis1 & codrep & " ya está soldada, antes de continuar comprueba que estan rellenos los campos de soldado. ¿desea modificarlo?", MsgBoxStyle.YesNoCancel, "MODIFICAR PRODUCCION") = vbYes Then
                                 If Not cnx.isOpen Then cnx.abrirConexion()
-                                dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                                dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                                 cnx.manipuladorDatos(dt1)
                                 cnx.cerrarConexion()
                             End If
                         ElseIf reps2 = 0 And reps1 = 1 Then
                             If Not cnx.isOpen Then cnx.abrirConexion()
-                            dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                            dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                             cnx.manipuladorDatos(dt1)
                             cnx.cerrarConexion()
                         ElseIf reps2 = 0 And reps1 = 0 Then
                             If Not cnx.isOpen Then cnx.abrirConexion()
                             ' Fit-up data is saved before the question, so answering No to the
                             ' weld still keeps it.
-                            dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                            dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                             cnx.manipuladorDatos(dt1)
                             cnx.cerrarConexion()
 
                             If MsgBox("La union " & dis1 & codrep & " ya está soldada, antes de continuar comprueba que estan rellenos los campos de soldado. ¿desea modificarlo?", MsgBoxStyle.YesNoCancel, "MODIFICAR PRODUCCION") = vbYes Then
                                 If Not cnx.isOpen Then cnx.abrirConexion()
-                                dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                                dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                                 cnx.manipuladorDatos(dt1)
                                 cnx.cerrarConexion()
                             End If
@@ -170,13 +170,13 @@ WHERE p.id_union= " & idu & ww
                         ' become Null.
                         If MsgBox("La union " & dis1 & codrep & " ya está soldada, antes de continuar comprueba que estan rellenos los campos de soldado. ¿desea modificarlo?", MsgBoxStyle.YesNoCancel, "MODIFICAR PRODUCCION") = vbYes Then
                             If Not cnx.isOpen Then cnx.abrirConexion()
-                            dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                            dt1 = "UPDATE gstpr_iso_produccion SET soldado1 = " & IIf(id_rep2 = -1, "Null", id_rep2) & ", soldado2 = " & IIf(id_sold2 = -1, "Null", id_sold2) & ", fecha_soldado = " & IIf(fe_ejec = CDate("2000/01/01"), "Null ", "STR_TO_DATE('" & fe_ejec.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                             cnx.manipuladorDatos(dt1)
                             cnx.cerrarConexion()
                         End If
                         If MsgBox("La union " & dis1 & codrep & " ya está armada, antes de continuar comprueba que estan rellenos los campos de armado. ¿desea modificarlo?", MsgBoxStyle.YesNoCancel, "MODIFICAR PRODUCCION") = vbYes Then
                             If Not cnx.isOpen Then cnx.abrirConexion()
-                            dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu
+                            dt1 = "UPDATE gstpr_iso_produccion SET armado1 = " & IIf(id_rep1 = -1, "Null", id_rep1) & ", armado2 = " & IIf(id_sold1 = -1, "Null", id_sold1) & ", fecha_armado = " & IIf(fe_mon = CDate("2000/01/01"), "Null", "STR_TO_DATE('" & fe_mon.ToShortDateString() & "', '%d/%m/%Y')") & " WHERE id_union= " & idu & ww.Replace("p.", "")
                             cnx.manipuladorDatos(dt1)
                             cnx.cerrarConexion()
                         End If

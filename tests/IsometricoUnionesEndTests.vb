@@ -6,6 +6,13 @@ Imports Xunit
 ''' seed project OBRA-PRUEBA chosen. Each test works on its own isometric (codes with "I8A").
 ''' </summary>
 Public Class IsometricoUnionesEndTests
+    Implements IDisposable
+
+    ' The isometrics a test made are deleted (logically) when it ends, so that the lists of the
+    ' project's isometrics in the other windows stay as the seed leaves them.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AccesoTests.Escalar("UPDATE gstpr_iso_isometricos SET fecha_eliminar = CURDATE() WHERE cod_isometrico LIKE '%LI8A%' AND fecha_eliminar IS NULL")
+    End Sub
 
     Private Shared Function C(Of T As Control)(v As Form, nombre As String) As T
         Return CType(AccesoTests.Control(v, nombre), T)
@@ -38,6 +45,16 @@ Public Class IsometricoUnionesEndTests
         acceso.usuario = "tecnico"
         acceso.contraseña = "norlalor"
     End Sub
+
+    ' A double click on a label, as the user gives it (labels have no PerformClick).
+    Private Shared Sub DobleClic(v As Form, etiqueta As String)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, etiqueta), {EventArgs.Empty})
+    End Sub
+
+    ' The joint boxes a page drew in a panel (names "remesauni_<id_union>_..."), by joint code.
+    Private Shared Function Casillas(v As Form, panel As String) As Dictionary(Of String, CheckBox)
+        Return VentanasTests.Todos(AccesoTests.Control(v, panel)).OfType(Of CheckBox)().Where(Function(c) c.Name.StartsWith("remesauni_")).ToDictionary(Function(c) c.Text.Split("-"c)(1).Trim())
+    End Function
 
     ' Opens page n of TabControl1, as a user clicks its tab (a hidden page's buttons do not click).
     Private Shared Sub Pagina(v As Form, n As Integer)
@@ -143,6 +160,80 @@ Public Class IsometricoUnionesEndTests
         uniones.Rows(1).Selected = True
         Contestando(Sub() Clic(v, "Button51"), Sub(d) Responder(d, DialogResult.OK))
         Assert.Equal("8", AccesoTests.Escalar("SELECT GROUP_CONCAT(cod_union) FROM gstpr_iso_union WHERE fecha_eliminar IS NOT NULL AND id_isometrico = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job06_doble_clic_en_la_etiqueta_añade_el_valor_escrito_una_vez()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        For Each vez In {1, 2}
+            C(Of ComboBox)(v, "ComboBox3").Text = "SYS-I8A"
+            DobleClic(v, "Label3")
+            C(Of ComboBox)(v, "ComboBox7").Text = "LIN-I8A"
+            DobleClic(v, "Label6")
+            C(Of ComboBox)(v, "ComboBox58").Text = "CAT-I8A"
+            DobleClic(v, "Label106")
+        Next
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_system WHERE system = 'SYS-I8A' AND id_asunto = 1 AND cliente = 1 AND centro = 1"))
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_linea WHERE linea = 'LIN-I8A' AND id_asunto = 1"))
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_categoria WHERE categoria = 'CAT-I8A'"))
+        Assert.Contains("LIN-I8A", C(Of ComboBox)(v, "ComboBox7").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job13_crear_un_spool_con_su_fecha_de_trameado()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim id = Nuevo_isometrico(v, "813")
+        C(Of ComboBox)(v, "ComboBox47").Text = "SP-I8A-1"
+        C(Of DateTimePicker)(v, "DateTimePicker8").Value = New Date(2026, 3, 2)
+        Elegir(v, "ComboBox42", 8801)
+        Elegir(v, "ComboBox43", 1)
+        Clic(v, "Button47")
+        Assert.Equal(New Date(2026, 3, 2), AccesoTests.Escalar("SELECT fecha_trameado FROM gstpr_iso_spool WHERE spool = 'SP-I8A-1' AND empleado_tramear = 8801 AND responsable_ejecucion = 1 AND id_isometrico = " & id))
+        Assert.Equal("SP-I8A-1", C(Of DataGridView)(v, "DataGridView20").Rows(0).Cells("spool").Value)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job15_19_produccion_armado_soldado_coladas_y_wps()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim id = Nuevo_isometrico(v, "815")
+        Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-15"), 1, 2)
+        Elegir_isometrico(v, id)
+        Pagina(v, 1)
+        Dim uniones = Casillas(v, "Panel5")
+        Assert.Equal({"1", "2"}, uniones.Keys.OrderBy(Function(k) k).ToArray())
+        For Each u In uniones.Values
+            u.Checked = True
+        Next
+        Elegir(v, "ComboBox61", 8801)
+        C(Of DateTimePicker)(v, "DateTimePicker24").Value = New Date(2026, 3, 3)
+        Clic(v, "Button30")
+        Elegir(v, "ComboBox62", 8802)
+        C(Of DateTimePicker)(v, "DateTimePicker25").Value = New Date(2026, 3, 4)
+        Clic(v, "Button50")
+        Assert.Equal(2, C(Of DataGridView)(v, "DataGridView17").Rows.Count)
+        Clic(v, "Button31")
+        Dim sql = "SELECT COUNT(*) FROM gstpr_iso_produccion p JOIN gstpr_iso_union u USING (id_union) WHERE armado1 = 8801 AND fecha_armado = '2026-03-03' AND soldado1 = 8802 AND fecha_soldado = '2026-03-04' AND u.id_isometrico = " & id
+        Assert.Equal(2L, Num(sql))
+        ' A heat and a WPS typed and added by double click, then given to the checked joints.
+        C(Of ComboBox)(v, "ComboBox31").Text = "COL-I8A"
+        DobleClic(v, "Label41")
+        C(Of ComboBox)(v, "ComboBox34").Text = "WPS-I8A"
+        DobleClic(v, "Label49")
+        Dim colada = Num("SELECT MAX(id_colada) FROM gstpr_calidad_coladas WHERE colada = 'COL-I8A'")
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_calidad_coladas_asunto WHERE id_asunto = 1 AND id_colada = " & colada))
+        Pagina(v, 0)
+        Elegir_isometrico(v, id)
+        Pagina(v, 1)
+        For Each u In Casillas(v, "Panel5").Values
+            u.Checked = True
+        Next
+        Elegir(v, "ComboBox31", CInt(colada))
+        Elegir(v, "ComboBox34", CInt(Num("SELECT MAX(id_wps) FROM gstpr_calidad_wps WHERE procedimiento = 'WPS-I8A'")))
+        Contestando(Sub() Clic(v, "Button16"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
         VentanasTests.Cerrar()
     End Sub
 End Class
