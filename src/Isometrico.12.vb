@@ -88,10 +88,9 @@ Partial Public Class Isometrico
                                     ' class 1, "Inox" 3 and "Aleado" 2. The first match in this
                                     ' order wins.
                                     If texto.Name.Contains("AC") Then
-                                        ' The box text is expected as "x / n" and the required
-                                        ' count is n, e.g. "3 / 5" gives 5. Text without " / "
-                                        ' makes the index 1 lookup throw.
-                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(1))
+                                        ' The box text is "required / total", e.g. "3 / 5"
+                                        ' marks 3 joints.
+                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(0))
                                         Dim contador = 0
 
                                         If cantidad_requerida = 0 Then
@@ -161,7 +160,7 @@ Partial Public Class Isometrico
                                     ElseIf texto.Name.Contains("Inox") Then
                                         ' Same selection and quota rule as the carbon branch,
                                         ' using material class 3.
-                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(1))
+                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(0))
                                         Dim contador = 0
 
                                         If cantidad_requerida = 0 Then
@@ -211,7 +210,7 @@ Partial Public Class Isometrico
                                     ElseIf texto.Name.Contains("Aleado") Then
                                         ' Same selection and quota rule as the carbon branch,
                                         ' using material class 2.
-                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(1))
+                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(0))
                                         Dim contador = 0
 
                                         If cantidad_requerida = 0 Then

@@ -185,9 +185,9 @@ Partial Public Class Isometrico
         tbl.Clear()
         consulta.Fill(tbl)
 
-        sender1.DataSource = tbl
         sender1.DisplayMember = "cod_isometrico"
         sender1.ValueMember = "id_isometrico"
+        sender1.DataSource = tbl
         sender1.ResetText()
         cnx.cerrarConexion()
 

@@ -86,8 +86,8 @@ Partial Public Class Isometrico
         ' With nothing selected, -1 is sent so the query returns no shipment.
         cmdRemesa.Parameters.AddWithValue("@id_remesa", IIf(IsNothing(ComboBox22.SelectedValue), -1, ComboBox22.SelectedValue))
         lect = cmdRemesa.ExecuteReader()
-        Dim fecha_aviso As Date
-        Dim fecha_ensayo As Date
+        Dim fecha_aviso As Date = DateTimePicker9.Value
+        Dim fecha_ensayo As Date = DateTimePicker7.Value
         Dim id_laboratorio As Integer
         While lect.Read
             fecha_aviso = lect("fecha_aviso")
@@ -155,7 +155,7 @@ Partial Public Class Isometrico
         ' With nothing selected, -1 is sent so no report is returned.
         cmdInforme.Parameters.AddWithValue("@id_informe", IIf(IsNothing(ComboBox54.SelectedValue), -1, ComboBox54.SelectedValue))
         lect = cmdInforme.ExecuteReader()
-        Dim fecha As Date
+        Dim fecha As Date = DateTimePicker6.Value
         Dim id_laboratorio As Integer
         While lect.Read
             fecha = lect("fecha")

@@ -67,7 +67,7 @@ WHERE dr.id_union= " & union & rep & vardefinida & " GROUP BY dr.id_tipo_ensayo"
     End Sub
 
     Private Sub TabControl2_Click(sender As Object, e As EventArgs) Handles TabControl2.Click
-        If TabControl2.TabIndex = 0 Then
+        If TabControl2.SelectedIndex = 0 Then
             marcar_uniones_remesa()
         End If
     End Sub
@@ -111,7 +111,6 @@ WHERE dr.id_union= " & union & rep & vardefinida & " GROUP BY dr.id_tipo_ensayo"
             Dim consulta1 As String = "SELECT id_subcircuito FROM gstpr_calidad_subcircuitos
 WHERE subcircuito = '" & MySqlHelper.EscapeString(sc) & "' AND id_circuito = " & circuito
             lect = cnx.consulta(consulta1)
-            cnx.cerrarConexion()
             ' The insert runs only when no subcircuit of that name exists under this circuit.
             If Not lect.HasRows Then
                 lect.Close()
@@ -122,6 +121,7 @@ WHERE subcircuito = '" & MySqlHelper.EscapeString(sc) & "' AND id_circuito = " &
                 cnx.cerrarConexion()
             End If
 
+            cnx.cerrarConexion()
             cargar_subcircuito(ComboBox40, tabla49, circuito)
             cargar_subcircuito(ComboBox41, tabla49_1, circuito)
             ComboBox40.SelectedValue = id_subcircuito
@@ -129,7 +129,9 @@ WHERE subcircuito = '" & MySqlHelper.EscapeString(sc) & "' AND id_circuito = " &
     End Sub
 
     Private Sub ComboBox38_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox38.SelectedIndexChanged
-
+        ' The subcircuits of the target circuit, which Button21 reads.
+        cargar_subcircuito(ComboBox25, New DataTable, Val(Convert.ToString(ComboBox38.SelectedValue)))
+        cargar_subcircuito(ComboBox24, New DataTable, Val(Convert.ToString(ComboBox38.SelectedValue)))
     End Sub
 
     ''' <summary>

@@ -335,9 +335,9 @@ WHERE s.id_isometrico= " & ComboBox1.SelectedValue & " GROUP BY s.id_spool"
             ' name.
             Dim consulta_sql_03 As String = "SELECT r.remesa FROM gstpr_calidad_remesas as r WHERE r.remesa = '" & rem_dos & "'"
             lect = cnx.consulta(consulta_sql_03)
-            cnx.cerrarConexion()
             ' The insert only happens when no batch with that name exists and the user confirms.
             If Not lect.HasRows Then
+                cnx.cerrarConexion()
                 Dim result As Integer = MsgBox("Se va a generar la remesa de fecha " & fecha_ensayo & " en la ventana de " & radio.Text & " y creada por codigo de empleado " & id_auditor, vbYesNo, "Nueva Remesa")
                 If result = vbYes Then
                     Try

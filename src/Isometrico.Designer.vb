@@ -4551,7 +4551,7 @@ Partial Class Isometrico
         Me.RadioButton38_4.Name = "RadioButton38_4"
         Me.RadioButton38_4.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton38_4.TabIndex = 3
-        Me.RadioButton38_4.Text = "Ensayo 4"
+        Me.RadioButton38_4.Text = "P.M."
         Me.RadioButton38_4.UseVisualStyleBackColor = True
         Me.RadioButton38_4.AutoSize = True
         '
@@ -4561,7 +4561,7 @@ Partial Class Isometrico
         Me.RadioButton37_6.Name = "RadioButton37_6"
         Me.RadioButton37_6.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton37_6.TabIndex = 5
-        Me.RadioButton37_6.Text = "Ensayo 6"
+        Me.RadioButton37_6.Text = "Durezas"
         Me.RadioButton37_6.UseVisualStyleBackColor = True
         Me.RadioButton37_6.AutoSize = True
         '
@@ -4571,7 +4571,7 @@ Partial Class Isometrico
         Me.RadioButton36_2.Name = "RadioButton36_2"
         Me.RadioButton36_2.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton36_2.TabIndex = 1
-        Me.RadioButton36_2.Text = "Ensayo 2"
+        Me.RadioButton36_2.Text = "L.P. Final"
         Me.RadioButton36_2.UseVisualStyleBackColor = True
         Me.RadioButton36_2.AutoSize = True
         '
@@ -4581,7 +4581,7 @@ Partial Class Isometrico
         Me.RadioButton35_15.Name = "RadioButton35_15"
         Me.RadioButton35_15.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton35_15.TabIndex = 8
-        Me.RadioButton35_15.Text = "Ensayo 15"
+        Me.RadioButton35_15.Text = "RxDTT"
         Me.RadioButton35_15.UseVisualStyleBackColor = True
         Me.RadioButton35_15.AutoSize = True
         '
@@ -4591,7 +4591,7 @@ Partial Class Isometrico
         Me.RadioButton34_5.Name = "RadioButton34_5"
         Me.RadioButton34_5.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton34_5.TabIndex = 4
-        Me.RadioButton34_5.Text = "Ensayo 5"
+        Me.RadioButton34_5.Text = "Trat. Term."
         Me.RadioButton34_5.UseVisualStyleBackColor = True
         Me.RadioButton34_5.AutoSize = True
         '
@@ -4601,7 +4601,7 @@ Partial Class Isometrico
         Me.RadioButton33_1.Name = "RadioButton33_1"
         Me.RadioButton33_1.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton33_1.TabIndex = 0
-        Me.RadioButton33_1.Text = "Ensayo 1"
+        Me.RadioButton33_1.Text = "RxATT"
         Me.RadioButton33_1.UseVisualStyleBackColor = True
         Me.RadioButton33_1.AutoSize = True
         '
@@ -4611,7 +4611,7 @@ Partial Class Isometrico
         Me.RadioButton32_17.Name = "RadioButton32_17"
         Me.RadioButton32_17.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton32_17.TabIndex = 10
-        Me.RadioButton32_17.Text = "Ensayo 17"
+        Me.RadioButton32_17.Text = "L.P. Bisel"
         Me.RadioButton32_17.UseVisualStyleBackColor = True
         Me.RadioButton32_17.AutoSize = True
         '
@@ -4621,7 +4621,7 @@ Partial Class Isometrico
         Me.RadioButton31_16.Name = "RadioButton31_16"
         Me.RadioButton31_16.Size = New System.Drawing.Size(95, 17)
         Me.RadioButton31_16.TabIndex = 9
-        Me.RadioButton31_16.Text = "Ensayo 16"
+        Me.RadioButton31_16.Text = "Visual"
         Me.RadioButton31_16.UseVisualStyleBackColor = True
         Me.RadioButton31_16.AutoSize = True
         '
@@ -4631,7 +4631,7 @@ Partial Class Isometrico
         Me.RadioButton42_8.Name = "RadioButton42_8"
         Me.RadioButton42_8.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton42_8.TabIndex = 7
-        Me.RadioButton42_8.Text = "Ensayo 8"
+        Me.RadioButton42_8.Text = "Ferrita"
         Me.RadioButton42_8.UseVisualStyleBackColor = True
         Me.RadioButton42_8.AutoSize = True
         '
@@ -4641,7 +4641,7 @@ Partial Class Isometrico
         Me.RadioButton41_7.Name = "RadioButton41_7"
         Me.RadioButton41_7.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton41_7.TabIndex = 6
-        Me.RadioButton41_7.Text = "Ensayo 7"
+        Me.RadioButton41_7.Text = "I.P.M."
         Me.RadioButton41_7.UseVisualStyleBackColor = True
         Me.RadioButton41_7.AutoSize = True
         '
@@ -4651,7 +4651,7 @@ Partial Class Isometrico
         Me.RadioButton40_3.Name = "RadioButton40_3"
         Me.RadioButton40_3.Size = New System.Drawing.Size(88, 17)
         Me.RadioButton40_3.TabIndex = 2
-        Me.RadioButton40_3.Text = "Ensayo 3"
+        Me.RadioButton40_3.Text = "US"
         Me.RadioButton40_3.UseVisualStyleBackColor = True
         Me.RadioButton40_3.AutoSize = True
         '
@@ -5725,7 +5725,7 @@ Partial Class Isometrico
         Me.Label139.Name = "Label139"
         Me.Label139.Size = New System.Drawing.Size(48, 13)
         Me.Label139.TabIndex = 4
-        Me.Label139.Text = "Ens. 1"
+        Me.Label139.Text = "RxATT"
         '
         'Panel3
         '
@@ -5752,7 +5752,7 @@ Partial Class Isometrico
         Me.Label140.Name = "Label140"
         Me.Label140.Size = New System.Drawing.Size(48, 13)
         Me.Label140.TabIndex = 5
-        Me.Label140.Text = "Ens. 2"
+        Me.Label140.Text = "L.P. Final"
         '
         'Label152
         '
@@ -5761,7 +5761,7 @@ Partial Class Isometrico
         Me.Label152.Name = "Label152"
         Me.Label152.Size = New System.Drawing.Size(48, 13)
         Me.Label152.TabIndex = 14
-        Me.Label152.Text = "Ens. 11"
+        Me.Label152.Text = "Par apriete"
         '
         'Label151
         '
@@ -5770,7 +5770,7 @@ Partial Class Isometrico
         Me.Label151.Name = "Label151"
         Me.Label151.Size = New System.Drawing.Size(48, 13)
         Me.Label151.TabIndex = 13
-        Me.Label151.Text = "Ens. 10"
+        Me.Label151.Text = "P. Hidr."
         '
         'Label141
         '
@@ -5779,7 +5779,7 @@ Partial Class Isometrico
         Me.Label141.Name = "Label141"
         Me.Label141.Size = New System.Drawing.Size(48, 13)
         Me.Label141.TabIndex = 6
-        Me.Label141.Text = "Ens. 3"
+        Me.Label141.Text = "US"
         '
         'Label150
         '
@@ -5788,7 +5788,7 @@ Partial Class Isometrico
         Me.Label150.Name = "Label150"
         Me.Label150.Size = New System.Drawing.Size(48, 13)
         Me.Label150.TabIndex = 12
-        Me.Label150.Text = "Ens. 9"
+        Me.Label150.Text = "Fugas"
         '
         'Label149
         '
@@ -5797,7 +5797,7 @@ Partial Class Isometrico
         Me.Label149.Name = "Label149"
         Me.Label149.Size = New System.Drawing.Size(48, 13)
         Me.Label149.TabIndex = 11
-        Me.Label149.Text = "Ens. 8"
+        Me.Label149.Text = "Ferrita"
         '
         'Label142
         '
@@ -5806,7 +5806,7 @@ Partial Class Isometrico
         Me.Label142.Name = "Label142"
         Me.Label142.Size = New System.Drawing.Size(48, 13)
         Me.Label142.TabIndex = 7
-        Me.Label142.Text = "Ens. 4"
+        Me.Label142.Text = "P.M."
         '
         'Label145
         '
@@ -5815,7 +5815,7 @@ Partial Class Isometrico
         Me.Label145.Name = "Label145"
         Me.Label145.Size = New System.Drawing.Size(48, 13)
         Me.Label145.TabIndex = 10
-        Me.Label145.Text = "Ens. 7"
+        Me.Label145.Text = "I.P.M."
         '
         'Label144
         '
@@ -5824,7 +5824,7 @@ Partial Class Isometrico
         Me.Label144.Name = "Label144"
         Me.Label144.Size = New System.Drawing.Size(48, 13)
         Me.Label144.TabIndex = 9
-        Me.Label144.Text = "Ens. 6"
+        Me.Label144.Text = "Durezas"
         '
         'Label143
         '
@@ -5833,7 +5833,7 @@ Partial Class Isometrico
         Me.Label143.Name = "Label143"
         Me.Label143.Size = New System.Drawing.Size(48, 13)
         Me.Label143.TabIndex = 8
-        Me.Label143.Text = "Ens. 5"
+        Me.Label143.Text = "Trat. Term."
         '
         'TabPage8
         '
@@ -6343,7 +6343,7 @@ Partial Class Isometrico
         Me.RadioButton7.Name = "RadioButton7"
         Me.RadioButton7.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton7.TabIndex = 0
-        Me.RadioButton7.Text = ""
+        Me.RadioButton7.Text = "FW"
         Me.RadioButton7.UseVisualStyleBackColor = True
         Me.RadioButton7.AutoSize = True
         '

@@ -29,6 +29,7 @@ Public Class IsometricoUnionesEndTests
     ' Creates an isometric through the header (number typed in TextBox19) and leaves it chosen in
     ' ComboBox1 with its joint grid drawn. Returns its id.
     Private Shared Function Nuevo_isometrico(v As Isometrico, numero As String) As Integer
+        Pagina(v, 0)
         Elegir(v, "ComboBox2", 2)
         C(Of ComboBox)(v, "ComboBox7").Text = "LI8A"
         C(Of TextBox)(v, "TextBox19").Text = numero
@@ -70,8 +71,14 @@ Public Class IsometricoUnionesEndTests
 
     ' Picks a value as a user does from the list (the code blanks the combos after binding them).
     Private Shared Sub Elegir(v As Form, combo As String, valor As Object)
-        C(Of ComboBox)(v, combo).SelectedIndex = -1
-        C(Of ComboBox)(v, combo).SelectedValue = valor
+        Dim lista = C(Of ComboBox)(v, combo)
+        If Equals(lista.SelectedValue, valor) Then
+            ' Picking the item the box already holds: the box raises its change as for another.
+            lista.Text = lista.GetItemText(lista.SelectedItem)
+            GetType(ComboBox).GetMethod("OnSelectedIndexChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lista, {EventArgs.Empty})
+        Else
+            lista.SelectedValue = valor
+        End If
     End Sub
 
     ' Creates a circuit of the project on the circuits page and reloads the header lists. Returns its id.
@@ -92,6 +99,7 @@ Public Class IsometricoUnionesEndTests
         Elegir(v, "ComboBox18", 1)
         Elegir(v, "ComboBox20", circuito)
         C(Of TextBox)(v, "TextBox16").Text = inicio
+        C(Of TextBox)(v, "TextBox5").Text = ""
         C(Of TextBox)(v, "TextBox5").Text = n
         ' A generated row that is not saved yet cannot be deleted from the database.
         C(Of DataGridView)(v, "DataGridView1").Rows(0).Selected = True
@@ -103,6 +111,7 @@ Public Class IsometricoUnionesEndTests
     <Fact>
     Public Sub Job01_buscar_por_palabras_y_elegir_muestra_las_uniones_y_la_revision()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 0)
         Dim iso = C(Of ComboBox)(v, "ComboBox1")
         iso.Text = "ISO 001"
         Clic(v, "Button52")
@@ -166,6 +175,7 @@ Public Class IsometricoUnionesEndTests
     <Fact>
     Public Sub Job06_doble_clic_en_la_etiqueta_añade_el_valor_escrito_una_vez()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 0)
         For Each vez In {1, 2}
             C(Of ComboBox)(v, "ComboBox3").Text = "SYS-I8A"
             DobleClic(v, "Label3")
@@ -234,6 +244,105 @@ Public Class IsometricoUnionesEndTests
         Elegir(v, "ComboBox34", CInt(Num("SELECT MAX(id_wps) FROM gstpr_calidad_wps WHERE procedimiento = 'WPS-I8A'")))
         Contestando(Sub() Clic(v, "Button16"), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job29_33_circuito_subcircuitos_uniones_cambio_y_prueba()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        C(Of ComboBox)(v, "ComboBox7").Text = "LIN-I8A-29"
+        DobleClic(v, "Label6")
+        Elegir(v, "ComboBox7", CInt(Num("SELECT MAX(id_linea) FROM gstpr_iso_linea WHERE linea = 'LIN-I8A-29'")))
+        Dim id = Nuevo_isometrico(v, "829")
+        Dim destino = Nuevo_circuito(v, "CI8A-29B")
+        Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-29A"), 1, 2)
+        Pagina(v, 4)
+        ' Without the kind of test the circuit is not saved.
+        C(Of ComboBox)(v, "ComboBox35").Text = "CI8A-29C"
+        C(Of RadioButton)(v, "RadioButton29_0").Checked = False
+        Assert.Equal({"Seleccione Prueba Hidráulica o Dosier Mecánico"}, Contestando(Sub() Clic(v, "Button18")))
+        Assert.Equal(0L, Num("SELECT COUNT(*) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'CI8A-29C'"))
+        ' The circuit: a subcircuit, then its pressure and kind changed.
+        Dim circuito = Num("SELECT MAX(id_circuito) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'CI8A-29A'")
+        Elegir(v, "ComboBox35", CInt(circuito))
+        C(Of ComboBox)(v, "ComboBox40").Text = "SUB-I8A"
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label146"), {EventArgs.Empty})
+        Dim sub_ = Num("SELECT id_subcircuito FROM gstpr_calidad_subcircuitos WHERE subcircuito = 'SUB-I8A' AND id_circuito = " & circuito)
+        C(Of TextBox)(v, "TextBox42").Text = "20 bar"
+        C(Of RadioButton)(v, "RadioButton30_1").Checked = True
+        Clic(v, "Button13")
+        Assert.Equal("20 bar|1|" & sub_, AccesoTests.Escalar("SELECT CONCAT_WS('|', presion, tipo_prueba, agrupacion_01) FROM gstpr_calidad_circuitos WHERE id_circuito = " & circuito))
+        ' The joints of the isometric, picked by line, go into the circuit with the subcircuit.
+        Elegir(v, "ComboBox37", CInt(Num("SELECT MAX(id_linea) FROM gstpr_iso_linea WHERE linea = 'LIN-I8A-29'")))
+        Elegir(v, "ComboBox36", id)
+        Assert.Equal(2, C(Of DataGridView)(v, "DataGridView3").SelectedRows.Count)
+        Clic(v, "Button17")
+        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union WHERE agrupacion_01 = " & sub_ & " AND id_circuito = " & circuito & " AND id_isometrico = " & id))
+        ' The circuit drawn with its joints; one is moved to the other circuit.
+        Elegir(v, "ComboBox35", CInt(circuito))
+        Dim uniones = VentanasTests.Todos(AccesoTests.Control(v, "Panel2")).OfType(Of CheckBox)().Where(Function(b) b.Name.Contains("union")).ToList()
+        Assert.Equal(2, uniones.Count)
+        uniones(0).Checked = True
+        Elegir(v, "ComboBox38", destino)
+        Assert.Equal({"Las uniones indicadas se han cambiado de circuito"}, Contestando(Sub() Clic(v, "Button21")))
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_union WHERE id_circuito = " & destino & " AND id_isometrico = " & id))
+        ' The pressure test result: accepted.
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton5").Checked = True, Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal(1L, Num("SELECT prueba_realizada FROM gstpr_calidad_circuitos WHERE id_circuito = " & circuito))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job34_37_porcentajes_marcado_automatico_y_manual()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim id = Nuevo_isometrico(v, "834")
+        Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-34"), 1, 4)
+        Elegir_isometrico(v, id)
+        Pagina(v, 5)
+        ' Ultrasonics (test 3): 50 % of the carbon-steel joints of type 1.
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton40_3").Checked = True)
+        C(Of NumericUpDown)(v, "AC_1").Value = 50
+        Assert.Equal({"Se han guardado los porcentajes indicados"}, Contestando(Sub() Clic(v, "Button19")))
+        Assert.Equal(50L, Num("SELECT porcentaje FROM gstpr_calidad_porcentajes_end WHERE id_tipo_union = 1 AND id_material_porcentaje_end = 1 AND id_tipoensayo = 3 AND id_asunto = 1 ORDER BY fecha_modificacion DESC LIMIT 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job20_24_remesa_carpeta_e_informe()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 2)
+        ' A batch for the laboratory, named by the test date and the window.
+        Elegir(v, "ComboBox21", 1)
+        ' (a test date of its own: batch names are unique across projects)
+        Dim fecha = New Date(2031, 1, 1).AddDays(Now.Ticks \ TimeSpan.TicksPerSecond Mod 3000)
+        C(Of DateTimePicker)(v, "DateTimePicker7").Value = fecha
+        C(Of RadioButton)(v, "RadioButton2").Checked = True
+        Dim nombre = fecha.ToString("yyyyMMdd") & "_" & C(Of RadioButton)(v, "RadioButton2").Text
+        Contestando(Sub() Clic(v, "Button49"), Sub(d) Responder(d, DialogResult.Yes))
+        Dim remesa = Num("SELECT id_remesa FROM gstpr_calidad_remesas WHERE id_laboratorio = 1 AND id_asunto = 1 AND remesa = '" & nombre & "'")
+        Assert.Equal(CInt(remesa), C(Of ComboBox)(v, "ComboBox64").SelectedValue)
+        ' The same batch again is refused.
+        Assert.Equal({"la remesa ya existe"}, Contestando(Sub() Clic(v, "Button49")))
+        ' A folder, then a report in it (page "Informes"): document 1.
+        C(Of TabControl)(v, "TabControl4").SelectedIndex = 1
+        Dim carpeta = "CARP-I8A-" & nombre
+        C(Of ComboBox)(v, "ComboBox14").Text = carpeta
+        Clic(v, "Button59")
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_ubicacion_carpetas WHERE completa = 0 AND id_asunto = 1 AND carpeta = '" & carpeta & "'"))
+        ' The same folder again is refused.
+        Assert.Equal({"La carpeta ya existe, no se ha guardado"}, Contestando(Sub() Clic(v, "Button59")))
+        Elegir(v, "ComboBox14", CInt(Num("SELECT id_carpeta FROM gstpr_ubicacion_carpetas WHERE carpeta = '" & carpeta & "'")))
+        Elegir(v, "ComboBox22", CInt(remesa))
+        Elegir(v, "ComboBox29", 1)
+        C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-1"
+        Clic(v, "Button53")
+        Assert.Equal("1", C(Of TextBox)(v, "TextBox20").Text)
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_informe i JOIN gstpr_ubicacion_carpetas c USING (id_carpeta) WHERE c.carpeta = '" & carpeta & "' AND i.informe = 'INF-I8A-1' AND i.id_remesa = " & remesa))
+        ' A full folder takes no more reports.
+        Clic(v, "Button6")
+        C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-2"
+        Assert.Contains("Lacarpeta está completa, no se ha guardado el informe, cree una nueva y vuelva a guardar el informe", Contestando(Sub() Clic(v, "Button53")))
+        Assert.Equal(0L, Num("SELECT COUNT(*) FROM gstpr_iso_informe WHERE informe = 'INF-I8A-2'"))
         VentanasTests.Cerrar()
     End Sub
 End Class
