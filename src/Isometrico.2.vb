@@ -18,7 +18,9 @@ Partial Public Class Isometrico
         cargar_obra_generica(ComboBox30)
         cargar_asunto(ComboBox23)
         ' This must come before the cargar_hoja, cargar_linea, cargar_modulo, cargar_system and
-        ' cargar_circuito calls below, which filter by this project id.
+        ' cargar_circuito calls below, which filter by this project id. The list comes back blanked on
+        ' its first item, so the project is picked from no item for its name to show.
+        ComboBox23.SelectedIndex = -1
         ComboBox23.SelectedValue = _asunto
         ComboBox30.SelectedValue = _obra_generica
         RemoveHandler ComboBox19.SelectedIndexChanged, AddressOf ComboBox19_ValueMemberChanged

@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports Xunit
 
 ''' <summary>
@@ -304,6 +305,34 @@ Public Class IsometricoUnionesEndTests
         C(Of NumericUpDown)(v, "AC_1").Value = 50
         Assert.Equal({"Se han guardado los porcentajes indicados"}, Contestando(Sub() Clic(v, "Button19")))
         Assert.Equal(50L, Num("SELECT porcentaje FROM gstpr_calidad_porcentajes_end WHERE id_tipo_union = 1 AND id_material_porcentaje_end = 1 AND id_tipoensayo = 3 AND id_asunto = 1 ORDER BY fecha_modificacion DESC LIMIT 1"))
+        ' Manual marking of three joints for ultrasonics, then one unmarked.
+        Dim marcas = VentanasTests.Todos(AccesoTests.Control(v, "Panel1")).OfType(Of CheckBox)().Where(Function(b) b.Name.Contains("_union_")).ToList()
+        Assert.Equal(4, marcas.Count)
+        For Each b In marcas.Take(3)
+            b.Checked = True
+        Next
+        Assert.Contains("Se han marcado las uniones seleccionadas. Total 3", Contestando(Sub() Clic(v, "Button23"), Sub(d) Responder(d, DialogResult.Yes)))
+        Dim requeridas = "SELECT COUNT(*) FROM gstpr_calidad_datos_remesa d JOIN gstpr_calidad_remesas r ON r.id_remesa = d.remesa WHERE r.remesa = 'requerido OBRA-PRUEBA' AND d.requerida = 1 AND d.id_tipo_ensayo = 3 AND d.fecha_eliminacion IS NULL AND d.id_isometrico = " & id
+        Assert.Equal(3L, Num(requeridas))
+        marcas = VentanasTests.Todos(AccesoTests.Control(v, "Panel1")).OfType(Of CheckBox)().Where(Function(b) b.Name.Contains("_union_")).ToList()
+        marcas(0).Checked = True
+        Assert.Contains("Se han desmarcado las uniones seleccionadas. Total 1", Contestando(Sub() Clic(v, "Button35"), Sub(d) Responder(d, DialogResult.Yes)))
+        Assert.Equal(2L, Num(requeridas))
+        ' Job 21: the two marked joints go from the requirement to a laboratory batch.
+        Pagina(v, 2)
+        Dim fecha = New Date(2032, 1, 1).AddDays(Now.Ticks \ TimeSpan.TicksPerSecond Mod 3000)
+        C(Of DateTimePicker)(v, "DateTimePicker7").Value = fecha
+        Elegir(v, "ComboBox21", 1)
+        Contestando(Sub() Clic(v, "Button49"), Sub(d) Responder(d, DialogResult.Yes))
+        Dim remesa = CInt(Num("SELECT id_remesa FROM gstpr_calidad_remesas WHERE remesa LIKE '" & fecha.ToString("yyyyMMdd") & "_%'"))
+        Elegir(v, "ComboBox22", remesa)
+        Dim cian = VentanasTests.Todos(AccesoTests.Control(v, "Panel3")).OfType(Of CheckBox)().Where(Function(b) b.BackColor = Color.Cyan).ToList()
+        Assert.Equal(2, cian.Count)
+        For Each b In cian
+            b.Checked = True
+        Next
+        Assert.Contains("las uniones seleccionadas se han agregado a la remesa", Contestando(Sub() Clic(v, "Button24"), Sub(d) Responder(d, DialogResult.Yes)))
+        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE id_tipo_ensayo = 3 AND fecha_eliminacion IS NULL AND remesa = " & remesa & " AND id_isometrico = " & id))
         VentanasTests.Cerrar()
     End Sub
 
