@@ -118,7 +118,7 @@ Partial Public Class Isometrico
         _id_imprimir_nombre_archivo = ComboBox22.Text
         Dim exportar_excel = New Exportar(_asunto, _auth_id, id_cliente)
         exportar_excel.imprimir_remesa(ComboBox22.Text, ComboBox22.SelectedValue)
-        MsgBox("La remesa ya está disponible en mis documentos con el nombre remesa_calidad_" & ComboBox22.Text & ".xlsx")
+        MsgBox("La remesa ya está disponible en mis documentos con el nombre remesa_calidad_" & Replace(ComboBox22.Text & "_" & _asunto, "/", "_") & ".xlsx")
     End Sub
 
     Private Sub actualizar_conceptos()

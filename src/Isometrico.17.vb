@@ -127,7 +127,7 @@ ORDER BY te.orden, i.id_isometrico, u.id_union"
                 Dim CheckBoxHecho As New CheckBox
                 Dim fecha_ensayo As Date = path.Item("fecha_ensayo")
                 ' guardar_aceptado reads this name by position after splitting on "_": 1 test
-                ' type, 2 joint, 3 accepted flag, 4 user, 5 date, 6 fixed 1, 7 batch line, 8 joint
+                ' type, 2 joint, 3 accepted flag, 4 user, 5 date, 6 released (1 A, 0 N/A), 7 batch line, 8 joint
                 ' code. The order must match those indexes, and no field may contain "_".
                 CheckBoxHecho.Name = "aceptado_" & path.Item("id_tipo_ensayo") & "_" & path.Item("id_union") & "_1_" & _auth_id & "_" & fecha_ensayo & "_1_" & path.Item("id_ensayo_union") & "_" & path.Item("cod_union")
                 CheckBoxHecho.Text = "A"
@@ -142,7 +142,7 @@ ORDER BY te.orden, i.id_isometrico, u.id_union"
 
                 Dim CheckBoxNORealizado As New CheckBox
 
-                CheckBoxNORealizado.Name = "NOaceptado_" & path.Item("id_tipo_ensayo") & "_" & path.Item("id_union") & "_0_" & _auth_id & "_" & fecha_ensayo & "_1_" & path.Item("id_ensayo_union") & "_" & path.Item("cod_union")
+                CheckBoxNORealizado.Name = "NOaceptado_" & path.Item("id_tipo_ensayo") & "_" & path.Item("id_union") & "_0_" & _auth_id & "_" & fecha_ensayo & "_0_" & path.Item("id_ensayo_union") & "_" & path.Item("cod_union")
                 CheckBoxNORealizado.Text = "N/A"
                 CheckBoxNORealizado.Height = 20
                 CheckBoxNORealizado.Width = 60
@@ -308,7 +308,7 @@ STR_TO_DATE('" & fecha_ensayo.ToShortDateString & "', '%d/%m/%Y'), " & id_linea 
 
             End If
         ElseIf sender.Checked = False Then
-            Dim id_res As Integer = IIf(IsNothing(Split(sender.Name, "_")(3)), -1, Split(sender.Name, "_")(3))
+            Dim id_res As Integer = IIf(Split(sender.Name, "_").Length < 10, -1, Split(sender.Name, "_").Last())
             ' Any answer other than Yes leaves the record in place.
             Dim resp As Integer = MsgBox("Va a eliminar un resultado de la base de datos, ¿es correcto?", MsgBoxStyle.YesNoCancel, "ELIMINAR REGISTRO")
 

@@ -29,8 +29,8 @@ Partial Public Class Isometrico
         Dim id_usuario As Integer = lista(3)
         Dim id_punteador As Integer = lista(4)
         Dim fecha_modif As Date = lista(5)
-        Dim id_linea As Integer = lista(6)
-        Dim liberado As Integer = lista(7)
+        Dim id_linea As Integer = lista(7)
+        Dim liberado As Integer = lista(6)
         Dim id_remesa_datos As String = lista(8)
 
         Dim cnx2 As New Conexion
@@ -131,7 +131,7 @@ WHERE r.id_union = " & id_union & " AND r.id_ensayo = " & id_ensayo & " AND r.li
                     grupo.Controls.Add(group3)
 
                     Dim group4 As New TextBox
-                    group4.Name = "inicio_" & pl
+                    group4.Name = "fin_" & pl
                     group4.Height = 18
                     group4.Width = 50
                     group4.Location = New Point(240, 12)
@@ -230,7 +230,7 @@ WHERE r.id_union = " & id_union & " AND r.id_ensayo = " & id_ensayo & " AND r.li
 
 
                     Dim group4 As New TextBox
-                    group4.Name = "inicio_" & tabla41.Rows.IndexOf(row)
+                    group4.Name = "fin_" & tabla41.Rows.IndexOf(row)
                     group4.Height = 18
                     group4.Width = 50
                     group4.Location = New Point(240, 12)
@@ -335,7 +335,7 @@ STR_TO_DATE('" & fecha_modif.ToShortDateString & "', '%d/%m/%Y'), " & liberado &
                 cnx.cerrarConexion()
             End If
         ElseIf sender.Checked = False Then
-            Dim id_resultado_en As Integer = IIf(IsNothing(Split(sender.Name, "_")(3)), -1, Split(sender.Name, "_")(3))
+            Dim id_resultado_en As Integer = IIf(Split(sender.Name, "_").Length < 10, -1, Split(sender.Name, "_").Last())
             If Not id_resultado_en = -1 Then 'Ha quitado el visto de resultado existente en bd
                 If MsgBox("Va a eliminar un resultado de la base de datos, ¿es correcto?", MsgBoxStyle.YesNoCancel, "ELIMINAR REGISTRO") = MsgBoxResult.Yes Then
                     If cnx.isOpen = False Then

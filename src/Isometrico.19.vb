@@ -282,9 +282,7 @@ Partial Public Class Isometrico
             lect.Close()
 
             Dim id_remesa As Integer
-            ' The repeat path looks up the batch named "requerido_" plus the combo text, joined by
-            ' an underscore, unlike the space used on a first save.
-            sql = "SELECT id_remesa FROM gstpr_calidad_remesas WHERE remesa = 'requerido_" & ComboBox23.Text.Replace("\", "\\").Replace("'", "''") & "'"
+            sql = "SELECT id_remesa FROM gstpr_calidad_remesas WHERE remesa = 'requerido " & ComboBox23.Text.Replace("\", "\\").Replace("'", "''") & "'"
             lect = cnx.consulta(sql)
             While lect.Read
                 id_remesa = lect.Item("id_remesa")
