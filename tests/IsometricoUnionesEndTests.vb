@@ -53,6 +53,11 @@ Public Class IsometricoUnionesEndTests
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, etiqueta), {EventArgs.Empty})
     End Sub
 
+    ' A click on a control, as the user gives it (a check box toggles, then raises Click).
+    Private Shared Sub Pulsar(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ' The joint boxes a page drew in a panel (names "remesauni_<id_union>_..."), by joint code.
     Private Shared Function Casillas(v As Form, panel As String) As Dictionary(Of String, CheckBox)
         Return VentanasTests.Todos(AccesoTests.Control(v, panel)).OfType(Of CheckBox)().Where(Function(c) c.Name.StartsWith("remesauni_")).ToDictionary(Function(c) c.Text.Split("-"c)(1).Trim())
@@ -267,7 +272,7 @@ Public Class IsometricoUnionesEndTests
         Dim circuito = Num("SELECT MAX(id_circuito) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'CI8A-29A'")
         Elegir(v, "ComboBox35", CInt(circuito))
         C(Of ComboBox)(v, "ComboBox40").Text = "SUB-I8A"
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label146"), {EventArgs.Empty})
+        Pulsar(AccesoTests.Control(v, "Label146"))
         Dim sub_ = Num("SELECT id_subcircuito FROM gstpr_calidad_subcircuitos WHERE subcircuito = 'SUB-I8A' AND id_circuito = " & circuito)
         C(Of TextBox)(v, "TextBox42").Text = "20 bar"
         C(Of RadioButton)(v, "RadioButton30_1").Checked = True
@@ -294,7 +299,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job34_37_porcentajes_marcado_automatico_y_manual()
+    Public Sub Job34_37_21_26_porcentajes_marcado_remesa_de_laboratorio_y_resultado()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "834")
         Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-34"), 1, 4)
@@ -333,6 +338,24 @@ Public Class IsometricoUnionesEndTests
         Next
         Assert.Contains("las uniones seleccionadas se han agregado a la remesa", Contestando(Sub() Clic(v, "Button24"), Sub(d) Responder(d, DialogResult.Yes)))
         Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE id_tipo_ensayo = 3 AND fecha_eliminacion IS NULL AND remesa = " & remesa & " AND id_isometrico = " & id))
+        ' Job 26: a report of the batch, then the result of one joint: accepted, and the tick taken back.
+        C(Of TabControl)(v, "TabControl4").SelectedIndex = 1
+        Dim carpeta = "CARP-I8A-" & fecha.ToString("yyyyMMdd")
+        C(Of ComboBox)(v, "ComboBox14").Text = carpeta
+        Clic(v, "Button59")
+        Elegir(v, "ComboBox22", remesa)
+        Elegir(v, "ComboBox29", 1)
+        C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-" & fecha.ToString("yyyyMMdd")
+        Clic(v, "Button53")
+        Dim informe = Num("SELECT id_informe FROM gstpr_iso_informe WHERE informe = 'INF-I8A-" & fecha.ToString("yyyyMMdd") & "'")
+        Clic(v, "Button55")
+        Dim aceptados = VentanasTests.Todos(AccesoTests.Control(v, "Panel4")).OfType(Of CheckBox)().Where(Function(b) b.Name.StartsWith("aceptado_3_")).ToList()
+        Assert.Equal(2, aceptados.Count)
+        Contestando(Sub() Pulsar(aceptados(0)), Sub(d) Responder(d, DialogResult.Yes))
+        Dim resultado = "SELECT COUNT(*) FROM gstpr_calidad_resultados_ensayos WHERE Resultado = 1 AND liberado = 1 AND id_ensayo = 3 AND id_informe = " & informe
+        Assert.Equal(1L, Num(resultado))
+        Contestando(Sub() Pulsar(aceptados(0)), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal(0L, Num(resultado))
         VentanasTests.Cerrar()
     End Sub
 
