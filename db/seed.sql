@@ -70,4 +70,5 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
 -- and the material classes 1 (AC), 2 (Aleado) and 3 (Inox) the NDT-percentage page reads.
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
   (8801, 'Tubero', 'I8A', 'Tubero I8A', NULL), (8802, 'Soldador', 'I8A', 'Soldador I8A', 'S-8802');
-INSERT IGNORE INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) VALUES (1), (2), (3);
+INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
+  WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);

@@ -477,6 +477,13 @@ WHERE hoja = '" & hoja & "' AND id_asunto = " & id_asunto
             Dim id_obra_generica As Integer = ComboBox30.SelectedValue
             Dim usuario As Integer = _auth_id
             Dim fecha As DateTime = DateTimePicker26.Value
+            ' The saved percentages replace the test's earlier ones, which would otherwise be read
+            ' back beside them.
+            Dim borrar As New MySqlConnector.MySqlCommand("DELETE FROM gstpr_calidad_porcentajes_end WHERE id_tipoensayo = @ensayo AND id_asunto = @asunto AND id_obra_generica = @obra", cnx.conexion)
+            borrar.Parameters.AddWithValue("@ensayo", val_end)
+            borrar.Parameters.AddWithValue("@asunto", id_asunto)
+            borrar.Parameters.AddWithValue("@obra", id_obra_generica)
+            borrar.ExecuteNonQuery()
 
             For Each ctr As Control In GroupBox23.Controls
                 If TypeOf (ctr) Is GroupBox Then

@@ -10,6 +10,8 @@ Partial Public Class Isometrico
     ''' refreshes the breakdown.
     ''' </summary>
     Private Sub Button22_Click(sender As Object, e As EventArgs) Handles Button22.Click
+        ' The joints of each type are read into a table of their own, not the isometric list's.
+        Dim tabla30 As New DataTable
         ' The batch is matched by name only, so each plant text maps to a single "requerido" batch
         ' shared by all lines and test types.
         Dim remesa = "requerido " & ComboBox23.Text
@@ -136,7 +138,6 @@ Partial Public Class Isometrico
                                                     ' all batches, not only the current one.
                                                     Dim sql2 As String = "SELECT id_union FROM gstpr_calidad_datos_remesa WHERE id_union= " & id_union & " AND id_tipo_ensayo= " & id_tipo_ensayo
                                                     lect = cnx.consulta(sql2)
-                                                    cnx.cerrarConexion()
                                                     If Not lect.HasRows Then
                                                         lect.Close()
                                                         Dim cnx3 As New Conexion
@@ -151,6 +152,7 @@ Partial Public Class Isometrico
                                                         cnx3.cerrarConexion()
 
                                                     End If
+                                                    cnx.cerrarConexion()
                                                     contador = contador + 1
                                                 Else
                                                     Exit For
@@ -239,7 +241,6 @@ Partial Public Class Isometrico
                                                     End If
                                                     Dim sql2 As String = "SELECT id_union FROM gstpr_calidad_datos_remesa WHERE id_union= " & id_union & " AND id_tipo_ensayo= " & id_tipo_ensayo
                                                     lect = cnx.consulta(sql2)
-                                                    cnx.cerrarConexion()
                                                     If Not lect.HasRows Then
                                                         lect.Close()
                                                         Dim cnx3 As New Conexion
@@ -251,6 +252,7 @@ Partial Public Class Isometrico
                                                         cnx3.cerrarConexion()
 
                                                     End If
+                                                    cnx.cerrarConexion()
                                                     contador = contador + 1
                                                 Else
                                                     Exit For

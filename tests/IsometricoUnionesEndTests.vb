@@ -103,6 +103,7 @@ Public Class IsometricoUnionesEndTests
     Private Shared Sub Nuevas_uniones(v As Isometrico, circuito As Integer, inicio As Integer, n As Integer)
         Elegir(v, "ComboBox19", 3)
         Elegir(v, "ComboBox18", 1)
+        Elegir(v, "ComboBox59", 1)
         Elegir(v, "ComboBox20", circuito)
         C(Of TextBox)(v, "TextBox16").Text = inicio
         C(Of TextBox)(v, "TextBox5").Text = ""
@@ -395,6 +396,33 @@ Public Class IsometricoUnionesEndTests
         C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-2"
         Assert.Contains("Lacarpeta está completa, no se ha guardado el informe, cree una nueva y vuelva a guardar el informe", Contestando(Sub() Clic(v, "Button53")))
         Assert.Equal(0L, Num("SELECT COUNT(*) FROM gstpr_iso_informe WHERE informe = 'INF-I8A-2'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job35_36_requeridas_por_linea_y_marcado_automatico()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 0)
+        Dim linea = "L36-" & (Now.Ticks \ TimeSpan.TicksPerSecond Mod 100000)
+        C(Of ComboBox)(v, "ComboBox7").Text = linea
+        DobleClic(v, "Label6")
+        Dim id_linea = CInt(Num("SELECT MAX(id_linea) FROM gstpr_iso_linea WHERE linea = '" & linea & "'"))
+        Elegir(v, "ComboBox7", id_linea)
+        Dim id = Nuevo_isometrico(v, "836")
+        Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-36"), 1, 4)
+        Pagina(v, 5)
+        C(Of RadioButton)(v, "RadioButton55").Checked = True
+        ' A line without a test chosen: the code asks for the test.
+        Assert.Contains("No ha seleccionado ningún ensayo", Contestando(Sub() Elegir(v, "ComboBox39", id_linea)))
+        ' Penetrant (test 2) on 50 % of the carbon-steel butt welds (type 1) of the line.
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton36_2").Checked = True)
+        C(Of NumericUpDown)(v, "AC_1").Value = 50
+        Contestando(Sub() Clic(v, "Button19"))
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton40_3").Checked = True)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton36_2").Checked = True)
+        Assert.Equal("2 / 4", C(Of TextBox)(v, "tb_AC_1").Text)
+        Assert.Contains("Los ensayos indicados se han insertado", Contestando(Sub() Clic(v, "Button22"), Sub(d) Responder(d, DialogResult.Yes)))
+        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE requerida = 1 AND id_tipo_ensayo = 2 AND id_isometrico = " & id))
         VentanasTests.Cerrar()
     End Sub
 End Class
