@@ -425,4 +425,30 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE requerida = 1 AND id_tipo_ensayo = 2 AND id_isometrico = " & id))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Job08_09_copiar_atributos_y_quitar_filas()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim id = Nuevo_isometrico(v, "808")
+        Elegir(v, "ComboBox19", 3)
+        C(Of TextBox)(v, "TextBox16").Text = "1"
+        C(Of TextBox)(v, "TextBox5").Text = ""
+        C(Of TextBox)(v, "TextBox5").Text = "3"
+        Dim uniones = C(Of DataGridView)(v, "DataGridView1")
+        ' The diameter is switched on and copied onto the second row only.
+        Pulsar(AccesoTests.Control(v, "Label23"))
+        Elegir(v, "ComboBox19", 1)
+        uniones.ClearSelection()
+        uniones.Rows(1).Selected = True
+        Clic(v, "Button10")
+        Assert.Equal({3, 1, 3}, uniones.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CInt(r.Cells("id_diametro").Value)).ToArray())
+        ' A row is dropped from the grid only: nothing was saved.
+        uniones.ClearSelection()
+        uniones.Rows(0).Selected = True
+        Clic(v, "Button9")
+        Assert.Equal(2, uniones.Rows.Count)
+        Elegir_isometrico(v, id)
+        Assert.Equal(0, uniones.Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
 End Class
