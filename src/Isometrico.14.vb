@@ -39,11 +39,10 @@ Partial Public Class Isometrico
             comando.Parameters.AddWithValue("@presion", presion)
             comando.ExecuteNonQuery()
             cnx.cerrarConexion()
-            ' The new circuit joins the circuit lists, as after an update.
+            ' The new circuit joins the circuit lists of this page and of the new joints.
             RemoveHandler ComboBox35.SelectedIndexChanged, AddressOf ComboBox35_SelectedIndexChanged
             cargar_circuito(ComboBox35, tabla36)
             AddHandler ComboBox35.SelectedIndexChanged, AddressOf ComboBox35_SelectedIndexChanged
-            cargar_circuito(ComboBox26, tabla29)
             cargar_circuito(ComboBox20, tabla29_1)
             cargar_circuito(ComboBox38, tabla29_2)
         End If

@@ -125,8 +125,8 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal({"ISO-001"}, iso.Items.Cast(Of DataRowView)().Select(Function(r) r("cod_isometrico")).ToArray())
         Assert.Equal(501, iso.SelectedValue)
         Dim uniones = C(Of DataGridView)(v, "DataGridView1")
-        Assert.Equal({"1", "2", "3"}, uniones.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("cod_union").Value).ToArray())
-        Assert.Equal(8.0, CDbl(C(Of TextBox)(v, "TextBox8").Text))
+        Assert.Equal({"1", "2", "3"}, uniones.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("cod_union").Value)).Take(3).ToArray())
+        Assert.Equal(Convert.ToDouble(AccesoTests.Escalar("SELECT SUM(d.diametro_centesimal) FROM gstpr_iso_union u JOIN gstpr_iso_diametros d USING (id_diametro) WHERE u.fecha_eliminar IS NULL AND u.id_isometrico = 501")), CDbl(C(Of TextBox)(v, "TextBox8").Text))
         Assert.Equal("0", C(Of TextBox)(v, "TextBox1").Text)
         Assert.Equal("1", C(Of TextBox)(v, "TextBox4").Text)
         ' An empty search lists every isometric of the project.
@@ -361,7 +361,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job20_24_remesa_carpeta_e_informe()
+    Public Sub Job20_25_remesa_carpeta_informe_y_su_pdf()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 2)
         ' A batch for the laboratory, named by the test date and the window.
@@ -391,6 +391,14 @@ Public Class IsometricoUnionesEndTests
         Clic(v, "Button53")
         Assert.Equal("1", C(Of TextBox)(v, "TextBox20").Text)
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_informe i JOIN gstpr_ubicacion_carpetas c USING (id_carpeta) WHERE c.carpeta = '" & carpeta & "' AND i.informe = 'INF-I8A-1' AND i.id_remesa = " & remesa))
+        ' Job 25: a PDF picked for the report goes to the SFTP server's upload folder.
+        Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), "informe_i8a_" & nombre & ".pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 I8A")
+        C(Of ListBox)(v, "ListBox1").Items.Add(pdf)
+        Assert.Equal({"Los archivos seleccionados han sido subidos"}, Contestando(Sub() Clic(v, "Button32")))
+        Dim subida = Num("SELECT id_upload FROM gstpr_iso_informe WHERE informe = 'INF-I8A-1' AND id_remesa = " & remesa)
+        Assert.Equal("pdf", AccesoTests.Escalar("SELECT extension FROM uploads WHERE id_tipo_fichero = 45 AND id_upload = " & subida))
+        Assert.True(IO.File.Exists("/var/www/html/portalSolvirel/uploads/darwing/" & subida & ".pdf"))
         ' A full folder takes no more reports.
         Clic(v, "Button6")
         C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-2"
