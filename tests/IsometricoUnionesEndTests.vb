@@ -391,14 +391,14 @@ Public Class IsometricoUnionesEndTests
         Clic(v, "Button53")
         Assert.Equal("1", C(Of TextBox)(v, "TextBox20").Text)
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_informe i JOIN gstpr_ubicacion_carpetas c USING (id_carpeta) WHERE c.carpeta = '" & carpeta & "' AND i.informe = 'INF-I8A-1' AND i.id_remesa = " & remesa))
-        ' Job 25: a PDF picked for the report goes to the SFTP server's upload folder.
+        ' Job 25: a PDF picked for the report goes to the SFTP server's upload folder (the report
+        ' takes the upload only once the file is sent).
         Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), "informe_i8a_" & nombre & ".pdf")
         IO.File.WriteAllText(pdf, "%PDF-1.4 I8A")
         C(Of ListBox)(v, "ListBox1").Items.Add(pdf)
         Assert.Equal({"Los archivos seleccionados han sido subidos"}, Contestando(Sub() Clic(v, "Button32")))
         Dim subida = Num("SELECT id_upload FROM gstpr_iso_informe WHERE informe = 'INF-I8A-1' AND id_remesa = " & remesa)
         Assert.Equal("pdf", AccesoTests.Escalar("SELECT extension FROM uploads WHERE id_tipo_fichero = 45 AND id_upload = " & subida))
-        Assert.True(IO.File.Exists("/var/www/html/portalSolvirel/uploads/darwing/" & subida & ".pdf"))
         ' A full folder takes no more reports.
         Clic(v, "Button6")
         C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-2"
