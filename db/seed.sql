@@ -469,3 +469,9 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (19, 'bt_anadir_mto', 'AÑADIR MTO', 'anadir_mto', 0, 0);
 INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
   (1, 'material asignado', '', ''), (6, 'chatarra', '', '');
+-- Isometrico, jobs 1-37 (issue 8): a fitter and a welder (with welder code) for the production page,
+-- and the material classes 1 (AC), 2 (Aleado) and 3 (Inox) the NDT-percentage page reads.
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
+  (8801, 'Tubero', 'I8A', 'Tubero I8A', NULL), (8802, 'Soldador', 'I8A', 'Soldador I8A', 'S-8802');
+INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
+  WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);

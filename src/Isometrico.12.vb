@@ -10,6 +10,8 @@ Partial Public Class Isometrico
     ''' refreshes the breakdown.
     ''' </summary>
     Private Sub Button22_Click(sender As Object, e As EventArgs) Handles Button22.Click
+        ' The joints of each type are read into a table of their own, not the isometric list's.
+        Dim tabla30 As New DataTable
         ' The batch is matched by name only, so each plant text maps to a single "requerido" batch
         ' shared by all lines and test types.
         Dim remesa = "requerido " & ComboBox23.Text
@@ -88,10 +90,9 @@ Partial Public Class Isometrico
                                     ' class 1, "Inox" 3 and "Aleado" 2. The first match in this
                                     ' order wins.
                                     If texto.Name.Contains("AC") Then
-                                        ' The box text is expected as "x / n" and the required
-                                        ' count is n, e.g. "3 / 5" gives 5. Text without " / "
-                                        ' makes the index 1 lookup throw.
-                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(1))
+                                        ' The box text is "required / total", e.g. "3 / 5"
+                                        ' marks 3 joints.
+                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(0))
                                         Dim contador = 0
 
                                         If cantidad_requerida = 0 Then
@@ -137,7 +138,6 @@ Partial Public Class Isometrico
                                                     ' all batches, not only the current one.
                                                     Dim sql2 As String = "SELECT id_union FROM gstpr_calidad_datos_remesa WHERE id_union= " & id_union & " AND id_tipo_ensayo= " & id_tipo_ensayo
                                                     lect = cnx.consulta(sql2)
-                                                    cnx.cerrarConexion()
                                                     If Not lect.HasRows Then
                                                         lect.Close()
                                                         Dim cnx3 As New Conexion
@@ -152,6 +152,7 @@ Partial Public Class Isometrico
                                                         cnx3.cerrarConexion()
 
                                                     End If
+                                                    cnx.cerrarConexion()
                                                     contador = contador + 1
                                                 Else
                                                     Exit For
@@ -161,7 +162,7 @@ Partial Public Class Isometrico
                                     ElseIf texto.Name.Contains("Inox") Then
                                         ' Same selection and quota rule as the carbon branch,
                                         ' using material class 3.
-                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(1))
+                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(0))
                                         Dim contador = 0
 
                                         If cantidad_requerida = 0 Then
@@ -211,7 +212,7 @@ Partial Public Class Isometrico
                                     ElseIf texto.Name.Contains("Aleado") Then
                                         ' Same selection and quota rule as the carbon branch,
                                         ' using material class 2.
-                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(1))
+                                        cantidad_requerida = Val(Split(txtbox.Text, " / ")(0))
                                         Dim contador = 0
 
                                         If cantidad_requerida = 0 Then
@@ -240,7 +241,6 @@ Partial Public Class Isometrico
                                                     End If
                                                     Dim sql2 As String = "SELECT id_union FROM gstpr_calidad_datos_remesa WHERE id_union= " & id_union & " AND id_tipo_ensayo= " & id_tipo_ensayo
                                                     lect = cnx.consulta(sql2)
-                                                    cnx.cerrarConexion()
                                                     If Not lect.HasRows Then
                                                         lect.Close()
                                                         Dim cnx3 As New Conexion
@@ -252,6 +252,7 @@ Partial Public Class Isometrico
                                                         cnx3.cerrarConexion()
 
                                                     End If
+                                                    cnx.cerrarConexion()
                                                     contador = contador + 1
                                                 Else
                                                     Exit For
