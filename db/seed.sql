@@ -66,3 +66,7 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+-- Issue 8 (second half), Isometrico pages 6-13: the rating and schedule lists the client-material
+-- fields of the materials page bind to.
+INSERT IGNORE INTO gstpr_iso_rating (id_rating, rating) VALUES (1, '150#'), (2, '300#');
+INSERT IGNORE INTO gstpr_iso_schedule (id_schedule, schedule) VALUES (1, 'STD'), (2, '40');

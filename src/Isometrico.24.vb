@@ -27,8 +27,8 @@ Partial Public Class Isometrico
         ' Union type counts as missing when the combo text is empty, whatever its SelectedValue.
         Dim tipo_union As Long = IIf(ComboBox53.Text = "", -1, ComboBox53.SelectedValue)
         Dim tipo_pieza As Long = IIf(IsNothing(ComboBox52.SelectedValue), -1, ComboBox52.SelectedValue)
-        Dim estandar As Decimal = IIf(IsNothing(TextBox7.Text), "Null", TextBox7.Text.Replace(",", "."))
-        Dim tipo_material As String = IIf(IsNothing(ComboBox48.SelectedValue), "Null", ComboBox48.SelectedValue)
+        Dim estandar As String = IIf(IsNothing(TextBox7.Text), "Null", TextBox7.Text.Replace(",", "."))
+        Dim tipo_material As String = IIf(ComboBox48.Text = "", "Null", ComboBox48.Text)
         Dim radio As RadioButton
         ' One radio button in GroupBox39 must be checked; with none, radio is Nothing and the next
         ' line throws before the Try is reached.

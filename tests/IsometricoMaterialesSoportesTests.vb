@@ -1,0 +1,83 @@
+Imports Xunit
+
+''' <summary>
+''' Isometrico's pages 6-13 (summary, materials, org chart and the mail on new joints, supports,
+''' isometric panel, material lists) and its Welding Book export, each job run through the window
+''' as the start form opens it for OBRA-PRUEBA, on the seed isometric ISO-001 (joints 1-3).
+''' </summary>
+Public Class IsometricoMaterialesSoportesTests
+
+    Private Shared Function C(Of T As Control)(v As Form, nombre As String) As T
+        Return CType(AccesoTests.Control(v, nombre), T)
+    End Function
+
+    Private Shared Sub Clic(v As Form, boton As String)
+        C(Of Button)(v, boton).PerformClick()
+    End Sub
+
+    ' Opens the window, shows page n of TabControl1 and picks ISO-001 in the header (the list that
+    ' Button52 gives for an empty search). Returns the messages this shows.
+    Private Shared Function Pagina(n As Integer, Optional ByRef m As List(Of String) = Nothing) As Isometrico
+        Dim v As Isometrico = Nothing
+        m = Contestando(Sub()
+                                v = VentanasTests.Abrir(Of Isometrico)("Button3")
+                                C(Of TabControl)(v, "TabControl1").SelectedIndex = n
+                                Clic(v, "Button52")
+                                C(Of ComboBox)(v, "ComboBox1").SelectedValue = 501
+                            End Sub)
+        Return v
+    End Function
+
+    Private Shared Function Escalar(sql As String) As Object
+        Return AccesoTests.Escalar(sql)
+    End Function
+
+    <Fact>
+    Public Sub Resumen_lista_isometricos_o_circuitos_del_asunto()
+        Dim v = Pagina(6)
+        C(Of RadioButton)(v, "RB_isometrico").Checked = True
+        Dim g = C(Of DataGridView)(v, "DataGridView2")
+        Assert.Contains("ISO-001", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        C(Of RadioButton)(v, "RB_Obra").Checked = True
+        Assert.Contains("OBRA GENERICA PRUEBA", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_lista_de_materiales_del_isometrico()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        C(Of ComboBox)(v, "ComboBox44").Text = "LISTA-I8B-38"
+        C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(20)
+        m = Contestando(Sub() Clic(v, "Button43"))
+        Assert.Equal({"Se ha creado una nueva lista"}, m)
+        Assert.Equal(501, Escalar("SELECT id_isometrico FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA-I8B-38'"))
+        Assert.Contains("LISTA-I8B-38", C(Of ComboBox)(v, "ComboBox44").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_material_de_cliente_con_su_longitud_estandar()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-39"
+        C(Of TextBox)(v, "TextBox50").Text = "Tubo 2 pulgadas"
+        C(Of TextBox)(v, "TextBox7").Text = "6,5"
+        C(Of ComboBox)(v, "ComboBox48").Text = "m"
+        ' Leaving the combos blank is the mistake the code asks about; No keeps the material out.
+        m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.No))
+        Assert.Single(m)
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        For Each nombre In {"ComboBox66", "ComboBox67", "ComboBox60", "ComboBox53", "ComboBox52"}
+            C(Of ComboBox)(v, nombre).SelectedIndex = 0
+        Next
+        C(Of RadioButton)(v, "RadioButton35").Checked = True
+        m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("Se ha creado un nuevo material", m.Last())
+        Assert.Equal(6.5D, CDec(Escalar("SELECT Estandar FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'")))
+        Assert.Equal("m", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        Assert.Equal("Tuberia", Escalar("SELECT tipo_pieza FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+End Class
