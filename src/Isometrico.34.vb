@@ -266,13 +266,12 @@ WHERE u.id_union= " & id_union
         ' id_union identifies one union. If none is found, id_iso and id_circuito stay 0 and the
         ' assignment queries below look up id 0.
         While lector.Read
-            ' The union needs a matching isometric and circuit. A missing join gives DBNull, which
-            ' CInt and CStr reject.
+            ' A union not yet put in a circuit gives circuit 0 and no circuit number.
             id_iso = CInt(lector("id_isometrico"))
-            id_circuito = CInt(lector("id_circuito"))
+            id_circuito = IIf(IsDBNull(lector("id_circuito")), 0, lector("id_circuito"))
             cod_union = CStr(lector("cod_union"))
             cod_iso = CStr(lector("cod_isometrico"))
-            num_circuito = CStr(lector("numero_circuito"))
+            num_circuito = IIf(IsDBNull(lector("numero_circuito")), "", lector("numero_circuito"))
         End While
         lector.Close()
 

@@ -35,6 +35,15 @@ Partial Public Class Isometrico
 
         ' Direction address 1 
         Correo.To.Add(direccion_correo)
+        ' and each person of the list (cod_empleado) at his address in empleados.
+        Dim BDC As New Conexion
+        For Each cod_empleado In destinatarios_correo
+            Dim cmd As New MySqlConnector.MySqlCommand("SELECT email FROM empleados WHERE cod_empleado = @cod_empleado AND email <> ''", BDC.conexion)
+            cmd.Parameters.AddWithValue("@cod_empleado", cod_empleado)
+            Dim email As Object = cmd.ExecuteScalar()
+            If Not IsNothing(email) AndAlso Not IsDBNull(email) Then Correo.To.Add(CStr(email))
+        Next
+        BDC.cerrarConexion()
 
         ' Subject of email
         Correo.SubjectEncoding = System.Text.Encoding.UTF8

@@ -80,4 +80,32 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Union_nueva_se_comunica_por_correo_al_responsable_del_isometrico()
+        ' EnvioMail sends as the user of the program's start form, Formulario_Acceso's default instance.
+        Dim formas = GetType(Isometrico).Assembly.GetType("NorlaLor.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim acceso = CType(formas.GetType().GetProperty("Formulario_Acceso").GetValue(formas), Formulario_Acceso)
+        AccesoTests.Entrar(acceso, "tecnico", "norlalor")
+        Dim v As Isometrico = Nothing
+        Contestando(Sub()
+                        Clic(acceso, "Button3")
+                        v = Application.OpenForms.OfType(Of Isometrico)().Last()
+                        Clic(v, "Button52")
+                        C(Of ComboBox)(v, "ComboBox1").SelectedValue = 851
+                    End Sub)
+        Dim buzon = IO.Path.Combine(IO.Path.GetTempPath(), "norlalor-mail")
+        Dim antes = IO.Directory.GetFiles(buzon)
+        ' Saving joints (Button8) calls this for each joint it inserts; here the joint, with no
+        ' circuit yet, is inserted beforehand and the window's routine is called as Button8 does.
+        Dim bd As New Conexion
+        bd.manipuladorDatos("INSERT INTO gstpr_iso_union (cod_union, id_isometrico, id_tipo_union, id_diametro) VALUES ('I8B-50', 851, 1, 1)")
+        Dim id_union = CInt(bd.ultimo_id("gstpr_iso_union"))
+        bd.cerrarConexion()
+        GetType(Isometrico).GetMethod("datos_a_comunicar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v, {"nueva union", id_union, "prueba"})
+        Dim correo = IO.Directory.GetFiles(buzon).Except(antes).Select(AddressOf IO.File.ReadAllText).
+            Single(Function(t) t.Split(vbLf).Any(Function(l) l.StartsWith("To:") AndAlso l.Contains("tecnico@empresa.example")))
+        Assert.Contains("Subject: nueva union", correo)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
