@@ -137,6 +137,8 @@ Partial Public Class Isometrico
             _id_imprimir = "i.id_isometrico = " & ComboBox1.SelectedValue
             _id_imprimir_nombre_archivo = "asunto_" & ComboBox23.Text & "isometrico_" & ComboBox1.Text
         End If
+        ' Exportar.imprimir takes the mode as 0 normal, 1 reduced.
+        exportador.imprimir(IIf(_id_imprimir_Normal_Reducido = "Normal", 0, 1), _id_imprimir, _id_imprimir_nombre_archivo, ComboBox1.Text)
         If radiob1.Text = "Normal" Then
             MsgBox("El WeldingBook ya está disponible en mis documentos con el nombre " & "Welding Book- Bilingue_" & _id_imprimir_nombre_archivo & ".xlsx")
         Else

@@ -108,4 +108,46 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Welding_Book_reducido_del_isometrico_se_guarda_en_mis_documentos()
+        Dim v = Pagina(6)
+        ' With no book chosen in the summary box the code asks for one.
+        For Each r In C(Of GroupBox)(v, "GroupBox19").Controls.OfType(Of RadioButton)()
+            r.Checked = False
+        Next
+        Assert.Equal({"Elija el WeldingBook que quiere imprimir"}, Contestando(Sub() Clic(v, "Button27")))
+        C(Of RadioButton)(v, "RB_isometrico").Checked = True
+        C(Of RadioButton)(v, "RadioButton57").Checked = True
+        Dim desde = Now.AddSeconds(-1)
+        Dim m = Contestando(Sub() Clic(v, "Button27"))
+        Assert.StartsWith("El WeldingBook ya está disponible en mis documentos con el nombre Welding Book- Bilingue_reducido_", m.Last())
+        ' Exportar writes the book beside My Documents with a Windows separator, as its file name says.
+        Dim nombre = m.Last().Substring(m.Last().IndexOf("Welding Book- "))
+        Dim carpeta = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim libro = {IO.Path.Combine(carpeta, nombre), carpeta & "\" & nombre}.First(AddressOf IO.File.Exists)
+        Assert.True(IO.File.GetLastWriteTime(libro) >= desde)
+        VentanasTests.Cerrar()
+    End Sub
+
+    Private Shared Sub DobleClic(v As Form, rejilla As String, fila As Integer)
+        Dim g = C(Of DataGridView)(v, rejilla)
+        g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(g, {New DataGridViewCellEventArgs(0, fila)})
+    End Sub
+
+    <Fact>
+    Public Sub Panel_de_isometricos_baja_a_revisiones_y_uniones()
+        Dim v = Pagina(12)
+        Dim isos = C(Of DataGridView)(v, "DataGridView18")
+        Dim fila = isos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("ISOMETRICOS").Value) = "ISO-I8B-851")
+        DobleClic(v, "DataGridView18", fila.Index)
+        Dim revs = C(Of DataGridView)(v, "DataGridView19")
+        Assert.NotEmpty(revs.Rows)
+        Assert.All(revs.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal(851, CInt(r.Cells(0).Value)))
+        DobleClic(v, "DataGridView19", 0)
+        Assert.True(C(Of DataGridView)(v, "DataGridView21").Visible)
+        Assert.NotEmpty(C(Of DataGridView)(v, "DataGridView21").Rows)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
