@@ -79,3 +79,11 @@ INSERT IGNORE INTO gstpr_iso_union (id_union, cod_union, id_isometrico, id_tipo_
   (851, '1', 851, 1, 1, 1, 1, '2026-01-12 08:00:00');
 INSERT INTO gstpr_config_asignar_isometrico (id_isometrico, cod_empleado, id_departamento, empleado_crear, fecha_crear) VALUES
   (851, 1, 1, 1, '2026-01-12 08:00:00');
+-- The organisation-chart page: positions of production (1 heads the chart) and quality, the events
+-- a person may be told of, a second employee to place in the chart and a circuit of the project.
+INSERT IGNORE INTO gstpr_cargos (id_cargos, cargo, id_departamento, orden) VALUES
+  (1, 'Jefe de producción', 1, 1), (2, 'Encargado', 1, 2), (6, 'Jefe de calidad', 2, 1);
+INSERT INTO gstpr_eventos_a_comunicar (id_eventos, eventos) VALUES (1, 'nueva union'), (2, 'union soldada');
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, email) VALUES
+  (851, 'Jefe', 'Organigrama', 'Jefe Organigrama', 'jefe.organigrama@empresa.example');
+INSERT IGNORE INTO gstpr_calidad_circuitos (id_circuito, numero_circuito, id_asunto, id_obra_generica) VALUES (851, 'CIR-I8B-851', 1, 1);

@@ -150,4 +150,42 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Organigrama_añade_al_empleado_con_sus_avisos_una_sola_vez()
+        Dim v = Pagina(9)
+        C(Of ComboBox)(v, "ComboBox69").SelectedValue = 851
+        C(Of Panel)(v, "Panel20").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_1_Panel20").PerformClick()
+        C(Of Panel)(v, "Panel21").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_1_Panel21").PerformClick()
+        C(Of Panel)(v, "Panel22").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "nueva union").Checked = True
+        Assert.Equal({"Empleado añadido a organigrama"}, Contestando(Sub() Clic(v, "Button65")))
+        Assert.Equal(1, Escalar("SELECT id_cargo FROM gstpr_config_organigrama WHERE cod_empleado = 851 AND id_asunto = 1 AND id_departamento = 1"))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_config_evento_organigrama e JOIN gstpr_config_organigrama o ON o.id_config = e.id_config WHERE o.cod_empleado = 851 AND e.id_eventos = 1 AND e.comunicar = 1"))
+        Assert.Contains("Jefe Organigrama (Jefe de producción)", C(Of Panel)(v, "Panel18").Controls.Cast(Of Control)().Select(Function(l) l.Text))
+        ' The same employee twice in the project is the mistake the code checks for.
+        Assert.Equal({"El empleado ya está generado en este asunto."}, Contestando(Sub() Clic(v, "Button65")))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_config_organigrama WHERE cod_empleado = 851"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Organigrama_asigna_isometrico_y_circuito_al_empleado()
+        Dim v = Pagina(9)
+        C(Of ComboBox)(v, "ComboBox69").SelectedValue = 851
+        C(Of Panel)(v, "Panel20").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_2_Panel20").PerformClick()
+        C(Of Panel)(v, "Panel23").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "ISO-I8B-851").Checked = True
+        Assert.Equal({"Los isometricos seleccionados se han asignado"}, Contestando(Sub() Clic(v, "Button67")))
+        Assert.Equal(851, Escalar("SELECT cod_empleado FROM gstpr_config_asignar_isometrico WHERE id_isometrico = 851 AND id_departamento = 2"))
+        ' Given again to another person, the code asks first; No keeps the holder.
+        C(Of ComboBox)(v, "ComboBox69").SelectedValue = 1
+        C(Of Panel)(v, "Panel20").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_2_Panel20").PerformClick()
+        C(Of Panel)(v, "Panel23").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "ISO-I8B-851").Checked = True
+        Dim m = Contestando(Sub() Clic(v, "Button67"), Sub(d) Responder(d, DialogResult.No))
+        Assert.Equal("el isometrico ya estaba asignado, desea cambiarlo", m.First())
+        Assert.Equal(851, Escalar("SELECT cod_empleado FROM gstpr_config_asignar_isometrico WHERE id_isometrico = 851 AND id_departamento = 2"))
+        C(Of Panel)(v, "Panel24").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "CIR-I8B-851").Checked = True
+        Contestando(Sub() Clic(v, "Button68"))
+        Assert.Equal(1, Escalar("SELECT cod_empleado FROM gstpr_config_asignar_circuito WHERE id_circuito = 851 AND id_departamento = 2"))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
