@@ -87,3 +87,12 @@ INSERT INTO gstpr_eventos_a_comunicar (id_eventos, eventos) VALUES (1, 'nueva un
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, email) VALUES
   (851, 'Jefe', 'Organigrama', 'Jefe Organigrama', 'jefe.organigrama@empresa.example');
 INSERT IGNORE INTO gstpr_calidad_circuitos (id_circuito, numero_circuito, id_asunto, id_obra_generica) VALUES (851, 'CIR-I8B-851', 1, 1);
+-- The materials page: a client material with its standard length, a list of ISO-I8B-851 and one
+-- element of it, requested.
+INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
+  (851, 'MC-I8B-851', 'Tubo 4 pulgadas', 1, 6000, 'mm', 'Tuberia');
+INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, id_usuario, fecha_limite, id_asunto, fecha_creacion, id_isometrico) VALUES
+  (851, 'LISTA-I8B-851', 1, '2027-12-31', 1, '2026-01-12 08:00:00', 851);
+INSERT IGNORE INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, id_lista, id_material, cantidad, fecha_limite, colada, usuario, fecha_creacion) VALUES
+  (851, 851, 851, 10, '2027-12-31', 0, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_estadoselementos (id_elemento, id_estado, fecha, usuario) VALUES (851, 1, '2026-01-12 00:00:00', 1);

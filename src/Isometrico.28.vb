@@ -419,7 +419,7 @@ WHERE la.id_union IN (" & cadenaRuta & ") AND u.id_zona_trabajo = " & id_zona
             'Porque aun no se ha seleccionado el ID del material
             condiciones = "WHERE el.id_elementos_lista = " & IIf(codigo_elemento_listado_materiales = 0, ComboBox45.SelectedValue, codigo_elemento_listado_materiales)
         ElseIf RadioButton45.Checked = True Then
-            condiciones = "WHERE l.id_material = " & IIf(codigo_material <> 0, ComboBox45.SelectedValue, codigo_material)
+            condiciones = "WHERE l.id_material = " & IIf(codigo_material = 0, ComboBox45.SelectedValue, codigo_material)
         End If
 
         If cnx.isOpen = False Then

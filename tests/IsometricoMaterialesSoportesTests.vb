@@ -188,4 +188,44 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Añade_material_a_la_lista_con_su_despiece_estandar()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        C(Of RadioButton)(v, "RadioButton45").Checked = True
+        C(Of ComboBox)(v, "ComboBox44").SelectedValue = 851
+        C(Of ComboBox)(v, "ComboBox45").SelectedValue = 851
+        C(Of ComboBox)(v, "ComboBox50").Text = "COLADA-I8B"
+        C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(30)
+        ' A quantity of 0 is the mistake the code checks for.
+        C(Of NumericUpDown)(v, "NumericUpDown7").Value = 0
+        Assert.Equal({"Falta introducir cantidad"}, Contestando(Sub() Clic(v, "Button42")))
+        C(Of NumericUpDown)(v, "NumericUpDown7").Value = 4
+        Assert.Equal("Se ha añadido un nuevo elemento a la lista de material", Contestando(Sub() Clic(v, "Button42")).Last())
+        Assert.Equal(4D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 851 AND id_elementos_lista <> 851")))
+        Assert.Equal(6000D, CDec(Escalar("SELECT d.largo FROM gstpr_prod_list_despiece d JOIN gstpr_prod_list_elementosdelalista l ON l.id_elementos_lista = d.id_elementos_lista WHERE l.id_lista = 851 AND l.id_elementos_lista <> 851")))
+        Assert.Equal(2, C(Of DataGridView)(v, "DataGridView9").Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Registra_la_recepcion_del_elemento_y_rechaza_la_posterior_al_limite()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        C(Of ComboBox)(v, "ComboBox44").SelectedValue = 851
+        C(Of RadioButton)(v, "RadioButton46").Checked = True
+        Dim g = C(Of DataGridView)(v, "DataGridView9")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells(0).Value) = 851).Selected = True
+        C(Of RadioButton)(v, "RadioButton32").Checked = True
+        ' A reception after the deadline (31/12/2027) is refused.
+        C(Of DateTimePicker)(v, "DateTimePicker13").Value = New Date(2028, 1, 10)
+        Assert.Equal({"La recepcion que está introduciendo no puede ser posterior a la fecha limite. No se ha modificado"}, Contestando(Sub() Clic(v, "Button45")))
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 851 AND id_estado = 4"))
+        C(Of DateTimePicker)(v, "DateTimePicker13").Value = New Date(2026, 3, 2)
+        Assert.Empty(Contestando(Sub() Clic(v, "Button45")))
+        Assert.Equal(New Date(2026, 3, 2), CDate(Escalar("SELECT fecha FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 851 AND id_estado = 4")))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
