@@ -708,7 +708,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_sop_orden_fabricacion` (
   `fecha_fabricacion_programada` DATE,
   `fecha_fabricacion_real` DATE,
   `fecha_modifica` DATETIME,
-  `id_orden_fabricacion_soportes` INT,
+  `id_orden_fabricacion_soportes` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_soldador` INT,
   `id_soporte` INT,
   `id_tubero` INT,

@@ -70,13 +70,13 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
 -- fields of the materials page bind to.
 INSERT IGNORE INTO gstpr_iso_rating (id_rating, rating) VALUES (1, '150#'), (2, '300#');
 INSERT IGNORE INTO gstpr_iso_schedule (id_schedule, schedule) VALUES (1, 'STD'), (2, '40');
--- An isometric of its own (ISO-I8B-851, one joint without circuit) that the organisation chart
+-- An isometric of its own (ISO-I8B-851, one joint in circuit CIR-I8B-851) that the organisation chart
 -- gives to the log-in employee in production, so that a new joint on it is mailed to him.
 INSERT IGNORE INTO gstpr_iso_isometricos (id_isometrico, cod_isometrico, id_asunto, id_diametro, fecha_creacion) VALUES
   (851, 'ISO-I8B-851', 1, 1, '2026-01-12 08:00:00');
 INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (851, 0, '2026-01-12 08:00:00', 'Emisión inicial');
-INSERT IGNORE INTO gstpr_iso_union (id_union, cod_union, id_isometrico, id_tipo_union, id_diametro, id_material, id_zona_trabajo, fecha_creacion) VALUES
-  (851, '1', 851, 1, 1, 1, 1, '2026-01-12 08:00:00');
+INSERT IGNORE INTO gstpr_iso_union (id_union, cod_union, id_isometrico, id_tipo_union, id_diametro, id_material, id_zona_trabajo, fecha_creacion, id_circuito) VALUES
+  (851, '1', 851, 1, 1, 1, 1, '2026-01-12 08:00:00', 851);
 INSERT INTO gstpr_config_asignar_isometrico (id_isometrico, cod_empleado, id_departamento, empleado_crear, fecha_crear) VALUES
   (851, 1, 1, 1, '2026-01-12 08:00:00');
 -- The organisation-chart page: positions of production (1 heads the chart) and quality, the events
@@ -96,3 +96,6 @@ INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, i
 INSERT IGNORE INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, id_lista, id_material, cantidad, fecha_limite, colada, usuario, fecha_creacion) VALUES
   (851, 851, 851, 10, '2027-12-31', 0, 1, '2026-01-12 08:00:00');
 INSERT INTO gstpr_prod_list_estadoselementos (id_elemento, id_estado, fecha, usuario) VALUES (851, 1, '2026-01-12 00:00:00', 1);
+-- The supports page: a support of ISO-I8B-851 with no fabrication order yet.
+INSERT IGNORE INTO gstpr_iso_sop_soportes_proyecto (id_soporte, nombre, id_isometrico, id_diametro_ppal, peso, revision_del_soporte, id_delegacion, usuario_creacion, fecha_creacion) VALUES
+  (851, 'SOP-I8B-851', 851, 1, 12.5, 0, 1, 1, '2026-01-12 08:00:00');

@@ -113,6 +113,7 @@ Partial Public Class Isometrico
         RemoveHandler ComboBox81.SelectedIndexChanged, AddressOf ComboBox81_SelectedIndexChanged
         RemoveHandler ComboBox92.SelectedIndexChanged, AddressOf ComboBox92_SelectedIndexChanged
         RemoveHandler ComboBox78.SelectedIndexChanged, AddressOf ComboBox78_SelectedIndexChanged
+        RemoveHandler ComboBox39.SelectedIndexChanged, AddressOf ComboBox39_SelectedIndexChanged
 
 
         ComboBox76.DataSource = todosIngenieria
@@ -163,6 +164,7 @@ Partial Public Class Isometrico
         AddHandler ComboBox81.SelectedIndexChanged, AddressOf ComboBox81_SelectedIndexChanged
         AddHandler ComboBox92.SelectedIndexChanged, AddressOf ComboBox92_SelectedIndexChanged
         AddHandler ComboBox78.SelectedIndexChanged, AddressOf ComboBox78_SelectedIndexChanged
+        AddHandler ComboBox39.SelectedIndexChanged, AddressOf ComboBox39_SelectedIndexChanged
 
     End Sub
     Private Sub BackgroundWorker_soportes2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_soportes2.RunWorkerCompleted

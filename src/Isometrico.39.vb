@@ -225,7 +225,7 @@ Partial Public Class Isometrico
         Return "'" & MySqlHelper.EscapeString(If(valor, "")) & "'"
     End Function
 
-    Public Function crear_orden_fabricacion(ByVal id_soporte_proyecto As Integer, ByVal fecha_a_fabricar As String, ByVal tubero As Integer, ByVal soldador As Integer, ByVal fecha_fabricacion As String, ByVal informe_visual As String, ByVal informe_liquidos As String, ByVal insp_visual As String, ByVal liquidos As String, ByVal facturable As String)
+    Public Function crear_orden_fabricacion(ByVal id_soporte_proyecto As Integer, ByVal fecha_a_fabricar As String, ByVal soldador As Integer, ByVal tubero As Integer, ByVal fecha_fabricacion As String, ByVal informe_visual As String, ByVal informe_liquidos As String, ByVal insp_visual As String, ByVal liquidos As String, ByVal facturable As String)
         If Not cnx.isOpen() Then cnx.abrirConexion()
         Try
             Dim con_s As New Consultas_soportes(_asunto, _auth_id, id_cliente)

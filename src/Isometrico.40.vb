@@ -8,7 +8,7 @@ Partial Public Class Isometrico
     Dim orden_en_fabricacion As String
     Dim orden_fabricada As String
     Dim orden_cancelada As String
-    Dim filtro As String
+    Dim filtro As String = " WHERE NOT ISNULL(s.nombre) "
 
     Private Sub ComboBox94_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox94.SelectedIndexChanged
 

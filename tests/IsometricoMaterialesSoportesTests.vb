@@ -15,15 +15,15 @@ Public Class IsometricoMaterialesSoportesTests
         C(Of Button)(v, boton).PerformClick()
     End Sub
 
-    ' Opens the window, shows page n of TabControl1 and picks ISO-001 in the header (the list that
+    ' Opens the window, shows page n of TabControl1 and picks ISO-001 (or iso) in the header (the list that
     ' Button52 gives for an empty search). Returns the messages this shows.
-    Private Shared Function Pagina(n As Integer, Optional ByRef m As List(Of String) = Nothing) As Isometrico
+    Private Shared Function Pagina(n As Integer, Optional ByRef m As List(Of String) = Nothing, Optional iso As Integer = 501) As Isometrico
         Dim v As Isometrico = Nothing
         m = Contestando(Sub()
                                 v = VentanasTests.Abrir(Of Isometrico)("Button3")
                                 C(Of TabControl)(v, "TabControl1").SelectedIndex = n
                                 Clic(v, "Button52")
-                                C(Of ComboBox)(v, "ComboBox1").SelectedValue = 501
+                                C(Of ComboBox)(v, "ComboBox1").SelectedValue = iso
                             End Sub)
         Return v
     End Function
@@ -225,6 +225,58 @@ Public Class IsometricoMaterialesSoportesTests
         C(Of DateTimePicker)(v, "DateTimePicker13").Value = New Date(2026, 3, 2)
         Assert.Empty(Contestando(Sub() Clic(v, "Button45")))
         Assert.Equal(New Date(2026, 3, 2), CDate(Escalar("SELECT fecha FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 851 AND id_estado = 4")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' The supports page loads its lists in two background workers.
+    Private Shared Function Soportes(Optional ByRef m As List(Of String) = Nothing) As Isometrico
+        Dim v = Pagina(11, m, 851)
+        VentanasTests.Esperar(Function() C(Of ComboBox)(v, "ComboBox92").Items.Count > 0 AndAlso C(Of ComboBox)(v, "ComboBox87").Items.Count > 0)
+        Return v
+    End Function
+
+    <Fact>
+    Public Sub Soportes_carga_sus_listas_sin_tocar_las_lineas_de_ensayos()
+        Dim m As List(Of String) = Nothing
+        Dim v = Soportes(m)
+        Assert.Empty(m)
+        Assert.Contains("SOP-I8B-851", C(Of ComboBox)(v, "ComboBox92").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Soportes_se_listan_por_isometrico_y_por_circuito()
+        Dim v = Soportes()
+        Dim g = C(Of DataGridView)(v, "DataGridView15")
+        ' A status box ticked before any list is chosen filters all supports.
+        Assert.Empty(Contestando(Sub() C(Of CheckBox)(v, "CheckBox9").Checked = True))
+        C(Of CheckBox)(v, "CheckBox9").Checked = False
+        C(Of RadioButton)(v, "RadioButton64").Checked = True
+        Assert.Equal({"SOP-I8B-851"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        Assert.Equal("12,50", C(Of TextBox)(v, "TextBox62").Text)
+        C(Of ComboBox)(v, "ComboBox26").SelectedValue = 851
+        Assert.Empty(Contestando(Sub() C(Of RadioButton)(v, "RadioButton66").Checked = True))
+        Assert.Equal({"SOP-I8B-851"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)).Distinct())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Orden_de_fabricacion_del_soporte_guarda_soldador_y_tubero_en_su_sitio()
+        Dim v = Soportes()
+        C(Of ComboBox)(v, "ComboBox92").SelectedValue = 851
+        C(Of ComboBox)(v, "ComboBox86").SelectedValue = 1
+        C(Of ComboBox)(v, "ComboBox87").SelectedValue = 851
+        C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 4, 6)
+        Contestando(Sub() Clic(v, "Button78"))
+        Assert.Equal(1, Escalar("SELECT id_soldador FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        Assert.Equal(851, Escalar("SELECT id_tubero FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        Assert.Equal("SI en fabricación", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        ' Finished before it was programmed is the mistake the code checks for.
+        C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 20)
+        Assert.Equal({"Faltan datos por rellenar"}, Contestando(Sub() Clic(v, "Button84")))
+        C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 3)
+        Assert.Equal({"Va a modificar los datos de la orden de fabricación, continuar"}, Contestando(Sub() Clic(v, "Button84"), Sub(d) Responder(d, DialogResult.Yes)))
+        Assert.Equal("SI terminado", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
         VentanasTests.Cerrar()
     End Sub
 
