@@ -265,7 +265,7 @@ Partial Public Class Isometrico
     ''' columns, seven of them lookups, then four button columns.
     ''' </summary>
     Private Sub Button100_Click(sender As Object, e As EventArgs) Handles Button100.Click
-        Dim _listas As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim _listas As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
 
         ' Unbinding and clearing first lets repeated clicks rebuild the columns instead of adding
         ' a second set.
@@ -483,7 +483,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub TextBox63_TextChanged(sender As Object, e As EventArgs) Handles TextBox63.TextChanged
-        Dim _listas As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim _listas As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         ' bindingsource1 still holds the full table from the load, so each keystroke passes the
         ' whole list, not the previous result. The grid is then bound to the filter result instead
         ' of bindingsource1.

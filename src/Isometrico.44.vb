@@ -20,7 +20,7 @@ Partial Public Class Isometrico
             Dim unidad As String = DataGridView22.Rows(e.RowIndex).Cells(2).Value.ToString
             Dim cliente As String
 
-            Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+            Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
             cliente = material.establecer_cliente
             ' An empty client falls back to the form's client id, and the " IS NULL " marker
             ' becomes the text Null.
@@ -116,7 +116,7 @@ Partial Public Class Isometrico
 
     Private Sub Button117_Click(sender As Object, e As EventArgs) Handles Button117.Click
 
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
 
         Dim lista_materiales As DataTable
         ' Clearing the columns drops the button columns added by the last run, so repeated
@@ -176,7 +176,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub TextBox64_TextChanged(sender As Object, e As EventArgs) Handles TextBox64.TextChanged
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         ' Reads back the full table, because DataGridView24 now shows a filtered copy.
         todosListasdeMateriales = bindingsource2.DataSource
         DataGridView24.DataSource = material.GetFiltroDatagrid_uncampo("and", todosListasdeMateriales, TextBox64.Text, "nombre")
@@ -192,7 +192,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub Button119_Click(sender As Object, e As EventArgs) Handles Button119.Click
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         DataGridView25.DataSource = Nothing
         DataGridView25.Columns.Clear()
 
@@ -244,7 +244,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub TextBox72_TextChanged(sender As Object, e As EventArgs) Handles TextBox72.TextChanged
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         Dim ids As New ArrayList
         Dim condiciones_busqueda As String
 
@@ -307,7 +307,7 @@ Partial Public Class Isometrico
             Dim asunto As Integer = _asunto
             Dim origen_lista As String = origenlistamateriales
 
-            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
             Dim cliente As String = materiales_prod.establecer_cliente
 
             Dim prioridad As Integer = -1
@@ -350,7 +350,7 @@ Partial Public Class Isometrico
             Dim asunto As Integer = _asunto
             Dim origen_lista As String = origenlistamateriales
 
-            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
             Dim cliente As String = materiales_prod.establecer_cliente
 
             Dim prioridad As Integer = -1
@@ -391,7 +391,7 @@ Partial Public Class Isometrico
 
     Private Sub TextBox66_Enter(sender As Object, e As EventArgs) Handles TextBox66.Enter
         Dim id_obra As Integer = 48956
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         ' The supplier table is reloaded and replaced each time the box gains focus.
         todosproveedores = material.Getproveedores(id_obra)
         Dim resultado As Integer = material.Get_Listbox(TextBox66, todosproveedores)

@@ -8381,7 +8381,7 @@ Partial Class Isometrico
         Me.GroupBox41.Name = "GroupBox41"
         Me.GroupBox41.Size = New System.Drawing.Size(500, 41)
         Me.GroupBox41.TabIndex = 21
-        Me.GroupBox41.Text = ""
+        Me.GroupBox41.Text = "Despiece"
         '
         'Label193
         '
@@ -9831,7 +9831,7 @@ Partial Class Isometrico
         Me.RadioButton64.Name = "RadioButton64"
         Me.RadioButton64.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton64.TabIndex = 1
-        Me.RadioButton64.Text = ""
+        Me.RadioButton64.Text = "Isométrico"
         Me.RadioButton64.UseVisualStyleBackColor = True
         Me.RadioButton64.AutoSize = True
         '
@@ -11854,41 +11854,39 @@ Partial Class Isometrico
         Me.Panel43.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel43.Location = New System.Drawing.Point(182, 8)
         Me.Panel43.Name = "Panel43"
-        Me.Panel43.Size = New System.Drawing.Size(200, 33)
+        Me.Panel43.Size = New System.Drawing.Size(212, 33)
         Me.Panel43.TabIndex = 1
         '
         'RadioButton72
         '
-        Me.RadioButton72.Location = New System.Drawing.Point(100, 8)
+        Me.RadioButton72.Location = New System.Drawing.Point(126, 8)
         Me.RadioButton72.Name = "RadioButton72"
         Me.RadioButton72.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton72.TabIndex = 2
-        Me.RadioButton72.Text = ""
+        Me.RadioButton72.Text = "Sin cliente"
         Me.RadioButton72.UseVisualStyleBackColor = True
         Me.RadioButton72.AutoSize = True
-        Me.RadioButton72.Enabled = False
         '
         'RadioButton71
         '
-        Me.RadioButton71.Location = New System.Drawing.Point(54, 8)
+        Me.RadioButton71.Location = New System.Drawing.Point(62, 8)
         Me.RadioButton71.Name = "RadioButton71"
         Me.RadioButton71.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton71.TabIndex = 1
-        Me.RadioButton71.Text = ""
+        Me.RadioButton71.Text = "Cliente"
         Me.RadioButton71.UseVisualStyleBackColor = True
         Me.RadioButton71.AutoSize = True
-        Me.RadioButton71.Enabled = False
         '
         'RadioButton70
         '
-        Me.RadioButton70.Location = New System.Drawing.Point(8, 8)
+        Me.RadioButton70.Location = New System.Drawing.Point(4, 8)
         Me.RadioButton70.Name = "RadioButton70"
         Me.RadioButton70.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton70.TabIndex = 0
-        Me.RadioButton70.Text = ""
+        Me.RadioButton70.Text = "Todos"
         Me.RadioButton70.UseVisualStyleBackColor = True
         Me.RadioButton70.AutoSize = True
-        Me.RadioButton70.Enabled = False
+        Me.RadioButton70.Checked = True
         '
         'DataGridView22
         '

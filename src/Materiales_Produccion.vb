@@ -26,6 +26,34 @@ Public Class Materiales_Produccion
     Dim todosRellenarListaMateriales As DataTable = New DataTable
     Dim todosDatosEstado As DataTable = New DataTable
 
+    ' The window whose material-list page this works on: ControlMateriales, or Isometrico, whose
+    ' material-list page has the same controls; the reads of ControlMateriales below go to it.
+    Public ventana As Form
+    Private ReadOnly Property ControlMateriales As Pagina_listas
+        Get
+            Return New Pagina_listas(If(ventana, My.Forms.ControlMateriales))
+        End Get
+    End Property
+
+    ' The lock and the controls of that page, found by name on its window.
+    Private Class Pagina_listas
+        Public bloqueo_acciones As Integer
+        Public RadioButton70, RadioButton71, RadioButton72 As RadioButton
+        Public DataGridView24 As DataGridView
+        Public Button100, Button108, Button117, Button119 As Button
+        Sub New(f As Form)
+            bloqueo_acciones = CallByName(f, "bloqueo_acciones", CallType.Get)
+            RadioButton70 = f.Controls.Find("RadioButton70", True)(0)
+            RadioButton71 = f.Controls.Find("RadioButton71", True)(0)
+            RadioButton72 = f.Controls.Find("RadioButton72", True)(0)
+            DataGridView24 = f.Controls.Find("DataGridView24", True)(0)
+            Button100 = f.Controls.Find("Button100", True)(0)
+            Button108 = f.Controls.Find("Button108", True)(0)
+            Button117 = f.Controls.Find("Button117", True)(0)
+            Button119 = f.Controls.Find("Button119", True)(0)
+        End Sub
+    End Class
+
     ''' <summary>
     ''' asunto and id_cliente are converted to Integer on assignment, so they must be numeric text.
     ''' _auth_id is concatenated into SQL as written and must be numeric too.

@@ -280,4 +280,38 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    Private Shared Function Columna(g As DataGridView, nombre As String) As IEnumerable(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(nombre).Value, "").ToString()))
+    End Function
+
+    <Fact>
+    Public Sub Materiales_del_cliente_se_filtran_por_las_opciones_de_esta_pagina()
+        Dim v = Pagina(13)
+        Dim g = C(Of DataGridView)(v, "DataGridView22")
+        C(Of RadioButton)(v, "RadioButton71").Checked = True
+        Clic(v, "Button100")
+        Assert.Contains("MC-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(1).Value, "").ToString())))
+        C(Of RadioButton)(v, "RadioButton72").Checked = True
+        Clic(v, "Button100")
+        Assert.DoesNotContain("MC-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(1).Value, "").ToString())))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_lista_de_primer_nivel_y_muestra_las_de_segundo()
+        Dim v = Pagina(13)
+        C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(40)
+        ' A list with no name is the mistake the code checks for.
+        C(Of TextBox)(v, "TextBox64").Text = ""
+        Assert.Equal({"Introduzca un nombre de lista"}, Contestando(Sub() Clic(v, "Button101")))
+        C(Of TextBox)(v, "TextBox64").Text = "LISTA1-I8B-65"
+        Assert.Equal({"Se ha creado una nueva lista"}, Contestando(Sub() Clic(v, "Button101")))
+        Assert.Equal(501, Escalar("SELECT id_isometrico FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA1-I8B-65'"))
+        Assert.Contains("LISTA1-I8B-65", Columna(C(Of DataGridView)(v, "DataGridView24"), "nombre"))
+        ' The second-level lists are those of the first-level lists this page shows.
+        Assert.Empty(Contestando(Sub() Clic(v, "Button119")))
+        Assert.NotNull(C(Of DataGridView)(v, "DataGridView25").DataSource)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
