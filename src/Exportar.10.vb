@@ -117,13 +117,14 @@ Partial Public Class Exportar
         End With
 
         Dim a As Integer = 5
-        ' Starting at 0 means the first row always opens a group, unless its id_isometrico is 0.
-        Dim isom As Integer = "0"
+        ' Starting at "0" means the first row always opens a group; a list with no drawing
+        ' (id_isometrico Null) gets a group of its own.
+        Dim isom As Object = "0"
 
         ' A heading is written whenever id_isometrico changes, so rows must arrive grouped by
         ' drawing or the same drawing gets several headings.
         For Each row As Object In Isometrico.tabla03.Rows
-            If isom <> row("id_isometrico") Then
+            If Not isom.Equals(row("id_isometrico")) Then
                 hoja.Cells(a, "A") = row("cod_isometrico")
 
                 With hoja.Rows(a)

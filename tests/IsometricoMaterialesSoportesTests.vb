@@ -314,4 +314,16 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Exporta_la_lista_de_materiales_y_pide_oficio_para_la_orden_de_fabricacion()
+        Dim v = Pagina(8, Nothing, 851)
+        ' The fabrication order needs a trade; with none the code asks for it.
+        C(Of RadioButton)(v, "RadioButton44").Checked = True
+        Assert.Equal({"seleccione Tubero o Soldador"}, Contestando(Sub() Clic(v, "Button48")))
+        ' Without it, the button exports the material list of the isometric to Excel.
+        C(Of RadioButton)(v, "RadioButton44").Checked = False
+        Assert.Empty(Contestando(Sub() Clic(v, "Button48")))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
