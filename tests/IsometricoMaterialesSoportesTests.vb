@@ -326,4 +326,18 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Estado_del_proyecto_por_isometrico_y_uniones_pendientes_de_soldar()
+        Dim v = Pagina(8, Nothing, 851)
+        C(Of RadioButton)(v, "RadioButton37").Checked = True
+        Dim g = C(Of DataGridView)(v, "DataGridView11")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("cod_isometrico").Value) = "ISO-I8B-851")
+        Assert.True(CInt(fila.Cells("pte_soldar").Value) >= 1)
+        g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(g, {New DataGridViewCellEventArgs(6, fila.Index)})
+        Assert.Equal("pte_soldar", C(Of GroupBox)(v, "GroupBox41").Text)
+        Assert.Contains("1", Columna(C(Of DataGridView)(v, "DataGridView12"), "cod_union"))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
