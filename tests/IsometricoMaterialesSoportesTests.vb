@@ -340,4 +340,21 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Guarda_soporte_de_proyecto_y_su_revision()
+        Dim v = Soportes()
+        C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
+        C(Of ComboBox)(v, "ComboBox83").SelectedValue = 2
+        C(Of TextBox)(v, "TextBox59").Text = "7,5"
+        Assert.Equal({"El soporte se ha guardado"}, Contestando(Sub() Clic(v, "Button76")))
+        Assert.Equal(7.5D, CDec(Escalar("SELECT peso FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND id_isometrico = 851")))
+        ' Saving the same name again asks for a new revision, which replaces the first.
+        C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
+        Dim m = Contestando(Sub() Clic(v, "Button76"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal({"El soporte ya existe, ¿desea crear una revision?", "El soporte se ha guardado"}, m)
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 1 AND fecha_elimina IS NULL"))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND fecha_elimina IS NOT NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
