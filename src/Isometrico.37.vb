@@ -171,14 +171,13 @@ Partial Public Class Isometrico
             If OrdenFabricacion <> -1 Then 'Si existe la orden de fabricacion cuando aprobamos la revision matamos lo que se esta fabricando y lo que esta en pendiente pasaria a la nueva revision
                 anular_orden_fabricacion(id)
 
-                DatosOrdenFabricacion = ph.GetExisteOrdenFabricacion(id)
+                DatosOrdenFabricacion = ph.GetDatosOrdenFabricacion(OrdenFabricacion)
 
                 Dim fecha_orden_fabricacion As String
 
                 For Each row_orden As Object In DatosOrdenFabricacion.Rows
-                    ' Only the last row's date survives the loop. Each part is padded to a
-                    ' yyyy-MM-dd shape before being passed to the new order.
-                    fecha_orden_fabricacion = Format(row_orden("fecha_fabricacion_programada").ToString.Split("-")(0), "0000") & "-" & Format(row_orden("fecha_fabricacion_programada").ToString.Split("-")(1), "00") & "-" & Format(row_orden("fecha_fabricacion_programada").ToString.Split("-")(2), "00")
+                    ' Only the last row's date survives the loop, as yyyy-MM-dd for the new order.
+                    fecha_orden_fabricacion = Format(row_orden("fecha_fabricacion_programada"), "yyyy-MM-dd")
                 Next
 
                 ' The new order is created for existePrototipo, which after a revision is the new

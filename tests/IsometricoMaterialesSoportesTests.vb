@@ -348,10 +348,15 @@ Public Class IsometricoMaterialesSoportesTests
         C(Of TextBox)(v, "TextBox59").Text = "7,5"
         Assert.Equal({"El soporte se ha guardado"}, Contestando(Sub() Clic(v, "Button76")))
         Assert.Equal(7.5D, CDec(Escalar("SELECT peso FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND id_isometrico = 851")))
-        ' Saving the same name again asks for a new revision, which replaces the first.
+        ' Saving the same name again asks for a new revision, which replaces the first and takes
+        ' over its fabrication order.
+        C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 5, 4)
+        Contestando(Sub() Clic(v, "Button78"))
         C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
         Dim m = Contestando(Sub() Clic(v, "Button76"), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal({"El soporte ya existe, ¿desea crear una revision?", "El soporte se ha guardado"}, m)
+        Assert.Equal(New Date(2026, 5, 4), CDate(Escalar("SELECT o.fecha_fabricacion_programada FROM gstpr_iso_sop_orden_fabricacion o JOIN gstpr_iso_sop_soportes_proyecto s ON s.id_soporte = o.id_soporte WHERE s.nombre = 'SOP-I8B-54' AND s.revision_del_soporte = 1")))
+        Assert.IsType(Of Date)(Escalar("SELECT o.fecha_cancelacion_fabricacion FROM gstpr_iso_sop_orden_fabricacion o JOIN gstpr_iso_sop_soportes_proyecto s ON s.id_soporte = o.id_soporte WHERE s.nombre = 'SOP-I8B-54' AND s.revision_del_soporte = 0"))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 1 AND fecha_elimina IS NULL"))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND fecha_elimina IS NOT NULL"))
         VentanasTests.Cerrar()
