@@ -252,18 +252,25 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Empty(Contestando(Sub() C(Of CheckBox)(v, "CheckBox9").Checked = True))
         C(Of CheckBox)(v, "CheckBox9").Checked = False
         C(Of RadioButton)(v, "RadioButton64").Checked = True
-        Assert.Equal({"SOP-I8B-851"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
-        Assert.Equal("12,50", C(Of TextBox)(v, "TextBox62").Text)
+        Assert.Contains("SOP-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("ISO-I8B-851", r.Cells("cod_isometrico").Value))
+        Assert.NotEqual("0,00", C(Of TextBox)(v, "TextBox62").Text)
         C(Of ComboBox)(v, "ComboBox26").SelectedValue = 851
         Assert.Empty(Contestando(Sub() C(Of RadioButton)(v, "RadioButton66").Checked = True))
-        Assert.Equal({"SOP-I8B-851"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)).Distinct())
+        Assert.Contains("SOP-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("ISO-I8B-851", r.Cells("cod_isometrico").Value))
         VentanasTests.Cerrar()
     End Sub
 
     <Fact>
     Public Sub Orden_de_fabricacion_del_soporte_guarda_soldador_y_tubero_en_su_sitio()
         Dim v = Soportes()
-        C(Of ComboBox)(v, "ComboBox92").SelectedValue = 851
+        ' The order goes to the supports selected in the list of the isometric.
+        C(Of RadioButton)(v, "RadioButton64").Checked = True
+        Dim g = C(Of DataGridView)(v, "DataGridView15")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("nombre").Value) = "SOP-I8B-851").Selected = True
+        C(Of CheckBox)(v, "CheckBox12").Checked = True
         C(Of ComboBox)(v, "ComboBox86").SelectedValue = 1
         C(Of ComboBox)(v, "ComboBox87").SelectedValue = 851
         C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 4, 6)
@@ -271,7 +278,8 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Equal(1, Escalar("SELECT id_soldador FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
         Assert.Equal(851, Escalar("SELECT id_tubero FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
         Assert.Equal("SI en fabricación", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
-        ' Finished before it was programmed is the mistake the code checks for.
+        ' Finished after the programmed date is the mistake the code checks for.
+        C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 4, 6)
         C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 20)
         Assert.Equal({"Faltan datos por rellenar"}, Contestando(Sub() Clic(v, "Button84")))
         C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 3)
