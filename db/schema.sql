@@ -542,7 +542,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_soportes_standar` (
   `id_clase` INT,
   `id_revision` INT,
   `id_soporte` INT,
-  `id_soporte_ingenieria` INT,
+  `id_soporte_ingenieria` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_upload` INT,
   `imagen` INT,
   `indice_soporte` INT,
@@ -568,7 +568,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_variante_soportes` (
   `fecha_creacion` DATETIME,
   `id_revision` INT,
   `id_soporte` INT,
-  `id_variante_soporte` INT,
+  `id_variante_soporte` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `nombre` VARCHAR(255),
   `usuario_creacion` INT
 );

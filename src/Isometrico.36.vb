@@ -175,13 +175,11 @@ Partial Public Class Isometrico
                 sql = "INSERT INTO gstpr_iso_ing_variante_soportes (id_soporte, nombre, id_revision, usuario_creacion, fecha_creacion) VALUES
                 (" & id_soporte_ingenieria & ", '" & EscaparSql(nombre_variante_ingenieria) & "', " & revision_standart_ingenieria & ", " & _auth_id & ", Now())"
                 cnx.manipuladorDatos(sql)
-                cnx.cerrarConexion()
             ElseIf id_soporte_ingenieria <> -1 And id_variante_soporte_ingenieria = -1 Then
                 If cnx.isOpen = False Then cnx.abrirConexion()
                 sql = "INSERT INTO gstpr_iso_ing_variante_soportes (id_soporte, nombre, id_revision, usuario_creacion, fecha_creacion) VALUES
                 (" & id_soporte_ingenieria & ", '" & EscaparSql(nombre_variante_ingenieria) & "', " & revision_standart_ingenieria & ", " & _auth_id & ", Now())"
                 cnx.manipuladorDatos(sql)
-                cnx.cerrarConexion()
             End If
 
             MsgBox("Añada una imagen de la plantilla correspondiente al soporte que está creando")

@@ -325,9 +325,9 @@ Partial Public Class Isometrico
         Dim destiny As IO.FileStream
         For Each file In files
             ' Files already present locally are skipped, so they are never refreshed from the
-            ' server.
-            If Not file.IsDirectory And Not System.IO.File.Exists(System.IO.Path.Combine("C:\temporal\", file.Name)) Then
-                destiny = System.IO.File.OpenWrite(System.IO.Path.Combine("C:\temporal\", file.Name))
+            ' server. The path is written as Consultas_soportes reads the pictures back.
+            If Not file.IsDirectory And Not System.IO.File.Exists("C:\temporal\" & file.Name) Then
+                destiny = System.IO.File.OpenWrite("C:\temporal\" & file.Name)
                 sftp.DownloadFile(file.FullName, destiny)
                 destiny.Close()
             End If

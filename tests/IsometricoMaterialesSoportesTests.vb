@@ -370,4 +370,28 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Soporte_estandar_sube_su_plantilla_por_SFTP_y_se_descarga_con_las_demas()
+        Dim v = Soportes()
+        C(Of ComboBox)(v, "ComboBox78").Text = "STD-I8B-57"
+        C(Of ComboBox)(v, "ComboBox80").Text = "57"
+        C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B"
+        ' The picture the user picks in the file dialog.
+        Dim imagen = IO.Path.Combine(IO.Path.GetTempPath(), "plantilla-i8b-57.png")
+        Using b As New Drawing.Bitmap(4, 4)
+            b.Save(imagen, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim dialogo = CType(GetType(Isometrico).GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v), OpenFileDialog)
+        dialogo.FileName = imagen
+        Assert.Equal({"Añada una imagen de la plantilla correspondiente al soporte que está creando"}, Contestando(Sub() Clic(v, "Button77")))
+        Dim subida = Escalar("SELECT imagen FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'")
+        Assert.Equal("VAR-I8B", Escalar("SELECT v.nombre FROM gstpr_iso_ing_variante_soportes v JOIN gstpr_iso_ing_soportes_standar s ON s.id_soporte_ingenieria = v.id_soporte WHERE s.nombre_soporte = 'STD-I8B-57'"))
+        ' Downloading all pictures brings it to the folder the supports read them from.
+        Dim local = "C:\temporal\" & subida & ".png"
+        IO.File.Delete(local)
+        Contestando(Sub() Clic(v, "Button83"))
+        Assert.Equal(IO.File.ReadAllBytes(imagen), IO.File.ReadAllBytes(local))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
