@@ -394,4 +394,16 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Origen_interna_de_la_lista_muestra_proveedor_y_albaran()
+        Dim v = Pagina(13)
+        C(Of RadioButton)(v, "RadioButton77").Checked = True
+        Assert.True(C(Of SplitContainer)(v, "SplitContainer6").Visible)
+        Assert.Equal("Null", v.origenlistamateriales)
+        C(Of RadioButton)(v, "RadioButton76").Checked = True
+        Assert.False(C(Of SplitContainer)(v, "SplitContainer6").Visible)
+        Assert.Equal("1", v.origenlistamateriales)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
