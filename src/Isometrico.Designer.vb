@@ -8314,11 +8314,11 @@ Partial Class Isometrico
         '
         'RadioButton41
         '
-        Me.RadioButton41.Location = New System.Drawing.Point(127, 8)
+        Me.RadioButton41.Location = New System.Drawing.Point(112, 8)
         Me.RadioButton41.Name = "RadioButton41"
         Me.RadioButton41.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton41.TabIndex = 1
-        Me.RadioButton41.Text = ""
+        Me.RadioButton41.Text = "Previsión de Entrega"
         Me.RadioButton41.UseVisualStyleBackColor = True
         Me.RadioButton41.AutoSize = True
         '
@@ -9827,7 +9827,7 @@ Partial Class Isometrico
         '
         'RadioButton64
         '
-        Me.RadioButton64.Location = New System.Drawing.Point(90, 8)
+        Me.RadioButton64.Location = New System.Drawing.Point(70, 8)
         Me.RadioButton64.Name = "RadioButton64"
         Me.RadioButton64.Size = New System.Drawing.Size(30, 17)
         Me.RadioButton64.TabIndex = 1
@@ -9847,7 +9847,7 @@ Partial Class Isometrico
         '
         'RadioButton65
         '
-        Me.RadioButton65.Location = New System.Drawing.Point(136, 8)
+        Me.RadioButton65.Location = New System.Drawing.Point(170, 8)
         Me.RadioButton65.Name = "RadioButton65"
         Me.RadioButton65.Size = New System.Drawing.Size(66, 17)
         Me.RadioButton65.TabIndex = 2
