@@ -406,4 +406,25 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Despiece_corta_piezas_de_un_largo_estandar()
+        Dim v = Pagina(8, Nothing, 851)
+        C(Of ComboBox)(v, "ComboBox44").SelectedValue = 851
+        ' Element 851 is the list's first, already shown: picking it raises the change as the combo does.
+        Dim elemento = C(Of ComboBox)(v, "ComboBox45")
+        elemento.SelectedValue = 851
+        elemento.GetType().GetMethod("OnSelectedIndexChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(elemento, {EventArgs.Empty})
+        Dim g = C(Of DataGridView)(v, "DataGridView12")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("id_despiece").Value) = 851)
+        ' Ten pieces of 1500 do not fit in two lengths of 6000 (eight at most).
+        fila.Cells("Nueva_pieza").Value = "10"
+        fila.Cells("largo").Value = "1500"
+        Assert.Equal({"no se puede establecer la combinación seleccionada"}, Contestando(Sub() Clic(v, "Button57")))
+        fila.Cells("Nueva_pieza").Value = "3"
+        Assert.Empty(Contestando(Sub() Clic(v, "Button57")))
+        Assert.Equal(3D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_despiece WHERE id_elementos_lista = 851 AND origen = 851 AND largo = 1500 AND id_despiece <> 851 ORDER BY id_despiece LIMIT 1")))
+        Assert.True(CBool(Escalar("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 851")))
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
