@@ -99,5 +99,6 @@ INSERT INTO gstpr_prod_list_estadoselementos (id_elemento, id_estado, fecha, usu
 -- The supports page: a support of ISO-I8B-851 with no fabrication order yet.
 INSERT IGNORE INTO gstpr_iso_sop_soportes_proyecto (id_soporte, nombre, id_isometrico, id_diametro_ppal, peso, revision_del_soporte, id_delegacion, usuario_creacion, fecha_creacion) VALUES
   (851, 'SOP-I8B-851', 851, 1, 12.5, 0, 1, 1, '2026-01-12 08:00:00');
--- Two whole standard lengths of that element, to be cut.
+-- Two whole standard lengths of that element, to be cut, and a piece of 2000 to give a joint.
 INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (851, 851, 2, 6000, 1, '2026-01-12 08:00:00');
+INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (852, 851, 1, 2000, 1, '2026-01-12 08:00:00');

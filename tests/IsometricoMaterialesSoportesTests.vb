@@ -427,4 +427,18 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Asigna_una_pieza_cortada_a_la_union()
+        Dim v = Pagina(8, Nothing, 851)
+        C(Of RadioButton)(v, "RadioButton37").Checked = True
+        Dim panel = C(Of Panel)(v, "Panel13")
+        panel.Controls.Find("851_mat1_", False)(0).Text = "852"
+        ' Only piece 1 is given; the code asks before assigning it alone.
+        Dim m = Contestando(Sub() Clic(v, "Button46"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Contains(m, Function(t) t.StartsWith("En la union Unión tipo 1 - 1 ") AndAlso t.Contains("el material2"))
+        Assert.Equal(852, Escalar("SELECT id_material1 FROM gstpr_prod_list_asignacionmateriales WHERE id_union = 851"))
+        Assert.True(CType(panel.Controls.Find("851_mat1_", False)(0), TextBox).ReadOnly)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
