@@ -289,9 +289,9 @@ Partial Public Class Isometrico
 
 
     Private Sub DataGridView24_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView24.CellClick
-        ' Columns 2 to 4 are the + M - buttons. The fixed 1 and padre -1 below mark a first-level
-        ' list with no parent.
-        If e.ColumnIndex >= 2 And e.ColumnIndex <= 4 Then
+        ' Columns 3 to 5 are the + M - buttons, after codigo, nombre and fecha_limite. The fixed 1
+        ' and padre -1 below mark a first-level list with no parent.
+        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 Then
             Dim id_columna As Integer = e.ColumnIndex
             Dim id As String = DataGridView24.Rows(e.RowIndex).Cells(0).Value.ToString
             Dim nombre As String = DataGridView24.Rows(e.RowIndex).Cells(1).Value.ToString

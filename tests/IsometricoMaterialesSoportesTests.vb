@@ -315,7 +315,13 @@ Public Class IsometricoMaterialesSoportesTests
         C(Of TextBox)(v, "TextBox64").Text = "LISTA1-I8B-65"
         Assert.Equal({"Se ha creado una nueva lista"}, Contestando(Sub() Clic(v, "Button101")))
         Assert.Equal(501, Escalar("SELECT id_isometrico FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA1-I8B-65'"))
-        Assert.Contains("LISTA1-I8B-65", Columna(C(Of DataGridView)(v, "DataGridView24"), "nombre"))
+        Dim listas = C(Of DataGridView)(v, "DataGridView24")
+        Assert.Contains("LISTA1-I8B-65", Columna(listas, "nombre"))
+        ' Its "-" button marks it deleted.
+        Dim fila = listas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("nombre").Value) = "LISTA1-I8B-65").Index
+        Contestando(Sub() listas.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                        Invoke(listas, {New DataGridViewCellEventArgs(listas.Columns("Eliminar").Index, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA1-I8B-65'"))
         ' The second-level lists are those of the first-level lists this page shows.
         Assert.Empty(Contestando(Sub() Clic(v, "Button119")))
         Assert.NotNull(C(Of DataGridView)(v, "DataGridView25").DataSource)
