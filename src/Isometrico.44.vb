@@ -9,12 +9,13 @@ Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Only columns 13 to 15 start an action, and the clicked column index is passed on as the
-    ''' action selector.
+    ''' Only columns 13 to 15 (+ M -) start an action: acciones_materiales 14 adds, 15 modifies and
+    ''' 16 deletes.
     ''' </summary>
     Private Sub DataGridView22_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView22.CellClick
         If e.ColumnIndex >= 13 And e.ColumnIndex <= 15 Then
-            Dim id_columna As Integer = e.ColumnIndex
+            ' The + M - buttons (columns 13 to 15) are actions 14 to 16 of acciones_materiales.
+            Dim id_columna As Integer = e.ColumnIndex + 1
             Dim id_partida As String = DataGridView22.Rows(e.RowIndex).Cells(0).Value.ToString
             Dim capitulo As String = DataGridView22.Rows(e.RowIndex).Cells(1).Value.ToString
             Dim unidad As String = DataGridView22.Rows(e.RowIndex).Cells(2).Value.ToString

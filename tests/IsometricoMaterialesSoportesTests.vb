@@ -299,6 +299,11 @@ Public Class IsometricoMaterialesSoportesTests
         C(Of RadioButton)(v, "RadioButton71").Checked = True
         Clic(v, "Button100")
         Assert.Contains("MC-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(1).Value, "").ToString())))
+        ' The "-" button of a material marks it deleted.
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "MC-I8B-852").Index
+        Contestando(Sub() g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                        Invoke(g, {New DataGridViewCellEventArgs(15, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_prod_list_material_cliente WHERE id_material = 852"))
         C(Of RadioButton)(v, "RadioButton72").Checked = True
         Clic(v, "Button100")
         Assert.DoesNotContain("MC-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(1).Value, "").ToString())))
