@@ -35,7 +35,7 @@ Public Class Materiales_Produccion
         End Get
     End Property
 
-    ' The lock and the controls of that page, found by name on its window.
+    ' The lock and the controls of that page, read by name from its window.
     Private Class Pagina_listas
         Public bloqueo_acciones As Integer
         Public RadioButton70, RadioButton71, RadioButton72 As RadioButton
@@ -43,15 +43,18 @@ Public Class Materiales_Produccion
         Public Button100, Button108, Button117, Button119 As Button
         Sub New(f As Form)
             bloqueo_acciones = CallByName(f, "bloqueo_acciones", CallType.Get)
-            RadioButton70 = f.Controls.Find("RadioButton70", True)(0)
-            RadioButton71 = f.Controls.Find("RadioButton71", True)(0)
-            RadioButton72 = f.Controls.Find("RadioButton72", True)(0)
-            DataGridView24 = f.Controls.Find("DataGridView24", True)(0)
-            Button100 = f.Controls.Find("Button100", True)(0)
-            Button108 = f.Controls.Find("Button108", True)(0)
-            Button117 = f.Controls.Find("Button117", True)(0)
-            Button119 = f.Controls.Find("Button119", True)(0)
+            RadioButton70 = Control(f, "RadioButton70")
+            RadioButton71 = Control(f, "RadioButton71")
+            RadioButton72 = Control(f, "RadioButton72")
+            DataGridView24 = Control(f, "DataGridView24")
+            Button100 = Control(f, "Button100")
+            Button108 = Control(f, "Button108")
+            Button117 = Control(f, "Button117")
+            Button119 = Control(f, "Button119")
         End Sub
+        Private Shared Function Control(f As Form, nombre As String) As Object
+            Return f.GetType().GetProperty(nombre, Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+        End Function
     End Class
 
     ''' <summary>
