@@ -475,3 +475,42 @@ INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, 
   (8801, 'Tubero', 'I8A', 'Tubero I8A', NULL), (8802, 'Soldador', 'I8A', 'Soldador I8A', 'S-8802');
 INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
   WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);
+-- Issue 8 (second half), Isometrico pages 6-13: the rating and schedule lists the client-material
+-- fields of the materials page bind to.
+INSERT IGNORE INTO gstpr_iso_rating (id_rating, rating) VALUES (1, '150#'), (2, '300#');
+INSERT IGNORE INTO gstpr_iso_schedule (id_schedule, schedule) VALUES (1, 'STD'), (2, '40');
+-- An isometric of its own (ISO-I8B-851, one joint in circuit CIR-I8B-851) that the organisation chart
+-- gives to the log-in employee in production, so that a new joint on it is mailed to him.
+INSERT IGNORE INTO gstpr_iso_isometricos (id_isometrico, cod_isometrico, id_asunto, id_diametro, fecha_creacion) VALUES
+  (851, 'ISO-I8B-851', 1, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (851, 0, '2026-01-12 08:00:00', 'Emisión inicial');
+INSERT IGNORE INTO gstpr_iso_union (id_union, cod_union, id_isometrico, id_tipo_union, id_diametro, id_material, id_zona_trabajo, fecha_creacion, id_circuito) VALUES
+  (851, '1', 851, 1, 1, 1, 1, '2026-01-12 08:00:00', 851);
+INSERT INTO gstpr_config_asignar_isometrico (id_isometrico, cod_empleado, id_departamento, empleado_crear, fecha_crear) VALUES
+  (851, 1, 1, 1, '2026-01-12 08:00:00');
+-- The organisation-chart page: positions of production (1 heads the chart) and quality, the events
+-- a person may be told of, a second employee to place in the chart and a circuit of the project.
+INSERT IGNORE INTO gstpr_cargos (id_cargos, cargo, id_departamento, orden) VALUES
+  (1, 'Jefe de producción', 1, 1), (2, 'Encargado', 1, 2), (6, 'Jefe de calidad', 2, 1);
+INSERT INTO gstpr_eventos_a_comunicar (id_eventos, eventos) VALUES (1, 'nueva union'), (2, 'union soldada');
+INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, email) VALUES
+  (851, 'Jefe', 'Organigrama', 'Jefe Organigrama', 'jefe.organigrama@empresa.example');
+INSERT IGNORE INTO gstpr_calidad_circuitos (id_circuito, numero_circuito, id_asunto, id_obra_generica) VALUES (851, 'CIR-I8B-851', 1, 1);
+-- The materials page: a client material with its standard length, a list of ISO-I8B-851 and one
+-- element of it, requested.
+INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
+  (851, 'MC-I8B-851', 'Tubo 4 pulgadas', 1, 6000, 'mm', 'Tuberia');
+INSERT INTO gstpr_prod_list_listademateriales (id_lista_mat, lista_materiales, id_usuario, fecha_limite, id_asunto, fecha_creacion, id_isometrico) VALUES
+  (851, 'LISTA-I8B-851', 1, '2027-12-31', 1, '2026-01-12 08:00:00', 851);
+INSERT IGNORE INTO gstpr_prod_list_elementosdelalista (id_elementos_lista, id_lista, id_material, cantidad, fecha_limite, colada, usuario, fecha_creacion) VALUES
+  (851, 851, 851, 10, '2027-12-31', 0, 1, '2026-01-12 08:00:00');
+INSERT INTO gstpr_prod_list_estadoselementos (id_elemento, id_estado, fecha, usuario) VALUES (851, 1, '2026-01-12 00:00:00', 1);
+-- The supports page: a support of ISO-I8B-851 with no fabrication order yet.
+INSERT IGNORE INTO gstpr_iso_sop_soportes_proyecto (id_soporte, nombre, id_isometrico, id_diametro_ppal, peso, revision_del_soporte, id_delegacion, usuario_creacion, fecha_creacion) VALUES
+  (851, 'SOP-I8B-851', 851, 1, 12.5, 0, 1, 1, '2026-01-12 08:00:00');
+-- Two whole standard lengths of that element, to be cut, and a piece of 2000 to give a joint.
+INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (851, 851, 2, 6000, 1, '2026-01-12 08:00:00');
+INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (852, 851, 1, 2000, 1, '2026-01-12 08:00:00');
+-- A second client material, to be deleted from the material-list page.
+INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
+  (852, 'MC-I8B-852', 'Codo 4 pulgadas', 1, 1, 'ud', 'Accesorio');

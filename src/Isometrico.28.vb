@@ -348,8 +348,8 @@ LEFT JOIN gstpr_prod_list_despiece as dp1 on dp1.id_despiece=la.id_material1
 LEFT JOIN gstpr_prod_list_despiece as dp2 on dp2.id_despiece=la.id_material2
 LEFT JOIN gstpr_prod_list_elementosdelalista as le1 on le1.id_elementos_lista=dp1.id_elementos_lista
 LEFT JOIN gstpr_prod_list_elementosdelalista as le2 on le2.id_elementos_lista=dp2.id_elementos_lista
-LEFT JOIN gstpr_prod_list_material_cliente as lc1 on lc1.id_material=le1.id_elementos_lista
-LEFT JOIN gstpr_prod_list_material_cliente as lc2 on lc2.id_material=le2.id_elementos_lista
+LEFT JOIN gstpr_prod_list_material_cliente as lc1 on lc1.id_material=le1.id_material
+LEFT JOIN gstpr_prod_list_material_cliente as lc2 on lc2.id_material=le2.id_material
 LEFT JOIN gstpr_iso_union as u on u.id_union=la.id_union
 LEFT JOIN gstpr_iso_spool as s on s.id_spool=u.spool
 LEFT JOIN gstpr_iso_isometricos as i on i.id_isometrico=u.id_isometrico
@@ -419,7 +419,7 @@ WHERE la.id_union IN (" & cadenaRuta & ") AND u.id_zona_trabajo = " & id_zona
             'Porque aun no se ha seleccionado el ID del material
             condiciones = "WHERE el.id_elementos_lista = " & IIf(codigo_elemento_listado_materiales = 0, ComboBox45.SelectedValue, codigo_elemento_listado_materiales)
         ElseIf RadioButton45.Checked = True Then
-            condiciones = "WHERE l.id_material = " & IIf(codigo_material <> 0, ComboBox45.SelectedValue, codigo_material)
+            condiciones = "WHERE l.id_material = " & IIf(codigo_material = 0, ComboBox45.SelectedValue, codigo_material)
         End If
 
         If cnx.isOpen = False Then

@@ -35,6 +35,15 @@ Partial Public Class Isometrico
 
         ' Direction address 1 
         Correo.To.Add(direccion_correo)
+        ' and each person of the list (cod_empleado) at his address in empleados.
+        Dim BDC As New Conexion
+        For Each cod_empleado In destinatarios_correo
+            Dim cmd As New MySqlConnector.MySqlCommand("SELECT email FROM empleados WHERE cod_empleado = @cod_empleado AND email <> ''", BDC.conexion)
+            cmd.Parameters.AddWithValue("@cod_empleado", cod_empleado)
+            Dim email As Object = cmd.ExecuteScalar()
+            If Not IsNothing(email) AndAlso Not IsDBNull(email) Then Correo.To.Add(CStr(email))
+        Next
+        BDC.cerrarConexion()
 
         ' Subject of email
         Correo.SubjectEncoding = System.Text.Encoding.UTF8
@@ -104,6 +113,7 @@ Partial Public Class Isometrico
         RemoveHandler ComboBox81.SelectedIndexChanged, AddressOf ComboBox81_SelectedIndexChanged
         RemoveHandler ComboBox92.SelectedIndexChanged, AddressOf ComboBox92_SelectedIndexChanged
         RemoveHandler ComboBox78.SelectedIndexChanged, AddressOf ComboBox78_SelectedIndexChanged
+        RemoveHandler ComboBox39.SelectedIndexChanged, AddressOf ComboBox39_SelectedIndexChanged
 
 
         ComboBox76.DataSource = todosIngenieria
@@ -154,6 +164,7 @@ Partial Public Class Isometrico
         AddHandler ComboBox81.SelectedIndexChanged, AddressOf ComboBox81_SelectedIndexChanged
         AddHandler ComboBox92.SelectedIndexChanged, AddressOf ComboBox92_SelectedIndexChanged
         AddHandler ComboBox78.SelectedIndexChanged, AddressOf ComboBox78_SelectedIndexChanged
+        AddHandler ComboBox39.SelectedIndexChanged, AddressOf ComboBox39_SelectedIndexChanged
 
     End Sub
     Private Sub BackgroundWorker_soportes2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_soportes2.RunWorkerCompleted

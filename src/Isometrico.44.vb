@@ -9,18 +9,19 @@ Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Only columns 13 to 15 start an action, and the clicked column index is passed on as the
-    ''' action selector.
+    ''' Only columns 13 to 15 (+ M -) start an action: acciones_materiales 14 adds, 15 modifies and
+    ''' 16 deletes.
     ''' </summary>
     Private Sub DataGridView22_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView22.CellClick
         If e.ColumnIndex >= 13 And e.ColumnIndex <= 15 Then
-            Dim id_columna As Integer = e.ColumnIndex
+            ' The + M - buttons (columns 13 to 15) are actions 14 to 16 of acciones_materiales.
+            Dim id_columna As Integer = e.ColumnIndex + 1
             Dim id_partida As String = DataGridView22.Rows(e.RowIndex).Cells(0).Value.ToString
             Dim capitulo As String = DataGridView22.Rows(e.RowIndex).Cells(1).Value.ToString
             Dim unidad As String = DataGridView22.Rows(e.RowIndex).Cells(2).Value.ToString
             Dim cliente As String
 
-            Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+            Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
             cliente = material.establecer_cliente
             ' An empty client falls back to the form's client id, and the " IS NULL " marker
             ' becomes the text Null.
@@ -116,7 +117,7 @@ Partial Public Class Isometrico
 
     Private Sub Button117_Click(sender As Object, e As EventArgs) Handles Button117.Click
 
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
 
         Dim lista_materiales As DataTable
         ' Clearing the columns drops the button columns added by the last run, so repeated
@@ -176,7 +177,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub TextBox64_TextChanged(sender As Object, e As EventArgs) Handles TextBox64.TextChanged
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         ' Reads back the full table, because DataGridView24 now shows a filtered copy.
         todosListasdeMateriales = bindingsource2.DataSource
         DataGridView24.DataSource = material.GetFiltroDatagrid_uncampo("and", todosListasdeMateriales, TextBox64.Text, "nombre")
@@ -192,7 +193,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub Button119_Click(sender As Object, e As EventArgs) Handles Button119.Click
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         DataGridView25.DataSource = Nothing
         DataGridView25.Columns.Clear()
 
@@ -244,7 +245,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub TextBox72_TextChanged(sender As Object, e As EventArgs) Handles TextBox72.TextChanged
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         Dim ids As New ArrayList
         Dim condiciones_busqueda As String
 
@@ -289,9 +290,9 @@ Partial Public Class Isometrico
 
 
     Private Sub DataGridView24_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView24.CellClick
-        ' Columns 2 to 4 are the + M - buttons. The fixed 1 and padre -1 below mark a first-level
-        ' list with no parent.
-        If e.ColumnIndex >= 2 And e.ColumnIndex <= 4 Then
+        ' Columns 3 to 5 are the + M - buttons, after codigo, nombre and fecha_limite. The fixed 1
+        ' and padre -1 below mark a first-level list with no parent.
+        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 Then
             Dim id_columna As Integer = e.ColumnIndex
             Dim id As String = DataGridView24.Rows(e.RowIndex).Cells(0).Value.ToString
             Dim nombre As String = DataGridView24.Rows(e.RowIndex).Cells(1).Value.ToString
@@ -307,7 +308,7 @@ Partial Public Class Isometrico
             Dim asunto As Integer = _asunto
             Dim origen_lista As String = origenlistamateriales
 
-            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
             Dim cliente As String = materiales_prod.establecer_cliente
 
             Dim prioridad As Integer = -1
@@ -350,7 +351,7 @@ Partial Public Class Isometrico
             Dim asunto As Integer = _asunto
             Dim origen_lista As String = origenlistamateriales
 
-            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+            Dim materiales_prod As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
             Dim cliente As String = materiales_prod.establecer_cliente
 
             Dim prioridad As Integer = -1
@@ -391,7 +392,7 @@ Partial Public Class Isometrico
 
     Private Sub TextBox66_Enter(sender As Object, e As EventArgs) Handles TextBox66.Enter
         Dim id_obra As Integer = 48956
-        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente)
+        Dim material As New Materiales_Produccion(_asunto, _auth_id, id_cliente) With {.ventana = Me}
         ' The supplier table is reloaded and replaced each time the box gains focus.
         todosproveedores = material.Getproveedores(id_obra)
         Dim resultado As Integer = material.Get_Listbox(TextBox66, todosproveedores)

@@ -26,6 +26,37 @@ Public Class Materiales_Produccion
     Dim todosRellenarListaMateriales As DataTable = New DataTable
     Dim todosDatosEstado As DataTable = New DataTable
 
+    ' The window whose material-list page this works on: ControlMateriales, or Isometrico, whose
+    ' material-list page has the same controls; the reads of ControlMateriales below go to it.
+    Public ventana As Form
+    Private ReadOnly Property ControlMateriales As Pagina_listas
+        Get
+            Return New Pagina_listas(If(ventana, My.Forms.ControlMateriales))
+        End Get
+    End Property
+
+    ' The lock and the controls of that page, read by name from its window.
+    Private Class Pagina_listas
+        Public bloqueo_acciones As Integer
+        Public RadioButton70, RadioButton71, RadioButton72 As RadioButton
+        Public DataGridView24 As DataGridView
+        Public Button100, Button108, Button117, Button119 As Button
+        Sub New(f As Form)
+            bloqueo_acciones = CallByName(f, "bloqueo_acciones", CallType.Get)
+            RadioButton70 = Control(f, "RadioButton70")
+            RadioButton71 = Control(f, "RadioButton71")
+            RadioButton72 = Control(f, "RadioButton72")
+            DataGridView24 = Control(f, "DataGridView24")
+            Button100 = Control(f, "Button100")
+            Button108 = Control(f, "Button108")
+            Button117 = Control(f, "Button117")
+            Button119 = Control(f, "Button119")
+        End Sub
+        Private Shared Function Control(f As Form, nombre As String) As Object
+            Return f.GetType().GetProperty(nombre, Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+        End Function
+    End Class
+
     ''' <summary>
     ''' asunto and id_cliente are converted to Integer on assignment, so they must be numeric text.
     ''' _auth_id is concatenated into SQL as written and must be numeric too.
