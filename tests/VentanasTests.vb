@@ -14,7 +14,9 @@ Public Class VentanasTests
     Friend Shared Function Abrir(Of T As Form)(boton As String) As T
         ' Background workers hand their results back through the window's message loop, as in the program.
         Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        Dim acceso As New Formulario_Acceso
+        ' The start form is the program's default instance, which the mail senders read the user from.
+        Dim formularios = GetType(Formulario_Acceso).Assembly.GetType("NorlaLor.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim acceso As Formulario_Acceso = formularios.GetType().GetProperty("Formulario_Acceso").GetValue(formularios)
         AccesoTests.Entrar(acceso, "tecnico", "norlalor")
         CType(AccesoTests.Control(acceso, boton), Button).PerformClick()
         Return Application.OpenForms.OfType(Of T)().Last()
