@@ -66,3 +66,23 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
+
+-- Issue 13, NOT_Cliente (opened from Form_Produccion's Label7): the client of the contracts, whose name
+-- the opening reads beside the contract.
+INSERT INTO clientes (id_cliente, cliente) SELECT 1, 'Norravex' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM clientes WHERE id_cliente = 1);
+
+-- Issue 13, NOT_Cliente: two lines of the project's price list, for the contract-line combo of the
+-- "previsto a fin" and the valuation lines (their classification is one the TNP sheet sums).
+INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, clas_linea) VALUES
+  (1, 'L-01', 'Hora de oficial', 'h', 30.00, 'Precios Unitarios'), (1, 'L-02', 'Plataforma elevadora', 'día', 120.00, 'Medios Elevación');
+-- Issue 13, Subcontratas_Mantenimiento: one subcontractor's purchase order for the project, whose
+-- article falls in position 5 (scaffold assembly) through its subfamily.
+INSERT INTO murano.murano_Articulos (CodigoArticulo, CodigoEmpresa, CodigoFamilia, CodigoSubfamilia, DescripcionArticulo) VALUES
+  ('AND-001', 1001, 'AND', 'TUB', 'Montaje andamio tubular');
+INSERT INTO murano.murano_Familias (Codigofamilia, CodigoEmpresa, CodigoSubfamilia, Descripcion, idFamilia) VALUES ('AND', '1001', 'TUB', 'Andamio tubular', 2);
+INSERT INTO murano.murano_productos_agrupados (id_agrupacion, idfamilia, idSubfamilia) VALUES (5, NULL, 2);
+INSERT INTO murano.murano_Proveedores (CodigoProveedor, CodigoEmpresa, RazonSocial) VALUES ('4301', 1001, 'Andamios Subcontrata SL');
+INSERT INTO murano.murano_CabeceraPedidoProveedor (CodigoEmpresa, CodigoProveedor, EjercicioPedido, NumeroPedido, RazonSocial, SeriePedido) VALUES
+  ('1001', 4301, 2026, 77, 'Andamios Subcontrata SL', 1);
+INSERT INTO murano.murano_LineasPedidoProveedor (CodigoArticulo, CodigoEmpresa, CodigoProyecto, EjercicioPedido, NumeroPedido, SeriePedido) VALUES
+  ('AND-001', 1001, 'OBRA-PRUEBA', '2026', '77', '1');

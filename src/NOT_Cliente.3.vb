@@ -64,6 +64,7 @@ Partial Public Class NOT_Cliente
         TextBox21.Text = cliente_
         TextBox22.Text = asunto_
         TextBox2.Text = contrato_
+        cargar_lineas_contrato(ComboBox17, todoslineaContrato)
         AddHandler ComboBox5_1.LostFocus, AddressOf Me.ComboBox5_1_LostFocus
         ' Both dates start from the date picked on the production form.
         DateTimePicker1.Value = Form_Produccion.DateTimePicker1.Value

@@ -72,14 +72,14 @@ Partial Public Class NOT_Cliente
         End If
         If sender.Checked = True Then
 
-            Dim consultaActualiza As String = "UPDATE gstpr_prod_valoraciones SET aceptada_supervisor = Now() WHERE id_valoracion = " & ComboBox9.SelectedValue
+            Dim consultaActualiza As String = "UPDATE gstpr_prod_valoraciones SET aceptada_cliente = Now() WHERE id_valoracion = " & ComboBox9.SelectedValue
 
             conn3.manipuladorDatos(consultaActualiza)
 
             conn3.cerrarConexion()
         ElseIf sender.Checked = False Then
 
-            Dim consultaActualiza As String = "UPDATE gstpr_prod_valoraciones SET aceptada_supervisor = Null WHERE id_valoracion = " & ComboBox9.SelectedValue
+            Dim consultaActualiza As String = "UPDATE gstpr_prod_valoraciones SET aceptada_cliente = Null WHERE id_valoracion = " & ComboBox9.SelectedValue
 
             conn3.manipuladorDatos(consultaActualiza)
 

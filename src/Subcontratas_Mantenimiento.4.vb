@@ -311,7 +311,7 @@ Partial Public Class Subcontratas_Mantenimiento
             cone.mytrans = cone.conexion.BeginTransaction
 
             Dim bulle As String = "INSERT INTO gstpr_prod_subc_incrementos (nombre, tipo, valor, id_empresa_subcontratista, observaciones, posicion, fecha_crear, empleado_crear) VALUES
-('" & MySqlHelper.EscapeString(txt_nomb_pieza) & "', " & inc_ud & ", " & der_cliente & ", " & ComboBox19.SelectedValue & ", '" & MySqlHelper.EscapeString(txt_obs) & "', " & ComboBox14.SelectedValue & ", Now(), " & _auth_id & ")"
+('" & MySqlHelper.EscapeString(txt_nomb_pieza) & "', " & inc_ud & ", " & der_cliente.ToString(Globalization.CultureInfo.InvariantCulture) & ", '" & MySqlHelper.EscapeString(ComboBox19.SelectedValue) & "', '" & MySqlHelper.EscapeString(txt_obs) & "', " & ComboBox14.SelectedValue & ", Now(), " & _auth_id & ")"
             cone.manipuladorDatos(bulle)
 
 

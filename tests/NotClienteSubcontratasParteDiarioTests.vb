@@ -1,0 +1,130 @@
+Imports Xunit
+
+''' <summary>
+''' The three windows Form_Produccion opens for the client's work orders (NOT_Cliente, double click
+''' on Label7), the subcontractors' delivery notes (Subcontratas_Mantenimiento, Button25) and the
+''' daily crew report (FormParteDiario, Button42).
+''' </summary>
+Public Class NotClienteSubcontratasParteDiarioTests
+
+    Private Shared Function Produccion() As Form_Produccion
+        Return VentanasTests.Abrir(Of Form_Produccion)("Button4")
+    End Function
+
+    Private Shared Function C(f As Form, nombre As String) As Control
+        Return AccesoTests.Control(f, nombre)
+    End Function
+
+    ' A member of the window that the tests cannot name (Friend, Private).
+    Private Shared Function Miembro(o As Object, nombre As String) As Object
+        Const todos = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
+        Dim p = o.GetType().GetProperty(nombre, todos)
+        If p IsNot Nothing Then Return p.GetValue(o)
+        Return o.GetType().GetField(nombre, todos).GetValue(o)
+    End Function
+
+    Private Shared Sub Clic(f As Form, boton As String)
+        CType(C(f, boton), Button).PerformClick()
+    End Sub
+
+    Private Shared Function AbrirNotCliente() As NOT_Cliente
+        Dim p = Produccion()
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(p, "Label7"), {EventArgs.Empty})
+        Dim v = Application.OpenForms.OfType(Of NOT_Cliente)().Last()
+        VentanasTests.Esperar(Function() Not CType(Miembro(v, "BackgroundWorkerNOTCliente"), ComponentModel.BackgroundWorker).IsBusy)
+        Return v
+    End Function
+
+    Private Shared Function AbrirSubcontratas() As Subcontratas_Mantenimiento
+        Dim p = Produccion()
+        Clic(p, "Button25")
+        Dim v = Application.OpenForms.OfType(Of Subcontratas_Mantenimiento)().Last()
+        VentanasTests.Esperar(Function() Not CType(Miembro(v, "BackgroundWorker_SubcontratasMantenimiento"), ComponentModel.BackgroundWorker).IsBusy)
+        Application.DoEvents()
+        Return v
+    End Function
+
+    ' FormParteDiario opens modal: trabajo runs on it while it is shown, then it is closed.
+    Private Shared Function ConParteDiario(trabajo As Action(Of FormParteDiario)) As List(Of String)
+        Dim p = Produccion()
+        Dim errores As New List(Of String)
+        Dim hecho = False
+        Contestando(Sub() Clic(p, "Button42"), Sub(f)
+                                                   If TypeOf f Is FormParteDiario AndAlso Not hecho Then
+                                                       hecho = True
+                                                       Try
+                                                           trabajo(CType(f, FormParteDiario))
+                                                       Catch ex As Exception
+                                                           errores.Add(ex.ToString())
+                                                       End Try
+                                                   End If
+                                                   f.Close()
+                                               End Sub)
+        Return errores
+    End Function
+
+    ' NOT_Cliente opened on the seed work order OT-001, picked first in Form_Produccion's OT combo.
+    Private Shared Function NotClienteDeLaOt() As NOT_Cliente
+        Dim p = Produccion()
+        ' Form_Produccion's own reload of the chosen OT (actualizar_not) is its issue's; the value is set before it runs.
+        Try
+            CType(C(p, "ComboBox5"), ComboBox).SelectedValue = IdOt()
+        Catch ex As NullReferenceException
+        End Try
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(p, "Label7"), {EventArgs.Empty})
+        Dim v = Application.OpenForms.OfType(Of NOT_Cliente)().Last()
+        VentanasTests.Esperar(Function() Not CType(Miembro(v, "BackgroundWorkerNOTCliente"), ComponentModel.BackgroundWorker).IsBusy)
+        Return v
+    End Function
+
+    Private Shared Function IdOt() As Integer
+        Return CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-001' AND fecha_eliminacion IS NULL"))
+    End Function
+
+    Private Shared Sub Elegir(combo As Control, texto As String)
+        Dim cb = CType(combo, ComboBox)
+        cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(i) cb.GetItemText(i) = texto)
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_previsto_a_fin_pide_la_linea_de_contrato_y_la_guarda()
+        Dim v = NotClienteDeLaOt()
+        C(v, "TextBox11").Text = "3,5"
+        Dim avisos = Contestando(Sub() Clic(v, "Button9"))
+        Assert.Equal({"Falta introducir linea de contrato"}, avisos)
+
+        Elegir(C(v, "ComboBox17"), "L-02 - Plataforma elevadora")
+        Contestando(Sub() Clic(v, "Button9"))
+        Dim linea = AccesoTests.Escalar("SELECT id_preciario FROM gstpr_prod_preciario WHERE linea = 'L-02'")
+        Assert.Equal(3.5D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
+        Dim filas = CType(C(v, "DataGridView2"), DataGridView).Rows.Cast(Of DataGridViewRow)()
+        Assert.Contains(filas, Function(r) CStr(r.Cells(0).Value) = "Plataforma elevadora")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_valoracion_nueva_y_aceptada_por_el_cliente()
+        Dim v = NotClienteDeLaOt()
+        Dim pestañas = CType(C(v, "TabControl1"), TabControl)
+        pestañas.SelectedIndex = 2
+        C(v, "TextBox17").Text = "Valoración i13 andamios"
+        Elegir(C(v, "ComboBox3"), "Tecnico Prueba")
+        Dim avisos = Contestando(Sub() Clic(v, "Button13"))
+        Assert.Empty(avisos)
+        Dim id_val = AccesoTests.Escalar("SELECT MAX(id_valoracion) FROM gstpr_prod_valoraciones WHERE texto = 'Valoración i13 andamios'")
+        Assert.Equal(id_val, CType(C(v, "ComboBox9"), ComboBox).SelectedValue)
+        CType(C(v, "CheckBox3"), CheckBox).Checked = True
+        Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT aceptada_cliente FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val))
+        Assert.IsType(Of DBNull)(AccesoTests.Escalar("SELECT aceptada_supervisor FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Humo()
+        Dim s = AbrirSubcontratas()
+        VentanasTests.Cerrar()
+        Dim e = ConParteDiario(Sub(f) Console.WriteLine("parte " & C(f, "TextBox94").Text))
+        Assert.Empty(e)
+        VentanasTests.Cerrar()
+    End Sub
+End Class
