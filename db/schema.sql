@@ -1390,7 +1390,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_incrementos` (
   `observaciones` VARCHAR(1000),
   `posicion` INT,
   `tipo` INT,
-  `valor` DECIMAL(12,2)
+  `valor` DECIMAL(12,4)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_mant` (
   `id_articulo_albaran` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

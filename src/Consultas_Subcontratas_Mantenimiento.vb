@@ -423,12 +423,10 @@ WHERE
                 id_articulo = m_Conexion.ultimo_id("gstpr_prod_subc_alias_art")
 
             ElseIf accion = "UPDATE" Then
-                ' Here the NULL marker for articulo_compras is "x", not "#", and observaciones is
-                ' always stored as text.
                 consultaSql = "UPDATE gstpr_prod_subc_alias_art SET alias_articulo = '" & Escapar(alias_art) & "', id_subcontrata = '" & Escapar(id_subcontratista) & "', id_asunto = " & id_asunto & ", posicion = " & id_posicion & ", 
                         ud = '" & Escapar(unidad) & "', precio = " & precio.ToString.Replace(",", ".") & ", descuento = " & descuento.ToString.Replace(",", ".") & ", 
                         precio_adicional = " & precio_adicional.ToString.Replace(",", ".") & ", min_facturable = " & min_facturable.ToString.Replace(",", ".") & ", articulo_compras = 
-                        " & IIf(articulo_compras = "x", "Null", "'" & Escapar(articulo_compras) & "'") & ", cargo_cliente = '" & Escapar(cargo_cliente) & "', observaciones = '" & Escapar(observaciones) & "', 
+                        " & IIf(articulo_compras = "#", "Null", "'" & Escapar(articulo_compras) & "'") & ", cargo_cliente = '" & Escapar(cargo_cliente) & "', observaciones = " & IIf(observaciones = "#", "Null", "'" & Escapar(observaciones) & "'") & ", 
                         fecha_modificar = Now(), empleado_modificar = " & _auth_id & " WHERE id_articulo = " & id_articulo
                 m_Conexion.manipuladorDatos(consultaSql)
 

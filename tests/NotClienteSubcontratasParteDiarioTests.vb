@@ -119,6 +119,46 @@ Public Class NotClienteSubcontratasParteDiarioTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' Subcontratas_Mantenimiento with the scaffold-assembly position and the seed subcontractor chosen.
+    Private Shared Function SubcontratasDelAndamio() As Subcontratas_Mantenimiento
+        Dim v = AbrirSubcontratas()
+        Elegir(C(v, "ComboBox14"), "Montaje de andamios")
+        Elegir(C(v, "ComboBox19"), "Andamios Subcontrata SL")
+        Return v
+    End Function
+
+    <Fact>
+    Public Sub Subcontratas_alias_de_articulo_se_añade_y_se_modifica_sin_observaciones()
+        Dim v = SubcontratasDelAndamio()
+        C(v, "ComboBox16").Text = "Andamio i13 por m2"
+        C(v, "ComboBox15").Text = "m2"
+        C(v, "TextBox38").Text = "7,25"
+        C(v, "TextBox5").Text = "Nota i13"
+        Assert.Equal({"Artículo Añadido"}, Contestando(Sub() Clic(v, "Button8")))
+        Dim id = AccesoTests.Escalar("SELECT id_articulo FROM gstpr_prod_subc_alias_art WHERE alias_articulo = 'Andamio i13 por m2' AND id_subcontrata = '1001_4301' AND posicion = 5 ORDER BY id_articulo DESC LIMIT 1")
+        Assert.Equal(7.25D, CDec(AccesoTests.Escalar("SELECT precio FROM gstpr_prod_subc_alias_art WHERE id_articulo = " & id)))
+
+        Assert.Equal(id, CType(C(v, "ComboBox16"), ComboBox).SelectedValue)
+        C(v, "TextBox38").Text = "8,5"
+        C(v, "TextBox5").Text = ""
+        Assert.Equal({"Artículo Modificado"}, Contestando(Sub() Clic(v, "Button6")))
+        Assert.Equal(8.5D, CDec(AccesoTests.Escalar("SELECT precio FROM gstpr_prod_subc_alias_art WHERE id_articulo = " & id)))
+        Assert.IsType(Of DBNull)(AccesoTests.Escalar("SELECT observaciones FROM gstpr_prod_subc_alias_art WHERE id_articulo = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_incremento_nuevo_del_subcontratista_en_tanto_por_ciento()
+        Dim v = SubcontratasDelAndamio()
+        C(v, "TextBox39").Text = "Altura i13"
+        C(v, "TextBox37").Text = "12,5"
+        C(v, "TextBox40").Text = "Más de 20 m"
+        C(v, "Panel5").Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = "%").Checked = True
+        Assert.Empty(Contestando(Sub() Clic(v, "Button7")))
+        Assert.Equal(0.125D, CDec(AccesoTests.Escalar("SELECT valor FROM gstpr_prod_subc_incrementos WHERE nombre = 'Altura i13' AND tipo = 1 AND posicion = 5 AND id_empresa_subcontratista = '1001_4301' ORDER BY id_incr DESC LIMIT 1")))
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub Humo()
         Dim s = AbrirSubcontratas()
