@@ -953,7 +953,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_descripciones_tipo` (
   `fecha_crear` DATETIME,
   `fecha_eliminar` DATETIME,
   `fecha_modificar` DATETIME,
-  `id_concepto_predefinido` INT
+  `id_concepto_predefinido` INT NOT NULL AUTO_INCREMENT PRIMARY KEY
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_documentacion_gestion` (
   `empleado_creacion` INT,

@@ -12,7 +12,7 @@ Partial Public Class NOT_Cliente
             Dim mes As String = Format(DateTimePicker3.Value.Month, "00")
             Dim dia As String = Format(DateTimePicker3.Value.Day, "00")
             Dim fecha_fun As String = IIf(funcional & "-" & mes & "-" & dia = "2000-01-01", "Null", "'" & funcional & "-" & mes & "-" & dia & "'")
-            Dim importe_previsto As Decimal = Format(Decimal.Parse(IIf(IsNothing(TextBox12.Text), "0", TextBox12.Text)), "N").Replace(",", ".")
+            Dim importe_previsto As String = Decimal.Parse(IIf(TextBox12.Text = "", "0", TextBox12.Text)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
             Dim tag = ComboBox5_1.Text
             Dim n_ot As Integer = TextBox1.Text
             Dim fecha = DateTimePicker1.Value

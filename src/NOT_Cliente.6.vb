@@ -242,7 +242,7 @@ WHERE fecha_eliminacion IS NULL AND id_not = " & ComboBox5_1.SelectedValue
                 If Not c.isOpen Then c.abrirConexion()
                 Dim lector As MySqlDataReader
                 Dim sql As String
-                Dim id_ex As String
+                Dim id_ex As Object
                 ' Finds the highest orden for this order number within the current matter. With no
                 ' matching rows, orden comes back null and the sequence starts at 1.
                 sql = "SELECT id_not, MAX(orden) as orden FROM gstpr_prod_not WHERE fecha_eliminacion IS NULL AND n_ot= @n_ot AND id_asunto = @id_asunto"

@@ -23,13 +23,18 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Return o.GetType().GetField(nombre, todos).GetValue(o)
     End Function
 
+    ' Raises an event of a control as the user's action does (OnLostFocus, OnDoubleClick...).
+    Private Shared Sub Evento(control As Control, metodo As String)
+        GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
     Private Shared Sub Clic(f As Form, boton As String)
         CType(C(f, boton), Button).PerformClick()
     End Sub
 
     Private Shared Function AbrirNotCliente() As NOT_Cliente
         Dim p = Produccion()
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(p, "Label7"), {EventArgs.Empty})
+        Evento(C(p, "Label7"), "OnDoubleClick")
         Dim v = Application.OpenForms.OfType(Of NOT_Cliente)().Last()
         VentanasTests.Esperar(Function() Not CType(Miembro(v, "BackgroundWorkerNOTCliente"), ComponentModel.BackgroundWorker).IsBusy)
         Return v
@@ -71,9 +76,11 @@ Public Class NotClienteSubcontratasParteDiarioTests
             CType(C(p, "ComboBox5"), ComboBox).SelectedValue = IdOt()
         Catch ex As NullReferenceException
         End Try
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(p, "Label7"), {EventArgs.Empty})
+        Evento(C(p, "Label7"), "OnDoubleClick")
         Dim v = Application.OpenForms.OfType(Of NOT_Cliente)().Last()
         VentanasTests.Esperar(Function() Not CType(Miembro(v, "BackgroundWorkerNOTCliente"), ComponentModel.BackgroundWorker).IsBusy)
+        ' The user leaves the OT box, which loads the OT's header and previsto a fin.
+        Evento(C(v, "ComboBox5_1"), "OnLostFocus")
         Return v
     End Function
 
@@ -86,6 +93,96 @@ Public Class NotClienteSubcontratasParteDiarioTests
         cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(i) cb.GetItemText(i) = texto)
     End Sub
 
+    ' Answers Yes to the confirmation of a new revision and OK to the rest.
+    Private Shared Function Aceptando(v As Form, boton As String) As List(Of String)
+        Return Contestando(Sub() Clic(v, boton), Sub(f) Responder(f, DialogResult.Yes))
+    End Function
+
+    ' A new OT typed into NOT_Cliente opened with no OT chosen; returns its number.
+    Private Shared Function OtNueva(v As NOT_Cliente, Optional supervisor As Boolean = True) As String
+        Dim numero = "I13-" & (Now.Ticks \ 10000000 Mod 100000000)
+        C(v, "ComboBox5_1").Text = numero
+        Evento(C(v, "ComboBox5_1"), "OnLostFocus")
+        C(v, "TextBox8").Text = "Cambio de juntas i13"
+        Elegir(C(v, "ComboBox2"), "01 General")
+        CType(C(v, "ComboBox3"), ComboBox).SelectedIndex = -1
+        If supervisor Then Elegir(C(v, "ComboBox3"), "SUP-01")
+        Return numero
+    End Function
+
+    Private Shared Function IdDe(numero As String) As Object
+        Return AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = '" & numero & "' ORDER BY id_not DESC LIMIT 1")
+    End Function
+
+    <Fact>
+    Public Sub NOT_Cliente_abre_con_cliente_contrato_y_la_OT_elegida_en_produccion()
+        Dim v = NotClienteDeLaOt()
+        Assert.Equal("Norravex", C(v, "TextBox21").Text)
+        Assert.Equal("C-0001", C(v, "TextBox2").Text)
+        Assert.Equal("OT-001", C(v, "ComboBox5_1").Text)
+        Assert.Equal("Revisión de líneas", C(v, "TextBox8").Text)
+        Assert.Equal("1", C(v, "TextBox1").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_OT_nueva_pide_supervisor_y_se_crea()
+        Dim v = AbrirNotCliente()
+        Dim numero = OtNueva(v, supervisor:=False)
+        Assert.Equal({"No ha introducido supervisor"}, Aceptando(v, "Button5"))
+        Assert.Null(IdDe(numero))
+
+        Elegir(C(v, "ComboBox3"), "SUP-01")
+        Assert.Equal({"Va a crear la revision 1 , es correcto?", "La OT se ha creado correctamente"}, Aceptando(v, "Button5"))
+        Dim id = IdDe(numero)
+        Assert.Equal("Cambio de juntas i13", AccesoTests.Escalar("SELECT descripcion FROM gstpr_prod_not WHERE id_not = " & id))
+        Assert.Equal(numero & "-1", AccesoTests.Escalar("SELECT not_nueva FROM gstpr_prod_not WHERE id_not = " & id))
+        Assert.Equal(id, CType(C(v, "ComboBox5_1"), ComboBox).SelectedValue)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_OT_se_modifica_y_se_elimina()
+        Dim v = AbrirNotCliente()
+        Dim numero = OtNueva(v)
+        Aceptando(v, "Button5")
+        Dim id = IdDe(numero)
+        C(v, "TextBox8").Text = "Cambio de juntas y bridas i13"
+        C(v, "TextBox13").Text = "Parada de marzo"
+        Assert.Equal({"La OT ha sido modificada"}, Aceptando(v, "Button6"))
+        Assert.Equal("Cambio de juntas y bridas i13", AccesoTests.Escalar("SELECT descripcion FROM gstpr_prod_not WHERE id_not = " & id))
+        Assert.Equal("Parada de marzo", AccesoTests.Escalar("SELECT observaciones FROM gstpr_prod_not WHERE id_not = " & id))
+
+        Assert.Equal({"OT " & numero & " Eliminada."}, Aceptando(v, "Button4"))
+        Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_eliminacion FROM gstpr_prod_not WHERE id_not = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_codigo_de_ejecutante_elige_el_supervisor()
+        Dim v = AbrirNotCliente()
+        CType(C(v, "ComboBox3"), ComboBox).SelectedIndex = -1
+        Elegir(C(v, "ComboBox19"), "M40")
+        Assert.Equal("SUP-01", C(v, "ComboBox3").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_descripciones_predefinidas_se_añaden_y_se_borran()
+        Dim v = AbrirNotCliente()
+        CType(C(v, "CheckBox16"), CheckBox).Checked = True
+        Assert.False(C(v, "TextBox8").Visible)
+        C(v, "ComboBox21").Text = "Limpieza de filtros i13"
+        Assert.Empty(Aceptando(v, "Button49"))
+        Dim id = AccesoTests.Escalar("SELECT MAX(id_concepto_predefinido) FROM gstpr_prod_descripciones_tipo WHERE concepto = 'Limpieza de filtros i13' AND fecha_eliminar IS NULL")
+        Dim lista = CType(C(v, "ComboBox21"), ComboBox)
+        Assert.Contains("Limpieza de filtros i13", lista.Items.Cast(Of Object)().Select(Function(i) lista.GetItemText(i)))
+        lista.SelectedValue = id
+        Assert.Empty(Aceptando(v, "Button50"))
+        Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_eliminar FROM gstpr_prod_descripciones_tipo WHERE id_concepto_predefinido = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub NOT_Cliente_previsto_a_fin_pide_la_linea_de_contrato_y_la_guarda()
         Dim v = NotClienteDeLaOt()
@@ -94,7 +191,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal({"Falta introducir linea de contrato"}, avisos)
 
         Elegir(C(v, "ComboBox17"), "L-02 - Plataforma elevadora")
-        Contestando(Sub() Clic(v, "Button9"))
+        Assert.Empty(Contestando(Sub() Clic(v, "Button9")))
         Dim linea = AccesoTests.Escalar("SELECT id_preciario FROM gstpr_prod_preciario WHERE linea = 'L-02'")
         Assert.Equal(3.5D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
         Dim filas = CType(C(v, "DataGridView2"), DataGridView).Rows.Cast(Of DataGridViewRow)()
@@ -108,7 +205,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Dim pestañas = CType(C(v, "TabControl1"), TabControl)
         pestañas.SelectedIndex = 2
         C(v, "TextBox17").Text = "Valoración i13 andamios"
-        Elegir(C(v, "ComboBox3"), "Tecnico Prueba")
+        Elegir(C(v, "ComboBox3"), "SUP-01")
         Dim avisos = Contestando(Sub() Clic(v, "Button13"))
         Assert.Empty(avisos)
         Dim id_val = AccesoTests.Escalar("SELECT MAX(id_valoracion) FROM gstpr_prod_valoraciones WHERE texto = 'Valoración i13 andamios'")
