@@ -1347,9 +1347,9 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_albaranes` (
   `fecha_eliminar` DATETIME,
   `fecha_modificar` DATETIME,
   `id_asunto` INT,
-  `id_pedido` INT,
+  `id_pedido` VARCHAR(255),
   `id_posicion` INT,
-  `id_subcontratista` INT
+  `id_subcontratista` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_alias_art` (
   `id_articulo` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
@@ -1364,7 +1364,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_alias_art` (
   `fecha_eliminar` DATETIME,
   `fecha_modificar` DATETIME,
   `id_asunto` INT,
-  `id_subcontrata` INT,
+  `id_subcontrata` VARCHAR(255),
   `min_facturable` DECIMAL(12,2),
   `observaciones` VARCHAR(1000),
   `posicion` INT,
@@ -1385,7 +1385,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_incrementos` (
   `id_incr` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `empleado_crear` INT,
   `fecha_crear` DATETIME,
-  `id_empresa_subcontratista` INT,
+  `id_empresa_subcontratista` VARCHAR(255),
   `nombre` VARCHAR(255),
   `observaciones` VARCHAR(1000),
   `posicion` INT,

@@ -138,6 +138,8 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal("Cambio de juntas i13", AccesoTests.Escalar("SELECT descripcion FROM gstpr_prod_not WHERE id_not = " & id))
         Assert.Equal(numero & "-1", AccesoTests.Escalar("SELECT not_nueva FROM gstpr_prod_not WHERE id_not = " & id))
         Assert.Equal(id, CType(C(v, "ComboBox5_1"), ComboBox).SelectedValue)
+        ' The OT is deleted again, so that it does not stay first in the project's OT lists.
+        Aceptando(v, "Button4")
         VentanasTests.Cerrar()
     End Sub
 
@@ -253,6 +255,59 @@ Public Class NotClienteSubcontratasParteDiarioTests
         C(v, "Panel5").Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = "%").Checked = True
         Assert.Empty(Contestando(Sub() Clic(v, "Button7")))
         Assert.Equal(0.125D, CDec(AccesoTests.Escalar("SELECT valor FROM gstpr_prod_subc_incrementos WHERE nombre = 'Altura i13' AND tipo = 1 AND posicion = 5 AND id_empresa_subcontratista = '1001_4301' ORDER BY id_incr DESC LIMIT 1")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' A delivery note line of the seed order, for an article alias added first as the user does.
+    Private Shared Function LineaDeAlbaran(v As Subcontratas_Mantenimiento) As String
+        C(v, "ComboBox16").Text = "Andamio i13 por m3"
+        C(v, "ComboBox15").Text = "m3"
+        C(v, "TextBox38").Text = "4"
+        Contestando(Sub() Clic(v, "Button8"))
+        Elegir(C(v, "ComboBox23"), "2026_1_77")
+        Dim albaran = "ALB-I13-" & (Now.Ticks \ 10000000 Mod 100000000)
+        C(v, "ComboBox3").Text = albaran
+        C(v, "TextBox13").Text = "2"
+        C(v, "TextBox8").Text = "3,5"
+        C(v, "TextBox14").Text = "1"
+        C(v, "TextBox4").Text = "6"
+        Return albaran
+    End Function
+
+    <Fact>
+    Public Sub Subcontratas_linea_de_albaran_se_guarda_y_se_lista()
+        Dim v = SubcontratasDelAndamio()
+        Dim albaran = LineaDeAlbaran(v)
+        Assert.Empty(Contestando(Sub() Clic(v, "Button1")))
+        Dim id = AccesoTests.Escalar("SELECT id_albaran FROM gstpr_prod_subc_albaranes WHERE albaran = '" & albaran & "' AND id_subcontratista = '1001_4301' AND id_posicion = 5 AND id_pedido = '2026_1_77'")
+        Assert.Equal(3.5D, CDec(AccesoTests.Escalar("SELECT largo FROM gstpr_prod_subc_mant WHERE id_albaran = " & id)))
+        Assert.Equal(6D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_subc_mant WHERE id_albaran = " & id)))
+        Dim celdas = From r In CType(C(v, "DataGridView1"), DataGridView).Rows.Cast(Of DataGridViewRow)() From c In r.Cells.Cast(Of DataGridViewCell)() Select CStr(If(c.Value, "").ToString())
+        Assert.Contains(albaran, celdas)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_linea_elegida_en_la_lista_se_modifica_y_el_albaran_se_elimina()
+        Dim v = SubcontratasDelAndamio()
+        Dim albaran = LineaDeAlbaran(v)
+        Contestando(Sub() Clic(v, "Button1"))
+        Dim id = AccesoTests.Escalar("SELECT id_albaran FROM gstpr_prod_subc_albaranes WHERE albaran = '" & albaran & "'")
+        Dim lista = CType(C(v, "DataGridView1"), DataGridView)
+        Dim fila = lista.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) albaran.Equals(c.Value)))
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lista, {New DataGridViewCellEventArgs(0, fila.Index)})
+        Assert.Equal("6,00", C(v, "TextBox4").Text)
+
+        C(v, "TextBox4").Text = "9"
+        Clic(v, "Button32")
+        Assert.Equal({"Línea Modificada"}, Contestando(Sub() Clic(v, "Button33")))
+        Assert.Equal(9D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_subc_mant WHERE fecha_eliminar IS NULL AND id_albaran = " & id)))
+
+        For n = 1 To 3
+            Clic(v, "Button31")
+        Next
+        Assert.Equal({"Albarán Eliminado"}, Contestando(Sub() Clic(v, "Button33")))
+        Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_eliminar FROM gstpr_prod_subc_albaranes WHERE id_albaran = " & id))
         VentanasTests.Cerrar()
     End Sub
 
