@@ -25,7 +25,7 @@ Partial Public Class NOT_Cliente
             Dim aceptada_cliente As String = IIf(CheckBox3.Checked = True, fecha, "Null")
             ' The new valuation's number is one above the highest for this asunto, soft-deleted
             ' ones included. Example: highest 4 gives 5, and the first valuation gets 1.
-            Dim sSQL As String = "SELECT MAX(nombre) as num_ot FROM gstpr_prod_valoraciones WHERE id_asunto = " & id_asunto
+            Dim sSQL As String = "SELECT MAX(CAST(nombre AS UNSIGNED)) as num_ot FROM gstpr_prod_valoraciones WHERE id_asunto = " & id_asunto
             Dim adapter As MySqlConnector.MySqlDataAdapter
             adapter = New MySqlConnector.MySqlDataAdapter(sSQL, c.conexion)
             r = c.consulta(sSQL)

@@ -49,23 +49,58 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Return v
     End Function
 
-    ' FormParteDiario opens modal: trabajo runs on it while it is shown, then it is closed.
+    ' FormParteDiario opens modal: trabajo runs on it while it is shown (from a timer of its own, so
+    ' that the message boxes it opens are answered), then it is closed. Returns the texts of the
+    ' message boxes.
     Private Shared Function ConParteDiario(trabajo As Action(Of FormParteDiario)) As List(Of String)
         Dim p = Produccion()
-        Dim errores As New List(Of String)
-        Dim hecho = False
-        Contestando(Sub() Clic(p, "Button42"), Sub(f)
-                                                   If TypeOf f Is FormParteDiario AndAlso Not hecho Then
-                                                       hecho = True
-                                                       Try
-                                                           trabajo(CType(f, FormParteDiario))
-                                                       Catch ex As Exception
-                                                           errores.Add(ex.ToString())
-                                                       End Try
-                                                   End If
-                                                   f.Close()
-                                               End Sub)
-        Return errores
+        Dim fallo As Exception = Nothing
+        Dim mensajes = Contestando(Sub() Clic(p, "Button42"),
+                                   Sub(f)
+                                       If TypeOf f Is FormParteDiario Then
+                                           Dim t As New Timer With {.Interval = 10}
+                                           AddHandler t.Tick, Sub()
+                                                                  t.Stop()
+                                                                  Try
+                                                                      trabajo(CType(f, FormParteDiario))
+                                                                  Catch ex As Exception
+                                                                      fallo = ex
+                                                                  End Try
+                                                                  f.Close()
+                                                              End Sub
+                                           t.Start()
+                                       Else
+                                           Responder(f, DialogResult.Yes)
+                                       End If
+                                   End Sub)
+        VentanasTests.Cerrar()
+        If fallo IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fallo).Throw()
+        Return mensajes
+    End Function
+
+    ' Ends the edit of a cell of the report grid as the user does.
+    Private Shared Sub Editar(rejilla As DataGridView, fila As Integer, columna As Integer, valor As Object)
+        ' Typing into the grid's new row makes it a row of its own, as the user's first key does.
+        While rejilla.Rows.Count <= fila OrElse rejilla.Rows(fila).IsNewRow
+            rejilla.Rows.Add()
+        End While
+        rejilla(columna, fila).Value = valor
+        GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rejilla, {New DataGridViewCellEventArgs(columna, fila)})
+    End Sub
+
+    ' The report grid with the block of the seed sub-asunto and OT added and eight normal hours
+    ' of the seed employee in it.
+    Private Shared Function OchoHoras(f As FormParteDiario) As DataGridView
+        Elegir(C(f, "ComboBox8"), "01 General")
+        Elegir(C(f, "ComboBox9"), "OT-001")
+        ' The window keeps its toggles between openings: "Fijar" OT and N(ormal hours) are turned on if off.
+        If C(f, "Button90").Text = "Fijar" Then Clic(f, "Button90")
+        Clic(f, "Button79")
+        If C(f, "Button75").BackColor <> Drawing.Color.Tomato Then Clic(f, "Button75")
+        Dim rejilla = CType(C(f, "DataGridView10"), DataGridView)
+        Editar(rejilla, 0, 0, 1)
+        Editar(rejilla, 0, 4, "8")
+        Return rejilla
     End Function
 
     ' NOT_Cliente opened on the seed work order OT-001, picked first in Form_Produccion's OT combo.
@@ -208,13 +243,16 @@ Public Class NotClienteSubcontratasParteDiarioTests
         pestañas.SelectedIndex = 2
         C(v, "TextBox17").Text = "Valoración i13 andamios"
         Elegir(C(v, "ComboBox3"), "SUP-01")
+        Dim ultimo = Convert.ToInt64(AccesoTests.Escalar("SELECT IFNULL(MAX(CAST(nombre AS UNSIGNED)), 0) FROM gstpr_prod_valoraciones WHERE id_asunto = 1"))
         Dim avisos = Contestando(Sub() Clic(v, "Button13"))
         Assert.Empty(avisos)
         Dim id_val = AccesoTests.Escalar("SELECT MAX(id_valoracion) FROM gstpr_prod_valoraciones WHERE texto = 'Valoración i13 andamios'")
+        Assert.Equal(CStr(ultimo + 1), AccesoTests.Escalar("SELECT nombre FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val))
         Assert.Equal(id_val, CType(C(v, "ComboBox9"), ComboBox).SelectedValue)
+        Dim supervisor = AccesoTests.Escalar("SELECT aceptada_supervisor FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val)
         CType(C(v, "CheckBox3"), CheckBox).Checked = True
         Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT aceptada_cliente FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val))
-        Assert.IsType(Of DBNull)(AccesoTests.Escalar("SELECT aceptada_supervisor FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val))
+        Assert.Equal(supervisor, AccesoTests.Escalar("SELECT aceptada_supervisor FROM gstpr_prod_valoraciones WHERE id_valoracion = " & id_val))
         VentanasTests.Cerrar()
     End Sub
 
@@ -312,11 +350,39 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
-    Public Sub Humo()
-        Dim s = AbrirSubcontratas()
-        VentanasTests.Cerrar()
-        Dim e = ConParteDiario(Sub(f) Console.WriteLine("parte " & C(f, "TextBox94").Text))
-        Assert.Empty(e)
-        VentanasTests.Cerrar()
+    Public Sub Parte_diario_abre_con_el_responsable_el_asunto_y_la_rejilla_base()
+        ConParteDiario(Sub(f)
+                           Assert.Equal("1", C(f, "TextBox94").Text)
+                           Assert.Equal("Prueba, Tecnico_1", C(f, "TextBox95").Text)
+                           Assert.Equal("OBRA-PRUEBA", C(f, "ComboBox1").Text)
+                           Dim rejilla = CType(C(f, "DataGridView10"), DataGridView)
+                           Assert.Equal({"Nombre", "Total_N", "Total_E", "Observaciones"}, rejilla.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_horas_piden_empleado_y_suman_en_el_bloque_de_la_OT()
+        Dim mensajes = ConParteDiario(Sub(f)
+                                          Dim rejilla = OchoHoras(f)
+                                          Assert.Equal(4 + 12, rejilla.ColumnCount)
+                                          Assert.Equal(8.0, CDbl(rejilla.Rows(0).Cells("Total_N").Value))
+                                          Editar(rejilla, 1, 4, "3")
+                                          Assert.Equal("", rejilla.Rows(1).Cells(4).Value)
+                                      End Sub)
+        Assert.Equal({"Introduzca un empleado, por favor"}, mensajes)
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_se_guarda_con_sus_horas_y_su_asunto()
+        Dim fecha = New Date(2040, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        Dim mensajes = ConParteDiario(Sub(f)
+                                          CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                                          OchoHoras(f)
+                                          Clic(f, "Button77")
+                                      End Sub)
+        Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
+        Assert.Equal({"Se ha guardado el parte con número " & id}, mensajes)
+        Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT normales FROM gstpr_prod_datos_partes_horas WHERE cod_empleado = 1 AND id_not = " & IdOt() & " AND id_prod_parte = " & id)))
+        Assert.Equal(1, CInt(AccesoTests.Escalar("SELECT id_asunto FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = " & id)))
     End Sub
 End Class
