@@ -385,4 +385,24 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT normales FROM gstpr_prod_datos_partes_horas WHERE cod_empleado = 1 AND id_not = " & IdOt() & " AND id_prod_parte = " & id)))
         Assert.Equal(1, CInt(AccesoTests.Escalar("SELECT id_asunto FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = " & id)))
     End Sub
+
+    ' The workbook stays open and unsaved, as in Excel; the stand-in keeps no unsaved workbook,
+    ' so only the run without the export's error message is checked.
+    <Fact>
+    Public Sub Parte_diario_rejilla_a_Excel()
+        Dim mensajes = ConParteDiario(Sub(f)
+                                          OchoHoras(f)
+                                          Clic(f, "Button84")
+                                      End Sub)
+        Assert.Empty(mensajes)
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_lista_a_Excel()
+        Dim v = SubcontratasDelAndamio()
+        LineaDeAlbaran(v)
+        Contestando(Sub() Clic(v, "Button1"))
+        Assert.Empty(Contestando(Sub() Clic(v, "Button26")))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
