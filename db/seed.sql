@@ -86,3 +86,10 @@ INSERT INTO murano.murano_CabeceraPedidoProveedor (CodigoEmpresa, CodigoProveedo
   ('1001', 4301, 2026, 77, 'Andamios Subcontrata SL', 1);
 INSERT INTO murano.murano_LineasPedidoProveedor (CodigoArticulo, CodigoEmpresa, CodigoProyecto, EjercicioPedido, NumeroPedido, SeriePedido) VALUES
   ('AND-001', 1001, 'OBRA-PRUEBA', '2026', '77', '1');
+
+-- Issue 13, NOT_Cliente activity basket: the service "Correctivo" and the department "Mecánica" of its
+-- radio buttons, and two price lines of that service and department.
+INSERT INTO gstpr_prod_clasificaciones_basicas (elemento, id_clasificacion, id_cliente, orden, titulo) VALUES
+  ('Correctivo', 1321, 2, '1', 'Servicio'), ('Mecánica', 1331, 2, '1', 'Departamento');
+INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, servicio_dorranix, departamento_dorranix) VALUES
+  (1, 'L-13A', 'Revisión de bomba', 'ud', 50.00, '1321', '1331'), (1, 'L-13B', 'Cambio de cierre', 'ud', 80.00, '1321', '1331');

@@ -230,7 +230,7 @@ Partial Public Class NOT_Cliente
     ''' Price-list lines are loaded only when a department is checked, and a service must be checked
     ''' as well.
     ''' </summary>
-    Public Sub clickrbuttonServicios(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub clickrbuttonServicios(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton17.CheckedChanged, RadioButton16.CheckedChanged, RadioButton5.CheckedChanged, RadioButton4.CheckedChanged, RadioButton3.CheckedChanged
         Dim conex As New Conexion()
         Dim result As MySqlDataReader
 
@@ -294,7 +294,7 @@ Partial Public Class NOT_Cliente
     ''' Same lookup as clickrbuttonServicios, wired to the department buttons, so a change in either
     ''' group reloads ComboBox6.
     ''' </summary>
-    Public Sub clickrbuttonDepartamentos(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub clickrbuttonDepartamentos(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton12.CheckedChanged, RadioButton13.CheckedChanged, RadioButton6.CheckedChanged, RadioButton7.CheckedChanged
         Dim conex As New Conexion()
         Dim result As MySqlDataReader
 

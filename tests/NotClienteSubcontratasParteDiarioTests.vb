@@ -125,6 +125,8 @@ Public Class NotClienteSubcontratasParteDiarioTests
 
     Private Shared Sub Elegir(combo As Control, texto As String)
         Dim cb = CType(combo, ComboBox)
+        ' A combo whose text was reset keeps its first item selected under Mono: cleared first.
+        cb.SelectedIndex = -1
         cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(i) cb.GetItemText(i) = texto)
     End Sub
 
@@ -217,6 +219,28 @@ Public Class NotClienteSubcontratasParteDiarioTests
         lista.SelectedValue = id
         Assert.Empty(Aceptando(v, "Button50"))
         Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_eliminar FROM gstpr_prod_descripciones_tipo WHERE id_concepto_predefinido = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_cesta_de_actividades_del_servicio_y_departamento()
+        Dim v = AbrirNotCliente()
+        CType(C(v, "TabControl1"), TabControl).SelectedIndex = 1
+        Application.DoEvents()
+        CType(C(v, "RadioButton17"), RadioButton).Checked = True
+        CType(C(v, "RadioButton12"), RadioButton).Checked = True
+        Dim cesta = CType(C(v, "DataGridView1"), DataGridView)
+        For Each linea In {"L-13A", "L-13B"}
+            Elegir(C(v, "ComboBox6"), linea)
+            C(v, "TextBox5").Text = "2"
+            Clic(v, "Button3")
+        Next
+        Assert.Equal({"L-13A", "L-13B"}, cesta.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+        Assert.Equal(AccesoTests.Escalar("SELECT id_preciario FROM gstpr_prod_preciario WHERE linea = 'L-13B'"), cesta.Rows(1).Cells(3).Value)
+
+        cesta.Rows(0).Cells(0).Value = True
+        Clic(v, "Button2")
+        Assert.Equal({"L-13B"}, cesta.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
         VentanasTests.Cerrar()
     End Sub
 
