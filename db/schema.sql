@@ -844,7 +844,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_lineas_valoracion` (
   `texto` VARCHAR(1000)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_mnto_posicion_gastos` (
-  `id_posicion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  `id_posicion` INT,
   `albaran` VARCHAR(255),
   `empleado_crear` INT,
   `fecha` DATE,
@@ -852,7 +852,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_mnto_posicion_gastos` (
   `fecha_eliminar` DATETIME,
   `id_albaran` INT,
   `id_articulo` INT,
-  `id_identificador` INT,
+  `id_identificador` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_subcontratista` INT,
   `identificador` VARCHAR(255)
 );

@@ -429,4 +429,44 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Empty(Contestando(Sub() Clic(v, "Button26")))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Subcontratas_precio_de_la_linea_al_teclear()
+        Dim v = SubcontratasDelAndamio()
+        LineaDeAlbaran(v)
+        Assert.Equal("24,00", C(v, "TextBox11").Text)
+        C(v, "TextBox4").Text = "7,5"
+        Assert.Equal("30,00", C(v, "TextBox11").Text)
+        Assert.Equal("30,00", C(v, "TextBox2").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_identificador_nuevo_se_vincula_al_alias()
+        Dim v = SubcontratasDelAndamio()
+        LineaDeAlbaran(v)
+        Dim alias_ = CType(C(v, "ComboBox16"), ComboBox).SelectedValue
+        Dim identificador = "ID-I13-" & (Now.Ticks \ 10000000 Mod 100000000)
+        C(v, "ComboBox2").Text = identificador
+        Assert.Empty(Contestando(Sub() Clic(v, "Button2")))
+        Dim id = AccesoTests.Escalar("SELECT id_identificador FROM gstpr_mnto_posicion_gastos WHERE identificador = '" & identificador & "' AND id_articulo = " & alias_)
+        Assert.Equal(id, CType(C(v, "ComboBox2"), ComboBox).SelectedValue)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_andamio_elegido_en_la_lista_se_cierra()
+        Dim v = SubcontratasDelAndamio()
+        Dim albaran = LineaDeAlbaran(v)
+        Contestando(Sub() Clic(v, "Button1"))
+        Dim lista = CType(C(v, "DataGridView1"), DataGridView)
+        Dim fila = lista.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) albaran.Equals(c.Value)))
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lista, {New DataGridViewCellEventArgs(0, fila.Index)})
+        CType(C(v, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 5, 14, 17, 30, 0)
+        Assert.Empty(Contestando(Sub() Clic(v, "Button15")))
+        Dim linea = "SELECT {0} FROM gstpr_prod_subc_mant AS l JOIN gstpr_prod_subc_albaranes AS a ON a.id_albaran = l.id_albaran WHERE a.albaran = '" & albaran & "'"
+        Assert.True(CBool(AccesoTests.Escalar(String.Format(linea, "l.cerrado"))))
+        Assert.Equal(New Date(2026, 5, 14), CDate(AccesoTests.Escalar(String.Format(linea, "l.f_fin"))))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
