@@ -20,12 +20,12 @@ Partial Public Class FormParteDiario
         Dim resp_pd = P.GetResponsable_Parte_Diario(_auth_id)
 
         Dim asuntos = P.GetAsuntos
-        ComboBox1.DataSource = asuntos
         ComboBox1.DisplayMember = "nombre"
         ComboBox1.ValueMember = "codigo"
-        ' DisplayMember and ValueMember are set before SelectedValue so that the saved project
-        ' code matches the "codigo" column. Selecting it also fires SelectedIndexChanged, which
-        ' loads the sub-tasks.
+        ' DisplayMember and ValueMember are set before the DataSource, so that the
+        ' SelectedIndexChanged that binding fires reads the first project's "codigo" and loads its
+        ' sub-tasks; selecting the saved project loads them again when it is another one.
+        ComboBox1.DataSource = asuntos
         ComboBox1.SelectedValue = asunto
 
         P.añadir_grid_empleados_obra()

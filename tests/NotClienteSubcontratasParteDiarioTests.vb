@@ -469,4 +469,19 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal(New Date(2026, 5, 14), CDate(AccesoTests.Escalar(String.Format(linea, "l.f_fin"))))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Parte_diario_se_guarda_y_se_conforma_en_produccion()
+        Dim fecha = New Date(2045, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        Dim mensajes = ConParteDiario(Sub(f)
+                                          CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                                          OchoHoras(f)
+                                          Clic(f, "Button78")
+                                      End Sub)
+        Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
+        ' Producción first asks whether to record the OT's permit signature time (answered Yes).
+        Assert.Equal("Se ha generado el parte  con número " & id & " y conformado completamente", mensajes.Last())
+        Assert.True(CBool(AccesoTests.Escalar("SELECT linea_conformada FROM gstpr_prod_datos_partes_horas WHERE id_prod_parte = " & id)))
+        Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND id_not = " & IdOt())))
+    End Sub
 End Class
