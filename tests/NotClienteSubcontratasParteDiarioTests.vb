@@ -52,7 +52,8 @@ Public Class NotClienteSubcontratasParteDiarioTests
     ' FormParteDiario opens modal: trabajo runs on it while it is shown (from a timer of its own, so
     ' that the message boxes it opens are answered), then it is closed. Returns the texts of the
     ' message boxes.
-    Private Shared Function ConParteDiario(trabajo As Action(Of FormParteDiario)) As List(Of String)
+    Private Shared Function ConParteDiario(trabajo As Action(Of FormParteDiario), ParamArray respuestas As String()) As List(Of String)
+        Dim pendientes As New Queue(Of String)(respuestas)
         Dim p = Produccion()
         Dim fallo As Exception = Nothing
         Dim mensajes = Contestando(Sub() Clic(p, "Button42"),
@@ -69,6 +70,10 @@ Public Class NotClienteSubcontratasParteDiarioTests
                                                                   f.Close()
                                                               End Sub
                                            t.Start()
+                                       ElseIf f.Controls.OfType(Of TextBox)().Any() Then
+                                           ' An InputBox gets the next answer.
+                                           f.Controls.OfType(Of TextBox)().First().Text = pendientes.Dequeue()
+                                           Responder(f, DialogResult.OK)
                                        Else
                                            Responder(f, DialogResult.Yes)
                                        End If
@@ -483,5 +488,42 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal("Se ha generado el parte  con número " & id & " y conformado completamente", mensajes.Last())
         Assert.True(CBool(AccesoTests.Escalar("SELECT linea_conformada FROM gstpr_prod_datos_partes_horas WHERE id_prod_parte = " & id)))
         Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND id_not = " & IdOt())))
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_de_una_fecha_se_carga_al_elegirla()
+        Dim fecha = New Date(2050, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        ConParteDiario(Sub(f)
+                           CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                           OchoHoras(f)
+                           Clic(f, "Button77")
+                       End Sub)
+        Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
+        ConParteDiario(Sub(f)
+                           Dim fecha_ = CType(C(f, "DateTimePicker6"), DateTimePicker)
+                           fecha_.Value = fecha.AddDays(1)
+                           Assert.Equal("", C(f, "TextBox101").Text)
+                           fecha_.Value = fecha
+                           Assert.Equal(CStr(id), C(f, "TextBox101").Text)
+                           Assert.Equal(1, CInt(CType(C(f, "DataGridView10"), DataGridView).Rows(0).Cells("Nombre").Value))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_se_duplica_a_otra_fecha_valida()
+        Dim fecha = New Date(2055, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        Dim mensajes = ConParteDiario(Sub(f)
+                                          CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                                          OchoHoras(f)
+                                          Clic(f, "Button77")
+                                          CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha.AddDays(1)
+                                          CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                                          Clic(f, "Button76")
+                                          Assert.Equal(fecha, CType(C(f, "DateTimePicker6"), DateTimePicker).Value.Date)
+                                          Clic(f, "Button76")
+                                          Assert.Equal(New Date(2031, 3, 15), CType(C(f, "DateTimePicker6"), DateTimePicker).Value.Date)
+                                          Assert.Equal("", C(f, "TextBox101").Text)
+                                      End Sub, "31/02/2031", "15/03/2031")
+        Assert.Equal("la fecha introducida no tiene el formato correcto", mensajes.Last())
     End Sub
 End Class
