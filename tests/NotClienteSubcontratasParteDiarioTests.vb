@@ -203,6 +203,21 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub NOT_Cliente_al_cerrar_produccion_elige_la_OT_creada()
+        Dim v = AbrirNotCliente()
+        Dim numero = OtNueva(v)
+        Aceptando(v, "Button5")
+        Dim id = IdDe(numero)
+        Dim produccion = Application.OpenForms.OfType(Of Form_Produccion)().Last()
+        Contestando(Sub() v.Close(), Sub(f) Responder(f, DialogResult.Yes))
+        Assert.Equal(id, CType(C(produccion, "ComboBox5"), ComboBox).SelectedValue)
+        Assert.Equal(numero, C(produccion, "ComboBox5").Text)
+        ' The OT is deleted again, so that it does not stay first in the project's OT lists.
+        AccesoTests.Escalar("UPDATE gstpr_prod_not SET fecha_eliminacion = Now() WHERE id_not = " & id)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub NOT_Cliente_codigo_de_ejecutante_elige_el_supervisor()
         Dim v = AbrirNotCliente()
         CType(C(v, "ComboBox3"), ComboBox).SelectedIndex = -1
@@ -322,6 +337,16 @@ Public Class NotClienteSubcontratasParteDiarioTests
         C(v, "Panel5").Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = "%").Checked = True
         Assert.Empty(Contestando(Sub() Clic(v, "Button7")))
         Assert.Equal(0.125D, CDec(AccesoTests.Escalar("SELECT valor FROM gstpr_prod_subc_incrementos WHERE nombre = 'Altura i13' AND tipo = 1 AND posicion = 5 AND id_empresa_subcontratista = '1001_4301' ORDER BY id_incr DESC LIMIT 1")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_abre_con_las_posiciones_y_muestra_los_datos_de_la_OT()
+        Dim v = AbrirSubcontratas()
+        Dim posiciones = CType(C(v, "ComboBox14"), ComboBox)
+        Assert.Contains("Montaje de andamios", posiciones.Items.Cast(Of Object)().Select(Function(i) posiciones.GetItemText(i)))
+        Elegir(C(v, "ComboBox4"), "OT-001-1")
+        Assert.Equal("Revisión de líneas", C(v, "TextBox12").Text)
         VentanasTests.Cerrar()
     End Sub
 
