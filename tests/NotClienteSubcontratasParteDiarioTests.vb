@@ -243,6 +243,33 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub NOT_Cliente_revision_de_valoracion_pide_motivo_y_recibe_lineas()
+        Dim v = NotClienteDeLaOt()
+        CType(C(v, "TabControl1"), TabControl).SelectedIndex = 2
+        Application.DoEvents()
+        C(v, "TextBox17").Text = "Valoración i13 plataformas"
+        Elegir(C(v, "ComboBox3"), "SUP-01")
+        Contestando(Sub() Clic(v, "Button13"))
+        Assert.Equal({"Por favor indique el motivo de la revisión o modificación y vuelva a pulsar modificar"}, Contestando(Sub() Clic(v, "Button14")))
+        C(v, "TextBox25").Text = "Cambio de alcance i13"
+        Assert.Equal({"Se ha modificado la valoracion, se ha creado la revision 1"}, Contestando(Sub() Clic(v, "Button14")))
+        Dim revision = CType(C(v, "ComboBox18"), ComboBox).SelectedValue
+        Assert.Equal("Cambio de alcance i13", AccesoTests.Escalar("SELECT motivo_revision FROM gstpr_prod_revision_valoraciones WHERE id_revision_valoracion = " & revision))
+
+        For Each linea In {({"L-02 - Plataforma elevadora", "Medios Elevación"}), ({"L-01 - Hora de oficial", "Precios Unitarios"})}
+            Elegir(C(v, "ComboBox18"), "1")
+            Elegir(C(v, "ComboBox8"), linea(0))
+            C(v, "TextBox19").Text = "2"
+            C(v, "TextBox20").Text = "3,5"
+            C(v, "Panel3").Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = linea(1)).Checked = True
+            Assert.Empty(Contestando(Sub() Clic(v, "Button10")))
+        Next
+        Assert.Equal(2, CInt(AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_lineas_valoracion WHERE horas = 3.5 AND id_revision_valoracion = " & revision)))
+        Assert.Equal(2, CType(C(v, "DataGridView3"), DataGridView).Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub NOT_Cliente_cesta_de_actividades_del_servicio_y_departamento()
         Dim v = AbrirNotCliente()
         CType(C(v, "TabControl1"), TabControl).SelectedIndex = 1
