@@ -578,4 +578,28 @@ Public Class NotClienteSubcontratasParteDiarioTests
                                       End Sub, "31/02/2031", "15/03/2031")
         Assert.Equal("la fecha introducida no tiene el formato correcto", mensajes.Last())
     End Sub
+
+    <Fact>
+    Public Sub Parte_diario_bloque_elegido_se_vacia_y_se_quita()
+        ConParteDiario(Sub(f)
+                           Dim rejilla = OchoHoras(f)
+                           GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rejilla, {New DataGridViewCellMouseEventArgs(4, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+                           Clic(f, "Button81")
+                           Assert.Equal(0.0, CDbl(rejilla.Rows(0).Cells("Total_N").Value))
+                           Assert.Equal("", rejilla.Rows(0).Cells(4).Value)
+                           Clic(f, "Button80")
+                           Assert.Equal(4, rejilla.ColumnCount)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_marca_Cybenor_en_produccion_y_se_cierra()
+        ConParteDiario(Sub(f)
+                           Dim antes = CInt(Miembro(Application.OpenForms.OfType(Of Form_Produccion)().Last(), "guardar_Cybenor"))
+                           Clic(f, "Button67")
+                           Assert.Equal(1 - antes, CInt(Miembro(Application.OpenForms.OfType(Of Form_Produccion)().Last(), "guardar_Cybenor")))
+                           Clic(f, "Button50")
+                           Assert.False(f.Visible)
+                       End Sub)
+    End Sub
 End Class
