@@ -1020,7 +1020,7 @@ WHERE a.fecha_eliminar IS NULL AND l.fecha_eliminar IS NULL AND i.fecha_eliminar
         If fijar_articulo = 0 Then
             txt_fil_art_albaran = ""
         ElseIf fijar_articulo = 1 Then
-            txt_fil_art_albaran = " AND l.id_articulo_albaran = " & id_articulo_albaran
+            txt_fil_art_albaran = " AND l.id_articulo = " & id_articulo_albaran
         End If
 
         Dim txt_fil_periodo As String

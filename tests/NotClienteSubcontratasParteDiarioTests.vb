@@ -407,6 +407,26 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub Subcontratas_lista_filtrada_por_albaran_y_articulo()
+        Dim v = SubcontratasDelAndamio()
+        Dim albaran = LineaDeAlbaran(v)
+        Contestando(Sub() Clic(v, "Button1"))
+        C(v, "ComboBox16").Text = "Andamio i13 volado"
+        C(v, "ComboBox15").Text = "m3"
+        C(v, "TextBox38").Text = "9"
+        Contestando(Sub() Clic(v, "Button8"))
+        C(v, "TextBox4").Text = "3"
+        Contestando(Sub() Clic(v, "Button1"))
+        Clic(v, "Button22")
+        Clic(v, "Button5")
+        Clic(v, "Button27")
+        Dim lista = CType(C(v, "DataGridView1"), DataGridView)
+        Assert.Equal({"Andamio i13 volado"}, lista.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("articulo").Value)))
+        Assert.Equal(albaran, lista.Rows(0).Cells("albaran").Value)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Subcontratas_linea_elegida_en_la_lista_se_modifica_y_el_albaran_se_elimina()
         Dim v = SubcontratasDelAndamio()
         Dim albaran = LineaDeAlbaran(v)
