@@ -214,7 +214,7 @@ Partial Public Class Subcontratas_Mantenimiento
 
             sender.DataSource = seleccionarDentroTabla(str_sql, todosarticulos)
             sender.DisplayMember = "nombre"
-            sender.ValueMember = "codigo"
+            sender.ValueMember = "articulo_compras"
 
         End If
     End Sub

@@ -130,9 +130,10 @@ Public Class NotClienteSubcontratasParteDiarioTests
 
     Private Shared Sub Elegir(combo As Control, texto As String)
         Dim cb = CType(combo, ComboBox)
+        Dim k = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(i) cb.GetItemText(i) = texto)
         ' A combo whose text was reset keeps its first item selected under Mono: cleared first.
-        cb.SelectedIndex = -1
-        cb.SelectedIndex = cb.Items.Cast(Of Object)().ToList().FindIndex(Function(i) cb.GetItemText(i) = texto)
+        If cb.SelectedIndex = k AndAlso cb.Text <> texto Then cb.SelectedIndex = -1
+        cb.SelectedIndex = k
     End Sub
 
     ' Answers Yes to the confirmation of a new revision and OK to the rest.
@@ -374,6 +375,30 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Contains("Montaje de andamios", posiciones.Items.Cast(Of Object)().Select(Function(i) posiciones.GetItemText(i)))
         Elegir(C(v, "ComboBox4"), "OT-001-1")
         Assert.Equal("Revisión de líneas", C(v, "TextBox12").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Ctrl+B in a combo, as the user presses it.
+    Private Shared Sub ControlB(combo As Control, texto As String)
+        combo.Text = texto
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {New KeyEventArgs(Keys.Control Or Keys.B)})
+    End Sub
+
+    <Fact>
+    Public Sub Subcontratas_control_B_busca_en_posiciones_subcontratistas_y_articulos()
+        Dim v = AbrirSubcontratas()
+        Dim posiciones = CType(C(v, "ComboBox14"), ComboBox)
+        ControlB(posiciones, "andamios")
+        Assert.Equal({"Montaje de andamios"}, posiciones.Items.Cast(Of Object)().Select(Function(i) posiciones.GetItemText(i)))
+        Elegir(posiciones, "Montaje de andamios")
+        Dim subcontratistas = CType(C(v, "ComboBox19"), ComboBox)
+        ControlB(subcontratistas, "Subcontrata")
+        Assert.Equal({"Andamios Subcontrata SL"}, subcontratistas.Items.Cast(Of Object)().Select(Function(i) subcontratistas.GetItemText(i)))
+        Elegir(subcontratistas, "Andamios Subcontrata SL")
+        LineaDeAlbaran(v)
+        Dim articulos = CType(C(v, "ComboBox17"), ComboBox)
+        ControlB(articulos, "tubular")
+        Assert.Equal("articulo_compras", articulos.ValueMember)
         VentanasTests.Cerrar()
     End Sub
 
