@@ -452,6 +452,24 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub Subcontratas_albaran_elegido_se_factura()
+        Dim v = SubcontratasDelAndamio()
+        Dim albaran = LineaDeAlbaran(v)
+        Contestando(Sub() Clic(v, "Button1"))
+        Dim lista = CType(C(v, "DataGridView1"), DataGridView)
+        Dim fila = lista.Rows.Cast(Of DataGridViewRow)().First(Function(r) albaran.Equals(r.Cells("albaran").Value))
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lista, {New DataGridViewCellEventArgs(0, fila.Index)})
+        lista.ClearSelection()
+        fila.Selected = True
+        Clic(v, "Button31")
+        Clic(v, "Button31")
+        C(v, "ComboBox5").Text = "FAC-I13"
+        Assert.Equal({"Albarán Facturado"}, Contestando(Sub() Clic(v, "Button33")))
+        Assert.Equal("FAC-I13", AccesoTests.Escalar("SELECT factura FROM gstpr_prod_subc_albaranes WHERE albaran = '" & albaran & "'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Subcontratas_linea_elegida_en_la_lista_se_modifica_y_el_albaran_se_elimina()
         Dim v = SubcontratasDelAndamio()
         Dim albaran = LineaDeAlbaran(v)
