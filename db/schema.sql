@@ -844,7 +844,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_lineas_valoracion` (
   `texto` VARCHAR(1000)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_mnto_posicion_gastos` (
-  `id_posicion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  `id_posicion` INT,
   `albaran` VARCHAR(255),
   `empleado_crear` INT,
   `fecha` DATE,
@@ -852,7 +852,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_mnto_posicion_gastos` (
   `fecha_eliminar` DATETIME,
   `id_albaran` INT,
   `id_articulo` INT,
-  `id_identificador` INT,
+  `id_identificador` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_subcontratista` INT,
   `identificador` VARCHAR(255)
 );
@@ -953,7 +953,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_descripciones_tipo` (
   `fecha_crear` DATETIME,
   `fecha_eliminar` DATETIME,
   `fecha_modificar` DATETIME,
-  `id_concepto_predefinido` INT
+  `id_concepto_predefinido` INT NOT NULL AUTO_INCREMENT PRIMARY KEY
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_documentacion_gestion` (
   `empleado_creacion` INT,
@@ -1348,9 +1348,9 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_albaranes` (
   `fecha_eliminar` DATETIME,
   `fecha_modificar` DATETIME,
   `id_asunto` INT,
-  `id_pedido` INT,
+  `id_pedido` VARCHAR(255),
   `id_posicion` INT,
-  `id_subcontratista` INT
+  `id_subcontratista` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_alias_art` (
   `id_articulo` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
@@ -1365,7 +1365,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_alias_art` (
   `fecha_eliminar` DATETIME,
   `fecha_modificar` DATETIME,
   `id_asunto` INT,
-  `id_subcontrata` INT,
+  `id_subcontrata` VARCHAR(255),
   `min_facturable` DECIMAL(12,2),
   `observaciones` VARCHAR(1000),
   `posicion` INT,
@@ -1386,12 +1386,12 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_incrementos` (
   `id_incr` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `empleado_crear` INT,
   `fecha_crear` DATETIME,
-  `id_empresa_subcontratista` INT,
+  `id_empresa_subcontratista` VARCHAR(255),
   `nombre` VARCHAR(255),
   `observaciones` VARCHAR(1000),
   `posicion` INT,
   `tipo` INT,
-  `valor` DECIMAL(12,2)
+  `valor` DECIMAL(12,4)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_subc_mant` (
   `id_articulo_albaran` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

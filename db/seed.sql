@@ -514,3 +514,30 @@ INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, ca
 -- A second client material, to be deleted from the material-list page.
 INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
   (852, 'MC-I8B-852', 'Codo 4 pulgadas', 1, 1, 'ud', 'Accesorio');
+
+-- Issue 13, NOT_Cliente (opened from Form_Produccion's Label7): the client of the contracts, whose name
+-- the opening reads beside the contract.
+INSERT INTO clientes (id_cliente, cliente) SELECT 1, 'Norravex' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM clientes WHERE id_cliente = 1);
+
+-- Issue 13, NOT_Cliente: two lines of the project's price list, for the contract-line combo of the
+-- "previsto a fin" and the valuation lines (their classification is one the TNP sheet sums).
+INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, clas_linea) VALUES
+  (1, 'L-01', 'Hora de oficial', 'h', 30.00, 'Precios Unitarios'), (1, 'L-02', 'Plataforma elevadora', 'día', 120.00, 'Medios Elevación');
+-- Issue 13, Subcontratas_Mantenimiento: one subcontractor's purchase order for the project, whose
+-- article falls in position 5 (scaffold assembly) through its subfamily.
+INSERT INTO murano.murano_Articulos (CodigoArticulo, CodigoEmpresa, CodigoFamilia, CodigoSubfamilia, DescripcionArticulo) VALUES
+  ('AND-001', 1001, 'AND', 'TUB', 'Montaje andamio tubular');
+INSERT INTO murano.murano_Familias (Codigofamilia, CodigoEmpresa, CodigoSubfamilia, Descripcion, idFamilia) VALUES ('AND', '1001', 'TUB', 'Andamio tubular', 2);
+INSERT INTO murano.murano_productos_agrupados (id_agrupacion, idfamilia, idSubfamilia) VALUES (5, NULL, 2);
+INSERT INTO murano.murano_Proveedores (CodigoProveedor, CodigoEmpresa, RazonSocial) VALUES ('4301', 1001, 'Andamios Subcontrata SL');
+INSERT INTO murano.murano_CabeceraPedidoProveedor (CodigoEmpresa, CodigoProveedor, EjercicioPedido, NumeroPedido, RazonSocial, SeriePedido) VALUES
+  ('1001', 4301, 2026, 77, 'Andamios Subcontrata SL', 1);
+INSERT INTO murano.murano_LineasPedidoProveedor (CodigoArticulo, CodigoEmpresa, CodigoProyecto, EjercicioPedido, NumeroPedido, SeriePedido) VALUES
+  ('AND-001', 1001, 'OBRA-PRUEBA', '2026', '77', '1');
+
+-- Issue 13, NOT_Cliente activity basket: the service "Correctivo" and the department "Mecánica" of its
+-- radio buttons, and two price lines of that service and department.
+INSERT INTO gstpr_prod_clasificaciones_basicas (elemento, id_clasificacion, id_cliente, orden, titulo) VALUES
+  ('Correctivo', 1321, 2, '1', 'Servicio'), ('Mecánica', 1331, 2, '1', 'Departamento');
+INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, servicio_dorranix, departamento_dorranix) VALUES
+  (1, 'L-13A', 'Revisión de bomba', 'ud', 50.00, '1321', '1331'), (1, 'L-13B', 'Cambio de cierre', 'ud', 80.00, '1321', '1331');
