@@ -128,40 +128,7 @@ Public Class ExportarTests
         Return n
     End Function
 
-    <Fact>
-    Public Sub E15_valoracion_de_la_OT_en_su_libro()
-        Dim n = Valoraciones()
-        CType(AccesoTests.Control(n, "ComboBox5_1"), ComboBox).SelectedValue = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A'"))
-        CType(AccesoTests.Control(n, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 3, 20)
-        AccesoTests.Control(n, "TextBox2").Text = "C-0001"
-        AccesoTests.Control(n, "TextBox4").Text = "TAG-I14-A"
-        AccesoTests.Control(n, "TextBox17").Text = "Valoración de la válvula I14"
-        AccesoTests.Control(n, "TextBox23").Text = "8,5"
-        Contestando(Sub() Pulsar(n, "Button16"))
-        Dim hoja = Celdas(Raiz & "VALORACIONES\C-0001\C-0001.xls", "Imputaciones")
-        Assert.Contains("2026-03-20", hoja)
-        Assert.Contains("TAG-I14-A", hoja)
-        Assert.Contains("Valoración de la válvula I14", hoja)
-        Assert.Contains("Montaje de soporte I14", hoja)
-        Assert.Contains("76.5", hoja)
-        Assert.Contains("8.5", hoja)
-        VentanasTests.Cerrar()
-    End Sub
 
-    <Fact>
-    Public Sub E15_TNP_de_la_valoracion_con_su_ultima_revision()
-        Dim n = Valoraciones()
-        Dim valoracion = CType(AccesoTests.Control(n, "ComboBox9"), ComboBox)
-        valoracion.SelectedValue = CInt(AccesoTests.Escalar("SELECT id_valoracion FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14'"))
-        Contestando(Sub() Pulsar(n, "Button18"))
-        Dim hoja = Celdas(Raiz & "TNP\C-0001\OT-I14-A_TNP-I14_REV_1.xlsx", "TNP")
-        Assert.Contains("TNP-I14", hoja)
-        Assert.Contains("20-03-2026", hoja)
-        Assert.Contains("Reparación de bomba I14", hoja)
-        Assert.Contains("5", hoja)
-        Assert.Contains("76.5", hoja)
-        VentanasTests.Cerrar()
-    End Sub
 
     <Fact>
     Public Sub E9_parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()

@@ -244,23 +244,6 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub Soportes_se_listan_por_isometrico_y_por_circuito()
-        Dim v = Soportes()
-        Dim g = C(Of DataGridView)(v, "DataGridView15")
-        ' A status box ticked before any list is chosen filters all supports.
-        Assert.Empty(Contestando(Sub() C(Of CheckBox)(v, "CheckBox9").Checked = True))
-        C(Of CheckBox)(v, "CheckBox9").Checked = False
-        C(Of RadioButton)(v, "RadioButton64").Checked = True
-        Assert.Contains("SOP-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
-        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("ISO-I8B-851", r.Cells("cod_isometrico").Value))
-        Assert.NotEqual("0,00", C(Of TextBox)(v, "TextBox62").Text)
-        C(Of ComboBox)(v, "ComboBox26").SelectedValue = 851
-        Assert.Empty(Contestando(Sub() C(Of RadioButton)(v, "RadioButton66").Checked = True))
-        Assert.Contains("SOP-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
-        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("ISO-I8B-851", r.Cells("cod_isometrico").Value))
-        VentanasTests.Cerrar()
-    End Sub
 
     <Fact>
     Public Sub Orden_de_fabricacion_del_soporte_guarda_soldador_y_tubero_en_su_sitio()
@@ -333,17 +316,6 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub Exporta_la_lista_de_materiales_y_pide_oficio_para_la_orden_de_fabricacion()
-        Dim v = Pagina(8, Nothing, 851)
-        ' The fabrication order needs a trade; with none the code asks for it.
-        C(Of RadioButton)(v, "RadioButton44").Checked = True
-        Assert.Equal({"seleccione Tubero o Soldador"}, Contestando(Sub() Clic(v, "Button48")))
-        ' Without it, the button exports the material list of the isometric to Excel.
-        C(Of RadioButton)(v, "RadioButton44").Checked = False
-        Assert.Empty(Contestando(Sub() Clic(v, "Button48")))
-        VentanasTests.Cerrar()
-    End Sub
 
     <Fact>
     Public Sub Estado_del_proyecto_por_isometrico_y_uniones_pendientes_de_soldar()

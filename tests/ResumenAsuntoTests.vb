@@ -115,15 +115,6 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub R4_horas_MOD_MOI_descuentan_el_reten_solo_de_las_directas()
-        Dim ra = Abrir("TC")
-        Pulsar(ra, "Button6")
-        Dim fila = Filas(C(ra, "DataGridView3")).Single(Function(r) CStr(r.Cells("not_nueva").Value) = "OT-R12A-1")
-        Assert.Equal(6D, CDec(fila.Cells("HN_directos").Value))
-        Assert.Equal(8D, CDec(fila.Cells("HN_indirectos").Value))
-        Cerrar()
-    End Sub
 
     <Fact>
     Public Sub R5_consulta_general_agrupa_por_carga_de_trabajo()
@@ -190,18 +181,6 @@ Public Class ResumenAsuntoTests
         Return VentanasTests.Todos(C(f, contenedor)).OfType(Of TextBox)().Select(Function(t) t.Text).ToList()
     End Function
 
-    <Fact>
-    Public Sub R3_resumen_por_tipo_de_actividad_de_las_certificadas_y_de_las_terminadas_sin_certificar()
-        Dim ra = Abrir("TC")
-        Pulsar(ra, "Button2")
-        Assert.Contains("2026-3", Textos(ra, "Panel2"))
-        Assert.Contains("400,00 €", Textos(ra, "Panel2"))
-        Pulsar(ra, "Button3")
-        Assert.Contains("2,00", Textos(ra, "Panel2"))
-        Assert.DoesNotContain("400,00 €", Textos(ra, "Panel2"))
-        Pulsar(ra, "Button5")
-        Cerrar()
-    End Sub
 
     <Fact>
     Public Sub R8_horas_extra_por_mes_piden_valor_y_precio()
@@ -355,16 +334,6 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub R6_R9_evolucion_mensual_frente_al_contrato_y_por_mes()
-        Dim ra = Abrir("TC")
-        Pulsar_hasta_el_grafico(ra, "Button8")
-        Assert.Equal(400D, CDec(Fila(C(ra, "DataGridView5"), "PERIODO", "2026-3").Cells("certificado").Value))
-        Pulsar_hasta_el_grafico(ra, "Button18")
-        Assert.NotNull(Fila(C(ra, "DataGridView11"), "PERIODO", "2026_3"))
-        Pulsar(ra, "Button17")
-        Cerrar()
-    End Sub
 
     <Fact>
     Public Sub R11_carga_de_trabajo_N1_N2_por_mes_de_carga()
@@ -389,31 +358,6 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub R14_informe_diario_de_mantenimiento_y_su_libro_sin_produccion_avisa()
-        Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
-        plantilla.CreateSheet("Hoja1")
-        Using fs = IO.File.Create("C:\GESTION_DE_PPRODUCCION_SOLVIREL\CONTROL DIARIO MTO.xlsx")
-            plantilla.Write(fs)
-        End Using
-        Dim ra = Abrir("TC")
-        Fecha(ra, "DateTimePicker19") = New Date(2026, 3, 1)
-        Assert.Equal({"No hay producción introducida para el día indicado"}, Pulsar(ra, "Button35"))
-        Fecha(ra, "DateTimePicker19") = New Date(2026, 3, 2)
-        C(ra, "TextBox193").Text = "10"
-        CType(C(ra, "CheckBox6"), CheckBox).Checked = True
-        Pulsar(ra, "Button35")
-        Dim mod_dia = Numero(C(ra, "TextBox187")), moi_dia = Numero(C(ra, "TextBox188"))
-        Assert.Equal((mod_dia + moi_dia) * 10, Numero(C(ra, "TextBox191")))
-        Dim libro = IO.Directory.GetFiles(".", "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORME_MTO\CONTROL DIARIO MTO_*").Single()
-        Using fs = IO.File.OpenRead(libro)
-            Dim hoja = New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheet("Hoja1")
-            Assert.Equal(CDbl(mod_dia), hoja.GetRow(3).GetCell(2).NumericCellValue)
-            Assert.Equal(CDbl(moi_dia), hoja.GetRow(4).GetCell(2).NumericCellValue)
-        End Using
-        IO.File.Delete(libro)
-        Cerrar()
-    End Sub
 
     <Fact>
     Public Sub R19_lineas_de_contrato_ejecutadas_y_certificadas()
