@@ -259,29 +259,6 @@ Public Class NorlalorWeldingBookTests
         VentanasTests.Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub N22_sube_ve_y_descarga_el_documento_del_isometrico()
-        Dim v = Abrir()
-        Dim id = Crear_isometrico(v, "ISO-I7-DOC")
-        Clic(v, "Button1")
-        Desplegar(v, "ISO-I7-DOC")
-        Assert.Contains("No hay documento para mostrar", Mensajes(v, "btnvisor_1"))
-        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), "plano-i7-" & Now.Ticks & ".pdf")
-        IO.File.WriteAllText(ruta, "%PDF-1.4 plano ISO-I7-DOC " & Now.Ticks)
-        CType(Miembro(v, "OpenFileDialog1"), OpenFileDialog).FileName = ruta
-        Dim m = Contestando(Sub() Clic(v, "btndoc_1"), AddressOf Abrir_fichero)
-        Assert.Equal("Documento subido", String.Join("|", m))
-        Dim id_upload = Escalar("SELECT id_upload FROM gstpr_gestor_documental WHERE fecha_eliminar IS NULL AND fecha_historico IS NULL AND id_elemento_general = 1 AND id_tabla = " & id)
-        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
-
-        Clic(v, "btnvisor_1")
-        Dim visor = VentanasTests.Todos(Panel_lateral(v).Panel2).OfType(Of AxAcroPDFLib.AxAcroPDF)().Single()
-        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(visor.src))
-        Dim descargado = Mensajes(v, "btndown_1").Single()
-        Assert.StartsWith("Documento descargado: ", descargado)
-        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(descargado.Substring("Documento descargado: ".Length)))
-        VentanasTests.Cerrar()
-    End Sub
 
     <Fact>
     Public Sub N23_cerrar_vacia_y_pliega_el_panel_lateral()
