@@ -137,6 +137,7 @@ Partial Public Class HomologacionSoldador
                 ' The upload happens before the last insert and the commit. If a later step fails,
                 ' the rows are rolled back but the file stays on the server.
                 sftp.UploadFile(Arch, id_upload & "." & exten)
+                Arch.Close()
 
                 sSQL = "INSERT gstpr_gestor_documental (tabla, id_tabla, id_documento, id_elemento_general, id_upload, hash_doc, empleado_crear, fecha_crear) VALUES (@tabla, @id_tabla, @id_documento, @id_documento, @id_upload, @hash, @empleado, Now())"
                 Using cmd As New MySqlCommand(sSQL, conn.conexion, conn.mytrans)

@@ -321,9 +321,12 @@ Public Class NorlalorEvolutionTests
     Public Sub S9_fabricar_pone_la_union_en_la_orden()
         Dim v = Abrir()
         Dim u = Nueva_union("I6-UF-" & Now.ToString("HHmmssfff"))
-        Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('I6-OF-FAB', 1, Now(), 1)")
+        ' A second order, listed first: the employees are loaded when the chosen order changes.
+        For Each cod In {"I6-OF-OTRA", "I6-OF-FAB"}
+            Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
+            Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) SELECT id_orden_fabricacion, 1, 1, 1 FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = '" & cod & "'")
+        Next
         Dim orden = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = 'I6-OF-FAB'")
-        Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & orden & ", 1, 1, 1)")
         Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_orden_fabricacion (id_orden_fabricacion, id_caracteristica, id_valor, valor) VALUES (" & orden & ", 43, 0, '2024-05-10')")
         Abrir_uniones(v)
         Menu(v, "Fabricar")
