@@ -541,3 +541,7 @@ INSERT INTO gstpr_prod_clasificaciones_basicas (elemento, id_clasificacion, id_c
   ('Correctivo', 1321, 2, '1', 'Servicio'), ('Mecánica', 1331, 2, '1', 'Departamento');
 INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, servicio_dorranix, departamento_dorranix) VALUES
   (1, 'L-13A', 'Revisión de bomba', 'ud', 50.00, '1321', '1331'), (1, 'L-13B', 'Cambio de cierre', 'ud', 80.00, '1321', '1331');
+
+-- Issue 6, shell Tramear: the seed isometric I6-ISO-100 has its first revision (0), as every isometric
+-- of the seed has; cutting a tramo of an isometric reads the isometric's revision.
+INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (1, 0, '2024-01-10 08:00:00', 'Emisión inicial');

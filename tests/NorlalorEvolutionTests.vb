@@ -381,6 +381,21 @@ Public Class NorlalorEvolutionTests
     End Sub
 
 
+    <Fact>
+    Public Sub S11_tramear_corta_un_tramo_del_isometrico_con_su_responsable()
+        Dim v = Abrir()
+        Dim cod = "I6-TR-" & Now.ToString("HHmmssfff")
+        Abrir_isometricos(v)
+        Menu(v, "Tramear")
+        Hallar(Of ComboBox)(v, "cbResponsable_Trameado").SelectedValue = 1
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btn_tramear").PerformClick(), Escribiendo(cod)))
+        Dim tramo = Escalar("SELECT id_tramo FROM gstpr_wm_tramos WHERE id_isometrico = 1 AND cod_tramo = '" & cod & "'")
+        Assert.Equal(1, Escalar("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_tramo WHERE f_eliminar IS NULL AND id_caracteristica = 50 AND id_tramo = " & tramo))
+        Assert.Equal(1, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_tramo WHERE f_eliminar IS NULL AND id_tramo = " & tramo))
+        VentanasTests.Cerrar()
+    End Sub
+
     ' Picks fichero in the file dialog, as a user types its path and opens it; other dialogs are accepted.
     Private Shared Function Eligiendo(fichero As String) As Action(Of Form)
         Return Sub(d)
