@@ -1593,7 +1593,6 @@ CREATE TABLE IF NOT EXISTS `gstpr_wm_datos_caracteristicas_MTO` (
   `e_eliminar` INT,
   `f_eliminar` DATETIME,
   `id_caracteristica` INT,
-  `id_inion` INT,
   `id_valor` INT,
   `valor` DECIMAL(12,2)
 );
@@ -1678,7 +1677,12 @@ CREATE TABLE IF NOT EXISTS `gstpr_wm_datos_estados_isometrico` (
   `id_isometrico` INT
 );
 CREATE TABLE IF NOT EXISTS `gstpr_wm_datos_estados_materiales_de_lista` (
-  `id_materiales_de_lista` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  `id_dato_estado_materiales_de_lista` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+  `id_materiales_de_lista` INT,
+  `id_estado_materiales_de_lista` INT,
+  `f_estado_materiales_de_lista` DATETIME,
+  `f_crear` DATETIME,
+  `e_crear` INT,
   `e_eliminar` INT,
   `f_eliminar` DATETIME
 );
@@ -1686,7 +1690,6 @@ CREATE TABLE IF NOT EXISTS `gstpr_wm_datos_estados_MTO` (
   `e_eliminar` INT,
   `f_eliminar` DATETIME,
   `id_estado_suministro` INT,
-  `id_inion` INT,
   `id_union` INT
 );
 CREATE TABLE IF NOT EXISTS `gstpr_wm_datos_estados_orden_fabricacion` (

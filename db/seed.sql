@@ -304,7 +304,7 @@ INSERT INTO gstpr_wm_elementos_generales (id_elemento_general, tag_texto, tabla_
   (3, 'Uniones', 'gstpr_wm_uniones', 'id_union', 'gstpr_wm_datos_caracteristicas_union', 'gstpr_wm_datos_estados_union', 'id_estado_union', 'union', NULL, NULL, NULL, NULL, 1, 1),
   (4, 'Materiales', 'gstpr_wm_materiales', 'id_material', 'gstpr_wm_datos_caracteristicas_material', NULL, NULL, 'material', NULL, NULL, 'wm_caracteristicas_de_materiales', 'wm_caracteristicas_de_materiales', 4, 4),
   (5, 'Listas_Material', 'gstpr_wm_listas_materiales', 'id_lista_material', 'gstpr_wm_datos_caracteristicas_lista_material', NULL, NULL, 'lista_material', NULL, 4, 'wm_caracteristicas_de_Listas_materiales', 'wm_caracteristicas_de_Listas_materiales', 3, 3),
-  (6, 'Lista_Material', 'gstpr_wm_desglose_listas_materiales', 'id_materiales_de_lista', 'gstpr_wm_datos_caracteristicas_lista_material', 'gstpr_wm_datos_estados_materiales_de_lista', NULL, 'materiales_de_lista', NULL, NULL, 'wm_caracteristicas_de_materiales_de_lista', 'wm_caracteristicas_de_materiales_de_lista', 5, 5),
+  (6, 'Lista_Material', 'gstpr_wm_desglose_listas_materiales', 'id_materiales_de_lista', 'gstpr_wm_datos_caracteristicas_lista_material', 'gstpr_wm_datos_estados_materiales_de_lista', NULL, 'materiales_de_lista', 'id_materiales_de_lista', NULL, 'wm_caracteristicas_de_materiales_de_lista', 'wm_caracteristicas_de_materiales_de_lista', 5, 5),
   (7, 'Ordenes_Fabricacion', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
   (9, 'Tramos', 'gstpr_wm_tramos', 'id_tramo', 'gstpr_wm_datos_caracteristicas_tramo', 'gstpr_wm_datos_estados_tramo', 'id_estado_tramo', 'tramo', NULL, NULL, NULL, NULL, 1, 1),
   (10, 'Orden', 'gstpr_wm_ordenes_fabricacion', 'id_orden_fabricacion', 'gstpr_wm_datos_caracteristicas_orden_fabricacion', 'gstpr_wm_datos_estados_orden_fabricacion', 'id_estado_orden_fabricacion', 'orden_fabricacion', NULL, NULL, NULL, NULL, 1, 1),
@@ -468,7 +468,7 @@ INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id
 INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
   (19, 'bt_anadir_mto', 'AÑADIR MTO', 'anadir_mto', 0, 0);
 INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
-  (1, 'material asignado', '', ''), (6, 'chatarra', '', '');
+  (1, 'material requerido', '', ''), (6, 'asignado de lista', '', '');
 -- Isometrico, jobs 1-37 (issue 8): a fitter and a welder (with welder code) for the production page,
 -- and the material classes 1 (AC), 2 (Aleado) and 3 (Inox) the NDT-percentage page reads.
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
@@ -545,3 +545,17 @@ INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_
 -- Issue 6, shell Tramear: the seed isometric I6-ISO-100 has its first revision (0), as every isometric
 -- of the seed has; cutting a tramo of an isometric reads the isometric's revision.
 INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (1, 0, '2024-01-10 08:00:00', 'Emisión inicial');
+
+-- Issue 6, shell MTO list actions (on a union tab): the list item assigned to the union (characteristic
+-- 130, a combo of the list items by id, which the assignment, scrap and removal read), the scrap box,
+-- their buttons, and the supply state 4 (material received) after which a union's material may be
+-- taken from a list.
+INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
+  id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
+  (130, 19, 1, 'Material_Asignado', 5, 1, 'gstpr_wm_desglose_listas_materiales', 'id_materiales_de_lista', 'id_materiales_de_lista', 0, 0, NULL, NULL),
+  (131, 19, 1, 'Chatarra', 6, 4, '', '', '', 0, 0, NULL, NULL);
+INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
+  (19, 'bt_chatarra', 'CHATARRA', 'chatarra', 0, 1), (19, 'bt_asignar_a_lista_material', 'ASIGNAR DE LISTA', 'asignar_a_lista_material', 1, 0),
+  (19, 'bt_quitar_de_lista_material', 'QUITAR DE LISTA', 'quitar_de_lista_material', 1, 1);
+INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
+  (4, 'material recibido', '', '');

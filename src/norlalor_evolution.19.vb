@@ -352,7 +352,7 @@ Partial Public Class norlalor_evolution
             id_union = data.Rows.Item(x.index).Cells("id_union").Value
         Next
 
-        Dim DT_caracteristicas_mat As New DataTable
+        Dim DT_caracteristicas_mat As DataTable = consultas.GetCaracteristicas(19, "1,2,3,4,5,6")
 
         Dim genera_union As Double = existe_MTO(id_union)
         If genera_union = 6 Then
@@ -406,18 +406,18 @@ Partial Public Class norlalor_evolution
             Dim id_valor As Integer = Integer.Parse(consultas.consulta_string("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_MTO " &
                                                                  "WHERE id_caracteristica = 130 " &
                                                                  "AND f_eliminar IS NULL " &
-                                                                 "AND id_inion = " & id_union & ";", "id_valor"))
+                                                                 "AND id_union = " & id_union & ";", "id_valor"))
 
             conectar.ejecutar_update("UPDATE gstpr_wm_datos_caracteristicas_MTO SET f_eliminar = Now(), e_eliminar = " & _auth_id & " " &
-                                 "WHERE f_eliminar IS NULL AND id_inion = " & id_union & ";")
+                                 "WHERE f_eliminar IS NULL AND id_union = " & id_union & ";")
 
             conectar.ejecutar_update("UPDATE gstpr_wm_datos_estados_MTO SET f_eliminar = Now(), e_eliminar = " & _auth_id & " " &
-                                     "WHERE f_eliminar IS NULL AND id_inion = " & id_union & ";")
+                                     "WHERE f_eliminar IS NULL AND id_union = " & id_union & ";")
 
-            ' The material list row is flagged as scrap and retired in the same statement, and its
+            ' The list item the union took (retired when it was assigned) is flagged as scrap, and its
             ' state row is retired next, so neither shows among live rows afterwards.
             conectar.ejecutar_update("UPDATE gstpr_wm_desglose_listas_materiales SET chatarra = 1, f_eliminar = Now(), e_eliminar = " & _auth_id & " " &
-                                     "WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_valor & ";")
+                                     "WHERE id_materiales_de_lista = " & id_valor & ";")
 
             conectar.ejecutar_update("UPDATE gstpr_wm_datos_estados_materiales_de_lista SET f_eliminar = Now(), e_eliminar = " & _auth_id & " " &
                                      "WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_valor & ";")

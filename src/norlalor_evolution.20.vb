@@ -31,14 +31,14 @@ Partial Public Class norlalor_evolution
                 id_union = grid.Rows(row.index).Cells("id_union").Value
             Next
 
-            Dim tabla As New DataTable
+            Dim tabla As DataTable = consultas.GetCaracteristicas(19, "1,2,3,4,5,6")
             If existe_MTO(id_union) > 3 Then
 
 
                 Dim estado As Integer = Integer.Parse(consultas.consulta_string("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & id_union, "id_estado_fabricacion"))
                 Dim estado_ensayo As Integer = Integer.Parse(consultas.consulta_string("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & id_union, "id_estado_ensayo"))
-                Dim valores_bloqueo_fabricacion As String = Integer.Parse(consultas.consulta_string("SELECT bloqueo_estados_fabricacion FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = 6", "bloqueo_estados_fabricacion"))
-                Dim valores_bloqueo_ensayos As String = Integer.Parse(consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = 6", "bloqueo_estados_ensayos"))
+                Dim valores_bloqueo_fabricacion As String = consultas.consulta_string("SELECT bloqueo_estados_fabricacion FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = 6", "bloqueo_estados_fabricacion")
+                Dim valores_bloqueo_ensayos As String = consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = 6", "bloqueo_estados_ensayos")
 
                 If valores_bloqueo_fabricacion.Contains(estado) Or valores_bloqueo_ensayos.Contains(estado_ensayo) Then
                     MsgBox("La union se encuentra fabricada o liberada. Proceso cancelado")
@@ -61,13 +61,13 @@ Partial Public Class norlalor_evolution
                 '' meter materiales en lista, pasar estados en materiales y union
                 ' 1º desglose lista material
                 Dim id_mto As Integer = Integer.Parse(consultas.consulta_string("SELECT resto FROM gstpr_wm_desglose_listas_materiales WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_materiales_de_lista & ";", "resto"))
-                Dim resto As Integer = Integer.Parse(consultas.consulta_string("SELECT valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE id_caracteristica = 128 AND f_eliminar IS NULL AND id_inion = " & id_union & ";", "valor"))
+                Dim resto As Integer = Integer.Parse(consultas.consulta_string("SELECT valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE id_caracteristica = 128 AND f_eliminar IS NULL AND id_union = " & id_union & ";", "valor"))
                 acciones.ejecutar_update("UPDATE gstpr_wm_desglose_listas_materiales SET resto = " & resto & ", f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_materiales_de_lista & ";")
-                Dim id_despiece As Integer = acciones.ejecutar_insert("INSERT INTO gstpr_wm_desglose_listas_materiales (id_lista_material, pz_entera, resto, chatarra, f_crear, e_crear) SELECT id_lista_material, pz_entera, " & id_mto - resto & ", 
-" & IIf(True, "", "chatarra") & ", Now(), " & _auth_id & " FROM gstpr_wm_desglose_listas_materiales WHERE id_materiales_de_lista = " & id_materiales_de_lista & ";", "gstpr_wm_desglose_listas_materiales")
-                acciones.ejecutar_update("UPDATE gstpr_wm_reserva_materiales SET f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_materiales_de_lista & "; 
-INSERT INTO gstpr_wm_reserva_materiales (id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tramo, id_union, f_crear, e_crear) SELECT " & id_despiece & ", id_elemento_general, id_isometrico, 
-id_circuito, id_tramo, id_union, Now(), " & _auth_id & " FROM gstpr_wm_reserva_materiales WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_materiales_de_lista & ";")
+                Dim id_despiece As Integer = acciones.ejecutar_insert("INSERT INTO gstpr_wm_desglose_listas_materiales (id_lista_material, id_material, pz_entera, resto, chatarra, f_crear, e_crear) SELECT id_lista_material, id_material, pz_entera, " & id_mto - resto & ", 
+chatarra, Now(), " & _auth_id & " FROM gstpr_wm_desglose_listas_materiales WHERE id_materiales_de_lista = " & id_materiales_de_lista & ";", "gstpr_wm_desglose_listas_materiales")
+                acciones.ejecutar_update("INSERT INTO gstpr_wm_reserva_materiales (id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tramo, id_union, f_crear, e_crear) SELECT " & id_despiece & ", id_elemento_general, id_isometrico, 
+id_circuito, id_tramo, id_union, Now(), " & _auth_id & " FROM gstpr_wm_reserva_materiales WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_materiales_de_lista & "; 
+UPDATE gstpr_wm_reserva_materiales SET f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_materiales_de_lista & ";")
 
                 '' 3 estado material suministro a asignado
                 acciones.wm_anadir_estado_secundario(19, id_union, 6, 0)
@@ -106,20 +106,20 @@ id_circuito, id_tramo, id_union, Now(), " & _auth_id & " FROM gstpr_wm_reserva_m
                 Dim estado_anterior As Integer = Integer.Parse(consultas.consulta_string("SELECT LAST_VALUE(id_estado_suministro) OVER (PARTITION BY id_union) AS estado_anterior FROM gstpr_wm_datos_estados_MTO WHERE id_union = " & id_union & " AND f_eliminar IS NOT NULL LIMIT 1", "estado_anterior"))
                 Dim estado As Integer = Integer.Parse(consultas.consulta_string("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & id_union, "id_estado_fabricacion"))
                 Dim estado_ensayo As Integer = Integer.Parse(consultas.consulta_string("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & id_union, "id_estado_ensayo"))
-                Dim valores_bloqueo_fabricacion As String = Integer.Parse(consultas.consulta_string("SELECT bloqueo_estados_fabricacion FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = " & estado_anterior, "bloqueo_estados_fabricacion"))
-                Dim valores_bloqueo_ensayos As String = Integer.Parse(consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = " & estado_anterior, "bloqueo_estados_ensayos"))
+                Dim valores_bloqueo_fabricacion As String = consultas.consulta_string("SELECT bloqueo_estados_fabricacion FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = " & estado_anterior, "bloqueo_estados_fabricacion")
+                Dim valores_bloqueo_ensayos As String = consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = " & estado_anterior, "bloqueo_estados_ensayos")
 
                 If valores_bloqueo_fabricacion.Contains(estado) Or valores_bloqueo_ensayos.Contains(estado_ensayo) Then
                     MsgBox("La union se encuentra fabricada o liberada. Proceso cancelado")
                     Exit Sub
                 End If
 
-                Dim id_despiece As Integer = Integer.Parse(consultas.consulta_string("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE id_caracteristica = 130 AND f_eliminar IS NULL AND id_inion = " & id_union & ";", "id_valor"))
+                Dim id_despiece As Integer = Integer.Parse(consultas.consulta_string("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE id_caracteristica = 130 AND f_eliminar IS NULL AND id_union = " & id_union & ";", "id_valor"))
 
                 ''UPDATEAR LAS OTRAS TABLAS
                 ' 1º desglose lista material
-                acciones.ejecutar_insert("INSERT INTO gstpr_wm_desglose_listas_materiales (id_lista_material, id_material, pz_entera, resto, chatarra, f_crear, e_crear) SELECT id_lista_material, " & id_despiece & ", pz_entera, resto, chatarra, 
-Now(), " & _auth_id & " FROM gstpr_wm_desglose_listas_materiales WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_despiece & ";", "gstpr_wm_desglose_listas_materiales")
+                acciones.ejecutar_insert("INSERT INTO gstpr_wm_desglose_listas_materiales (id_lista_material, id_material, pz_entera, resto, chatarra, f_crear, e_crear) SELECT id_lista_material, id_material, pz_entera, resto, chatarra, 
+Now(), " & _auth_id & " FROM gstpr_wm_desglose_listas_materiales WHERE id_materiales_de_lista = " & id_despiece & ";", "gstpr_wm_desglose_listas_materiales")
                 acciones.ejecutar_insert("INSERT INTO gstpr_wm_reserva_materiales (id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tramo, id_union, f_crear, e_crear) SELECT 
 id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tramo, id_union, Now(), " & _auth_id & " FROM gstpr_wm_reserva_materiales WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & id_despiece & ";", "gstpr_wm_reserva_materiales")
                 '' 3 estado material suministro a estado anterior

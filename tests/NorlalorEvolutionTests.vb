@@ -664,6 +664,54 @@ Public Class NorlalorEvolutionTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' A union of I6-ISO-100 whose material (1200 of a 6000 bar in a list of its own, the bar reserved
+    ' for the isometric) has been received, taken from the list in the MTO panel, given back, taken
+    ' from the rest of the bar and scrapped.
+    <Fact>
+    Public Sub S20_mto_toma_el_material_de_la_lista_lo_devuelve_y_lo_da_por_chatarra()
+        Dim v = Abrir()
+        Dim cod = "I6-MTL-" & Now.ToString("HHmmssfff")
+        Escalar("INSERT INTO gstpr_wm_materiales (cod_material, cod_material_cliente, id_cliente) VALUES ('" & cod & "', 'C-" & cod & "', 1)")
+        Dim material = Escalar("SELECT id_material FROM gstpr_wm_materiales WHERE cod_material = '" & cod & "'")
+        Escalar("INSERT INTO gstpr_wm_listas_materiales (cod_lista_material, id_asunto) VALUES ('" & cod & "', 1)")
+        Escalar("INSERT INTO gstpr_wm_desglose_listas_materiales (id_lista_material, id_material, pz_entera, resto, chatarra) SELECT MAX(id_lista_material), " & material & ", '1', 6000, 0 FROM gstpr_wm_listas_materiales")
+        Dim x = Escalar("SELECT MAX(id_materiales_de_lista) FROM gstpr_wm_desglose_listas_materiales")
+        Escalar("INSERT INTO gstpr_wm_reserva_materiales (id_materiales_de_lista, id_elemento_general, id_isometrico) VALUES (" & x & ", 1, 1)")
+        Dim u = Nueva_union(cod)
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_MTO (id_union, id_caracteristica, id_valor, valor) VALUES (" & u & ", 126, " & material & ", '" & cod & "'), (" & u & ", 128, 0, '1200')")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_MTO (id_union, id_estado_suministro) VALUES (" & u & ", 4)")
+        Abrir_uniones(v)
+        Dim Asignar = Sub(item As Object)
+                          Menu(v, "MTO")
+                          Hallar(Of Button)(v, "btMaterial_Asignado").PerformClick()
+                          Hallar(Of ComboBox)(v, "cbMaterial_Asignado").SelectedValue = item
+                          Elegir_fila(v, "id_union", u)
+                          Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_asignar_a_lista_material").PerformClick()))
+                      End Sub
+        Asignar(x)
+        Assert.Equal(1200, Escalar("SELECT resto FROM gstpr_wm_desglose_listas_materiales WHERE f_eliminar IS NOT NULL AND id_materiales_de_lista = " & x))
+        Dim y = Escalar("SELECT id_materiales_de_lista FROM gstpr_wm_desglose_listas_materiales WHERE f_eliminar IS NULL AND resto = 4800 AND id_material = " & material)
+        Assert.Equal(y, Escalar("SELECT id_materiales_de_lista FROM gstpr_wm_reserva_materiales WHERE f_eliminar IS NULL AND id_materiales_de_lista IN (" & x & ", " & y & ")"))
+        Assert.Equal(x, Escalar("SELECT id_valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE f_eliminar IS NULL AND id_caracteristica = 130 AND id_union = " & u))
+        Assert.Equal(6, Escalar("SELECT id_estado_suministro FROM gstpr_wm_datos_estados_MTO WHERE f_eliminar IS NULL AND id_union = " & u))
+        Assert.Equal(6, Escalar("SELECT id_estado_materiales_de_lista FROM gstpr_wm_datos_estados_materiales_de_lista WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & x))
+        Elegir_fila(v, "id_union", u)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_quitar_de_lista_material").PerformClick()))
+        Assert.Equal(4, Escalar("SELECT id_estado_suministro FROM gstpr_wm_datos_estados_MTO WHERE f_eliminar IS NULL AND id_union = " & u))
+        Assert.Equal(4, Escalar("SELECT id_estado_materiales_de_lista FROM gstpr_wm_datos_estados_materiales_de_lista WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & x))
+        Assert.Equal(2L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_desglose_listas_materiales WHERE f_eliminar IS NULL AND resto IN (1200, 4800) AND id_material = " & material)))
+        Asignar(y)
+        Hallar(Of Button)(v, "btChatarra").PerformClick()
+        Elegir_fila(v, "id_union", u)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_chatarra").PerformClick()))
+        Assert.Equal("1", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_MTO WHERE id_caracteristica = 131 AND id_union = " & u))
+        Assert.Equal(1, Escalar("SELECT chatarra FROM gstpr_wm_desglose_listas_materiales WHERE id_materiales_de_lista = " & y))
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_datos_caracteristicas_MTO WHERE f_eliminar IS NULL AND id_union = " & u)))
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_datos_estados_MTO WHERE f_eliminar IS NULL AND id_union = " & u)))
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_datos_estados_materiales_de_lista WHERE f_eliminar IS NULL AND id_materiales_de_lista = " & y)))
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub S17_rechazo_no_aceptable_reabre_la_union_para_soldar()
         Dim v = Abrir()
