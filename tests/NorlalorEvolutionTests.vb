@@ -423,6 +423,9 @@ Public Class NorlalorEvolutionTests
         Dim carpeta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "i6-documentos-" & Now.Ticks)).FullName
         Dim fichero = IO.Path.Combine(carpeta, "i6-plano-" & Now.ToString("HHmmssfff") & ".pdf")
         IO.File.WriteAllText(fichero, "plano I6 " & Now.Ticks)
+        ' The server's folder outlives the database that each test reloads: the upload gets an id of
+        ' its own, so that no file of an earlier run shares its name.
+        Escalar("INSERT INTO uploads (id_upload, nombre_fichero) VALUES (" & (1000000000 + (Now.Ticks \ 10000000) Mod 1000000000) & ", 'i6-reserva')")
         ' The dialog opens in the folder of the file, as a user goes there first.
         CType(v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(v), OpenFileDialog).InitialDirectory = carpeta
         Abrir_isometricos(v)
