@@ -233,11 +233,24 @@ Public Class NorlalorWeldingBookTests
         Return v.GetType().GetProperty(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(v)
     End Function
 
-    ' Opens the file whose name the file dialog shows; closes any other dialog.
+    ' Opens the file whose name the file dialog shows, once its file view has filled; closes any other dialog.
     Private Shared Sub Abrir_fichero(d As Form)
         Dim abrir = VentanasTests.Todos(d).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
-        If abrir Is Nothing Then d.Close() Else abrir.PerformClick()
+        If abrir Is Nothing Then
+            d.Close()
+        Else
+            For i = 1 To 10
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Next
+            abrir.PerformClick()
+        End If
     End Sub
+
+    ' A folder of its own for the files the file dialog opens, so that it lists only them.
+    Private Shared Function Carpeta() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "h7-documentos")).FullName
+    End Function
 
     Private Shared Function Panel_lateral(v As Form) As SplitContainer
         Return CType(C(v, "SplitContainer30"), SplitContainer)
@@ -259,6 +272,34 @@ Public Class NorlalorWeldingBookTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub N22_sube_ve_y_descarga_el_documento_del_isometrico()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-DOC")
+        Clic(v, "Button1")
+        Desplegar(v, "ISO-I7-DOC")
+        Assert.Contains("No hay documento para mostrar", Mensajes(v, "btnvisor_1"))
+        Dim ruta = IO.Path.Combine(Carpeta(), "plano-i7.pdf")
+        IO.File.WriteAllText(ruta, "%PDF-1.4 plano ISO-I7-DOC " & Now.Ticks)
+        ' The server's folder is shared and the database starts anew: the upload takes an id of this
+        ' test's own, so that no file of another type left under the same id is the one viewed.
+        Escalar("ALTER TABLE uploads AUTO_INCREMENT = 70700")
+        Dim dialogo = CType(Miembro(v, "OpenFileDialog1"), OpenFileDialog)
+        dialogo.InitialDirectory = Carpeta()
+        dialogo.FileName = ruta
+        Dim m = Contestando(Sub() Clic(v, "btndoc_1"), AddressOf Abrir_fichero)
+        Assert.Equal("Documento subido", String.Join("|", m))
+        Dim id_upload = Escalar("SELECT id_upload FROM gstpr_gestor_documental WHERE fecha_eliminar IS NULL AND fecha_historico IS NULL AND id_elemento_general = 1 AND id_tabla = " & id)
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
+
+        Clic(v, "btnvisor_1")
+        Dim visor = VentanasTests.Todos(Panel_lateral(v).Panel2).OfType(Of AxAcroPDFLib.AxAcroPDF)().Single()
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(visor.src))
+        Dim descargado = Mensajes(v, "btndown_1").Single()
+        Assert.StartsWith("Documento descargado: ", descargado)
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(descargado.Substring("Documento descargado: ".Length)))
+        VentanasTests.Cerrar()
+    End Sub
 
     <Fact>
     Public Sub N23_cerrar_vacia_y_pliega_el_panel_lateral()
