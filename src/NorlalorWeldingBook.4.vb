@@ -152,6 +152,19 @@ Partial Public Class NorlalorWeldingBook
         End If
 
     End Sub
+    'SECCION QUE RECIBE EL EVENTO CLICK DE LOS BOTONES Spool Y Línea, PARA GUARDAR SPOOLS (3) Y LÍNEAS (4)
+
+    Private Sub Seleccionar_Spool_Linea(sender As Button, e As EventArgs) Handles Button9.Click, Button13.Click
+        ' Spools and lines have no list or fields of their own (etiquetas_datos_individuales builds
+        ' none for 3 and 4): the fields and the isometric in TextBox4 of the mode before stay, and
+        ' Button15/14/19/18/10 save them as the spool or line.
+        For Each boton As Button In {Button1, Button5, Button9, Button13, Button17}
+            boton.BackColor = SystemColors.Control
+            boton.ForeColor = SystemColors.ControlText
+        Next
+        sender.BackColor = Color.PaleGreen
+        btn_seleccionado = If(sender Is Button9, 3, 4)
+    End Sub
 
 
 End Class

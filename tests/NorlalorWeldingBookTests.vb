@@ -217,6 +217,28 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
+    Public Sub N13_spool_y_linea_se_crean_con_los_campos_del_modo_anterior()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-SPL")
+        Modo_union(v, "ISO-I7-SPL")
+        Clic(v, "Button9")
+        C(v, "TextBox5").Text = "SP-I7-1"
+        C(v, "TextBox7").Text = "Obs spool I7"
+        Assert.Contains("El spool SP-I7-1 ha sido creado", Mensajes(v, "Button15"))
+        Assert.Equal("Obs spool I7", Escalar("SELECT Observaciones FROM gstpr_iso_spool WHERE spool = 'SP-I7-1' AND id_isometrico = " & id))
+        Clic(v, "Button13")
+        C(v, "TextBox5").Text = "L-I7-13"
+        Assert.Contains("La línea L-I7-13 ha sido creado", Mensajes(v, "Button15"))
+        Assert.Equal(1L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_iso_linea WHERE linea = 'L-I7-13'")))
+        ' The new spool is offered to the isometric's joints.
+        Clic(v, "Button1")
+        Modo_union(v, "ISO-I7-SPL")
+        Dim spool = CType(C(v, "ComboBox6"), ComboBox)
+        Assert.Contains("SP-I7-1", spool.Items.Cast(Of Object)().Select(Function(i) spool.GetItemText(i)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub N12_crea_un_circuito_de_prueba_aceptado()
         Dim v = Abrir()
         Clic(v, "Button17")
