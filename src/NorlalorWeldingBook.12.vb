@@ -419,8 +419,9 @@ Partial Public Class NorlalorWeldingBook
         ex.imprimir(imprimir_NormalReducido, query_, NombreArchivo, TextBox1.Text)
         If imprimir_NormalReducido = 0 Then
             ' These file names are built here and not read from Exportar, so they must match the
-            ' name it writes.
-            MsgBox("El WeldingBook ya está disponible en mis documentos con el nombre Welding Book- Bilingue_" & NombreArchivo & ".xlsx")
+            ' name it writes: the normal print goes to the folder chosen in its folder dialog, the
+            ' reduced one to My Documents.
+            MsgBox("El WeldingBook ya está disponible en la carpeta elegida con el nombre Welding Book- Bilingue_" & NombreArchivo & ".xlsx")
         Else
             MsgBox("El WeldingBook ya está disponible en mis documentos con el nombre Welding Book- Bilingue_reducido_" & NombreArchivo & ".xlsx")
         End If
@@ -454,7 +455,8 @@ Partial Public Class NorlalorWeldingBook
         Dim ex As New Exportar(id_asunto_, _auth_id, id_cliente_)
 
         ex.imprimirHuelva(query_, NombreArchivo, TextBox1.Text)
-        MsgBox("El WeldingBook ya está disponible en mis documentos con el nombre Welding Book- Bilingue_" & NombreArchivo & ".xlsx")
+        ' imprimirHuelva saves into the folder chosen in its folder dialog, under the template's name.
+        MsgBox("El WeldingBook ya está disponible en la carpeta elegida con el nombre WMappPlantilla Rev2Huelva_" & NombreArchivo & ".xlsx")
 
     End Sub
 

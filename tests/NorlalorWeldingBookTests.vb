@@ -415,6 +415,36 @@ Public Class NorlalorWeldingBookTests
         Assert.Contains("Isométrico: ISO-001", textos)
         VentanasTests.Cerrar()
     End Sub
+    ' Picks the user's own folder ("Personal") in the folder dialog and accepts it; closes any other dialog.
+    Private Shared Sub Elegir_carpeta_personal(d As Form)
+        Dim arbol = VentanasTests.Todos(d).OfType(Of TreeView)().FirstOrDefault()
+        If arbol Is Nothing Then
+            d.Close()
+        Else
+            arbol.SelectedNode = arbol.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Personal")
+            VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub N20_imprime_el_welding_book_normal_y_el_de_huelva_en_la_carpeta_elegida()
+        Dim v = Abrir()
+        Desplegar(v, "ISO-001")
+        Clic(v, "Button11")
+        ' "Isometrico": the isometric open, in the normal print.
+        Boton(v, "btn2_imprimir_total_iso_linea_circuito").PerformClick()
+        Dim carpeta = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+        For Each imprimir In {"btn3_imprimir", "btn4_imprimir"}
+            Dim nombre = If(imprimir = "btn3_imprimir", "Welding Book- Bilingue_", "WMappPlantilla Rev2Huelva_") & "asunto_OBRA-PRUEBAisometrico_ISO-001.xlsx"
+            IO.File.Delete(carpeta & "\" & nombre)
+            Dim m = Contestando(Sub() Boton(v, imprimir).PerformClick(), AddressOf Elegir_carpeta_personal)
+            Assert.Equal("El WeldingBook ya está disponible en la carpeta elegida con el nombre " & nombre, m.Last())
+            Dim textos = Celdas(carpeta & "\" & nombre)
+            Assert.Contains("ISO-001", textos)
+        Next
+        VentanasTests.Cerrar()
+    End Sub
+
     ' A copy of ISO-001 (joints 1 and 2 of type 1, joint 3 flanged of type 15, all in zone 1)
     ' opened in mode Unión; returns its id.
     Private Shared Function Copia_abierta(v As Form, codigo As String) As Integer
