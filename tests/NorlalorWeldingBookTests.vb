@@ -217,6 +217,28 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
+    Public Sub N13_spool_y_linea_se_crean_con_los_campos_del_modo_anterior()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-SPL")
+        Modo_union(v, "ISO-I7-SPL")
+        Clic(v, "Button9")
+        C(v, "TextBox5").Text = "SP-I7-1"
+        C(v, "TextBox7").Text = "Obs spool I7"
+        Assert.Contains("El spool SP-I7-1 ha sido creado", Mensajes(v, "Button15"))
+        Assert.Equal("Obs spool I7", Escalar("SELECT Observaciones FROM gstpr_iso_spool WHERE spool = 'SP-I7-1' AND id_isometrico = " & id))
+        Clic(v, "Button13")
+        C(v, "TextBox5").Text = "L-I7-13"
+        Assert.Contains("La línea L-I7-13 ha sido creado", Mensajes(v, "Button15"))
+        Assert.Equal(1L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_iso_linea WHERE linea = 'L-I7-13'")))
+        ' The new spool is offered to the isometric's joints.
+        Clic(v, "Button1")
+        Modo_union(v, "ISO-I7-SPL")
+        Dim spool = CType(C(v, "ComboBox6"), ComboBox)
+        Assert.Contains("SP-I7-1", spool.Items.Cast(Of Object)().Select(Function(i) spool.GetItemText(i)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub N12_crea_un_circuito_de_prueba_aceptado()
         Dim v = Abrir()
         Clic(v, "Button17")
@@ -233,11 +255,24 @@ Public Class NorlalorWeldingBookTests
         Return v.GetType().GetProperty(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(v)
     End Function
 
-    ' Opens the file whose name the file dialog shows; closes any other dialog.
+    ' Opens the file whose name the file dialog shows, once its file view has filled; closes any other dialog.
     Private Shared Sub Abrir_fichero(d As Form)
         Dim abrir = VentanasTests.Todos(d).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
-        If abrir Is Nothing Then d.Close() Else abrir.PerformClick()
+        If abrir Is Nothing Then
+            d.Close()
+        Else
+            For i = 1 To 10
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Next
+            abrir.PerformClick()
+        End If
     End Sub
+
+    ' A folder of its own for the files the file dialog opens, so that it lists only them.
+    Private Shared Function Carpeta() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "h7-documentos")).FullName
+    End Function
 
     Private Shared Function Panel_lateral(v As Form) As SplitContainer
         Return CType(C(v, "SplitContainer30"), SplitContainer)
@@ -259,6 +294,34 @@ Public Class NorlalorWeldingBookTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub N22_sube_ve_y_descarga_el_documento_del_isometrico()
+        Dim v = Abrir()
+        Dim id = Crear_isometrico(v, "ISO-I7-DOC")
+        Clic(v, "Button1")
+        Desplegar(v, "ISO-I7-DOC")
+        Assert.Contains("No hay documento para mostrar", Mensajes(v, "btnvisor_1"))
+        Dim ruta = IO.Path.Combine(Carpeta(), "plano-i7.pdf")
+        IO.File.WriteAllText(ruta, "%PDF-1.4 plano ISO-I7-DOC " & Now.Ticks)
+        ' The server's folder is shared and the database starts anew: the upload takes an id of this
+        ' test's own, so that no file of another type left under the same id is the one viewed.
+        Escalar("ALTER TABLE uploads AUTO_INCREMENT = 70700")
+        Dim dialogo = CType(Miembro(v, "OpenFileDialog1"), OpenFileDialog)
+        dialogo.InitialDirectory = Carpeta()
+        dialogo.FileName = ruta
+        Dim m = Contestando(Sub() Clic(v, "btndoc_1"), AddressOf Abrir_fichero)
+        Assert.Equal("Documento subido", String.Join("|", m))
+        Dim id_upload = Escalar("SELECT id_upload FROM gstpr_gestor_documental WHERE fecha_eliminar IS NULL AND fecha_historico IS NULL AND id_elemento_general = 1 AND id_tabla = " & id)
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
+
+        Clic(v, "btnvisor_1")
+        Dim visor = VentanasTests.Todos(Panel_lateral(v).Panel2).OfType(Of AxAcroPDFLib.AxAcroPDF)().Single()
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(visor.src))
+        Dim descargado = Mensajes(v, "btndown_1").Single()
+        Assert.StartsWith("Documento descargado: ", descargado)
+        Assert.Equal(IO.File.ReadAllText(ruta), IO.File.ReadAllText(descargado.Substring("Documento descargado: ".Length)))
+        VentanasTests.Cerrar()
+    End Sub
 
     <Fact>
     Public Sub N23_cerrar_vacia_y_pliega_el_panel_lateral()
@@ -352,6 +415,36 @@ Public Class NorlalorWeldingBookTests
         Assert.Contains("Isométrico: ISO-001", textos)
         VentanasTests.Cerrar()
     End Sub
+    ' Picks the user's own folder ("Personal") in the folder dialog and accepts it; closes any other dialog.
+    Private Shared Sub Elegir_carpeta_personal(d As Form)
+        Dim arbol = VentanasTests.Todos(d).OfType(Of TreeView)().FirstOrDefault()
+        If arbol Is Nothing Then
+            d.Close()
+        Else
+            arbol.SelectedNode = arbol.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Personal")
+            VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub N20_imprime_el_welding_book_normal_y_el_de_huelva_en_la_carpeta_elegida()
+        Dim v = Abrir()
+        Desplegar(v, "ISO-001")
+        Clic(v, "Button11")
+        ' "Isometrico": the isometric open, in the normal print.
+        Boton(v, "btn2_imprimir_total_iso_linea_circuito").PerformClick()
+        Dim carpeta = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+        For Each imprimir In {"btn3_imprimir", "btn4_imprimir"}
+            Dim nombre = If(imprimir = "btn3_imprimir", "Welding Book- Bilingue_", "WMappPlantilla Rev2Huelva_") & "asunto_OBRA-PRUEBAisometrico_ISO-001.xlsx"
+            IO.File.Delete(carpeta & "\" & nombre)
+            Dim m = Contestando(Sub() Boton(v, imprimir).PerformClick(), AddressOf Elegir_carpeta_personal)
+            Assert.Equal("El WeldingBook ya está disponible en la carpeta elegida con el nombre " & nombre, m.Last())
+            Dim textos = Celdas(carpeta & "\" & nombre)
+            Assert.Contains("ISO-001", textos)
+        Next
+        VentanasTests.Cerrar()
+    End Sub
+
     ' A copy of ISO-001 (joints 1 and 2 of type 1, joint 3 flanged of type 15, all in zone 1)
     ' opened in mode Unión; returns its id.
     Private Shared Function Copia_abierta(v As Form, codigo As String) As Integer
