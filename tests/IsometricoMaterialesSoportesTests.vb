@@ -1,0 +1,523 @@
+Imports Xunit
+
+''' <summary>
+''' Isometrico's pages 6-13 (summary, materials, org chart and the mail on new joints, supports,
+''' isometric panel, material lists) and its Welding Book export, each job run through the window
+''' as the start form opens it for OBRA-PRUEBA, on the seed isometric ISO-001 (joints 1-3).
+''' </summary>
+Public Class IsometricoMaterialesSoportesTests
+
+    Private Shared Function C(Of T As Control)(v As Form, nombre As String) As T
+        Return CType(AccesoTests.Control(v, nombre), T)
+    End Function
+
+    Private Shared Sub Clic(v As Form, boton As String)
+        C(Of Button)(v, boton).PerformClick()
+    End Sub
+
+    ' Opens the window, shows page n of TabControl1 and picks ISO-001 (or iso) in the header (the list that
+    ' Button52 gives for an empty search). Returns the messages this shows.
+    Private Shared Function Pagina(n As Integer, Optional ByRef m As List(Of String) = Nothing, Optional iso As Integer = 501) As Isometrico
+        Dim v As Isometrico = Nothing
+        m = Contestando(Sub()
+                                v = VentanasTests.Abrir(Of Isometrico)("Button3")
+                                C(Of TabControl)(v, "TabControl1").SelectedIndex = n
+                                Clic(v, "Button52")
+                                C(Of ComboBox)(v, "ComboBox1").SelectedValue = iso
+                            End Sub)
+        Return v
+    End Function
+
+    Private Shared Function Escalar(sql As String) As Object
+        Return AccesoTests.Escalar(sql)
+    End Function
+
+    ' Picks valor in a combo as the user does: it shows the item and raises the change. (The page binds its
+    ' combos and blanks their text, leaving the first item selected; choosing that one changes no index.)
+    ' Every message box it opens is answered; their texts are returned.
+    Private Shared Function Elegir(v As Form, nombre As String, valor As Integer) As List(Of String)
+        Dim combo = C(Of ComboBox)(v, nombre)
+        Return Contestando(Sub()
+                               combo.SelectedValue = valor
+                               combo.Text = combo.GetItemText(combo.SelectedItem)
+                               combo.GetType().GetMethod("OnSelectedIndexChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {EventArgs.Empty})
+                           End Sub)
+    End Function
+
+    <Fact>
+    Public Sub Resumen_lista_isometricos_o_circuitos_del_asunto()
+        Dim v = Pagina(6)
+        Contestando(Sub() C(Of RadioButton)(v, "RB_isometrico").Checked = True)
+        Dim g = C(Of DataGridView)(v, "DataGridView2")
+        Assert.Contains("ISO-001", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        Contestando(Sub() C(Of RadioButton)(v, "RB_Obra").Checked = True)
+        Assert.Contains("OBRA GENERICA PRUEBA", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_lista_de_materiales_del_isometrico()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        m = Contestando(Sub()
+                            C(Of ComboBox)(v, "ComboBox44").Text = "LISTA-I8B-38"
+                            C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(20)
+                            Clic(v, "Button43")
+                        End Sub)
+        Assert.Equal({"Se ha creado una nueva lista"}, m)
+        Assert.Equal(501, Escalar("SELECT id_isometrico FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA-I8B-38'"))
+        Assert.Contains("LISTA-I8B-38", C(Of ComboBox)(v, "ComboBox44").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_material_de_cliente_con_su_longitud_estandar()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        Contestando(Sub()
+                        C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-39"
+                        C(Of TextBox)(v, "TextBox50").Text = "Tubo 2 pulgadas"
+                        C(Of TextBox)(v, "TextBox7").Text = "6,5"
+                        C(Of ComboBox)(v, "ComboBox48").Text = "m"
+                    End Sub)
+        ' Leaving the combos blank is the mistake the code asks about; No keeps the material out.
+        m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.No))
+        Assert.Single(m)
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        Contestando(Sub()
+                        For Each nombre In {"ComboBox66", "ComboBox67", "ComboBox60", "ComboBox53", "ComboBox52"}
+                            C(Of ComboBox)(v, nombre).SelectedIndex = 0
+                        Next
+                        C(Of RadioButton)(v, "RadioButton35").Checked = True
+                    End Sub)
+        m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("Se ha creado un nuevo material", m.Last())
+        Assert.Equal(6.5D, CDec(Escalar("SELECT Estandar FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'")))
+        Assert.Equal("m", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        Assert.Equal("Tuberia", Escalar("SELECT tipo_pieza FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Union_nueva_se_comunica_por_correo_al_responsable_del_isometrico()
+        ' EnvioMail sends as the user of the program's start form, Formulario_Acceso's default instance.
+        Dim formas = GetType(Isometrico).Assembly.GetType("NorlaLor.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim acceso = CType(formas.GetType().GetProperty("Formulario_Acceso").GetValue(formas), Formulario_Acceso)
+        AccesoTests.Entrar(acceso, "tecnico", "norlalor")
+        Dim v As Isometrico = Nothing
+        Contestando(Sub()
+                        Clic(acceso, "Button3")
+                        v = Application.OpenForms.OfType(Of Isometrico)().Last()
+                        Clic(v, "Button52")
+                        C(Of ComboBox)(v, "ComboBox1").SelectedValue = 851
+                    End Sub)
+        Dim buzon = IO.Path.Combine(IO.Path.GetTempPath(), "norlalor-mail")
+        Dim antes = IO.Directory.GetFiles(buzon)
+        ' Saving joints (Button8) calls this for each joint it inserts; here the joint, with no
+        ' circuit yet, is inserted beforehand and the window's routine is called as Button8 does.
+        Dim bd As New Conexion
+        bd.manipuladorDatos("INSERT INTO gstpr_iso_union (cod_union, id_isometrico, id_tipo_union, id_diametro) VALUES ('I8B-50', 851, 1, 1)")
+        Dim id_union = CInt(bd.ultimo_id("gstpr_iso_union"))
+        bd.cerrarConexion()
+        Contestando(Sub() GetType(Isometrico).GetMethod("datos_a_comunicar", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v, {"nueva union", id_union, "prueba"}))
+        Dim correo = IO.Directory.GetFiles(buzon).Except(antes).Select(AddressOf IO.File.ReadAllText).
+            Single(Function(t) t.Split(vbLf).Any(Function(l) l.StartsWith("To:") AndAlso l.Contains("tecnico@empresa.example")))
+        Assert.Contains("Subject: nueva union", correo)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Welding_Book_reducido_del_isometrico_se_guarda_en_mis_documentos()
+        Dim v = Pagina(6)
+        ' With no book chosen in the summary box the code asks for one.
+        Assert.Equal({"Elija el WeldingBook que quiere imprimir"}, Contestando(Sub()
+                                                                                  For Each r In C(Of GroupBox)(v, "GroupBox19").Controls.OfType(Of RadioButton)()
+                                                                                      r.Checked = False
+                                                                                  Next
+                                                                                  Clic(v, "Button27")
+                                                                              End Sub))
+        Contestando(Sub()
+                        C(Of RadioButton)(v, "RB_isometrico").Checked = True
+                        C(Of RadioButton)(v, "RadioButton57").Checked = True
+                    End Sub)
+        Dim desde = Now.AddSeconds(-1)
+        Dim m = Contestando(Sub() Clic(v, "Button27"))
+        Assert.StartsWith("El WeldingBook ya está disponible en mis documentos con el nombre Welding Book- Bilingue_reducido_", m.Last())
+        ' Exportar writes the book beside My Documents with a Windows separator, as its file name says.
+        Dim nombre = m.Last().Substring(m.Last().IndexOf("Welding Book- "))
+        Dim carpeta = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim libro = {IO.Path.Combine(carpeta, nombre), carpeta & "\" & nombre}.First(AddressOf IO.File.Exists)
+        Assert.True(IO.File.GetLastWriteTime(libro) >= desde)
+        VentanasTests.Cerrar()
+    End Sub
+
+    Private Shared Sub DobleClic(v As Form, rejilla As String, fila As Integer)
+        Dim g = C(Of DataGridView)(v, rejilla)
+        Contestando(Sub() g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(g, {New DataGridViewCellEventArgs(0, fila)}))
+    End Sub
+
+    <Fact>
+    Public Sub Panel_de_isometricos_baja_a_revisiones_y_uniones()
+        Dim v = Pagina(12)
+        Dim isos = C(Of DataGridView)(v, "DataGridView18")
+        Dim fila = isos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("ISOMETRICOS").Value) = "ISO-I8B-851")
+        DobleClic(v, "DataGridView18", fila.Index)
+        Dim revs = C(Of DataGridView)(v, "DataGridView19")
+        Assert.NotEmpty(revs.Rows)
+        Assert.All(revs.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal(851, CInt(r.Cells(0).Value)))
+        DobleClic(v, "DataGridView19", 0)
+        Assert.True(C(Of DataGridView)(v, "DataGridView21").Visible)
+        Assert.NotEmpty(C(Of DataGridView)(v, "DataGridView21").Rows)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Organigrama_añade_al_empleado_con_sus_avisos_una_sola_vez()
+        Dim v = Pagina(9)
+        Elegir(v, "ComboBox69", 851)
+        Dim m = Contestando(Sub()
+                                C(Of Panel)(v, "Panel20").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_1_Panel20").PerformClick()
+                                C(Of Panel)(v, "Panel21").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_1_Panel21").PerformClick()
+                                C(Of Panel)(v, "Panel22").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "nueva union").Checked = True
+                                Clic(v, "Button65")
+                            End Sub)
+        Assert.Equal({"Empleado añadido a organigrama"}, m)
+        Assert.Equal(1, Escalar("SELECT id_cargo FROM gstpr_config_organigrama WHERE cod_empleado = 851 AND id_asunto = 1 AND id_departamento = 1"))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_config_evento_organigrama e JOIN gstpr_config_organigrama o ON o.id_config = e.id_config WHERE o.cod_empleado = 851 AND e.id_eventos = 1 AND e.comunicar = 1"))
+        Assert.Contains("Jefe Organigrama (Jefe de producción)", C(Of Panel)(v, "Panel18").Controls.Cast(Of Control)().Select(Function(l) l.Text))
+        ' The same employee twice in the project is the mistake the code checks for.
+        Assert.Equal({"El empleado ya está generado en este asunto."}, Contestando(Sub() Clic(v, "Button65")))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_config_organigrama WHERE cod_empleado = 851"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Organigrama_asigna_isometrico_y_circuito_al_empleado()
+        Dim v = Pagina(9)
+        Elegir(v, "ComboBox69", 851)
+        Dim m = Contestando(Sub()
+                                C(Of Panel)(v, "Panel20").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_2_Panel20").PerformClick()
+                                C(Of Panel)(v, "Panel23").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "ISO-I8B-851").Checked = True
+                                Clic(v, "Button67")
+                            End Sub)
+        Assert.Equal({"Los isometricos seleccionados se han asignado"}, m)
+        Assert.Equal(851, Escalar("SELECT cod_empleado FROM gstpr_config_asignar_isometrico WHERE id_isometrico = 851 AND id_departamento = 2"))
+        ' Given again to another person, the code asks first; No keeps the holder.
+        Elegir(v, "ComboBox69", 1)
+        Contestando(Sub()
+                        C(Of Panel)(v, "Panel20").Controls.OfType(Of RadioButton)().Single(Function(r) r.Name = "rbut_2_Panel20").PerformClick()
+                        C(Of Panel)(v, "Panel23").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "ISO-I8B-851").Checked = True
+                    End Sub)
+        m = Contestando(Sub() Clic(v, "Button67"), Sub(d) Responder(d, DialogResult.No))
+        Assert.Equal("el isometrico ya estaba asignado, desea cambiarlo", m.First())
+        Assert.Equal(851, Escalar("SELECT cod_empleado FROM gstpr_config_asignar_isometrico WHERE id_isometrico = 851 AND id_departamento = 2"))
+        Contestando(Sub()
+                        C(Of Panel)(v, "Panel24").Controls.OfType(Of CheckBox)().Single(Function(k) k.Text = "CIR-I8B-851").Checked = True
+                        Clic(v, "Button68")
+                    End Sub)
+        Assert.Equal(1, Escalar("SELECT cod_empleado FROM gstpr_config_asignar_circuito WHERE id_circuito = 851 AND id_departamento = 2"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Añade_material_a_la_lista_con_su_despiece_estandar()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton45").Checked = True)
+        Elegir(v, "ComboBox44", 851)
+        Elegir(v, "ComboBox45", 851)
+        ' A quantity of 0 is the mistake the code checks for.
+        m = Contestando(Sub()
+                            C(Of ComboBox)(v, "ComboBox50").Text = "COLADA-I8B"
+                            C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(30)
+                            C(Of NumericUpDown)(v, "NumericUpDown7").Value = 0
+                            Clic(v, "Button42")
+                        End Sub)
+        Assert.Equal({"Falta introducir cantidad"}, m)
+        m = Contestando(Sub()
+                            C(Of NumericUpDown)(v, "NumericUpDown7").Value = 4
+                            Clic(v, "Button42")
+                        End Sub)
+        Assert.Equal("Se ha añadido un nuevo elemento a la lista de material", m.Last())
+        Assert.Equal(4D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 851 AND id_elementos_lista <> 851")))
+        Assert.Equal(6000D, CDec(Escalar("SELECT d.largo FROM gstpr_prod_list_despiece d JOIN gstpr_prod_list_elementosdelalista l ON l.id_elementos_lista = d.id_elementos_lista WHERE l.id_lista = 851 AND l.id_elementos_lista <> 851")))
+        Assert.Equal(2, C(Of DataGridView)(v, "DataGridView9").Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Registra_la_recepcion_del_elemento_y_rechaza_la_posterior_al_limite()
+        Dim m As List(Of String) = Nothing
+        Dim v = Pagina(8, m)
+        Elegir(v, "ComboBox44", 851)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton46").Checked = True)
+        Dim g = C(Of DataGridView)(v, "DataGridView9")
+        ' A reception after the deadline (31/12/2027) is refused.
+        m = Contestando(Sub()
+                            g.ClearSelection()
+                            g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells(0).Value) = 851).Selected = True
+                            C(Of RadioButton)(v, "RadioButton32").Checked = True
+                            C(Of DateTimePicker)(v, "DateTimePicker13").Value = New Date(2028, 1, 10)
+                            Clic(v, "Button45")
+                        End Sub)
+        Assert.Equal({"La recepcion que está introduciendo no puede ser posterior a la fecha limite. No se ha modificado"}, m)
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 851 AND id_estado = 4"))
+        Assert.Empty(Contestando(Sub()
+                                     C(Of DateTimePicker)(v, "DateTimePicker13").Value = New Date(2026, 3, 2)
+                                     Clic(v, "Button45")
+                                 End Sub))
+        Assert.Equal(New Date(2026, 3, 2), CDate(Escalar("SELECT fecha FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 851 AND id_estado = 4")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' The supports page loads its lists in two background workers.
+    Private Shared Function Soportes(Optional ByRef m As List(Of String) = Nothing) As Isometrico
+        Dim v = Pagina(11, m, 851)
+        m.AddRange(Contestando(Sub() VentanasTests.Esperar(Function() C(Of ComboBox)(v, "ComboBox92").Items.Count > 0 AndAlso C(Of ComboBox)(v, "ComboBox87").Items.Count > 0)))
+        Return v
+    End Function
+
+    <Fact>
+    Public Sub Soportes_carga_sus_listas_sin_tocar_las_lineas_de_ensayos()
+        Dim m As List(Of String) = Nothing
+        Dim v = Soportes(m)
+        Assert.Empty(m)
+        Assert.Contains("SOP-I8B-851", C(Of ComboBox)(v, "ComboBox92").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Soportes_se_listan_por_isometrico_y_por_circuito()
+        Dim v = Soportes()
+        Dim g = C(Of DataGridView)(v, "DataGridView15")
+        ' A status box ticked before any list is chosen filters all supports.
+        Assert.Empty(Contestando(Sub() C(Of CheckBox)(v, "CheckBox9").Checked = True))
+        Contestando(Sub()
+                        C(Of CheckBox)(v, "CheckBox9").Checked = False
+                        C(Of RadioButton)(v, "RadioButton64").Checked = True
+                    End Sub)
+        Assert.Contains("SOP-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("ISO-I8B-851", r.Cells("cod_isometrico").Value))
+        Assert.NotEqual("0,00", C(Of TextBox)(v, "TextBox62").Text)
+        Elegir(v, "ComboBox26", 851)
+        Assert.Empty(Contestando(Sub() C(Of RadioButton)(v, "RadioButton66").Checked = True))
+        Assert.Contains("SOP-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("nombre").Value)))
+        Assert.All(g.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal("ISO-I8B-851", r.Cells("cod_isometrico").Value))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Orden_de_fabricacion_del_soporte_guarda_soldador_y_tubero_en_su_sitio()
+        Dim v = Soportes()
+        ' The order goes to the supports selected in the list of the isometric.
+        Dim g = C(Of DataGridView)(v, "DataGridView15")
+        Contestando(Sub()
+                        C(Of RadioButton)(v, "RadioButton64").Checked = True
+                        g.ClearSelection()
+                        g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("nombre").Value) = "SOP-I8B-851").Selected = True
+                        C(Of CheckBox)(v, "CheckBox12").Checked = True
+                        C(Of ComboBox)(v, "ComboBox86").SelectedValue = 1
+                        C(Of ComboBox)(v, "ComboBox87").SelectedValue = 851
+                        C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 4, 6)
+                        Clic(v, "Button78")
+                    End Sub)
+        Assert.Equal(1, Escalar("SELECT id_soldador FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        Assert.Equal(851, Escalar("SELECT id_tubero FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        Assert.Equal("SI en fabricación", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        ' Finished after the programmed date is the mistake the code checks for.
+        Assert.Equal({"Faltan datos por rellenar"}, Contestando(Sub()
+                                                                   C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 4, 6)
+                                                                   C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 20)
+                                                                   Clic(v, "Button84")
+                                                               End Sub))
+        Contestando(Sub() C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 3))
+        Assert.Equal({"Va a modificar los datos de la orden de fabricación, continuar"}, Contestando(Sub() Clic(v, "Button84"), Sub(d) Responder(d, DialogResult.Yes)))
+        Assert.Equal("SI terminado", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    Private Shared Function Columna(g As DataGridView, nombre As String) As IEnumerable(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(nombre).Value, "").ToString()))
+    End Function
+
+    <Fact>
+    Public Sub Materiales_del_cliente_se_filtran_por_las_opciones_de_esta_pagina()
+        Dim v = Pagina(13)
+        Dim g = C(Of DataGridView)(v, "DataGridView22")
+        Contestando(Sub()
+                        C(Of RadioButton)(v, "RadioButton71").Checked = True
+                        Clic(v, "Button100")
+                    End Sub)
+        Assert.Contains("MC-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(1).Value, "").ToString())))
+        ' The "-" button of a material marks it deleted.
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "MC-I8B-852").Index
+        Contestando(Sub() g.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                        Invoke(g, {New DataGridViewCellEventArgs(15, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_prod_list_material_cliente WHERE id_material = 852"))
+        Contestando(Sub()
+                        C(Of RadioButton)(v, "RadioButton72").Checked = True
+                        Clic(v, "Button100")
+                    End Sub)
+        Assert.DoesNotContain("MC-I8B-851", g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(If(r.Cells(1).Value, "").ToString())))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Crea_lista_de_primer_nivel_y_muestra_las_de_segundo()
+        Dim v = Pagina(13)
+        ' A list with no name is the mistake the code checks for.
+        Assert.Equal({"Introduzca un nombre de lista"}, Contestando(Sub()
+                                                                       C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(40)
+                                                                       C(Of TextBox)(v, "TextBox64").Text = ""
+                                                                       Clic(v, "Button101")
+                                                                   End Sub))
+        Assert.Equal({"Se ha creado una nueva lista"}, Contestando(Sub()
+                                                                      C(Of TextBox)(v, "TextBox64").Text = "LISTA1-I8B-65"
+                                                                      Clic(v, "Button101")
+                                                                  End Sub))
+        Assert.Equal(501, Escalar("SELECT id_isometrico FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA1-I8B-65'"))
+        Dim listas = C(Of DataGridView)(v, "DataGridView24")
+        Assert.Contains("LISTA1-I8B-65", Columna(listas, "nombre"))
+        ' Its "-" button marks it deleted.
+        Dim fila = listas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("nombre").Value) = "LISTA1-I8B-65").Index
+        Contestando(Sub() listas.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                        Invoke(listas, {New DataGridViewCellEventArgs(listas.Columns("Eliminar").Index, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_prod_list_listademateriales WHERE lista_materiales = 'LISTA1-I8B-65'"))
+        ' The second-level lists are those of the first-level lists this page shows.
+        Assert.Empty(Contestando(Sub() Clic(v, "Button119")))
+        Assert.NotNull(C(Of DataGridView)(v, "DataGridView25").DataSource)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Exporta_la_lista_de_materiales_y_pide_oficio_para_la_orden_de_fabricacion()
+        Dim v = Pagina(8, Nothing, 851)
+        ' The fabrication order needs a trade; with none the code asks for it.
+        Assert.Equal({"seleccione Tubero o Soldador"}, Contestando(Sub()
+                                                                      C(Of RadioButton)(v, "RadioButton44").Checked = True
+                                                                      Clic(v, "Button48")
+                                                                  End Sub))
+        ' Without it, the button exports the material list of the isometric to Excel.
+        Assert.Empty(Contestando(Sub()
+                                     C(Of RadioButton)(v, "RadioButton44").Checked = False
+                                     Clic(v, "Button48")
+                                 End Sub))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Estado_del_proyecto_por_isometrico_y_uniones_pendientes_de_soldar()
+        Dim v = Pagina(8, Nothing, 851)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton37").Checked = True)
+        Dim g = C(Of DataGridView)(v, "DataGridView11")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("cod_isometrico").Value) = "ISO-I8B-851")
+        Assert.True(CInt(fila.Cells("pte_soldar").Value) >= 1)
+        Contestando(Sub() g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(g, {New DataGridViewCellEventArgs(6, fila.Index)}))
+        Assert.Equal("pte_soldar", C(Of GroupBox)(v, "GroupBox41").Text)
+        Assert.Contains("1", Columna(C(Of DataGridView)(v, "DataGridView12"), "cod_union"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Guarda_soporte_de_proyecto_y_su_revision()
+        Dim v = Soportes()
+        Assert.Equal({"El soporte se ha guardado"}, Contestando(Sub()
+                                                                   C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
+                                                                   C(Of ComboBox)(v, "ComboBox83").SelectedValue = 2
+                                                                   C(Of TextBox)(v, "TextBox59").Text = "7,5"
+                                                                   Clic(v, "Button76")
+                                                               End Sub))
+        Assert.Equal(7.5D, CDec(Escalar("SELECT peso FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND id_isometrico = 851")))
+        ' Saving the same name again asks for a new revision, which replaces the first and takes
+        ' over its fabrication order.
+        Contestando(Sub()
+                        C(Of DateTimePicker)(v, "DateTimePicker17").Value = New Date(2026, 5, 4)
+                        Clic(v, "Button78")
+                        C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
+                    End Sub)
+        Dim m = Contestando(Sub() Clic(v, "Button76"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal({"El soporte ya existe, ¿desea crear una revision?", "El soporte se ha guardado"}, m)
+        Assert.Equal(New Date(2026, 5, 4), CDate(Escalar("SELECT o.fecha_fabricacion_programada FROM gstpr_iso_sop_orden_fabricacion o JOIN gstpr_iso_sop_soportes_proyecto s ON s.id_soporte = o.id_soporte WHERE s.nombre = 'SOP-I8B-54' AND s.revision_del_soporte = 1")))
+        Assert.IsType(Of Date)(Escalar("SELECT o.fecha_cancelacion_fabricacion FROM gstpr_iso_sop_orden_fabricacion o JOIN gstpr_iso_sop_soportes_proyecto s ON s.id_soporte = o.id_soporte WHERE s.nombre = 'SOP-I8B-54' AND s.revision_del_soporte = 0"))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 1 AND fecha_elimina IS NULL"))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND fecha_elimina IS NOT NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Soporte_estandar_sube_su_plantilla_por_SFTP_y_se_descarga_con_las_demas()
+        Dim v = Soportes()
+        Contestando(Sub()
+                        C(Of ComboBox)(v, "ComboBox78").Text = "STD-I8B-57"
+                        C(Of ComboBox)(v, "ComboBox80").Text = "57"
+                        C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B"
+                    End Sub)
+        ' The picture the user picks in the file dialog.
+        Dim imagen = IO.Path.Combine(IO.Path.GetTempPath(), "plantilla-i8b-57.png")
+        Using b As New Drawing.Bitmap(4, 4)
+            b.Save(imagen, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim dialogo = CType(GetType(Isometrico).GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v), OpenFileDialog)
+        dialogo.FileName = imagen
+        Assert.Equal({"Añada una imagen de la plantilla correspondiente al soporte que está creando"}, Contestando(Sub() Clic(v, "Button77")))
+        Dim subida = Escalar("SELECT imagen FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'")
+        Assert.Equal("VAR-I8B", Escalar("SELECT v.nombre FROM gstpr_iso_ing_variante_soportes v JOIN gstpr_iso_ing_soportes_standar s ON s.id_soporte_ingenieria = v.id_soporte WHERE s.nombre_soporte = 'STD-I8B-57'"))
+        ' Downloading all pictures brings it to the folder the supports read them from.
+        Dim local = "C:\temporal\" & subida & ".png"
+        IO.File.Delete(local)
+        Contestando(Sub() Clic(v, "Button83"))
+        Assert.Equal(IO.File.ReadAllBytes(imagen), IO.File.ReadAllBytes(local))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Origen_interna_de_la_lista_muestra_proveedor_y_albaran()
+        Dim v = Pagina(13)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton77").Checked = True)
+        Assert.True(C(Of SplitContainer)(v, "SplitContainer6").Visible)
+        Assert.Equal("Null", v.origenlistamateriales)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton76").Checked = True)
+        Assert.False(C(Of SplitContainer)(v, "SplitContainer6").Visible)
+        Assert.Equal("1", v.origenlistamateriales)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Despiece_corta_piezas_de_un_largo_estandar()
+        Dim v = Pagina(8, Nothing, 851)
+        Elegir(v, "ComboBox44", 851)
+        Elegir(v, "ComboBox45", 851)
+        Dim g = C(Of DataGridView)(v, "DataGridView12")
+        Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("id_despiece").Value) = 851)
+        ' Ten pieces of 1500 do not fit in two lengths of 6000 (eight at most).
+        Assert.Equal({"no se puede establecer la combinación seleccionada"}, Contestando(Sub()
+                                                                                            fila.Cells("Nueva_pieza").Value = "10"
+                                                                                            fila.Cells("largo").Value = "1500"
+                                                                                            Clic(v, "Button57")
+                                                                                        End Sub))
+        Assert.Empty(Contestando(Sub()
+                                     fila.Cells("Nueva_pieza").Value = "3"
+                                     Clic(v, "Button57")
+                                 End Sub))
+        Assert.Equal(3D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_despiece WHERE id_elementos_lista = 851 AND origen = 851 AND largo = 1500 AND id_despiece <> 851 ORDER BY id_despiece LIMIT 1")))
+        Assert.True(CBool(Escalar("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 851")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Asigna_una_pieza_cortada_a_la_union()
+        Dim v = Pagina(8, Nothing, 851)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton37").Checked = True)
+        Dim panel = C(Of Panel)(v, "Panel13")
+        Contestando(Sub() panel.Controls.Find("851_mat1_", False)(0).Text = "852")
+        ' Only piece 1 is given; the code asks before assigning it alone.
+        Dim m = Contestando(Sub() Clic(v, "Button46"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Contains(m, Function(t) t.StartsWith("En la union Unión tipo 1 - 1 ") AndAlso t.Contains("el material2"))
+        Assert.Equal(852, Escalar("SELECT id_material1 FROM gstpr_prod_list_asignacionmateriales WHERE id_union = 851"))
+        Assert.True(CType(panel.Controls.Find("851_mat1_", False)(0), TextBox).ReadOnly)
+        VentanasTests.Cerrar()
+    End Sub
+
+End Class
