@@ -96,7 +96,7 @@ Partial Public Class Isometrico
                             ' Decimals are formatted in the current culture, so a comma separator
                             ' is swapped for the dot SQL expects, e.g. 12,5 becomes 12.5.
                             sql = "INSERT INTO gstpr_iso_sop_datos_soportes_proyecto (id_soporte_proyecto, id_elemento, id_prontuario, id_variable, valor_variable, unidades, peso, usuario_creacion, fecha_creacion) VALUES
-            (" & existePrototipo & ", " & existe_conjunto & ", " & id_prontuario & ", " & id_variable & ", " & IIf(valor_variable = 0, "Null", valor_variable.ToString.Replace(",", ".")) & ", " & unidades.ToString.Replace(",", ".") & ", " & peso_total.ToString.Replace(",", ".") & ", " & _auth_id & ", Now())"
+            (" & existePrototipo & ", " & nombre & ", " & id_prontuario & ", " & id_variable & ", " & IIf(valor_variable = 0, "Null", valor_variable.ToString.Replace(",", ".")) & ", " & unidades.ToString.Replace(",", ".") & ", " & peso_total.ToString.Replace(",", ".") & ", " & _auth_id & ", Now())"
 
                             conn.manipuladorDatos(sql)
                         Next
