@@ -520,4 +520,99 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' Runs a protected event raiser of a control (a double-click, a lost focus...) as the user's action does.
+    Private Shared Sub Invocar(control As Control, metodo As String, argumentos As EventArgs)
+        control.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {argumentos.GetType()}, Nothing).Invoke(control, {argumentos})
+    End Sub
+
+    ' The supports page shows the standard's picture and its elements' from the pictures folder; without a
+    ' picture of their own they show the default one.
+    Private Shared Sub Imagen_por_defecto()
+        Using b As New Drawing.Bitmap(4, 4)
+            b.Save("C:\temporal\solvirel.png", Drawing.Imaging.ImageFormat.Png)
+        End Using
+    End Sub
+
+    Private Shared Function Caja(v As Form, nombre As String) As TextBox
+        Return C(Of Panel)(v, "Panel28").Controls.OfType(Of TextBox)().Single(Function(t) t.Name = nombre)
+    End Function
+
+    <Fact>
+    Public Sub Diseña_el_soporte_desde_el_estandar_y_lo_pesa_de_nuevo_al_cambiar_una_medida()
+        Dim v = Soportes()
+        Imagen_por_defecto()
+        Elegir(v, "ComboBox83", 1)
+        Assert.Empty(Elegir(v, "ComboBox78", 853))
+        ' Two units of pipe of 12.5 kg/m over L + H = 800 + 200 mm.
+        Dim l = Caja(v, "853_TB_853_L")
+        Assert.Equal("800", l.Text)
+        Assert.Equal(25D, CDec(C(Of TextBox)(v, "TextBox59").Text))
+        ' A measure is opened by double-clicking its label; leaving its box weighs the support again.
+        Assert.Empty(Contestando(Sub()
+                                     Invocar(C(Of Panel)(v, "Panel28").Controls.Find("853_LB_853_L", False)(0), "OnDoubleClick", EventArgs.Empty)
+                                     l.Text = "1800"
+                                     Invocar(l, "OnLostFocus", EventArgs.Empty)
+                                 End Sub))
+        Assert.True(l.Enabled)
+        Assert.Equal(50D, CDec(C(Of TextBox)(v, "TextBox59").Text))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Soporte_guardado_se_abre_con_sus_medidas_y_avisa_de_la_revision_antigua()
+        Dim v = Soportes()
+        Imagen_por_defecto()
+        Elegir(v, "ComboBox83", 1)
+        Elegir(v, "ComboBox78", 853)
+        Assert.Equal({"El soporte se ha guardado"}, Contestando(Sub()
+                                                                   C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-53"
+                                                                   Clic(v, "Button76")
+                                                               End Sub))
+        ' Saved with its element, and opened again from the list with the measures it was saved with.
+        Dim id = CInt(Escalar("SELECT id_soporte FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-53'"))
+        Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_datos_soportes_proyecto WHERE id_elemento = 853 AND id_soporte_proyecto = " & id))
+        Assert.Empty(Elegir(v, "ComboBox92", id))
+        Assert.Equal(800D, CDec(Caja(v, "853_TB_853_L").Text))
+        Assert.Equal(25D, CDec(C(Of TextBox)(v, "TextBox59").Text))
+        ' After a new revision, the older one is shown with a warning; one that does not exist is refused.
+        Contestando(Sub() Clic(v, "Button76"), Sub(d) Responder(d, DialogResult.Yes))
+        Dim revision = C(Of NumericUpDown)(v, "NumericUpDown3")
+        ' The box takes the revision it shows as its value once validated, as when the user leaves it (under Mono
+        ' the value of a shown text is not read before); its down arrow then goes to the older revision.
+        Assert.Empty(Contestando(Sub()
+                                     revision.GetType().GetMethod("ValidateEditText", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(revision, Nothing)
+                                     revision.DownButton()
+                                 End Sub))
+        Assert.Equal("La revision seleccionada no es la última (1)", C(Of Label)(v, "Label260").Text)
+        Assert.Equal({"La revision introducida no existe"}, Contestando(Sub() revision.Value = 4))
+        Assert.Equal("1", revision.Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Prioridad_sube_y_baja_el_soporte_elegido()
+        Dim v = Soportes()
+        ' Nothing in the program fills the list; here it holds three supports to order.
+        Dim lista = C(Of ListBox)(v, "Orden_prioridad")
+        lista.Items.AddRange({"A", "B", "C"})
+        ' With none chosen, "Subir" only chooses the third.
+        Contestando(Sub() Clic(v, "Button87"))
+        Assert.Equal(2, lista.SelectedIndex)
+        Contestando(Sub() Clic(v, "Button87"))
+        Assert.Equal({"A", "C", "B"}, lista.Items.Cast(Of String)())
+        Contestando(Sub() Clic(v, "Button88"))
+        Assert.Equal({"A", "B", "C"}, lista.Items.Cast(Of String)())
+        Assert.Equal(2, lista.SelectedIndex)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Rueda_del_raton_amplia_la_imagen_del_soporte()
+        Dim v = Soportes()
+        Dim imagen = C(Of PictureBox)(v, "PictureBox4")
+        Contestando(Sub() Invocar(imagen, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120)))
+        Assert.Equal(336, imagen.Width)
+        VentanasTests.Cerrar()
+    End Sub
+
 End Class
