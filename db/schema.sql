@@ -493,11 +493,11 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_diametros_aplicacion` (
   `id_variante` INT
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_dimensiones_elementos_soportes` (
-  `A` VARCHAR(255),
-  `alfa` VARCHAR(255),
-  `B` VARCHAR(255),
-  `beta` VARCHAR(255),
-  `e` VARCHAR(255),
+  `A` DECIMAL(12,2),
+  `alfa` DECIMAL(12,2),
+  `B` DECIMAL(12,2),
+  `beta` DECIMAL(12,2),
+  `e` DECIMAL(12,2),
   `empleado_crear` INT,
   `fecha_crear` DATETIME,
   `H` DECIMAL(12,2),
@@ -510,12 +510,12 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_dimensiones_elementos_soportes` (
   `id_soporte` INT,
   `id_variante` INT,
   `inicio_revision` DATE,
-  `L` VARCHAR(255)
+  `L` DECIMAL(12,2)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_elementos_soporte` (
   `empleado_crea` INT,
   `fecha_crea` DATETIME,
-  `id_elemento_soporte` INT,
+  `id_elemento_soporte` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_soporte_standart` INT,
   `id_tipo_elemento` INT,
   `id_variante` INT,

@@ -514,20 +514,22 @@ INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, ca
 -- A second client material, to be deleted from the material-list page.
 INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
   (852, 'MC-I8B-852', 'Codo 4 pulgadas', 1, 1, 'ud', 'Accesorio');
--- Issue 8, Isometrico jobs 52-53: a standard support (STD-I8B-853, variant VAR-I8B-853) of one element, two
--- units of a seamless horizontal pipe (element type 5, whose weight is per metre of L + H) with its variables
--- L and H, its weight table entry (12.5 kg/m) and its dimensions for diameter 1 (L 800, H 200).
+-- Issue 8, Isometrico jobs 52-53 and 58: a standard support (STD-I8B-853, variant VAR-I8B-853) of one element,
+-- two units of a seamless horizontal pipe (element type 5, whose weight is per metre of L + H) with its
+-- variables L and H, its weight table entry (12.5 kg/m) and its dimensions for diameter 1 (L 800, H 200); a
+-- second variant (VAR-I8B-854) with no template yet.
 INSERT IGNORE INTO gstpr_iso_ing_soportes_standar (id_soporte_ingenieria, nombre_soporte, indice_soporte, fecha_creacion) VALUES
   (853, 'STD-I8B-853', 853, '2026-01-12 08:00:00');
 INSERT IGNORE INTO gstpr_iso_ing_variante_soportes (id_variante_soporte, id_soporte, nombre, fecha_creacion) VALUES
-  (853, 853, 'VAR-I8B-853', '2026-01-12 08:00:00');
+  (853, 853, 'VAR-I8B-853', '2026-01-12 08:00:00'), (854, 853, 'VAR-I8B-854', '2026-01-12 08:00:00');
 INSERT INTO gstpr_iso_ing_tipos_elementos_soportes (id_tipo_elemento, tipo_elemento) VALUES (5, 'Tubería horizontal sin costura');
 INSERT INTO gstpr_iso_ing_variables_elementos_soporte (id_variable, nombre_variable, id_tipo_elemento) VALUES (853, 'L', 5), (854, 'H', 5);
 INSERT IGNORE INTO gstpr_iso_ing_prontuario (id_prontuario, definicion, elemento, peso_G_Kg_m) VALUES (856, 'TUBO 4 SCH40', 5, 12.5);
 INSERT INTO gstpr_iso_ing_elementos_soporte (id_elemento_soporte, id_soporte_standart, id_variante, id_tipo_elemento, unidades, fecha_crea) VALUES
   (853, 853, 853, 5, 2, '2026-01-12 08:00:00');
 INSERT INTO gstpr_iso_ing_dimensiones_elementos_soportes (id_dimensiones, id_soporte, id_variante, id_elemento, id_diametro_ppal, id_elemento_soporte, id_prontuario, L, H) VALUES
-  (853, 853, 853, 5, 1, 853, 856, '800', 200);
+  (853, 853, 853, 5, 1, 853, 856, 800, 200);
+INSERT INTO gstpr_iso_ing_diametros_aplicacion (id_soporte, id_variante, id_diametro, fecha_crea) VALUES (853, 853, 1, '2026-01-12 08:00:00');
 
 -- Issue 13, NOT_Cliente (opened from Form_Produccion's Label7): the client of the contracts, whose name
 -- the opening reads beside the contract.

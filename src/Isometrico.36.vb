@@ -237,7 +237,7 @@ Partial Public Class Isometrico
     Private Sub Button81_Click(sender As Object, e As EventArgs) Handles Button81.Click
         Dim consultas_soporte As New Consultas_soportes(CStr(_asunto), CStr(_auth_id), CStr(id_cliente))
 
-        todosDiametrosPlanillas = consultas_soporte.GetDiametrosPlanillas(CInt(ComboBox78.SelectedValue), CInt(ComboBox78.SelectedValue))
+        todosDiametrosPlanillas = consultas_soporte.GetDiametrosPlanillas(CInt(ComboBox78.SelectedValue), CInt(ComboBox84.SelectedValue))
         Panel36.Visible = True
         ' Each checkbox goes 25 pixels below the previous one. The nth checkbox, counting from 0,
         ' sits at y = 50 + 25n.

@@ -257,10 +257,10 @@ Partial Public Class Isometrico
                                 _val_diametro_ppal = controlAux.Name.Split("_")(0)
 
                                 'capturo el id del elemento soporte
-                                _id_elemento_soporte = controlAux.Name.Split("_")(1)
+                                _id_elemento_soporte = controlAux.Name.Split("_")(2)
 
                                 'capturo el id del elemento
-                                _id_elemento = controlAux.Name.Split("_")(2)
+                                _id_elemento = controlAux.Name.Split("_")(1)
 
                                 val_control = controlAux.Name.Split("_")(3)
 
