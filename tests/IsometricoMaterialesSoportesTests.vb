@@ -545,7 +545,7 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Empty(Elegir(v, "ComboBox78", 853))
         ' Two units of pipe of 12.5 kg/m over L + H = 800 + 200 mm.
         Dim l = Caja(v, "853_TB_853_L")
-        Assert.Equal("800", l.Text)
+        Assert.Equal(800D, CDec(l.Text))
         Assert.Equal(25D, CDec(C(Of TextBox)(v, "TextBox59").Text))
         ' A measure is opened by double-clicking its label; leaving its box weighs the support again.
         Assert.Empty(Contestando(Sub()
@@ -586,6 +586,42 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Equal("La revision seleccionada no es la última (1)", C(Of Label)(v, "Label260").Text)
         Assert.Equal({"La revision introducida no existe"}, Contestando(Sub() revision.Value = 4))
         Assert.Equal("1", revision.Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Plantilla_del_estandar_por_diametros_elementos_y_medidas()
+        Dim v = Soportes()
+        Imagen_por_defecto()
+        Elegir(v, "ComboBox78", 853)
+        Elegir(v, "ComboBox84", 854)
+        Contestando(Sub() Clic(v, "Button81"))
+        ' The diameters the chosen variant already has are ticked; diameter 1 is the other variant's.
+        Dim diametros = C(Of Panel)(v, "Panel36").Controls.OfType(Of CheckBox)()
+        Assert.False(diametros.Single(Function(k) k.Name = "diametro_1").Checked)
+        Dim elementos = C(Of Panel)(v, "Panel37").Controls
+        Assert.Empty(Contestando(Sub()
+                                     diametros.Single(Function(k) k.Name = "diametro_2").Checked = True
+                                     Clic(v, "Button91")
+                                     C(Of ComboBox)(v, "ComboBox96").SelectedValue = 5
+                                     Clic(v, "Button99")
+                                     elementos.OfType(Of CheckBox)().Single(Function(k) k.Name = "elemento_5").Checked = True
+                                     elementos.OfType(Of TextBox)().Single(Function(t) t.Name = "TB_5").Text = "3"
+                                     Clic(v, "Button92")
+                                 End Sub))
+        Dim elemento = CInt(Escalar("SELECT id_elemento_soporte FROM gstpr_iso_ing_elementos_soporte WHERE id_variante = 854 AND unidades = 3"))
+        ' The measures of the element at diameter 2.
+        Dim medidas = C(Of Panel)(v, "Panel42").Controls.OfType(Of TextBox)()
+        Assert.Empty(Contestando(Sub()
+                                     medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_853_L_valorvariable_").Text = "1000"
+                                     medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_854_H_valorvariable_").Text = "300"
+                                     Clic(v, "Button98")
+                                 End Sub))
+        ' A support of diameter 2 designed from the standard takes them: 12.5 kg/m × 3 × (1000 + 300) mm.
+        Elegir(v, "ComboBox83", 2)
+        Elegir(v, "ComboBox78", 853)
+        Assert.Equal(1000D, CDec(Caja(v, elemento & "_TB_853_L").Text))
+        Assert.Equal(48.75D, CDec(C(Of TextBox)(v, "TextBox59").Text))
         VentanasTests.Cerrar()
     End Sub
 
