@@ -360,6 +360,61 @@ Public Class IsometricoUnionesEndTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Job20_25_remesa_carpeta_informe_y_su_pdf()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 2)
+        ' A batch for the laboratory, named by the test date and the window.
+        Elegir(v, "ComboBox21", 1)
+        ' (a test date of its own: batch names are unique across projects)
+        Dim fecha = New Date(2031, 1, 1).AddDays(Now.Ticks \ TimeSpan.TicksPerSecond Mod 3000)
+        C(Of DateTimePicker)(v, "DateTimePicker7").Value = fecha
+        C(Of RadioButton)(v, "RadioButton2").Checked = True
+        Dim nombre = fecha.ToString("yyyyMMdd") & "_" & C(Of RadioButton)(v, "RadioButton2").Text
+        Contestando(Sub() Clic(v, "Button49"), Sub(d) Responder(d, DialogResult.Yes))
+        Dim remesa = Num("SELECT id_remesa FROM gstpr_calidad_remesas WHERE id_laboratorio = 1 AND id_asunto = 1 AND remesa = '" & nombre & "'")
+        Assert.Equal(CInt(remesa), C(Of ComboBox)(v, "ComboBox64").SelectedValue)
+        ' The same batch again is refused.
+        Assert.Equal({"la remesa ya existe"}, Contestando(Sub() Clic(v, "Button49")))
+        ' A folder, then a report in it (page "Informes"): document 1.
+        C(Of TabControl)(v, "TabControl4").SelectedIndex = 1
+        Dim carpeta = "CARP-I8A-" & nombre
+        C(Of ComboBox)(v, "ComboBox14").Text = carpeta
+        Clic(v, "Button59")
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_ubicacion_carpetas WHERE completa = 0 AND id_asunto = 1 AND carpeta = '" & carpeta & "'"))
+        ' The same folder typed again is refused.
+        C(Of ComboBox)(v, "ComboBox14").Text = carpeta
+        Assert.Equal({"La carpeta ya existe, no se ha guardado"}, Contestando(Sub() Clic(v, "Button59")))
+        ' Another folder; a word of the first finds it alone.
+        C(Of ComboBox)(v, "ComboBox14").Text = "OTRA-" & nombre
+        Clic(v, "Button59")
+        C(Of ComboBox)(v, "ComboBox14").Text = "I8A"
+        Clic(v, "Button60")
+        Assert.Equal({carpeta}, C(Of ComboBox)(v, "ComboBox14").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("carpeta"))).ToArray())
+        Elegir(v, "ComboBox14", CInt(Num("SELECT id_carpeta FROM gstpr_ubicacion_carpetas WHERE carpeta = '" & carpeta & "'")))
+        Elegir(v, "ComboBox22", CInt(remesa))
+        Elegir(v, "ComboBox29", 1)
+        C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-1"
+        Clic(v, "Button53")
+        Assert.Equal("1", C(Of TextBox)(v, "TextBox20").Text)
+        ' The report is picked from its list: the upload reads the name the box shows.
+        Elegir(v, "ComboBox54", CInt(Num("SELECT id_informe FROM gstpr_iso_informe WHERE informe = 'INF-I8A-1'")))
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_informe i JOIN gstpr_ubicacion_carpetas c USING (id_carpeta) WHERE c.carpeta = '" & carpeta & "' AND i.informe = 'INF-I8A-1' AND i.id_remesa = " & remesa))
+        ' Job 25: a PDF picked for the report goes to the SFTP server's upload folder (the report
+        ' takes the upload only once the file is sent).
+        Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), "informe_i8a_" & nombre & ".pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 I8A")
+        C(Of ListBox)(v, "ListBox1").Items.Add(pdf)
+        Assert.Equal({"Los archivos seleccionados han sido subidos"}, Contestando(Sub() Clic(v, "Button32")))
+        Dim subida = Num("SELECT id_upload FROM gstpr_iso_informe WHERE informe = 'INF-I8A-1' AND id_remesa = " & remesa)
+        Assert.Equal("pdf", AccesoTests.Escalar("SELECT extension FROM uploads WHERE id_tipo_fichero = 45 AND id_upload = " & subida))
+        ' A full folder takes no more reports.
+        Clic(v, "Button6")
+        C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-2"
+        Assert.Contains("Lacarpeta está completa, no se ha guardado el informe, cree una nueva y vuelva a guardar el informe", Contestando(Sub() Clic(v, "Button53")))
+        Assert.Equal(0L, Num("SELECT COUNT(*) FROM gstpr_iso_informe WHERE informe = 'INF-I8A-2'"))
+        VentanasTests.Cerrar()
+    End Sub
 
     <Fact>
     Public Sub Job35_36_requeridas_por_linea_y_marcado_automatico()
