@@ -541,3 +541,5 @@ INSERT INTO gstpr_prod_clasificaciones_basicas (elemento, id_clasificacion, id_c
   ('Correctivo', 1321, 2, '1', 'Servicio'), ('Mecánica', 1331, 2, '1', 'Departamento');
 INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, servicio_dorranix, departamento_dorranix) VALUES
   (1, 'L-13A', 'Revisión de bomba', 'ud', 50.00, '1321', '1331'), (1, 'L-13B', 'Cambio de cierre', 'ud', 80.00, '1321', '1331');
+-- Isometrico job 12 (issue 8): the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
+INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union, id_diametro, id_sch) VALUES (1.50, 1, 3, 1);

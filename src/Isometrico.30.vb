@@ -218,7 +218,7 @@ WHERE i.id_asunto= " & _asunto & " AND u.fecha_eliminar IS NULL AND i.id_isometr
         ' decimals in the current culture.
         TextBox6.Text = Format((coeficiente * diametro_centesimal), "N2")
     End Sub
-    Private Sub ComboBox19_ValueMemberChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox19.ValueMemberChanged, ComboBox18.ValueMemberChanged, ComboBox15.ValueMemberChanged, ComboBox16.ValueMemberChanged
+    Private Sub ComboBox19_ValueMemberChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Recalculates only when joint type and diameter are set and one of schedule or rating is
         ' empty. Unlike the grid click, the rating lookup here leaves out the diameter.
         If ComboBox18.Text <> "" And ComboBox19.Text <> "" And (ComboBox16.Text = "" Xor ComboBox15.Text = "") Then
