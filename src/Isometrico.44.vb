@@ -57,10 +57,10 @@ Partial Public Class Isometrico
                     ' Trim also strips tabs at either end, so a row whose first or last cell is
                     ' empty has fewer columns and is skipped.
                     Dim columnas As String() = row.Trim().Split(vbTab)
-                    ' Only rows with exactly DataGridView1's column count are added, so blank
+                    ' Only rows with exactly DataGridView22's column count are added, so blank
                     ' lines and other rows are dropped without a message.
-                    If (columnas.Length = DataGridView1.ColumnCount) Then
-                        DataGridView1.Rows.Add(columnas)
+                    If (columnas.Length = DataGridView22.ColumnCount) Then
+                        DataGridView22.Rows.Add(columnas)
                     End If
                 Next
             Catch ex As Exception
