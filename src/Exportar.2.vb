@@ -291,7 +291,7 @@ ORDER BY i.cod_isometrico, t.nombre_ensayo, u.cod_union"
         Dim rango_cabecera2 As String = String.Empty
         rango_cabecera2 = ExcelColName(tbl3.Columns.Count)
         Dim Carpeta_cabecera As String = CStr(tbl3.Rows(0)("REMESA"))
-        Dim columnas2 As String = String.Format("A7:{0}{1}", rango_cabecera2, tbl3.Rows.Count + 5)
+        Dim columnas2 As String = String.Format("A7:{0}{1}", rango_cabecera2, tbl3.Rows.Count + 6)
         ExcelHoja2 = ExcelLibro.Sheets("Remesa")
         ExcelHoja2.Range(columnas2).Value2 = dtArray2
         ExcelHoja2.Range("B1").Value2 = Carpeta_cabecera
