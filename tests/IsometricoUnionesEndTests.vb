@@ -115,6 +115,31 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal({"Las uniones se han guardado según los datos indicados"}, Contestando(Sub() Clic(v, "Button8")))
     End Sub
 
+    ' A laboratory batch of the test date with the ultrasonics (test 3) of two new joints of a new
+    ' isometric, marked by hand and passed from the requirement to the batch. Returns the batch id.
+    Private Shared Function Remesa_de_laboratorio(v As Isometrico, numero As String, fecha As Date) As Integer
+        Dim id = Nuevo_isometrico(v, numero)
+        Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-" & numero), 1, 2)
+        Elegir_isometrico(v, id)
+        Pagina(v, 5)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton40_3").Checked = True)
+        For Each b In VentanasTests.Todos(AccesoTests.Control(v, "Panel1")).OfType(Of CheckBox)().Where(Function(c) c.Name.Contains("_union_"))
+            b.Checked = True
+        Next
+        Contestando(Sub() Clic(v, "Button23"), Sub(d) Responder(d, DialogResult.Yes))
+        Pagina(v, 2)
+        C(Of DateTimePicker)(v, "DateTimePicker7").Value = fecha
+        Elegir(v, "ComboBox21", 1)
+        Contestando(Sub() Clic(v, "Button49"), Sub(d) Responder(d, DialogResult.Yes))
+        Dim remesa = CInt(Num("SELECT MAX(id_remesa) FROM gstpr_calidad_remesas WHERE remesa LIKE '" & fecha.ToString("yyyyMMdd") & "_%'"))
+        Elegir(v, "ComboBox22", remesa)
+        For Each b In VentanasTests.Todos(AccesoTests.Control(v, "Panel3")).OfType(Of CheckBox)().Where(Function(c) c.BackColor = Color.Cyan)
+            b.Checked = True
+        Next
+        Contestando(Sub() Clic(v, "Button24"), Sub(d) Responder(d, DialogResult.Yes))
+        Return remesa
+    End Function
+
     <Fact>
     Public Sub Job01_buscar_por_palabras_y_elegir_muestra_las_uniones_y_la_revision()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
@@ -466,6 +491,134 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal(2, uniones.Rows.Count)
         Elegir_isometrico(v, id)
         Assert.Equal(0, uniones.Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job12_pulgadas_equivalentes_de_la_union_y_de_los_atributos_elegidos()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim id = Nuevo_isometrico(v, "812")
+        Dim circuito = Nuevo_circuito(v, "CI8A-12")
+        Elegir(v, "ComboBox16", 1)
+        Nuevas_uniones(v, circuito, 1, 2)
+        Elegir_isometrico(v, id)
+        ' A 2" joint of schedule STD has no coefficient: 0.
+        Elegir(v, "ComboBox19", 1)
+        Assert.Equal("0,00", C(Of TextBox)(v, "TextBox6").Text)
+        ' A click on a saved 6" butt weld of schedule STD: coefficient 1,5 x 6,00.
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of DataGridView)(v, "DataGridView1"), {New DataGridViewCellEventArgs(0, 0)})
+        Assert.Equal(3, C(Of ComboBox)(v, "ComboBox19").SelectedValue)
+        Assert.Equal("9,00", C(Of TextBox)(v, "TextBox6").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job14_pegar_filas_en_la_lista_de_materiales_del_cliente()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 13)
+        Clic(v, "Button100")
+        Dim materiales = C(Of DataGridView)(v, "DataGridView22")
+        Dim guardados = Num("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente")
+        ' A row of as many cells as the grid has columns, and one of two cells, which is left out.
+        Clipboard.SetText(String.Join(vbTab, Enumerable.Repeat("I8A", materiales.ColumnCount)) & vbCrLf & "I8A" & vbTab & "2" & vbCrLf)
+        Dim m = Contestando(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New KeyEventArgs(Keys.Control Or Keys.V)}))
+        ' The row reaches the client-material grid, which is bound to the materials' table and takes
+        ' no row of its own: the paste ends in the code's error box, and nothing is saved.
+        Clipboard.Clear()
+        Assert.Single(m)
+        Assert.Equal(guardados, Num("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job22_remesa_de_laboratorio_a_excel()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim remesa = Remesa_de_laboratorio(v, "822", New Date(2034, 2, 2))
+        Dim nombre = CStr(AccesoTests.Escalar("SELECT remesa FROM gstpr_calidad_remesas WHERE id_remesa = " & remesa))
+        Elegir(v, "ComboBox22", remesa)
+        ' The batch sheet is filled into the user's template remesa_calidad.xlsx of My Documents.
+        Dim documentos = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        plantilla.CreateSheet("Remesa")
+        Using f = IO.File.Create(documentos & "\remesa_calidad.xlsx")
+            plantilla.Write(f)
+        End Using
+        Dim salida = "remesa_calidad_" & nombre & "_1.xlsx"
+        Assert.Equal({"La remesa ya está disponible en mis documentos con el nombre " & salida}, Contestando(Sub() Clic(v, "Button14")))
+        Dim textos As New List(Of String)
+        Using f = IO.File.OpenRead(documentos & "\" & salida)
+            For Each fila As NPOI.SS.UserModel.IRow In NPOI.SS.UserModel.WorkbookFactory.Create(f).GetSheet("Remesa")
+                textos.AddRange(fila.Cells.Select(Function(c) c.ToString()))
+            Next
+        End Using
+        Assert.Contains("OBRA-PRUEBA - " & nombre, textos)
+        Assert.Equal(2, textos.Where(Function(t) t = "4,00--LI8A--822-").Count())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job27_28_resultados_de_un_informe_a_otro_informe_y_a_otra_remesa_e_historial_de_la_union()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim remesa = Remesa_de_laboratorio(v, "827", New Date(2034, 2, 7))
+        Dim nombre = CStr(AccesoTests.Escalar("SELECT remesa FROM gstpr_calidad_remesas WHERE id_remesa = " & remesa))
+        ' A second batch, of the afternoon window.
+        C(Of RadioButton)(v, "RadioButton2").Checked = True
+        Contestando(Sub() Clic(v, "Button49"), Sub(d) Responder(d, DialogResult.Yes))
+        Dim otra = CInt(Num("SELECT id_remesa FROM gstpr_calidad_remesas WHERE remesa = '20340207_Tarde'"))
+        ' Two reports of the first batch; both joints accepted in the first.
+        C(Of TabControl)(v, "TabControl4").SelectedIndex = 1
+        C(Of ComboBox)(v, "ComboBox14").Text = "CARP-I8A-27"
+        Clic(v, "Button59")
+        Elegir(v, "ComboBox22", remesa)
+        Elegir(v, "ComboBox29", 1)
+        For Each informe In {"INF-I8A-27A", "INF-I8A-27B"}
+            C(Of ComboBox)(v, "ComboBox54").Text = informe
+            Clic(v, "Button53")
+        Next
+        Dim a = CInt(Num("SELECT id_informe FROM gstpr_iso_informe WHERE informe = 'INF-I8A-27A'"))
+        Dim b = CInt(Num("SELECT id_informe FROM gstpr_iso_informe WHERE informe = 'INF-I8A-27B'"))
+        Elegir(v, "ComboBox54", a)
+        Clic(v, "Button55")
+        For Each aceptado In VentanasTests.Todos(AccesoTests.Control(v, "Panel4")).OfType(Of CheckBox)().Where(Function(c) c.Name.StartsWith("aceptado_3_")).ToList()
+            Contestando(Sub() Pulsar(aceptado), Sub(d) Responder(d, DialogResult.Yes))
+        Next
+        ' The report's results, one box a joint.
+        Clic(v, "Button12")
+        Dim uniones = VentanasTests.Todos(AccesoTests.Control(v, "Panel4")).OfType(Of CheckBox)().Where(Function(c) c.Name.Contains("_union_")).ToList()
+        Assert.Equal(2, uniones.Count)
+        ' Job 28: a click on a joint shows its batch and report under its test (ultrasonics, order 3).
+        Pulsar(uniones(0))
+        VentanasTests.Esperar(Function() C(Of RichTextBox)(v, "RichTextBox3").Text <> "")
+        Assert.Equal(nombre & vbLf & "INF-I8A-27A", C(Of RichTextBox)(v, "RichTextBox3").Text)
+        ' The checked joint's result goes to the second report.
+        Elegir(v, "ComboBox65", b)
+        Assert.Equal({"Las uniones indicadas se han cambiado de informe"}, Contestando(Sub() Clic(v, "Button25")))
+        Dim union0 = Split(uniones(0).Name, "_")(1)
+        Assert.Equal(CLng(b), Num("SELECT id_informe FROM gstpr_calidad_resultados_ensayos WHERE id_ensayo = 3 AND id_union = " & union0))
+        ' The other joint, left alone in the first report, goes with its batch line to the second batch.
+        uniones = VentanasTests.Todos(AccesoTests.Control(v, "Panel4")).OfType(Of CheckBox)().Where(Function(c) c.Name.Contains("_union_")).ToList()
+        Assert.Single(uniones)
+        uniones(0).Checked = True
+        Elegir(v, "ComboBox64", otra)
+        Assert.Equal({"Las uniones indicadas se han cambiado de remesa"}, Contestando(Sub() Clic(v, "Button26")))
+        Assert.Equal(CLng(otra), Num("SELECT remesa FROM gstpr_calidad_datos_remesa WHERE id_tipo_ensayo = 3 AND fecha_eliminacion IS NULL AND id_union = " & Split(uniones(0).Name, "_")(1)))
+        Assert.Equal(CLng(remesa), Num("SELECT remesa FROM gstpr_calidad_datos_remesa WHERE id_tipo_ensayo = 3 AND fecha_eliminacion IS NULL AND id_union = " & union0))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job37_la_casilla_del_isometrico_elige_sus_uniones_y_limpiar_las_deja()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim id = Nuevo_isometrico(v, "837")
+        Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-37"), 1, 3)
+        Elegir_isometrico(v, id)
+        Pagina(v, 5)
+        Contestando(Sub() C(Of RadioButton)(v, "RadioButton40_3").Checked = True)
+        Dim casillas = VentanasTests.Todos(AccesoTests.Control(v, "Panel1")).OfType(Of CheckBox)().ToList()
+        Pulsar(casillas.Single(Function(c) c.Name = "ckbox_" & id & "_iso_Panel1"))
+        Assert.Equal(3, casillas.Where(Function(c) c.Name.Contains("_union_") AndAlso c.Checked).Count())
+        Clic(v, "Button4")
+        Assert.DoesNotContain(casillas, Function(c) c.Checked)
         VentanasTests.Cerrar()
     End Sub
 End Class
