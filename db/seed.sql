@@ -575,3 +575,6 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (19, 'bt_quitar_de_lista_material', 'QUITAR DE LISTA', 'quitar_de_lista_material', 1, 1);
 INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
   (4, 'material recibido', '', '');
+
+-- Isometrico job 12 (issue 8): the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
+INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union, id_diametro, id_sch) VALUES (1.50, 1, 3, 1);
