@@ -137,6 +137,25 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
+    Public Sub OT_elegida_muestra_su_cabecera_horas_y_revisiones_y_no_pasa_de_su_ultima_revision()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-03#, 1101)
+        Horas(v, 4)
+        Guardar(v)
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1102
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1101
+        Assert.Equal({"02/02/2026", "Cambio de válvulas I11", "V11-001", "TC", "4 / 4"},
+                     {"TextBox21", "TextBox12", "TextBox74", "Label18", "TextBox9"}.Select(Function(n) VentanasTests.Texto(v, n)))
+        Dim revision = C(Of DataGridView)(v, "DataGridView4").Rows.Cast(Of DataGridViewRow)().Single()
+        Assert.Equal("OT-I11A", revision.Cells("n_ot").Value)
+        Assert.Equal(4D, CDec(revision.Cells("hr").Value))
+        Assert.IsType(Of DBNull)(revision.Cells("Total_c").Value)
+        Assert.Equal({"el orden maximo que puede introducior es 1"}, Contestando(Sub() C(Of TextBox)(v, "TextBox1").Text = "2"))
+        Assert.Equal("1", VentanasTests.Texto(v, "TextBox1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Cybenor_lista_los_partes_pendientes_del_usuario_y_abre_sus_empleados_y_OT()
         Dim v = Abrir()
         Dim empleados As New List(Of String), ots As New List(Of String)
