@@ -7,8 +7,9 @@ cd "$(dirname "$0")"
 ./servers.sh
 dotnet build src/NorlaLor.vbproj -nologo -v q
 mkdir -p run && cd run
-# The download folder the code takes as given.
-mkdir -p 'C:\temporal'
+# The download folder the code takes as given; under Mono the form Path.Combine("C:\temporal\", f) writes
+# into, with its closing backslash, is a folder of its own.
+mkdir -p 'C:\temporal' 'C:\temporal\'
 # The blank templates of db/plantillas where the code opens them (C:\GESTION_DE_PPRODUCCION_SOLVIREL\...), unless there.
 (cd ../db/plantillas && find . -type f) | while read -r f; do t="C:\\$(echo "${f#./}" | tr / '\\')"; [ -e "$t" ] || cp "../db/plantillas/$f" "$t"; done
 export LANG=es_ES.UTF-8

@@ -449,7 +449,7 @@ Partial Public Class Form_Produccion
 
                             cliente.DownloadFile(fichero_interno.FullName, fileStream)
                             fileStream.Close()
-                            Rename("C:\temporal\" & fichero_interno.Name, "C:\temporal\" & nombre_final_documento)
+                            Rename(Path.Combine("C:\temporal\", fichero_interno.Name), Path.Combine("C:\temporal\", nombre_final_documento))
                             MsgBox("Documento descargado: " & nombre_final_documento)
 
                         End If

@@ -198,6 +198,56 @@ Public Class FormProduccionTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' Clicks a document's box or button of Panel8, answering No to the mail question and, for an
+    ' upload, Open to the file dialog, which takes the file given.
+    Private Shared Function Documento(v As Form, nombre As String, Optional fichero As String = Nothing) As List(Of String)
+        If fichero IsNot Nothing Then CType(v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v), OpenFileDialog).FileName = fichero
+        Return Contestando(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of Control)(v, nombre), {EventArgs.Empty}),
+                           Sub(d)
+                               If d.GetType().Name.Contains("MessageBox") Then
+                                   Responder(d, DialogResult.No)
+                               Else
+                                   ' The dialog's file view fills in the background first.
+                                   For i = 1 To 10
+                                       Application.DoEvents()
+                                       Threading.Thread.Sleep(50)
+                                   Next
+                                   VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                               End If
+                           End Sub)
+    End Function
+
+    <Fact>
+    Public Sub Documento_desmarcado_y_marcado_otra_vez_vuelve_a_requerirse_en_su_misma_fila()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-04#)
+        Documento(v, "1101_ck")
+        Documento(v, "1101_ck")
+        Dim fila = "SELECT concat(count(*), ' ', max(requerido)) FROM gstpr_prod_documentacion_gestion WHERE id_not = 1101 AND id_documento = 1101"
+        Assert.Equal("1 0", Valor(fila))
+        Assert.Equal(Drawing.Color.Salmon, C(Of CheckBox)(v, "1101_ck").BackColor)
+        Assert.Equal({"¿Desea informar a calidad del documento pendiente de gestionar"}, Documento(v, "1101_ck"))
+        Assert.Equal("1 1", Valor(fila))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Documento_de_la_OT_se_sube_por_SFTP_y_se_descarga_con_el_nombre_de_la_OT()
+        Dim pdf = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "i11-ficheros")).FullName, "i11-calibracion.pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 I11 " & Guid.NewGuid().ToString())
+        Dim descargado = IO.Path.Combine(IO.Directory.CreateDirectory("C:\temporal\").FullName, "OT-I11A-1_V11-001_Certificado de calibración I11.pdf")
+        IO.File.Delete(descargado)
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-05#)
+        Documento(v, "1101_ck")
+        Assert.Equal({"Documento subido"}, Documento(v, "1101_bt1", pdf))
+        Dim id_upload = Valor("SELECT id_upload FROM gstpr_prod_documentacion_gestion WHERE id_not = 1101 AND id_documento = 1101")
+        Assert.Equal(IO.File.ReadAllText(pdf), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
+        Assert.Equal({"Documento descargado: OT-I11A-1_V11-001_Certificado de calibración I11.pdf"}, Documento(v, "1101_bt2"))
+        Assert.True(IO.File.Exists(descargado))
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub Horas_guardadas_se_corrigen_en_la_rejilla_y_se_eliminan()
         Dim v = Abrir()
