@@ -393,7 +393,7 @@ WHERE n.fecha_eliminacion IS NULL AND p.fecha= '" & fecha_entera & "' AND p.id_e
 
     End Sub
 
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
         If CheckBox4.Checked = True Then
             Me.BackColor = Color.Aquamarine
 
@@ -405,7 +405,7 @@ WHERE n.fecha_eliminacion IS NULL AND p.fecha= '" & fecha_entera & "' AND p.id_e
         End If
     End Sub
 
-    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox5.CheckedChanged
         If CheckBox5.Checked = True Then
             Panel1.BackColor = Color.Purple
             Panel2.BackColor = Color.Purple

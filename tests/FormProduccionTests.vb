@@ -72,6 +72,24 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
+    Public Sub Horas_nocturnas_de_taller_se_senalan_en_la_ventana_y_se_guardan_marcadas()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-06#, 1101)
+        C(Of CheckBox)(v, "CheckBox4").Checked = True
+        C(Of CheckBox)(v, "CheckBox5").Checked = True
+        Assert.Equal(Drawing.Color.Aquamarine, v.BackColor)
+        Assert.Equal(Drawing.Color.Purple, C(Of Panel)(v, "Panel1").BackColor)
+        Horas(v, 2)
+        Guardar(v)
+        Assert.Equal("1 1", Valor("SELECT concat(taller, ' ', nocturno) FROM gstpr_prod_produccion WHERE id_empleado = 1101 AND fecha = '2026-03-06' AND id_not = 1101"))
+        ' Another OT clears both boxes, and their colours with them.
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1102
+        Assert.Equal(Drawing.SystemColors.Control, v.BackColor)
+        Assert.Equal(Drawing.SystemColors.Control, C(Of Panel)(v, "Panel2").BackColor)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Lista_de_empleados_guarda_cada_uno_con_su_jefe_de_equipo()
         Dim v = Abrir()
         Elegir(v, 1101, #2026-02-13#)
