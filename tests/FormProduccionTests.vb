@@ -72,6 +72,24 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
+    Public Sub Horas_nocturnas_de_taller_se_senalan_en_la_ventana_y_se_guardan_marcadas()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-06#, 1101)
+        C(Of CheckBox)(v, "CheckBox4").Checked = True
+        C(Of CheckBox)(v, "CheckBox5").Checked = True
+        Assert.Equal(Drawing.Color.Aquamarine, v.BackColor)
+        Assert.Equal(Drawing.Color.Purple, C(Of Panel)(v, "Panel1").BackColor)
+        Horas(v, 2)
+        Guardar(v)
+        Assert.Equal("1 1", Valor("SELECT concat(taller, ' ', nocturno) FROM gstpr_prod_produccion WHERE id_empleado = 1101 AND fecha = '2026-03-06' AND id_not = 1101"))
+        ' Another OT clears both boxes, and their colours with them.
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1102
+        Assert.Equal(Drawing.SystemColors.Control, v.BackColor)
+        Assert.Equal(Drawing.SystemColors.Control, C(Of Panel)(v, "Panel2").BackColor)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Lista_de_empleados_guarda_cada_uno_con_su_jefe_de_equipo()
         Dim v = Abrir()
         Elegir(v, 1101, #2026-02-13#)
@@ -137,6 +155,25 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
+    Public Sub OT_elegida_muestra_su_cabecera_horas_y_revisiones_y_no_pasa_de_su_ultima_revision()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-03#, 1101)
+        Horas(v, 4)
+        Guardar(v)
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1102
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1101
+        Assert.Equal({"02/02/2026", "Cambio de válvulas I11", "V11-001", "TC", "4 / 4"},
+                     {"TextBox21", "TextBox12", "TextBox74", "Label18", "TextBox9"}.Select(Function(n) VentanasTests.Texto(v, n)))
+        Dim revision = C(Of DataGridView)(v, "DataGridView4").Rows.Cast(Of DataGridViewRow)().Single()
+        Assert.Equal("OT-I11A", revision.Cells("n_ot").Value)
+        Assert.Equal(4D, CDec(revision.Cells("hr").Value))
+        Assert.IsType(Of DBNull)(revision.Cells("Total_c").Value)
+        Assert.Equal({"el orden maximo que puede introducior es 1"}, Contestando(Sub() C(Of TextBox)(v, "TextBox1").Text = "2"))
+        Assert.Equal("1", VentanasTests.Texto(v, "TextBox1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Cybenor_lista_los_partes_pendientes_del_usuario_y_abre_sus_empleados_y_OT()
         Dim v = Abrir()
         Dim empleados As New List(Of String), ots As New List(Of String)
@@ -176,6 +213,56 @@ Public Class FormProduccionTests
             Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("calidad.i11@empresa.example"))
         Assert.Contains("obra.i11@empresa.example", correo)
         Assert.Contains("tecnico@empresa.example", correo)
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Clicks a document's box or button of Panel8, answering No to the mail question and, for an
+    ' upload, Open to the file dialog, which takes the file given.
+    Private Shared Function Documento(v As Form, nombre As String, Optional fichero As String = Nothing) As List(Of String)
+        If fichero IsNot Nothing Then CType(v.GetType().GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v), OpenFileDialog).FileName = fichero
+        Return Contestando(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C(Of Control)(v, nombre), {EventArgs.Empty}),
+                           Sub(d)
+                               If d.GetType().Name.Contains("MessageBox") Then
+                                   Responder(d, DialogResult.No)
+                               Else
+                                   ' The dialog's file view fills in the background first.
+                                   For i = 1 To 10
+                                       Application.DoEvents()
+                                       Threading.Thread.Sleep(50)
+                                   Next
+                                   VentanasTests.Todos(d).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                               End If
+                           End Sub)
+    End Function
+
+    <Fact>
+    Public Sub Documento_desmarcado_y_marcado_otra_vez_vuelve_a_requerirse_en_su_misma_fila()
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-04#)
+        Documento(v, "1101_ck")
+        Documento(v, "1101_ck")
+        Dim fila = "SELECT concat(count(*), ' ', max(requerido)) FROM gstpr_prod_documentacion_gestion WHERE id_not = 1101 AND id_documento = 1101"
+        Assert.Equal("1 0", Valor(fila))
+        Assert.Equal(Drawing.Color.Salmon, C(Of CheckBox)(v, "1101_ck").BackColor)
+        Assert.Equal({"¿Desea informar a calidad del documento pendiente de gestionar"}, Documento(v, "1101_ck"))
+        Assert.Equal("1 1", Valor(fila))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Documento_de_la_OT_se_sube_por_SFTP_y_se_descarga_con_el_nombre_de_la_OT()
+        Dim pdf = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "i11-ficheros")).FullName, "i11-calibracion.pdf")
+        IO.File.WriteAllText(pdf, "%PDF-1.4 I11 " & Guid.NewGuid().ToString())
+        Dim descargado = IO.Path.Combine(IO.Directory.CreateDirectory("C:\temporal\").FullName, "OT-I11A-1_V11-001_Certificado de calibración I11.pdf")
+        IO.File.Delete(descargado)
+        Dim v = Abrir()
+        Elegir(v, 1101, #2026-03-05#)
+        Documento(v, "1101_ck")
+        Assert.Equal({"Documento subido"}, Documento(v, "1101_bt1", pdf))
+        Dim id_upload = Valor("SELECT id_upload FROM gstpr_prod_documentacion_gestion WHERE id_not = 1101 AND id_documento = 1101")
+        Assert.Equal(IO.File.ReadAllText(pdf), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
+        Assert.Equal({"Documento descargado: OT-I11A-1_V11-001_Certificado de calibración I11.pdf"}, Documento(v, "1101_bt2"))
+        Assert.True(IO.File.Exists(descargado))
         VentanasTests.Cerrar()
     End Sub
 
