@@ -5,8 +5,9 @@ Imports Xunit
 ''' it, and the attendance sheets of PartesPresenciaNorravex, on the issue-12 rows of db/seed.sql:
 ''' OTs OT-R12A (finished, certified, accepted), OT-R12B (finished, not certified) and OT-R12C
 ''' (open) of project 1, worked in March 2026 by Amaia Rendimiento (MOD) and Bruno Jornada (MOI).
-''' Mono's Chart holds no series (SeriesCollection.Add is not implemented), so the jobs that end in a
-''' chart are read up to the grid and boxes they fill before it.
+''' Mono's Chart holds no series or chart area (their collections' InsertItem throws
+''' NotImplementedException), so the jobs that end in a chart are read up to the grid and boxes they
+''' fill before it.
 ''' </summary>
 Public Class ResumenAsuntoTests
 
@@ -115,6 +116,15 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub R4_horas_MOD_MOI_descuentan_el_reten_solo_de_las_directas()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button6")
+        Dim ot = Fila(C(ra, "DataGridView3"), "not_nueva", "OT-R12A-1")
+        Assert.Equal(6D, CDec(ot.Cells("HN_directos").Value))
+        Assert.Equal(8D, CDec(ot.Cells("HN_indirectos").Value))
+        Cerrar()
+    End Sub
 
     <Fact>
     Public Sub R5_consulta_general_agrupa_por_carga_de_trabajo()
@@ -181,6 +191,32 @@ Public Class ResumenAsuntoTests
         Return VentanasTests.Todos(C(f, contenedor)).OfType(Of TextBox)().Select(Function(t) t.Text).ToList()
     End Function
 
+    <Fact>
+    Public Sub R3_resumen_por_tipo_de_actividad_de_las_certificadas_y_de_las_terminadas_sin_certificar()
+        Mes_propio()
+        Dim ra = Abrir("TC")
+        ' Certified: OT-R12A's 400 € under its activity type 1 (BB), and its 16 hours.
+        Pulsar(ra, "Button2")
+        Assert.Equal("2026-10|1|400,00 €|0,00 €|0,00 €|0,00 €|0,00 €|400,00 €|0,00 €|0,00 €|400,00 €|16,00", String.Join("|", Fila_de_Panel2(ra, "2026-10")))
+        ' Finished without certification: OT-R12B's 2 client hours at the rate of TextBox11 (30) under type 2 (R-M).
+        Pulsar(ra, "Button3")
+        Assert.Equal("2026-10|1|60,00 €|60,00 €|0,00 €|0,00 €|0,00 €|0,00 €|0,00 €|0,00 €|60,00 €|2,00", String.Join("|", Fila_de_Panel2(ra, "2026-10")))
+        Pulsar(ra, "Button5")
+        Cerrar()
+    End Sub
+
+    ' The OTs of the issue-12 rows begin in October 2026, a month no other OT of the project begins in,
+    ' so that the month rows of the summaries hold them alone.
+    Private Shared Sub Mes_propio()
+        AccesoTests.Escalar("UPDATE gstpr_prod_not SET fecha = fecha + INTERVAL 7 MONTH WHERE id_not IN (1201, 1202, 1203)")
+    End Sub
+
+    ' Texts of the boxes of one month's row of Panel2, from left to right.
+    Private Shared Function Fila_de_Panel2(f As Form, periodo As String) As List(Of String)
+        Dim cajas = VentanasTests.Todos(C(f, "Panel2")).OfType(Of TextBox)().ToList()
+        Dim y = cajas.First(Function(t) t.Text = periodo).Top
+        Return cajas.Where(Function(t) t.Top = y).OrderBy(Function(t) t.Left).Select(Function(t) t.Text).ToList()
+    End Function
 
     <Fact>
     Public Sub R8_horas_extra_por_mes_piden_valor_y_precio()
@@ -334,6 +370,25 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub R6_R9_evolucion_mensual_frente_al_contrato_y_por_mes()
+        Mes_propio()
+        Dim ra = Abrir("TC")
+        Pulsar_hasta_el_grafico(ra, "Button8")
+        ' The columns are running totals: October's own amounts are its row less September's.
+        Dim g = C(ra, "DataGridView5")
+        Dim octubre = Function(columna As String) CDec(Fila(g, "PERIODO", "2026-10").Cells(columna).Value) - CDec(Fila(g, "PERIODO", "2026-9").Cells(columna).Value)
+        Assert.Equal(400D, octubre("certificado"))
+        Assert.Equal(80D, octubre("TT_no_certif"))
+        Fecha(ra, "DateTimePicker12") = New Date(2026, 10, 1)
+        Fecha(ra, "DateTimePicker11") = New Date(2026, 10, 31)
+        Pulsar_hasta_el_grafico(ra, "Button18")
+        Dim mes = Fila(C(ra, "DataGridView11"), "PERIODO", "2026_10")
+        Assert.Equal(3D, CDec(mes.Cells("Not_finaliz").Value))
+        Assert.Equal(560D, CDec(mes.Cells("Importe_Cert").Value))
+        Assert.Equal("560,00 €", C(ra, "TextBox58").Text)
+        Cerrar()
+    End Sub
 
     <Fact>
     Public Sub R11_carga_de_trabajo_N1_N2_por_mes_de_carga()
@@ -358,6 +413,31 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub R14_informe_diario_de_mantenimiento_y_su_libro_sin_produccion_avisa()
+        Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        plantilla.CreateSheet("Hoja1")
+        Using fs = IO.File.Create("C:\GESTION_DE_PPRODUCCION_SOLVIREL\CONTROL DIARIO MTO.xlsx")
+            plantilla.Write(fs)
+        End Using
+        Dim ra = Abrir("TC")
+        Fecha(ra, "DateTimePicker19") = New Date(2026, 3, 1)
+        Assert.Equal({"No hay producción introducida para el día indicado"}, Pulsar(ra, "Button35"))
+        Fecha(ra, "DateTimePicker19") = New Date(2026, 3, 2)
+        C(ra, "TextBox193").Text = "10"
+        CType(C(ra, "CheckBox6"), CheckBox).Checked = True
+        Pulsar(ra, "Button35")
+        Dim mod_dia = Numero(C(ra, "TextBox187")), moi_dia = Numero(C(ra, "TextBox188"))
+        Assert.Equal((mod_dia + moi_dia) * 10, Numero(C(ra, "TextBox191")))
+        Dim libro = IO.Directory.GetFiles(".", "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORME_MTO\CONTROL DIARIO MTO_*").Single()
+        Using fs = IO.File.OpenRead(libro)
+            Dim hoja = New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheet("Hoja1")
+            Assert.Equal(CDbl(mod_dia), hoja.GetRow(3).GetCell(2).NumericCellValue)
+            Assert.Equal(CDbl(moi_dia), hoja.GetRow(4).GetCell(2).NumericCellValue)
+        End Using
+        IO.File.Delete(libro)
+        Cerrar()
+    End Sub
 
     <Fact>
     Public Sub R19_lineas_de_contrato_ejecutadas_y_certificadas()
