@@ -204,7 +204,7 @@ Partial Public Class Exportar
             ExcelLibro.SaveAs(gg)
             ExcelLibro.Close()
             ExcelApp.Quit()
-            System.IO.File.Delete("c:\temporal\test.xlsx")
+            System.IO.File.Delete("c:\temporal\test1.xlsx")
 
         End If
 
