@@ -1,7 +1,8 @@
 ' Stand-in for the Microsoft Word object library (Microsoft.Office.Interop.Word, Word automation
 ' through COM). A document holds the text of the file it was opened from (HTML stays HTML), the
-' pictures put in its header and its left margin. SaveAs2 writes that back; ExportAsFixedFormat
-' writes a plain PDF of the text lines. Only the members NorlaLor calls.
+' pictures put in its header and its left margin; Content adds text to it. SaveAs2 writes that back
+' (a .docx as a Word document); ExportAsFixedFormat writes a plain PDF of the text lines. Only the
+' members NorlaLor calls.
 Imports System.Net
 Imports System.Runtime.InteropServices
 Imports System.Text
@@ -72,12 +73,30 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
+        ''' <summary>The whole text of the document.</summary>
+        Public ReadOnly Property Content As Range
+            Get
+                Return New Range(Me)
+            End Get
+        End Property
+
         ''' <summary>
         ''' HTML is written as HTML, with its header pictures copied into the "&lt;name&gt;_archivos"
         ''' folder next to it, as Word does; other text as plain text.
         ''' </summary>
         Public Sub SaveAs2(FileName As Object)
             Dim target = CStr(FileName)
+            If Not IsHtml AndAlso System.IO.Path.GetExtension(target).ToLowerInvariant() = ".docx" Then
+                ' A .docx of one paragraph a line, as Documents.Open reads it back.
+                Dim doc As New NPOI.XWPF.UserModel.XWPFDocument()
+                For Each line In Text.Replace(vbCr, "").Split(ChrW(10))
+                    doc.CreateParagraph().CreateRun().SetText(line)
+                Next
+                Using fs As New FileStream(target, FileMode.Create, FileAccess.Write)
+                    doc.Write(fs)
+                End Using
+                Return
+            End If
             If Not IsHtml Then
                 File.WriteAllText(target, Text)
                 Return
@@ -136,6 +155,29 @@ Namespace Microsoft.Office.Interop.Word
             Next
             Return lines
         End Function
+    End Class
+
+    ''' <summary>Document.Content: the text of the whole document.</summary>
+    Public Class Range
+        Private ReadOnly _doc As Document
+
+        Friend Sub New(doc As Document)
+            _doc = doc
+        End Sub
+
+        Public Property Text As String
+            Get
+                Return _doc.Text
+            End Get
+            Set(value As String)
+                _doc.Text = value
+            End Set
+        End Property
+
+        ''' <summary>Adds the text at the end of the document.</summary>
+        Public Sub InsertAfter(Text As String)
+            _doc.Text &= Text
+        End Sub
     End Class
 
     Friend Class HeaderPicture
