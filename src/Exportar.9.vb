@@ -22,8 +22,8 @@ Partial Public Class Exportar
         Form_Produccion.OpenFileDialog1.ShowDialog()
 
         Dim archivo As String = Form_Produccion.OpenFileDialog1.FileName
-        ' The chosen file is opened read-only; the loop below reads the rows and writes nothing
-        ' back.
+        ' The chosen file is opened read-only; the loop below adds the rows of the chosen order to it
+        ' and the letter is saved as archivoDestino.
         dts = appWord.Documents.Open(archivo, True, True, , "")
 
         Dim archivoDestino As String = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\CERTIFICACIONES\CARTA_VALORACION.docx"
@@ -38,16 +38,22 @@ n.carta_valoracion,
 n.horas_previstas,
 pf.cantidad
 FROM gstpr_prod_not AS n
-LEFT JOIN gstpr_prod_previsto_a_fin AS pf ON pf.id_not=n.id_not AND pf.fecha_eliminacion IS NULL"
+LEFT JOIN gstpr_prod_previsto_a_fin AS pf ON pf.id_not=n.id_not AND pf.fecha_eliminacion IS NULL
+WHERE n.id_not = @id_not"
 
         Dim dta_2 As New MySqlDataAdapter(sql_carta, conect.conexion)
+        dta_2.SelectCommand.Parameters.AddWithValue("@id_not", Form_Produccion.ComboBox5.SelectedValue)
 
-        datas = conect.consulta(sql_carta)
+        datas = dta_2.SelectCommand.ExecuteReader()
 
         While datas.Read
-
+            dts.Content.InsertAfter(vbLf & datas("n_ot") & " - " & datas("descripcion").ToString() & " - " & Format(datas("fecha_fin"), "dd/MM/yyyy") & " - " &
+                                    datas("carta_valoracion").ToString() & " - " & datas("horas_previstas").ToString() & " - " & datas("cantidad").ToString())
         End While
         datas.Close()
+        dts.SaveAs2(archivoDestino)
+        dts.Close()
+        appWord.Quit()
 
         conect.cerrarConexion()
         Exit Sub
