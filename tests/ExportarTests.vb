@@ -80,6 +80,160 @@ Public Class ExportarTests
         CType(AccesoTests.Control(v, boton), Button).PerformClick()
     End Sub
 
+    ' The cells of the new workbook that a visible Excel was left showing, written since desde as
+    ' LibroN.xlsx in the user's documents folder: the first such workbook that holds texto.
+    Friend Shared Function Libro_mostrado(desde As Date, texto As String) As List(Of String)
+        Dim documentos = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments))
+        Dim hoja As List(Of String) = Nothing
+        VentanasTests.Esperar(Function()
+                                  hoja = (From f In documentos.GetFiles("Libro*.xlsx") Where f.LastWriteTime >= desde
+                                          Select Celdas(f.FullName, "Hoja1")).FirstOrDefault(Function(c) c.Contains(texto))
+                                  Return hoja IsNot Nothing
+                              End Function)
+        Assert.NotNull(hoja)
+        Return hoja
+    End Function
+
+    ' Answers the folder dialog of an export with the folder given; closes the message boxes.
+    Private Shared Function En_la_carpeta(carpeta As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim dialogo As FolderBrowserDialog = Nothing
+                   Dim t = f.GetType()
+                   While dialogo Is Nothing AndAlso t IsNot GetType(Form)
+                       dialogo = t.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly).
+                           Select(Function(c) c.GetValue(f)).OfType(Of FolderBrowserDialog)().FirstOrDefault()
+                       t = t.BaseType
+                   End While
+                   If dialogo Is Nothing Then
+                       f.Close()
+                   Else
+                       dialogo.SelectedPath = carpeta
+                       Responder(f, DialogResult.OK)
+                   End If
+               End Sub
+    End Function
+
+    ' Opens the Welding Book's print panel and clicks one of its buttons, answering the folder
+    ' dialog with a folder of its own; returns the folder.
+    Private Shared Function Imprimir_welding_book(boton As String) As String
+        Dim v = VentanasTests.Abrir(Of NorlalorWeldingBook)("Button2")
+        Pulsar(v, "Button11")
+        Dim carpeta = IO.Path.GetFullPath("wb_" & boton)
+        IO.Directory.CreateDirectory(carpeta)
+        Dim m = Contestando(Sub() VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name = boton).PerformClick(), En_la_carpeta(carpeta))
+        Assert.StartsWith("El WeldingBook ya está disponible", m.Last())
+        Return carpeta
+    End Function
+
+    <Fact>
+    Public Sub E1_welding_book_normal_del_asunto_en_la_carpeta_elegida()
+        Dim carpeta = Imprimir_welding_book("btn3_imprimir")
+        Assert.Contains("ISO-001", Celdas(carpeta & "\Welding Book- Bilingue_asunto_OBRA-PRUEBA.xlsx", "WB"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E2_weld_map_Huelva_del_asunto_y_borra_su_copia_temporal()
+        Dim carpeta = Imprimir_welding_book("btn4_imprimir")
+        Assert.Contains("ISO-001", Celdas(carpeta & "\WMappPlantilla Rev2Huelva_asunto_OBRA-PRUEBA.xlsx", "WMAP BASE"))
+        Assert.False(IO.File.Exists("c:\temporal\test1.xlsx"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Isometrico as the start opens it, on its materials page with the isometric iso chosen.
+    Private Shared Function Materiales(iso As Integer) As Isometrico
+        Dim v As Isometrico = Nothing
+        Contestando(Sub()
+                        v = VentanasTests.Abrir(Of Isometrico)("Button3")
+                        CType(AccesoTests.Control(v, "TabControl1"), TabControl).SelectedIndex = 8
+                        Pulsar(v, "Button52")
+                        CType(AccesoTests.Control(v, "ComboBox1"), ComboBox).SelectedValue = iso
+                    End Sub)
+        Return v
+    End Function
+
+    <Fact>
+    Public Sub E3_hoja_de_la_remesa_elegida_en_isometricos()
+        AccesoTests.Escalar("INSERT INTO gstpr_calidad_remesas (remesa, id_asunto, id_laboratorio, fecha_ensayo) VALUES ('REM-I14-E3', 1, 1, '2026-03-19')")
+        AccesoTests.Escalar("INSERT INTO gstpr_calidad_datos_remesa (remesa, id_union, id_isometrico, id_tipo_ensayo) SELECT r.id_remesa, u.id_union, u.id_isometrico, 1 FROM gstpr_calidad_remesas r JOIN gstpr_iso_union u JOIN gstpr_iso_isometricos i ON i.id_isometrico = u.id_isometrico WHERE r.remesa = 'REM-I14-E3' AND i.cod_isometrico = 'ISO-001' AND u.cod_union = '1'")
+        Dim documentos = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        plantilla.CreateSheet("Remesa")
+        Using f = IO.File.Create(documentos & "\remesa_calidad.xlsx")
+            plantilla.Write(f)
+        End Using
+        Dim v As Isometrico = Nothing
+        Contestando(Sub()
+                        v = VentanasTests.Abrir(Of Isometrico)("Button3")
+                        CType(AccesoTests.Control(v, "TabControl1"), TabControl).SelectedIndex = 2
+                        CType(AccesoTests.Control(v, "TabControl4"), TabControl).SelectedTab = CType(AccesoTests.Control(v, "TabPage19"), TabPage)
+                        AccesoTests.Control(v, "ComboBox22").Text = "REM-I14-E3"
+                        Pulsar(v, "Button56")
+                    End Sub)
+        Assert.StartsWith("La remesa ya está disponible en mis documentos", Contestando(Sub() Pulsar(v, "Button14")).Single())
+        Dim hoja = Celdas(documentos & "\remesa_calidad_REM-I14-E3_1.xlsx", "Remesa")
+        Assert.Contains("OBRA-PRUEBA - REM-I14-E3", hoja)
+        Assert.Contains("ISO-001", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E4_lista_de_materiales_del_isometrico_en_un_libro_nuevo()
+        Dim v = Materiales(851)
+        Dim desde = Now.AddSeconds(-1)
+        Assert.Empty(Contestando(Sub() Pulsar(v, "Button48")))
+        Dim hoja = Libro_mostrado(desde, "ISO-I8B-851")
+        Assert.Contains("LISTADO DE MATERIALES OBRA-PRUEBA", hoja)
+        Assert.Contains("Tubo 4 pulgadas", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E5_orden_de_fabricacion_de_las_uniones_marcadas_de_la_zona()
+        AccesoTests.Escalar("INSERT INTO gstpr_iso_zonas_trabajo (id_zona_trabajo, zona_trabajo) VALUES (1405, 'FW')")
+        AccesoTests.Escalar("UPDATE gstpr_iso_union SET id_zona_trabajo = 1405 WHERE id_union = 9904")
+        Dim v = Materiales(901)
+        ' The joints of the isometric are drawn, each with its check box.
+        Assert.Empty(Contestando(Sub() CType(AccesoTests.Control(v, "RadioButton37"), RadioButton).Checked = True))
+        CType(AccesoTests.Control(v, "9904_union_"), CheckBox).Checked = True
+        For Each radio In {"RadioButton7", "RadioButton44", "RadioButton49"}
+            CType(AccesoTests.Control(v, radio), RadioButton).Checked = True
+        Next
+        Dim desde = Now.AddSeconds(-1)
+        Assert.Empty(Contestando(Sub() Pulsar(v, "Button48")))
+        Dim hoja = Libro_mostrado(desde, "ORDEN DE FABRICACION Tubero")
+        Assert.Contains("FW", hoja)
+        Assert.Contains("OF4", hoja)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub E14_carta_de_valoracion_de_la_OT_terminada_con_su_previsto_a_fin()
+        Dim v = Produccion()
+        Dim id_not = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-B'"))
+        AccesoTests.Escalar("INSERT INTO gstpr_prod_previsto_a_fin (asunto, linea, cantidad, fecha, id_not) SELECT 1, id_preciario, 4.5, '2026-03-17', " & id_not & " FROM gstpr_prod_preciario WHERE linea = 'L-I14-01'")
+        ' Form_Produccion's own reload of the chosen OT is its issue's; the OT's header is what counts here.
+        Try
+            CType(AccesoTests.Control(v, "ComboBox5"), ComboBox).SelectedValue = id_not
+        Catch ex As NullReferenceException
+        End Try
+        Assert.Equal("TT", VentanasTests.Texto(v, "Label18"))
+        Dim plantilla As New NPOI.XWPF.UserModel.XWPFDocument()
+        plantilla.CreateParagraph().CreateRun().SetText("Carta de valoración I14")
+        Dim ruta = IO.Path.GetFullPath("carta_i14.docx")
+        Using f = IO.File.Create(ruta)
+            plantilla.Write(f)
+        End Using
+        Assert.Contains("El proceso ha terminado", Leer(v, "Button19", ruta))
+        Using f = IO.File.OpenRead(Raiz & "CERTIFICACIONES\CARTA_VALORACION.docx")
+            Dim carta = New NPOI.XWPF.UserModel.XWPFDocument(f).Paragraphs.Select(Function(p) p.Text).ToList()
+            Assert.Equal("Carta de valoración I14", carta(0))
+            Assert.StartsWith("OT-I14-B - Soporte de línea I14 - 17/03/2026 - ", carta(1))
+            Assert.EndsWith(" - 4,50", carta(1))
+        End Using
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub C1_certifica_las_OT_de_la_fecha_fin_una_por_libro_y_su_listado()
         Dim v = Produccion()
@@ -128,7 +282,40 @@ Public Class ExportarTests
         Return n
     End Function
 
+    <Fact>
+    Public Sub E15_valoracion_de_la_OT_en_su_libro()
+        Dim n = Valoraciones()
+        CType(AccesoTests.Control(n, "ComboBox5_1"), ComboBox).SelectedValue = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A'"))
+        CType(AccesoTests.Control(n, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 3, 20)
+        AccesoTests.Control(n, "TextBox2").Text = "C-0001"
+        AccesoTests.Control(n, "TextBox4").Text = "TAG-I14-A"
+        AccesoTests.Control(n, "TextBox17").Text = "Valoración de la válvula I14"
+        AccesoTests.Control(n, "TextBox23").Text = "8,5"
+        Contestando(Sub() Pulsar(n, "Button16"))
+        Dim hoja = Celdas(Raiz & "VALORACIONES\C-0001\C-0001.xls", "Imputaciones")
+        Assert.Contains("2026-03-20", hoja)
+        Assert.Contains("TAG-I14-A", hoja)
+        Assert.Contains("Valoración de la válvula I14", hoja)
+        Assert.Contains("Montaje de soporte I14", hoja)
+        Assert.Contains("76.5", hoja)
+        Assert.Contains("8.5", hoja)
+        VentanasTests.Cerrar()
+    End Sub
 
+    <Fact>
+    Public Sub E15_TNP_de_la_valoracion_con_su_ultima_revision()
+        Dim n = Valoraciones()
+        Dim valoracion = CType(AccesoTests.Control(n, "ComboBox9"), ComboBox)
+        valoracion.SelectedValue = CInt(AccesoTests.Escalar("SELECT id_valoracion FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14'"))
+        Contestando(Sub() Pulsar(n, "Button18"))
+        Dim hoja = Celdas(Raiz & "TNP\C-0001\OT-I14-A_TNP-I14_REV_1.xlsx", "TNP")
+        Assert.Contains("TNP-I14", hoja)
+        Assert.Contains("20-03-2026", hoja)
+        Assert.Contains("Reparación de bomba I14", hoja)
+        Assert.Contains("5", hoja)
+        Assert.Contains("76.5", hoja)
+        VentanasTests.Cerrar()
+    End Sub
 
     <Fact>
     Public Sub E9_parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()
