@@ -530,23 +530,30 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal(1, CInt(AccesoTests.Escalar("SELECT id_asunto FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = " & id)))
     End Sub
 
-    ' The workbook stays open and unsaved, as in Excel; the stand-in keeps no unsaved workbook,
-    ' so only the run without the export's error message is checked.
+    ' The workbook stays open and unsaved in the visible Excel; the stand-in writes it as LibroN.xlsx,
+    ' read back here: the column names in the first row, the hours below.
     <Fact>
     Public Sub Parte_diario_rejilla_a_Excel()
+        Dim desde = Now.AddSeconds(-1)
+        Dim columna As String = Nothing
         Dim mensajes = ConParteDiario(Sub(f)
-                                          OchoHoras(f)
+                                          columna = OchoHoras(f).Columns(4).Name
                                           Clic(f, "Button84")
                                       End Sub)
         Assert.Empty(mensajes)
+        Dim hoja = ExportarTests.Libro_mostrado(desde, columna)
+        Assert.Contains("8", hoja)
+        VentanasTests.Cerrar()
     End Sub
 
     <Fact>
     Public Sub Subcontratas_lista_a_Excel()
         Dim v = SubcontratasDelAndamio()
-        LineaDeAlbaran(v)
+        Dim albaran = LineaDeAlbaran(v)
         Contestando(Sub() Clic(v, "Button1"))
+        Dim desde = Now.AddSeconds(-1)
         Assert.Empty(Contestando(Sub() Clic(v, "Button26")))
+        Assert.Contains("Andamio i13 por m3", ExportarTests.Libro_mostrado(desde, albaran))
         VentanasTests.Cerrar()
     End Sub
 
