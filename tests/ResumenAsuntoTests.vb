@@ -429,7 +429,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button35")
         Dim mod_dia = Numero(C(ra, "TextBox187")), moi_dia = Numero(C(ra, "TextBox188"))
         Assert.Equal((mod_dia + moi_dia) * 10, Numero(C(ra, "TextBox191")))
-        Dim libro = IO.Directory.GetFiles(".", "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORME_MTO\CONTROL DIARIO MTO_*").Single()
+        Dim libro = IO.Directory.GetFiles(".", "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORME_MTO\CONTROL DIARIO MTO_*_2026-03-02.xlsx").Single()
         Using fs = IO.File.OpenRead(libro)
             Dim hoja = New NPOI.XSSF.UserModel.XSSFWorkbook(fs).GetSheet("Hoja1")
             Assert.Equal(CDbl(mod_dia), hoja.GetRow(3).GetCell(2).NumericCellValue)
