@@ -2,7 +2,8 @@
 # Starts the servers NorlaLor needs on this machine, on 127.0.0.1: MariaDB (schema and seed of db/
 # loaded when the database is new), OpenLDAP for the log-in (people of db/ldap.ldif), OpenSSH for the
 # SFTP of documents (port 222) and an SMTP server that keeps the mail it gets in /tmp/norlalor-mail/
-# (port 587, STARTTLS with a certificate this machine trusts, Mono included). Run as root.
+# (port 587, STARTTLS with a certificate this machine trusts, Mono included), and CUPS with a PDF printer.
+# Run as root.
 set -e
 cd "$(dirname "$0")"
 
@@ -59,4 +60,15 @@ if ! { [ -f $smtp/smtp.pid ] && kill -0 "$(cat $smtp/smtp.pid)" 2>/dev/null; }; 
     /usr/bin/python3 db/smtp.py $smtp/cert.pem $smtp/key.pem /tmp/norlalor-mail >$smtp/log 2>&1 &
     echo $! > $smtp/smtp.pid
     until grep -q ready $smtp/log; do kill -0 "$(cat $smtp/smtp.pid)"; sleep 0.2; done
+fi
+
+# CUPS with one printer, the default, that prints to PDF files (cups-pdf: ~/PDF/ of the user who
+# prints), for the program's print dialogs and previews.
+if ! LC_ALL=C lpstat -r 2>/dev/null | grep -q "is running"; then
+    cupsd
+    until LC_ALL=C lpstat -r 2>/dev/null | grep -q "is running"; do sleep 0.2; done
+fi
+if ! lpstat -v PDF >/dev/null 2>&1; then
+    lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
+    lpadmin -d PDF
 fi

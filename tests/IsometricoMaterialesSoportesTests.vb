@@ -590,6 +590,33 @@ Public Class IsometricoMaterialesSoportesTests
     End Sub
 
     <Fact>
+    Public Sub Planilla_del_soporte_se_ve_en_la_vista_previa_de_la_impresora_elegida()
+        Dim v = Soportes()
+        ' The sheet draws two pictures of the temporary folder.
+        IO.Directory.CreateDirectory("C:/temporal")
+        For Each imagen In {"C:/temporal/248783.png", "C:/temporal/6.png"}
+            Using b As New Drawing.Bitmap(4, 4)
+                b.Save(imagen, Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Next
+        ' OK in the print dialog (the default printer of servers.sh); the preview then draws the sheet.
+        Dim paginas = -1
+        Assert.Empty(Contestando(Sub() Clic(v, "Button82"), Sub(d)
+                                                             If TypeOf d Is PrintPreviewDialog Then
+                                                                 Dim vista = CType(d, PrintPreviewDialog).PrintPreviewControl
+                                                                 vista.Refresh()
+                                                                 Dim hojas = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vista)
+                                                                 paginas = If(hojas Is Nothing, 0, CType(hojas, Array).Length)
+                                                                 d.Close()
+                                                             Else
+                                                                 Responder(d, DialogResult.OK)
+                                                             End If
+                                                         End Sub))
+        Assert.Equal(1, paginas)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Plantilla_del_estandar_por_diametros_elementos_y_medidas()
         Dim v = Soportes()
         Imagen_por_defecto()
