@@ -5,9 +5,6 @@ Imports Xunit
 ''' it, and the attendance sheets of PartesPresenciaNorravex, on the issue-12 rows of db/seed.sql:
 ''' OTs OT-R12A (finished, certified, accepted), OT-R12B (finished, not certified) and OT-R12C
 ''' (open) of project 1, worked in March 2026 by Amaia Rendimiento (MOD) and Bruno Jornada (MOI).
-''' Mono's Chart holds no series or chart area (their collections' InsertItem throws
-''' NotImplementedException), so the jobs that end in a chart are read up to the grid and boxes they
-''' fill before it.
 ''' </summary>
 Public Class ResumenAsuntoTests
 
@@ -62,13 +59,13 @@ Public Class ResumenAsuntoTests
         Return Contestando(Sub() CType(b, Button).PerformClick())
     End Function
 
-    ' Clicks a button whose job ends by drawing on a Chart, which Mono cannot do (see above).
-    Private Shared Sub Pulsar_hasta_el_grafico(f As Form, boton As String)
-        Try
-            Pulsar(f, boton)
-        Catch ex As Exception When ex.StackTrace.Contains("Chart") OrElse TypeOf ex Is NotImplementedException OrElse TypeOf ex Is ArgumentOutOfRangeException
-        End Try
-    End Sub
+    ' The Y value of a chart's series at the X value given, with the points read from the chart's
+    ' DataSource as the chart reads them to draw.
+    Private Shared Function Punto(f As Form, grafico As String, serie As String, x As String) As Decimal
+        Dim g = CType(C(f, grafico), DataVisualization.Charting.Chart)
+        g.DataBind()
+        Return CDec(g.Series(serie).Points.First(Function(p) Convert.ToString(p.XValue) = x).YValues(0))
+    End Function
 
     Private Shared Function Filas(g As Control) As List(Of DataGridViewRow)
         Return CType(g, DataGridView).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).ToList()
@@ -130,23 +127,27 @@ Public Class ResumenAsuntoTests
     Public Sub R5_consulta_general_agrupa_por_carga_de_trabajo()
         Dim ra = Abrir("TC")
         CType(C(ra, "RadioButton8"), RadioButton).Checked = True
-        Pulsar_hasta_el_grafico(ra, "Button9")
+        Pulsar(ra, "Button9")
         Dim g = C(ra, "DataGridView4")
         Assert.Contains("2026-3", Columna(g, "PERIODO"))
         Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox51")))
+        ' The pie has a slice per group of Panel3, of the group's contract hours.
+        Dim grupo = Textos(ra, "Panel3")
+        Assert.Equal(Numero(C(ra, "Hcl_contrato10")), Punto(ra, "Chart1", "Series1", grupo(0)))
         Cerrar()
     End Sub
 
     <Fact>
     Public Sub R7_previsto_a_fin_de_contrato_por_mes()
         Dim ra = Abrir("TC")
-        Pulsar_hasta_el_grafico(ra, "Button10")
+        Pulsar(ra, "Button10")
         Dim g = CType(C(ra, "DataGridView6"), DataGridView)
         Dim marzo = Fila(g, "PERIODO", "2026-3")
         Evento(g, "OnCellContentClick", New DataGridViewCellEventArgs(0, marzo.Index))
         Dim acumulado = Filas(g).Where(Function(r) r.Index <= marzo.Index).Sum(Function(r) CDec(r.Cells("Total_pte_acta").Value))
         Assert.True(acumulado > 0)
         Assert.Equal(acumulado, Numero(C(ra, "TextBox25")))
+        Assert.Equal(CDec(marzo.Cells("Total_pte_acta").Value), Punto(ra, "Chart9", "Total_pte_acta", "2026-3"))
         Cerrar()
     End Sub
 
@@ -374,19 +375,26 @@ Public Class ResumenAsuntoTests
     Public Sub R6_R9_evolucion_mensual_frente_al_contrato_y_por_mes()
         Mes_propio()
         Dim ra = Abrir("TC")
-        Pulsar_hasta_el_grafico(ra, "Button8")
+        Pulsar(ra, "Button8")
         ' The columns are running totals: October's own amounts are its row less September's.
         Dim g = C(ra, "DataGridView5")
         Dim octubre = Function(columna As String) CDec(Fila(g, "PERIODO", "2026-10").Cells(columna).Value) - CDec(Fila(g, "PERIODO", "2026-9").Cells(columna).Value)
         Assert.Equal(400D, octubre("certificado"))
         Assert.Equal(80D, octubre("TT_no_certif"))
+        Assert.Equal(CDec(Fila(g, "PERIODO", "2026-10").Cells("certificado").Value), Punto(ra, "Chart7", "certificado", "2026-10"))
         Fecha(ra, "DateTimePicker12") = New Date(2026, 10, 1)
         Fecha(ra, "DateTimePicker11") = New Date(2026, 10, 31)
-        Pulsar_hasta_el_grafico(ra, "Button18")
+        Pulsar(ra, "Button18")
         Dim mes = Fila(C(ra, "DataGridView11"), "PERIODO", "2026_10")
         Assert.Equal(3D, CDec(mes.Cells("Not_finaliz").Value))
         Assert.Equal(560D, CDec(mes.Cells("Importe_Cert").Value))
         Assert.Equal("560,00 €", C(ra, "TextBox58").Text)
+        Assert.Equal(560D, Punto(ra, "Chart14", "Importe_Cert", "2026_10"))
+        ' The export writes table09 into a new workbook, each chart's image going through the
+        ' clipboard (Mono's clipboard hands no image back, so none is pasted).
+        Dim desde = Now.AddSeconds(-1)
+        Assert.Empty(Pulsar(ra, "Button17"))
+        Assert.Contains("2026_10", ExportarTests.Libro_mostrado(desde, "Importe_Cert"))
         Cerrar()
     End Sub
 
