@@ -12,6 +12,9 @@ mkdir -p run && cd run
 mkdir -p 'C:\temporal' 'C:\temporal\'
 # The blank templates of db/plantillas where the code opens them (C:\GESTION_DE_PPRODUCCION_SOLVIREL\...), unless there.
 (cd ../db/plantillas && find . -type f) | while read -r f; do t="C:\\$(echo "${f#./}" | tr / '\\')"; [ -e "$t" ] || cp "../db/plantillas/$f" "$t"; done
+# The two pictures Isometrico's support sheet draws (C://temporal/248783.png and 6.png): blank, unless there.
+mkdir -p C:/temporal
+for f in 248783 6; do [ -e C:/temporal/$f.png ] || cp ../src/My/Resources/blank.png C:/temporal/$f.png; done
 export LANG=es_ES.UTF-8
 if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99
