@@ -40,6 +40,13 @@ Public Class VentanasTests
             f.Close()
         Next
         Application.DoEvents()
+        ' The default instances that were created and never shown are disposed here, on the window thread,
+        ' not by Mono's finalizer thread while the next test builds its windows.
+        Dim formularios = GetType(Formulario_Acceso).Assembly.GetType("NorlaLor.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        For Each campo In formularios.GetType().GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim f = TryCast(campo.GetValue(formularios), Form)
+            If f IsNot Nothing AndAlso Not f.IsDisposed Then f.Dispose()
+        Next
         ' Windows that were created and never shown are finalized now, not while the next test builds its own.
         GC.Collect()
         GC.WaitForPendingFinalizers()
