@@ -325,6 +325,22 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
+    Public Sub Job30_el_ensayo_liberado_de_la_union_sale_en_cian_en_el_circuito()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Remesa_de_laboratorio(v, "830", New Date(2031, 3, 30))
+        Dim circuito = CInt(Num("SELECT MAX(id_circuito) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'CI8A-830'"))
+        Dim union = Num("SELECT MIN(id_union) FROM gstpr_iso_union WHERE id_circuito = " & circuito)
+        ' The ultrasonics of the joint accepted and released, as the results page saves them.
+        AccesoTests.Escalar("INSERT INTO gstpr_calidad_resultados_ensayos (id_ensayo, id_union, Resultado, liberado) VALUES (3, " & union & ", 1, 1)")
+        Pagina(v, 4)
+        Elegir(v, "ComboBox35", circuito)
+        Dim ensayos = VentanasTests.Todos(AccesoTests.Control(v, "Panel2")).OfType(Of CheckBox)().Where(Function(b) b.Name.StartsWith("circckbox_" & union & "_union_") AndAlso b.Name.Split("_"c).Length = 5).ToList()
+        Assert.NotEmpty(ensayos)
+        Assert.All(ensayos, Sub(b) Assert.Equal(Color.Cyan, b.BackColor))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Job34_37_21_26_porcentajes_marcado_remesa_de_laboratorio_y_resultado()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "834")

@@ -92,9 +92,10 @@ Namespace My
             End Set
         End Property
         
+        ' Treat Tiny As Boolean=False: the code compares its TINYINT(1) flags (liberado, festivo, cerrado...) with 1 and 0.
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Port=3306;Database=norlalor;User ID=norlalor;Password=norlalor;Allow User Variables=True;Ignore Command Transaction=True")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=127.0.0.1;Port=3306;Database=norlalor;User ID=norlalor;Password=norlalor;Allow User Variables=True;Ignore Command Transaction=True;Treat Tiny As Boolean=False")>  _
         Public ReadOnly Property CadenaConexion() As String
             Get
                 Return CType(Me("CadenaConexion"),String)
