@@ -70,7 +70,7 @@ Partial Public Class Isometrico
                         ' Decimals are turned into text under the current culture, which may use a
                         ' comma as the decimal separator. The Replace makes SQL get a dot instead.
                         Dim cadena As String = "INSERT INTO gstpr_prod_list_despiece (id_elementos_lista, cantidad, largo, pz_resto, origen, id_resto, usuario, fecha_alta) VALUES
-(" & id_elemento & ", " & piezas_necesarias.ToString.Replace(",", ".") & ", " & long_busc_piezas.ToString.Replace(",", ".") & ", Null, " & codigo_despiece & ", " & IIf(idSTD = -1, "Null", idSTD) & ",Null , " & _auth_id & ", Now())"
+(" & id_elemento & ", " & piezas_necesarias.ToString.Replace(",", ".") & ", " & long_busc_piezas.ToString.Replace(",", ".") & ", Null, " & IIf(idSTD = -1, "Null", idSTD) & ",Null , " & _auth_id & ", Now())"
                         cnx.manipuladorDatos(cadena)
 
                         ' Flags the source standard row as sent to cutting. It is repeated after
@@ -119,7 +119,7 @@ Partial Public Class Isometrico
                                 cnx.abrirConexion()
                             End If
                             cadena = "INSERT INTO gstpr_prod_list_despiece (id_elementos_lista, cantidad, largo, pz_resto, origen, id_resto, usuario, pz_enteras, fecha_alta) VALUES
-(" & id_elemento & ", " & "1" & ", " & "" & ", " & std_con_resto.ToString.Replace(",", ".") & ", Null, " & IIf(idSTD = -1, "Null", idSTD) & ", Null, " & _auth_id & ", Null, Now())"
+(" & id_elemento & ", " & "1" & ", " & std_con_resto.ToString.Replace(",", ".") & ", Null, " & IIf(idSTD = -1, "Null", idSTD) & ", Null, " & _auth_id & ", Null, Now())"
                             cnx.manipuladorDatos(cadena)
 
                             cadena = "UPDATE gstpr_prod_list_despiece SET pasa_a_despiece= 1 WHERE id_despiece=" & idSTD
@@ -152,6 +152,12 @@ Partial Public Class Isometrico
                             cadena = "UPDATE gstpr_prod_list_despiece SET pasa_a_despiece= 1 WHERE id_despiece=" & idSTD
                             cnx.manipuladorDatos(cadena)
 
+                        End If
+                        ' The standards left whole (restalist) stay as a row of their own.
+                        If restalist > 0 Then
+                            cadena = "INSERT INTO gstpr_prod_list_despiece (id_elementos_lista, cantidad, largo, pz_enteras, origen, id_resto, usuario, fecha_alta) VALUES
+(" & id_elemento & ", " & restalist & ", " & longitud_total_disponible.ToString.Replace(",", ".") & ", Null," & IIf(idSTD = -1, "Null", idSTD) & ", Null, " & _auth_id & ", Now())"
+                            cnx.manipuladorDatos(cadena)
                         End If
                         cnx.cerrarConexion()
 

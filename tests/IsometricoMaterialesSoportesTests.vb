@@ -503,6 +503,18 @@ Public Class IsometricoMaterialesSoportesTests
                                  End Sub))
         Assert.Equal(3D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_despiece WHERE id_elementos_lista = 851 AND origen = 851 AND largo = 1500 AND id_despiece <> 851 ORDER BY id_despiece LIMIT 1")))
         Assert.True(CBool(Escalar("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 851")))
+        ' The pieces, the 1500 offcut and the second length, left whole.
+        Assert.Equal("1.00x1500.00 3.00x1500.00 1.00x6000.00", Escalar("SELECT GROUP_CONCAT(cantidad, 'x', largo ORDER BY largo, cantidad SEPARATOR ' ') FROM gstpr_prod_list_despiece WHERE origen = 851"))
+        ' Two pieces of 1000 need two of the three cut pieces of 1500.
+        Dim piezas = CInt(Escalar("SELECT id_despiece FROM gstpr_prod_list_despiece WHERE origen = 851 AND cantidad = 3"))
+        Elegir(v, "ComboBox45", 851)
+        fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("id_despiece").Value) = piezas)
+        Assert.Empty(Contestando(Sub()
+                                     fila.Cells("Nueva_pieza").Value = "2"
+                                     fila.Cells("largo").Value = "1000"
+                                     Clic(v, "Button57")
+                                 End Sub))
+        Assert.Equal(2D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_despiece WHERE origen = " & piezas & " AND largo = 1000")))
         VentanasTests.Cerrar()
     End Sub
 
