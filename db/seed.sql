@@ -578,3 +578,14 @@ INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_sumini
 
 -- Isometrico job 12 (issue 8): the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
 INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union, id_diametro, id_sch) VALUES (1.50, 1, 3, 1);
+
+-- Issue 20, Isometrico supports page: the Delegación list takes the delegations of type 'Delegacion' (the seed's
+-- Central, and 11, the one the page chooses first); an engineering with its support standard, a class of that
+-- standard (the seed's standard support STD-I8B-853 is of it) and the standard's revision 0.
+UPDATE delegaciones SET cod_tipo = 'Delegacion' WHERE id_delegacion = 1;
+INSERT INTO delegaciones (id_delegacion, cod_tipo, delegacion, id_empresa) VALUES (11, 'Delegacion', 'Norte', 1);
+INSERT INTO gstpr_iso_ing_ingenierias (id_ingenieria, ingenieria) VALUES (2001, 'ING-I20');
+INSERT INTO gstpr_iso_ing_standar_ingenieria (id_standar_ingenieria, id_ingenieria, nombre) VALUES (2001, 2001, 'STD-ING-I20');
+INSERT INTO gstpr_iso_ing_clases_standar_ing (id_clases_standar_soportes, id_standar, clase) VALUES (2001, 2001, 'CLASE-I20');
+INSERT INTO gstpr_iso_ing_revision_standar_ing (id_revision_standar_ing, id_standar, orden) VALUES (2001, 2001, 0);
+UPDATE gstpr_iso_ing_soportes_standar SET id_clase = 2001, id_revision = 2001 WHERE id_soporte_ingenieria = 853;

@@ -723,7 +723,7 @@ WHERE f.fecha_cancelacion_fabricacion IS NULL"
             c.abrirConexion()
         End If
         Dim myReader As MySqlDataReader
-        Dim sql As String = "SELECT id_soporte_ingenieria FROM gstpr_iso_sop_soportes_standart WHERE nombre_soporte = @nombre_soporte AND id_clase = " & clase & " AND 
+        Dim sql As String = "SELECT id_soporte_ingenieria FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = @nombre_soporte AND id_clase = " & clase & " AND 
         id_revision = " & revision
         Dim adapter As New MySqlDataAdapter(sql, c.conexion)
         adapter.SelectCommand.Parameters.AddWithValue("@nombre_soporte", nombre_soporte)

@@ -108,6 +108,9 @@ Partial Public Class Isometrico
                 cargar_tipo_union(ComboBox66, tabla9_1)
                 cargar_diametro(ComboBox67, tabla2_2)
                 cargar_material(ComboBox52, tabla28_2)
+                ' Unidad medida: the units of the material lists (Materiales_Produccion), saved as their text.
+                ComboBox48.Items.Clear()
+                ComboBox48.Items.AddRange(New Materiales_Produccion(_asunto, _auth_id, id_cliente).GetUnidadesMedida.AsEnumerable().Select(Function(r) r("tipo")).ToArray())
                 RemoveHandler ComboBox44.SelectedIndexChanged, AddressOf ComboBox44_SelectedIndexChanged
                 cargar_listas_material(ComboBox44, tabla51)
                 AddHandler ComboBox44.SelectedIndexChanged, AddressOf ComboBox44_SelectedIndexChanged

@@ -144,7 +144,7 @@ Partial Public Class Isometrico
     Private Sub Button77_Click(sender As Object, e As EventArgs) Handles Button77.Click
         Dim nombre_soporte_ingenieria As String = ComboBox78.Text
         Dim indice_soporte_ingenieria As Integer = CInt(ComboBox80.Text)
-        Dim id_clase_ingenieria As Integer = CInt(ComboBox88.SelectedValue)
+        Dim id_clase_ingenieria As Integer = CInt(ComboBox81.SelectedValue)
         Dim ejemplo_lectura_ingenieria As Integer = CInt(ComboBox81.SelectedValue)
         Dim sql As String
         Dim nombre_variante_ingenieria As String = ComboBox84.Text

@@ -78,7 +78,7 @@ Public Class IsometricoMaterialesSoportesTests
                         C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-39"
                         C(Of TextBox)(v, "TextBox50").Text = "Tubo 2 pulgadas"
                         C(Of TextBox)(v, "TextBox7").Text = "6,5"
-                        C(Of ComboBox)(v, "ComboBox48").Text = "m"
+                        C(Of ComboBox)(v, "ComboBox48").SelectedIndex = 1
                     End Sub)
         ' Leaving the combos blank is the mistake the code asks about; No keeps the material out.
         m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.No))
@@ -93,7 +93,7 @@ Public Class IsometricoMaterialesSoportesTests
         m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal("Se ha creado un nuevo material", m.Last())
         Assert.Equal(6.5D, CDec(Escalar("SELECT Estandar FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'")))
-        Assert.Equal("m", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        Assert.Equal("Mts", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
         Assert.Equal("Tuberia", Escalar("SELECT tipo_pieza FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
         VentanasTests.Cerrar()
     End Sub
@@ -284,6 +284,8 @@ Public Class IsometricoMaterialesSoportesTests
         Dim v = Soportes(m)
         Assert.Empty(m)
         Assert.Contains("SOP-I8B-851", C(Of ComboBox)(v, "ComboBox92").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        ' The Delegación list, with delegation 11 chosen first.
+        Assert.Equal("Norte", C(Of ComboBox)(v, "ComboBox85").Text)
         VentanasTests.Cerrar()
     End Sub
 
@@ -454,6 +456,9 @@ Public Class IsometricoMaterialesSoportesTests
                         C(Of ComboBox)(v, "ComboBox80").Text = "57"
                         C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B"
                     End Sub)
+        ' The standard and its class, from the engineering's catalogues.
+        Elegir(v, "ComboBox82", 2001)
+        Elegir(v, "ComboBox81", 2001)
         ' The picture the user picks in the file dialog.
         Dim imagen = IO.Path.Combine(IO.Path.GetTempPath(), "plantilla-i8b-57.png")
         Using b As New Drawing.Bitmap(4, 4)
@@ -464,6 +469,11 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Equal({"Añada una imagen de la plantilla correspondiente al soporte que está creando"}, Contestando(Sub() Clic(v, "Button77")))
         Dim subida = Escalar("SELECT imagen FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'")
         Assert.Equal("VAR-I8B", Escalar("SELECT v.nombre FROM gstpr_iso_ing_variante_soportes v JOIN gstpr_iso_ing_soportes_standar s ON s.id_soporte_ingenieria = v.id_soporte WHERE s.nombre_soporte = 'STD-I8B-57'"))
+        Assert.Equal("2001|2001", Escalar("SELECT CONCAT(id_clase, '|', id_revision) FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'"))
+        ' A second variant of the same standard support is added to it.
+        C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B-B"
+        Contestando(Sub() Clic(v, "Button77"))
+        Assert.Equal("1 2", Escalar("SELECT CONCAT(COUNT(DISTINCT s.id_soporte_ingenieria), ' ', COUNT(*)) FROM gstpr_iso_ing_soportes_standar s JOIN gstpr_iso_ing_variante_soportes v ON v.id_soporte = s.id_soporte_ingenieria WHERE s.nombre_soporte = 'STD-I8B-57'"))
         ' Downloading all pictures brings it to the folder the supports read them from.
         Dim local = "C:\temporal\" & subida & ".png"
         IO.File.Delete(local)
