@@ -429,13 +429,15 @@ WHERE p.id_union= " & id_union
         tabla76.Clear()
         adaptador.Fill(tabla76)
 
+        ' The text returned is what was read, a line each (the mail is HTML).
+        Dim primerparrafo As String = motivo & "<br>Unión: " & union & "<br>Isométrico: " & isometrico & "<br>Circuito: " & circuito &
+            "<br>Responsables del isométrico: " & responsable_produccion_iso & " / " & responsable_calidad_iso &
+            "<br>Responsables del circuito: " & responsable_produccion_circuito & " / " & responsable_calidad_circuito &
+            "<br>Armado: " & armado1 & " " & armado2 & " " & fecha_armado & "<br>Soldado: " & soldado1 & " " & soldado2 & " " & fecha_soldado
         For Each rows In tabla76.Rows
-
+            primerparrafo &= "<br>" & rows("nombre_ensayo") & ": requerido " & rows("requerido") & ", remesa " & rows("nombre_remesa") & ", informe " & rows("informe") & ", liberado " & rows("liberado") & ", sectores " & rows("sectores")
         Next
 
-
-        ' The text returned is motivo, a carriage return (Chr(13)) and a fixed line.
-        Dim primerparrafo As String = motivo & Chr(13) & " prueba de mensaje"
         Return primerparrafo
     End Function
 End Class

@@ -123,6 +123,9 @@ Public Class IsometricoMaterialesSoportesTests
         Dim correo = IO.Directory.GetFiles(buzon).Except(antes).Select(AddressOf IO.File.ReadAllText).
             Single(Function(t) t.Split(vbLf).Any(Function(l) l.StartsWith("To:") AndAlso l.Contains("tecnico@empresa.example")))
         Assert.Contains("Subject: nueva union", correo)
+        ' The body (base64) tells the joint, its isometric and its people.
+        Dim cuerpo = Text.Encoding.UTF8.GetString(Convert.FromBase64String(correo.Replace(vbCr, "").Split({vbLf & vbLf}, 2, StringSplitOptions.None)(1)))
+        Assert.Contains("Unión: I8B-50<br>Isométrico: ISO-I8B-851", cuerpo)
         VentanasTests.Cerrar()
     End Sub
 
