@@ -519,7 +519,8 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_elementos_soporte` (
   `id_soporte_standart` INT,
   `id_tipo_elemento` INT,
   `id_variante` INT,
-  `unidades` DECIMAL(12,2)
+  `unidades` DECIMAL(12,2),
+  KEY (`id_soporte_standart`, `id_variante`)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_ingenierias` (
   `id_ingenieria` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
@@ -555,14 +556,15 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_standar_ingenieria` (
   `nombre` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_tipos_elementos_soportes` (
-  `id_tipo_elemento` INT,
+  `id_tipo_elemento` INT NOT NULL PRIMARY KEY,
   `imagen` VARCHAR(255),
   `tipo_elemento` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_variables_elementos_soporte` (
   `id_tipo_elemento` INT,
   `id_variable` INT,
-  `nombre_variable` VARCHAR(255)
+  `nombre_variable` VARCHAR(255),
+  PRIMARY KEY (`id_tipo_elemento`, `id_variable`)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_ing_variante_soportes` (
   `fecha_creacion` DATETIME,

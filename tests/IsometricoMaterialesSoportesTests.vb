@@ -654,6 +654,7 @@ Public Class IsometricoMaterialesSoportesTests
         Dim elementos = C(Of Panel)(v, "Panel37").Controls
         Assert.Empty(Contestando(Sub()
                                      diametros.Single(Function(k) k.Name = "diametro_2").Checked = True
+                                     diametros.Single(Function(k) k.Name = "diametro_3").Checked = True
                                      Clic(v, "Button91")
                                      C(Of ComboBox)(v, "ComboBox96").SelectedValue = 5
                                      Clic(v, "Button99")
@@ -662,13 +663,15 @@ Public Class IsometricoMaterialesSoportesTests
                                      Clic(v, "Button92")
                                  End Sub))
         Dim elemento = CInt(Escalar("SELECT id_elemento_soporte FROM gstpr_iso_ing_elementos_soporte WHERE id_variante = 854 AND unidades = 3"))
-        ' The measures of the element at diameter 2.
+        ' The measures of the element at diameters 2 and 3, a row of the dimensions each.
         Dim medidas = C(Of Panel)(v, "Panel42").Controls.OfType(Of TextBox)()
         Assert.Empty(Contestando(Sub()
                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_853_L_valorvariable_").Text = "1000"
                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_854_H_valorvariable_").Text = "300"
+                                     medidas.Single(Function(t) t.Name = "3_5_" & elemento & "_853_L_valorvariable_").Text = "500"
                                      Clic(v, "Button98")
                                  End Sub))
+        Assert.Equal(2L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_iso_ing_dimensiones_elementos_soportes WHERE id_variante = 854")))
         ' A support of diameter 2 designed from the standard takes them: 12.5 kg/m × 3 × (1000 + 300) mm.
         Elegir(v, "ComboBox83", 2)
         Elegir(v, "ComboBox78", 853)
