@@ -60,7 +60,9 @@ Partial Public Class Isometrico
                     ' Only rows with exactly DataGridView22's column count are added, so blank
                     ' lines and other rows are dropped without a message.
                     If (columnas.Length = DataGridView22.ColumnCount) Then
-                        DataGridView22.Rows.Add(columnas)
+                        ' The grid is bound to the materials' table and takes no row of its own: the row goes to
+                        ' the table, its data cells in the grid's order, blank cells as nulls.
+                        todoslistaMateriales.Rows.Add(columnas.Take(todoslistaMateriales.Columns.Count).Select(Function(c) If(c = "", DBNull.Value, CObj(c))).ToArray())
                     End If
                 Next
             Catch ex As Exception

@@ -534,15 +534,19 @@ Public Class IsometricoUnionesEndTests
         Pagina(v, 13)
         Clic(v, "Button100")
         Dim materiales = C(Of DataGridView)(v, "DataGridView22")
-        Dim guardados = Num("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente")
-        ' A row of as many cells as the grid has columns, and one of two cells, which is left out.
-        Clipboard.SetText(String.Join(vbTab, Enumerable.Repeat("I8A", materiales.ColumnCount)) & vbCrLf & "I8A" & vbTab & "2" & vbCrLf)
-        Dim m = Contestando(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New KeyEventArgs(Keys.Control Or Keys.V)}))
-        ' The row reaches the client-material grid, which is bound to the materials' table and takes
-        ' no row of its own: the paste ends in the code's error box, and nothing is saved.
+        ' A row of as many cells as the grid has columns (code, description, client, type, standard, unit and
+        ' the buttons' texts), and one of two cells, which is left out.
+        Dim fila = {"0", "MC-I8A-14", "Tubo pegado", "1", "", "Tuberia", "", "", "", "", "", "6000", "Mts", "+", "M", "-", "B"}
+        Assert.Equal(materiales.ColumnCount, fila.Length)
+        Clipboard.SetText(String.Join(vbTab, fila) & vbCrLf & "I8A" & vbTab & "2" & vbCrLf)
+        Dim filas = materiales.Rows.Count
+        Assert.Empty(Contestando(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New KeyEventArgs(Keys.Control Or Keys.V)})))
         Clipboard.Clear()
-        Assert.Single(m)
-        Assert.Equal(guardados, Num("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente"))
+        Assert.Equal(filas + 1, materiales.Rows.Count)
+        ' Its "+" saves it as a material of the client.
+        Dim nueva = materiales.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "MC-I8A-14").Index
+        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New DataGridViewCellEventArgs(13, nueva)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("Tubo pegado|Mts", AccesoTests.Escalar("SELECT CONCAT_WS('|', descripcion, id_unidad_medida) FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8A-14'"))
         VentanasTests.Cerrar()
     End Sub
 
