@@ -78,7 +78,7 @@ Public Class IsometricoMaterialesSoportesTests
                         C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-39"
                         C(Of TextBox)(v, "TextBox50").Text = "Tubo 2 pulgadas"
                         C(Of TextBox)(v, "TextBox7").Text = "6,5"
-                        C(Of ComboBox)(v, "ComboBox48").Text = "m"
+                        C(Of ComboBox)(v, "ComboBox48").SelectedIndex = 1
                     End Sub)
         ' Leaving the combos blank is the mistake the code asks about; No keeps the material out.
         m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.No))
@@ -93,7 +93,7 @@ Public Class IsometricoMaterialesSoportesTests
         m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal("Se ha creado un nuevo material", m.Last())
         Assert.Equal(6.5D, CDec(Escalar("SELECT Estandar FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'")))
-        Assert.Equal("m", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        Assert.Equal("Mts", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
         Assert.Equal("Tuberia", Escalar("SELECT tipo_pieza FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
         VentanasTests.Cerrar()
     End Sub
@@ -123,6 +123,9 @@ Public Class IsometricoMaterialesSoportesTests
         Dim correo = IO.Directory.GetFiles(buzon).Except(antes).Select(AddressOf IO.File.ReadAllText).
             Single(Function(t) t.Split(vbLf).Any(Function(l) l.StartsWith("To:") AndAlso l.Contains("tecnico@empresa.example")))
         Assert.Contains("Subject: nueva union", correo)
+        ' The body (base64) tells the joint, its isometric and its people.
+        Dim cuerpo = Text.Encoding.UTF8.GetString(Convert.FromBase64String(correo.Replace(vbCr, "").Split({vbLf & vbLf}, 2, StringSplitOptions.None)(1)))
+        Assert.Contains("Unión: I8B-50<br>Isométrico: ISO-I8B-851", cuerpo)
         VentanasTests.Cerrar()
     End Sub
 
@@ -284,6 +287,8 @@ Public Class IsometricoMaterialesSoportesTests
         Dim v = Soportes(m)
         Assert.Empty(m)
         Assert.Contains("SOP-I8B-851", C(Of ComboBox)(v, "ComboBox92").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        ' The Delegación list, with delegation 11 chosen first.
+        Assert.Equal("Norte", C(Of ComboBox)(v, "ComboBox85").Text)
         VentanasTests.Cerrar()
     End Sub
 
@@ -454,6 +459,9 @@ Public Class IsometricoMaterialesSoportesTests
                         C(Of ComboBox)(v, "ComboBox80").Text = "57"
                         C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B"
                     End Sub)
+        ' The standard and its class, from the engineering's catalogues.
+        Elegir(v, "ComboBox82", 2001)
+        Elegir(v, "ComboBox81", 2001)
         ' The picture the user picks in the file dialog.
         Dim imagen = IO.Path.Combine(IO.Path.GetTempPath(), "plantilla-i8b-57.png")
         Using b As New Drawing.Bitmap(4, 4)
@@ -464,6 +472,11 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Equal({"Añada una imagen de la plantilla correspondiente al soporte que está creando"}, Contestando(Sub() Clic(v, "Button77")))
         Dim subida = Escalar("SELECT imagen FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'")
         Assert.Equal("VAR-I8B", Escalar("SELECT v.nombre FROM gstpr_iso_ing_variante_soportes v JOIN gstpr_iso_ing_soportes_standar s ON s.id_soporte_ingenieria = v.id_soporte WHERE s.nombre_soporte = 'STD-I8B-57'"))
+        Assert.Equal("2001|2001", Escalar("SELECT CONCAT(id_clase, '|', id_revision) FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'"))
+        ' A second variant of the same standard support is added to it.
+        C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B-B"
+        Contestando(Sub() Clic(v, "Button77"))
+        Assert.Equal("1 2", Escalar("SELECT CONCAT(COUNT(DISTINCT s.id_soporte_ingenieria), ' ', COUNT(*)) FROM gstpr_iso_ing_soportes_standar s JOIN gstpr_iso_ing_variante_soportes v ON v.id_soporte = s.id_soporte_ingenieria WHERE s.nombre_soporte = 'STD-I8B-57'"))
         ' Downloading all pictures brings it to the folder the supports read them from.
         Dim local = "C:\temporal\" & subida & ".png"
         IO.File.Delete(local)
@@ -503,6 +516,18 @@ Public Class IsometricoMaterialesSoportesTests
                                  End Sub))
         Assert.Equal(3D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_despiece WHERE id_elementos_lista = 851 AND origen = 851 AND largo = 1500 AND id_despiece <> 851 ORDER BY id_despiece LIMIT 1")))
         Assert.True(CBool(Escalar("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 851")))
+        ' The pieces, the 1500 offcut and the second length, left whole.
+        Assert.Equal("1.00x1500.00 3.00x1500.00 1.00x6000.00", Escalar("SELECT GROUP_CONCAT(cantidad, 'x', largo ORDER BY largo, cantidad SEPARATOR ' ') FROM gstpr_prod_list_despiece WHERE origen = 851"))
+        ' Two pieces of 1000 need two of the three cut pieces of 1500.
+        Dim piezas = CInt(Escalar("SELECT id_despiece FROM gstpr_prod_list_despiece WHERE origen = 851 AND cantidad = 3"))
+        Elegir(v, "ComboBox45", 851)
+        fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("id_despiece").Value) = piezas)
+        Assert.Empty(Contestando(Sub()
+                                     fila.Cells("Nueva_pieza").Value = "2"
+                                     fila.Cells("largo").Value = "1000"
+                                     Clic(v, "Button57")
+                                 End Sub))
+        Assert.Equal(2D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_despiece WHERE origen = " & piezas & " AND largo = 1000")))
         VentanasTests.Cerrar()
     End Sub
 
@@ -629,6 +654,7 @@ Public Class IsometricoMaterialesSoportesTests
         Dim elementos = C(Of Panel)(v, "Panel37").Controls
         Assert.Empty(Contestando(Sub()
                                      diametros.Single(Function(k) k.Name = "diametro_2").Checked = True
+                                     diametros.Single(Function(k) k.Name = "diametro_3").Checked = True
                                      Clic(v, "Button91")
                                      C(Of ComboBox)(v, "ComboBox96").SelectedValue = 5
                                      Clic(v, "Button99")
@@ -637,13 +663,15 @@ Public Class IsometricoMaterialesSoportesTests
                                      Clic(v, "Button92")
                                  End Sub))
         Dim elemento = CInt(Escalar("SELECT id_elemento_soporte FROM gstpr_iso_ing_elementos_soporte WHERE id_variante = 854 AND unidades = 3"))
-        ' The measures of the element at diameter 2.
+        ' The measures of the element at diameters 2 and 3, a row of the dimensions each.
         Dim medidas = C(Of Panel)(v, "Panel42").Controls.OfType(Of TextBox)()
         Assert.Empty(Contestando(Sub()
                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_853_L_valorvariable_").Text = "1000"
                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_854_H_valorvariable_").Text = "300"
+                                     medidas.Single(Function(t) t.Name = "3_5_" & elemento & "_853_L_valorvariable_").Text = "500"
                                      Clic(v, "Button98")
                                  End Sub))
+        Assert.Equal(2L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_iso_ing_dimensiones_elementos_soportes WHERE id_variante = 854")))
         ' A support of diameter 2 designed from the standard takes them: 12.5 kg/m × 3 × (1000 + 300) mm.
         Elegir(v, "ComboBox83", 2)
         Elegir(v, "ComboBox78", 853)

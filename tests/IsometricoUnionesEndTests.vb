@@ -325,6 +325,22 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
+    Public Sub Job30_el_ensayo_liberado_de_la_union_sale_en_cian_en_el_circuito()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Remesa_de_laboratorio(v, "830", New Date(2031, 3, 30))
+        Dim circuito = CInt(Num("SELECT MAX(id_circuito) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'CI8A-830'"))
+        Dim union = Num("SELECT MIN(id_union) FROM gstpr_iso_union WHERE id_circuito = " & circuito)
+        ' The ultrasonics of the joint accepted and released, as the results page saves them.
+        AccesoTests.Escalar("INSERT INTO gstpr_calidad_resultados_ensayos (id_ensayo, id_union, Resultado, liberado) VALUES (3, " & union & ", 1, 1)")
+        Pagina(v, 4)
+        Elegir(v, "ComboBox35", circuito)
+        Dim ensayos = VentanasTests.Todos(AccesoTests.Control(v, "Panel2")).OfType(Of CheckBox)().Where(Function(b) b.Name.StartsWith("circckbox_" & union & "_union_") AndAlso b.Name.Split("_"c).Length = 5).ToList()
+        Assert.NotEmpty(ensayos)
+        Assert.All(ensayos, Sub(b) Assert.Equal(Color.Cyan, b.BackColor))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Job34_37_21_26_porcentajes_marcado_remesa_de_laboratorio_y_resultado()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "834")
@@ -518,15 +534,19 @@ Public Class IsometricoUnionesEndTests
         Pagina(v, 13)
         Clic(v, "Button100")
         Dim materiales = C(Of DataGridView)(v, "DataGridView22")
-        Dim guardados = Num("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente")
-        ' A row of as many cells as the grid has columns, and one of two cells, which is left out.
-        Clipboard.SetText(String.Join(vbTab, Enumerable.Repeat("I8A", materiales.ColumnCount)) & vbCrLf & "I8A" & vbTab & "2" & vbCrLf)
-        Dim m = Contestando(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New KeyEventArgs(Keys.Control Or Keys.V)}))
-        ' The row reaches the client-material grid, which is bound to the materials' table and takes
-        ' no row of its own: the paste ends in the code's error box, and nothing is saved.
+        ' A row of as many cells as the grid has columns (code, description, client, type, standard, unit and
+        ' the buttons' texts), and one of two cells, which is left out.
+        Dim fila = {"0", "MC-I8A-14", "Tubo pegado", "1", "", "Tuberia", "", "", "", "", "", "6000", "Mts", "+", "M", "-", "B"}
+        Assert.Equal(materiales.ColumnCount, fila.Length)
+        Clipboard.SetText(String.Join(vbTab, fila) & vbCrLf & "I8A" & vbTab & "2" & vbCrLf)
+        Dim filas = materiales.Rows.Count
+        Assert.Empty(Contestando(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New KeyEventArgs(Keys.Control Or Keys.V)})))
         Clipboard.Clear()
-        Assert.Single(m)
-        Assert.Equal(guardados, Num("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente"))
+        Assert.Equal(filas + 1, materiales.Rows.Count)
+        ' Its "+" saves it as a material of the client.
+        Dim nueva = materiales.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "MC-I8A-14").Index
+        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(materiales, {New DataGridViewCellEventArgs(13, nueva)}), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("Tubo pegado|Mts", AccesoTests.Escalar("SELECT CONCAT_WS('|', descripcion, id_unidad_medida) FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8A-14'"))
         VentanasTests.Cerrar()
     End Sub
 
