@@ -1580,41 +1580,41 @@ Partial Class Isometrico
         'Label4
         '
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(517, 23)
+        Me.Label4.Location = New System.Drawing.Point(760, 23)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(51, 13)
         Me.Label4.TabIndex = 4
-        Me.Label4.Text = "Módulo"
+        Me.Label4.Text = "Unidad"
         Me.Label4.ForeColor = System.Drawing.Color.Blue
         '
         'Label5
         '
         Me.Label5.AutoSize = True
-        Me.Label5.Location = New System.Drawing.Point(760, 23)
+        Me.Label5.Location = New System.Drawing.Point(517, 23)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(51, 13)
         Me.Label5.TabIndex = 6
-        Me.Label5.Text = "Unidad"
+        Me.Label5.Text = "Módulo"
         Me.Label5.ForeColor = System.Drawing.Color.Blue
         '
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(1003, 23)
+        Me.Label6.Location = New System.Drawing.Point(1232, 23)
         Me.Label6.Name = "Label6"
         Me.Label6.Size = New System.Drawing.Size(37, 13)
         Me.Label6.TabIndex = 8
-        Me.Label6.Text = "Hoja"
+        Me.Label6.Text = "Línea"
         Me.Label6.ForeColor = System.Drawing.Color.Blue
         '
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.Location = New System.Drawing.Point(1232, 23)
+        Me.Label7.Location = New System.Drawing.Point(1003, 23)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(44, 13)
         Me.Label7.TabIndex = 10
-        Me.Label7.Text = "Línea"
+        Me.Label7.Text = "Hoja"
         Me.Label7.ForeColor = System.Drawing.Color.Blue
         '
         'Label8
@@ -2355,47 +2355,47 @@ Partial Class Isometrico
         'Label19
         '
         Me.Label19.AutoSize = True
-        Me.Label19.Location = New System.Drawing.Point(8, 23)
+        Me.Label19.Location = New System.Drawing.Point(797, 23)
         Me.Label19.Name = "Label19"
         Me.Label19.Size = New System.Drawing.Size(66, 13)
         Me.Label19.TabIndex = 0
-        Me.Label19.Text = "Diámetro"
+        Me.Label19.Text = "Rating"
         '
         'Label20
         '
         Me.Label20.AutoSize = True
-        Me.Label20.Location = New System.Drawing.Point(266, 23)
+        Me.Label20.Location = New System.Drawing.Point(539, 23)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(81, 13)
         Me.Label20.TabIndex = 2
-        Me.Label20.Text = "Tipo unión"
+        Me.Label20.Text = "Schedule"
         '
         'Label21
         '
         Me.Label21.AutoSize = True
-        Me.Label21.Location = New System.Drawing.Point(539, 23)
+        Me.Label21.Location = New System.Drawing.Point(1040, 23)
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(66, 13)
         Me.Label21.TabIndex = 4
-        Me.Label21.Text = "Schedule"
+        Me.Label21.Text = "Zona trabajo"
         '
         'Label22
         '
         Me.Label22.AutoSize = True
-        Me.Label22.Location = New System.Drawing.Point(797, 23)
+        Me.Label22.Location = New System.Drawing.Point(266, 23)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(51, 13)
         Me.Label22.TabIndex = 6
-        Me.Label22.Text = "Rating"
+        Me.Label22.Text = "Tipo unión"
         '
         'Label23
         '
         Me.Label23.AutoSize = True
-        Me.Label23.Location = New System.Drawing.Point(1040, 23)
+        Me.Label23.Location = New System.Drawing.Point(8, 23)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(95, 13)
         Me.Label23.TabIndex = 8
-        Me.Label23.Text = "Zona trabajo"
+        Me.Label23.Text = "Diámetro"
         '
         'ComboBox15
         '
@@ -3054,17 +3054,17 @@ Partial Class Isometrico
         'Label46
         '
         Me.Label46.AutoSize = True
-        Me.Label46.Location = New System.Drawing.Point(8, 23)
+        Me.Label46.Location = New System.Drawing.Point(8, 52)
         Me.Label46.Name = "Label46"
         Me.Label46.Size = New System.Drawing.Size(66, 13)
         Me.Label46.TabIndex = 0
-        Me.Label46.Text = "Colada 1"
+        Me.Label46.Text = "Material aporte"
         Me.Label46.ForeColor = System.Drawing.Color.Blue
         '
         'ComboBox33
         '
         Me.ComboBox33.FormattingEnabled = True
-        Me.ComboBox33.Location = New System.Drawing.Point(80, 20)
+        Me.ComboBox33.Location = New System.Drawing.Point(131, 49)
         Me.ComboBox33.Name = "ComboBox33"
         Me.ComboBox33.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox33.TabIndex = 1
@@ -3090,17 +3090,17 @@ Partial Class Isometrico
         'Label45
         '
         Me.Label45.AutoSize = True
-        Me.Label45.Location = New System.Drawing.Point(8, 52)
+        Me.Label45.Location = New System.Drawing.Point(8, 23)
         Me.Label45.Name = "Label45"
         Me.Label45.Size = New System.Drawing.Size(117, 13)
         Me.Label45.TabIndex = 4
-        Me.Label45.Text = "Material aporte"
+        Me.Label45.Text = "Colada 1"
         Me.Label45.ForeColor = System.Drawing.Color.Blue
         '
         'ComboBox32
         '
         Me.ComboBox32.FormattingEnabled = True
-        Me.ComboBox32.Location = New System.Drawing.Point(131, 49)
+        Me.ComboBox32.Location = New System.Drawing.Point(80, 20)
         Me.ComboBox32.Name = "ComboBox32"
         Me.ComboBox32.Size = New System.Drawing.Size(170, 21)
         Me.ComboBox32.TabIndex = 5

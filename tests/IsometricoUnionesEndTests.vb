@@ -58,6 +58,12 @@ Public Class IsometricoUnionesEndTests
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
+    ' The list box the user finds right of a caption of a group.
+    Private Shared Function Junto_a(grupo As Control, rotulo As String) As ComboBox
+        Dim l = grupo.Controls.OfType(Of Label)().Single(Function(x) x.Text = rotulo)
+        Return grupo.Controls.OfType(Of ComboBox)().Where(Function(x) Math.Abs(x.Top - l.Top) < 8 AndAlso x.Left > l.Left).OrderBy(Function(x) x.Left).First()
+    End Function
+
     ' The joint boxes a page drew in a panel (names "remesauni_<id_union>_..."), by joint code.
     Private Shared Function Casillas(v As Form, panel As String) As Dictionary(Of String, CheckBox)
         Return VentanasTests.Todos(AccesoTests.Control(v, panel)).OfType(Of CheckBox)().Where(Function(c) c.Name.StartsWith("remesauni_")).ToDictionary(Function(c) c.Text.Split("-"c)(1).Trim())
@@ -220,6 +226,13 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_linea WHERE linea = 'LIN-I8A' AND id_asunto = 1"))
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_categoria WHERE categoria = 'CAT-I8A'"))
         Assert.Contains("LIN-I8A", C(Of ComboBox)(v, "ComboBox7").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        ' Each value typed beside its caption goes to the caption's list.
+        Dim grupo = AccesoTests.Control(v, "GroupBox13")
+        For Each r In {"Módulo", "Unidad", "Hoja", "Línea"}
+            Junto_a(grupo, r).Text = r & "-I8A"
+            DobleClic(v, grupo.Controls.OfType(Of Label)().Single(Function(x) x.Text = r).Name)
+        Next
+        Assert.Equal("Módulo-I8A Unidad-I8A Hoja-I8A Línea-I8A", AccesoTests.Escalar("SELECT CONCAT_WS(' ', (SELECT GROUP_CONCAT(modulo) FROM gstpr_iso_modulo), (SELECT GROUP_CONCAT(unidad) FROM gstpr_iso_unidad), (SELECT GROUP_CONCAT(hoja) FROM gstpr_iso_hoja), (SELECT GROUP_CONCAT(linea) FROM gstpr_iso_linea WHERE linea <> 'LIN-I8A'))"))
         VentanasTests.Cerrar()
     End Sub
 
@@ -272,10 +285,11 @@ Public Class IsometricoUnionesEndTests
         For Each u In Casillas(v, "Panel5").Values
             u.Checked = True
         Next
+        Elegir(v, Junto_a(AccesoTests.Control(v, "GroupBox18"), "Colada 1").Name, CInt(colada))
         Elegir(v, "ComboBox31", CInt(colada))
         Elegir(v, "ComboBox34", CInt(Num("SELECT MAX(id_wps) FROM gstpr_calidad_wps WHERE procedimiento = 'WPS-I8A'")))
         Contestando(Sub() Clic(v, "Button16"), Sub(d) Responder(d, DialogResult.Yes))
-        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
+        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada1 = " & colada & " AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
         VentanasTests.Cerrar()
     End Sub
 
@@ -477,8 +491,15 @@ Public Class IsometricoUnionesEndTests
         C(Of TextBox)(v, "TextBox5").Text = ""
         C(Of TextBox)(v, "TextBox5").Text = "3"
         Dim uniones = C(Of DataGridView)(v, "DataGridView1")
+        ' A click on a caption marks the box beside it.
+        Dim grupo = AccesoTests.Control(v, "GroupBox5")
+        For Each l In grupo.Controls.OfType(Of Label)().Where(Function(x) x.Top < 30 AndAlso x.Text <> "Diámetro")
+            Pulsar(l)
+            Assert.Equal(Color.Orange, Junto_a(grupo, l.Text).BackColor)
+            Pulsar(l)
+        Next
         ' The diameter is switched on and copied onto the second row only.
-        Pulsar(AccesoTests.Control(v, "Label23"))
+        Pulsar(grupo.Controls.OfType(Of Label)().Single(Function(x) x.Text = "Diámetro"))
         Elegir(v, "ComboBox19", 1)
         uniones.ClearSelection()
         uniones.Rows(1).Selected = True
