@@ -190,6 +190,25 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
+    Public Sub Job02_el_unico_sistema_elegido_con_el_raton_se_guarda()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim sistema = C(Of ComboBox)(v, "ComboBox3")
+        sistema.Text = "SYS-I8A"
+        DobleClic(v, "Label3")
+        ' The user opens the list and clicks its only item: the loop hands the click to the message
+        ' filters, then to the open list.
+        sistema.DroppedDown = True
+        Dim lista As Control = GetType(ComboBox).GetField("listbox_ctrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(sistema)
+        Dim clic = Message.Create(lista.Handle, &H202, IntPtr.Zero, New IntPtr(&H50005))
+        Application.FilterMessage(clic)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lista, {clic})
+        Assert.Equal("SYS-I8A", sistema.Text)
+        Dim id = Nuevo_isometrico(v, "802")
+        Assert.Equal("SYS-I8A", AccesoTests.Escalar("SELECT s.system FROM gstpr_iso_isometricos i JOIN gstpr_iso_system s USING (id_system) WHERE i.id_isometrico = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Job07_10_11_generar_guardar_y_eliminar_uniones()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "810")
