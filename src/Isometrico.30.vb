@@ -3,7 +3,9 @@ Imports MySqlConnector
 Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
-    Private Sub DataGridView11_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView11.CellContentDoubleClick
+    ' Mono's grid never raises CellContentDoubleClick (a double click on a text cell raises only
+    ' CellDoubleClick), so the drill-down answers CellDoubleClick.
+    Private Sub DataGridView11_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView11.CellDoubleClick
         Dim _fila1 As Integer = e.RowIndex
         Dim _columna1 As Integer = e.ColumnIndex
         ' A header row gives a negative index and has no joint to list.

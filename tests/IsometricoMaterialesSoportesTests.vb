@@ -413,7 +413,8 @@ Public Class IsometricoMaterialesSoportesTests
         Dim g = C(Of DataGridView)(v, "DataGridView11")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("cod_isometrico").Value) = "ISO-I8B-851")
         Assert.True(CInt(fila.Cells("pte_soldar").Value) >= 1)
-        Contestando(Sub() g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+        ' A double click on the cell, as Mono's grid gives it.
+        Contestando(Sub() g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(g, {New DataGridViewCellEventArgs(6, fila.Index)}))
         Assert.Equal("pte_soldar", C(Of GroupBox)(v, "GroupBox41").Text)
         Assert.Contains("1", Columna(C(Of DataGridView)(v, "DataGridView12"), "cod_union"))
