@@ -411,6 +411,8 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
     End Sub
 
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
+        ' A table of its own: after a first copy tabla59 is the grid's table, which must not be emptied.
+        tabla59 = New DataTable
         tabla59.Rows.Clear()
         For l As Integer = tabla59.Columns.Count - 1 To 0 Step -1
             tabla59.Columns.RemoveAt(l)

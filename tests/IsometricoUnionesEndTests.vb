@@ -535,6 +535,22 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
+    Public Sub Job09_duplicar_dos_veces_la_union_elegida()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 0)
+        C(Of ComboBox)(v, "ComboBox1").Text = "ISO 001"
+        Clic(v, "Button52")
+        Dim uniones = C(Of DataGridView)(v, "DataGridView1")
+        Dim n = uniones.Rows.Count
+        uniones.CurrentCell = uniones.Rows(0).Cells("cod_union")
+        Clic(v, "Button11")
+        Clic(v, "Button11")
+        Assert.Equal(n + 2, uniones.Rows.Count)
+        Assert.Equal({"1", "", ""}, uniones.Rows.Cast(Of DataGridViewRow)().Take(3).Select(Function(r) CStr(If(r.Cells("cod_union").Value, "").ToString())).ToArray())
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Job12_pulgadas_equivalentes_de_la_union_y_de_los_atributos_elegidos()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "812")
