@@ -15,6 +15,8 @@ mkdir -p 'C:\temporal' 'C:\temporal\'
 # The two pictures Isometrico's support sheet draws (C://temporal/248783.png and 6.png): blank, unless there.
 mkdir -p C:/temporal
 for f in 248783 6; do [ -e C:/temporal/$f.png ] || cp ../src/My/Resources/blank.png C:/temporal/$f.png; done
+# The picture the supports page draws for an element that has none (C:\temporal\solvirel.png): blank, unless there.
+[ -e 'C:\temporal\solvirel.png' ] || cp ../src/My/Resources/blank.png 'C:\temporal\solvirel.png'
 export LANG=es_ES.UTF-8
 if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99
