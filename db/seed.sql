@@ -578,3 +578,6 @@ INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_sumini
 
 -- Isometrico job 12 (issue 8): the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
 INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union, id_diametro, id_sch) VALUES (1.50, 1, 3, 1);
+
+-- Isometrico (issue 20, item 7): a heat for the element of a material list.
+INSERT INTO gstpr_calidad_coladas (id_colada, colada) VALUES (851, 'COL-I8B-851');

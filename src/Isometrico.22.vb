@@ -117,6 +117,8 @@ Partial Public Class Isometrico
                 RemoveHandler ComboBox46.SelectedIndexChanged, AddressOf ComboBox46_SelectedIndexChanged
                 cargar_materiales_lista_sin_descripcion(ComboBox46, tabla52)
                 AddHandler ComboBox46.SelectedIndexChanged, AddressOf ComboBox46_SelectedIndexChanged
+                ' The element's colada is a heat of gstpr_calidad_coladas (ComboBox45's handler picks it by id).
+                cargar_coladas(ComboBox50, New DataTable)
                 ComboBox52.ResetText()
                 ComboBox53.ResetText()
                 ComboBox60.ResetText()

@@ -229,7 +229,7 @@ Public Class IsometricoMaterialesSoportesTests
         Elegir(v, "ComboBox45", 851)
         ' A quantity of 0 is the mistake the code checks for.
         m = Contestando(Sub()
-                            C(Of ComboBox)(v, "ComboBox50").Text = "COLADA-I8B"
+                            C(Of ComboBox)(v, "ComboBox50").SelectedValue = 851
                             C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(30)
                             C(Of NumericUpDown)(v, "NumericUpDown7").Value = 0
                             Clic(v, "Button42")
@@ -240,7 +240,7 @@ Public Class IsometricoMaterialesSoportesTests
                             Clic(v, "Button42")
                         End Sub)
         Assert.Equal("Se ha añadido un nuevo elemento a la lista de material", m.Last())
-        Assert.Equal(4D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 851 AND id_elementos_lista <> 851")))
+        Assert.Equal(4D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 851 AND colada = 851 AND id_elementos_lista <> 851")))
         Assert.Equal(6000D, CDec(Escalar("SELECT d.largo FROM gstpr_prod_list_despiece d JOIN gstpr_prod_list_elementosdelalista l ON l.id_elementos_lista = d.id_elementos_lista WHERE l.id_lista = 851 AND l.id_elementos_lista <> 851")))
         Assert.Equal(2, C(Of DataGridView)(v, "DataGridView9").Rows.Count)
         VentanasTests.Cerrar()
