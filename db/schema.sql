@@ -714,8 +714,8 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_sop_orden_fabricacion` (
   `id_tubero` INT,
   `informe_liquidos` INT,
   `informe_visual` INT,
-  `insp_visual` INT,
-  `liquidos` INT,
+  `insp_visual` DATE,
+  `liquidos` DATE,
   `usuario_creacion` INT,
   `usuario_modifica` INT
 );

@@ -581,3 +581,6 @@ INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union,
 
 -- Isometrico (issue 20, item 7): a heat for the element of a material list.
 INSERT INTO gstpr_calidad_coladas (id_colada, colada) VALUES (851, 'COL-I8B-851');
+
+-- Isometrico (issue 20, item 9): a report of the project for the inspections of a support's fabrication order.
+INSERT INTO gstpr_iso_informe (id_informe, asunto, informe) VALUES (851, 1, 'INF-I8B-851');

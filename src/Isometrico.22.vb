@@ -156,6 +156,9 @@ Partial Public Class Isometrico
 
                     cargar_diametro(ComboBox83, tabla77)
                     AddHandler ComboBox83.SelectedIndexChanged, AddressOf ComboBox83_SelectedIndexChanged
+                    ' The order's informe_visual and informe_liquidos are reports of the project.
+                    cargar_informe(ComboBox93, New DataTable)
+                    cargar_informe(ComboBox95, New DataTable)
                     BackgroundWorker_soportes.RunWorkerAsync()
                     BackgroundWorker_soportes2.RunWorkerAsync()
                     s11 = 1

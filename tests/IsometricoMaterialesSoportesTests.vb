@@ -334,6 +334,20 @@ Public Class IsometricoMaterialesSoportesTests
         Contestando(Sub() C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 3))
         Assert.Equal({"Va a modificar los datos de la orden de fabricación, continuar"}, Contestando(Sub() Clic(v, "Button84"), Sub(d) Responder(d, DialogResult.Yes)))
         Assert.Equal("SI terminado", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        ' Finished and inspected, with the report of each inspection; choosing the order shows them again.
+        Elegir(v, "ComboBox93", 851)
+        Elegir(v, "ComboBox95", 851)
+        Contestando(Sub()
+                        C(Of CheckBox)(v, "CheckBox6").Checked = True
+                        C(Of CheckBox)(v, "CheckBox7").Checked = True
+                        C(Of DateTimePicker)(v, "DateTimePicker22").Value = New Date(2026, 4, 7)
+                        C(Of DateTimePicker)(v, "DateTimePicker23").Value = New Date(2026, 4, 8)
+                        Clic(v, "Button90")
+                    End Sub, Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("2026-04-07 2026-04-08 851 851", Escalar("SELECT CONCAT_WS(' ', insp_visual, liquidos, informe_visual, informe_liquidos) FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        Contestando(Sub() C(Of DateTimePicker)(v, "DateTimePicker22").Value = New Date(2026, 1, 1))
+        Elegir(v, "ComboBox94", CInt(Escalar("SELECT id_orden_fabricacion_soportes FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851")))
+        Assert.Equal(New Date(2026, 4, 7), C(Of DateTimePicker)(v, "DateTimePicker22").Value.Date)
         VentanasTests.Cerrar()
     End Sub
 
