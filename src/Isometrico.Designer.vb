@@ -10917,7 +10917,7 @@ Partial Class Isometrico
         '
         'PrintPreviewDialog1
         '
-        Me.PrintPreviewDialog1.ClientSize = New System.Drawing.Size(400, 300)
+        Me.PrintPreviewDialog1.ClientSize = New System.Drawing.Size(1200, 850)
         Me.PrintPreviewDialog1.Enabled = True
         Me.PrintPreviewDialog1.Name = "PrintPreviewDialog1"
         Me.PrintPreviewDialog1.Visible = False

@@ -622,7 +622,8 @@ Public Class IsometricoMaterialesSoportesTests
                                                                  vista.Refresh()
                                                                  Dim hojas = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vista)
                                                                  paginas = If(hojas Is Nothing, 0, CType(hojas, Array).Length)
-                                                                 d.Close()
+                                                                 ' The preview closes with its own Close button (Mono's print button does nothing: README).
+                                                                 VentanasTests.Todos(d).OfType(Of Button)().Single(Function(b) b.Text = "Close").PerformClick()
                                                              Else
                                                                  Responder(d, DialogResult.OK)
                                                              End If
