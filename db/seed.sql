@@ -589,3 +589,9 @@ INSERT INTO gstpr_iso_ing_standar_ingenieria (id_standar_ingenieria, id_ingenier
 INSERT INTO gstpr_iso_ing_clases_standar_ing (id_clases_standar_soportes, id_standar, clase) VALUES (2001, 2001, 'CLASE-I20');
 INSERT INTO gstpr_iso_ing_revision_standar_ing (id_revision_standar_ing, id_standar, orden) VALUES (2001, 2001, 0);
 UPDATE gstpr_iso_ing_soportes_standar SET id_clase = 2001, id_revision = 2001 WHERE id_soporte_ingenieria = 853;
+
+-- Isometrico (issue 20, item 7): a heat for the element of a material list.
+INSERT INTO gstpr_calidad_coladas (id_colada, colada) VALUES (851, 'COL-I8B-851');
+
+-- Isometrico (issue 20, item 9): a report of the project for the inspections of a support's fabrication order.
+INSERT INTO gstpr_iso_informe (id_informe, asunto, informe) VALUES (851, 1, 'INF-I8B-851');

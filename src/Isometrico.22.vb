@@ -120,6 +120,8 @@ Partial Public Class Isometrico
                 RemoveHandler ComboBox46.SelectedIndexChanged, AddressOf ComboBox46_SelectedIndexChanged
                 cargar_materiales_lista_sin_descripcion(ComboBox46, tabla52)
                 AddHandler ComboBox46.SelectedIndexChanged, AddressOf ComboBox46_SelectedIndexChanged
+                ' The element's colada is a heat of gstpr_calidad_coladas (ComboBox45's handler picks it by id).
+                cargar_coladas(ComboBox50, New DataTable)
                 ComboBox52.ResetText()
                 ComboBox53.ResetText()
                 ComboBox60.ResetText()
@@ -157,6 +159,9 @@ Partial Public Class Isometrico
 
                     cargar_diametro(ComboBox83, tabla77)
                     AddHandler ComboBox83.SelectedIndexChanged, AddressOf ComboBox83_SelectedIndexChanged
+                    ' The order's informe_visual and informe_liquidos are reports of the project.
+                    cargar_informe(ComboBox93, New DataTable)
+                    cargar_informe(ComboBox95, New DataTable)
                     BackgroundWorker_soportes.RunWorkerAsync()
                     BackgroundWorker_soportes2.RunWorkerAsync()
                     s11 = 1

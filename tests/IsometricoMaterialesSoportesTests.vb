@@ -232,7 +232,7 @@ Public Class IsometricoMaterialesSoportesTests
         Elegir(v, "ComboBox45", 851)
         ' A quantity of 0 is the mistake the code checks for.
         m = Contestando(Sub()
-                            C(Of ComboBox)(v, "ComboBox50").Text = "COLADA-I8B"
+                            C(Of ComboBox)(v, "ComboBox50").SelectedValue = 851
                             C(Of DateTimePicker)(v, "DateTimePicker12").Value = Today.AddDays(30)
                             C(Of NumericUpDown)(v, "NumericUpDown7").Value = 0
                             Clic(v, "Button42")
@@ -243,7 +243,7 @@ Public Class IsometricoMaterialesSoportesTests
                             Clic(v, "Button42")
                         End Sub)
         Assert.Equal("Se ha añadido un nuevo elemento a la lista de material", m.Last())
-        Assert.Equal(4D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 851 AND id_elementos_lista <> 851")))
+        Assert.Equal(4D, CDec(Escalar("SELECT cantidad FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 851 AND colada = 851 AND id_elementos_lista <> 851")))
         Assert.Equal(6000D, CDec(Escalar("SELECT d.largo FROM gstpr_prod_list_despiece d JOIN gstpr_prod_list_elementosdelalista l ON l.id_elementos_lista = d.id_elementos_lista WHERE l.id_lista = 851 AND l.id_elementos_lista <> 851")))
         Assert.Equal(2, C(Of DataGridView)(v, "DataGridView9").Rows.Count)
         VentanasTests.Cerrar()
@@ -339,6 +339,20 @@ Public Class IsometricoMaterialesSoportesTests
         Contestando(Sub() C(Of DateTimePicker)(v, "DateTimePicker18").Value = New Date(2026, 4, 3))
         Assert.Equal({"Va a modificar los datos de la orden de fabricación, continuar"}, Contestando(Sub() Clic(v, "Button84"), Sub(d) Responder(d, DialogResult.Yes)))
         Assert.Equal("SI terminado", Escalar("SELECT facturable FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        ' Finished and inspected, with the report of each inspection; choosing the order shows them again.
+        Elegir(v, "ComboBox93", 851)
+        Elegir(v, "ComboBox95", 851)
+        Contestando(Sub()
+                        C(Of CheckBox)(v, "CheckBox6").Checked = True
+                        C(Of CheckBox)(v, "CheckBox7").Checked = True
+                        C(Of DateTimePicker)(v, "DateTimePicker22").Value = New Date(2026, 4, 7)
+                        C(Of DateTimePicker)(v, "DateTimePicker23").Value = New Date(2026, 4, 8)
+                        Clic(v, "Button90")
+                    End Sub, Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("2026-04-07 2026-04-08 851 851", Escalar("SELECT CONCAT_WS(' ', insp_visual, liquidos, informe_visual, informe_liquidos) FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851"))
+        Contestando(Sub() C(Of DateTimePicker)(v, "DateTimePicker22").Value = New Date(2026, 1, 1))
+        Elegir(v, "ComboBox94", CInt(Escalar("SELECT id_orden_fabricacion_soportes FROM gstpr_iso_sop_orden_fabricacion WHERE id_soporte = 851")))
+        Assert.Equal(New Date(2026, 4, 7), C(Of DateTimePicker)(v, "DateTimePicker22").Value.Date)
         VentanasTests.Cerrar()
     End Sub
 
@@ -418,7 +432,8 @@ Public Class IsometricoMaterialesSoportesTests
         Dim g = C(Of DataGridView)(v, "DataGridView11")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("cod_isometrico").Value) = "ISO-I8B-851")
         Assert.True(CInt(fila.Cells("pte_soldar").Value) >= 1)
-        Contestando(Sub() g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+        ' A double click on the cell, as Mono's grid gives it.
+        Contestando(Sub() g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(g, {New DataGridViewCellEventArgs(6, fila.Index)}))
         Assert.Equal("pte_soldar", C(Of GroupBox)(v, "GroupBox41").Text)
         Assert.Contains("1", Columna(C(Of DataGridView)(v, "DataGridView12"), "cod_union"))
@@ -632,7 +647,8 @@ Public Class IsometricoMaterialesSoportesTests
                                                                  vista.Refresh()
                                                                  Dim hojas = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(vista)
                                                                  paginas = If(hojas Is Nothing, 0, CType(hojas, Array).Length)
-                                                                 d.Close()
+                                                                 ' The preview closes with its own Close button (Mono's print button does nothing: README).
+                                                                 VentanasTests.Todos(d).OfType(Of Button)().Single(Function(b) b.Text = "Close").PerformClick()
                                                              Else
                                                                  Responder(d, DialogResult.OK)
                                                              End If

@@ -58,6 +58,12 @@ Public Class IsometricoUnionesEndTests
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
+    ' The list box the user finds right of a caption of a group.
+    Private Shared Function Junto_a(grupo As Control, rotulo As String) As ComboBox
+        Dim l = grupo.Controls.OfType(Of Label)().Single(Function(x) x.Text = rotulo)
+        Return grupo.Controls.OfType(Of ComboBox)().Where(Function(x) Math.Abs(x.Top - l.Top) < 8 AndAlso x.Left > l.Left).OrderBy(Function(x) x.Left).First()
+    End Function
+
     ' The joint boxes a page drew in a panel (names "remesauni_<id_union>_..."), by joint code.
     Private Shared Function Casillas(v As Form, panel As String) As Dictionary(Of String, CheckBox)
         Return VentanasTests.Todos(AccesoTests.Control(v, panel)).OfType(Of CheckBox)().Where(Function(c) c.Name.StartsWith("remesauni_")).ToDictionary(Function(c) c.Text.Split("-"c)(1).Trim())
@@ -184,6 +190,25 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
+    Public Sub Job02_el_unico_sistema_elegido_con_el_raton_se_guarda()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim sistema = C(Of ComboBox)(v, "ComboBox3")
+        sistema.Text = "SYS-I8A"
+        DobleClic(v, "Label3")
+        ' The user opens the list and clicks its only item: the loop hands the click to the message
+        ' filters, then to the open list.
+        sistema.DroppedDown = True
+        Dim lista As Control = GetType(ComboBox).GetField("listbox_ctrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(sistema)
+        Dim clic = Message.Create(lista.Handle, &H202, IntPtr.Zero, New IntPtr(&H50005))
+        Application.FilterMessage(clic)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lista, {clic})
+        Assert.Equal("SYS-I8A", sistema.Text)
+        Dim id = Nuevo_isometrico(v, "802")
+        Assert.Equal("SYS-I8A", AccesoTests.Escalar("SELECT s.system FROM gstpr_iso_isometricos i JOIN gstpr_iso_system s USING (id_system) WHERE i.id_isometrico = " & id))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Job07_10_11_generar_guardar_y_eliminar_uniones()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "810")
@@ -220,6 +245,13 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_linea WHERE linea = 'LIN-I8A' AND id_asunto = 1"))
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_categoria WHERE categoria = 'CAT-I8A'"))
         Assert.Contains("LIN-I8A", C(Of ComboBox)(v, "ComboBox7").Items.Cast(Of DataRowView)().Select(Function(r) CStr(r("nombre"))))
+        ' Each value typed beside its caption goes to the caption's list.
+        Dim grupo = AccesoTests.Control(v, "GroupBox13")
+        For Each r In {"Módulo", "Unidad", "Hoja", "Línea"}
+            Junto_a(grupo, r).Text = r & "-I8A"
+            DobleClic(v, grupo.Controls.OfType(Of Label)().Single(Function(x) x.Text = r).Name)
+        Next
+        Assert.Equal("Módulo-I8A Unidad-I8A Hoja-I8A Línea-I8A", AccesoTests.Escalar("SELECT CONCAT_WS(' ', (SELECT GROUP_CONCAT(modulo) FROM gstpr_iso_modulo), (SELECT GROUP_CONCAT(unidad) FROM gstpr_iso_unidad), (SELECT GROUP_CONCAT(hoja) FROM gstpr_iso_hoja), (SELECT GROUP_CONCAT(linea) FROM gstpr_iso_linea WHERE linea <> 'LIN-I8A'))"))
         VentanasTests.Cerrar()
     End Sub
 
@@ -272,10 +304,11 @@ Public Class IsometricoUnionesEndTests
         For Each u In Casillas(v, "Panel5").Values
             u.Checked = True
         Next
+        Elegir(v, Junto_a(AccesoTests.Control(v, "GroupBox18"), "Colada 1").Name, CInt(colada))
         Elegir(v, "ComboBox31", CInt(colada))
         Elegir(v, "ComboBox34", CInt(Num("SELECT MAX(id_wps) FROM gstpr_calidad_wps WHERE procedimiento = 'WPS-I8A'")))
         Contestando(Sub() Clic(v, "Button16"), Sub(d) Responder(d, DialogResult.Yes))
-        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
+        Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada1 = " & colada & " AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
         VentanasTests.Cerrar()
     End Sub
 
@@ -493,8 +526,15 @@ Public Class IsometricoUnionesEndTests
         C(Of TextBox)(v, "TextBox5").Text = ""
         C(Of TextBox)(v, "TextBox5").Text = "3"
         Dim uniones = C(Of DataGridView)(v, "DataGridView1")
+        ' A click on a caption marks the box beside it.
+        Dim grupo = AccesoTests.Control(v, "GroupBox5")
+        For Each l In grupo.Controls.OfType(Of Label)().Where(Function(x) x.Top < 30 AndAlso x.Text <> "Diámetro")
+            Pulsar(l)
+            Assert.Equal(Color.Orange, Junto_a(grupo, l.Text).BackColor)
+            Pulsar(l)
+        Next
         ' The diameter is switched on and copied onto the second row only.
-        Pulsar(AccesoTests.Control(v, "Label23"))
+        Pulsar(grupo.Controls.OfType(Of Label)().Single(Function(x) x.Text = "Diámetro"))
         Elegir(v, "ComboBox19", 1)
         uniones.ClearSelection()
         uniones.Rows(1).Selected = True
@@ -507,6 +547,22 @@ Public Class IsometricoUnionesEndTests
         Assert.Equal(2, uniones.Rows.Count)
         Elegir_isometrico(v, id)
         Assert.Equal(0, uniones.Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Job09_duplicar_dos_veces_la_union_elegida()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Pagina(v, 0)
+        C(Of ComboBox)(v, "ComboBox1").Text = "ISO 001"
+        Clic(v, "Button52")
+        Dim uniones = C(Of DataGridView)(v, "DataGridView1")
+        Dim n = uniones.Rows.Count
+        uniones.CurrentCell = uniones.Rows(0).Cells("cod_union")
+        Clic(v, "Button11")
+        Clic(v, "Button11")
+        Assert.Equal(n + 2, uniones.Rows.Count)
+        Assert.Equal({"1", "", ""}, uniones.Rows.Cast(Of DataGridViewRow)().Take(3).Select(Function(r) CStr(If(r.Cells("cod_union").Value, "").ToString())).ToArray())
         VentanasTests.Cerrar()
     End Sub
 
