@@ -12,18 +12,20 @@ Friend Module Dialogos
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each abierto In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If Not abierto.Modal Then Continue For
                                    ' Only a dialog already on the screen: Mono lets a Close go by while the dialog is being shown.
-                                   If Not (abierto.Modal AndAlso abierto.Visible AndAlso abierto.IsHandleCreated) Then Continue For
-                                   If Not vistos.ContainsKey(abierto) Then
+                                   If Not vistos.ContainsKey(abierto) AndAlso abierto.Visible AndAlso abierto.IsHandleCreated Then
                                        vistos(abierto) = Now
                                        ' A default instance may be shown again by the same click.
                                        AddHandler abierto.FormClosed, Sub() vistos.Remove(abierto)
                                        Dim texto = abierto.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                        If texto IsNot Nothing Then mensajes.Add(texto.GetValue(abierto))
                                        If contestar Is Nothing Then abierto.Close() Else contestar(abierto)
-                                   ElseIf abierto.GetType().Assembly IsNot GetType(Formulario_Acceso).Assembly AndAlso Now > vistos(abierto).AddSeconds(5) Then
-                                       ' A message box, input box or file dialog still open after its answer is closed again, so no test waits on it.
+                                   ElseIf vistos.ContainsKey(abierto) AndAlso abierto.GetType().Assembly IsNot GetType(Formulario_Acceso).Assembly AndAlso Now > vistos(abierto).AddSeconds(5) Then
+                                       ' A message box, input box or file dialog still in its modal loop after its answer (seen hidden under
+                                       ' Mono) is cancelled again, so no test waits on it.
                                        vistos(abierto) = Now
+                                       abierto.DialogResult = DialogResult.Cancel
                                        abierto.Close()
                                    End If
                                Next
