@@ -276,6 +276,11 @@ INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, 
 -- its second order, open and without certification.
 INSERT INTO gstpr_prod_not (n_ot, orden, not_nueva, fecha, id_asunto, contrato, id_subasunto, descripcion, id_supervisor) VALUES
   ('OT-I14-C', 2, 'OT-I14-C-2', '2026-03-05', 1, 'C-0001', 1, 'Segunda orden I14', 1);
+-- Issue 22: workers 1201, 1202 and 1401 classified for obra genérica 1 as the Tipo_mo_solvirel dialog
+-- saves them (a client category, origin SOLVIREL, listed), and 1401 under contract as the others.
+UPDATE gstpr_prod_empleadosmeisa SET Categoria_zalreto = 1101, origen = 'SOLVIREL', listado_zalreto = 1
+  WHERE id_empleados IN (1201, 1202, 1401) AND obra_generica = 1 AND Categoria_zalreto IS NULL;
+INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (1401, 1401, '2026-03-01');
 
 -- Issue 6, welding-book shell norlalor_evolution: its menu ribbon (one button per cod_submenu the
 -- shell handles; tag = the element a panel button opens; only the Listas menu, which opens the

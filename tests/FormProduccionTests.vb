@@ -416,4 +416,13 @@ Public Class FormProduccionTests
         Assert.Equal("1", Valor("SELECT conformado FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = 1101 AND id_asunto = 1"))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub OT_del_seed_de_Resumen_suma_las_horas_directas_de_sus_empleados()
+        Dim v = Abrir()
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1201
+        Assert.Equal("16", VentanasTests.Texto(v, "TextBox92"))
+        Assert.Equal("0", VentanasTests.Texto(v, "TextBox91"))
+        VentanasTests.Cerrar()
+    End Sub
 End Class
