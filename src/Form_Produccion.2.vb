@@ -146,6 +146,8 @@ Partial Public Class Form_Produccion
         ComboBox1.DisplayMember = "nombre"
         ComboBox1.ValueMember = "codigo"
         ComboBox1.ResetText()
+        ' Mono's ResetText keeps the first row selected; with no team leader chosen Guardar asks for one.
+        ComboBox1.SelectedIndex = -1
         ComboBox6.DataSource = todosEmpleados2
         ComboBox6.DisplayMember = "nombre"
         ComboBox6.ValueMember = "codigo"

@@ -32,7 +32,8 @@ Partial Public Class Form_Produccion
         Dim cone As New Conexion
         Dim resultado As MySqlDataReader
         Dim dato_empleado As Integer = ComboBox16.SelectedValue
-        Dim nombre_empleado As String = ComboBox16.Text
+        ' Mono raises SelectedIndexChanged before it sets Text, so the name is read from the item.
+        Dim nombre_empleado As String = ComboBox16.GetItemText(ComboBox16.SelectedItem)
 
 
         If cone.isOpen = False Then
@@ -470,6 +471,8 @@ WHERE n.fecha_eliminacion IS NULL AND p.fecha= '" & fecha_entera & "' AND p.id_e
     End Sub
     Private Sub consulta_ultimo_responsable(sender As ListBox)
         Dim cone As New Conexion
+        ' No team leader chosen yet (the date may be changed first): there is no one to list.
+        If IsNothing(ComboBox1.SelectedValue) Then Exit Sub
 
         If cone.isOpen = False Then
             cone.abrirConexion()

@@ -110,10 +110,11 @@ Public Class FormProduccionTests
     Public Sub Empleado_sin_clasificar_abre_Tipo_mo_solvirel_y_queda_clasificado_con_su_entrada()
         Dim v = Abrir()
         Elegir(v, 1101, #2026-02-16#, 1102)
-        Dim dialogos = 0
+        Dim dialogos = 0, nombre = ""
         Contestando(Sub() C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1103,
                     Sub(d)
                         dialogos += 1
+                        nombre = C(Of ComboBox)(d, "ComboBox2").GetItemText(C(Of ComboBox)(d, "ComboBox2").Items(0))
                         C(Of ComboBox)(d, "ComboBox2").SelectedValue = 1103
                         C(Of ComboBox)(d, "ComboBox1").SelectedValue = 1102
                         C(Of ComboBox)(d, "ComboBox3").SelectedValue = 2
@@ -121,6 +122,7 @@ Public Class FormProduccionTests
                         C(Of Button)(d, "Button1").PerformClick()
                     End Sub)
         Assert.Equal(1, dialogos)
+        Assert.Equal("Arrieta, Koldo_1103", nombre)
         Assert.Equal("Vigilante", VentanasTests.Texto(v, "TextBox34"))
         Assert.Equal("Encargado", VentanasTests.Texto(v, "TextBox35"))
         Assert.Equal("N", Valor("SELECT grabar_norravex FROM gstpr_prod_empleadosmeisa WHERE id_empleados = 1103 AND obra_generica = 1"))
@@ -423,6 +425,18 @@ Public Class FormProduccionTests
         C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1201
         Assert.Equal("16", VentanasTests.Texto(v, "TextBox92"))
         Assert.Equal("0", VentanasTests.Texto(v, "TextBox91"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Guardar_sin_jefe_de_equipo_lo_pide_y_no_graba()
+        Dim v = Abrir()
+        C(Of DateTimePicker)(v, "DateTimePicker1").Value = #2026-02-20#
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1101
+        C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1101
+        Horas(v, 2)
+        Assert.Equal({"No ha seleccionado jefe de equipo"}, Guardar(v))
+        Assert.Null(Valor("SELECT id_produccion FROM gstpr_prod_produccion WHERE id_empleado = 1101 AND fecha = '2026-02-20'"))
         VentanasTests.Cerrar()
     End Sub
 End Class
