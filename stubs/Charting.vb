@@ -125,7 +125,22 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Public ReadOnly Property Series As New ChartNamedElementCollection(Of Series)
         Public ReadOnly Property ChartAreas As New ChartNamedElementCollection(Of ChartArea)
+
+        ''' <summary>The picture SaveImage wrote last. The code copies it to the clipboard, from which Mono's
+        ''' Clipboard.GetImage hands nothing back, so the Excel stand-in's PasteSpecial takes it from here.</summary>
+        Friend Shared Property Imagen As Bitmap
+
+        Private _origen As Object
+        ''' <summary>Setting it redraws the chart once the code has set its series, as the chart does.</summary>
         Public Property DataSource As Object
+            Get
+                Return _origen
+            End Get
+            Set(value As Object)
+                _origen = value
+                Invalidate()
+            End Set
+        End Property
 
         Private Shared ReadOnly Colores As Color() = {Color.SteelBlue, Color.Orange, Color.SeaGreen, Color.Firebrick, Color.MediumPurple, Color.Goldenrod}
 
@@ -167,12 +182,12 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Public Sub SaveImage(imageStream As Stream, format As ChartImageFormat)
             Dim formatos = {Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Png, Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Tiff, Imaging.ImageFormat.Gif, Imaging.ImageFormat.Png}
-            Using bmp As New Bitmap(Math.Max(Width, 1), Math.Max(Height, 1))
-                Using g = Graphics.FromImage(bmp)
-                    Dibujar(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
-                End Using
-                bmp.Save(imageStream, formatos(format))
+            Dim bmp As New Bitmap(Math.Max(Width, 1), Math.Max(Height, 1))
+            Using g = Graphics.FromImage(bmp)
+                Dibujar(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
             End Using
+            bmp.Save(imageStream, formatos(format))
+            Imagen = bmp
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)

@@ -390,11 +390,13 @@ Public Class ResumenAsuntoTests
         Assert.Equal(560D, CDec(mes.Cells("Importe_Cert").Value))
         Assert.Equal("560,00 €", C(ra, "TextBox58").Text)
         Assert.Equal(560D, Punto(ra, "Chart14", "Importe_Cert", "2026_10"))
-        ' The export writes table09 into a new workbook, each chart's image going through the
-        ' clipboard (Mono's clipboard hands no image back, so none is pasted).
+        ' The export writes table09 into a new workbook with each of the five charts' pictures.
         Dim desde = Now.AddSeconds(-1)
         Assert.Empty(Pulsar(ra, "Button17"))
         Assert.Contains("2026_10", ExportarTests.Libro_mostrado(desde, "Importe_Cert"))
+        Dim libro = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)).GetFiles("Libro*.xlsx").Where(Function(f) f.LastWriteTime >= desde).
+            Select(Function(f) New NPOI.XSSF.UserModel.XSSFWorkbook(f.FullName)).Single(Function(w) w.GetSheet("Hoja1")?.GetRow(0)?.Cells.Any(Function(c) c.ToString() = "Importe_Cert"))
+        Assert.Equal(5, libro.GetAllPictures().Count)
         Cerrar()
     End Sub
 

@@ -321,6 +321,8 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>Pastes the picture on the clipboard at the selected cell (A1 if nothing was selected).</summary>
         Public Sub PasteSpecial()
             Dim img = System.Windows.Forms.Clipboard.GetImage()
+            ' Mono's clipboard hands no image back: the picture the code put there is the chart it saved last.
+            If img Is Nothing Then img = System.Windows.Forms.DataVisualization.Charting.Chart.Imagen
             If img Is Nothing Then Return
             Dim at = If(Selection, New XlRange(Me, 1, 1, 1, 1))
             Using ms As New MemoryStream()
