@@ -371,7 +371,8 @@ cantidad = " & var_cantidad.ToString.Replace(",", ".") & ", observaciones= @obse
             ' Under a comma-decimal culture, both "12.5" and "12,5" therefore convert to 12.5.
             txt = txt.Replace(".", ",")
             Dim var_cantidad As Decimal = (txt)
-            DataGridView6.CurrentCell.Value = var_cantidad
+            ' Mono raises CellValueChanged again when the same value is set: set it only when it differs.
+            If Not Equals(DataGridView6.CurrentCell.Value, var_cantidad) Then DataGridView6.CurrentCell.Value = var_cantidad
         End If
     End Sub
 End Class

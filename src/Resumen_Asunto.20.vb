@@ -358,8 +358,9 @@ Partial Public Class Resumen_Asunto
     ''' Tag mirrors the green state: 1 when selected and 0 when not. Buttons other than the left one
     ''' only show a message and leave the state unchanged.
     ''' </summary>
-    Private Sub seleccionar_boton(ByVal sender As Button, ByVal e As System.Windows.Forms.MouseEventArgs) Handles bt_mot_jefe_equipo.Click, bt_mot_subasunto.Click, bt_mot_supervisor.Click
-        If e.Button = System.Windows.Forms.MouseButtons.Left Then
+    Private Sub seleccionar_boton(ByVal sender As Button, ByVal e As Object) Handles bt_mot_jefe_equipo.Click, bt_mot_subasunto.Click, bt_mot_supervisor.Click
+        ' Mono raises a button's Click with plain EventArgs, not MouseEventArgs: that click is the left button's.
+        If Not TypeOf e Is System.Windows.Forms.MouseEventArgs OrElse e.Button = System.Windows.Forms.MouseButtons.Left Then
             If sender.BackColor = Color.PaleGreen Then
                 'Cambiamos el color del boton
                 sender.BackColor = SystemColors.Control

@@ -439,4 +439,23 @@ Public Class FormProduccionTests
         Assert.Null(Valor("SELECT id_produccion FROM gstpr_prod_produccion WHERE id_empleado = 1101 AND fecha = '2026-02-20'"))
         VentanasTests.Cerrar()
     End Sub
+
+    <Fact>
+    Public Sub Cantidad_ejecutada_se_corrige_en_su_rejilla_y_se_graba_con_Ctrl_G()
+        Dim v = Abrir()
+        Elegir(v, 1102, #2026-02-24#)
+        C(Of ComboBox)(v, "ComboBox12").Text = "1101 - Desmontaje de válvula I11"
+        C(Of NumericUpDown)(v, "NumericUpDown7").Value = 2.5D
+        Contestando(Sub() C(Of Button)(v, "Button6").PerformClick())
+        Dim lineas = C(Of DataGridView)(v, "DataGridView2")
+        Dim linea = lineas.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Linea").Value) = "1101")
+        lineas.CurrentCell = linea.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lineas, {New DataGridViewCellEventArgs(0, linea.Index)})
+        Dim ejecutado = C(Of DataGridView)(v, "DataGridView6")
+        ejecutado.CurrentCell = ejecutado.Rows(0).Cells("cantidad")
+        ejecutado.CurrentCell.Value = 3.5D
+        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ejecutado, {New KeyEventArgs(Keys.G Or Keys.Control)})
+        Assert.Equal(3.5D, CDec(Valor("SELECT cantidad FROM gstpr_prod_ejecutado WHERE id_not = 1102 AND linea = 1101 AND fecha = '2026-02-24'")))
+        VentanasTests.Cerrar()
+    End Sub
 End Class

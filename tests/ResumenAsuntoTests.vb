@@ -325,7 +325,7 @@ Public Class ResumenAsuntoTests
         g.ClearSelection()
         Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 12001).Selected = True
         Dim boton = C(ra, "bt_mot_subasunto")
-        Evento(boton, "OnClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        CType(boton, Button).PerformClick()
         Assert.Equal(Drawing.Color.PaleGreen, boton.BackColor)
         CType(C(ra, "cb_mot_subasunto"), ComboBox).SelectedValue = 1201
         Pulsar(ra, "bt_mot_modificar")
