@@ -3487,14 +3487,14 @@ Partial Class Resumen_Asunto
         '
         'TextBox58
         '
-        Me.TextBox58.Location = New System.Drawing.Point(181, 72)
+        Me.TextBox58.Location = New System.Drawing.Point(352, 72)
         Me.TextBox58.Name = "TextBox58"
         Me.TextBox58.Size = New System.Drawing.Size(100, 20)
         Me.TextBox58.TabIndex = 17
         '
         'TextBox59
         '
-        Me.TextBox59.Location = New System.Drawing.Point(352, 72)
+        Me.TextBox59.Location = New System.Drawing.Point(181, 72)
         Me.TextBox59.Name = "TextBox59"
         Me.TextBox59.Size = New System.Drawing.Size(100, 20)
         Me.TextBox59.TabIndex = 19
@@ -3722,7 +3722,7 @@ Partial Class Resumen_Asunto
         Me.Label56.Name = "Label56"
         Me.Label56.Size = New System.Drawing.Size(31, 17)
         Me.Label56.TabIndex = 16
-        Me.Label56.Text = "Hcl"
+        Me.Label56.Text = "OT"
         '
         'Label55
         '
@@ -3735,7 +3735,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox60
         '
-        Me.TextBox60.Location = New System.Drawing.Point(558, 72)
+        Me.TextBox60.Location = New System.Drawing.Point(664, 72)
         Me.TextBox60.Name = "TextBox60"
         Me.TextBox60.Size = New System.Drawing.Size(100, 20)
         Me.TextBox60.TabIndex = 21
@@ -3776,7 +3776,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox61
         '
-        Me.TextBox61.Location = New System.Drawing.Point(664, 72)
+        Me.TextBox61.Location = New System.Drawing.Point(558, 72)
         Me.TextBox61.Name = "TextBox61"
         Me.TextBox61.Size = New System.Drawing.Size(100, 20)
         Me.TextBox61.TabIndex = 22
@@ -4117,7 +4117,7 @@ Partial Class Resumen_Asunto
         Me.Label70.Name = "Label70"
         Me.Label70.Size = New System.Drawing.Size(66, 17)
         Me.Label70.TabIndex = 20
-        Me.Label70.Text = "Previsto"
+        Me.Label70.Text = "OT N2"
         '
         'Label69
         '
@@ -4126,7 +4126,7 @@ Partial Class Resumen_Asunto
         Me.Label69.Name = "Label69"
         Me.Label69.Size = New System.Drawing.Size(87, 17)
         Me.Label69.TabIndex = 18
-        Me.Label69.Text = "Certificado"
+        Me.Label69.Text = "OT N1"
         '
         'Label68
         '
@@ -4135,7 +4135,7 @@ Partial Class Resumen_Asunto
         Me.Label68.Name = "Label68"
         Me.Label68.Size = New System.Drawing.Size(73, 17)
         Me.Label68.TabIndex = 16
-        Me.Label68.Text = "Ejecutado"
+        Me.Label68.Text = "N1"
         '
         'Label67
         '
@@ -4144,7 +4144,7 @@ Partial Class Resumen_Asunto
         Me.Label67.Name = "Label67"
         Me.Label67.Size = New System.Drawing.Size(31, 17)
         Me.Label67.TabIndex = 14
-        Me.Label67.Text = "Hcl"
+        Me.Label67.Text = "% N2"
         '
         'Label66
         '
@@ -4153,7 +4153,7 @@ Partial Class Resumen_Asunto
         Me.Label66.Name = "Label66"
         Me.Label66.Size = New System.Drawing.Size(24, 17)
         Me.Label66.TabIndex = 12
-        Me.Label66.Text = "Hr"
+        Me.Label66.Text = "N2"
         '
         'Label63
         '
@@ -4162,7 +4162,7 @@ Partial Class Resumen_Asunto
         Me.Label63.Name = "Label63"
         Me.Label63.Size = New System.Drawing.Size(45, 17)
         Me.Label63.TabIndex = 10
-        Me.Label63.Text = "Nº OT"
+        Me.Label63.Text = "% N1"
         '
         'TextBox71
         '
@@ -4234,7 +4234,7 @@ Partial Class Resumen_Asunto
         Me.Label72.Name = "Label72"
         Me.Label72.Size = New System.Drawing.Size(45, 17)
         Me.Label72.TabIndex = 27
-        Me.Label72.Text = "€/hcl"
+        Me.Label72.Text = "No inic."
         '
         'Label71
         '
@@ -4243,7 +4243,7 @@ Partial Class Resumen_Asunto
         Me.Label71.Name = "Label71"
         Me.Label71.Size = New System.Drawing.Size(38, 17)
         Me.Label71.TabIndex = 25
-        Me.Label71.Text = "€/hr"
+        Me.Label71.Text = "Total"
         '
         'TextBox74
         '
@@ -9270,7 +9270,7 @@ Partial Class Resumen_Asunto
         Me.Label107.Name = "Label107"
         Me.Label107.Size = New System.Drawing.Size(52, 17)
         Me.Label107.TabIndex = 0
-        Me.Label107.Text = "Partes"
+        Me.Label107.Text = "Terminados"
         '
         'Label109
         '
@@ -9278,7 +9278,7 @@ Partial Class Resumen_Asunto
         Me.Label109.Name = "Label109"
         Me.Label109.Size = New System.Drawing.Size(31, 17)
         Me.Label109.TabIndex = 1
-        Me.Label109.Text = "Hcl"
+        Me.Label109.Text = "Pte. aceptación"
         '
         'Label108
         '
@@ -9286,7 +9286,7 @@ Partial Class Resumen_Asunto
         Me.Label108.Name = "Label108"
         Me.Label108.Size = New System.Drawing.Size(24, 17)
         Me.Label108.TabIndex = 2
-        Me.Label108.Text = "Hr"
+        Me.Label108.Text = "Aceptados"
         '
         'Label110
         '
@@ -9294,7 +9294,7 @@ Partial Class Resumen_Asunto
         Me.Label110.Name = "Label110"
         Me.Label110.Size = New System.Drawing.Size(59, 17)
         Me.Label110.TabIndex = 3
-        Me.Label110.Text = "Importe"
+        Me.Label110.Text = "Rechazados"
         '
         'Label111
         '
@@ -9682,16 +9682,16 @@ Partial Class Resumen_Asunto
         Me.Label126.Name = "Label126"
         Me.Label126.Size = New System.Drawing.Size(80, 17)
         Me.Label126.TabIndex = 37
-        Me.Label126.Text = "Diferencia"
+        Me.Label126.Text = "Cybenor"
         '
         'Label125
         '
         Me.Label125.AutoSize = True
-        Me.Label125.Location = New System.Drawing.Point(550, 65)
+        Me.Label125.Location = New System.Drawing.Point(592, 65)
         Me.Label125.Name = "Label125"
         Me.Label125.Size = New System.Drawing.Size(66, 17)
         Me.Label125.TabIndex = 36
-        Me.Label125.Text = "Hr extra"
+        Me.Label125.Text = "Hr"
         '
         'Label124
         '
@@ -9700,7 +9700,7 @@ Partial Class Resumen_Asunto
         Me.Label124.Name = "Label124"
         Me.Label124.Size = New System.Drawing.Size(31, 17)
         Me.Label124.TabIndex = 35
-        Me.Label124.Text = "Hcl"
+        Me.Label124.Text = "Hcl grabar"
         '
         'Label123
         '
@@ -9709,7 +9709,7 @@ Partial Class Resumen_Asunto
         Me.Label123.Name = "Label123"
         Me.Label123.Size = New System.Drawing.Size(24, 17)
         Me.Label123.TabIndex = 34
-        Me.Label123.Text = "Hr"
+        Me.Label123.Text = "Hcl"
         '
         'Label122
         '
@@ -9718,7 +9718,7 @@ Partial Class Resumen_Asunto
         Me.Label122.Name = "Label122"
         Me.Label122.Size = New System.Drawing.Size(45, 17)
         Me.Label122.TabIndex = 29
-        Me.Label122.Text = "Total"
+        Me.Label122.Text = "Mes"
         '
         'TextBox290
         '
@@ -9755,7 +9755,7 @@ Partial Class Resumen_Asunto
         Me.Label121.Name = "Label121"
         Me.Label121.Size = New System.Drawing.Size(52, 17)
         Me.Label121.TabIndex = 24
-        Me.Label121.Text = "M.O.I."
+        Me.Label121.Text = "Todo"
         '
         'TextBox286
         '
@@ -9792,7 +9792,7 @@ Partial Class Resumen_Asunto
         Me.Label120.Name = "Label120"
         Me.Label120.Size = New System.Drawing.Size(52, 17)
         Me.Label120.TabIndex = 19
-        Me.Label120.Text = "M.O.D."
+        Me.Label120.Text = "Actual"
         '
         'TextBox282
         '

@@ -79,6 +79,14 @@ Public Class ResumenAsuntoTests
         Return Filas(g).Sum(Function(r) If(IsDBNull(r.Cells(nombre).Value), 0D, CDec(r.Cells(nombre).Value)))
     End Function
 
+    ' The box a user reads beside a caption: the next cell of its table, or the nearest box to its right on its row.
+    Private Shared Function Junto(contenedor As Control, etiqueta As String) As Control
+        Dim l = contenedor.Controls.OfType(Of Label)().Single(Function(x) x.Text = etiqueta)
+        Dim tabla = TryCast(contenedor, TableLayoutPanel)
+        If tabla IsNot Nothing Then Return tabla.GetControlFromPosition(tabla.GetColumn(l) + 1, tabla.GetRow(l))
+        Return contenedor.Controls.OfType(Of TextBox)().Where(Function(t) Math.Abs(t.Top - l.Top) < 10 AndAlso t.Left > l.Left).OrderBy(Function(t) t.Left).First()
+    End Function
+
     Private Shared Function Numero(t As Control) As Decimal
         Return Decimal.Parse(t.Text.Replace("€", "").Trim())
     End Function
@@ -261,6 +269,7 @@ Public Class ResumenAsuntoTests
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button59")
         Assert.DoesNotContain("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
+        Assert.Equal("1", Junto(C(ra, "TableLayoutPanel2"), "Aceptados").Text)
         Pulsar(ra, "Button49")
         Assert.Contains("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
         Pulsar(ra, "Button59")
@@ -388,7 +397,8 @@ Public Class ResumenAsuntoTests
         Dim mes = Fila(C(ra, "DataGridView11"), "PERIODO", "2026_10")
         Assert.Equal(3D, CDec(mes.Cells("Not_finaliz").Value))
         Assert.Equal(560D, CDec(mes.Cells("Importe_Cert").Value))
-        Assert.Equal("560,00 €", C(ra, "TextBox58").Text)
+        Assert.Equal("560,00 €", Junto(C(ra, "TextBox58").Parent, "Importe").Text)
+        Assert.EndsWith("€/h", Junto(C(ra, "TextBox58").Parent, "Precio medio").Text)
         Assert.Equal(560D, Punto(ra, "Chart14", "Importe_Cert", "2026_10"))
         ' The export writes table09 into a new workbook with each of the five charts' pictures.
         Dim desde = Now.AddSeconds(-1)
@@ -408,6 +418,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button20")
         Dim g = CType(C(ra, "DataGridView13"), DataGridView)
         Assert.True(CInt(Fila(g, "PERIODO", "2026-2").Cells("Total_OT_n1").Value) >= 1)
+        Assert.Equal(Filas(g).Sum(Function(r) CDec(r.Cells("Total_OT_n1").Value)), Numero(Junto(g.Parent, "OT N1")))
         Evento(g, "OnCellClick", New DataGridViewCellEventArgs(0, Fila(g, "PERIODO", "2026-2").Index))
         Assert.NotEmpty(Filas(C(ra, "DataGridView12")))
         Cerrar()
@@ -420,6 +431,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button24")
         Dim amaia = Fila(C(ra, "DataGridView17"), "nombre_completo", "Amaia Rendimiento")
         Assert.Equal(8D, CDec(amaia.Cells("hr_Norlalor").Value))
+        Assert.Equal(CDec(AccesoTests.Escalar("SELECT SUM(hcl) FROM gstpr_prod_produccion WHERE id_asunto = 1 AND fecha_elimina IS NULL")), Numero(Junto(C(ra, "Button24").Parent, "Todo")))
         Cerrar()
     End Sub
 
