@@ -1408,7 +1408,7 @@ Partial Class Form_Produccion
         Me.TextBox78.Name = "TextBox78"
         Me.TextBox78.Size = New System.Drawing.Size(85, 20)
         Me.TextBox78.TabIndex = 28
-        Me.TextBox78.ReadOnly = True
+        Me.TextBox78.ReadOnly = False
         '
         'Label64
         '
@@ -1466,7 +1466,7 @@ Partial Class Form_Produccion
         Me.TextBox74.Name = "TextBox74"
         Me.TextBox74.Size = New System.Drawing.Size(85, 20)
         Me.TextBox74.TabIndex = 22
-        Me.TextBox74.ReadOnly = True
+        Me.TextBox74.ReadOnly = False
         '
         'DateTimePicker4
         '

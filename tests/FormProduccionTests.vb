@@ -335,6 +335,17 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
+    Public Sub Buscar_OT_por_supervisor_lista_las_de_su_codigo()
+        Dim v = Abrir()
+        C(Of TextBox)(v, "TextBox78").Text = "SUP-01"
+        DobleClic(C(Of Label)(v, "Label64"))
+        Dim ots = Columna(C(Of DataGridView)(v, "DataGridView4"), "n_ot")
+        Assert.Contains("OT-R12A", ots)
+        Assert.DoesNotContain("OT-I11A", ots)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Preventivos_del_periodo_se_numeran_y_cierran_solo_si_se_confirma()
         Dim v = Abrir()
         C(Of RadioButton)(v, "RadioButton5").Checked = True
