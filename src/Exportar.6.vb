@@ -76,6 +76,8 @@ WHERE orden= 1 AND fecha_eliminacion IS NULL AND certificacion IS NULL AND id_as
         Next
 
         Form_Produccion.Panel7.Visible = True
+        ' Mono stacks a panel first shown after its form opened under the controls beside it.
+        Form_Produccion.Panel7.BringToFront()
         Form_Produccion.Panel7.Location = New Point(715, 90)
 
 
