@@ -110,10 +110,11 @@ Public Class FormProduccionTests
     Public Sub Empleado_sin_clasificar_abre_Tipo_mo_solvirel_y_queda_clasificado_con_su_entrada()
         Dim v = Abrir()
         Elegir(v, 1101, #2026-02-16#, 1102)
-        Dim dialogos = 0
+        Dim dialogos = 0, nombre = ""
         Contestando(Sub() C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1103,
                     Sub(d)
                         dialogos += 1
+                        nombre = C(Of ComboBox)(d, "ComboBox2").GetItemText(C(Of ComboBox)(d, "ComboBox2").Items(0))
                         C(Of ComboBox)(d, "ComboBox2").SelectedValue = 1103
                         C(Of ComboBox)(d, "ComboBox1").SelectedValue = 1102
                         C(Of ComboBox)(d, "ComboBox3").SelectedValue = 2
@@ -121,6 +122,7 @@ Public Class FormProduccionTests
                         C(Of Button)(d, "Button1").PerformClick()
                     End Sub)
         Assert.Equal(1, dialogos)
+        Assert.Equal("Arrieta, Koldo_1103", nombre)
         Assert.Equal("Vigilante", VentanasTests.Texto(v, "TextBox34"))
         Assert.Equal("Encargado", VentanasTests.Texto(v, "TextBox35"))
         Assert.Equal("N", Valor("SELECT grabar_norravex FROM gstpr_prod_empleadosmeisa WHERE id_empleados = 1103 AND obra_generica = 1"))
@@ -333,6 +335,17 @@ Public Class FormProduccionTests
     End Sub
 
     <Fact>
+    Public Sub Buscar_OT_por_supervisor_lista_las_de_su_codigo()
+        Dim v = Abrir()
+        C(Of TextBox)(v, "TextBox78").Text = "SUP-01"
+        DobleClic(C(Of Label)(v, "Label64"))
+        Dim ots = Columna(C(Of DataGridView)(v, "DataGridView4"), "n_ot")
+        Assert.Contains("OT-R12A", ots)
+        Assert.DoesNotContain("OT-I11A", ots)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Preventivos_del_periodo_se_numeran_y_cierran_solo_si_se_confirma()
         Dim v = Abrir()
         C(Of RadioButton)(v, "RadioButton5").Checked = True
@@ -414,6 +427,46 @@ Public Class FormProduccionTests
         Contestando(Sub() C(Of Button)(v, "Button47").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal(13.5D, CDec(Valor("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_not = 1101 AND fecha = '2026-02-04' AND id_empleado IN (1101, 1102) AND id_jefeequipo = 1101")))
         Assert.Equal("1", Valor("SELECT conformado FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = 1101 AND id_asunto = 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub OT_del_seed_de_Resumen_suma_las_horas_directas_de_sus_empleados()
+        Dim v = Abrir()
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1201
+        Assert.Equal("16", VentanasTests.Texto(v, "TextBox92"))
+        Assert.Equal("0", VentanasTests.Texto(v, "TextBox91"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Guardar_sin_jefe_de_equipo_lo_pide_y_no_graba()
+        Dim v = Abrir()
+        C(Of DateTimePicker)(v, "DateTimePicker1").Value = #2026-02-20#
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1101
+        C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1101
+        Horas(v, 2)
+        Assert.Equal({"No ha seleccionado jefe de equipo"}, Guardar(v))
+        Assert.Null(Valor("SELECT id_produccion FROM gstpr_prod_produccion WHERE id_empleado = 1101 AND fecha = '2026-02-20'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Cantidad_ejecutada_se_corrige_en_su_rejilla_y_se_graba_con_Ctrl_G()
+        Dim v = Abrir()
+        Elegir(v, 1102, #2026-02-24#)
+        C(Of ComboBox)(v, "ComboBox12").Text = "1101 - Desmontaje de válvula I11"
+        C(Of NumericUpDown)(v, "NumericUpDown7").Value = 2.5D
+        Contestando(Sub() C(Of Button)(v, "Button6").PerformClick())
+        Dim lineas = C(Of DataGridView)(v, "DataGridView2")
+        Dim linea = lineas.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Linea").Value) = "1101")
+        lineas.CurrentCell = linea.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lineas, {New DataGridViewCellEventArgs(0, linea.Index)})
+        Dim ejecutado = C(Of DataGridView)(v, "DataGridView6")
+        ejecutado.CurrentCell = ejecutado.Rows(0).Cells("cantidad")
+        ejecutado.CurrentCell.Value = 3.5D
+        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ejecutado, {New KeyEventArgs(Keys.G Or Keys.Control)})
+        Assert.Equal(3.5D, CDec(Valor("SELECT cantidad FROM gstpr_prod_ejecutado WHERE id_not = 1102 AND linea = 1101 AND fecha = '2026-02-24'")))
         VentanasTests.Cerrar()
     End Sub
 End Class

@@ -79,6 +79,14 @@ Public Class ResumenAsuntoTests
         Return Filas(g).Sum(Function(r) If(IsDBNull(r.Cells(nombre).Value), 0D, CDec(r.Cells(nombre).Value)))
     End Function
 
+    ' The box a user reads beside a caption: the next cell of its table, or the nearest box to its right on its row.
+    Private Shared Function Junto(contenedor As Control, etiqueta As String) As Control
+        Dim l = contenedor.Controls.OfType(Of Label)().Single(Function(x) x.Text = etiqueta)
+        Dim tabla = TryCast(contenedor, TableLayoutPanel)
+        If tabla IsNot Nothing Then Return tabla.GetControlFromPosition(tabla.GetColumn(l) + 1, tabla.GetRow(l))
+        Return contenedor.Controls.OfType(Of TextBox)().Where(Function(t) Math.Abs(t.Top - l.Top) < 10 AndAlso t.Left > l.Left).OrderBy(Function(t) t.Left).First()
+    End Function
+
     Private Shared Function Numero(t As Control) As Decimal
         Return Decimal.Parse(t.Text.Replace("€", "").Trim())
     End Function
@@ -261,6 +269,7 @@ Public Class ResumenAsuntoTests
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button59")
         Assert.DoesNotContain("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
+        Assert.Equal("1", Junto(C(ra, "TableLayoutPanel2"), "Aceptados").Text)
         Pulsar(ra, "Button49")
         Assert.Contains("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
         Pulsar(ra, "Button59")
@@ -325,7 +334,7 @@ Public Class ResumenAsuntoTests
         g.ClearSelection()
         Filas(g).Single(Function(r) CInt(r.Cells("id_produccion").Value) = 12001).Selected = True
         Dim boton = C(ra, "bt_mot_subasunto")
-        Evento(boton, "OnClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        CType(boton, Button).PerformClick()
         Assert.Equal(Drawing.Color.PaleGreen, boton.BackColor)
         CType(C(ra, "cb_mot_subasunto"), ComboBox).SelectedValue = 1201
         Pulsar(ra, "bt_mot_modificar")
@@ -388,13 +397,16 @@ Public Class ResumenAsuntoTests
         Dim mes = Fila(C(ra, "DataGridView11"), "PERIODO", "2026_10")
         Assert.Equal(3D, CDec(mes.Cells("Not_finaliz").Value))
         Assert.Equal(560D, CDec(mes.Cells("Importe_Cert").Value))
-        Assert.Equal("560,00 €", C(ra, "TextBox58").Text)
+        Assert.Equal("560,00 €", Junto(C(ra, "TextBox58").Parent, "Importe").Text)
+        Assert.EndsWith("€/h", Junto(C(ra, "TextBox58").Parent, "Precio medio").Text)
         Assert.Equal(560D, Punto(ra, "Chart14", "Importe_Cert", "2026_10"))
-        ' The export writes table09 into a new workbook, each chart's image going through the
-        ' clipboard (Mono's clipboard hands no image back, so none is pasted).
+        ' The export writes table09 into a new workbook with each of the five charts' pictures.
         Dim desde = Now.AddSeconds(-1)
         Assert.Empty(Pulsar(ra, "Button17"))
         Assert.Contains("2026_10", ExportarTests.Libro_mostrado(desde, "Importe_Cert"))
+        Dim libro = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)).GetFiles("Libro*.xlsx").Where(Function(f) f.LastWriteTime >= desde).
+            Select(Function(f) New NPOI.XSSF.UserModel.XSSFWorkbook(f.FullName)).Single(Function(w) w.GetSheet("Hoja1")?.GetRow(0)?.Cells.Any(Function(c) c.ToString() = "Importe_Cert"))
+        Assert.Equal(5, libro.GetAllPictures().Count)
         Cerrar()
     End Sub
 
@@ -406,6 +418,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button20")
         Dim g = CType(C(ra, "DataGridView13"), DataGridView)
         Assert.True(CInt(Fila(g, "PERIODO", "2026-2").Cells("Total_OT_n1").Value) >= 1)
+        Assert.Equal(Filas(g).Sum(Function(r) CDec(r.Cells("Total_OT_n1").Value)), Numero(Junto(g.Parent, "OT N1")))
         Evento(g, "OnCellClick", New DataGridViewCellEventArgs(0, Fila(g, "PERIODO", "2026-2").Index))
         Assert.NotEmpty(Filas(C(ra, "DataGridView12")))
         Cerrar()
@@ -418,6 +431,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button24")
         Dim amaia = Fila(C(ra, "DataGridView17"), "nombre_completo", "Amaia Rendimiento")
         Assert.Equal(8D, CDec(amaia.Cells("hr_Norlalor").Value))
+        Assert.Equal(CDec(AccesoTests.Escalar("SELECT SUM(hcl) FROM gstpr_prod_produccion WHERE id_asunto = 1 AND fecha_elimina IS NULL")), Numero(Junto(C(ra, "Button24").Parent, "Todo")))
         Cerrar()
     End Sub
 
