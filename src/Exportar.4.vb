@@ -202,6 +202,38 @@ AND p.fecha= @fecha " & Len & " GROUP BY NOMBRE, GRABAR"
 
             Dim supervisor_2 As String = "A"
 
+            array = 1
+            xlsWB1 = xlsWorkBooks1.Open(fichero_excel)
+
+            System.Threading.Thread.Sleep(7000)
+
+
+            If tbl4_3.Rows.Count > 100 Then
+                MsgBox("Al ser mas de 100 trabajadores relacionados, amplie la formulacion en el parte generado")
+            End If
+
+            'PASAMOS EL OBJETO A MATRIZ
+
+            For col = 0 To tbl4_3.Columns.Count - 1
+                For row = 0 To tbl4_3.Rows.Count - 1
+                    PersonalM(row, col) = tbl4_3.Rows(row).ItemArray(col)
+                Next
+            Next
+            cols_rows_5 = String.Empty
+            cols_rows_5 = ExcelColName(tbl4_3.Columns.Count)
+            rango = String.Format("A8:{0}{1}", cols_rows_5, tbl4_3.Rows.Count + 7)
+
+            Wsheet2 = xlsWB1.Sheets("Personal")
+            Wsheet2.Range(rango).Value2 = PersonalM
+
+
+            Wsheet2.Range("G3").Value = Form_Produccion.fecha_parterepsol
+            Wsheet2.Range("H3").Value = supervisor
+            Wsheet2.Range("A3").Value = Form_Produccion.contrato_parterepsol
+            Wsheet2.Range("B3").Value = cod_contratista
+            If empresa <> cod_contratista Then
+                Wsheet2.Range("D3").Value = empresa
+            End If
 
             ' Counts the workbooks of this group, starting at 1 and rising after each save at
             ' twenty orders.

@@ -83,9 +83,17 @@ Namespace Microsoft.Office.Interop.Excel
             Return wb
         End Function
 
-        ''' <summary>Reads an .xls or .xlsx/.xlsm file. UpdateLinks, ReadOnly, Format and Password are ignored.</summary>
+        ''' <summary>
+        ''' Reads an .xls or .xlsx/.xlsm file. UpdateLinks, ReadOnly, Format and Password are ignored.
+        ''' A file already open in this Excel gives that open workbook, with what was written into it, as Excel does.
+        ''' </summary>
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing, Optional [ReadOnly] As Object = Nothing,
                              Optional Format As Object = Nothing, Optional Password As Object = Nothing) As Workbook
+            Dim abierto = _open.FirstOrDefault(Function(b) b.FullName IsNot Nothing AndAlso String.Equals(Path.GetFullPath(b.FullName), Path.GetFullPath(Filename), StringComparison.OrdinalIgnoreCase))
+            If abierto IsNot Nothing Then
+                Active = abierto
+                Return abierto
+            End If
             Dim bytes = File.ReadAllBytes(Filename)
             Dim book As IWorkbook = WorkbookFactory.Create(New MemoryStream(bytes))
             Return Register(New Workbook(_app, book, Filename))
