@@ -319,6 +319,8 @@ Public Class ExportarTests
 
     <Fact>
     Public Sub E9_parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()
+        ' Issue 24: 6 h normal and 3 h extra of a worker with a DNI on OT-I14-A that day.
+        AccesoTests.Escalar("INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, grabar_cliente) SELECT 1, 1401, t.id, id_not, fecha_fin, t.h, 'S' FROM gstpr_prod_not JOIN (SELECT 1 AS id, 6 AS h UNION SELECT 2, 3) AS t WHERE n_ot = 'OT-I14-A'")
         Dim v = Produccion()
         CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
         CType(AccesoTests.Control(v, "RadioButton2"), RadioButton).Checked = True
@@ -331,6 +333,7 @@ Public Class ExportarTests
         Assert.Contains("OT-I14-A", Celdas(libro, "OT1"))
         Assert.Contains("Soporte de línea I14", Celdas(libro, "OT2"))
         Assert.Equal(2L, AccesoTests.Escalar("SELECT COUNT(DISTINCT id_not) FROM gstpr_prod_partes_presencia_norravex WHERE nombre_excel LIKE '%C-0001-SUP-01-1014-2026-03-17-1.xls'"))
+        Assert.Equal("6.00 3.00", AccesoTests.Escalar("SELECT CONCAT(p.hcl_N, ' ', p.hcl_E) FROM gstpr_prod_partes_presencia_norravex p JOIN gstpr_prod_not n ON n.id_not = p.id_not WHERE n.n_ot = 'OT-I14-A'"))
         VentanasTests.Cerrar()
     End Sub
 

@@ -840,7 +840,15 @@ Namespace Microsoft.Office.Interop.Excel
         Function Read(cell As ICell, asValue2 As Boolean) As Object
             If cell Is Nothing Then Return Nothing
             Dim t = cell.CellType
-            If t = CellType.Formula Then t = cell.CachedFormulaResultType
+            ' Excel recalculates a formula when the cells it reads change; so does the stand-in, keeping
+            ' the last result of a formula NPOI cannot evaluate.
+            If t = CellType.Formula Then
+                Try
+                    t = cell.Sheet.Workbook.GetCreationHelper().CreateFormulaEvaluator().EvaluateFormulaCell(cell)
+                Catch ex As Exception
+                    t = cell.CachedFormulaResultType
+                End Try
+            End If
             Select Case t
                 Case CellType.Numeric
                     If Not asValue2 AndAlso IsDateCell(cell) Then Return cell.DateCellValue
