@@ -196,7 +196,7 @@ Partial Public Class Rendimientos
             ' column comes from that table (alias n) rather than from p.
             cnslt_filtro = "n.id_supervisor"
             cnslt_filtro2 = "cod_supervisor"
-            cnslt_filtro3 = " gstpr_prod_not as n on n.id_not = p.id_not LEFT JOIN  gstpr_prod_supervisores as e on e.id_supervisor "
+            cnslt_filtro3 = " gstpr_prod_supervisores as e on e.id_supervisor "
         End If
 
         Dim dt_ As New DataTable

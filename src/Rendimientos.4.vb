@@ -63,9 +63,9 @@ Partial Public Class Rendimientos
             sender.ForeColor = SystemColors.ControlText
             comp_btn_supervisor = 1
             comp_btn_seleccionado = 3
-            cnslt_comparar = "id_supervisor"
+            cnslt_comparar = "n.id_supervisor"
             cnslt_comparar2 = "e.cod_supervisor as supervisor"
-            cnslt_comparar3 = " gstpr_prod_not as n on n.id_not = p.id_not LEFT JOIN gstpr_prod_supervisores as e on e.id_supervisor "
+            cnslt_comparar3 = " gstpr_prod_supervisores as e on e.id_supervisor "
         End If
         Dim dt_t As New DataTable
         dt_t.Columns.Clear()

@@ -65,7 +65,7 @@ sum(z.hcl_empl) over (partition by z.id_not_empl) As hcl_ot,
 100*z.hcl_empl/sum(z.hcl_empl) over (partition by z.id_not_empl) as porc_hcl
 FROM(
 SELECT
-p." & cnslt_comparar & ", 
+" & If(cnslt_comparar.Contains("."), cnslt_comparar, "p." & cnslt_comparar) & ", 
 p.id_not as id_not_empl,
 n.not_nueva,
 " & cnslt_filtro & ", 
@@ -77,7 +77,7 @@ From gstpr_prod_produccion As p
 LEFT JOIN gstpr_prod_empleadosmeisa as em on em.id_empleados=p.id_empleado And em.obra_generica = " & id_ObraGenerica & "
 LEFT JOIN gstpr_prod_tipo_mano_obra_solvirel as t on t.id_tipo_mo_solvirel=em.tipo_mo_solvirel
 LEFT JOIN gstpr_prod_not as n ON n.id_not=p.id_not
-LEFT JOIN " & cnslt_comparar3 & " = p." & cnslt_comparar & "
+LEFT JOIN " & cnslt_comparar3 & " = " & If(cnslt_comparar.Contains("."), cnslt_comparar, "p." & cnslt_comparar) & "
 WHERE p.id_asunto = " & id_asunto_ & " And p.fecha_elimina Is NULL " & cnslt_periodo1 & "
 GROUP BY p.id_not, p.id_empleado) as z)  t1
 JOIN

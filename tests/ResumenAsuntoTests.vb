@@ -506,4 +506,22 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub R17_Rendimientos_por_supervisor_y_frente_a_supervisores()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button51")
+        Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
+        Dim b = Function(n As String) CType(C(r, n), Button)
+        b("Button4").PerformClick()
+        b("Button17").PerformClick()
+        b("Button26").PerformClick()
+        Assert.Contains("SUP-01", Columna(C(r, "DataGridView1"), "cod_supervisor"))
+        b("Button2").PerformClick()
+        b("Button16").PerformClick()
+        b("Button26").PerformClick()
+        Evento(C(r, "DataGridView1"), "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Contains("SUP-01", Columna(C(r, "DataGridView2"), "supervisor"))
+        Cerrar()
+    End Sub
+
 End Class
