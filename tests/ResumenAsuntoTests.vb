@@ -184,6 +184,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button78")
         Assert.StartsWith("%PDF", IO.File.ReadAllText(carpeta & ".pdf"))
         Assert.Contains("<img", IO.File.ReadAllText(carpeta & ".doc"))
+        Assert.Contains("Cambio de bomba", IO.File.ReadAllText(carpeta & ".pdf"))
         Cerrar()
     End Sub
 
