@@ -192,6 +192,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button78")
         Assert.StartsWith("%PDF", IO.File.ReadAllText(carpeta & ".pdf"))
         Assert.Contains("<img", IO.File.ReadAllText(carpeta & ".doc"))
+        Assert.Contains("Cambio de bomba", IO.File.ReadAllText(carpeta & ".pdf"))
         Cerrar()
     End Sub
 
@@ -517,6 +518,24 @@ Public Class ResumenAsuntoTests
         Fecha(r, "DateTimePicker2") = New Date(2026, 3, 31)
         b("Button26").PerformClick()
         Assert.Contains("Amaia Rendimiento", Filas(C(r, "DataGridView1")).SelectMany(Function(f) f.Cells.Cast(Of DataGridViewCell)()).Select(Function(c) CStr(If(c.Value, "").ToString())))
+        Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub R17_Rendimientos_por_supervisor_y_frente_a_supervisores()
+        Dim ra = Abrir("TC")
+        Pulsar(ra, "Button51")
+        Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
+        Dim b = Function(n As String) CType(C(r, n), Button)
+        b("Button4").PerformClick()
+        b("Button17").PerformClick()
+        b("Button26").PerformClick()
+        Assert.Contains("SUP-01", Columna(C(r, "DataGridView1"), "cod_supervisor"))
+        b("Button2").PerformClick()
+        b("Button16").PerformClick()
+        b("Button26").PerformClick()
+        Evento(C(r, "DataGridView1"), "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Contains("SUP-01", Columna(C(r, "DataGridView2"), "supervisor"))
         Cerrar()
     End Sub
 
