@@ -1469,6 +1469,12 @@ Public Class InsertNorlalorWeldingBook
         Try
             conexion.manipuladorDatos(sql)
             id_nuevo = conexion.ultimo_id(tabla)
+            ' A new isometric gets its revision 0, as GetDuplicarIsometrico gives it: the unions and tramos added under it read it.
+            If id_elemento = 1 Then
+                Dim revision As New MySqlCommand("INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision) VALUES (@id, 0, Now())", conexion.conexion)
+                revision.Parameters.AddWithValue("@id", id_nuevo)
+                revision.ExecuteNonQuery()
+            End If
             conexion.cerrarConexion()
         Catch ex As Exception
             conexion.cerrarConexion()

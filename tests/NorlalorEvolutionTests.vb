@@ -229,7 +229,12 @@ Public Class NorlalorEvolutionTests
         Hallar(Of TextBox)(v, "cbLinea").Text = "L-I6-205"
         Contestando(Sub() Hallar(Of Button)(v, "btn_nuevo").PerformClick(), Escribiendo("I6-ISO-205"))
         Assert.Equal("L-I6-205", Escalar("SELECT d.valor FROM gstpr_wm_datos_caracteristicas_isometrico AS d JOIN gstpr_wm_isometricos AS i ON i.id_isometrico = d.id_isometrico WHERE i.cod_isometrico = 'I6-ISO-205' AND i.id_asunto = 1 AND d.id_caracteristica = 1 AND d.f_eliminar IS NULL ORDER BY d.id_datos_caracteristicas_isometrico DESC LIMIT 1"))
-        Assert.Equal("L-I6-205", Fila(Lista(v), "cod_isometrico", "I6-ISO-205").Cells("Linea").Value)
+        Dim g = Lista(v)
+        Assert.Equal("L-I6-205", Fila(g, "cod_isometrico", "I6-ISO-205").Cells("Linea").Value)
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, Fila(g, "cod_isometrico", "I6-ISO-205").Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+        Menu(v, "Editar")
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(Pestañas(v).SelectedTab, "btn_nuevo").PerformClick(), Escribiendo("I6-U205")))
+        Assert.Equal(1L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_uniones AS u JOIN gstpr_wm_isometricos AS i ON i.id_isometrico = u.id_isometrico WHERE i.cod_isometrico = 'I6-ISO-205' AND u.cod_union = 'I6-U205'")))
         VentanasTests.Cerrar()
     End Sub
 
