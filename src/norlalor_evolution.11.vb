@@ -201,7 +201,8 @@ Partial Public Class norlalor_evolution
     Private Function existe_MTO(id_union As String) As String
         Dim cons As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
         Dim id_mto As String = cons.consulta_string("SELECT id_estado_suministro FROM gstpr_wm_datos_estados_MTO WHERE f_eliminar IS NULL AND id_union = '" & Replace(Replace(id_union, "\", "\\"), "'", "''") & "'", "id_estado_suministro")
-        Return id_mto
+        ' A union without MTO row gives 0, not "", which its callers compare as a number.
+        Return Val(id_mto)
 
     End Function
     Private Function existe_requerido(id_union As Integer, id_end As Integer) As Integer

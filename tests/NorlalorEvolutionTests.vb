@@ -658,6 +658,9 @@ Public Class NorlalorEvolutionTests
         Dim u = Nueva_union(cod)
         Abrir_uniones(v)
         Menu(v, "MTO")
+        Elegir_fila(v, "id_union", u)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_chatarra").PerformClick()))
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_asignar_a_lista_material").PerformClick()))
         Hallar(Of TextBox)(v, "cbBuscador").Text = cod
         Dim material_elegido = Hallar(Of ComboBox)(v, "cbMaterial_Seleccionado")
         Assert.Equal({cod}, material_elegido.Items.Cast(Of DataRowView)().Select(Function(x) CStr(x("nombre"))).ToArray())
