@@ -185,7 +185,7 @@ Partial Public Class ConsultasNorlalorWeldingBook
         If bbdd.isOpen() = False Then
             bbdd.abrirConexion()
         End If
-        Dim sql As String = "WITH w AS ( SELECT u.id_union, d.placas FROM gstpr_wm_datos_caracteristicas_union AS u LEFT JOIN gstpr_iso_diametros AS d ON d.id_diametro = u.id_caracteristica WHERE u.f_eliminar IS NULL AND u.id_caracteristica = 17 AND u.id_union = " & id_union & " ) SELECT" & vbCrLf _
+        Dim sql As String = "WITH w AS ( SELECT u.id_union, d.placas FROM gstpr_wm_datos_caracteristicas_union AS u LEFT JOIN gstpr_iso_diametros AS d ON d.id_diametro = u.id_valor WHERE u.f_eliminar IS NULL AND u.id_caracteristica = 17 AND u.id_union = " & id_union & " ) SELECT" & vbCrLf _
         & "IF" & vbCrLf _
             & "	( u.id_valor = 6 OR u.id_valor = 15, 1, w.placas ) AS placas " & vbCrLf _
         & "FROM" & vbCrLf _

@@ -544,7 +544,10 @@ Public Class NorlalorEvolutionTests
         Dim v = Abrir()
         Dim informe As Object = Nothing
         Dim r = Informe_de_remesa(v, "I6-INF-" & Now.ToString("HHmmssfff"), informe)
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor) SELECT id_union, 17, 3, '6' FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r)
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor) SELECT id_union, 18, 1, 'Unión tipo 1' FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r)
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_aceptar_end").PerformClick()))
+        Assert.Equal(3, Escalar("SELECT placas FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
         Assert.Equal(informe, Escalar("SELECT id_end_informe FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r))
         Assert.Equal(1, Escalar("SELECT resultado FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
         Assert.Equal(6, Escalar("SELECT id_estado_end_requerido FROM gstpr_wm_datos_estados_end_requerido WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
