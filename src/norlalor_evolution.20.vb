@@ -161,7 +161,7 @@ id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tram
                 tabla_caracteristicas_insert = consultas.GetCaracteristicas(4, "1,2,3,4,5,6")
                 For Each row As Object In tabla_caracteristicas_insert.Rows
                     Dim id_carac As Integer = row("id_caracteristica")
-                    Dim caracteristicas As String = caracteristicas_activadas(row("cod_caracteristica"), "editar")
+                    Dim caracteristicas As String = caracteristicas_activadas(row("cod_caracteristica"), "crear_panel")
                     Dim tipo_carac As Integer = row("id_tipo_caracteristica")
                     If caracteristicas = "" Or caracteristicas = "_" Then
                     Else
@@ -184,7 +184,7 @@ id_materiales_de_lista, id_elemento_general, id_isometrico, id_circuito, id_tram
                     id_seleccionado = grid.Rows(row.index).Cells("id_material").Value
                     For Each row_carac As Object In tabla_caracteristicas_update.Rows
                         Dim id_carac As Integer = row_carac("id_caracteristica")
-                        Dim caracteristicas As String = caracteristicas_activadas(row_carac("cod_caracteristica"), "editar")
+                        Dim caracteristicas As String = caracteristicas_activadas(row_carac("cod_caracteristica"), "crear_panel")
                         Dim tipo_carac As Integer = row_carac("id_tipo_caracteristica")
                         If caracteristicas <> "" And caracteristicas <> "_" Then
                             acciones.wm_anadir_caracteristicas(4, id_seleccionado, id_carac, caracteristicas.Split("_")(0), caracteristicas.Split("_")(1), tipo_carac)

@@ -591,8 +591,11 @@ Public Class NorlalorEvolutionTests
         Dim cod = "I6-MAT-" & Now.ToString("HHmmssfff")
         Menu(v, "Materiales")
         Assert.Equal("OBRA-PRUEBA Materiales", Pestañas(v).SelectedTab.Text)
+        Hallar(Of Button)(v, "btDescripcion").PerformClick()
+        Hallar(Of TextBox)(v, "cbDescripcion").Text = "Tubo I6"
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_anadir_material").PerformClick(), Escribiendo_en_orden(cod, "CLI-" & cod)))
         Dim id = Escalar("SELECT id_material FROM gstpr_wm_materiales WHERE f_eliminar IS NULL AND cod_material = '" & cod & "' AND cod_material_cliente = 'CLI-" & cod & "'")
+        Assert.Equal("Tubo I6", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_material WHERE f_eliminar IS NULL AND id_caracteristica = 100 AND id_material = " & id))
         Elegir_fila(v, "id_material", id)
         Hallar(Of Button)(v, "bt_eliminar_material").PerformClick()
         Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_wm_materiales WHERE id_material = " & id))
