@@ -424,7 +424,8 @@ Partial Public Class norlalor_evolution
 
 
         '//busca los que contengan *asunto* en el nombre y los elimina
-        For Each page As TabPage In TCInicio.TabPages
+        ' Mono's TabPages enumerator skips the page after each one removed (.NET's walks a copy): walk a copy.
+        For Each page As TabPage In TCInicio.TabPages.Cast(Of TabPage).ToList()
             ' This is a substring test, so an asunto "12" also closes tabs whose text holds "123".
             If page.Text.Contains(asunto) Then
                 TCInicio.TabPages.Remove(page)

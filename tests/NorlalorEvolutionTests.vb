@@ -215,6 +215,8 @@ Public Class NorlalorEvolutionTests
         Menu(v, "Refresh")
         Assert.Equal("L-I6-REFRESCO", Fila(Lista(v), "cod_isometrico", "I6-ISO-100").Cells("Linea").Value)
         Escalar("UPDATE gstpr_wm_datos_caracteristicas_isometrico SET valor = 'L-100' WHERE id_isometrico = 1 AND id_caracteristica = 1 AND f_eliminar IS NULL")
+        Pestañas(v).SelectedIndex = 0
+        Hallar(Of Button)(v, "Button2").PerformClick()
         Menu(v, "Cerrar Asunto")
         Assert.Equal({"Inicio"}, Pestañas(v).TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
         VentanasTests.Cerrar()
