@@ -828,7 +828,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_union_critica` (
   `union_critica` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_zonas_trabajo` (
-  `id_zona_trabajo` INT,
+  `id_zona_trabajo` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `zona_trabajo` VARCHAR(255)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_lineas_valoracion` (

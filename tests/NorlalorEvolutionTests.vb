@@ -273,6 +273,19 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
+    Public Sub S5_añadir_referencia_da_su_id_a_la_zona_de_trabajo_nueva()
+        Dim v = Abrir()
+        Dim zona = "Prefabricado " & Now.ToString("HHmmssfff")
+        Abrir_uniones(v)
+        Menu(v, "Editar")
+        Hallar(Of Button)(Pestañas(v).SelectedTab, "btzona_trabajo").PerformClick()
+        Hallar(Of ComboBox)(Pestañas(v).SelectedTab, "cbzona_trabajo").Text = zona
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(Pestañas(v).SelectedTab, "btn_anadir_referencia").PerformClick()))
+        Assert.IsType(Of Integer)(Escalar("SELECT id_zona_trabajo FROM gstpr_iso_zonas_trabajo WHERE zona_trabajo = '" & zona & "'"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub S6_duplicar_copia_el_isometrico_con_sus_caracteristicas()
         Dim v = Abrir()
         Abrir_isometricos(v)
