@@ -578,3 +578,6 @@ INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_sumini
 
 -- Isometrico job 12 (issue 8): the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
 INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union, id_diametro, id_sch) VALUES (1.50, 1, 3, 1);
+
+-- Issue 18, shell Fabricar panel: a heat of filler material (tipo_colada 1) of project 1 for its Material Aporte list.
+INSERT INTO gstpr_calidad_coladas (asunto, colada, tipo_colada) VALUES (1, 'ER70S-6 C-1801', 1);

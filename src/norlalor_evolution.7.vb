@@ -380,6 +380,8 @@ Partial Public Class norlalor_evolution
         Dim dtp_fecha_fabricacion = New DateTimePicker
         dtp_fecha_fabricacion = crear_cuadro_herramienta(tipos.datetimepicker, "dtpf_fabricacion", "", "0", 1)
         tlp.Controls.Add(dtp_fecha_fabricacion, 1, 0)
+        ' Under Mono the order the list starts on raises no SelectedValueChanged, so with one open order no staff was ever loaded: load that order's staff now.
+        If cb_orden_fabricacion.SelectedIndex >= 0 Then cargar_soldadores_por_fecha(cb_orden_fabricacion, EventArgs.Empty)
 
         'el tlp es el lugar donde se introducen los controles para asignar en la prefabricacion
 

@@ -341,23 +341,24 @@ Public Class NorlalorEvolutionTests
     Public Sub S9_fabricar_pone_la_union_en_la_orden()
         Dim v = Abrir()
         Dim u = Nueva_union("I6-UF-" & Now.ToString("HHmmssfff"))
-        ' A second order, listed first: the employees are loaded when the chosen order changes.
-        For Each cod In {"I6-OF-OTRA", "I6-OF-FAB"}
-            Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
-            Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) SELECT id_orden_fabricacion, 1, 1, 1 FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = '" & cod & "'")
-        Next
+        ' The one open order of the project, as the list starts on it.
+        Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('I6-OF-FAB', 1, Now(), 1)")
         Dim orden = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = 'I6-OF-FAB'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & orden & ", 1, 1, 1)")
         Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_orden_fabricacion (id_orden_fabricacion, id_caracteristica, id_valor, valor) VALUES (" & orden & ", 43, 0, '2024-05-10')")
+        Dim colada = Escalar("SELECT id_colada FROM gstpr_calidad_coladas WHERE colada = 'ER70S-6 C-1801'")
         Abrir_uniones(v)
         Menu(v, "Fabricar")
-        Hallar(Of ComboBox)(v, "cborden_fabricacion").SelectedValue = orden
+        Assert.Equal(orden, Hallar(Of ComboBox)(v, "cborden_fabricacion").SelectedValue)
         Hallar(Of ComboBox)(v, "emp_cbtubero1").SelectedValue = 1
+        Hallar(Of ComboBox)(v, "cbmaterialaporte").SelectedValue = colada
         Dim g = Lista(v)
         g.ClearSelection()
         Fila(g, "id_union", u.ToString()).Selected = True
         Dim m = Contestando(Sub() Hallar(Of Button)(v, "btguardar").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal({"No ha seleccionado soldadores, continuar?"}, m)
         Assert.Equal(orden, Escalar("SELECT id_orden_fabricacion FROM gstpr_wm_datos_produccion_union WHERE f_eliminar IS NULL AND tubero1 = 1 AND id_union = " & u))
+        Assert.Equal(colada, Escalar("SELECT material_aporte FROM gstpr_wm_datos_produccion_union WHERE f_eliminar IS NULL AND id_union = " & u))
         Assert.Equal(2, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
         g = Lista(v)
         g.ClearSelection()
