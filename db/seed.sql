@@ -600,3 +600,6 @@ INSERT INTO gstpr_calidad_coladas (id_colada, colada) VALUES (851, 'COL-I8B-851'
 
 -- Isometrico (issue 20, item 9): a report of the project for the inspections of a support's fabrication order.
 INSERT INTO gstpr_iso_informe (id_informe, asunto, informe) VALUES (851, 1, 'INF-I8B-851');
+
+-- Issue 18, shell Fabricar panel: a heat of filler material (tipo_colada 1) of project 1 for its Material Aporte list.
+INSERT INTO gstpr_calidad_coladas (asunto, colada, tipo_colada) VALUES (1, 'ER70S-6 C-1801', 1);

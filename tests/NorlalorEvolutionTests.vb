@@ -215,6 +215,8 @@ Public Class NorlalorEvolutionTests
         Menu(v, "Refresh")
         Assert.Equal("L-I6-REFRESCO", Fila(Lista(v), "cod_isometrico", "I6-ISO-100").Cells("Linea").Value)
         Escalar("UPDATE gstpr_wm_datos_caracteristicas_isometrico SET valor = 'L-100' WHERE id_isometrico = 1 AND id_caracteristica = 1 AND f_eliminar IS NULL")
+        Pestañas(v).SelectedIndex = 0
+        Hallar(Of Button)(v, "Button2").PerformClick()
         Menu(v, "Cerrar Asunto")
         Assert.Equal({"Inicio"}, Pestañas(v).TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
         VentanasTests.Cerrar()
@@ -229,7 +231,12 @@ Public Class NorlalorEvolutionTests
         Hallar(Of TextBox)(v, "cbLinea").Text = "L-I6-205"
         Contestando(Sub() Hallar(Of Button)(v, "btn_nuevo").PerformClick(), Escribiendo("I6-ISO-205"))
         Assert.Equal("L-I6-205", Escalar("SELECT d.valor FROM gstpr_wm_datos_caracteristicas_isometrico AS d JOIN gstpr_wm_isometricos AS i ON i.id_isometrico = d.id_isometrico WHERE i.cod_isometrico = 'I6-ISO-205' AND i.id_asunto = 1 AND d.id_caracteristica = 1 AND d.f_eliminar IS NULL ORDER BY d.id_datos_caracteristicas_isometrico DESC LIMIT 1"))
-        Assert.Equal("L-I6-205", Fila(Lista(v), "cod_isometrico", "I6-ISO-205").Cells("Linea").Value)
+        Dim g = Lista(v)
+        Assert.Equal("L-I6-205", Fila(g, "cod_isometrico", "I6-ISO-205").Cells("Linea").Value)
+        Lanzar(g, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, Fila(g, "cod_isometrico", "I6-ISO-205").Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+        Menu(v, "Editar")
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(Pestañas(v).SelectedTab, "btn_nuevo").PerformClick(), Escribiendo("I6-U205")))
+        Assert.Equal(1L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_uniones AS u JOIN gstpr_wm_isometricos AS i ON i.id_isometrico = u.id_isometrico WHERE i.cod_isometrico = 'I6-ISO-205' AND u.cod_union = 'I6-U205'")))
         VentanasTests.Cerrar()
     End Sub
 
@@ -262,6 +269,19 @@ Public Class NorlalorEvolutionTests
         Assert.Equal(3, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_isometrico WHERE f_eliminar IS NULL AND id_isometrico = " & id))
         Assert.Equal(1, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_isometrico WHERE f_eliminar IS NULL AND id_isometrico = " & id))
         Assert.Equal(3, Escalar("SELECT id_estado_activo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub S5_añadir_referencia_da_su_id_a_la_zona_de_trabajo_nueva()
+        Dim v = Abrir()
+        Dim zona = "Prefabricado " & Now.ToString("HHmmssfff")
+        Abrir_uniones(v)
+        Menu(v, "Editar")
+        Hallar(Of Button)(Pestañas(v).SelectedTab, "btzona_trabajo").PerformClick()
+        Hallar(Of ComboBox)(Pestañas(v).SelectedTab, "cbzona_trabajo").Text = zona
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(Pestañas(v).SelectedTab, "btn_anadir_referencia").PerformClick()))
+        Assert.IsType(Of Integer)(Escalar("SELECT id_zona_trabajo FROM gstpr_iso_zonas_trabajo WHERE zona_trabajo = '" & zona & "'"))
         VentanasTests.Cerrar()
     End Sub
 
@@ -321,23 +341,24 @@ Public Class NorlalorEvolutionTests
     Public Sub S9_fabricar_pone_la_union_en_la_orden()
         Dim v = Abrir()
         Dim u = Nueva_union("I6-UF-" & Now.ToString("HHmmssfff"))
-        ' A second order, listed first: the employees are loaded when the chosen order changes.
-        For Each cod In {"I6-OF-OTRA", "I6-OF-FAB"}
-            Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
-            Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) SELECT id_orden_fabricacion, 1, 1, 1 FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = '" & cod & "'")
-        Next
+        ' The one open order of the project, as the list starts on it.
+        Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('I6-OF-FAB', 1, Now(), 1)")
         Dim orden = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = 'I6-OF-FAB'")
+        Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & orden & ", 1, 1, 1)")
         Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_orden_fabricacion (id_orden_fabricacion, id_caracteristica, id_valor, valor) VALUES (" & orden & ", 43, 0, '2024-05-10')")
+        Dim colada = Escalar("SELECT id_colada FROM gstpr_calidad_coladas WHERE colada = 'ER70S-6 C-1801'")
         Abrir_uniones(v)
         Menu(v, "Fabricar")
-        Hallar(Of ComboBox)(v, "cborden_fabricacion").SelectedValue = orden
+        Assert.Equal(orden, Hallar(Of ComboBox)(v, "cborden_fabricacion").SelectedValue)
         Hallar(Of ComboBox)(v, "emp_cbtubero1").SelectedValue = 1
+        Hallar(Of ComboBox)(v, "cbmaterialaporte").SelectedValue = colada
         Dim g = Lista(v)
         g.ClearSelection()
         Fila(g, "id_union", u.ToString()).Selected = True
         Dim m = Contestando(Sub() Hallar(Of Button)(v, "btguardar").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal({"No ha seleccionado soldadores, continuar?"}, m)
         Assert.Equal(orden, Escalar("SELECT id_orden_fabricacion FROM gstpr_wm_datos_produccion_union WHERE f_eliminar IS NULL AND tubero1 = 1 AND id_union = " & u))
+        Assert.Equal(colada, Escalar("SELECT material_aporte FROM gstpr_wm_datos_produccion_union WHERE f_eliminar IS NULL AND id_union = " & u))
         Assert.Equal(2, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
         g = Lista(v)
         g.ClearSelection()
@@ -539,7 +560,10 @@ Public Class NorlalorEvolutionTests
         Dim v = Abrir()
         Dim informe As Object = Nothing
         Dim r = Informe_de_remesa(v, "I6-INF-" & Now.ToString("HHmmssfff"), informe)
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor) SELECT id_union, 17, 3, '6' FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r)
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor) SELECT id_union, 18, 1, 'Unión tipo 1' FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r)
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_aceptar_end").PerformClick()))
+        Assert.Equal(3, Escalar("SELECT placas FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
         Assert.Equal(informe, Escalar("SELECT id_end_informe FROM gstpr_wm_end_requeridos WHERE id_end_requerido = " & r))
         Assert.Equal(1, Escalar("SELECT resultado FROM gstpr_wm_end_resultados WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
         Assert.Equal(6, Escalar("SELECT id_estado_end_requerido FROM gstpr_wm_datos_estados_end_requerido WHERE f_eliminar IS NULL AND id_end_requerido = " & r))
@@ -583,8 +607,11 @@ Public Class NorlalorEvolutionTests
         Dim cod = "I6-MAT-" & Now.ToString("HHmmssfff")
         Menu(v, "Materiales")
         Assert.Equal("OBRA-PRUEBA Materiales", Pestañas(v).SelectedTab.Text)
+        Hallar(Of Button)(v, "btDescripcion").PerformClick()
+        Hallar(Of TextBox)(v, "cbDescripcion").Text = "Tubo I6"
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_anadir_material").PerformClick(), Escribiendo_en_orden(cod, "CLI-" & cod)))
         Dim id = Escalar("SELECT id_material FROM gstpr_wm_materiales WHERE f_eliminar IS NULL AND cod_material = '" & cod & "' AND cod_material_cliente = 'CLI-" & cod & "'")
+        Assert.Equal("Tubo I6", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_material WHERE f_eliminar IS NULL AND id_caracteristica = 100 AND id_material = " & id))
         Elegir_fila(v, "id_material", id)
         Hallar(Of Button)(v, "bt_eliminar_material").PerformClick()
         Assert.IsType(Of Date)(Escalar("SELECT f_eliminar FROM gstpr_wm_materiales WHERE id_material = " & id))
@@ -653,6 +680,9 @@ Public Class NorlalorEvolutionTests
         Dim u = Nueva_union(cod)
         Abrir_uniones(v)
         Menu(v, "MTO")
+        Elegir_fila(v, "id_union", u)
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_chatarra").PerformClick()))
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "bt_asignar_a_lista_material").PerformClick()))
         Hallar(Of TextBox)(v, "cbBuscador").Text = cod
         Dim material_elegido = Hallar(Of ComboBox)(v, "cbMaterial_Seleccionado")
         Assert.Equal({cod}, material_elegido.Items.Cast(Of DataRowView)().Select(Function(x) CStr(x("nombre"))).ToArray())
