@@ -296,7 +296,9 @@ Partial Public Class NorlalorWeldingBook
 
         'llenar dtg con columnas del dt
 
-        AddHandler dtg_calidad.CellClick, AddressOf añadir_evento_dgv_calidad
+        ' Mono raises CellClick inside the grid's MouseDown and then goes on with the grid that the
+        ' handler clears and removes (ArgumentOutOfRangeException): the click is handled once it has returned.
+        AddHandler dtg_calidad.CellClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_calidad), s, a)
         AddHandler dtg_calidad.CellFormatting, AddressOf dgv_CellFormatting_calidad
 
 

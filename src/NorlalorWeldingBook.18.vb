@@ -279,7 +279,8 @@ Partial Public Class NorlalorWeldingBook
         TableLayoutPanel9.SetRowSpan(dgv_revision_dibujos, 2)
 
         ' The handlers are attached to each new grid; the old grid has already left the panel.
-        AddHandler dgv_revision_dibujos.CellClick, AddressOf añadir_evento_dgv_produccion
+        ' Mono raises CellClick inside the grid's MouseDown, then fails on the grid the handler removed: handled once the click has returned.
+        AddHandler dgv_revision_dibujos.CellClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_produccion), s, a)
         AddHandler dgv_revision_dibujos.CellFormatting, AddressOf dgv_CellFormatting_produccion
 
 

@@ -380,7 +380,7 @@ Public Class NorlalorWeldingBookTests
         Next
         Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_produccion")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells(11).Value) = id_union).Index
-        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)}))
+        Pulsar_celda(g, 1, fila)
         Assert.Equal("1|7071|2026-03-02", Escalar("SELECT CONCAT(armado1, '|', soldado1, '|', DATE(fecha_armado)) FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = " & id_union))
         VentanasTests.Cerrar()
     End Sub
@@ -461,9 +461,19 @@ Public Class NorlalorWeldingBookTests
         Return If(t Is Nothing, Nothing, t.Text)
     End Function
 
-    Private Shared Sub Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer)
-        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(columna, fila)}))
-    End Sub
+    ' Presses and releases the mouse on the cell, as a user does (Mono raises CellClick inside the
+    ' grid's MouseDown), and lets the work of the click run; returns the messages it shows.
+    Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing) As List(Of String)
+        Return Contestando(Sub()
+                               g.CurrentCell = g(columna, fila)
+                               Dim r = g.GetCellDisplayRectangle(columna, fila, False)
+                               Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                               For Each metodo In {"OnMouseDown", "OnMouseUp"}
+                                   GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
+                               Next
+                               Application.DoEvents()
+                           End Sub, contestar)
+    End Function
 
     <Fact>
     Public Sub N14_el_resumen_cuenta_las_uniones_por_tipo_y_material_y_filtra_por_zona()
@@ -496,7 +506,7 @@ Public Class NorlalorWeldingBookTests
         Assert.Null(Escalar(sql))
         ' Bolt torque (test 11, column 12) on a joint that is not flanged.
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
-        Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(12, fila)})))
+        Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Pulsar_celda(g, 12, fila))
         VentanasTests.Cerrar()
     End Sub
     ' Marks RxATT (column 2) of joint 1 of the open copy as required and shows the quality panel
@@ -568,14 +578,14 @@ Public Class NorlalorWeldingBookTests
         ' A test that is not in a laboratory batch takes no result.
         Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Dim fila2 = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "2").Index
-        Assert.Contains("Este ensayo no está programado o ya se ha realizado", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, fila2)})))
+        Assert.Contains("Este ensayo no está programado o ya se ha realizado", Pulsar_celda(g, 2, fila2))
 
         Dim resultado = "SELECT CONCAT(d.realizado, '|', COUNT(r.id_resultado_ensayo)) FROM gstpr_calidad_datos_remesa d JOIN gstpr_iso_union u ON u.id_union = d.id_union LEFT JOIN gstpr_calidad_resultados_ensayos r ON r.id_union = u.id_union AND r.id_ensayo = 1 AND r.fecha_eliminar IS NULL JOIN gstpr_iso_informe i ON i.informe = 'I7-INF-1' AND r.id_informe = i.id_informe WHERE d.fecha_eliminacion IS NULL AND d.id_tipo_ensayo = 1 AND u.cod_union = '1' AND d.id_isometrico = " & id & " GROUP BY d.realizado"
         Pulsar_celda(Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"), 2, fila)
         Assert.Equal("1|1", Escalar(resultado))
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Assert.Equal("Realizado", g.Rows(fila).Cells(2).Value)
-        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Pulsar_celda(g, 2, fila, Sub(d) Responder(d, DialogResult.Yes))
         Assert.Null(Escalar(resultado))
         VentanasTests.Cerrar()
     End Sub
