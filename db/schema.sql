@@ -79,7 +79,8 @@ CREATE TABLE IF NOT EXISTS `gstpr_calidad_circuitos` (
   `id_circuito` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `agrupacion_01` VARCHAR(255),
   `agrupacion_02` VARCHAR(255),
-  `cod_isometrico` VARCHAR(255),
+  -- The circuit list (GetDesgloseIsometricos, mode 5) reads a circuit's id and number under the isometric's names (issue 19).
+  `cod_isometrico` VARCHAR(255) AS (`numero_circuito`) VIRTUAL,
   `empleado_anular` INT,
   `empleado_crear` INT,
   `empleado_eliminar` INT,
@@ -96,7 +97,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_calidad_circuitos` (
   `id_diametro` INT,
   `id_especificacion` INT,
   `id_hoja` INT,
-  `id_isometrico` INT,
+  `id_isometrico` INT AS (`id_circuito`) VIRTUAL,
   `id_linea` INT,
   `id_material` INT,
   `id_modulo` INT,

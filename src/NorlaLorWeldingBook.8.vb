@@ -23,9 +23,9 @@ Partial Public Class NorlalorWeldingBook
         Dim todosIsos As DataTable = consultas_norlalor_.GetDatosIsometrico(id_iso_)
         Dim Ultima_revision_llamada As Integer
         ' This ends holding the revision of the last row returned, or 0 when the drawing has no
-        ' rows.
+        ' rows or no revision (a circuit's id, which GetDatosIsometrico answers with an empty row).
         For Each row In todosIsos.Rows
-            Ultima_revision_llamada = row("revision")
+            If Not IsDBNull(row("revision")) Then Ultima_revision_llamada = row("revision")
         Next
 
         Select Case btn_seleccionado

@@ -249,6 +249,10 @@ Public Class NorlalorWeldingBookTests
         C(v, "TextBox9").Text = "25 bar"
         Assert.Contains("El circuito I7-CIR-1 ha sido creado", Mensajes(v, "Button15"))
         Assert.Equal("1|25 bar", Escalar("SELECT CONCAT(prueba_realizada, '|', presion) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'I7-CIR-1'"))
+        ' The circuit list opens the circuit double-clicked.
+        C(v, "TextBox5").Text = ""
+        Desplegar(v, "I7-CIR-1")
+        Assert.Equal("I7-CIR-1", C(v, "TextBox5").Text)
         VentanasTests.Cerrar()
     End Sub
     Private Shared Function Miembro(v As Form, nombre As String) As Object
