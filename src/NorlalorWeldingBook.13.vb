@@ -35,7 +35,7 @@ Partial Public Class NorlalorWeldingBook
                               IIf(ComboBox12.Text = "", -1, ComboBox12.SelectedValue),
                               IIf(ComboBox10.Text = "", -1, ComboBox10.SelectedValue),
                               IIf(ComboBox11.Text = "", -1, ComboBox11.SelectedValue),
-                              IIf(ComboBox12.Text = "", -1, ComboBox12.SelectedValue), TextBox5.Text,
+                              TextBox9.Text, TextBox12.Text,
                               -1, "#")
                 quitar_objetos_de_uniones(0, 0, 0, 0, 1, 0, 0)
                 dtg_resumen_iso_por_asunto(TableLayoutPanel7, 0, 0, 1, 1)

@@ -54,8 +54,8 @@ Partial Public Class NorlalorWeldingBook
                                 IIf(ComboBox12.Text = "", -1, ComboBox12.SelectedValue),
                                 IIf(ComboBox10.Text = "", -1, ComboBox10.SelectedValue),
                                 IIf(ComboBox11.Text = "", -1, ComboBox11.SelectedValue),
-                                IIf(ComboBox12.Text = "", -1, ComboBox12.SelectedValue),
-                                TextBox5.Text,
+                                TextBox9.Text,
+                                TextBox12.Text,
                                 id_usuario_anula,
                                 fecha_anula)
 

@@ -18,7 +18,7 @@ Partial Public Class NorlalorWeldingBook
         If btn_seleccionado = 1 Then
             ' An empty text field is sent as the literal "Null", while empty selections elsewhere
             ' are sent as -1.
-            mensaje = InsertNorlalorWeldingBook.isometrico(5, TextBox4.Text, TextBox5.Text, IIf(TextBox8.Text = "", "Null", TextBox8.Text), IIf(TextBox7.Text = "", "Null", TextBox7.Text), ComboBox2.SelectedValue, ComboBox3.SelectedValue, ComboBox4.SelectedValue, ComboBox5.SelectedValue, ComboBox6.SelectedValue, ComboBox7.SelectedValue, ComboBox8.SelectedValue, ComboBox12.SelectedValue, ComboBox10.SelectedValue, ComboBox11.SelectedValue, ComboBox12.SelectedValue, TextBox5.Text, -1, "#")
+            mensaje = InsertNorlalorWeldingBook.isometrico(5, TextBox4.Text, TextBox5.Text, IIf(TextBox8.Text = "", "Null", TextBox8.Text), IIf(TextBox7.Text = "", "Null", TextBox7.Text), ComboBox2.SelectedValue, ComboBox3.SelectedValue, ComboBox4.SelectedValue, ComboBox5.SelectedValue, ComboBox6.SelectedValue, ComboBox7.SelectedValue, ComboBox8.SelectedValue, ComboBox12.SelectedValue, ComboBox10.SelectedValue, ComboBox11.SelectedValue, TextBox9.Text, TextBox12.Text, -1, "#")
             dtg_resumen_iso_por_asunto(TableLayoutPanel7, 0, 0, 1, 1)
 
 

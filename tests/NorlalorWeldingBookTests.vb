@@ -67,8 +67,11 @@ Public Class NorlalorWeldingBookTests
     <Fact>
     Public Sub N2_N3_crea_despliega_modifica_anula_y_borra_un_isometrico()
         Dim v = Abrir()
+        C(v, "TextBox9").Text = "PL-33"
+        C(v, "TextBox12").Text = "Primera emisión"
         Dim id = Crear_isometrico(v, "ISO-I7-A")
-        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT revision FROM gstpr_iso_revision WHERE id_isometrico = " & id)))
+        Assert.Equal("0|Primera emisión", Escalar("SELECT CONCAT(revision, '|', observaciones) FROM gstpr_iso_revision WHERE id_isometrico = " & id))
+        Assert.Equal("PL-33", Escalar("SELECT plano FROM gstpr_iso_isometricos WHERE id_isometrico = " & id))
         ' The list of isometrics is drawn anew, not stacked under the old one.
         Assert.Single(C(v, "TableLayoutPanel7").Controls.OfType(Of DataGridView)())
         Clic(v, "Button1")
