@@ -949,7 +949,7 @@ Partial Class HomologacionSoldador
         Me.SplitContainer9.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer9.Orientation = System.Windows.Forms.Orientation.Horizontal
         Me.SplitContainer9.Size = New System.Drawing.Size(430, 861)
-        Me.SplitContainer9.SplitterDistance = 190
+        Me.SplitContainer9.SplitterDistance = 270
         Me.SplitContainer9.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
         Me.SplitContainer9.Name = "SplitContainer9"
         Me.SplitContainer9.TabIndex = 0
@@ -1057,7 +1057,7 @@ Partial Class HomologacionSoldador
         Me.SplitContainer10.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer10.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer10.Orientation = System.Windows.Forms.Orientation.Horizontal
-        Me.SplitContainer10.Size = New System.Drawing.Size(430, 190)
+        Me.SplitContainer10.Size = New System.Drawing.Size(430, 270)
         Me.SplitContainer10.SplitterDistance = 120
         Me.SplitContainer10.Name = "SplitContainer10"
         Me.SplitContainer10.TabIndex = 0
@@ -1120,8 +1120,8 @@ Partial Class HomologacionSoldador
         'HomologacionSoldador
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1584, 861)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(1560, 861)
         Me.Text = "Homologación de soldadores"
         Me.Controls.Add(Me.SplitContainer1)
         Me.Name = "HomologacionSoldador"

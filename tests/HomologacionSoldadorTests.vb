@@ -192,6 +192,9 @@ Public Class HomologacionSoldadorTests
         Dim pdf = Path.Combine(Carpeta(), "i10-wps.pdf")
         File.WriteAllText(pdf, "%PDF-1.4 WPS-I10-A " & Guid.NewGuid().ToString())
         Dim v = Abrir()
+        ' The window fits a 1600 px wide screen, with the PQR's document buttons tall enough to read.
+        Assert.InRange(v.Width, 1, 1600)
+        Assert.InRange(CType(C(v, "btndoc_5"), Button).Height, 23, 1000)
         C(v, "ComboBox4").SelectedValue = 1001
         C(v, "ComboBox2").SelectedValue = 1001
         Assert.Equal({"No hay documento para mostrar"}, Pulsar(v, "btnvisor_3"))
