@@ -221,7 +221,9 @@ Partial Public Class HomologacionSoldador
             hojas.Cells(fila_destino, "BN") = amperios_smaw_max
             hojas.Cells(fila_destino, "BO") = velocidadavancegtaw
             hojas.Cells(fila_destino, "BP") = velocidadavancesmaw
-            fila_destino += 1
+            ' The output sheet's own pass writes an empty row: the next sheet writes over it, so
+            ' that row 2 is not left empty when Datos_wps comes first.
+            If objetohoja.Name <> "Datos_wps" Then fila_destino += 1
             ' Every field is reset after its row is written. A sheet that lacks a label then gets
             ' an empty cell instead of the previous sheet's value.
             wps = Nothing

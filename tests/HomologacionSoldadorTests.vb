@@ -235,9 +235,9 @@ Public Class HomologacionSoldadorTests
         Pulsar(v, "Button18", origen)
         Dim resultado = New XSSFWorkbook(destino).GetSheet("Datos_wps")
         Dim celda = Function(fila As Integer, columna As Integer) resultado.GetRow(fila)?.GetCell(columna)?.StringCellValue
-        ' AA = 26, BG = 58, BH = 59 (0-based); the first WPS sheet goes to row 3.
-        Assert.Equal({"I10-7", "Argón", "99,99%"}, {celda(2, 26), celda(2, 58), celda(2, 59)})
-        Assert.Equal({"I10-8", "Helio", Nothing}, {celda(3, 26), celda(3, 58), celda(3, 59)})
+        ' AA = 26, BG = 58, BH = 59 (0-based); the first WPS sheet goes to row 2, after Datos_wps itself.
+        Assert.Equal({"I10-7", "Argón", "99,99%"}, {celda(1, 26), celda(1, 58), celda(1, 59)})
+        Assert.Equal({"I10-8", "Helio", Nothing}, {celda(2, 26), celda(2, 58), celda(2, 59)})
         VentanasTests.Cerrar()
     End Sub
 End Class
