@@ -183,6 +183,9 @@ Partial Public Class NorlalorWeldingBook
         dtg_isometrico.Name = "dtg_isometrico"
         dtg_isometrico.DataSource = bindingsource
 
+        ' Callers such as Anular, Desanular and Crear Uniones leave the old list in its cell, and
+        ' the panel then puts the new one in the next free cell, below it.
+        tlp.Controls.RemoveByKey(dtg_isometrico.Name)
         tlp.Controls.Add(dtg_isometrico, columna, fila)
         tlp.SetRowSpan(dtg_isometrico, filas_spam)
         dtg_isometrico.Dock = DockStyle.Fill

@@ -69,7 +69,8 @@ Partial Public Class NorlalorWeldingBook
         AddHandler btn_inox_2.Click, AddressOf Botones_tipo_material_Click
 
         tlp_uniones.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 150))
-        tlp_uniones.RowStyles.Add(New RowStyle(SizeType.Absolute, 20))
+        ' Mono draws no text on a button 20 px high: the header row is 22.
+        tlp_uniones.RowStyles.Add(New RowStyle(SizeType.Absolute, 22))
         tlp_uniones.Controls.Add(btn_encab, 0, 0)
 
         ' Each material row gets a third of the height left over; with altura_tlp = 235 each row
@@ -91,12 +92,17 @@ Partial Public Class NorlalorWeldingBook
             btn_t_u.Dock = DockStyle.Fill
             btn_t_u.Margin = New Padding(0)
             AddHandler btn_t_u.Click, AddressOf Botones_tipo_union_Click
-            ' One 90 px column is added per row, whatever the value of codigo.
-            tlp_uniones.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 90))
+            ' One 90 px column up to codigo: Mono gives a column without a style only the width
+            ' left over (none once the grid overflows), so a gap in the codes (no type 10) hid type 15.
+            Do While tlp_uniones.ColumnStyles.Count <= dr("codigo")
+                tlp_uniones.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 90))
+            Loop
             ' codigo is used as the column index, so a codigo of 0 would land in the same column
             ' as the header and material buttons.
             tlp_uniones.Controls.Add(btn_t_u, dr("codigo"), 0)
         Next
+        ' Mono's TableLayoutPanel does not scroll the columns beyond its width unless told their size.
+        tlp_uniones.AutoScrollMinSize = New Size(60 + 90 * tlp_uniones.ColumnStyles.Count, 0)
 
         llenar_tlp_resumen_uniones()
 

@@ -96,6 +96,8 @@ Public Class NorlalorWeldingBookTests
         Assert.Equal("ANULADO", C(v, "TextBox2").Text)
         Mensajes(v, "Button10")
         Assert.EndsWith("|vigente", Escalar(vigente))
+        ' Anular and Desanular draw the list anew in its place.
+        Assert.Single(C(v, "TableLayoutPanel7").Controls.OfType(Of DataGridView)())
         Clic(v, "Button1")
         Desplegar(v, "ISO-I7-A")
         Mensajes(v, "Button18")
@@ -489,6 +491,10 @@ Public Class NorlalorWeldingBookTests
         Boton(v, "btn1_0_marcar_end").PerformClick()
         Assert.Equal("2", Casilla(v, "tlp_uniones_1_1tb_total"))
         Assert.Equal("1", Casilla(v, "tlp_uniones_15_1tb_total"))
+        ' Type 15's column is laid out (there is no type 10) and the header row shows its captions.
+        Dim matriz = Nombrado(Of TableLayoutPanel)(v, "tlp_uniones")
+        Assert.Equal(90, matriz.GetColumnWidths()(15))
+        Assert.InRange(matriz.GetRowHeights()(0), 22, 100)
         Clic(v, "Button29")
         CType(C(v, "rb_3"), RadioButton).Checked = True
         Assert.Null(Casilla(v, "tlp_uniones_1_1tb_total"))
