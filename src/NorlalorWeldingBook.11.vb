@@ -464,7 +464,9 @@ Partial Public Class NorlalorWeldingBook
             .TabStop = False
         }
 
-        AddHandler dtp_fecha_tubero.LostFocus, AddressOf empleados1_tubero
+        ' Mono raises no LostFocus when this picker is first left after the joint grid that held the
+        ' focus was removed (a joint double-clicked before "Fabricación"); it raises Leave.
+        AddHandler dtp_fecha_tubero.Leave, AddressOf empleados1_tubero
 
         Dim dtp_fecha_soldador As New DateTimePicker With {
             .Name = "dtp_fecha_soldador",

@@ -152,8 +152,11 @@ Public Class NorlalorWeldingBookTests
         Return VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name = nombre)
     End Function
 
+    ' Leaves the control as a click elsewhere does: Leave, then LostFocus.
     Private Shared Sub Perder_foco(t As Control)
-        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+        For Each metodo In {"OnLeave", "OnLostFocus"}
+            GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+        Next
     End Sub
 
     Private Shared Function Uniones(id_isometrico As Integer, columna As String) As String
