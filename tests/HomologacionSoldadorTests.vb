@@ -192,6 +192,9 @@ Public Class HomologacionSoldadorTests
         Dim pdf = Path.Combine(Carpeta(), "i10-wps.pdf")
         File.WriteAllText(pdf, "%PDF-1.4 WPS-I10-A " & Guid.NewGuid().ToString())
         Dim v = Abrir()
+        ' The window fits a 1600 px wide screen, with the PQR's document buttons tall enough to read.
+        Assert.InRange(v.Width, 1, 1600)
+        Assert.InRange(CType(C(v, "btndoc_5"), Button).Height, 23, 1000)
         C(v, "ComboBox4").SelectedValue = 1001
         C(v, "ComboBox2").SelectedValue = 1001
         Assert.Equal({"No hay documento para mostrar"}, Pulsar(v, "btnvisor_3"))
@@ -232,9 +235,9 @@ Public Class HomologacionSoldadorTests
         Pulsar(v, "Button18", origen)
         Dim resultado = New XSSFWorkbook(destino).GetSheet("Datos_wps")
         Dim celda = Function(fila As Integer, columna As Integer) resultado.GetRow(fila)?.GetCell(columna)?.StringCellValue
-        ' AA = 26, BG = 58, BH = 59 (0-based); the first WPS sheet goes to row 3.
-        Assert.Equal({"I10-7", "Argón", "99,99%"}, {celda(2, 26), celda(2, 58), celda(2, 59)})
-        Assert.Equal({"I10-8", "Helio", Nothing}, {celda(3, 26), celda(3, 58), celda(3, 59)})
+        ' AA = 26, BG = 58, BH = 59 (0-based); the first WPS sheet goes to row 2, after Datos_wps itself.
+        Assert.Equal({"I10-7", "Argón", "99,99%"}, {celda(1, 26), celda(1, 58), celda(1, 59)})
+        Assert.Equal({"I10-8", "Helio", Nothing}, {celda(2, 26), celda(2, 58), celda(2, 59)})
         VentanasTests.Cerrar()
     End Sub
 End Class

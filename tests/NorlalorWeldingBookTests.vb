@@ -67,8 +67,11 @@ Public Class NorlalorWeldingBookTests
     <Fact>
     Public Sub N2_N3_crea_despliega_modifica_anula_y_borra_un_isometrico()
         Dim v = Abrir()
+        C(v, "TextBox9").Text = "PL-33"
+        C(v, "TextBox12").Text = "Primera emisión"
         Dim id = Crear_isometrico(v, "ISO-I7-A")
-        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT revision FROM gstpr_iso_revision WHERE id_isometrico = " & id)))
+        Assert.Equal("0|Primera emisión", Escalar("SELECT CONCAT(revision, '|', observaciones) FROM gstpr_iso_revision WHERE id_isometrico = " & id))
+        Assert.Equal("PL-33", Escalar("SELECT plano FROM gstpr_iso_isometricos WHERE id_isometrico = " & id))
         ' The list of isometrics is drawn anew, not stacked under the old one.
         Assert.Single(C(v, "TableLayoutPanel7").Controls.OfType(Of DataGridView)())
         Clic(v, "Button1")
@@ -93,6 +96,8 @@ Public Class NorlalorWeldingBookTests
         Assert.Equal("ANULADO", C(v, "TextBox2").Text)
         Mensajes(v, "Button10")
         Assert.EndsWith("|vigente", Escalar(vigente))
+        ' Anular and Desanular draw the list anew in its place.
+        Assert.Single(C(v, "TableLayoutPanel7").Controls.OfType(Of DataGridView)())
         Clic(v, "Button1")
         Desplegar(v, "ISO-I7-A")
         Mensajes(v, "Button18")
@@ -147,8 +152,11 @@ Public Class NorlalorWeldingBookTests
         Return VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name = nombre)
     End Function
 
+    ' Leaves the control as a click elsewhere does: Leave, then LostFocus.
     Private Shared Sub Perder_foco(t As Control)
-        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+        For Each metodo In {"OnLeave", "OnLostFocus"}
+            GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+        Next
     End Sub
 
     Private Shared Function Uniones(id_isometrico As Integer, columna As String) As String
@@ -249,6 +257,10 @@ Public Class NorlalorWeldingBookTests
         C(v, "TextBox9").Text = "25 bar"
         Assert.Contains("El circuito I7-CIR-1 ha sido creado", Mensajes(v, "Button15"))
         Assert.Equal("1|25 bar", Escalar("SELECT CONCAT(prueba_realizada, '|', presion) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'I7-CIR-1'"))
+        ' The circuit list opens the circuit double-clicked.
+        C(v, "TextBox5").Text = ""
+        Desplegar(v, "I7-CIR-1")
+        Assert.Equal("I7-CIR-1", C(v, "TextBox5").Text)
         VentanasTests.Cerrar()
     End Sub
     Private Shared Function Miembro(v As Form, nombre As String) As Object
@@ -380,7 +392,7 @@ Public Class NorlalorWeldingBookTests
         Next
         Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_produccion")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells(11).Value) = id_union).Index
-        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, fila)}))
+        Pulsar_celda(g, 1, fila)
         Assert.Equal("1|7071|2026-03-02", Escalar("SELECT CONCAT(armado1, '|', soldado1, '|', DATE(fecha_armado)) FROM gstpr_iso_produccion WHERE fecha_eliminar IS NULL AND id_union = " & id_union))
         VentanasTests.Cerrar()
     End Sub
@@ -461,9 +473,19 @@ Public Class NorlalorWeldingBookTests
         Return If(t Is Nothing, Nothing, t.Text)
     End Function
 
-    Private Shared Sub Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer)
-        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(columna, fila)}))
-    End Sub
+    ' Presses and releases the mouse on the cell, as a user does (Mono raises CellClick inside the
+    ' grid's MouseDown), and lets the work of the click run; returns the messages it shows.
+    Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing) As List(Of String)
+        Return Contestando(Sub()
+                               g.CurrentCell = g(columna, fila)
+                               Dim r = g.GetCellDisplayRectangle(columna, fila, False)
+                               Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                               For Each metodo In {"OnMouseDown", "OnMouseUp"}
+                                   GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
+                               Next
+                               Application.DoEvents()
+                           End Sub, contestar)
+    End Function
 
     <Fact>
     Public Sub N14_el_resumen_cuenta_las_uniones_por_tipo_y_material_y_filtra_por_zona()
@@ -472,6 +494,10 @@ Public Class NorlalorWeldingBookTests
         Boton(v, "btn1_0_marcar_end").PerformClick()
         Assert.Equal("2", Casilla(v, "tlp_uniones_1_1tb_total"))
         Assert.Equal("1", Casilla(v, "tlp_uniones_15_1tb_total"))
+        ' Type 15's column is laid out (there is no type 10) and the header row shows its captions.
+        Dim matriz = Nombrado(Of TableLayoutPanel)(v, "tlp_uniones")
+        Assert.Equal(90, matriz.GetColumnWidths()(15))
+        Assert.InRange(matriz.GetRowHeights()(0), 22, 100)
         Clic(v, "Button29")
         CType(C(v, "rb_3"), RadioButton).Checked = True
         Assert.Null(Casilla(v, "tlp_uniones_1_1tb_total"))
@@ -496,7 +522,7 @@ Public Class NorlalorWeldingBookTests
         Assert.Null(Escalar(sql))
         ' Bolt torque (test 11, column 12) on a joint that is not flanged.
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
-        Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(12, fila)})))
+        Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Pulsar_celda(g, 12, fila))
         VentanasTests.Cerrar()
     End Sub
     ' Marks RxATT (column 2) of joint 1 of the open copy as required and shows the quality panel
@@ -568,14 +594,14 @@ Public Class NorlalorWeldingBookTests
         ' A test that is not in a laboratory batch takes no result.
         Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Dim fila2 = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "2").Index
-        Assert.Contains("Este ensayo no está programado o ya se ha realizado", Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, fila2)})))
+        Assert.Contains("Este ensayo no está programado o ya se ha realizado", Pulsar_celda(g, 2, fila2))
 
         Dim resultado = "SELECT CONCAT(d.realizado, '|', COUNT(r.id_resultado_ensayo)) FROM gstpr_calidad_datos_remesa d JOIN gstpr_iso_union u ON u.id_union = d.id_union LEFT JOIN gstpr_calidad_resultados_ensayos r ON r.id_union = u.id_union AND r.id_ensayo = 1 AND r.fecha_eliminar IS NULL JOIN gstpr_iso_informe i ON i.informe = 'I7-INF-1' AND r.id_informe = i.id_informe WHERE d.fecha_eliminacion IS NULL AND d.id_tipo_ensayo = 1 AND u.cod_union = '1' AND d.id_isometrico = " & id & " GROUP BY d.realizado"
         Pulsar_celda(Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"), 2, fila)
         Assert.Equal("1|1", Escalar(resultado))
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Assert.Equal("Realizado", g.Rows(fila).Cells(2).Value)
-        Contestando(Sub() GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(2, fila)}), Sub(d) Responder(d, DialogResult.Yes))
+        Pulsar_celda(g, 2, fila, Sub(d) Responder(d, DialogResult.Yes))
         Assert.Null(Escalar(resultado))
         VentanasTests.Cerrar()
     End Sub
