@@ -14,6 +14,9 @@ Partial Public Class OrdenFabricacionIsometrico
             Dim _cntr As Control = SplitContainer6.Panel2.Controls(i)
             If TypeOf _cntr Is DataGridView Then
                 Dim use As DataGridView = _cntr
+                ' Mono paints the grid once more after its columns are cleared, at the column it was
+                ' scrolled to, and fails. A hidden grid is not painted.
+                use.Visible = False
                 use.Columns.Clear()
             End If
             SplitContainer6.Panel2.Controls.Remove(_cntr)

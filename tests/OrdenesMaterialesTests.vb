@@ -302,6 +302,25 @@ Public Class OrdenesMaterialesTests
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
         VentanasTests.Cerrar()
     End Sub
+    <Fact>
+    Public Sub Cambia_de_spool_con_las_uniones_desplazadas()
+        Dim v = Ordenes()
+        Uniones(v)
+        Dim spool = CType(C(v, "ComboBox2"), ComboBox)
+        spool.SelectedValue = 901
+        Dim g = Rejilla(v, "dtg_orden_fabricacion")
+        ' The user drags the grid's scroll bar to its right end.
+        Dim barra = g.Controls.OfType(Of HScrollBar)().Single()
+        barra.Value = barra.Maximum - barra.LargeChange
+        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(barra, {New ScrollEventArgs(ScrollEventType.ThumbPosition, barra.Value)})
+        Application.DoEvents()
+        spool.SelectedValue = 902
+        Application.DoEvents()
+        Assert.Equal(1, Rejilla(v, "dtg_orden_fabricacion").Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
+
     ' ---------- Control de materiales ----------
 
     Private Shared Function Materiales() As ControlMateriales
