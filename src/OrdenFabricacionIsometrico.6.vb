@@ -93,9 +93,10 @@ Partial Public Class OrdenFabricacionIsometrico
         If sel_material1 = -1 Then 'solo podemos asignar un material
             Dim stock_disponible As Integer
             Dim estado As String
-            ' Exactly one selected row is required, but the values are read from the current row.
+            ' Exactly one selected row is required, and the values are read from it. Mono's grid
+            ' selects a row clicked by its header but leaves CurrentRow where it was (.NET moves it).
             If Me.DataGridView1().SelectedRows.Count = 1 Then
-                Dim index As Integer = Me.DataGridView1().CurrentRow.Index
+                Dim index As Integer = Me.DataGridView1().SelectedRows(0).Index
 
                 id_material = Me.DataGridView1().Item(0, index).Value
                 descripcion = Me.DataGridView1().Item(2, index).Value & " _ " & Me.DataGridView1().Item(3, index).Value
@@ -156,7 +157,7 @@ Partial Public Class OrdenFabricacionIsometrico
             Dim estado As String
             If Me.DataGridView1().SelectedRows.Count = 1 Then
 
-                Dim index As Integer = Me.DataGridView1().CurrentRow.Index
+                Dim index As Integer = Me.DataGridView1().SelectedRows(0).Index
 
                 id_material = Me.DataGridView1().Item(0, index).Value
                 descripcion = Me.DataGridView1().Item(2, index).Value & " _ " & Me.DataGridView1().Item(3, index).Value

@@ -321,6 +321,28 @@ Public Class OrdenesMaterialesTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' A click on the row header of a breakdown row, as the mouse gives it.
+    Private Shared Sub ClicCabecera(g As DataGridView, fila As DataGridViewRow)
+        Dim r = g.GetRowDisplayRectangle(fila.Index, False)
+        Dim m As New MouseEventArgs(MouseButtons.Left, 1, g.RowHeadersWidth \ 2, r.Top + r.Height \ 2, 0)
+        For Each evento In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Reserva_el_material_elegido_por_su_cabecera()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Application.DoEvents()
+        Dim otra = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Index <> g.CurrentRow.Index AndAlso r.Cells("id_despiece").Value.ToString() <> "903")
+        Dim id = otra.Cells("id_despiece").Value.ToString()
+        ClicCabecera(g, otra)
+        Clic(v, "Button34")
+        Assert.Equal(id, Valor("SELECT id_material1 FROM gstpr_prod_list_asignacionmateriales WHERE id_union = 1 AND fecha_quitar_asignacion IS NULL AND id_usuario = 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
     ' ---------- Control de materiales ----------
 
     Private Shared Function Materiales() As ControlMateriales
