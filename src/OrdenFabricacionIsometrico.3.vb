@@ -139,13 +139,13 @@ Partial Public Class OrdenFabricacionIsometrico
             ' More pieces than one bar holds, so the cut spans several bars.
             If (nueva_pz > pz_ud_disp) Then
 
-                ' Bars left whole. Math.Round rounds halves to even: 5 bars, 10 pieces, 4 per bar
-                ' gives 10/4 = 2.5, which rounds to 2, so 3 bars are left.
-                pz_enteras = System.Convert.ToInt32(ud_disponible - Math.Round(nueva_pz / pz_ud_disp, 0))
+                ' Bars left whole: 5 bars, 10 pieces, 4 per bar cut 3 bars, so 2 are left.
+                pz_enteras = System.Convert.ToInt32(ud_disponible - Math.Ceiling(nueva_pz / pz_ud_disp))
                 ' Offcut per cut bar. For example, 6000 - 4*1400 = 400.
                 resto = estandar - (pz_ud_disp * largo)
-                ' Length left over the available bars. For example, 5*6000 - 2*(5600+400) = 18000.
-                ult_resto = ud_disponible * estandar - (Math.Round((nueva_pz / pz_ud_disp), 0) * (pz_ud_disp * largo + resto))
+                ' Offcut of the last bar cut: what the cut bars leave over the pieces and the full bars'
+                ' offcuts. For example, 3*6000 - 10*1400 - 2*400 = 3200; 0 when the full bars hold all.
+                ult_resto = (ud_disponible - pz_enteras) * estandar - nueva_pz * largo - Int(nueva_pz / pz_ud_disp) * resto
 
                 'Primera linea partida 1
                 consultas.despiece(1, id_elementolista, nueva_pz, largo, id_despiece, estandar, pz_enteras, pz_resto, resto, ult_resto)
@@ -179,6 +179,8 @@ Partial Public Class OrdenFabricacionIsometrico
 
                 'Quinta linea partida pieza no partida
                 consultas.despiece(5, id_elementolista, nueva_pz, largo, id_despiece, estandar, pz_enteras, pz_resto, resto, ult_resto)
+                ' The bars left whole, as the several-bar cut writes them.
+                If pz_enteras > 0 Then consultas.despiece(2, id_elementolista, nueva_pz, largo, id_despiece, estandar, pz_enteras, pz_resto, resto, ult_resto)
                 ' The offcut line is written only when the bar is not cut exactly.
                 If pz_resto = 1 Then
                     'Sexta linea partida pieza y resto

@@ -115,8 +115,25 @@ Public Class OrdenesMaterialesTests
         Clic(v, "Button111")
         ' Three pieces of 1500 and the 1500 offcut take the place of the bar.
         Assert.Equal("1", Valor("SELECT COUNT(*) FROM gstpr_prod_list_despiece WHERE origen = 902 AND cantidad = 3 AND largo = 1500"))
+        ' With the three bars left whole, the rows add up to the four bars cut.
+        Assert.Equal("24000", Valor("SELECT ROUND(SUM(cantidad * largo)) FROM gstpr_prod_list_despiece WHERE origen = 902"))
         Assert.Equal("True", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 902"))
         Assert.Contains(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("origen").Value.ToString() = "902")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Corta_piezas_iguales_de_varias_barras()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Elegir(g, Fila(g, "id_despiece", 901))
+        Clic(v, "Button112")
+        C(v, "TextBox70").Text = "10"
+        C(v, "TextBox71").Text = "1400"
+        Clic(v, "Button111")
+        ' 10 pieces, 2 bars whole, the 400 offcuts of the 2 full bars and the 3200 offcut of the third.
+        Dim filas = "SELECT GROUP_CONCAT(CONCAT(ROUND(cantidad), 'x', ROUND(largo)) ORDER BY largo) FROM gstpr_prod_list_despiece WHERE origen = 901"
+        Assert.Equal("2x400,10x1400,1x3200,2x6000", Valor(filas))
         VentanasTests.Cerrar()
     End Sub
 
