@@ -723,7 +723,7 @@ fecha_limite = @fecha_limite, id_isometrico = @id_isometrico WHERE id_lista_mat 
                         ' as a parameter.
                         sql = "INSERT INTO gstpr_prod_list_listademateriales_2_nivel (lista_materiales2, solvirel_cliente, id_lista_original, id_proveeor, albaran, e_crear, f_crear) VALUES (@lista_materiales2, 
 @solvirel_cliente, " & lista_original & ", @id_proveeor, @albaran, " & _auth_id & ", Now())"
-                        ejecutar_sql(c, sql, "@lista_materiales2", lista_materiales, "@solvirel_cliente", origenlistamateriales,
+                        ejecutar_sql(c, sql, "@lista_materiales2", lista_materiales, "@solvirel_cliente", valor_sql(origenlistamateriales),
                                      "@id_proveeor", valor_o_nulo(proveedor), "@albaran", valor_sql(albaran))
                         If ControlMateriales.bloqueo_acciones = 1 Then
                             confirmacion_acciones(1)
@@ -747,7 +747,7 @@ fecha_limite = @fecha_limite, id_isometrico = @id_isometrico WHERE id_lista_mat 
                     sql = "UPDATE gstpr_prod_list_listademateriales_2_nivel SET f_modificar=  Now(), e_modificar = " & _auth_id & ", lista_materiales2 = @lista_materiales2, 
 solvirel_cliente = @solvirel_cliente, id_lista_original = " & lista_original & ", id_proveeor = @id_proveeor, albaran = 
 @albaran WHERE id_lista_materiales2 = " & id_
-                    ejecutar_sql(c, sql, "@lista_materiales2", lista_materiales, "@solvirel_cliente", origenlistamateriales,
+                    ejecutar_sql(c, sql, "@lista_materiales2", lista_materiales, "@solvirel_cliente", valor_sql(origenlistamateriales),
                                  "@id_proveeor", valor_o_nulo(proveedor), "@albaran", valor_sql(albaran))
                     If ControlMateriales.bloqueo_acciones = 1 Then
                         confirmacion_acciones(1)

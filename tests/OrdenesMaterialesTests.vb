@@ -429,9 +429,12 @@ Public Class OrdenesMaterialesTests
         padres.SelectAll()
         Assert.Equal({"Solo puede seleccionar una lista padre"}, Mensajes(v, Sub() ClicCelda(g, 5, f.Index)))
         Elegir(padres, Fila(padres, "codigo", 901))
+        CType(C(v, "RadioButton77"), RadioButton).Checked = True
         f.Cells("nombre").Value = "SUBLISTA-901-B"
         ClicSi(v, Sub() ClicCelda(g, 5, f.Index))
-        Assert.Equal("SUBLISTA-901-B", Valor("SELECT lista_materiales2 FROM gstpr_prod_list_listademateriales_2_nivel WHERE id_lista_materiales2 = 901 AND f_eliminar IS NULL"))
+        Assert.Equal("SUBLISTA-901-B", Valor("SELECT lista_materiales2 FROM gstpr_prod_list_listademateriales_2_nivel WHERE id_lista_materiales2 = 901 AND f_eliminar IS NULL AND solvirel_cliente IS NULL"))
+        ' A supplier's list is internal.
+        Assert.Equal("Interna", Fila(Rejilla(v, "DataGridView25"), "codigo", 901).Cells("Origen").Value)
         Assert.Equal("LISTA-OF-901", Valor("SELECT lista_materiales FROM gstpr_prod_list_listademateriales WHERE id_lista_mat = 901"))
         VentanasTests.Cerrar()
     End Sub
