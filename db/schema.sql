@@ -1067,7 +1067,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_list_elementosdelalista` (
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_list_estadoselementos` (
   `cantidad` DECIMAL(12,2),
-  `fecha` DATETIME,
+  `fecha` DATE,
   `fecha_fin_estado` DATETIME,
   `id_elemento` INT,
   `id_estado` INT,

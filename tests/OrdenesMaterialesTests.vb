@@ -489,6 +489,25 @@ Public Class OrdenesMaterialesTests
     End Sub
 
     <Fact>
+    Public Sub Recibe_el_dia_de_la_solicitud()
+        Dim v = Materiales()
+        Dim g = Catalogo(v)
+        Lista(v)
+        ClicCelda(g, 1, Fila(g, "Cod_cliente", "TUB-901").Index)
+        C(v, "TextBox69").Text = "2"
+        Mensajes(v, "Button106")
+        Dim nuevo = Valor("SELECT MAX(id_elementos_lista) FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 901")
+        Dim elementos = Rejilla(v, "DataGridView23")
+        Clic(v, "Button6")
+        CType(C(v, "DateTimePicker1"), DateTimePicker).Value = Now
+        CType(C(v, "RadioButton2"), RadioButton).Checked = True
+        Elegir(elementos, Fila(elementos, "id_elementos_lista", nuevo))
+        Assert.Empty(Mensajes(v, "Button10"))
+        Assert.Equal("4", Valor("SELECT id_estado FROM gstpr_prod_list_estadoselementos WHERE fecha_fin_estado IS NULL AND id_elemento = " & nuevo))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Pulgadas_del_isometrico_y_del_spool()
         Dim v = Materiales()
         CType(C(v, "ComboBox1"), ComboBox).SelectedValue = 901
