@@ -109,6 +109,8 @@ Partial Public Class OrdenFabricacionIsometrico
             If TypeOf c Is DataGridView Then
 
                 dgv = CType(c, DataGridView)
+                ' Hidden first: Mono paints the grid once more after its columns are cleared.
+                dgv.Visible = False
                 dgv.Columns.Clear()
 
             End If

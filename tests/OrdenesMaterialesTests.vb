@@ -306,7 +306,10 @@ Public Class OrdenesMaterialesTests
     <Fact>
     Public Sub Envia_a_pintura_los_spools_fabricados()
         Dim v = Ordenes()
+        ' From the joint grid scrolled sideways.
+        Desplazar(Uniones(v))
         Clic(v, "Button10")
+        Application.DoEvents()
         Dim g = Rejilla(v, "dtg_pintar_spool")
         g.ClearSelection()
         Assert.Equal({"Selecciona los tramos que vas a comunicar en pintura"}, Mensajes(v, "Button42"))
@@ -319,19 +322,22 @@ Public Class OrdenesMaterialesTests
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
         VentanasTests.Cerrar()
     End Sub
+    ' The user drags the grid's scroll bar to its right end.
+    Private Shared Sub Desplazar(g As DataGridView)
+        Dim barra = g.Controls.OfType(Of HScrollBar)().Single()
+        barra.Value = barra.Maximum - barra.LargeChange
+        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(barra, {New ScrollEventArgs(ScrollEventType.ThumbPosition, barra.Value)})
+        Application.DoEvents()
+    End Sub
+
     <Fact>
     Public Sub Cambia_de_spool_con_las_uniones_desplazadas()
         Dim v = Ordenes()
         Uniones(v)
         Dim spool = CType(C(v, "ComboBox2"), ComboBox)
         spool.SelectedValue = 901
-        Dim g = Rejilla(v, "dtg_orden_fabricacion")
-        ' The user drags the grid's scroll bar to its right end.
-        Dim barra = g.Controls.OfType(Of HScrollBar)().Single()
-        barra.Value = barra.Maximum - barra.LargeChange
-        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(barra, {New ScrollEventArgs(ScrollEventType.ThumbPosition, barra.Value)})
-        Application.DoEvents()
+        Desplazar(Rejilla(v, "dtg_orden_fabricacion"))
         spool.SelectedValue = 902
         Application.DoEvents()
         Assert.Equal(1, Rejilla(v, "dtg_orden_fabricacion").Rows.Count)
