@@ -463,8 +463,8 @@ Partial Class ControlMateriales
         Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer1.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer1.Orientation = System.Windows.Forms.Orientation.Vertical
-        Me.SplitContainer1.Size = New System.Drawing.Size(1584, 820)
-        Me.SplitContainer1.SplitterDistance = 620
+        Me.SplitContainer1.Size = New System.Drawing.Size(1350, 780)
+        Me.SplitContainer1.SplitterDistance = 540
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.TabIndex = 0
         '
@@ -645,7 +645,7 @@ Partial Class ControlMateriales
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Top
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1584, 40)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(1350, 40)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.TabIndex = 0
         '
@@ -663,8 +663,8 @@ Partial Class ControlMateriales
         Me.SplitContainer25.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer25.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer25.Orientation = System.Windows.Forms.Orientation.Vertical
-        Me.SplitContainer25.Size = New System.Drawing.Size(1584, 820)
-        Me.SplitContainer25.SplitterDistance = 1500
+        Me.SplitContainer25.Size = New System.Drawing.Size(1350, 780)
+        Me.SplitContainer25.SplitterDistance = 1266
         Me.SplitContainer25.Panel2Collapsed = True
         Me.SplitContainer25.Name = "SplitContainer25"
         Me.SplitContainer25.TabIndex = 1
@@ -1298,8 +1298,8 @@ Partial Class ControlMateriales
         Me.SplitContainer6.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer6.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer6.Orientation = System.Windows.Forms.Orientation.Vertical
-        Me.SplitContainer6.Size = New System.Drawing.Size(960, 70)
-        Me.SplitContainer6.SplitterDistance = 560
+        Me.SplitContainer6.Size = New System.Drawing.Size(806, 70)
+        Me.SplitContainer6.SplitterDistance = 412
         Me.SplitContainer6.Name = "SplitContainer6"
         Me.SplitContainer6.TabIndex = 0
         '
@@ -1351,7 +1351,8 @@ Partial Class ControlMateriales
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1584, 861)
+        Me.ClientSize = New System.Drawing.Size(1350, 820)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Control de materiales"
         Me.Controls.Add(Me.SplitContainer25)
         Me.Controls.Add(Me.TableLayoutPanel1)

@@ -229,7 +229,7 @@ Partial Class OrdenFabricacionIsometrico
         Me.SplitContainer1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer1.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer1.Orientation = System.Windows.Forms.Orientation.Vertical
-        Me.SplitContainer1.Size = New System.Drawing.Size(1000, 861)
+        Me.SplitContainer1.Size = New System.Drawing.Size(850, 820)
         Me.SplitContainer1.SplitterDistance = 470
         Me.SplitContainer1.Name = "SplitContainer1"
         Me.SplitContainer1.TabIndex = 0
@@ -814,8 +814,8 @@ Partial Class OrdenFabricacionIsometrico
         Me.SplitContainer9.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SplitContainer9.Location = New System.Drawing.Point(0, 0)
         Me.SplitContainer9.Orientation = System.Windows.Forms.Orientation.Vertical
-        Me.SplitContainer9.Size = New System.Drawing.Size(1584, 861)
-        Me.SplitContainer9.SplitterDistance = 1000
+        Me.SplitContainer9.Size = New System.Drawing.Size(1350, 820)
+        Me.SplitContainer9.SplitterDistance = 850
         Me.SplitContainer9.Name = "SplitContainer9"
         Me.SplitContainer9.TabIndex = 0
         '
@@ -1158,7 +1158,8 @@ Partial Class OrdenFabricacionIsometrico
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1584, 861)
+        Me.ClientSize = New System.Drawing.Size(1350, 820)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Órdenes de fabricación"
         Me.Controls.Add(Me.SplitContainer9)
         Me.Name = "OrdenFabricacionIsometrico"

@@ -366,6 +366,17 @@ Public Class OrdenesMaterialesTests
         VentanasTests.Cerrar()
     End Sub
 
+    <Fact>
+    Public Sub Ordenes_y_materiales_caben_en_una_pantalla_de_1600x1000()
+        Dim pantalla As New Drawing.Rectangle(0, 0, 1600, 1000)
+        Dim v As Form = Ordenes()
+        Assert.True(pantalla.Contains(v.Bounds), v.Bounds.ToString())
+        VentanasTests.Cerrar()
+        v = Materiales()
+        Assert.True(pantalla.Contains(v.Bounds), v.Bounds.ToString())
+        VentanasTests.Cerrar()
+    End Sub
+
     ' ---------- Control de materiales ----------
 
     Private Shared Function Materiales() As ControlMateriales
