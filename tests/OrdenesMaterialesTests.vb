@@ -115,8 +115,25 @@ Public Class OrdenesMaterialesTests
         Clic(v, "Button111")
         ' Three pieces of 1500 and the 1500 offcut take the place of the bar.
         Assert.Equal("1", Valor("SELECT COUNT(*) FROM gstpr_prod_list_despiece WHERE origen = 902 AND cantidad = 3 AND largo = 1500"))
+        ' With the three bars left whole, the rows add up to the four bars cut.
+        Assert.Equal("24000", Valor("SELECT ROUND(SUM(cantidad * largo)) FROM gstpr_prod_list_despiece WHERE origen = 902"))
         Assert.Equal("True", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 902"))
         Assert.Contains(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("origen").Value.ToString() = "902")
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Corta_piezas_iguales_de_varias_barras()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Elegir(g, Fila(g, "id_despiece", 901))
+        Clic(v, "Button112")
+        C(v, "TextBox70").Text = "10"
+        C(v, "TextBox71").Text = "1400"
+        Clic(v, "Button111")
+        ' 10 pieces, 2 bars whole, the 400 offcuts of the 2 full bars and the 3200 offcut of the third.
+        Dim filas = "SELECT GROUP_CONCAT(CONCAT(ROUND(cantidad), 'x', ROUND(largo)) ORDER BY largo) FROM gstpr_prod_list_despiece WHERE origen = 901"
+        Assert.Equal("2x400,10x1400,1x3200,2x6000", Valor(filas))
         VentanasTests.Cerrar()
     End Sub
 
@@ -289,7 +306,10 @@ Public Class OrdenesMaterialesTests
     <Fact>
     Public Sub Envia_a_pintura_los_spools_fabricados()
         Dim v = Ordenes()
+        ' From the joint grid scrolled sideways.
+        Desplazar(Uniones(v))
         Clic(v, "Button10")
+        Application.DoEvents()
         Dim g = Rejilla(v, "dtg_pintar_spool")
         g.ClearSelection()
         Assert.Equal({"Selecciona los tramos que vas a comunicar en pintura"}, Mensajes(v, "Button42"))
@@ -302,6 +322,61 @@ Public Class OrdenesMaterialesTests
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
         VentanasTests.Cerrar()
     End Sub
+    ' The user drags the grid's scroll bar to its right end.
+    Private Shared Sub Desplazar(g As DataGridView)
+        Dim barra = g.Controls.OfType(Of HScrollBar)().Single()
+        barra.Value = barra.Maximum - barra.LargeChange
+        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(barra, {New ScrollEventArgs(ScrollEventType.ThumbPosition, barra.Value)})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub Cambia_de_spool_con_las_uniones_desplazadas()
+        Dim v = Ordenes()
+        Uniones(v)
+        Dim spool = CType(C(v, "ComboBox2"), ComboBox)
+        spool.SelectedValue = 901
+        Desplazar(Rejilla(v, "dtg_orden_fabricacion"))
+        spool.SelectedValue = 902
+        Application.DoEvents()
+        Assert.Equal(1, Rejilla(v, "dtg_orden_fabricacion").Rows.Count)
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' A click on the row header of a breakdown row, as the mouse gives it.
+    Private Shared Sub ClicCabecera(g As DataGridView, fila As DataGridViewRow)
+        Dim r = g.GetRowDisplayRectangle(fila.Index, False)
+        Dim m As New MouseEventArgs(MouseButtons.Left, 1, g.RowHeadersWidth \ 2, r.Top + r.Height \ 2, 0)
+        For Each evento In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Reserva_el_material_elegido_por_su_cabecera()
+        Dim v = Ordenes()
+        Dim g = Rejilla(v, "DataGridView1")
+        Application.DoEvents()
+        Dim otra = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Index <> g.CurrentRow.Index AndAlso r.Cells("id_despiece").Value.ToString() <> "903")
+        Dim id = otra.Cells("id_despiece").Value.ToString()
+        ClicCabecera(g, otra)
+        Clic(v, "Button34")
+        Assert.Equal(id, Valor("SELECT id_material1 FROM gstpr_prod_list_asignacionmateriales WHERE id_union = 1 AND fecha_quitar_asignacion IS NULL AND id_usuario = 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Ordenes_y_materiales_caben_en_una_pantalla_de_1600x1000()
+        Dim pantalla As New Drawing.Rectangle(0, 0, 1600, 1000)
+        Dim v As Form = Ordenes()
+        Assert.True(pantalla.Contains(v.Bounds), v.Bounds.ToString())
+        VentanasTests.Cerrar()
+        v = Materiales()
+        Assert.True(pantalla.Contains(v.Bounds), v.Bounds.ToString())
+        VentanasTests.Cerrar()
+    End Sub
+
     ' ---------- Control de materiales ----------
 
     Private Shared Function Materiales() As ControlMateriales
@@ -371,9 +446,12 @@ Public Class OrdenesMaterialesTests
         padres.SelectAll()
         Assert.Equal({"Solo puede seleccionar una lista padre"}, Mensajes(v, Sub() ClicCelda(g, 5, f.Index)))
         Elegir(padres, Fila(padres, "codigo", 901))
+        CType(C(v, "RadioButton77"), RadioButton).Checked = True
         f.Cells("nombre").Value = "SUBLISTA-901-B"
         ClicSi(v, Sub() ClicCelda(g, 5, f.Index))
-        Assert.Equal("SUBLISTA-901-B", Valor("SELECT lista_materiales2 FROM gstpr_prod_list_listademateriales_2_nivel WHERE id_lista_materiales2 = 901 AND f_eliminar IS NULL"))
+        Assert.Equal("SUBLISTA-901-B", Valor("SELECT lista_materiales2 FROM gstpr_prod_list_listademateriales_2_nivel WHERE id_lista_materiales2 = 901 AND f_eliminar IS NULL AND solvirel_cliente IS NULL"))
+        ' A supplier's list is internal.
+        Assert.Equal("Interna", Fila(Rejilla(v, "DataGridView25"), "codigo", 901).Cells("Origen").Value)
         Assert.Equal("LISTA-OF-901", Valor("SELECT lista_materiales FROM gstpr_prod_list_listademateriales WHERE id_lista_mat = 901"))
         VentanasTests.Cerrar()
     End Sub
@@ -424,6 +502,25 @@ Public Class OrdenesMaterialesTests
         Assert.Empty(Mensajes(v, "Button10"))
         Assert.Equal("4", Valor("SELECT cantidad_recibida FROM gstpr_prod_list_elementosdelalista WHERE id_elementos_lista = 902").Split(","c, "."c)(0))
         Assert.Equal("Taller B 12", Valor("SELECT CONCAT_WS(' ', ubicacion_lugar, ubicacion_eje_x, ubicacion_eje_y) FROM gstpr_prod_list_estadoselementos WHERE id_elemento = 902 AND id_estado = 4 AND fecha_fin_estado IS NULL"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub Recibe_el_dia_de_la_solicitud()
+        Dim v = Materiales()
+        Dim g = Catalogo(v)
+        Lista(v)
+        ClicCelda(g, 1, Fila(g, "Cod_cliente", "TUB-901").Index)
+        C(v, "TextBox69").Text = "2"
+        Mensajes(v, "Button106")
+        Dim nuevo = Valor("SELECT MAX(id_elementos_lista) FROM gstpr_prod_list_elementosdelalista WHERE id_lista = 901")
+        Dim elementos = Rejilla(v, "DataGridView23")
+        Clic(v, "Button6")
+        CType(C(v, "DateTimePicker1"), DateTimePicker).Value = Now
+        CType(C(v, "RadioButton2"), RadioButton).Checked = True
+        Elegir(elementos, Fila(elementos, "id_elementos_lista", nuevo))
+        Assert.Empty(Mensajes(v, "Button10"))
+        Assert.Equal("4", Valor("SELECT id_estado FROM gstpr_prod_list_estadoselementos WHERE fecha_fin_estado IS NULL AND id_elemento = " & nuevo))
         VentanasTests.Cerrar()
     End Sub
 
