@@ -117,7 +117,7 @@ Public Class OrdenesMaterialesTests
         Assert.Equal("1", Valor("SELECT COUNT(*) FROM gstpr_prod_list_despiece WHERE origen = 902 AND cantidad = 3 AND largo = 1500"))
         ' With the three bars left whole, the rows add up to the four bars cut.
         Assert.Equal("24000", Valor("SELECT ROUND(SUM(cantidad * largo)) FROM gstpr_prod_list_despiece WHERE origen = 902"))
-        Assert.Equal("True", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 902"))
+        Assert.Equal("1", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 902"))
         Assert.Contains(g.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("origen").Value.ToString() = "902")
         VentanasTests.Cerrar()
     End Sub
@@ -145,7 +145,7 @@ Public Class OrdenesMaterialesTests
         Clic(v, "Button113")
         C(v, "TextBox71").Text = "2500"
         Clic(v, "Button111")
-        Assert.Equal("True", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 901"))
+        Assert.Equal("1", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 901"))
         Elegir(g, Fila(g, "origen", 901))
         Assert.Equal({"Se restaura la pieza a su estado inicial"}, Mensajes(v, "Button32"))
         Assert.Equal("", Valor("SELECT pasa_a_despiece FROM gstpr_prod_list_despiece WHERE id_despiece = 901"))
