@@ -29,6 +29,7 @@ Partial Public Class FormParteDiario
         ComboBox1.SelectedValue = asunto
 
         P.añadir_grid_empleados_obra()
+        AddHandler DataGridView10.CellValueChanged, AddressOf Form_Produccion.DataGridView9_CellValueChanged
     End Sub
 
     Private Sub Button66_Click(sender As Object, e As EventArgs) Handles Button66.Click

@@ -175,6 +175,13 @@ Partial Public Class Form_Produccion
     End Sub
 
 
+    ' Mono's grid combo cell keeps the shown text of the item chosen from its list as its value (it
+    ' does not look it up in ValueMember as .NET does): the item's value is put in its place.
+    ' FormParteDiario's Nombre column uses it too.
+    Friend Sub DataGridView9_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView9.CellValueChanged
+        If TypeOf sender.EditingControl Is ComboBox AndAlso Not Equals(sender.CurrentCell.Value, sender.EditingControl.SelectedValue) Then sender.CurrentCell.Value = sender.EditingControl.SelectedValue
+    End Sub
+
     Private Sub Panel7_DoubleClick(sender As Object, e As EventArgs) Handles Panel7.DoubleClick
         Panel7.Visible = False
     End Sub

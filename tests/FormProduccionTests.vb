@@ -95,8 +95,8 @@ Public Class FormProduccionTests
         Elegir(v, 1101, #2026-02-13#)
         C(Of Button)(v, "Button32").PerformClick()
         Dim lista = C(Of DataGridView)(v, "DataGridView9")
-        lista.Rows.Add(New Object() {1101})
-        lista.Rows.Add(New Object() {1102})
+        NotClienteSubcontratasParteDiarioTests.ElegirEnCelda(lista, 0, 0, "Zubiaurre Iker")
+        NotClienteSubcontratasParteDiarioTests.ElegirEnCelda(lista, 1, 0, "Olaberri Julia")
         C(Of ComboBox)(v, "ComboBox16").SelectedValue = 1101
         Horas(v, 3)
         Guardar(v)

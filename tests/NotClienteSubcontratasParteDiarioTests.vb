@@ -93,8 +93,20 @@ Public Class NotClienteSubcontratasParteDiarioTests
         GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rejilla, {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
+    ' Picks an item of a grid's combo cell from the cell's list by its shown text, as the user does.
+    Friend Shared Sub ElegirEnCelda(rejilla As DataGridView, fila As Integer, columna As Integer, texto As String)
+        While rejilla.Rows.Count <= fila OrElse rejilla.Rows(fila).IsNewRow
+            rejilla.Rows.Add()
+        End While
+        rejilla.CurrentCell = rejilla(columna, fila)
+        rejilla.BeginEdit(True)
+        Dim lista = CType(rejilla.EditingControl, ComboBox)
+        lista.SelectedIndex = lista.FindStringExact(texto)
+        rejilla.EndEdit()
+    End Sub
+
     ' The report grid with the block of the seed sub-asunto and OT added and eight normal hours
-    ' of the seed employee in it.
+    ' of the seed employee, picked from the Nombre list, in it.
     Private Shared Function OchoHoras(f As FormParteDiario) As DataGridView
         Elegir(C(f, "ComboBox8"), "01 General")
         Elegir(C(f, "ComboBox9"), "OT-001")
@@ -103,7 +115,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Clic(f, "Button79")
         If C(f, "Button75").BackColor <> Drawing.Color.Tomato Then Clic(f, "Button75")
         Dim rejilla = CType(C(f, "DataGridView10"), DataGridView)
-        Editar(rejilla, 0, 0, 1)
+        ElegirEnCelda(rejilla, 0, 0, "Prueba, Tecnico_1")
         Editar(rejilla, 0, 4, "8")
         Return rejilla
     End Function
