@@ -211,9 +211,9 @@ FROM empleados WHERE cod_empleado = " & id_empleado
         FormParteDiario.DataGridView10.Columns.Add(textbox_columna2)
 
         Dim textbox_columna3 As New DataGridViewTextBoxColumn ' columna no visible
-        ' n_ot "0" leaves a placeholder name that añadir_n_ot_a_subasunto later replaces with the
-        ' OT id.
-        If n_ot = "0" Then
+        ' A block added without its OT (id_ot 0 above) leaves a placeholder name that
+        ' añadir_n_ot_a_subasunto later replaces with the OT id.
+        If id_ot = 0 Then
             textbox_columna3.Name = id_subasunto & "_ot_vacia"
         Else
             textbox_columna3.Name = id_ot

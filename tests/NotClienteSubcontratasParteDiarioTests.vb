@@ -542,6 +542,27 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal(1, CInt(AccesoTests.Escalar("SELECT id_asunto FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = " & id)))
     End Sub
 
+    ' "Añadir subasunto" with the OT not fixed, then "Añadir OT": the hours are saved in that OT.
+    <Fact>
+    Public Sub Parte_diario_OT_añadida_al_subasunto_se_guarda_con_sus_horas()
+        Dim fecha = New Date(2060, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        ConParteDiario(Sub(f)
+                           CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                           Elegir(C(f, "ComboBox8"), "01 General")
+                           Elegir(C(f, "ComboBox9"), "OT-001")
+                           If C(f, "Button90").Text <> "Fijar" Then Clic(f, "Button90")
+                           If C(f, "Button89").Text <> "Fijar" Then Clic(f, "Button89")
+                           Clic(f, "Button79")
+                           Clic(f, "Button82")
+                           If C(f, "Button75").BackColor <> Drawing.Color.Tomato Then Clic(f, "Button75")
+                           Dim rejilla = CType(C(f, "DataGridView10"), DataGridView)
+                           ElegirEnCelda(rejilla, 0, 0, "Prueba, Tecnico_1")
+                           Editar(rejilla, 0, 4, "5")
+                           Clic(f, "Button77")
+                       End Sub)
+        Assert.Equal(5D, CDec(AccesoTests.Escalar("SELECT d.normales FROM gstpr_prod_datos_partes_horas AS d JOIN gstpr_prod_partes_horas AS p ON p.id_prod_parte = d.id_prod_parte WHERE p.responsable = 1 AND p.fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND d.id_not = " & IdOt())))
+    End Sub
+
     ' The workbook stays open and unsaved in the visible Excel; the stand-in writes it as LibroN.xlsx,
     ' read back here: the column names in the first row, the hours below.
     <Fact>
