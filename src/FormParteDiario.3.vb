@@ -312,17 +312,18 @@ Partial Public Class FormParteDiario
 
                     ' A counter cell's value must have at least three parts separated by "_". The
                     ' first part is the hours, the second is 1 for normal hours and the third is 1
-                    ' for overtime. For example, "2.5_1_0" adds 2.5 to the normal total only.
+                    ' for overtime. For example, "2.5_1_0" adds 2.5 to the normal total only. The hours
+                    ' are written with a dot, which Val reads whatever the culture.
                     If DataGridView10.Rows(row.Index).Cells(col.Index).Value <> "" Then
 
 
                         If DataGridView10.Rows(row.Index).Cells(col.Index).Value.split("_")(1) = 1 Then
 
-                            totalFilaN += Double.Parse(DataGridView10.Rows(row.Index).Cells(col.Index).Value.split("_")(0))
+                            totalFilaN += Val(DataGridView10.Rows(row.Index).Cells(col.Index).Value.split("_")(0))
                         End If
 
                         If DataGridView10.Rows(row.Index).Cells(col.Index).Value.split("_")(2) = 1 Then
-                            totalFilaO += Double.Parse(DataGridView10.Rows(row.Index).Cells(col.Index).Value.split("_")(0))
+                            totalFilaO += Val(DataGridView10.Rows(row.Index).Cells(col.Index).Value.split("_")(0))
                         End If
 
 

@@ -26,8 +26,8 @@ Partial Public Class FormParteDiario
             Dim num_empleado_det As Integer = fila.item("cod_empleado")
             Dim id_linea As Integer = fila.Item("id_linea")
             ' dato_parte is an underscore-separated record: 0 is the quantity, 1 and 2 the normal
-            ' and extra flags; field 12 is never read.
-            Dim dato_parte As Double = fila.item("dato_parte").split("_")(0)
+            ' and extra flags; field 12 is never read. The quantity is written with a dot (Val).
+            Dim dato_parte As Double = Val(fila.item("dato_parte").split("_")(0))
             Dim tipo_dato As Integer = fila.item("dato_parte").split("_")(1)
             Dim hr_N As Double
             If tipo_dato = 1 Then hr_N = dato_parte Else hr_N = 0

@@ -522,6 +522,8 @@ Public Class NotClienteSubcontratasParteDiarioTests
                                           Dim rejilla = OchoHoras(f)
                                           Assert.Equal(4 + 12, rejilla.ColumnCount)
                                           Assert.Equal(8.0, CDbl(rejilla.Rows(0).Cells("Total_N").Value))
+                                          Editar(rejilla, 0, 4, "2,5")
+                                          Assert.Equal(2.5, CDbl(rejilla.Rows(0).Cells("Total_N").Value))
                                           Editar(rejilla, 1, 4, "3")
                                           Assert.Equal("", rejilla.Rows(1).Cells(4).Value)
                                       End Sub)
@@ -635,14 +637,14 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Dim fecha = New Date(2045, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
         Dim mensajes = ConParteDiario(Sub(f)
                                           CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
-                                          OchoHoras(f)
+                                          Editar(OchoHoras(f), 0, 4, "7,5")
                                           Clic(f, "Button78")
                                       End Sub)
         Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
         ' Producción first asks whether to record the OT's permit signature time (answered Yes).
         Assert.Equal("Se ha generado el parte  con número " & id & " y conformado completamente", mensajes.Last())
         Assert.True(CBool(AccesoTests.Escalar("SELECT linea_conformada FROM gstpr_prod_datos_partes_horas WHERE id_prod_parte = " & id)))
-        Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND id_not = " & IdOt())))
+        Assert.Equal(7.5D, CDec(AccesoTests.Escalar("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND id_not = " & IdOt())))
     End Sub
 
     <Fact>
