@@ -37,7 +37,9 @@ Partial Public Class Subcontratas_Mantenimiento
             If LineaAlbaran.Rows.IndexOf(row) = 0 Then
                 If Not IsDBNull(row("id_not")) Then
                     id_not_li = CType(row("id_not"), String)
-                    ComboBox4.SelectedValue = id_not_li
+                    ' Mono's ComboBox looks SelectedValue up with Equals, so the String id matches no
+                    ' Integer item as it does on .NET: the row's own value is given.
+                    ComboBox4.SelectedValue = row("id_not")
                 End If
                 Dim fecha As Date
                 Dim f As String

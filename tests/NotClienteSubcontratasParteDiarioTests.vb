@@ -484,6 +484,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
     <Fact>
     Public Sub Subcontratas_linea_elegida_en_la_lista_se_modifica_y_el_albaran_se_elimina()
         Dim v = SubcontratasDelAndamio()
+        Elegir(C(v, "ComboBox4"), "OT-001-1")
         Dim albaran = LineaDeAlbaran(v)
         Contestando(Sub() Clic(v, "Button1"))
         Dim id = AccesoTests.Escalar("SELECT id_albaran FROM gstpr_prod_subc_albaranes WHERE albaran = '" & albaran & "'")
@@ -496,6 +497,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Clic(v, "Button32")
         Assert.Equal({"Línea Modificada"}, Contestando(Sub() Clic(v, "Button33")))
         Assert.Equal(9D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_subc_mant WHERE fecha_eliminar IS NULL AND id_albaran = " & id)))
+        Assert.Equal(IdOt(), CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_subc_mant WHERE fecha_eliminar IS NULL AND id_albaran = " & id)))
 
         For n = 1 To 3
             Clic(v, "Button31")
