@@ -96,11 +96,15 @@ Partial Public Class NOT_Cliente
         ComboBox3.DisplayMember = "nombre"
         ComboBox3.ValueMember = "codigo"
         ComboBox3.ResetText()
+        ' Mono keeps the first item selected when the text is reset (.NET clears the selection), and
+        ' the first OT chosen, whose supervisor or activity is that item, would show them blank.
+        ComboBox3.SelectedIndex = -1
 
         ComboBox7.DataSource = todostipo_actividad
         ComboBox7.DisplayMember = "nombre"
         ComboBox7.ValueMember = "codigo"
         ComboBox7.ResetText()
+        ComboBox7.SelectedIndex = -1
 
     End Sub
 

@@ -66,7 +66,9 @@ Partial Public Class Subcontratas_Mantenimiento
         ComboBox4.DisplayMember = "nombre"
         ComboBox4.ValueMember = "codigo"
         ' The handler is added back before SelectedValue is set, so selecting N_ot_ runs
-        ' ComboBox4_SelectedIndexChanged.
+        ' ComboBox4_SelectedIndexChanged. Binding has already selected the first (newest) OT, and
+        ' setting the index already selected raises no event: the selection is cleared first.
+        ComboBox4.SelectedIndex = -1
         AddHandler ComboBox4.SelectedIndexChanged, AddressOf ComboBox4_SelectedIndexChanged
         ComboBox4.SelectedValue = N_ot_
         '

@@ -181,6 +181,16 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub NOT_Cliente_primera_OT_elegida_muestra_supervisor_y_tipo_de_actividad()
+        Dim v = AbrirNotCliente()
+        Elegir(C(v, "ComboBox5_1"), "OT-I14-A")
+        Evento(C(v, "ComboBox5_1"), "OnLostFocus")
+        Assert.Equal("SUP-01", C(v, "ComboBox3").Text)
+        Assert.Equal("Mecánica", C(v, "ComboBox7").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub NOT_Cliente_OT_nueva_pide_supervisor_y_se_crea()
         Dim v = AbrirNotCliente()
         Dim numero = OtNueva(v, supervisor:=False)
@@ -383,6 +393,10 @@ Public Class NotClienteSubcontratasParteDiarioTests
     <Fact>
     Public Sub Subcontratas_abre_con_las_posiciones_y_muestra_los_datos_de_la_OT()
         Dim v = AbrirSubcontratas()
+        ' The OT chosen in Producción comes preselected with its data.
+        Dim ot = CType(C(v, "ComboBox4"), ComboBox).SelectedValue
+        Assert.Equal(CType(C(Application.OpenForms.OfType(Of Form_Produccion)().Last(), "ComboBox5"), ComboBox).SelectedValue, ot)
+        Assert.Equal(AccesoTests.Escalar("SELECT descripcion FROM gstpr_prod_not WHERE id_not = " & ot), C(v, "TextBox12").Text)
         Dim posiciones = CType(C(v, "ComboBox14"), ComboBox)
         Assert.Contains("Montaje de andamios", posiciones.Items.Cast(Of Object)().Select(Function(i) posiciones.GetItemText(i)))
         Elegir(C(v, "ComboBox4"), "OT-001-1")
