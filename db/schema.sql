@@ -1264,7 +1264,11 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_previsto_a_fin` (
   `fecha_modificacion` DATETIME,
   `id_not` INT,
   `linea` INT,
-  `observaciones` VARCHAR(255)
+  `observaciones` VARCHAR(255),
+  -- Issue 23: one live forecast per OT and contract line (deleted rows keep NULL here and do not
+  -- count), so NOT_Cliente's insert of a line already forecast merges its quantity (error 1062).
+  `vigente` TINYINT AS (IF(`fecha_eliminacion` IS NULL, 1, NULL)) PERSISTENT,
+  UNIQUE KEY `previsto_vigente` (`id_not`, `linea`, `vigente`)
 );
 CREATE TABLE IF NOT EXISTS `gstpr_prod_produccion` (
   `id_produccion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

@@ -325,6 +325,11 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Empty(Contestando(Sub() Clic(v, "Button9")))
         Dim linea = AccesoTests.Escalar("SELECT id_preciario FROM gstpr_prod_preciario WHERE linea = 'L-02'")
         Assert.Equal(3.5D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
+        ' The same line again adds its quantity to the one forecast.
+        C(v, "TextBox11").Text = "1,5"
+        Assert.Empty(Contestando(Sub() Clic(v, "Button9")))
+        Assert.Equal(5D, CDec(AccesoTests.Escalar("SELECT SUM(cantidad) FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
+        Assert.Equal(1L, Convert.ToInt64(AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
         Dim filas = CType(C(v, "DataGridView2"), DataGridView).Rows.Cast(Of DataGridViewRow)()
         Assert.Contains(filas, Function(r) CStr(r.Cells(0).Value) = "Plataforma elevadora")
         VentanasTests.Cerrar()
