@@ -176,10 +176,16 @@ Partial Public Class Form_Produccion
 
 
     ' Mono's grid combo cell keeps the shown text of the item chosen from its list as its value (it
-    ' does not look it up in ValueMember as .NET does): the item's value is put in its place.
+    ' does not look it up in ValueMember as .NET does): the item's value is put in its place, once,
+    ' as a cell of the new row reads empty and Mono raises this again for it.
     ' FormParteDiario's Nombre column uses it too.
     Friend Sub DataGridView9_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView9.CellValueChanged
-        If TypeOf sender.EditingControl Is ComboBox AndAlso Not Equals(sender.CurrentCell.Value, sender.EditingControl.SelectedValue) Then sender.CurrentCell.Value = sender.EditingControl.SelectedValue
+        Static cambiando As Boolean
+        If TypeOf sender.EditingControl Is ComboBox AndAlso Not cambiando AndAlso Not Equals(sender.CurrentCell.Value, sender.EditingControl.SelectedValue) Then
+            cambiando = True
+            sender.CurrentCell.Value = sender.EditingControl.SelectedValue
+            cambiando = False
+        End If
     End Sub
 
     Private Sub Panel7_DoubleClick(sender As Object, e As EventArgs) Handles Panel7.DoubleClick
