@@ -93,8 +93,20 @@ Public Class NotClienteSubcontratasParteDiarioTests
         GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rejilla, {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
+    ' Picks an item of a grid's combo cell from the cell's list by its shown text, as the user does.
+    Friend Shared Sub ElegirEnCelda(rejilla As DataGridView, fila As Integer, columna As Integer, texto As String)
+        While rejilla.Rows.Count <= fila OrElse rejilla.Rows(fila).IsNewRow
+            rejilla.Rows.Add()
+        End While
+        rejilla.CurrentCell = rejilla(columna, fila)
+        rejilla.BeginEdit(True)
+        Dim lista = CType(rejilla.EditingControl, ComboBox)
+        lista.SelectedIndex = lista.FindStringExact(texto)
+        rejilla.EndEdit()
+    End Sub
+
     ' The report grid with the block of the seed sub-asunto and OT added and eight normal hours
-    ' of the seed employee in it.
+    ' of the seed employee, picked from the Nombre list, in it.
     Private Shared Function OchoHoras(f As FormParteDiario) As DataGridView
         Elegir(C(f, "ComboBox8"), "01 General")
         Elegir(C(f, "ComboBox9"), "OT-001")
@@ -103,7 +115,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Clic(f, "Button79")
         If C(f, "Button75").BackColor <> Drawing.Color.Tomato Then Clic(f, "Button75")
         Dim rejilla = CType(C(f, "DataGridView10"), DataGridView)
-        Editar(rejilla, 0, 0, 1)
+        ElegirEnCelda(rejilla, 0, 0, "Prueba, Tecnico_1")
         Editar(rejilla, 0, 4, "8")
         Return rejilla
     End Function
@@ -165,6 +177,16 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal("OT-001", C(v, "ComboBox5_1").Text)
         Assert.Equal("Revisión de líneas", C(v, "TextBox8").Text)
         Assert.Equal("1", C(v, "TextBox1").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
+    Public Sub NOT_Cliente_primera_OT_elegida_muestra_supervisor_y_tipo_de_actividad()
+        Dim v = AbrirNotCliente()
+        Elegir(C(v, "ComboBox5_1"), "OT-I14-A")
+        Evento(C(v, "ComboBox5_1"), "OnLostFocus")
+        Assert.Equal("SUP-01", C(v, "ComboBox3").Text)
+        Assert.Equal("Mecánica", C(v, "ComboBox7").Text)
         VentanasTests.Cerrar()
     End Sub
 
@@ -303,6 +325,11 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Empty(Contestando(Sub() Clic(v, "Button9")))
         Dim linea = AccesoTests.Escalar("SELECT id_preciario FROM gstpr_prod_preciario WHERE linea = 'L-02'")
         Assert.Equal(3.5D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
+        ' The same line again adds its quantity to the one forecast.
+        C(v, "TextBox11").Text = "1,5"
+        Assert.Empty(Contestando(Sub() Clic(v, "Button9")))
+        Assert.Equal(5D, CDec(AccesoTests.Escalar("SELECT SUM(cantidad) FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
+        Assert.Equal(1L, Convert.ToInt64(AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_prod_previsto_a_fin WHERE fecha_eliminacion IS NULL AND id_not = " & IdOt() & " AND linea = " & linea)))
         Dim filas = CType(C(v, "DataGridView2"), DataGridView).Rows.Cast(Of DataGridViewRow)()
         Assert.Contains(filas, Function(r) CStr(r.Cells(0).Value) = "Plataforma elevadora")
         VentanasTests.Cerrar()
@@ -371,6 +398,10 @@ Public Class NotClienteSubcontratasParteDiarioTests
     <Fact>
     Public Sub Subcontratas_abre_con_las_posiciones_y_muestra_los_datos_de_la_OT()
         Dim v = AbrirSubcontratas()
+        ' The OT chosen in Producción comes preselected with its data.
+        Dim ot = CType(C(v, "ComboBox4"), ComboBox).SelectedValue
+        Assert.Equal(CType(C(Application.OpenForms.OfType(Of Form_Produccion)().Last(), "ComboBox5"), ComboBox).SelectedValue, ot)
+        Assert.Equal(AccesoTests.Escalar("SELECT descripcion FROM gstpr_prod_not WHERE id_not = " & ot), C(v, "TextBox12").Text)
         Dim posiciones = CType(C(v, "ComboBox14"), ComboBox)
         Assert.Contains("Montaje de andamios", posiciones.Items.Cast(Of Object)().Select(Function(i) posiciones.GetItemText(i)))
         Elegir(C(v, "ComboBox4"), "OT-001-1")
@@ -472,6 +503,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
     <Fact>
     Public Sub Subcontratas_linea_elegida_en_la_lista_se_modifica_y_el_albaran_se_elimina()
         Dim v = SubcontratasDelAndamio()
+        Elegir(C(v, "ComboBox4"), "OT-001-1")
         Dim albaran = LineaDeAlbaran(v)
         Contestando(Sub() Clic(v, "Button1"))
         Dim id = AccesoTests.Escalar("SELECT id_albaran FROM gstpr_prod_subc_albaranes WHERE albaran = '" & albaran & "'")
@@ -484,6 +516,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Clic(v, "Button32")
         Assert.Equal({"Línea Modificada"}, Contestando(Sub() Clic(v, "Button33")))
         Assert.Equal(9D, CDec(AccesoTests.Escalar("SELECT cantidad FROM gstpr_prod_subc_mant WHERE fecha_eliminar IS NULL AND id_albaran = " & id)))
+        Assert.Equal(IdOt(), CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_subc_mant WHERE fecha_eliminar IS NULL AND id_albaran = " & id)))
 
         For n = 1 To 3
             Clic(v, "Button31")
@@ -510,6 +543,8 @@ Public Class NotClienteSubcontratasParteDiarioTests
                                           Dim rejilla = OchoHoras(f)
                                           Assert.Equal(4 + 12, rejilla.ColumnCount)
                                           Assert.Equal(8.0, CDbl(rejilla.Rows(0).Cells("Total_N").Value))
+                                          Editar(rejilla, 0, 4, "2,5")
+                                          Assert.Equal(2.5, CDbl(rejilla.Rows(0).Cells("Total_N").Value))
                                           Editar(rejilla, 1, 4, "3")
                                           Assert.Equal("", rejilla.Rows(1).Cells(4).Value)
                                       End Sub)
@@ -528,6 +563,27 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Assert.Equal({"Se ha guardado el parte con número " & id}, mensajes)
         Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT normales FROM gstpr_prod_datos_partes_horas WHERE cod_empleado = 1 AND id_not = " & IdOt() & " AND id_prod_parte = " & id)))
         Assert.Equal(1, CInt(AccesoTests.Escalar("SELECT id_asunto FROM gstpr_prod_partes_horas_asuntos WHERE id_prod_parte = " & id)))
+    End Sub
+
+    ' "Añadir subasunto" with the OT not fixed, then "Añadir OT": the hours are saved in that OT.
+    <Fact>
+    Public Sub Parte_diario_OT_añadida_al_subasunto_se_guarda_con_sus_horas()
+        Dim fecha = New Date(2060, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        ConParteDiario(Sub(f)
+                           CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                           Elegir(C(f, "ComboBox8"), "01 General")
+                           Elegir(C(f, "ComboBox9"), "OT-001")
+                           If C(f, "Button90").Text <> "Fijar" Then Clic(f, "Button90")
+                           If C(f, "Button89").Text <> "Fijar" Then Clic(f, "Button89")
+                           Clic(f, "Button79")
+                           Clic(f, "Button82")
+                           If C(f, "Button75").BackColor <> Drawing.Color.Tomato Then Clic(f, "Button75")
+                           Dim rejilla = CType(C(f, "DataGridView10"), DataGridView)
+                           ElegirEnCelda(rejilla, 0, 0, "Prueba, Tecnico_1")
+                           Editar(rejilla, 0, 4, "5")
+                           Clic(f, "Button77")
+                       End Sub)
+        Assert.Equal(5D, CDec(AccesoTests.Escalar("SELECT d.normales FROM gstpr_prod_datos_partes_horas AS d JOIN gstpr_prod_partes_horas AS p ON p.id_prod_parte = d.id_prod_parte WHERE p.responsable = 1 AND p.fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND d.id_not = " & IdOt())))
     End Sub
 
     ' The workbook stays open and unsaved in the visible Excel; the stand-in writes it as LibroN.xlsx,
@@ -602,14 +658,14 @@ Public Class NotClienteSubcontratasParteDiarioTests
         Dim fecha = New Date(2045, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
         Dim mensajes = ConParteDiario(Sub(f)
                                           CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
-                                          OchoHoras(f)
+                                          Editar(OchoHoras(f), 0, 4, "7,5")
                                           Clic(f, "Button78")
                                       End Sub)
         Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
         ' Producción first asks whether to record the OT's permit signature time (answered Yes).
         Assert.Equal("Se ha generado el parte  con número " & id & " y conformado completamente", mensajes.Last())
         Assert.True(CBool(AccesoTests.Escalar("SELECT linea_conformada FROM gstpr_prod_datos_partes_horas WHERE id_prod_parte = " & id)))
-        Assert.Equal(8D, CDec(AccesoTests.Escalar("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND id_not = " & IdOt())))
+        Assert.Equal(7.5D, CDec(AccesoTests.Escalar("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "' AND id_not = " & IdOt())))
     End Sub
 
     <Fact>
