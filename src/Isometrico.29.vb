@@ -155,9 +155,13 @@ Partial Public Class Isometrico
                         End If
                         ' The standards left whole (restalist) stay as a row of their own.
                         If restalist > 0 Then
-                            cadena = "INSERT INTO gstpr_prod_list_despiece (id_elementos_lista, cantidad, largo, pz_enteras, origen, id_resto, usuario, fecha_alta) VALUES
-(" & id_elemento & ", " & restalist & ", " & longitud_total_disponible.ToString.Replace(",", ".") & ", Null," & IIf(idSTD = -1, "Null", idSTD) & ", Null, " & _auth_id & ", Now())"
-                            cnx.manipuladorDatos(cadena)
+                            Dim enteras As New MySqlCommand("INSERT INTO gstpr_prod_list_despiece (id_elementos_lista, cantidad, largo, origen, usuario, fecha_alta) VALUES (@id_elemento, @cantidad, @largo, @origen, @usuario, Now())", cnx.conexion)
+                            enteras.Parameters.AddWithValue("@id_elemento", id_elemento)
+                            enteras.Parameters.AddWithValue("@cantidad", restalist)
+                            enteras.Parameters.AddWithValue("@largo", longitud_total_disponible)
+                            enteras.Parameters.AddWithValue("@origen", IIf(idSTD = -1, DBNull.Value, idSTD))
+                            enteras.Parameters.AddWithValue("@usuario", _auth_id)
+                            enteras.ExecuteNonQuery()
                         End If
                         cnx.cerrarConexion()
 
