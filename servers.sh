@@ -45,11 +45,12 @@ if ! { [ -f $sftp/sshd.pid ] && kill -0 "$(cat $sftp/sshd.pid)" 2>/dev/null; }; 
 fi
 
 # The certificate goes into the system's CA store; update-ca-certificates then runs Mono's cert-sync
-# (hook of ca-certificates-mono).
+# (hook of ca-certificates-mono). Mono's chain takes the first trusted certificate of the same subject,
+# so each new certificate gets a subject of its own: one left trusted by an earlier run is not taken.
 smtp=/tmp/norlalor-smtp
 mkdir -p $smtp /tmp/norlalor-mail
 if [ ! -f $smtp/cert.pem ]; then
-    openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=127.0.0.1 \
+    openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/O=NorlaLor $(date +%s%N)/CN=127.0.0.1" \
         -addext subjectAltName=IP:127.0.0.1 -keyout $smtp/key.pem -out $smtp/cert.pem 2>/dev/null
 fi
 if ! cmp -s $smtp/cert.pem /usr/local/share/ca-certificates/norlalor-smtp.crt; then
