@@ -516,6 +516,7 @@ INSERT IGNORE INTO gstpr_iso_sop_soportes_proyecto (id_soporte, nombre, id_isome
 -- Two whole standard lengths of that element, to be cut, and a piece of 2000 to give a joint.
 INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (851, 851, 2, 6000, 1, '2026-01-12 08:00:00');
 INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (852, 851, 1, 2000, 1, '2026-01-12 08:00:00');
+INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, cantidad, largo, usuario, fecha_alta) VALUES (853, 851, 4, 6000, 1, '2026-01-12 08:00:00');
 -- A second client material, to be deleted from the material-list page.
 INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
   (852, 'MC-I8B-852', 'Codo 4 pulgadas', 1, 1, 'ud', 'Accesorio');

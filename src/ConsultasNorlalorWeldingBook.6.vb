@@ -5,7 +5,7 @@ Partial Public Class ConsultasNorlalorWeldingBook
 
     ''' <summary>
     ''' Returns the non-deleted status rows of one element. id_elemento_general picks the status
-    ''' table and key column; only 1, 2, 3, 7 and 9 are mapped.
+    ''' table and key column; only 1, 2, 3 (and 18, flanged unions), 7 and 9 are mapped.
     ''' </summary>
     Public Function estados_individuales(id_elemento_general As Integer, id_ As Integer) As DataTable
 
@@ -22,7 +22,7 @@ Partial Public Class ConsultasNorlalorWeldingBook
             tabla_consulta = "gstpr_wm_datos_estados_circuito"
             campo_elemento = "id_circuito"
 
-        ElseIf id_elemento_general = 3 Then
+        ElseIf id_elemento_general = 3 Or id_elemento_general = 18 Then
 
             tabla_consulta = "gstpr_wm_datos_estados_union"
             campo_elemento = "id_union"

@@ -743,6 +743,8 @@ Partial Class ControlMateriales
         'DateTimePicker1
         '
         Me.DateTimePicker1.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        ' The strip's cell is too narrow for the long date: the short one (15/12/2026) shows whole.
+        Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.TabIndex = 11
         '

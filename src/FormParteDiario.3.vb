@@ -166,6 +166,8 @@ Partial Public Class FormParteDiario
     End Sub
 
     Private Sub DataGridView10_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10.CellEndEdit
+        ' Mono makes the grid's new row a row of its own only after this event, and until then its cells read empty: the check runs once it has.
+        If DataGridView10.Rows(e.RowIndex).IsNewRow AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then BeginInvoke(New DataGridViewCellEventHandler(AddressOf DataGridView10_CellEndEdit), sender, e) : Exit Sub
         Dim nombre_empleado As String = DataGridView10.Rows(e.RowIndex).Cells(0).Value
 
         ' Hours can be entered only after the employee cell in column 0 is filled. Otherwise the

@@ -53,15 +53,16 @@ Partial Public Class Isometrico
                     End If
                     ' si qw necesita mas de un estandard
                     If piezas_necesarias > maxperm_pz_por_std Then
-                        ' Math.Round on a Decimal rounds halves to even, so 10 needed at 4 per
-                        ' standard gives 2.5, which becomes 2. With 5 available, 3 standards are
-                        ' left whole.
-                        Dim s_as_std_list = System.Convert.ToInt32(piezas_disponibles - Math.Round(piezas_necesarias / maxperm_pz_por_std, 0))
+                        ' Standards left whole: 5 available, 10 needed at 4 per standard cut 3, so 2
+                        ' are left.
+                        Dim s_as_std_list = System.Convert.ToInt32(piezas_disponibles - Math.Ceiling(piezas_necesarias / maxperm_pz_por_std))
                         ' Offcut left on each standard after its pieces are cut. For example, 6000
                         ' - 4 * 1400 = 400.
                         Dim restalist = longitud_total_disponible - maxperm_pz_por_std * long_busc_piezas
-                        ' With the numbers above, (2 * 4) * 1400 + 400 = 11600.
-                        Dim std_con_resto = (Math.Round(piezas_necesarias / maxperm_pz_por_std, 0) * maxperm_pz_por_std) * long_busc_piezas + restalist
+                        ' Offcut of the last standard cut: what the cut standards leave over the pieces
+                        ' and the full standards' offcuts. With the numbers above, 3 * 6000 - 10 * 1400
+                        ' - 2 * 400 = 3200; 0 when the full standards hold all.
+                        Dim std_con_resto = (piezas_disponibles - s_as_std_list) * longitud_total_disponible - piezas_necesarias * long_busc_piezas - Int(piezas_necesarias / maxperm_pz_por_std) * restalist
 
                         'insertamos en la BBDD piezas enteras         
                         If Not cnx.isOpen = True Then

@@ -239,6 +239,8 @@ Partial Public Class Isometrico
 
         todosDiametrosPlanillas = consultas_soporte.GetDiametrosPlanillas(CInt(ComboBox78.SelectedValue), CInt(ComboBox84.SelectedValue))
         Panel36.Visible = True
+        ' Mono draws the panel under the element panel: it is brought to the front.
+        Panel36.BringToFront()
         ' Each checkbox goes 25 pixels below the previous one. The nth checkbox, counting from 0,
         ' sits at y = 50 + 25n.
         Dim x As Integer = 50

@@ -10168,7 +10168,7 @@ Partial Class Isometrico
         Me.Label236.Name = "Label236"
         Me.Label236.Size = New System.Drawing.Size(81, 13)
         Me.Label236.TabIndex = 6
-        Me.Label236.Text = "Ingeniería"
+        Me.Label236.Text = "Índice"
         '
         'ComboBox80
         '
@@ -10386,7 +10386,7 @@ Partial Class Isometrico
         Me.Label259.Name = "Label259"
         Me.Label259.Size = New System.Drawing.Size(81, 13)
         Me.Label259.TabIndex = 45
-        Me.Label259.Text = "Isométrico"
+        Me.Label259.Text = "Ingeniería"
         '
         'TextBox59
         '

@@ -266,7 +266,7 @@ Partial Public Class NorlalorWeldingBook
 
             If TypeOf control Is DataGridView Then
                 dtg = CType(control, DataGridView)
-                dtg.Columns.Clear()
+                Formulario_Acceso.Vaciar_columnas(dtg)
             End If
             TableLayoutPanel9.Controls.Remove(control)
         Next
@@ -299,6 +299,8 @@ Partial Public Class NorlalorWeldingBook
         ' Mono raises CellClick inside the grid's MouseDown and then goes on with the grid that the
         ' handler clears and removes (ArgumentOutOfRangeException): the click is handled once it has returned.
         AddHandler dtg_calidad.CellClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_calidad), s, a)
+        ' Mono raises no CellClick for a column header, only ColumnHeaderMouseClick: passed on as row -1.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler dtg_calidad.ColumnHeaderMouseClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_calidad), s, New DataGridViewCellEventArgs(a.ColumnIndex, -1))
         AddHandler dtg_calidad.CellFormatting, AddressOf dgv_CellFormatting_calidad
 
 

@@ -260,7 +260,7 @@ Partial Public Class NorlalorWeldingBook
             Dim cliente = TableLayoutPanel9.Controls(i)
             If TypeOf cliente Is DataGridView Then
                 Dim dataGridView As DataGridView = DirectCast(cliente, DataGridView)
-                dataGridView.Columns.Clear()
+                Formulario_Acceso.Vaciar_columnas(dataGridView)
             End If
             TableLayoutPanel9.Controls.Remove(cliente)
         Next i
@@ -281,6 +281,8 @@ Partial Public Class NorlalorWeldingBook
         ' The handlers are attached to each new grid; the old grid has already left the panel.
         ' Mono raises CellClick inside the grid's MouseDown, then fails on the grid the handler removed: handled once the click has returned.
         AddHandler dgv_revision_dibujos.CellClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_produccion), s, a)
+        ' Mono raises no CellClick for a column header, only ColumnHeaderMouseClick: passed on as row -1.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler dgv_revision_dibujos.ColumnHeaderMouseClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_produccion), s, New DataGridViewCellEventArgs(a.ColumnIndex, -1))
         AddHandler dgv_revision_dibujos.CellFormatting, AddressOf dgv_CellFormatting_produccion
 
 

@@ -59,6 +59,9 @@ Partial Public Class NorlalorWeldingBook
         Next
         dtg_isometrico.DataSource = bindingsource
 
+        ' Cód Unión / Guardar leaves the old joint grid in its cell, and the panel then puts the new
+        ' one in the next free cell, below it.
+        tlp.Controls.RemoveByKey(dtg_isometrico.Name)
         tlp.Controls.Add(dtg_isometrico, columna, fila)
         tlp.SetRowSpan(dtg_isometrico, filas_spam)
         dtg_isometrico.Dock = DockStyle.Fill

@@ -645,7 +645,7 @@ WHERE p.fecha_elimina is NULL and p.id_asunto = " & id_asunto_ & " and " & funci
 
             ' Clearing the columns and the data source first keeps the previous table's generated
             ' columns from lingering.
-            dbg.Columns.Clear()
+            Formulario_Acceso.Vaciar_columnas(dbg)
             dbg.DataSource = Nothing
             sBinding.DataSource = dt1
             dbg.DataSource = sBinding

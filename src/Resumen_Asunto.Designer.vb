@@ -4974,7 +4974,7 @@ Partial Class Resumen_Asunto
         '
         'TextBox102
         '
-        Me.TextBox102.Location = New System.Drawing.Point(750, 8)
+        Me.TextBox102.Location = New System.Drawing.Point(921, 8)
         Me.TextBox102.Name = "TextBox102"
         Me.TextBox102.Size = New System.Drawing.Size(100, 20)
         Me.TextBox102.TabIndex = 8
@@ -4982,7 +4982,7 @@ Partial Class Resumen_Asunto
         'Label76
         '
         Me.Label76.AutoSize = True
-        Me.Label76.Location = New System.Drawing.Point(856, 8)
+        Me.Label76.Location = New System.Drawing.Point(750, 8)
         Me.Label76.Name = "Label76"
         Me.Label76.Size = New System.Drawing.Size(59, 17)
         Me.Label76.TabIndex = 9
@@ -4997,21 +4997,21 @@ Partial Class Resumen_Asunto
         '
         'TextBox100
         '
-        Me.TextBox100.Location = New System.Drawing.Point(538, 8)
+        Me.TextBox100.Location = New System.Drawing.Point(432, 8)
         Me.TextBox100.Name = "TextBox100"
         Me.TextBox100.Size = New System.Drawing.Size(100, 20)
         Me.TextBox100.TabIndex = 6
         '
         'TextBox99
         '
-        Me.TextBox99.Location = New System.Drawing.Point(432, 8)
+        Me.TextBox99.Location = New System.Drawing.Point(326, 8)
         Me.TextBox99.Name = "TextBox99"
         Me.TextBox99.Size = New System.Drawing.Size(100, 20)
         Me.TextBox99.TabIndex = 5
         '
         'TextBox98
         '
-        Me.TextBox98.Location = New System.Drawing.Point(326, 8)
+        Me.TextBox98.Location = New System.Drawing.Point(815, 8)
         Me.TextBox98.Name = "TextBox98"
         Me.TextBox98.Size = New System.Drawing.Size(100, 20)
         Me.TextBox98.TabIndex = 4
@@ -5019,7 +5019,7 @@ Partial Class Resumen_Asunto
         'Label96
         '
         Me.Label96.AutoSize = True
-        Me.Label96.Location = New System.Drawing.Point(1133, 8)
+        Me.Label96.Location = New System.Drawing.Point(1027, 8)
         Me.Label96.Name = "Label96"
         Me.Label96.Size = New System.Drawing.Size(59, 17)
         Me.Label96.TabIndex = 12
@@ -5027,14 +5027,14 @@ Partial Class Resumen_Asunto
         '
         'TextBox103
         '
-        Me.TextBox103.Location = New System.Drawing.Point(921, 8)
+        Me.TextBox103.Location = New System.Drawing.Point(1092, 8)
         Me.TextBox103.Name = "TextBox103"
         Me.TextBox103.Size = New System.Drawing.Size(100, 20)
         Me.TextBox103.TabIndex = 10
         '
         'TextBox104
         '
-        Me.TextBox104.Location = New System.Drawing.Point(1027, 8)
+        Me.TextBox104.Location = New System.Drawing.Point(538, 8)
         Me.TextBox104.Name = "TextBox104"
         Me.TextBox104.Size = New System.Drawing.Size(100, 20)
         Me.TextBox104.TabIndex = 11
@@ -9827,6 +9827,7 @@ Partial Class Resumen_Asunto
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1360, 820)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label21)

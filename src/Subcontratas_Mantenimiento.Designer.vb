@@ -2257,6 +2257,7 @@ Partial Class Subcontratas_Mantenimiento
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1355, 823)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Controls.Add(Me.SplitContainer1)
         Me.Name = "Subcontratas_Mantenimiento"
         Me.Text = "Subcontratas - Mantenimiento"

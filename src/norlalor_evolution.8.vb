@@ -210,6 +210,8 @@ Partial Public Class norlalor_evolution
         Dim dtpf_fabricacion As DateTimePicker = New DateTimePicker
         dtpf_fabricacion = crear_cuadro_herramienta(3, "dtpf_fabricacion", "", 0, 1)
         tLP.Controls.Add(dtpf_fabricacion, 1, 0)
+        ' Under Mono the order the list starts on raises no SelectedValueChanged, so with one open order no staff was ever loaded: load that order's staff now.
+        If cborden_fabricacion.SelectedIndex >= 0 Then cargar_soldadores_por_fecha(cborden_fabricacion, EventArgs.Empty)
 
     End Sub
 

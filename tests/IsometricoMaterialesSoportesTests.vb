@@ -546,6 +546,23 @@ Public Class IsometricoMaterialesSoportesTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' Five pieces of 2500 from four lengths of 6000: three lengths cut, one left whole, the two
+    ' full ones' offcuts of 1000 and the last one's of 3500, which add up to the four lengths.
+    <Fact>
+    Public Sub Despiece_de_varios_largos_estandar_suma_los_largos_cortados()
+        Dim v = Pagina(8, Nothing, 851)
+        Elegir(v, "ComboBox44", 851)
+        Elegir(v, "ComboBox45", 851)
+        Dim fila = C(Of DataGridView)(v, "DataGridView12").Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("id_despiece").Value) = 853)
+        Assert.Empty(Contestando(Sub()
+                                     fila.Cells("Nueva_pieza").Value = "5"
+                                     fila.Cells("largo").Value = "2500"
+                                     Clic(v, "Button57")
+                                 End Sub))
+        Assert.Equal("2x1000 5x2500 1x3500 1x6000", Escalar("SELECT GROUP_CONCAT(ROUND(cantidad), 'x', ROUND(largo) ORDER BY largo SEPARATOR ' ') FROM gstpr_prod_list_despiece WHERE origen = 853"))
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub Asigna_una_pieza_cortada_a_la_union()
         Dim v = Pagina(8, Nothing, 851)

@@ -376,6 +376,7 @@ Public Class NorlalorEvolutionTests
         Escalar("INSERT INTO gstpr_wm_ordenes_fabricacion (cod_orden_fabricacion, id_asunto, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
         Dim orden = Escalar("SELECT MAX(id_orden_fabricacion) FROM gstpr_wm_ordenes_fabricacion WHERE cod_orden_fabricacion = '" & cod & "'")
         Escalar("INSERT INTO gstpr_wm_datos_estados_orden_fabricacion (id_orden_fabricacion, id_estado_activo, id_estado_fabricacion, id_estado_ensayo) VALUES (" & orden & ", 1, 1, 1)")
+        Escalar("INSERT INTO gstpr_wm_datos_caracteristicas_orden_fabricacion (id_orden_fabricacion, id_caracteristica, id_valor, valor) VALUES (" & orden & ", 43, 0, '2024-05-10')")
         Escalar("INSERT INTO gstpr_wm_datos_produccion_union (id_union, id_orden_fabricacion, tubero1, material_aporte, wps, f_crear, e_crear) VALUES (" & u & ", " & orden & ", 1, 0, 1, Now(), 1)")
         Menu(v, "Orden de Fabricacion")
         Dim g = Lista(v)
@@ -387,6 +388,8 @@ Public Class NorlalorEvolutionTests
         Assert.Equal("Orden " & cod, Pestañas(v).SelectedTab.Text)
         Assert.Equal(3, Pestañas(v).TabCount)
         Menu(v, "Gestion Ord. Fabric.")
+        ' The order's staff is listed as the panel opens on it.
+        Assert.NotEmpty(Hallar(Of ComboBox)(v, "emp_cbsoldador1").Items)
         g = Lista(v)
         g.ClearSelection()
         Fila(g, "id_union", u.ToString()).Selected = True
@@ -651,6 +654,9 @@ Public Class NorlalorEvolutionTests
         Menu(v, "Uniones Bridadas")
         Assert.Equal("OBRA-PRUEBA Uniones_Bridadas", Pestañas(v).SelectedTab.Text)
         Assert.Equal("RX", Fila(Lista(v), "id_end_requerido", r.ToString()).Cells("cod_end").Value)
+        ' A click on the row selects it and reads its union's states, as on the union tab.
+        Elegir(Lista(v), Fila(Lista(v), "id_end_requerido", r.ToString()))
+        Assert.True(Fila(Lista(v), "id_end_requerido", r.ToString()).Selected)
         Hallar(Of Button)(v, "ver_marcados").PerformClick()
         Fila(Lista(v), "id_end_requerido", r.ToString())
         VentanasTests.Cerrar()

@@ -221,6 +221,8 @@ Public Class NorlalorWeldingBookTests
         g.Rows(2).Selected = True
         Contestando(Sub() Boton(v, "btn_cod_union").PerformClick())
         Assert.Equal("10=-,11=-,12=Obs masiva", Uniones(id, "Observaciones"))
+        ' The joint grid is put back in its cell, not added again below it.
+        Assert.Single(C(v, "TableLayoutPanel5").Controls.OfType(Of DataGridView)())
         VentanasTests.Cerrar()
     End Sub
 
@@ -473,14 +475,15 @@ Public Class NorlalorWeldingBookTests
         Return If(t Is Nothing, Nothing, t.Text)
     End Function
 
-    ' Presses and releases the mouse on the cell, as a user does (Mono raises CellClick inside the
-    ' grid's MouseDown), and lets the work of the click run; returns the messages it shows.
+    ' Presses and releases the mouse on the cell (row -1: its column's header), as a user does (Mono
+    ' raises CellClick inside the grid's MouseDown, and a header's click in its MouseClick), and lets
+    ' the work of the click run; returns the messages it shows.
     Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing) As List(Of String)
         Return Contestando(Sub()
-                               g.CurrentCell = g(columna, fila)
+                               If fila >= 0 Then g.CurrentCell = g(columna, fila)
                                Dim r = g.GetCellDisplayRectangle(columna, fila, False)
                                Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
-                               For Each metodo In {"OnMouseDown", "OnMouseUp"}
+                               For Each metodo In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
                                    GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
                                Next
                                Application.DoEvents()
@@ -520,11 +523,29 @@ Public Class NorlalorWeldingBookTests
         Assert.Equal("Requerido", g.Rows(fila).Cells(2).Value)
         Pulsar_celda(g, 2, fila)
         Assert.Null(Escalar(sql))
+        ' A click on a test's header marks it on every joint; a click in a column reached by scrolling
+        ' marks it on its joint, and the grid is rebuilt with the program still running.
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Dim requeridos = "SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE fecha_eliminacion IS NULL AND requerida = 1 AND id_isometrico = " & id & " AND id_tipo_ensayo = "
+        Dim uniones = g.Rows.Count
+        Pulsar_celda(g, 3, -1)
+        Assert.Equal(CLng(uniones), CLng(Escalar(requeridos & "2")))
+        ' An exception in the window's events would end the program.
+        Dim fallos As New List(Of Exception)
+        Dim fallo As Threading.ThreadExceptionEventHandler = Sub(s, e) fallos.Add(e.Exception)
+        AddHandler Application.ThreadException, fallo
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Pulsar_celda(g, 16, 0)
+        Application.DoEvents()
+        RemoveHandler Application.ThreadException, fallo
+        Assert.Empty(fallos)
+        Assert.Equal(1L, CLng(Escalar(requeridos & "15")))
         ' Bolt torque (test 11, column 12) on a joint that is not flanged.
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Assert.Contains("Esta unión no es bridada, no le corresponde par de apriete", Pulsar_celda(g, 12, fila))
         VentanasTests.Cerrar()
     End Sub
+
     ' Marks RxATT (column 2) of joint 1 of the open copy as required and shows the quality panel
     ' the button opens; returns the row of joint 1.
     Private Shared Function Requerir_rx_union_1(v As Form, panel As String) As Integer

@@ -93,9 +93,10 @@ Public Class NotClienteSubcontratasParteDiarioTests
         GetType(DataGridView).GetMethod("OnCellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rejilla, {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
-    ' Picks an item of a grid's combo cell from the cell's list by its shown text, as the user does.
+    ' Picks an item of a grid's combo cell from the cell's list by its shown text, as the user does,
+    ' in the grid's new row when the row is the next one.
     Friend Shared Sub ElegirEnCelda(rejilla As DataGridView, fila As Integer, columna As Integer, texto As String)
-        While rejilla.Rows.Count <= fila OrElse rejilla.Rows(fila).IsNewRow
+        While rejilla.Rows.Count <= fila
             rejilla.Rows.Add()
         End While
         rejilla.CurrentCell = rejilla(columna, fila)

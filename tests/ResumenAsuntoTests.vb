@@ -432,6 +432,7 @@ Public Class ResumenAsuntoTests
         Pulsar(ra, "Button24")
         Dim amaia = Fila(C(ra, "DataGridView17"), "nombre_completo", "Amaia Rendimiento")
         Assert.Equal(8D, CDec(amaia.Cells("hr_Norlalor").Value))
+        Assert.Equal(Filas(C(ra, "DataGridView17")).Sum(Function(r) CDec(r.Cells("hr_Norlalor").Value)), Numero(Junto(C(ra, "Button24").Parent, "Norlalor")))
         Assert.Equal(CDec(AccesoTests.Escalar("SELECT SUM(hcl) FROM gstpr_prod_produccion WHERE id_asunto = 1 AND fecha_elimina IS NULL")), Numero(Junto(C(ra, "Button24").Parent, "Todo")))
         Cerrar()
     End Sub
