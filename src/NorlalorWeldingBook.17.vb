@@ -296,11 +296,7 @@ Partial Public Class NorlalorWeldingBook
 
         'llenar dtg con columnas del dt
 
-        ' Mono raises CellClick inside the grid's MouseDown and then goes on with the grid that the
-        ' handler clears and removes (ArgumentOutOfRangeException): the click is handled once it has returned.
-        AddHandler dtg_calidad.CellClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_calidad), s, a)
-        ' Mono raises no CellClick for a column header, only ColumnHeaderMouseClick: passed on as row -1.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler dtg_calidad.ColumnHeaderMouseClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_calidad), s, New DataGridViewCellEventArgs(a.ColumnIndex, -1))
+        Formulario_Acceso.Al_pulsar_celda(dtg_calidad, AddressOf añadir_evento_dgv_calidad)
         AddHandler dtg_calidad.CellFormatting, AddressOf dgv_CellFormatting_calidad
 
 

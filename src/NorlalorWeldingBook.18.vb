@@ -279,10 +279,7 @@ Partial Public Class NorlalorWeldingBook
         TableLayoutPanel9.SetRowSpan(dgv_revision_dibujos, 2)
 
         ' The handlers are attached to each new grid; the old grid has already left the panel.
-        ' Mono raises CellClick inside the grid's MouseDown, then fails on the grid the handler removed: handled once the click has returned.
-        AddHandler dgv_revision_dibujos.CellClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_produccion), s, a)
-        ' Mono raises no CellClick for a column header, only ColumnHeaderMouseClick: passed on as row -1.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler dgv_revision_dibujos.ColumnHeaderMouseClick, Sub(s, a) BeginInvoke(New DataGridViewCellEventHandler(AddressOf añadir_evento_dgv_produccion), s, New DataGridViewCellEventArgs(a.ColumnIndex, -1))
+        Formulario_Acceso.Al_pulsar_celda(dgv_revision_dibujos, AddressOf añadir_evento_dgv_produccion)
         AddHandler dgv_revision_dibujos.CellFormatting, AddressOf dgv_CellFormatting_produccion
 
 

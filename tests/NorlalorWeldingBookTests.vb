@@ -475,19 +475,27 @@ Public Class NorlalorWeldingBookTests
         Return If(t Is Nothing, Nothing, t.Text)
     End Function
 
-    ' Presses and releases the mouse on the cell (row -1: its column's header), as a user does (Mono
-    ' raises CellClick inside the grid's MouseDown, and a header's click in its MouseClick), and lets
-    ' the work of the click run; returns the messages it shows.
+    ' Presses the mouse on the cell (row -1: its column's header), lets the window handle its pending
+    ' messages while the button is held, as a hand holds it, then releases it as Mono does (MouseClick,
+    ' then MouseUp), and lets the work of the click run; returns the messages it shows. An exception in
+    ' the window's events, which would end the program, fails the test.
     Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing) As List(Of String)
-        Return Contestando(Sub()
+        Dim fallos As New List(Of Exception)
+        Dim fallo As Threading.ThreadExceptionEventHandler = Sub(s, e) fallos.Add(e.Exception)
+        AddHandler Application.ThreadException, fallo
+        Pulsar_celda = Contestando(Sub()
                                If fila >= 0 Then g.CurrentCell = g(columna, fila)
                                Dim r = g.GetCellDisplayRectangle(columna, fila, False)
                                Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
-                               For Each metodo In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-                                   GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
-                               Next
+                               Dim raton = Sub(metodo As String) GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
+                               raton("OnMouseDown")
+                               Application.DoEvents()
+                               raton("OnMouseClick")
+                               raton("OnMouseUp")
                                Application.DoEvents()
                            End Sub, contestar)
+        RemoveHandler Application.ThreadException, fallo
+        Assert.Empty(fallos)
     End Function
 
     <Fact>
@@ -530,15 +538,8 @@ Public Class NorlalorWeldingBookTests
         Dim uniones = g.Rows.Count
         Pulsar_celda(g, 3, -1)
         Assert.Equal(CLng(uniones), CLng(Escalar(requeridos & "2")))
-        ' An exception in the window's events would end the program.
-        Dim fallos As New List(Of Exception)
-        Dim fallo As Threading.ThreadExceptionEventHandler = Sub(s, e) fallos.Add(e.Exception)
-        AddHandler Application.ThreadException, fallo
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Pulsar_celda(g, 16, 0)
-        Application.DoEvents()
-        RemoveHandler Application.ThreadException, fallo
-        Assert.Empty(fallos)
         Assert.Equal(1L, CLng(Escalar(requeridos & "15")))
         ' Bolt torque (test 11, column 12) on a joint that is not flanged.
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
