@@ -446,7 +446,7 @@ Partial Public Class ControlMateriales
 
         ' The two views share DataGridView23, so its columns are dropped when switching. The
         ' hidden panel is undocked so the visible one can fill the space.
-        DataGridView23.Columns.Clear()
+        Formulario_Acceso.Vaciar_columnas(DataGridView23)
         sender.BackColor = Color.PaleGreen
         Button20.BackColor = SystemColors.Control
         seleccion_MTO = 1
@@ -464,7 +464,7 @@ Partial Public Class ControlMateriales
     End Sub
 
     Private Sub Button20_Click(sender As Button, e As EventArgs) Handles Button20.Click
-        DataGridView23.Columns.Clear()
+        Formulario_Acceso.Vaciar_columnas(DataGridView23)
         sender.BackColor = Color.PaleGreen
         Button19.BackColor = SystemColors.Control
         seleccion_MTO = 0

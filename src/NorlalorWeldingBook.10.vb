@@ -26,7 +26,7 @@ Partial Public Class NorlalorWeldingBook
                     For Each columna As DataGridViewColumn In .Columns
                         columna.Frozen = False
                     Next columna
-                    DirectCast(ctrl, DataGridView).Columns.Clear()
+                    Formulario_Acceso.Vaciar_columnas(DirectCast(ctrl, DataGridView))
                 End With
 
             End If

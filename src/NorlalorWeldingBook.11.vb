@@ -80,7 +80,7 @@ Partial Public Class NorlalorWeldingBook
 
 
                 ' Limpia las columnas del DataGridView
-                dgv.Columns.Clear()
+                Formulario_Acceso.Vaciar_columnas(dgv)
 
             End If
 
@@ -474,7 +474,9 @@ Partial Public Class NorlalorWeldingBook
             .TabStop = False
         }
 
-        AddHandler dtp_fecha_soldador.LostFocus, AddressOf empleados2_soldador
+        ' Leave, as the fitter's picker above: once the quality or production grid that held the focus
+        ' has been replaced, Mono raises Enter and Leave for this picker, but no LostFocus.
+        AddHandler dtp_fecha_soldador.Leave, AddressOf empleados2_soldador
 
         Dim btn_orden_0 As New Button With {
             .Name = "btn_orden_0",

@@ -362,7 +362,7 @@ Partial Public Class NorlalorWeldingBook
                 For Each dtgc As DataGridViewColumn In dtg.Columns
                     dtgc.Frozen = False
                 Next
-                dtg.Columns.Clear()
+                Formulario_Acceso.Vaciar_columnas(dtg)
 
             End If
             ' Every child of TableLayoutPanel5 is removed, not only grids; grids are emptied of

@@ -32,12 +32,27 @@ Public Class NorlalorWeldingBookTests
         Return C(v, "TableLayoutPanel9").Controls.OfType(Of DataGridView)().Last()
     End Function
 
-    ' Double-clicks the row of the summary grid whose second cell holds the code.
+    ' Double-clicks the row of the summary grid whose second cell holds the code, and lets the window
+    ' draw what it loads.
     Private Shared Sub Desplegar(v As Form, codigo As String)
         Dim g = Rejilla(v, "dtg_isometrico")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = codigo).Index
         Dim args As New DataGridViewCellMouseEventArgs(1, fila, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
-        GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {args})
+        Sin_excepciones(Sub()
+                            GetType(DataGridView).GetMethod("OnCellMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {args})
+                            Application.DoEvents()
+                        End Sub)
+    End Sub
+
+    ' Runs the action; an exception in the window's events meanwhile, which would end the program,
+    ' fails the test.
+    Private Shared Sub Sin_excepciones(accion As Action)
+        Dim fallos As New List(Of Exception)
+        Dim fallo As Threading.ThreadExceptionEventHandler = Sub(s, e) fallos.Add(e.Exception)
+        AddHandler Application.ThreadException, fallo
+        accion()
+        RemoveHandler Application.ThreadException, fallo
+        Assert.Empty(fallos)
     End Sub
 
     Private Shared Function Escalar(sql As String) As Object
@@ -61,6 +76,10 @@ Public Class NorlalorWeldingBookTests
         Assert.True(Rejilla(v, "dtg_isometrico").Columns.Contains("id_circuito"))
         Clic(v, "Button5")
         Assert.Equal(CStr(Rejilla(v, "dtg_isometrico").Rows(0).Cells(0).Value), C(v, "TextBox4").Text)
+        ' Another isometric double-clicked with the joint grid scrolled sideways shows its joints.
+        OrdenesMaterialesTests.Desplazar(Completa(v))
+        Desplegar(v, "ISO-OF-901")
+        Assert.Contains("OF1", Completa(v).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("cod_union").Value)))
         VentanasTests.Cerrar()
     End Sub
 
@@ -152,9 +171,10 @@ Public Class NorlalorWeldingBookTests
         Return VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name = nombre)
     End Function
 
-    ' Leaves the control as a click elsewhere does: Leave, then LostFocus.
-    Private Shared Sub Perder_foco(t As Control)
-        For Each metodo In {"OnLeave", "OnLostFocus"}
+    ' Leaves the control as a click elsewhere does: Leave, then LostFocus. Once the grid that held the
+    ' focus has been replaced, Mono raises only Leave (como_mono).
+    Private Shared Sub Perder_foco(t As Control, Optional como_mono As Boolean = False)
+        For Each metodo In If(como_mono, {"OnLeave"}, {"OnLeave", "OnLostFocus"})
             GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
         Next
     End Sub
@@ -386,7 +406,7 @@ Public Class NorlalorWeldingBookTests
         For Each nombre In {"tubero", "soldador1"}
             Dim fecha = Nombrado(Of DateTimePicker)(v, If(nombre = "tubero", "dtp_fecha_tubero", "dtp_fecha_soldador"))
             fecha.Value = New Date(2026, 3, 2)
-            Perder_foco(fecha)
+            Perder_foco(fecha, como_mono:=True)
             Dim cb = Nombrado(Of ComboBox)(v, "cb1_produccion_" & nombre)
             VentanasTests.Esperar(Function() cb.Items.Count > 0)
             cb.SelectedValue = If(nombre = "tubero", 1, 7071)
@@ -477,25 +497,26 @@ Public Class NorlalorWeldingBookTests
 
     ' Presses the mouse on the cell (row -1: its column's header), lets the window handle its pending
     ' messages while the button is held, as a hand holds it, then releases it as Mono does (MouseClick,
-    ' then MouseUp), and lets the work of the click run; returns the messages it shows. An exception in
-    ' the window's events, which would end the program, fails the test.
-    Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing) As List(Of String)
-        Dim fallos As New List(Of Exception)
-        Dim fallo As Threading.ThreadExceptionEventHandler = Sub(s, e) fallos.Add(e.Exception)
-        AddHandler Application.ThreadException, fallo
-        Pulsar_celda = Contestando(Sub()
-                               If fila >= 0 Then g.CurrentCell = g(columna, fila)
-                               Dim r = g.GetCellDisplayRectangle(columna, fila, False)
-                               Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
-                               Dim raton = Sub(metodo As String) GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
-                               raton("OnMouseDown")
-                               Application.DoEvents()
-                               raton("OnMouseClick")
-                               raton("OnMouseUp")
-                               Application.DoEvents()
-                           End Sub, contestar)
-        RemoveHandler Application.ThreadException, fallo
-        Assert.Empty(fallos)
+    ' then MouseUp), on the same cell or on the row soltar_en_fila of its column, and lets the work of the
+    ' click run; returns the messages it shows. An exception in the window's events fails the test.
+    Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing, Optional soltar_en_fila As Integer? = Nothing) As List(Of String)
+        Dim mensajes As List(Of String) = Nothing
+        Sin_excepciones(Sub()
+                            mensajes = Contestando(Sub()
+                                                           If fila >= 0 Then g.CurrentCell = g(columna, fila)
+                                                           Dim raton = Sub(metodo As String, en_fila As Integer)
+                                                                           Dim r = g.GetCellDisplayRectangle(columna, en_fila, False)
+                                                                           Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+                                                                           GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
+                                                                       End Sub
+                                                           raton("OnMouseDown", fila)
+                                                           Application.DoEvents()
+                                                           raton("OnMouseClick", If(soltar_en_fila, fila))
+                                                           raton("OnMouseUp", If(soltar_en_fila, fila))
+                                                           Application.DoEvents()
+                                                       End Sub, contestar)
+                        End Sub)
+        Return mensajes
     End Function
 
     <Fact>
@@ -538,6 +559,11 @@ Public Class NorlalorWeldingBookTests
         Dim uniones = g.Rows.Count
         Pulsar_celda(g, 3, -1)
         Assert.Equal(CLng(uniones), CLng(Escalar(requeridos & "2")))
+        ' A press released on the header, or on the header released on a joint, is no click.
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Pulsar_celda(g, 4, fila, soltar_en_fila:=-1)
+        Pulsar_celda(g, 4, -1, soltar_en_fila:=fila)
+        Assert.Equal(0L, CLng(Escalar(requeridos & "3")))
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Pulsar_celda(g, 16, 0)
         Assert.Equal(1L, CLng(Escalar(requeridos & "15")))

@@ -323,7 +323,7 @@ Public Class OrdenesMaterialesTests
         VentanasTests.Cerrar()
     End Sub
     ' The user drags the grid's scroll bar to its right end.
-    Private Shared Sub Desplazar(g As DataGridView)
+    Friend Shared Sub Desplazar(g As DataGridView)
         Dim barra = g.Controls.OfType(Of HScrollBar)().Single()
         barra.Value = barra.Maximum - barra.LargeChange
         GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
