@@ -26,7 +26,7 @@ Partial Public Class NorlalorWeldingBook
                     For Each columna As DataGridViewColumn In .Columns
                         columna.Frozen = False
                     Next columna
-                    Formulario_Acceso.Vaciar_columnas(DirectCast(ctrl, DataGridView))
+                    Formulario_Acceso.Quitar_rejilla(DirectCast(ctrl, DataGridView))
                 End With
 
             End If

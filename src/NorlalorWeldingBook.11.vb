@@ -80,7 +80,7 @@ Partial Public Class NorlalorWeldingBook
 
 
                 ' Limpia las columnas del DataGridView
-                Formulario_Acceso.Vaciar_columnas(dgv)
+                Formulario_Acceso.Quitar_rejilla(dgv)
 
             End If
 
@@ -474,9 +474,7 @@ Partial Public Class NorlalorWeldingBook
             .TabStop = False
         }
 
-        ' Leave, as the fitter's picker above: once the quality or production grid that held the focus
-        ' has been replaced, Mono raises Enter and Leave for this picker, but no LostFocus.
-        AddHandler dtp_fecha_soldador.Leave, AddressOf empleados2_soldador
+        AddHandler dtp_fecha_soldador.LostFocus, AddressOf empleados2_soldador
 
         Dim btn_orden_0 As New Button With {
             .Name = "btn_orden_0",

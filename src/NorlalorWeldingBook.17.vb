@@ -266,7 +266,7 @@ Partial Public Class NorlalorWeldingBook
 
             If TypeOf control Is DataGridView Then
                 dtg = CType(control, DataGridView)
-                Formulario_Acceso.Vaciar_columnas(dtg)
+                Formulario_Acceso.Quitar_rejilla(dtg)
             End If
             TableLayoutPanel9.Controls.Remove(control)
         Next

@@ -260,7 +260,7 @@ Partial Public Class NorlalorWeldingBook
             Dim cliente = TableLayoutPanel9.Controls(i)
             If TypeOf cliente Is DataGridView Then
                 Dim dataGridView As DataGridView = DirectCast(cliente, DataGridView)
-                Formulario_Acceso.Vaciar_columnas(dataGridView)
+                Formulario_Acceso.Quitar_rejilla(dataGridView)
             End If
             TableLayoutPanel9.Controls.Remove(cliente)
         Next i

@@ -170,7 +170,7 @@ Partial Public Class NorlalorWeldingBook
                         column.Frozen = False ' desfreeze de la columna
                     Next
                     ' Columns are cleared before the grid is taken off the panel.
-                    Formulario_Acceso.Vaciar_columnas(dgv)
+                    Formulario_Acceso.Quitar_rejilla(dgv)
                 End If
                 tablelayout.Controls.Remove(ctrl)
             Next
@@ -210,7 +210,7 @@ Partial Public Class NorlalorWeldingBook
                         column.Frozen = False ' desfreeze de la columna
                     Next
 
-                    Formulario_Acceso.Vaciar_columnas(dgv)
+                    Formulario_Acceso.Quitar_rejilla(dgv)
                 End If
 
                 ' TableLayoutPanel12 is kept in TableLayoutPanel8, and every other child is
@@ -238,7 +238,7 @@ Partial Public Class NorlalorWeldingBook
                         column.Frozen = False ' desfreeze de la columna
                     Next
 
-                    Formulario_Acceso.Vaciar_columnas(dgv)
+                    Formulario_Acceso.Quitar_rejilla(dgv)
                 End If
 
                 tablelayout.Controls.Remove(ctrl)
@@ -259,7 +259,7 @@ Partial Public Class NorlalorWeldingBook
                         column.Frozen = False ' desfreeze de la columna
                     Next
 
-                    Formulario_Acceso.Vaciar_columnas(dgv)
+                    Formulario_Acceso.Quitar_rejilla(dgv)
                 End If
 
                 tablelayout.Controls.Remove(ctrl)
@@ -282,7 +282,7 @@ Partial Public Class NorlalorWeldingBook
                         column.Frozen = False ' Desfreeze de la columna
                     Next
 
-                    Formulario_Acceso.Vaciar_columnas(dgv)
+                    Formulario_Acceso.Quitar_rejilla(dgv)
                 End If
 
                 tablelayout.Controls.Remove(ctrl)

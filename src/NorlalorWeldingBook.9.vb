@@ -362,7 +362,7 @@ Partial Public Class NorlalorWeldingBook
                 For Each dtgc As DataGridViewColumn In dtg.Columns
                     dtgc.Frozen = False
                 Next
-                Formulario_Acceso.Vaciar_columnas(dtg)
+                Formulario_Acceso.Quitar_rejilla(dtg)
 
             End If
             ' Every child of TableLayoutPanel5 is removed, not only grids; grids are emptied of

@@ -171,10 +171,9 @@ Public Class NorlalorWeldingBookTests
         Return VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name = nombre)
     End Function
 
-    ' Leaves the control as a click elsewhere does: Leave, then LostFocus. Once the grid that held the
-    ' focus has been replaced, Mono raises only Leave (como_mono).
-    Private Shared Sub Perder_foco(t As Control, Optional como_mono As Boolean = False)
-        For Each metodo In If(como_mono, {"OnLeave"}, {"OnLeave", "OnLostFocus"})
+    ' Leaves the control as a click elsewhere does: Leave, then LostFocus.
+    Private Shared Sub Perder_foco(t As Control)
+        For Each metodo In {"OnLeave", "OnLostFocus"}
             GetType(Control).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
         Next
     End Sub
@@ -406,7 +405,7 @@ Public Class NorlalorWeldingBookTests
         For Each nombre In {"tubero", "soldador1"}
             Dim fecha = Nombrado(Of DateTimePicker)(v, If(nombre = "tubero", "dtp_fecha_tubero", "dtp_fecha_soldador"))
             fecha.Value = New Date(2026, 3, 2)
-            Perder_foco(fecha, como_mono:=True)
+            Perder_foco(fecha)
             Dim cb = Nombrado(Of ComboBox)(v, "cb1_produccion_" & nombre)
             VentanasTests.Esperar(Function() cb.Items.Count > 0)
             cb.SelectedValue = If(nombre = "tubero", 1, 7071)
@@ -495,7 +494,8 @@ Public Class NorlalorWeldingBookTests
         Return If(t Is Nothing, Nothing, t.Text)
     End Function
 
-    ' Presses the mouse on the cell (row -1: its column's header), lets the window handle its pending
+    ' Presses the mouse on the cell (row -1: its column's header), which gives the grid the focus as a
+    ' hand's press does, lets the window handle its pending
     ' messages while the button is held, as a hand holds it, then releases it as Mono does (MouseClick,
     ' then MouseUp), on the same cell or on the row soltar_en_fila of its column, and lets the work of the
     ' click run; returns the messages it shows. An exception in the window's events fails the test.
@@ -509,6 +509,7 @@ Public Class NorlalorWeldingBookTests
                                                                            Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
                                                                            GetType(DataGridView).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {m})
                                                                        End Sub
+                                                           g.Focus()
                                                            raton("OnMouseDown", fila)
                                                            Application.DoEvents()
                                                            raton("OnMouseClick", If(soltar_en_fila, fila))
@@ -546,6 +547,8 @@ Public Class NorlalorWeldingBookTests
         Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "1").Index
         Pulsar_celda(g, 2, fila)
+        ' The grid the click replaced gave its focus on: the window still takes keys.
+        Assert.True(v.ContainsFocus)
         Dim sql = "SELECT CONCAT(r.remesa, '|', d.requerida) FROM gstpr_calidad_datos_remesa d JOIN gstpr_calidad_remesas r ON r.id_remesa = d.remesa JOIN gstpr_iso_union u ON u.id_union = d.id_union WHERE d.fecha_eliminacion IS NULL AND d.id_tipo_ensayo = 1 AND u.cod_union = '1' AND d.id_isometrico = " & id
         Assert.Equal("requerido OBRA-PRUEBA|1", Escalar(sql))
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
