@@ -444,9 +444,11 @@ Partial Public Class ControlMateriales
 
     Private Sub Button19_Click(sender As Button, e As EventArgs) Handles Button19.Click
 
-        ' The two views share DataGridView23, so its columns are dropped when switching. The
-        ' hidden panel is undocked so the visible one can fill the space.
+        ' The two views share DataGridView23, so its columns and its binding are dropped when
+        ' switching: under Mono a grid given the same source again makes no columns. The hidden
+        ' panel is undocked so the visible one can fill the space.
         Formulario_Acceso.Vaciar_columnas(DataGridView23)
+        DataGridView23.DataSource = Nothing
         sender.BackColor = Color.PaleGreen
         Button20.BackColor = SystemColors.Control
         seleccion_MTO = 1
@@ -465,6 +467,7 @@ Partial Public Class ControlMateriales
 
     Private Sub Button20_Click(sender As Button, e As EventArgs) Handles Button20.Click
         Formulario_Acceso.Vaciar_columnas(DataGridView23)
+        DataGridView23.DataSource = Nothing
         sender.BackColor = Color.PaleGreen
         Button19.BackColor = SystemColors.Control
         seleccion_MTO = 0

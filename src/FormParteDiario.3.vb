@@ -80,7 +80,7 @@ Partial Public Class FormParteDiario
         ' Both rows and columns are removed before añadir_grid_empleados_obra rebuilds the grid.
         ' Rows are then added with four values, so the rebuilt grid needs at least four columns.
         DataGridView10.Rows.Clear()
-        DataGridView10.Columns.Clear()
+        Formulario_Acceso.Vaciar_columnas(DataGridView10)
 
         p.añadir_grid_empleados_obra()
 

@@ -151,7 +151,9 @@ Partial Public Class Form_Produccion
         ElseIf Panel6.Visible = False Then
             Panel6.Location = New Point(93, 37)
             ' The columns are cleared so that reopening the panel does not stack another name
-            ' column.
+            ' column. The rows go first: under Mono a grid whose rows went with its columns gets
+            ' no new row back.
+            DataGridView9.Rows.Clear()
             DataGridView9.Columns.Clear()
             DataGridView9.ColumnHeadersVisible = False
             Dim f As New Consultas_Form_Produccion(asunto, _auth_id, id_cliente)

@@ -62,7 +62,7 @@ FROM empleados WHERE cod_empleado = " & id_empleado
 
         ' Removes every column, including all subasunto blocks. The four fixed columns added here
         ' take indexes 0 to 3, and the blocks start at index 4.
-        FormParteDiario.DataGridView10.Columns.Clear()
+        Formulario_Acceso.Vaciar_columnas(FormParteDiario.DataGridView10)
 
 
         Dim tempDt As New DataTable

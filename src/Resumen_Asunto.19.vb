@@ -239,7 +239,7 @@ Partial Public Class Resumen_Asunto
         ' Clearing drops the columns of the previous binding, so the grid rebuilds them from the
         ' new table. Every column named below must exist in both query results, or setting its
         ' property fails.
-        DataGridView22.Columns.Clear()
+        Formulario_Acceso.Vaciar_columnas(DataGridView22)
         Dim bs As New BindingSource
         bs.DataSource = control_partes_presencia
         DataGridView22.DataSource = bs

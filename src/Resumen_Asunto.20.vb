@@ -270,7 +270,7 @@ Partial Public Class Resumen_Asunto
         Dim c As New PartesPresenciaNorravex(id_asunto_, _auth_id, id_cliente)
         ResumenHorasDia = c.GetResumenHorasDia(fecha)
         ' Clearing the columns stops columns from an earlier binding from staying on the grid.
-        DataGridView22.Columns.Clear()
+        Formulario_Acceso.Vaciar_columnas(DataGridView22)
         Dim dataGridViewSource As New BindingSource()
         dataGridViewSource.DataSource = ResumenHorasDia
         DataGridView22.DataSource = dataGridViewSource

@@ -103,6 +103,13 @@ Public Class FormProduccionTests
         C(Of Button)(v, "Button32").PerformClick()
         Assert.Equal(6D, CDec(Valor("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado IN (1101, 1102) AND fecha = '2026-02-13' AND id_not = 1101")))
         Assert.Equal(1L, Convert.ToInt64(Valor("SELECT cod_ultimo_responsable FROM gstpr_prod_ultimo_responsable WHERE cod_empleado = 1102")))
+        ' Opened again, the list offers its new row as on the first opening.
+        C(Of Button)(v, "Button32").PerformClick()
+        Assert.Equal(0, lista.NewRowIndex)
+        NotClienteSubcontratasParteDiarioTests.ElegirEnCelda(lista, 0, 0, "Jornada Bruno")
+        Horas(v, 2)
+        Guardar(v)
+        Assert.Equal(2D, CDec(Valor("SELECT SUM(hr) FROM gstpr_prod_produccion WHERE id_empleado = 1202 AND fecha = '2026-02-13' AND id_not = 1101")))
         VentanasTests.Cerrar()
     End Sub
 

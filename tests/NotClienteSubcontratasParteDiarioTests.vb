@@ -682,6 +682,19 @@ Public Class NotClienteSubcontratasParteDiarioTests
                            Dim fecha_ = CType(C(f, "DateTimePicker6"), DateTimePicker)
                            fecha_.Value = fecha.AddDays(1)
                            Assert.Equal("", C(f, "TextBox101").Text)
+                           ' A block for each sub-asunto and OT, scrolled to its right end in a laptop-sized window: the
+                           ' report loaded then is drawn.
+                           f.Size = New Drawing.Size(1024, 700)
+                           If C(f, "Button90").Text = "Fijar" Then Clic(f, "Button90")
+                           Dim subasuntos = CType(C(f, "ComboBox8"), ComboBox), ots = CType(C(f, "ComboBox9"), ComboBox)
+                           For s = 0 To subasuntos.Items.Count - 1
+                               subasuntos.SelectedIndex = s
+                               For i = 0 To ots.Items.Count - 1
+                                   ots.SelectedIndex = i
+                                   Clic(f, "Button79")
+                               Next
+                           Next
+                           OrdenesMaterialesTests.Desplazar(CType(C(f, "DataGridView10"), DataGridView))
                            fecha_.Value = fecha
                            Assert.Equal(CStr(id), C(f, "TextBox101").Text)
                            Assert.Equal(1, CInt(CType(C(f, "DataGridView10"), DataGridView).Rows(0).Cells("Nombre").Value))

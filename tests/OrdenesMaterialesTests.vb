@@ -322,8 +322,9 @@ Public Class OrdenesMaterialesTests
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
         VentanasTests.Cerrar()
     End Sub
-    ' The user drags the grid's scroll bar to its right end.
+    ' The user drags the grid's scroll bar, as the window has laid it out, to its right end.
     Friend Shared Sub Desplazar(g As DataGridView)
+        Application.DoEvents()
         Dim barra = g.Controls.OfType(Of HScrollBar)().Single()
         barra.Value = barra.Maximum - barra.LargeChange
         GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
@@ -462,6 +463,16 @@ Public Class OrdenesMaterialesTests
         Dim elementos = Lista(v).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("id_elementos_lista").Value.ToString()).ToList()
         Assert.Subset(elementos.ToHashSet(), {"901", "902", "903"}.ToHashSet())
         Assert.DoesNotContain("904", elementos)
+        ' MTO and Listas empty the grid the two views share: a list picked, or a search typed, after
+        ' them fills it again.
+        Clic(v, "Button19")
+        Clic(v, "Button20")
+        Assert.Equal(3, Lista(v).Rows.Count)
+        C(v, "TextBox65").Text = "SCH40"
+        Clic(v, "Button20")
+        C(v, "TextBox65").Text = "A106"
+        Dim g = Rejilla(v, "DataGridView23")
+        Assert.Equal({"901", "902", "903"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(Columna(g, "id_elementos_lista")).Value.ToString()))
         VentanasTests.Cerrar()
     End Sub
 

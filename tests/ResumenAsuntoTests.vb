@@ -268,6 +268,7 @@ Public Class ResumenAsuntoTests
     <Fact>
     Public Sub R16_P2_P4_P6_partes_de_presencia_control_para_certificar_y_horas_del_dia()
         Dim ra = Abrir("TC")
+        ra.Size = New Drawing.Size(800, 600)
         Pulsar(ra, "Button59")
         Assert.DoesNotContain("OT-R12A", Columna(C(ra, "DataGridView22"), "n_ot"))
         Assert.Equal("1", Junto(C(ra, "TableLayoutPanel2"), "Aceptados").Text)
@@ -278,6 +279,8 @@ Public Class ResumenAsuntoTests
         Assert.Contains("OT-R12B", Columna(C(ra, "DataGridView22"), "n_ot"))
         Pulsar(ra, "Button49")
         Assert.Contains("OT-R12B", Columna(C(ra, "DataGridView23"), "n_ot"))
+        ' Scrolled to its right end in a small window, the grid is filled with the day's hours.
+        OrdenesMaterialesTests.Desplazar(C(ra, "DataGridView22"))
         Fecha(ra, "DateTimePicker24") = New Date(2026, 3, 2)
         Pulsar(ra, "Button68")
         Dim g = C(ra, "DataGridView22")
