@@ -495,10 +495,10 @@ Public Class NorlalorWeldingBookTests
     End Function
 
     ' Presses the mouse on the cell (row -1: its column's header), which gives the grid the focus as a
-    ' hand's press does, lets the window handle its pending
-    ' messages while the button is held, as a hand holds it, then releases it as Mono does (MouseClick,
-    ' then MouseUp), on the same cell or on the row soltar_en_fila of its column, and lets the work of the
-    ' click run; returns the messages it shows. An exception in the window's events fails the test.
+    ' hand's press does, lets the window handle its pending messages while the button is held, as a hand
+    ' holds it, then releases it as Mono does (MouseClick, then MouseUp), on the same cell or on the row
+    ' soltar_en_fila of its column, and lets the work of the click run; returns the messages it shows.
+    ' An exception in the window's events fails the test.
     Private Shared Function Pulsar_celda(g As DataGridView, columna As Integer, fila As Integer, Optional contestar As Action(Of Form) = Nothing, Optional soltar_en_fila As Integer? = Nothing) As List(Of String)
         Dim mensajes As List(Of String) = Nothing
         Sin_excepciones(Sub()

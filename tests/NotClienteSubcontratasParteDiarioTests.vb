@@ -682,8 +682,8 @@ Public Class NotClienteSubcontratasParteDiarioTests
                            Dim fecha_ = CType(C(f, "DateTimePicker6"), DateTimePicker)
                            fecha_.Value = fecha.AddDays(1)
                            Assert.Equal("", C(f, "TextBox101").Text)
-                           ' A block for each sub-asunto and OT, scrolled to its right end in a laptop-sized window: the
-                           ' report loaded then is drawn.
+                           ' A block for each sub-asunto and OT, scrolled to its right end in a
+                           ' laptop-sized window: the report loaded then is drawn.
                            f.Size = New Drawing.Size(1024, 700)
                            If C(f, "Button90").Text = "Fijar" Then Clic(f, "Button90")
                            Dim subasuntos = CType(C(f, "ComboBox8"), ComboBox), ots = CType(C(f, "ComboBox9"), ComboBox)
