@@ -480,6 +480,8 @@ Public Class IsometricoMaterialesSoportesTests
         ' The picture the user picks in the file dialog.
         Dim imagen = IO.Path.Combine(IO.Path.GetTempPath(), "plantilla-i8b-57.png")
         Using b As New Drawing.Bitmap(4, 4)
+            ' A picture of this run's own: the server's folder keeps the files of earlier runs under the same ids.
+            b.SetPixel(0, 0, Drawing.Color.FromArgb(CInt(Now.Ticks Mod &H1000000) Or &HFF000000))
             b.Save(imagen, Drawing.Imaging.ImageFormat.Png)
         End Using
         Dim dialogo = CType(GetType(Isometrico).GetProperty("OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v), OpenFileDialog)
@@ -488,8 +490,12 @@ Public Class IsometricoMaterialesSoportesTests
         Dim subida = Escalar("SELECT imagen FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'")
         Assert.Equal("VAR-I8B", Escalar("SELECT v.nombre FROM gstpr_iso_ing_variante_soportes v JOIN gstpr_iso_ing_soportes_standar s ON s.id_soporte_ingenieria = v.id_soporte WHERE s.nombre_soporte = 'STD-I8B-57'"))
         Assert.Equal("2001|2001", Escalar("SELECT CONCAT(id_clase, '|', id_revision) FROM gstpr_iso_ing_soportes_standar WHERE nombre_soporte = 'STD-I8B-57'"))
-        ' A second variant of the same standard support is added to it.
+        ' A second variant of the same standard support is added to it, with a picture of its own: the
+        ' program leaves the file it uploaded open until the garbage collector closes it.
         C(Of ComboBox)(v, "ComboBox84").Text = "VAR-I8B-B"
+        Dim segunda = IO.Path.Combine(IO.Path.GetTempPath(), "plantilla-i8b-57-b.png")
+        IO.File.Copy(imagen, segunda, True)
+        dialogo.FileName = segunda
         Contestando(Sub() Clic(v, "Button77"))
         Assert.Equal("1 2", Escalar("SELECT CONCAT(COUNT(DISTINCT s.id_soporte_ingenieria), ' ', COUNT(*)) FROM gstpr_iso_ing_soportes_standar s JOIN gstpr_iso_ing_variante_soportes v ON v.id_soporte = s.id_soporte_ingenieria WHERE s.nombre_soporte = 'STD-I8B-57'"))
         ' Downloading all pictures brings it to the folder the supports read them from.
