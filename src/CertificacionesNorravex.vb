@@ -217,7 +217,7 @@ GROUP BY n.id_not"
 (SELECT n.id_not, n.n_ot, n.orden, n.fecha_fin, sum(p.hcl) as hcl FROM gstpr_prod_not AS n
 LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not 
 WHERE n.fecha_eliminacion IS NULL AND p.fecha_elimina IS NULL AND n.fecha_fin >= @f_inicio AND n.fecha_fin <= @f_fin AND n.id_tipo_not = 9 AND n.id_asunto= " & asunto & " GROUP BY n.id_not) as n
-LEFT JOIN gstpr_prod_certificado as c on c.id_not=n.id_not
+LEFT JOIN gstpr_prod_certificado as c on c.id_not=n.id_not and c.fecha_eliminacion IS NULL
 LEFT JOIN gstpr_prod_preciario as p on p.id_preciario=c.linea
 GROUP BY n.id_not"
         ElseIf pr = 0 Then
@@ -291,6 +291,7 @@ WHERE c.fecha_eliminacion IS NULL AND c.id_not = " & id_not
             ' With DisplayAlerts off, SaveAs overwrites an existing file of the same name without
             ' asking.
             xlsApp1 = New Microsoft.Office.Interop.Excel.Application() 'Create a new Application 
+            Try
             xlsApp1.Visible = True
             xlsApp1.DisplayAlerts = False
             xlsWorkBooks1 = xlsApp1.Workbooks
@@ -311,12 +312,12 @@ WHERE n.fecha_eliminacion IS NULL AND n.id_not= " & id_ot
             mc = conexionX.consulta(consult)
 
             While mc.Read
-                cod_supervisor = mc.Item("cod_supervisor")
+                cod_supervisor = IIf(IsDBNull(mc.Item("cod_supervisor")), "", mc.Item("cod_supervisor"))
                 fecha_ = mc.Item("fecha")
                 fecha_fin = mc.Item("fecha_fin")
                 descripcion = IIf(IsDBNull(mc.Item("descripcion")), "", mc.Item("descripcion"))
-                tag = mc.Item("tag")
-                tipo_act = mc.Item("t_actividad")
+                tag = IIf(IsDBNull(mc.Item("tag")), "", mc.Item("tag"))
+                tipo_act = IIf(IsDBNull(mc.Item("t_actividad")), "", mc.Item("t_actividad"))
             End While
 
             mc.Close()
@@ -344,6 +345,7 @@ WHERE n.fecha_eliminacion IS NULL AND n.id_not= " & id_ot
             End If
 
             mc.Close()
+            conexionX.cerrarConexion()
 
 
             Dim horas_sumar As Integer
@@ -403,7 +405,9 @@ WHERE n.fecha_eliminacion IS NULL AND n.id_not= " & id_ot
             xlsWB1.Close()
 
             xlsApp1.DisplayAlerts = True
+            Finally
             xlsApp1.Quit()
+            End Try
         Next
 
     End Sub
@@ -425,6 +429,7 @@ WHERE n.fecha_eliminacion IS NULL AND n.id_not= " & id_ot
         End If
 
         xlsApp1 = New Microsoft.Office.Interop.Excel.Application() 'Create a new Application 
+        Try
         xlsApp1.Visible = True
         xlsApp1.DisplayAlerts = False
         xlsWorkBooks1 = xlsApp1.Workbooks
@@ -448,7 +453,7 @@ WHERE n.fecha_eliminacion IS NULL AND n.id_not= " & id_ot
         ' Only rows from listado_certif_preventivo are expected here, since each one must have an
         ' "hcl" column.
         For Each RowPrueba As Object In TablaCertificaciones.Rows
-            suma_horas_trabajadas = suma_horas_trabajadas + RowPrueba("hcl")
+            suma_horas_trabajadas = suma_horas_trabajadas + IIf(IsDBNull(RowPrueba("hcl")), 0, RowPrueba("hcl"))
         Next
 
         'se calculan las horas a repartir a partir de las horas totales
@@ -484,7 +489,7 @@ WHERE n.fecha_eliminacion IS NULL AND n.id_not= " & id_ot
 
                 ' The share is this row's hcl over the sum of all rows' hcl. With more than one
                 ' row, this needs suma_horas_trabajadas to be non-zero.
-                cantidad = Math.Round(Decimal.Parse(RowPrueba("hcl") / suma_horas_trabajadas * hr_a_repartir), 3)
+                cantidad = Math.Round(Decimal.Parse(IIf(IsDBNull(RowPrueba("hcl")), 0, RowPrueba("hcl")) / suma_horas_trabajadas * hr_a_repartir), 3)
                 hr_acumuladas = hr_acumuladas + cantidad
             Else
                 cantidad = Math.Round(hr_a_repartir - hr_acumuladas, 3)
@@ -558,7 +563,9 @@ WHERE p.linea= @linea AND p.id_asunto= " & asunto
         xlsWB1.SaveAs(RUTA2)
         xlsWB1.Close()
 
+        Finally
         xlsApp1.Quit()
+        End Try
 
     End Sub
 
@@ -581,6 +588,7 @@ WHERE p.linea= @linea AND p.id_asunto= " & asunto
         End If
 
         xlsApp1 = New Microsoft.Office.Interop.Excel.Application() 'Create a new Application 
+        Try
         xlsApp1.Visible = True
         xlsApp1.DisplayAlerts = False
         xlsWorkBooks1 = xlsApp1.Workbooks
@@ -641,7 +649,9 @@ GROUP BY z.id_not"
         xlsWB1.SaveAs(ruta_guardar)
         xlsWB1.Close()
 
+        Finally
         xlsApp1.Quit()
+        End Try
 
     End Sub
 

@@ -254,8 +254,12 @@ Public Class ExportarTests
         VentanasTests.Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub C2_certifica_el_preventivo_del_periodo_reparte_las_horas_y_lo_guarda()
+    ' With an order of the period that has no hours (hcl NULL), the certification still runs.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub C2_certifica_el_preventivo_del_periodo_reparte_las_horas_y_lo_guarda(con_orden_sin_horas As Boolean)
+        If con_orden_sin_horas Then AccesoTests.Escalar("INSERT INTO gstpr_prod_not (n_ot, orden, fecha, fecha_fin, id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not) SELECT 'OT-I14-P0', orden, fecha, '2026-04-20', id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-P'")
         Dim v = Produccion()
         CType(AccesoTests.Control(v, "RadioButton5"), RadioButton).Checked = True
         CType(AccesoTests.Control(v, "DateTimePicker3"), DateTimePicker).Value = New Date(2026, 4, 1)
@@ -270,6 +274,7 @@ Public Class ExportarTests
         Assert.Contains("OT-I14-P", hoja)
         Assert.Contains("Preventivo mensual I14", hoja)
         Assert.Contains("60", hoja)
+        If con_orden_sin_horas Then Assert.Contains("OT-I14-P0", hoja)
         VentanasTests.Cerrar()
     End Sub
 
