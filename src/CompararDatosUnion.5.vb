@@ -255,6 +255,7 @@ WHERE a.fecha_quitar_asignacion IS NULL AND a.id_union= " & id_union
         suma = sel_tubero1 + sel_tubero2 + sel_soldador1 + sel_soldador2 + sel_material1 + sel_material2 + sel_material_aporte + sel_wps
         If suma = 0 Then
             MsgBox("No hay datos para modificar")
+            con1.cerrarConexion()
             Exit Sub
         End If
         ' The returned table is the shared datosAsignacionUnion field, which the next line reads
