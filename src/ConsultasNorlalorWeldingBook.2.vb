@@ -549,8 +549,11 @@ LEFT JOIN datos_union as a on " & select_iso1 & " = " & group_iso & " WHERE s.fe
         ' Cleared before Fill so the breakdown replaces the previous one; callers holding this
         ' table see the new rows.
         DesgloseIsometricos.Clear()
-        ad.Fill(DesgloseIsometricos)
-        con.cerrarConexion()
+        Try
+            ad.Fill(DesgloseIsometricos)
+        Finally
+            con.cerrarConexion()
+        End Try
         Return DesgloseIsometricos
     End Function
 
