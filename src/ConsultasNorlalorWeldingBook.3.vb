@@ -109,10 +109,10 @@ WHERE t.mostrar_siempre IN (" & nivel_mostrar_siempre & ")"
         s.nombre,
         s.id_ensayo_union
 		FROM gstpr_calidad_tipos_ensayos AS t
-	LEFT JOIN (SELECT MAX( d.id_ensayo_union ) AS id_ensayo_union, d.id_tipo_ensayo, d.remesa, r.remesa as nombre, d.requerida, d.realizado
+	LEFT JOIN (SELECT d.id_ensayo_union, d.id_tipo_ensayo, d.remesa, r.remesa as nombre, d.requerida, d.realizado
 	FROM gstpr_calidad_datos_remesa AS d 
     LEFT JOIN gstpr_calidad_remesas as r on r.id_remesa=d.remesa
-	WHERE d.fecha_eliminacion IS NULL AND d.id_union = @id_union GROUP BY d.id_union, d.id_tipo_ensayo) AS s ON s.id_tipo_ensayo = t.id_ensayo
+	WHERE d.fecha_eliminacion IS NULL AND d.id_union = @id_union AND d.id_ensayo_union = (SELECT MAX(d2.id_ensayo_union) FROM gstpr_calidad_datos_remesa AS d2 WHERE d2.fecha_eliminacion IS NULL AND d2.id_union = d.id_union AND d2.id_tipo_ensayo = d.id_tipo_ensayo)) AS s ON s.id_tipo_ensayo = t.id_ensayo
     WHERE t.orden < 13 ORDER BY t.id_ensayo ASC"
 
 
@@ -300,10 +300,10 @@ LEFT JOIN gstpr_iso_isometricos as i on i.id_isometrico=u.id_isometrico and i.fe
 LEFT JOIN gstpr_iso_material as m on m.id_material=u.id_material
 LEFT JOIN gstpr_iso_codigo_repeticion AS cr ON cr.id_cod_repeticion=u.id_cod_repeticion
 LEFT JOIN gstpr_calidad_tipos_ensayos AS e ON 1=1
-LEFT JOIN (SELECT MAX( d.id_ensayo_union ) AS id_ensayo_union, d.id_union, d.id_tipo_ensayo, d.remesa, r.remesa as nombre, d.requerida, d.realizado
+LEFT JOIN (SELECT d.id_ensayo_union, d.id_union, d.id_tipo_ensayo, d.remesa, r.remesa as nombre, d.requerida, d.realizado
 FROM gstpr_calidad_datos_remesa AS d 
 LEFT JOIN gstpr_calidad_remesas as r on r.id_remesa=d.remesa
-WHERE d.fecha_eliminacion IS NULL GROUP BY d.id_union, d.id_tipo_ensayo) AS s ON s.id_tipo_ensayo = e.id_ensayo and s.id_union=u.id_union
+WHERE d.fecha_eliminacion IS NULL AND d.id_ensayo_union = (SELECT MAX(d2.id_ensayo_union) FROM gstpr_calidad_datos_remesa AS d2 WHERE d2.fecha_eliminacion IS NULL AND d2.id_union = d.id_union AND d2.id_tipo_ensayo = d.id_tipo_ensayo)) AS s ON s.id_tipo_ensayo = e.id_ensayo and s.id_union=u.id_union
 where " & filtro_where & " and u.fecha_eliminar IS NULL " & filtro_diametro & filtro_schedule & filtro_rating & filtro_spool & filtro_Tie_in & filtro_Pieza1 & filtro_Pieza2 & "
 ORDER BY e.id_ensayo) as y WHERE y.id_material " & filtro_id_material & " AND y.id_tipo_union " & filtro_id_tipo_union & " AND y.id_zona_trabajo " & filtro_id_zona_trabajo & " GROUP BY y.id_union ORDER BY y.cod_isometrico, 
 CAST(y.orden1 as INT) ASC"
