@@ -99,7 +99,7 @@ FROM
   LEFT JOIN gstpr_iso_union AS u ON m.id_material = u.id_material and u.fecha_eliminar IS NULL
 	LEFT JOIN gstpr_iso_isometricos AS i ON i.id_isometrico = u.id_isometrico AND i.fecha_eliminar IS NULL 
 	LEFT JOIN gstpr_iso_tipo_union AS t ON t.id_tipo_union = u.id_tipo_union
-		WHERE " & consult_filtro & " AND i.id_asunto = " & asunto & filtro_obra & filtro_diametro & filtro_schedule & filtro_rating & filtro_spool & filtro_tiein & filtro_pieza1 & filtro_pieza2 & " GROUP BY
+		WHERE " & consult_filtro & " AND i.id_asunto = " & asunto & filtro_obra & where & where2 & filtro_diametro & filtro_schedule & filtro_rating & filtro_spool & filtro_tiein & filtro_pieza1 & filtro_pieza2 & " GROUP BY
 	me.id_materiales_porcentaje_end, u.id_tipo_union, " & segunda_consulta & ") as x
 	LEFT JOIN (SELECT COUNT( u.id_union ) AS Total,
 	sum(if(d.id_tipo_ensayo= " & id_tipo_ensayo & ", d.requerida, 0 )) AS marcadas,
@@ -122,6 +122,7 @@ FROM
 	u.id_tipo_union, 
 	me.id_materiales_porcentaje_end, " & segunda_consulta & ") as z on z.material=x.material and z.id_tipo_union=x.id_tipo_union"
 
+        Try
         db = New MySqlDataAdapter(sql, conexionLocal.conexion)
         ' Each parameter is bound under the same condition that put its placeholder into the SQL,
         ' so the placeholders and parameters stay paired. Its value is read from the form control
@@ -137,7 +138,9 @@ FROM
         ' the same field, so a table returned by an earlier call changes with it.
         TodosUnionesTotalesRequeridas.Clear()
         db.Fill(TodosUnionesTotalesRequeridas)
-        conexionLocal.cerrarConexion()
+        Finally
+            conexionLocal.cerrarConexion()
+        End Try
         Return TodosUnionesTotalesRequeridas
     End Function
 
@@ -249,7 +252,7 @@ FROM
 	LEFT JOIN gstpr_iso_material AS m ON m.id_material = u.id_material
     LEFT JOIN gstpr_iso_materiales_end AS me ON me.id_materiales_porcentaje_end=m.id_material_end
 	WHERE " & consult_filtro & " AND i.id_asunto = " & asunto & " AND p.id_cod_repeticion IS NULL AND p.fecha_eliminar IS NULL 
-    " & filtro_diametro & filtro_schedule & filtro_rating & filtro_spool & filtro_tiein & filtro_pieza1 & filtro_pieza2 & " GROUP BY 
+    " & filtro_obra & filtro_diametro & filtro_schedule & filtro_rating & filtro_spool & filtro_tiein & filtro_pieza1 & filtro_pieza2 & " GROUP BY 
 	u.id_tipo_union, me.id_materiales_porcentaje_end, " & segunda_consulta & ") as z on z.material=x.material and z.id_tipo_union=x.id_tipo_union"
 
         db = New MySqlDataAdapter(sql, conexionLocal.conexion)
@@ -261,8 +264,11 @@ FROM
         If filtro_pieza1 IsNot Nothing Then db.SelectCommand.Parameters.AddWithValue("@pieza1", NorlalorWeldingBook.ComboBox10.SelectedValue)
         If filtro_pieza2 IsNot Nothing Then db.SelectCommand.Parameters.AddWithValue("@pieza2", NorlalorWeldingBook.ComboBox11.SelectedValue)
         TodosUnionesTotalesFabricadas.Clear()
-        db.Fill(TodosUnionesTotalesFabricadas)
-        conexionLocal.cerrarConexion()
+        Try
+            db.Fill(TodosUnionesTotalesFabricadas)
+        Finally
+            conexionLocal.cerrarConexion()
+        End Try
         Return TodosUnionesTotalesFabricadas
     End Function
 
