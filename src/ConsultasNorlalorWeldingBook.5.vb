@@ -238,7 +238,7 @@ LEFT JOIN gstpr_iso_spool AS sp ON sp.id_spool = u.spool
 LEFT JOIN gstpr_iso_system AS sy ON sy.id_system = iso.id_system
 LEFT JOIN gstpr_calidad_circuitos AS c ON c.id_circuito = u.id_circuito
 LEFT JOIN gstpr_iso_material AS mt ON mt.id_material = u.id_material
-LEFT JOIN gstpr_iso_diametros AS d ON d.id_diametro = iso.id_diametro
+LEFT JOIN gstpr_iso_diametros AS d ON d.id_diametro = u.id_diametro
 LEFT JOIN gstpr_iso_tipo_union AS tu ON tu.id_tipo_union = u.id_tipo_union
 LEFT JOIN gstpr_iso_zonas_trabajo AS z ON z.id_zona_trabajo = u.id_zona_trabajo
 LEFT JOIN gstpr_iso_codigo_repeticion AS crp ON crp.id_cod_repeticion = u.id_cod_repeticion 
@@ -666,6 +666,8 @@ ORDER BY id_isometrico_nfr"
 
         If Not dr.HasRows Then
             existe_iso = False
+            dr.Close()
+            conex.cerrarConexion()
         Else
 
             While dr.Read()
@@ -700,6 +702,8 @@ ORDER BY id_isometrico_nfr"
 
         If Not dr.HasRows Then
             existe_cir = False
+            dr.Close()
+            conex.cerrarConexion()
         Else
 
             While dr.Read()
