@@ -53,8 +53,11 @@ Partial Public Class ConsultasNorlalorWeldingBook
         ' the same way.
         datoestado.Clear()
 
-        da.Fill(datoestado)
-        conexion.cerrarConexion()
+        Try
+            da.Fill(datoestado)
+        Finally
+            conexion.cerrarConexion()
+        End Try
         Return datoestado
 
     End Function
@@ -152,8 +155,11 @@ GROUP BY
         Dim da As New MySqlDataAdapter(sql, conexion.conexion)
         wm_tramos.Clear()
 
-        da.Fill(wm_tramos)
-        conexion.cerrarConexion()
+        Try
+            da.Fill(wm_tramos)
+        Finally
+            conexion.cerrarConexion()
+        End Try
         Return wm_tramos
 
 
@@ -169,12 +175,15 @@ GROUP BY
             conexion.abrirConexion()
         End If
 
-        Dim sql As String = wm_caracteristicas_de_ordenes_fabricacion(id_asunto)
-        Dim da As New MySqlDataAdapter(sql, conexion.conexion)
-        wm_orden_fabricacion.Clear()
+        Try
+            Dim sql As String = wm_caracteristicas_de_ordenes_fabricacion(id_asunto)
+            Dim da As New MySqlDataAdapter(sql, conexion.conexion)
+            wm_orden_fabricacion.Clear()
 
-        da.Fill(wm_orden_fabricacion)
-        conexion.cerrarConexion()
+            da.Fill(wm_orden_fabricacion)
+        Finally
+            conexion.cerrarConexion()
+        End Try
         Return wm_orden_fabricacion
 
     End Function
@@ -260,8 +269,11 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         Dim da As New MySqlDataAdapter(sql13, conexion.conexion)
         tabla.Clear()
 
-        da.Fill(tabla)
-        conexion.cerrarConexion()
+        Try
+            da.Fill(tabla)
+        Finally
+            conexion.cerrarConexion()
+        End Try
 
         Dim j As Integer = 1
 
@@ -271,11 +283,10 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
 
             ' sql1 reads z.<code>, the alias sql7 creates for the same code, so both lists must be
             ' built from the same rows in the same loop.
-            sql1 = sql1 & "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            sql1 = sql1 & "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             ' Each code is used both as a quoted literal and as a backtick alias, so a code
-            ' containing ' or ` breaks the statement. Rows of other characteristics yield '', and
-            ' the outer GROUP_CONCAT(DISTINCT ...) merges what each union has into one string,
-            ' e.g. '' and 'A' together.
+            ' containing ' or ` breaks the statement. Rows of other characteristics yield '', which
+            ' the outer NULLIF drops before GROUP_CONCAT(DISTINCT ...) merges what each union has.
             sql7 = sql7 & " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
 
             j = j + 1
@@ -307,7 +318,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         'Defino un string para el comando de consulta por isométrico
         Dim sql0 As String = "WITH w as (SELECT t.id_isometrico, MIN( ep.id_estado_pintura ) over w as id_est_pintura, FIRST_VALUE(e.cod_estado_pintura) over w AS est_pintura 
     FROM gstpr_wm_datos_estados_pintura AS ep LEFT JOIN gstpr_wm_tramos AS t ON t.id_tramo = ep.id_tramo LEFT JOIN gstpr_wm_estados_pintura AS e ON e.id_estado_pintura = ep.id_estado_pintura 
-    AND ep.f_eliminar IS NULL WHERE t.f_eliminar IS NULL window w as (PARTITION BY e.cod_estado_pintura ORDER BY ep.id_estado_pintura ASC ROWS BETWEEN UNBOUNDED PRECEDING AND CURRENT ROW )) 
+    AND ep.f_eliminar IS NULL WHERE t.f_eliminar IS NULL AND ep.f_eliminar IS NULL window w as (PARTITION BY t.id_isometrico ORDER BY ep.id_estado_pintura ASC ROWS BETWEEN UNBOUNDED PRECEDING AND CURRENT ROW )) 
     SELECT z.id_isometrico, z.cod_isometrico, z.est_activo, if(z.est_fabricacion='pintad@' AND (z.est_pintura <> 'liberado' OR NOT ISNULL(z.est_pintura)) , z.est_pintura, z.est_fabricacion) as est_fabricacion, 
     z.est_ensayo, "
         Dim sql1 As String = Nothing
@@ -345,14 +356,17 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         Dim da As New MySqlDataAdapter(sql14, conexion.conexion)
         tabla.Clear()
 
-        da.Fill(tabla)
-        conexion.cerrarConexion()
+        Try
+            da.Fill(tabla)
+        Finally
+            conexion.cerrarConexion()
+        End Try
 
         Dim j As Integer = 1
 
         For Each row As Object In tabla.Rows
 
-            sql1 = sql1 & "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            sql1 = sql1 & "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             sql7 = sql7 & " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
 
             j = j + 1
@@ -413,14 +427,17 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         Dim da As New MySqlDataAdapter(sql14, conexion.conexion)
         tabla.Clear()
 
-        da.Fill(tabla)
-        conexion.cerrarConexion()
+        Try
+            da.Fill(tabla)
+        Finally
+            conexion.cerrarConexion()
+        End Try
 
         Dim j As Integer = 1
 
         For Each row As Object In tabla.Rows
 
-            sql1 = sql1 & "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            sql1 = sql1 & "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             sql7 = sql7 & " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
 
             j = j + 1
