@@ -76,7 +76,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
             Select Case row.Item("cod_caracteristica")
                 ' The paint and heat-treatment values are shown only on rows whose joined
                 ' characteristic has this code. A section therefore also needs a row for that
-                ' characteristic in gstpr_wm_datos_caracteristicas_tramo, or the column stays ''.
+                ' characteristic in gstpr_wm_datos_caracteristicas_tramo, or the column stays NULL.
                 Case "Sub_pintura"
                     campo_consulta = "w.cod_estado_pintura"
                 Case "Sub_tratamiento_termico"
@@ -89,11 +89,11 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
             ' statement.
             sql_caract &= "GROUP_CONCAT(DISTINCT z.`" & row.Item("cod_caracteristica") & "`) as `" & row.Item("cod_caracteristica") & "`, "
             ' Within window d every row shares one characteristic, so this column holds the value
-            ' on that characteristic's rows and '' on all others. The outer GROUP BY then folds
+            ' on that characteristic's rows and NULL on all others. The outer GROUP BY then folds
             ' them into one row per section. For example, a section with Diametro=6 and Material=A
-            ' yields '6' on its Diametro rows and '' on its Material rows.
+            ' yields '6' on its Diametro rows and NULL on its Material rows.
             seleccionarX &=
-                " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', " & campo_consulta & ", '')) over d as `" & row.Item("cod_caracteristica") & "`, "
+                " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', " & campo_consulta & ", NULL)) over d as `" & row.Item("cod_caracteristica") & "`, "
             num_camp += 1
         Next
         ' This cuts off the trailing ", " of the last column. If no characteristics are
@@ -151,7 +151,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         For Each row As Object In dt_caract.Rows
             ' Here the inner column is referenced without backticks. Each code must therefore be a
             ' valid bare identifier, unlike in the tramos query.
-            sql_caract &= "GROUP_CONCAT(DISTINCT z." & row.Item("cod_caracteristica") & ") as `" & row.Item("cod_caracteristica") & "`, "
+            sql_caract &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row.Item("cod_caracteristica") & ", '')), '') as `" & row.Item("cod_caracteristica") & "`, "
             seleccionarX &=
                 " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', car.valor, '')) over d as `" & row.Item("cod_caracteristica") & "`, "
             num_camp += 1
@@ -199,7 +199,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         oConexion.cerrarConexion()
         Dim num_camp As Integer = 1
         For Each row As Object In dt_caract.Rows
-            sql_caract &= "GROUP_CONCAT(DISTINCT z." & row.Item("cod_caracteristica") & ") as `" & row.Item("cod_caracteristica") & "`, "
+            sql_caract &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row.Item("cod_caracteristica") & ", '')), '') as `" & row.Item("cod_caracteristica") & "`, "
             seleccionarX &=
                 " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', car.valor, '')) over d as `" & row.Item("cod_caracteristica") & "`, "
             num_camp += 1
@@ -245,7 +245,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         oConexion.cerrarConexion()
         Dim num_camp As Integer = 1
         For Each row As Object In dt_caract.Rows
-            sql_caract &= "GROUP_CONCAT(DISTINCT z." & row.Item("cod_caracteristica") & ") as `" & row.Item("cod_caracteristica") & "`, "
+            sql_caract &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row.Item("cod_caracteristica") & ", '')), '') as `" & row.Item("cod_caracteristica") & "`, "
             seleccionarX &=
                 " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', car.valor, '')) over d as `" & row.Item("cod_caracteristica") & "`, "
             num_camp += 1
@@ -291,7 +291,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         oConexion.cerrarConexion()
         Dim num_camp As Integer = 1
         For Each row As Object In dt_caract.Rows
-            sql_caract &= "GROUP_CONCAT(DISTINCT z." & row.Item("cod_caracteristica") & ") as `" & row.Item("cod_caracteristica") & "`, "
+            sql_caract &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row.Item("cod_caracteristica") & ", '')), '') as `" & row.Item("cod_caracteristica") & "`, "
             seleccionarX &=
                 " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', car.valor, '')) over d as `" & row.Item("cod_caracteristica") & "`, "
             num_camp += 1
@@ -321,9 +321,9 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
                                     " FROM gstpr_wm_ddcc as d " &
                                     " LEFT JOIN gstpr_wm_datos_estados_ddcc AS est ON est.id_ddcc = d.id_ddcc AND est.f_eliminar IS NULL 
 		LEFT JOIN gstpr_wm_estados_ddcc AS e1 ON e1.id_estado_ddcc = est.id_estado_ddcc
-		LEFT JOIN gstpr_wm_datos_caracteristicas_ddcc AS car ON car.id_ddcc = d.id_ddcc 
+		LEFT JOIN gstpr_wm_datos_caracteristicas_ddcc AS car ON car.id_ddcc = d.id_ddcc AND car.f_eliminar IS NULL 
 		LEFT JOIN gstpr_wm_listas_ddcc AS ld ON ld.id_lista_ddcc = d.id_lista_ddcc 
-		LEFT JOIN gstpr_wm_circuitos AS c ON c.id_circuito = ld.id_lista_ddcc AND car.f_eliminar IS NULL 
+		LEFT JOIN gstpr_wm_circuitos AS c ON c.id_circuito = ld.id_lista_ddcc 
 		LEFT JOIN gstpr_wm_caracteristicas AS cr ON cr.id_caracteristica = car.id_caracteristica  "
         Dim windows_ As String =
             " window d As (PARTITION BY car.id_caracteristica, d.id_ddcc), w2 as (PARTITION BY d.id_ddcc ORDER BY est.id_estado_ddcc DESC ROWS BETWEEN UNBOUNDED PRECEDING AND CURRENT ROW) "
@@ -343,7 +343,7 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         oConexion.cerrarConexion()
         Dim num_camp As Integer = 1
         For Each row As Object In dt_caract.Rows
-            sql_caract &= "GROUP_CONCAT(DISTINCT z." & row.Item("cod_caracteristica") & ") as `" & row.Item("cod_caracteristica") & "`, "
+            sql_caract &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row.Item("cod_caracteristica") & ", '')), '') as `" & row.Item("cod_caracteristica") & "`, "
             seleccionarX &=
                 " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row.Item("cod_caracteristica") & "', car.valor, '')) over d as `" & row.Item("cod_caracteristica") & "`, "
             num_camp += 1
