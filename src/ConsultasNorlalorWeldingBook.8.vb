@@ -46,9 +46,9 @@ Partial Public Class ConsultasNorlalorWeldingBook
         For Each row In dtb.Rows
             ' cod_caracteristica is used both as a bare column reference z.<code> and as a
             ' backquoted alias, so each code must be a valid unquoted identifier and unique within
-            ' the set. For codes A and B the outer list becomes "GROUP_CONCAT(DISTINCT z.A) as
-            ' `A`, GROUP_CONCAT(DISTINCT z.B) as `B`, ".
-            queryselect2 &= "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            ' the set. For code A the outer list gets "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z.A, '')), '')
+            ' as `A`, ", and likewise for each further code.
+            queryselect2 &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             ' Batches without characteristic data still appear: cr is NULL, the IF comparison is
             ' not true, and every characteristic column gets ''.
             queryp3 &= " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
@@ -94,7 +94,7 @@ Partial Public Class ConsultasNorlalorWeldingBook
         con.cerrarConexion()
         Dim counter As Integer = 1
         For Each row In dtb.Rows
-            queryselect2 &= "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            queryselect2 &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             queryp3 &= " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
             counter = counter + 1
         Next
@@ -116,15 +116,14 @@ Partial Public Class ConsultasNorlalorWeldingBook
         Dim queryp As String = "SELECT d.id_ddcc, d.cod_ddcc, c.cod_circuito, cr.cod_caracteristica, car.id_valor, 
 FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         Dim queryp3 As String = Nothing
-        ' Filtering on c, a LEFT JOINed table, drops data sheets without a matching circuit, just
-        ' as an inner join would.
-        Dim where As String = " WHERE c.id_asunto = " & id_asunto
+        ' The project comes from the sheet's list, as in wm_caracteristicas_de_ddcc.
+        Dim where As String = " WHERE ld.id_asunto = " & id_asunto
         Dim tabla As String = " FROM gstpr_wm_ddcc as d "
         Dim join As String = " LEFT JOIN gstpr_wm_datos_estados_ddcc AS est ON est.id_ddcc = d.id_ddcc AND est.f_eliminar IS NULL 
 		LEFT JOIN gstpr_wm_estados_ddcc AS e1 ON e1.id_estado_ddcc = est.id_estado_ddcc
-		LEFT JOIN gstpr_wm_datos_caracteristicas_ddcc AS car ON car.id_ddcc = d.id_ddcc 
+		LEFT JOIN gstpr_wm_datos_caracteristicas_ddcc AS car ON car.id_ddcc = d.id_ddcc AND car.f_eliminar IS NULL 
 		LEFT JOIN gstpr_wm_listas_ddcc AS ld ON ld.id_lista_ddcc = d.id_lista_ddcc 
-		LEFT JOIN gstpr_wm_circuitos AS c ON c.id_circuito = ld.id_lista_ddcc AND car.f_eliminar IS NULL 
+		LEFT JOIN gstpr_wm_circuitos AS c ON c.id_circuito = ld.id_lista_ddcc 
 		LEFT JOIN gstpr_wm_caracteristicas AS cr ON cr.id_caracteristica = car.id_caracteristica  "
         Dim order As String = " window d As (PARTITION BY car.id_caracteristica, d.id_ddcc), w2 as (PARTITION BY d.id_ddcc ORDER BY est.id_estado_ddcc DESC ROWS BETWEEN UNBOUNDED PRECEDING AND CURRENT ROW) "
         Dim queryc As String = " ) as z "
@@ -140,7 +139,7 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         con.cerrarConexion()
         Dim counter As Integer = 1
         For Each row In dtb.Rows
-            queryselect2 &= "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            queryselect2 &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             queryp3 &= " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
             counter = counter + 1
         Next
@@ -181,7 +180,7 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         con.cerrarConexion()
         Dim counter As Integer = 1
         For Each row In dtb.Rows
-            queryselect2 &= "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            queryselect2 &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             queryp3 &= " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
             counter = counter + 1
         Next
@@ -219,7 +218,7 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         con.cerrarConexion()
         Dim counter As Integer = 1
         For Each row In dtb.Rows
-            queryselect2 &= "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            queryselect2 &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             queryp3 &= " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
             counter = counter + 1
         Next
@@ -258,7 +257,7 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         con.cerrarConexion()
         Dim counter As Integer = 1
         For Each row In dtb.Rows
-            queryselect2 &= "GROUP_CONCAT(DISTINCT z." & row("cod_caracteristica") & ") as `" & row("cod_caracteristica") & "`, "
+            queryselect2 &= "IFNULL(GROUP_CONCAT(DISTINCT NULLIF(z." & row("cod_caracteristica") & ", '')), '') as `" & row("cod_caracteristica") & "`, "
             queryp3 &= " FIRST_VALUE(IF(cr.cod_caracteristica ='" & row("cod_caracteristica") & "', car.valor, '')) over d as `" & row("cod_caracteristica") & "`, "
             counter = counter + 1
         Next
@@ -280,7 +279,7 @@ FIRST_VALUE( e1.cod_estado_ddcc ) over w2 AS est_ddcc, "
         sq2 = "WITH w as (" & sq2 & ") SELECT r.id_end_requerido, u.cod_union, e.cod_end, w.cod_isometrico, w.cod_circuito, w.cod_tramo, w.est_activo, w.est_fabricacion, etd.cod_estado_ensayo as est_ensayo, 
 w.cod_orden_fabricacion, w.diametro, w.tipo_union, w.zona_trabajo, w.schedule, w.rating, w.material FROM gstpr_wm_end_requeridos as r 
 LEFT JOIN gstpr_wm_uniones as u on u.id_union=r.id_union AND u.f_eliminar IS NULL LEFT JOIN gstpr_wm_end as e on e.id_end=r.id_end AND e.f_eliminar IS NULL
-LEFT JOIN w as w on w.id_union=u.id_union LEFT JOIN gstpr_wm_datos_estados_end_requerido as est on est.id_end_requerido=r.id_end_requerido AND est.f_eliminar IS NULL 
+INNER JOIN w as w on w.id_union=u.id_union LEFT JOIN gstpr_wm_datos_estados_end_requerido as est on est.id_end_requerido=r.id_end_requerido AND est.f_eliminar IS NULL 
 LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_end_requerido AND est.f_eliminar IS NULL WHERE r.f_eliminar IS NULL;"
         wm_datos_requeridos = sq2
     End Function
@@ -293,7 +292,7 @@ LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_
         sq2 = "WITH w as (" & sq2 & ") SELECT r.id_end_requerido, er.cod_end_remesa, u.cod_union, e.cod_end, w.cod_isometrico, w.cod_circuito, w.cod_tramo, w.est_activo, w.est_fabricacion, 
 etd.cod_estado_ensayo as est_ensayo, w.cod_orden_fabricacion, w.diametro, w.tipo_union, w.zona_trabajo, w.schedule, w.rating, w.material FROM gstpr_wm_end_requeridos as r 
 LEFT JOIN gstpr_wm_uniones as u on u.id_union=r.id_union AND u.f_eliminar IS NULL LEFT JOIN gstpr_wm_end as e on e.id_end=r.id_end AND e.f_eliminar IS NULL
-LEFT JOIN gstpr_wm_end_remesas as er on er.id_end_remesa=r.id_end_remesa AND er.f_eliminar IS NULL LEFT JOIN w as w on w.id_union=u.id_union 
+LEFT JOIN gstpr_wm_end_remesas as er on er.id_end_remesa=r.id_end_remesa AND er.f_eliminar IS NULL INNER JOIN w as w on w.id_union=u.id_union 
 LEFT JOIN gstpr_wm_datos_estados_end_requerido as est on est.id_end_requerido=r.id_end_requerido AND est.f_eliminar IS NULL 
 LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_end_requerido AND est.f_eliminar IS NULL WHERE r.f_eliminar IS NULL AND r.id_end_remesa IS NOT NULL;"
         wm_datos_remesas = sq2
@@ -307,7 +306,7 @@ LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_
         sq2 = "WITH w as (" & sq2 & ") SELECT r.id_end_requerido, er.cod_end_remesa, u.cod_union, e.cod_end, w.cod_isometrico, w.cod_circuito, w.cod_tramo, w.est_activo, w.est_fabricacion, 
 etd.cod_estado_ensayo as est_ensayo, w.cod_orden_fabricacion, w.diametro, w.tipo_union, w.zona_trabajo, w.schedule, w.rating, w.material FROM gstpr_wm_end_requeridos as r 
 LEFT JOIN gstpr_wm_uniones as u on u.id_union=r.id_union AND u.f_eliminar IS NULL LEFT JOIN gstpr_wm_end as e on e.id_end=r.id_end AND e.f_eliminar IS NULL
-LEFT JOIN gstpr_wm_end_remesas as er on er.id_end_remesa=r.id_end_remesa AND er.f_eliminar IS NULL LEFT JOIN w as w on w.id_union=u.id_union 
+LEFT JOIN gstpr_wm_end_remesas as er on er.id_end_remesa=r.id_end_remesa AND er.f_eliminar IS NULL INNER JOIN w as w on w.id_union=u.id_union 
 LEFT JOIN gstpr_wm_datos_estados_end_requerido as est on est.id_end_requerido=r.id_end_requerido AND est.f_eliminar IS NULL 
 LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_end_requerido AND est.f_eliminar IS NULL WHERE r.f_eliminar IS NULL AND r.id_end_informe IS NULL;"
         wm_datos_remesas_con_marcados = sq2
@@ -320,7 +319,7 @@ LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_
         sq2 = "WITH w as (" & sq2 & ") SELECT r.id_end_requerido, er.cod_end_informe, u.cod_union, e.cod_end, w.cod_isometrico, w.cod_circuito, w.cod_tramo, w.est_activo, w.est_fabricacion, 
 etd.cod_estado_ensayo as est_ensayo, w.cod_orden_fabricacion, w.diametro, w.tipo_union, w.zona_trabajo, w.schedule, w.rating, w.material FROM gstpr_wm_end_requeridos as r 
 LEFT JOIN gstpr_wm_uniones as u on u.id_union=r.id_union AND u.f_eliminar IS NULL LEFT JOIN gstpr_wm_end as e on e.id_end=r.id_end AND e.f_eliminar IS NULL
-LEFT JOIN gstpr_wm_end_informes as er on er.id_end_informe=r.id_end_informe AND er.f_eliminar IS NULL LEFT JOIN w as w on w.id_union=u.id_union 
+LEFT JOIN gstpr_wm_end_informes as er on er.id_end_informe=r.id_end_informe AND er.f_eliminar IS NULL INNER JOIN w as w on w.id_union=u.id_union 
 LEFT JOIN gstpr_wm_datos_estados_end_requerido as est on est.id_end_requerido=r.id_end_requerido AND est.f_eliminar IS NULL 
 LEFT JOIN gstpr_wm_estados_ensayos as etd on etd.id_estado_ensayo=est.id_estado_end_requerido AND est.f_eliminar IS NULL WHERE r.f_eliminar IS NULL AND r.id_end_informe IS NOT NULL;"
         wm_datos_informes = sq2
