@@ -45,7 +45,7 @@ Public Class Consultas_Cybenor
         ' LEFT JOIN, employees without a matching contract row also pass, since f_baja is then
         ' NULL.
         sql = "SELECT concat(e.apellidos, ', ', e.nombre, '_', e.cod_empleado) AS nombre, e.cod_empleado as codigo FROM empleados as e
-LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta IN (SELECT max(f_alta) FROM historico_contratos GROUP BY cod_empleado)
+LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta = (SELECT max(hc2.f_alta) FROM historico_contratos as hc2 WHERE hc2.cod_empleado = e.cod_empleado)
 WHERE hc.f_baja IS NULL or hc.f_baja >DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY nombre"
 
         Dim dta As New MySqlDataAdapter(sql, conn.conexion)
@@ -209,10 +209,13 @@ WHERE d.id_prod_parte = " & id_parte & consulta
         Dim tabla As DataTable = GetDesglosePartePendiente(sender.Parent.Name, "d.cod_empleado")
         ' The controls are cleared before the layout is reset, so no old control is left in a row
         ' or column being removed.
+        liberar_controles(Cybenor.TLP_nombres)
+        liberar_controles(Cybenor.TLP_observaciones)
         Cybenor.TLP_nombres.Controls.Clear()
         Cybenor.TLP_observaciones.Controls.Clear()
         eliminar_fila_empleado(Cybenor.TLP_nombres)
         eliminar_fila_empleado(Cybenor.TLP_observaciones)
+        eliminar_fila_empleado(Cybenor.TLP_horas)
         Dim i As Integer = 0
         Dim n As Integer
         Dim o As Integer
@@ -229,7 +232,8 @@ WHERE d.id_prod_parte = " & id_parte & consulta
             Else
                 n = añadir_fila_empleado(Cybenor.TLP_nombres)
                 o = añadir_fila_empleado(Cybenor.TLP_horas)
-                nom = añadir_fila_empleado(Cybenor.TLP_observaciones)
+                añadir_fila_empleado(Cybenor.TLP_observaciones)
+                nom = n
             End If
             ' Each employee fills one row: a button in column 0 and two text boxes in columns 1
             ' and 2 of TLP_nombres, plus a text box at the same row in TLP_observaciones.
@@ -241,6 +245,7 @@ WHERE d.id_prod_parte = " & id_parte & consulta
 
         ' Grouping by sub-matter and work order gives one column per distinct pair.
         Dim subasunto As DataTable = GetDesglosePartePendiente(sender.Parent.Name, "d.id_subasunto, d.id_not")
+        liberar_controles(Cybenor.TLP_subasuntos)
         Cybenor.TLP_subasuntos.Controls.Clear()
         eliminar_columna_subasunto(Cybenor.TLP_subasuntos)
         Dim j As Integer = 0
@@ -262,6 +267,12 @@ WHERE d.id_prod_parte = " & id_parte & consulta
     End Sub
 
 
+    Private Sub liberar_controles(ByVal tlp As TableLayoutPanel)
+        For k As Integer = tlp.Controls.Count - 1 To 0 Step -1
+            tlp.Controls(k).Dispose()
+        Next
+    End Sub
+
     Public Function añadir_fila_empleado(ByVal tlp As TableLayoutPanel) As Integer
         Dim i As Integer = 0
         For Each ctrl As Control In tlp.Controls
@@ -270,7 +281,7 @@ WHERE d.id_prod_parte = " & id_parte & consulta
                 i = i + 1
             End If
         Next
-        If i < 11 Then ' no da fallos de la focha solo con el total
+        If i >= 0 Then ' no da fallos de la focha solo con el total
             tlp.Height = tlp.Height + 45
             tlp.RowCount = tlp.RowCount + 1
             tlp.RowStyles.Add(New RowStyle(SizeType.Absolute, 45))
@@ -282,9 +293,10 @@ WHERE d.id_prod_parte = " & id_parte & consulta
 
         tlp.AutoScroll = False 'se desactiva el autoscroll para eliminar sin activar una salve automatica
 
-        While tlp.ColumnCount > 10
-            tlp.ColumnCount = tlp.ColumnCount - 1
-            tlp.ColumnStyles.RemoveAt(tlp.ColumnCount - 1)
+        While tlp.RowCount > 12
+            tlp.RowCount = tlp.RowCount - 1
+            tlp.Height = tlp.Height - 45
+            If tlp.RowStyles.Count > tlp.RowCount Then tlp.RowStyles.RemoveAt(tlp.RowCount)
         End While
         tlp.AutoScroll = True
         eliminar_fila_empleado = 10
@@ -292,7 +304,7 @@ WHERE d.id_prod_parte = " & id_parte & consulta
 
     'hay una funcion para añadir columnas en la tlp de los subasuntos
     Public Function añadir_columna_subasunto(ByVal tlp As TableLayoutPanel) As Integer
-        Dim aux As Integer = tlp.ColumnCount + 1
+        Dim aux As Integer = tlp.ColumnCount
         ' Width is an Integer, so 87.4 is rounded on assignment. For example, 500 + 87.4 becomes
         ' 587, while the column style keeps 87.4.
         tlp.Width = tlp.Width + 87.4
@@ -305,9 +317,10 @@ WHERE d.id_prod_parte = " & id_parte & consulta
 
         tlp.AutoScroll = False 'se desactiva el autoscroll para eliminar sin activar una salve automatica
 
-        While tlp.RowCount > 11
-            tlp.RowCount = tlp.RowCount - 1
-            tlp.RowStyles.RemoveAt(tlp.RowCount - 1)
+        While tlp.ColumnCount > 11
+            tlp.ColumnCount = tlp.ColumnCount - 1
+            tlp.Width = tlp.Width - 87.4
+            If tlp.ColumnStyles.Count > tlp.ColumnCount Then tlp.ColumnStyles.RemoveAt(tlp.ColumnCount)
         End While
         tlp.AutoScroll = True
         eliminar_columna_subasunto = 10
