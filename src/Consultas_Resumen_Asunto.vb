@@ -224,7 +224,7 @@ e.nombre_completo,
 p.fecha as fecha,
 '' as horas_Cybenor,
 sum(p.hr) as hr_Norlalor,
-IF(p.grabar_cliente='S', sum(p.hcl), 0) as hcl_Norlalor_graban,
+sum(IF(p.grabar_cliente='S', p.hcl, 0)) as hcl_Norlalor_graban,
 sum(p.hcl) as hcl_Norlalor_total
 FROM gstpr_prod_produccion as p 
 LEFT JOIN empleados as e on e.cod_empleado=p.id_empleado
@@ -247,11 +247,11 @@ GROUP BY z.cod_empleado"
         ' concatenates as "", so there is no date filter, as with 3.
         Select Case acumulado
             Case 1
-                f_hp = " AND month(hp.f_picaje) = '" & Month(fecha) & "'"
-                f_p = " AND month(p.fecha) = '" & Month(fecha) & "'"
+                f_hp = " AND month(hp.f_picaje) = '" & Month(fecha) & "' AND year(hp.f_picaje) = '" & Year(fecha) & "'"
+                f_p = " AND month(p.fecha) = '" & Month(fecha) & "' AND year(p.fecha) = '" & Year(fecha) & "'"
             Case 2
-                f_hp = " AND month(hp.f_picaje) = '" & Month(Now()) & "'"
-                f_p = " AND month(p.fecha) = '" & Month(Now()) & "'"
+                f_hp = " AND month(hp.f_picaje) = '" & Month(Now()) & "' AND year(hp.f_picaje) = '" & Year(Now()) & "'"
+                f_p = " AND month(p.fecha) = '" & Month(Now()) & "' AND year(p.fecha) = '" & Year(Now()) & "'"
             Case 3
                 f_hp = " "
                 f_p = " "
@@ -297,7 +297,7 @@ e.nombre_completo,
 p.fecha as fecha,
 '' as horas_Cybenor,
 sum(p.hr) as hr_Norlalor,
-IF(p.grabar_cliente='S', sum(p.hcl), 0) as hcl_Norlalor_graban,
+sum(IF(p.grabar_cliente='S', p.hcl, 0)) as hcl_Norlalor_graban,
 sum(p.hcl) as hcl_Norlalor_total
 FROM gstpr_prod_produccion as p 
 LEFT JOIN empleados as e on e.cod_empleado=p.id_empleado
@@ -409,7 +409,7 @@ GROUP BY z.id_asunto -- z.cod_empleado"
         If Resumen_Asunto.CheckBox4.Checked = True Then
             zona = ", z.zona "
         End If
-        ' Appended to the end of sel, so it keeps only OTs that start and finish inside
+        ' Placed after the production branch of sel, so it keeps only OTs that start and finish inside
         ' @inicio..@fin.
         If Resumen_Asunto.CheckBox5.Checked = True Then
             h_t_f_ot = " HAVING n.fecha >= @inicio AND n.fecha_fin <= @fin "
@@ -441,7 +441,7 @@ GROUP BY z.id_asunto -- z.cod_empleado"
 SELECT 
    z.id_not, z.not_nueva, z.fecha, z.fecha_fin, z.Estado_ot, z.certificacion, z.cod_supervisor, z.nombre_subasunto, z.tag, z.tipo_actividad, z.jefe_equipo, z.ultimo_dia, z.dias_sin_actividad, z.hcl_improduct, z.hr,
     z.hcl, z.hr_directos_solvirel, if(z.hr=0 and z.hcl=0, z.ejecutado_ot, if(z.hr>0, (z.hr/z.hr_not) * z.ejecutado_ot, 0)) as ejecutado, 
-		((z.hr/z.hr_not) * ((z.hr/z.hr_not) * z.ejecutado_ot))/z.hr as precio_hr_ejec, ((z.hcl/z.hcl_not) * ((z.hr/z.hr_not) * z.ejecutado_ot))/z.hcl as precio_hcl_ejec, 
+		((z.hr/z.hr_not) * z.ejecutado_ot)/z.hr as precio_hr_ejec, ((z.hcl/z.hcl_not) * z.ejecutado_ot)/z.hcl as precio_hcl_ejec, 
 		if(z.hr=0 and z.hcl=0, z.certificado, if(z.hr>0, (z.hr/z.hr_not) * z.certificado, 0)) as certificado, ((z.hr/z.hr_not) * z.certificado)/z.hr as precio_hr_certif, 
 		((z.hcl/z.hcl_not) * z.certificado)/z.hcl as precio_hcl_certif, ((z.hr/z.hr_not) * z.certificado)/z.hr_directos_solvirel as precio_mod_certif, 
 		((z.hr/z.hr_not) * z.ejec_mo_ot) as ejec_m_o, ((z.hr/z.hr_not) * z.ejec_subc_ot) as ejec_subc, z.f_certif, z.dias_sin_certificar, 
@@ -473,7 +473,7 @@ FROM(
         h_ct as (SELECT DISTINCT c.id_not, pc.id_preciario, (pc.tiempo_estimado_dorranix * sum(c.cantidad)) as MOD_contr_ejec, (pc.cuenta_equipos_dorranix * sum(c.cantidad)) as MOI_contr_ejec FROM gstpr_prod_ejecutado as c 
             LEFT JOIN gstpr_prod_preciario AS pc ON pc.id_preciario=c.linea WHERE pc.id_asunto = @asunto AND c.fecha_eliminacion IS NULL GROUP BY c.id_not),
         sel as (SELECT DISTINCT p.id_not, n.fecha, n.fecha_fin FROM gstpr_prod_produccion AS p LEFT JOIN gstpr_prod_not as n on n.id_not=p.id_not WHERE p.id_asunto = @asunto 
-            AND p.fecha_elimina IS NULL AND p.fecha>=@inicio AND p.fecha<=@fin " & ot_temporal & h_t_f_ot & ")
+            AND p.fecha_elimina IS NULL AND p.fecha>=@inicio AND p.fecha<=@fin " & h_t_f_ot & ot_temporal & ")
 SELECT sel.id_not, n.not_nueva, n.fecha, n.fecha_fin, n.Estado_ot, n.certificacion, n.cod_supervisor, n.descripcion, s.nombre_subasunto, n.tag, n.tipo_actividad, pr.jefe_equipo, n.ultimo_dia, DATEDIFF(NOW() , 
     MAX(n.ultimo_dia)) as dias_sin_actividad, pr.hcl_improduct, pr.hr, pr.hcl, pr.hr_directos_solvirel, sum(pr.hr) over w as hr_not, sum(pr.hcl) over w as hcl_not, e.ejecutado_ot, e.ejec_mo_ot, e.ejec_subc_ot, 
     h_ct.MOD_contr_ejec, h_ct.MOI_contr_ejec, c.certificado, n.zona, MAX(c.f_certif) as f_certif, DATEDIFF(MAX(c.f_certif), n.ultimo_dia) as dias_sin_certificar
@@ -561,18 +561,20 @@ e.nombre_completo,
 p.fecha as fecha,
 '' as horas_Cybenor,
 sum(p.hr) as hr_Norlalor,
-IF(p.grabar_cliente='S', sum(p.hcl), 0) as hcl_Norlalor_graban,
+sum(IF(p.grabar_cliente='S', p.hcl, 0)) as hcl_Norlalor_graban,
 sum(p.hcl) as hcl_Norlalor_total
 FROM gstpr_prod_produccion as p 
 LEFT JOIN empleados as e on e.cod_empleado=p.id_empleado
-WHERE p.fecha_elimina IS NULL AND p.id_asunto= " & id_asunto_ & " AND p.fecha= @fecha GROUP BY cod_empleado) as z
-GROUP BY z.cod_empleado"
+WHERE p.fecha_elimina IS NULL AND p.id_asunto= " & id_asunto_ & " AND p.fecha= @fecha GROUP BY cod_empleado"
 
-        Dim da As New MySqlConnector.MySqlDataAdapter(strsql, conexion.conexion)
-        da.SelectCommand.Parameters.AddWithValue("@fecha", fecha)
-        todosDiferencias.Clear()
-        da.Fill(todosDiferencias)
-        conexion.cerrarConexion()
+        Try
+            Dim da As New MySqlConnector.MySqlDataAdapter(strsql, conexion.conexion)
+            da.SelectCommand.Parameters.AddWithValue("@fecha", fecha)
+            todosDiferencias.Clear()
+            da.Fill(todosDiferencias)
+        Finally
+            conexion.cerrarConexion()
+        End Try
         Return todosDiferencias
     End Function
     Public Function PrimerDiaDelMes(dtmFecha As DateTime) As DateTime
@@ -1066,7 +1068,7 @@ SUM(IF(r.id_tipohora IN (1, 2, 4, 9), r.hr,0)) AS HERT,
 SUM(IF(r.id_tipohora IN (3, 16), r.hr,0)) AS HERT_festivas
 FROM gstpr_prod_reten as r
 LEFT JOIN gstpr_prod_not as n ON r.id_not=n.id_not AND n.fecha_eliminacion IS NULL
-WHERE n.id_asunto= " & id_asunto & " AND r.fecha_reten <= @fecha AND r.fecha_eliminacion IS NULL " & filtro_fecha_r & ") as z"
+WHERE n.id_asunto= " & id_asunto & " AND r.fecha_reten >= @fecha AND r.fecha_eliminacion IS NULL " & filtro_fecha_r & ") as z"
 
 
         Dim da As New MySqlConnector.MySqlDataAdapter(strsql, conexion.conexion)
@@ -1570,7 +1572,7 @@ WHERE p.id_asunto= " & id_asunto_ & " and p.fecha_elimina is null " & F_final & 
         Dim algo As String
 
         For x As Integer = 0 To cantidad_flitro - 1
-            Dim nombre As String = tb.ToString.Split(" "c)(x)
+            Dim nombre As String = tb.ToString.Split(" "c)(x).Replace("'", "''")
             If x = 0 Then
                 algo = "nombre like '%" & nombre & "%'"
             Else
@@ -1757,6 +1759,8 @@ if(z1.total_ot is null, z2.total_ot, z1.total_ot) as total_ot,
 z.descripcion_ot,
 z.supervisor,
 p0.jefe_equipo, 
+z.subcapitulo,
+z.cantidad_contrato, 
 sb.nombre_subasunto
 FROM 
 (SELECT
@@ -1770,7 +1774,9 @@ sum(pc.cuenta_equipos_dorranix*c.cantidad) as h_ind_contr,
 c.cantidad,
 sum(pc.precio_unitario*c.cantidad) as total,
 n.descripcion_ot,
-n.supervisor 
+n.supervisor,
+pc.subcapitulo,
+pc.cantidad as cantidad_contrato 
 FROM
 (SELECT
 n.id_not,
@@ -1960,10 +1966,10 @@ GROUP BY z.id_not, z.linea) as y " & agrupación2 & cierre_cero
         Dim verificar_filtros As RadioButton = Resumen_Asunto.TabPage2.Controls.OfType(Of RadioButton).FirstOrDefault(Function(r) r.Checked = True)
         'filtros
         Dim filtro_fecha_produccion3, filtro_fecha_produccion4 As String
-        ' Both bounds are strict, so rows dated exactly fecha or fecha_fin are left out.
+        ' Both bounds are inclusive, so rows dated exactly fecha or fecha_fin are kept.
         If verificar_filtros.Text = "Valores del periodo seleccionado" Then
-            filtro_fecha_produccion3 = " AND p.fecha > @fecha AND p.fecha < @fecha_fin"
-            filtro_fecha_produccion4 = " AND e.fecha > @fecha AND e.fecha < @fecha_fin"
+            filtro_fecha_produccion3 = " AND p.fecha >= @fecha AND p.fecha <= @fecha_fin"
+            filtro_fecha_produccion4 = " AND e.fecha >= @fecha AND e.fecha <= @fecha_fin"
         Else
             filtro_fecha_produccion3 = ""
             filtro_fecha_produccion4 = ""
@@ -2159,7 +2165,7 @@ FROM ( WITH
 															INNER JOIN gstpr_prod_produccion AS p ON p.id_jefeequipo = e.cod_empleado 
 															WHERE p.id_asunto = @asunto AND p.fecha >= @inicio AND p.fecha <= @fin 
 														) 
-										SELECT p.id_not, sum( IF ( tm.mod_moi = 'MOD' AND p.id_tipohora IN ( 1, 2, 3, 4, 5, 6, 9, 16, 17 ), p.hcl, NULL )) AS MO_D, sum( IF (( tm.mod_moi = 'MOI' OR tm.mod_moi = 'Indirectos' ) AND p.id_tipohora IN ( 1, 2, 3, 4, 5, 6, 9, 16, 17 ), p.hcl,	NULL)) AS MO_I,	je.jefe_equipo,	p.id_subasunto,	p.id_asunto 
+										SELECT p.id_not, sum( IF ( tm.mod_moi = 'MOD' AND p.id_tipohora IN ( 1, 2, 3, 4, 5, 6, 9, 16, 17 ), p." & final & ", NULL )) AS MO_D, sum( IF (( tm.mod_moi = 'MOI' OR tm.mod_moi = 'Indirectos' ) AND p.id_tipohora IN ( 1, 2, 3, 4, 5, 6, 9, 16, 17 ), p." & final & ",	NULL)) AS MO_I,	je.jefe_equipo,	p.id_subasunto,	p.id_asunto 
 										FROM gstpr_prod_produccion AS p
 										LEFT JOIN tm ON tm.id_empleados = p.id_empleado
 										LEFT JOIN je ON je.cod_empleado = p.id_jefeequipo 
@@ -2194,8 +2200,8 @@ LEFT JOIN s on s.id_subasunto=n.id_subasunto
 LEFT JOIN gstpr_prod_preciario as pc on pc.id_preciario=pr1.linea
 GROUP BY " & val_from & consultalineasvacia
 
-        ' pr1 always shares hcl by line value: a line of 250 in an OT worth 1000 with 40 MOD hcl
-        ' gets 10.
+        ' pr1 shares the hr or hcl chosen by rbuton4 by line value: a line of 250 in an OT worth
+        ' 1000 with 40 MOD hours gets 10.
         Dim da As New MySqlConnector.MySqlDataAdapter(consulta, conexion.conexion)
         da.SelectCommand.Parameters.AddWithValue("@inicio", inicio)
         da.SelectCommand.Parameters.AddWithValue("@fin", fin)

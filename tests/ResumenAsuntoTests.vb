@@ -384,6 +384,20 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
+    ' Guards that the period view keeps the rows dated on the first and on the last day of the period.
+    <Fact>
+    Public Sub R2_produccion_frente_a_ejecutado_del_periodo_incluye_su_primer_y_ultimo_dia()
+        Dim ra = Abrir("TC")
+        CType(C(ra, "RadioButton2"), RadioButton).Checked = True
+        Fecha(ra, "DateTimePicker1") = New Date(2026, 3, 2)
+        Fecha(ra, "DateTimePicker2") = New Date(2026, 3, 6)
+        Pulsar(ra, "Button53")
+        Dim dia = Function(d As Date) Filas(C(ra, "DataGridView2")).Single(Function(r) CStr(r.Cells("not_nueva").Value) = "OT-R12A-1" AndAlso CDate(r.Cells("fecha").Value) = d)
+        Assert.Equal(16D, CDec(dia(New Date(2026, 3, 2)).Cells("hr").Value))
+        Assert.Equal(480D, CDec(dia(New Date(2026, 3, 6)).Cells("total").Value))
+        Cerrar()
+    End Sub
+
     <Fact>
     Public Sub R6_R9_evolucion_mensual_frente_al_contrato_y_por_mes()
         Mes_propio()
