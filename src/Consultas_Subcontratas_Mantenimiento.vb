@@ -58,8 +58,11 @@ Public Class Consultas_Subcontratas_Mantenimiento
                             LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not WHERE n.fecha_eliminacion IS NULL AND n.id_not = " & id_not & " ORDER BY n.id_not desc"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosDatosnotNueva.Clear()
-        comando.Fill(todosDatosnotNueva)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosDatosnotNueva)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosDatosnotNueva
     End Function
 
@@ -128,8 +131,11 @@ WHERE
 	And ar.id_agrupacion= " & id_agrupacion & where_pedido
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todossubcontratistas.Clear()
-        comando.Fill(todossubcontratistas)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todossubcontratistas)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todossubcontratistas
     End Function
 
@@ -143,8 +149,11 @@ WHERE
         Dim consultaSql = "SELECT CONCAT(s.CodigoEmpresa, '_', s.CodigoProveedor) as codigo, s.RazonSocial AS nombre FROM murano.murano_Proveedores AS s"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todossubcontratistas_bbdd.Clear()
-        comando.Fill(todossubcontratistas_bbdd)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todossubcontratistas_bbdd)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todossubcontratistas_bbdd
     End Function
 
@@ -156,8 +165,11 @@ WHERE
         Dim consultaSql = "SELECT m.id_agrupacion as codigo, m.nombre AS nombre FROM murano.murano_agrupaciones AS m"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosposicion.Clear()
-        comando.Fill(todosposicion)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosposicion)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosposicion
     End Function
 
@@ -170,8 +182,11 @@ WHERE
         Dim consultaSql = "SELECT i.id_incr as codigo, i.nombre, i.tipo FROM gstpr_prod_subc_incrementos AS i WHERE i.id_empresa_subcontratista = '" & Escapar(id_subcontratista) & "'"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosIncrementos.Clear()
-        comando.Fill(todosIncrementos)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosIncrementos)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosIncrementos
     End Function
 
@@ -183,8 +198,11 @@ WHERE
         Dim consultaSql = "SELECT a.id_albaran as codigo, a.albaran as nombre FROM gstpr_prod_subc_albaranes AS a WHERE a.fecha_eliminar IS NULL AND a.id_subcontratista = '" & Escapar(id_subcontratista) & "'"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosalbaranes.Clear()
-        comando.Fill(todosalbaranes)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosalbaranes)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosalbaranes
     End Function
 
@@ -196,8 +214,11 @@ WHERE
         Dim consultaSql = "SELECT i.id_identificador as codigo, i.identificador as nombre FROM gstpr_mnto_posicion_gastos AS i"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosidentificador.Clear()
-        comando.Fill(todosidentificador)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosidentificador)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosidentificador
     End Function
 
@@ -254,8 +275,11 @@ WHERE
 	WHERE al.id_articulo = " & id_articulo
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosarticulos.Clear()
-        comando.Fill(todosarticulos)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosarticulos)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosarticulos
     End Function
 
@@ -295,8 +319,11 @@ WHERE a.CodigoEmpresa = 1001 AND ma.id_agrupacion = " & id_agrupacion & " GROUP 
 
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosarticulos_bbdd.Clear()
-        comando.Fill(todosarticulos_bbdd)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosarticulos_bbdd)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosarticulos_bbdd
     End Function
 
@@ -315,11 +342,14 @@ WHERE a.CodigoEmpresa = 1001 AND ma.id_agrupacion = " & id_agrupacion & " GROUP 
             id_sub = " AND a.posicion = " & posicion & " AND a.id_subcontrata = '" & Escapar(id_subcontratista) & "'"
         End If
 
-        Dim consultaSql = "SELECT a.id_articulo as codigo, a.alias_articulo AS nombre FROM gstpr_prod_subc_alias_art AS a WHERE a.id_asunto = " & asunto & id_sub
+        Dim consultaSql = "SELECT a.id_articulo as codigo, a.alias_articulo AS nombre FROM gstpr_prod_subc_alias_art AS a WHERE a.fecha_eliminar IS NULL AND a.id_asunto = " & asunto & id_sub
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosalias.Clear()
-        comando.Fill(todosalias)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosalias)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosalias
     End Function
 
@@ -389,8 +419,11 @@ WHERE
 	AND ar.id_agrupacion= " & id_agrupacion & where_subcontratista
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         todosPedidos.Clear()
-        comando.Fill(todosPedidos)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(todosPedidos)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return todosPedidos
     End Function
 
@@ -450,7 +483,7 @@ WHERE
         Catch ex As Exception
             ' The error row is written after the rollback, so the rollback does not remove it.
             m_Conexion.mytrans.Rollback()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & vbCrLf & Err.Description)
             Dim tabla = "gstpr_prod_subc_alias_art"
             Dim consultaSql = "INSERT INTO gstpr_errores (usuario, fecha, tabla, accion, id_registro, error_num, error_descr) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', '" & id_articulo & "_" & Escapar(alias_art) & "', '" & Err.Number & "', '" & Escapar(Err.Description) & "')"
@@ -550,6 +583,8 @@ WHERE
             m_Conexion.abrirConexion()
         End If
 
+        Dim cabecera_nueva As Boolean = (id_albaran = -1)
+
         Try
             m_Conexion.mytrans = m_Conexion.conexion.BeginTransaction
 
@@ -606,11 +641,12 @@ WHERE
 
         Catch ex As Exception
             m_Conexion.mytrans.Rollback()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & vbCrLf & Err.Description)
             Dim tabla = "gstpr_prod_subc_albaranes"
             Dim consultaSql = "INSERT INTO gstpr_errores (usuario, fecha, tabla, accion, id_registro, error_num, error_descr) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', '" & id_articulo & "_" & id_albaran & "', '" & Err.Number & "', '" & Escapar(Err.Description) & "')"
             m_Conexion.manipuladorDatos(consultaSql)
+            If cabecera_nueva Then id_albaran = -1
         End Try
 
         m_Conexion.cerrarConexion()
@@ -705,7 +741,7 @@ WHERE
 
         Catch ex As Exception
             m_Conexion.mytrans.Rollback()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & vbCrLf & Err.Description)
             Dim tabla = "gstpr_prod_subc_albaranes"
             Dim consultaSql = "INSERT INTO gstpr_errores (usuario, fecha, tabla, accion, id_registro, error_num, error_descr) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', " & id_albaran & ", '" & Err.Number & "', '" & Escapar(Err.Description) & "')"
@@ -715,7 +751,6 @@ WHERE
         m_Conexion.cerrarConexion()
 
         accion = Nothing
-        id_albaran = Nothing
         factura = Nothing
         albaran = Nothing
         id_subcontratista = Nothing
@@ -792,7 +827,7 @@ WHERE
 
         Catch ex As Exception
             m_Conexion.mytrans.Rollback()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & vbCrLf & Err.Description)
             Dim tabla = "gstpr_prod_subc_albaranes"
             Dim consultaSql = "INSERT INTO gstpr_errores (usuario, fecha, tabla, accion, id_registro, error_num, error_descr) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', " & id_albaran & ", '" & Err.Number & "', '" & Escapar(Err.Description) & "')"
@@ -803,7 +838,6 @@ WHERE
 
         accion = Nothing
         id_albaran = Nothing
-        id_articulo_albaran = Nothing
         id_not = Nothing
         id_albaran = Nothing
         id_articulo = Nothing
@@ -862,7 +896,7 @@ WHERE
 
         Catch ex As Exception
             m_Conexion.mytrans.Rollback()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & vbCrLf & Err.Description)
             Dim tabla = "gstpr_mnto_posicion_gastos"
             Dim consultaSql = "INSERT INTO gstpr_errores (usuario, fecha, tabla, accion, id_registro, error_num, error_descr) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', '" & id_posicion_gastos & "_" & Escapar(identificador) & "', '" & Err.Number & "', '" & Escapar(Err.Description) & "')"
@@ -907,7 +941,7 @@ id_articulo_albaran = '" & Escapar(id_articulo_albaran) & "'"
 
             End If
 
-            tabla = "gstpr_mnto_posicion_gastos"
+            tabla = "gstpr_prod_subc_mant"
             consultaSql = "INSERT INTO gstpr_procesos_guardados (usuario, fecha, tabla, accion, id_registro) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', '" & Escapar(id_articulo_albaran) & "_cerrado')"
             m_Conexion.manipuladorDatos(consultaSql)
@@ -916,7 +950,7 @@ id_articulo_albaran = '" & Escapar(id_articulo_albaran) & "'"
 
         Catch ex As Exception
             m_Conexion.mytrans.Rollback()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & vbCrLf & Err.Description)
             Dim tabla = "gstpr_mnto_posicion_gastos"
             Dim consultaSql = "INSERT INTO gstpr_errores (usuario, fecha, tabla, accion, id_registro, error_num, error_descr) VALUES
                 (" & _auth_id & ", Now(), '" & tabla & "', '" & accion & "', '" & Escapar(id_articulo_albaran) & "_cerrado', '" & Err.Number & "', '" & Escapar(Err.Description) & "')"
@@ -927,7 +961,6 @@ id_articulo_albaran = '" & Escapar(id_articulo_albaran) & "'"
 
         accion = Nothing
         cerrado = Nothing
-        id_articulo_albaran = Nothing
 
         Return id_articulo_albaran
 
@@ -953,8 +986,11 @@ LEFT JOIN gstpr_prod_subc_incrementos as ic on ic.id_incr= i.id_incremento
 WHERE a.fecha_eliminar IS NULL AND l.fecha_eliminar IS NULL AND i.fecha_eliminar IS NULL AND l.id_articulo_albaran = " & id_articulo_albaran & " GROUP BY i.id_incremento"
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         VerlineaAlbaran.Clear()
-        comando.Fill(VerlineaAlbaran)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(VerlineaAlbaran)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return VerlineaAlbaran
     End Function
 
@@ -1123,14 +1159,14 @@ z.alto,
 z.largo,
 z.ancho,
 z.cerrado,
-ROUND(sum(z.cantidad), 2) as cantidad,
+ROUND(sum(z.cantidad/z.n_incr), 2) as cantidad,
 z.precio,
-ROUND(sum(z.cantidad_ad), 2) as cantidad_ad,
+ROUND(sum(z.cantidad_ad/z.n_incr), 2) as cantidad_ad,
 z.precio_ad,
 ROUND(sum(z.cantidad_incr), 2) as cantidad_incr, 
 z.precio_incr, 
-ROUND(sum(z.cantidad*z.precio), 2) as total,
-ROUND(sum(z.cantidad_ad*z.precio_ad), 2) as total_ad,
+ROUND(sum(z.cantidad*z.precio/z.n_incr), 2) as total,
+ROUND(sum(z.cantidad_ad*z.precio_ad/z.n_incr), 2) as total_ad,
 ROUND(sum(z.cantidad_incr*z.precio_incr), 2) as total_incr 
 FROM 
 (SELECT
@@ -1164,7 +1200,8 @@ aa.precio,
 ROUND(If(ISNULL(aa.precio_adicional), 0, DATEDIFF(ADDDATE(IF(ISNULL(l.f_fin), Now(), l.f_fin), 1), l.f_inicio)*If(l.cantidad=0, l.alto*l.largo*l.ancho, l.cantidad)), 2) as cantidad_ad,
 aa.precio_adicional as precio_ad,
 ROUND(i.cantidad, 2) as cantidad_incr, 
-i1.valor as precio_incr 
+i1.valor as precio_incr, 
+GREATEST((SELECT COUNT(*) FROM gstpr_prod_subc_incr_aplicados AS ic WHERE ic.id_articulo = l.id_articulo_albaran AND ic.fecha_eliminar IS NULL), 1) as n_incr 
 FROM gstpr_prod_subc_mant AS l 
 LEFT JOIN gstpr_prod_subc_albaranes as a on a.id_albaran= l.id_albaran AND a.fecha_eliminar IS NULL 
 LEFT JOIN gstpr_prod_subc_incr_aplicados as i on i.id_articulo= l.id_articulo_albaran
@@ -1178,8 +1215,11 @@ WHERE a.id_asunto = " & asunto & " AND l.fecha_eliminar IS NULL AND i.fecha_elim
 
         Dim comando = New MySqlDataAdapter(consultaSql, m_Conexion.conexion)
         VerlineaAlbaran.Clear()
-        comando.Fill(VerlineaAlbaran)
-        m_Conexion.cerrarConexion()
+        Try
+            comando.Fill(VerlineaAlbaran)
+        Finally
+            m_Conexion.cerrarConexion()
+        End Try
         Return VerlineaAlbaran
     End Function
 

@@ -258,6 +258,7 @@ Partial Public Class Subcontratas_Mantenimiento
             id_albaran = ComboBox3.SelectedValue
             If (accionesLineaAlbaran = 1) Then
                 result2 = alb1.GetAccionesLineaAlbaran("UPDATE", id_articulo_albaran, id_posicion, id_albaran, cargo_cliente_nuevo, fecha_fin, fecha_inicio, hora_fin, hora_inicio, cerrado, desc_articulo, cota, largo, ancho, alto, h_m, coste_unidad, precio_unidad, incr)
+                id_articulo_albaran_seleccionado = result2
                 MsgBox("Línea Modificada")
             ElseIf (accionesLineaAlbaran = 2) Then
                 result2 = alb1.GetAccionesLineaAlbaran("DELETE", id_articulo_albaran, -1, -1, -1, "#", "#", "#", "#", -1, "#", -1, -1, -1, -1, -1, -1, -1, incr)

@@ -464,6 +464,23 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub Subcontratas_linea_con_dos_incrementos_cuenta_su_cantidad_una_vez()
+        ' Guards the list's sums on a line with several applied surcharges: its quantity came out once per surcharge.
+        AccesoTests.Escalar("INSERT INTO gstpr_prod_subc_incrementos (nombre, tipo, valor, id_empresa_subcontratista, posicion) VALUES ('Altura i13', 2, 1, '1001_4301', 5), ('Nocturno i13', 2, 1, '1001_4301', 5)")
+        Dim v = SubcontratasDelAndamio()
+        Dim albaran = LineaDeAlbaran(v)
+        For Each incremento In C(v, "Panel6").Controls.OfType(Of CheckBox)().ToList()
+            incremento.Checked = True
+        Next
+        Assert.Empty(Contestando(Sub() Clic(v, "Button1")))
+        Assert.Equal(2L, Convert.ToInt64(AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_prod_subc_incr_aplicados AS i JOIN gstpr_prod_subc_mant AS l ON l.id_articulo_albaran = i.id_articulo JOIN gstpr_prod_subc_albaranes AS a ON a.id_albaran = l.id_albaran WHERE a.albaran = '" & albaran & "'")))
+        Dim lista = CType(C(v, "DataGridView1"), DataGridView)
+        Dim fila = lista.Rows.Cast(Of DataGridViewRow)().First(Function(r) albaran.Equals(r.Cells("albaran").Value))
+        Assert.Equal(6D, CDec(fila.Cells("cantidad").Value))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Subcontratas_lista_filtrada_por_albaran_y_articulo()
         Dim v = SubcontratasDelAndamio()
         Dim albaran = LineaDeAlbaran(v)
