@@ -96,6 +96,7 @@ Public Class Consultas_check_list
         End If
         Dim sql As String = "SELECT id_check_list FROM gstpr_chkl_check_list WHERE check_list = '" & TextoSql(check_list) & "'"
         Dim cm As MySqlConnector.MySqlDataReader = c.consulta(sql)
+        existe = False
         While cm.Read()
 
             existe = IIf(IsDBNull(cm("id_check_list")), False, True)
@@ -111,6 +112,7 @@ Public Class Consultas_check_list
         End If
         Dim sql As String = "SELECT id_tablas_referencia_chkl FROM gstpr_chkl_check_list WHERE id_check_list = " & id_check_list
         Dim cm As MySqlConnector.MySqlDataReader = c.consulta(sql)
+        existe_valor = -1
         While cm.Read()
 
             ' A checklist with no reference table yields -1.
@@ -344,6 +346,7 @@ GROUP BY o." & campo_definicion_original
             c.manipuladorDatos(sql)
             Dim ultimo_id As Integer = c.ultimo_id("gstpr_chkl_check_list")
             id = ultimo_id
+            c.cerrarConexion()
         Catch ex As Exception
             c.cerrarConexion()
             MsgBox("Error numero: " & Err.Number & " " & Err.Description)
@@ -375,6 +378,7 @@ GROUP BY o." & campo_definicion_original
 
                     mensaje = "El capitulo " & capitulo & " ha sido creado"
                     id = ultimo_id
+                    c.cerrarConexion()
                 Catch ex As Exception
                     c.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & " " & Err.Description)
@@ -391,7 +395,7 @@ GROUP BY o." & campo_definicion_original
                     c.manipuladorDatos(sql)
                     ultimo_id = c.ultimo_id("gstpr_chkl_capitulos")
 
-                    sql = "UPDATE gstpr_chkl_lineas SET empleado_modificar = " & _auth_id & ", fecha_modificar = Now(), id_capitulos_chkl = " & ultimo_id & " WHERE fecha_eliminar = Now() AND id_capitulos_chkl = " & id_capitulo
+                    sql = "UPDATE gstpr_chkl_lineas SET empleado_modificar = " & _auth_id & ", fecha_modificar = Now(), id_capitulos_chkl = " & ultimo_id & " WHERE fecha_eliminar IS NULL AND id_capitulos_chkl = " & id_capitulo
                     c.manipuladorDatos(sql)
                     mensaje = "El capitulo " & capitulo & " ha sido modificado"
                     c.cerrarConexion()
@@ -436,6 +440,7 @@ GROUP BY o." & campo_definicion_original
 
                     mensaje = "La línea " & descripcion & " ha sido creada"
                     id = ultimo_id
+                    c.cerrarConexion()
                 Catch ex As Exception
                     c.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & " " & Err.Description)
@@ -452,7 +457,7 @@ GROUP BY o." & campo_definicion_original
                     c.manipuladorDatos(sql)
                     ultimo_id = c.ultimo_id("gstpr_chkl_capitulos")
 
-                    sql = "UPDATE gstpr_chkl_respuestas_por_linea SET empleado_modificar = " & _auth_id & ", fecha_modificar = Now(), id_lineas_chkl = " & ultimo_id & " WHERE fecha_eliminar = Now() AND id_lineas_chkl = " & id_linea
+                    sql = "UPDATE gstpr_chkl_respuestas_por_linea SET empleado_modificar = " & _auth_id & ", fecha_modificar = Now(), id_lineas_chkl = " & ultimo_id & " WHERE fecha_eliminar IS NULL AND id_lineas_chkl = " & id_linea
                     c.manipuladorDatos(sql)
                     mensaje = "La línea " & descripcion & " ha sido modificada"
                     c.cerrarConexion()
@@ -495,6 +500,7 @@ GROUP BY o." & campo_definicion_original
 
                     mensaje = "La respuesta_tipo " & respuesta & " ha sido creada"
                     id = ultimo_id
+                    c.cerrarConexion()
                 Catch ex As Exception
                     c.cerrarConexion()
                     MsgBox("Error numero: " & Err.Number & " " & Err.Description)
@@ -507,10 +513,6 @@ GROUP BY o." & campo_definicion_original
 
                     sql = "INSERT INTO gstpr_chkl_respuestas_por_linea (id_lineas_chkl, respuesta, empleado_crear, fecha_crear) VALUES (" & id_linea & ", '" & TextoSql(respuesta) & "', " & _auth_id & ", Now())"
 
-                    c.manipuladorDatos(sql)
-                    ultimo_id = c.ultimo_id("gstpr_chkl_capitulos")
-
-                    sql = "UPDATE gstpr_chkl_respuestas_por_linea SET empleado_modificar = " & _auth_id & ", fecha_modificar = Now(), id_lineas_chkl = " & ultimo_id & " WHERE fecha_eliminar = Now() AND id_lineas_chkl = " & id_linea
                     c.manipuladorDatos(sql)
                     mensaje = "La respuesta_tipo " & respuesta & " ha sido modificada"
                     c.cerrarConexion()
