@@ -54,7 +54,7 @@ Public Class Consultas_soportes
             c.abrirConexion()
         End If
         Dim sql As String = "SELECT concat(e.apellidos, ', ', e.nombre, '_', e.cod_empleado) AS nombre, e.cod_empleado as codigo FROM empleados as e
-LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta IN (SELECT max(f_alta) FROM historico_contratos GROUP BY cod_empleado)
+LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta = (SELECT max(h2.f_alta) FROM historico_contratos AS h2 WHERE h2.cod_empleado = hc.cod_empleado)
 WHERE hc.f_baja IS NULL or hc.f_baja > DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY nombre"
         Dim adapter As New MySqlDataAdapter(sql, c.conexion)
         todosEmpleados1.Clear()
@@ -70,7 +70,7 @@ WHERE hc.f_baja IS NULL or hc.f_baja > DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY 
             c.abrirConexion()
         End If
         Dim sql As String = "SELECT concat(e.apellidos, ', ', e.nombre, '_', e.cod_empleado) AS nombre, e.cod_empleado as codigo FROM empleados as e
-LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta IN (SELECT max(f_alta) FROM historico_contratos GROUP BY cod_empleado)
+LEFT JOIN historico_contratos as hc on hc.cod_empleado=e.cod_empleado AND hc.f_alta = (SELECT max(h2.f_alta) FROM historico_contratos AS h2 WHERE h2.cod_empleado = hc.cod_empleado)
 WHERE hc.f_baja IS NULL or hc.f_baja > DATE_SUB(now(),INTERVAL 90 DAY) ORDER BY nombre"
         Dim adapter As New MySqlDataAdapter(sql, c.conexion)
         todosEmpleados2.Clear()
@@ -360,7 +360,7 @@ WHERE s.id_soporte_ingenieria = " & id_name
 
     Public Function subir_imagenes(nombre_fichero As String, id_soporte As Integer)
         Dim fecha = DateTime.Now().ToString("yyyy-MM-dd HH:mm:ss")
-        Dim fichero As String = ""
+        Dim fichero As String = nombre_fichero
         Dim ruta As String = "C:\Users\tecnico\Documents\SOPORTES\soportes2\"
         Dim sql As String
         Dim id_upload As Long
@@ -386,10 +386,13 @@ WHERE s.id_soporte_ingenieria = " & id_name
         Dim fs1 As New IO.FileStream(ruta & fichero, IO.FileMode.Open)
         sf.BufferSize = &H1000
         sf.UploadFile(fs1, id_upload & "." & extension)
+        fs1.Close()
+        sf.Disconnect()
 
 
         sql = "UPDATE gstpr_iso_ing_soportes_standar SET id_upload = " & id_upload & " WHERE id_soporte_ingenieria = " & id_soporte
         c.manipuladorDatos(sql)
+        c.cerrarConexion()
         Return subir_imagenes
     End Function
 
@@ -436,10 +439,11 @@ WHERE s.nombre = @nombre " & where
                 myReader.Close()
             Else
                 While myReader.Read()
-                    MaximaRevision = myReader("MaximaRevision")
+                    MaximaRevision = IIf(IsDBNull(myReader("MaximaRevision")), -1, myReader("MaximaRevision"))
                 End While
                 myReader.Close()
             End If
+            c.cerrarConexion()
         End If
 
         Return MaximaRevision
@@ -457,10 +461,12 @@ WHERE s.nombre = @nombre " & where
         adapter.SelectCommand.Parameters.AddWithValue("@nombre", nombre)
         myReader = adapter.SelectCommand.ExecuteReader()
 
+        IdRevisionSoporte = -1
         While myReader.Read()
             IdRevisionSoporte = myReader("id_soporte")
         End While
         myReader.Close()
+        c.cerrarConexion()
 
         Return IdRevisionSoporte
     End Function
@@ -709,6 +715,7 @@ WHERE f.fecha_cancelacion_fabricacion IS NULL"
         Dim sql As String = "SELECT id_tipo_elemento FROM gstpr_iso_ing_elementos_soporte WHERE id_elemento_soporte = " & id_elemento_soporte
         Dim adapter As New MySqlDataAdapter(sql, c.conexion)
         myReader = c.consulta(sql)
+        tipo_elemento = -1
         While myReader.Read()
             tipo_elemento = myReader("id_tipo_elemento")
         End While
