@@ -50,6 +50,11 @@ Partial Public Class ControlMateriales
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
+        If e.Error IsNot Nothing Then
+            System.Windows.Forms.MessageBox.Show("Error al cargar los datos: " & e.Error.Message)
+            Return
+        End If
+
         ComboBox6.DataSource = TodosDelegaciones
         ComboBox6.DisplayMember = "nombre"
         ' ValueMember must be set before SelectedValue is assigned, or the match against "codigo"
