@@ -79,7 +79,7 @@ Partial Public Class ControlMateriales
                 ' next piece, and Trim removes it.
                 Dim rows As String() = clipboardData.Split(vbCr)
                 For Each rowData As String In rows
-                    Dim cells As String() = rowData.Trim().Split(vbTab)
+                    Dim cells As String() = rowData.Trim(ControlChars.Cr, ControlChars.Lf).Split(vbTab)
                     ' Only rows with exactly as many cells as the grid has columns are added; all
                     ' other rows are skipped without a message.
                     If cells.Length = DataGridView22.ColumnCount Then
@@ -423,7 +423,7 @@ Partial Public Class ControlMateriales
         Dim Colada As Integer
 
         ' A past deadline on the selected list stops the add before any other check runs.
-        If fecha_limite_lista_seleccionada < Now() Then
+        If fecha_limite_lista_seleccionada < Date.Today Then
             MsgBox("La fecha limite tiene que ser mayor o igual que la fecha de solicitud")
             Exit Sub
         End If

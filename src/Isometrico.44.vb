@@ -54,9 +54,9 @@ Partial Public Class Isometrico
                 ' (CR), so each row keeps a leading LF, which the Trim below removes.
                 Dim filas = Clipboard.GetText.Split(vbNewLine)
                 For Each row As String In filas
-                    ' Trim also strips tabs at either end, so a row whose first or last cell is
-                    ' empty has fewer columns and is skipped.
-                    Dim columnas As String() = row.Trim().Split(vbTab)
+                    ' Only the line breaks are trimmed, so a row whose first or last cell is empty
+                    ' keeps its columns.
+                    Dim columnas As String() = row.Trim(ControlChars.Cr, ControlChars.Lf).Split(vbTab)
                     ' Only rows with exactly DataGridView22's column count are added, so blank
                     ' lines and other rows are dropped without a message.
                     If (columnas.Length = DataGridView22.ColumnCount) Then
