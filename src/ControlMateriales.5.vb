@@ -28,9 +28,9 @@ Partial Public Class ControlMateriales
 
         Dim mecanizado As Integer
 
-        ' Now includes the time of day, and so does the picker value. A deadline for today set
-        ' earlier than the current hour is therefore refused.
-        If fecha_limite_lista_seleccionada < Now Then
+        ' Only the date parts are compared, so a deadline for today is accepted whatever the
+        ' time of day.
+        If DateTimePicker2.Value.Date < Today Then
             MsgBox("La fecha limite tiene que ser mayor o igual que la fecha de solicitud")
             Exit Sub
         End If
@@ -595,6 +595,7 @@ Partial Public Class ControlMateriales
 
         idspool = ComboBox3.SelectedValue
 
+        RemoveHandler ComboBox3.SelectedIndexChanged, AddressOf ComboBox3_SelectedIndexChanged
         AddHandler ComboBox3.SelectedIndexChanged, AddressOf ComboBox3_SelectedIndexChanged
 
         ' The button caption selects the mode. "PULG. Ø" sends 0 as the last argument, and any
@@ -656,11 +657,13 @@ Partial Public Class ControlMateriales
     End Sub
 
     Private Sub TextBox69_TextChanged(sender As TextBox, e As EventArgs) Handles TextBox69.TextChanged
-        If TextBox69.Text <> "" And TextBox5.Text <> "" Then
+        Dim coste_valor As Decimal
+        Dim cantidad_valor As Decimal
+        If TextBox69.Text <> "" And TextBox5.Text <> "" AndAlso Decimal.TryParse(TextBox5.Text, coste_valor) AndAlso Decimal.TryParse(TextBox69.Text, cantidad_valor) Then
             ' Both factors are rounded before multiplying. For example, 1.005 × 3 becomes 1.00 × 3
-            ' = 3.00. The total updates only when the quantity text changes and both boxes have
-            ' text.
-            TextBox1.Text = Math.Round(Decimal.Parse(TextBox5.Text), 2) * Math.Round(Decimal.Parse(TextBox69.Text), 2)
+            ' = 3.00. The total updates only when the quantity text changes and both boxes hold
+            ' numbers.
+            TextBox1.Text = Math.Round(coste_valor, 2) * Math.Round(cantidad_valor, 2)
         End If
 
     End Sub

@@ -81,7 +81,7 @@ Partial Public Class Isometrico
 
         'comprobar campos
 
-        If fecha_limite < Now() Then
+        If fecha_limite.Date < Today Then
             MsgBox("La fecha limite tiene que ser mayor o igual que la fecha de solicitud")
             Exit Sub
         End If
@@ -142,7 +142,7 @@ Partial Public Class Isometrico
         Dim id_material_ As Integer = ComboBox45.SelectedValue
         'comprobar campos
 
-        If fecha_limite < Now() Then
+        If fecha_limite.Date < Today Then
             MsgBox("La fecha limite tiene que ser mayor o igual que la fecha de solicitud")
             Exit Sub
         End If
