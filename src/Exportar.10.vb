@@ -58,7 +58,7 @@ Partial Public Class Exportar
             .LineStyle = Excel.XlLineStyle.xlContinuous
             .Weight = 2
         End With
-        rango.Interior.Color = Color.AliceBlue
+        rango.Interior.Color = ColorTranslator.ToOle(Color.AliceBlue)
 
         hoja.Cells(1, "C") = "LISTADO DE MATERIALES " & Isometrico.ComboBox23.Text
 
