@@ -24,8 +24,8 @@ Partial Public Class Exportar
         libro = libros.Add ' agrega un libro
         System.Threading.Thread.Sleep(5000)
 
-        ' This needs the new workbook to contain a sheet named "Hoja1".
-        hoja = libro.Sheets("Hoja1") ' seleccionar hoja
+        ' The first sheet is fetched by position, so its localized name does not matter.
+        hoja = libro.Sheets(1) ' seleccionar hoja
 
         hoja.Rows.RowHeight = 15
         hoja.Columns.ColumnWidth = 20

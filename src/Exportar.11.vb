@@ -31,9 +31,8 @@ Partial Public Class Exportar
         libro_de_trabajo = libros_de_trabajo.Add
 
         System.Threading.Thread.Sleep(5000)
-        ' The sheet is fetched by name, so a new workbook whose first sheet is not called "Hoja1"
-        ' fails here.
-        hoja_de_trabajo = libro_de_trabajo.Sheets("Hoja1")
+        ' The first sheet is fetched by position, so its localized name does not matter.
+        hoja_de_trabajo = libro_de_trabajo.Sheets(1)
 
         ' These sheet-wide defaults must come first, because the column and row settings below
         ' override them.
@@ -82,7 +81,7 @@ Partial Public Class Exportar
         With hoja_de_trabajo.Range(hoja_de_trabajo.Cells(1, "a"), hoja_de_trabajo.Cells(1, "h"))
             .Borders.LineStyle = Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
             .Borders.Weight = Microsoft.Office.Interop.Excel.XlBorderWeight.xlThin
-            .Interior.Color = Drawing.Color.AliceBlue
+            .Interior.Color = Drawing.ColorTranslator.ToOle(Drawing.Color.AliceBlue)
         End With
 
 

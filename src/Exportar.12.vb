@@ -30,9 +30,8 @@ Partial Public Class Exportar
         Dim letraCtrl As Integer
         Dim straux As String
         Threading.Thread.Sleep(5000)
-        ' The sheet is looked up by name, so this needs the new workbook's first sheet to be
-        ' called "Hoja1", as it is in a Spanish Excel install.
-        objWS = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        ' The first sheet is fetched by position, so its localized name does not matter.
+        objWS = CType(objWB.Sheets(1), Excel.Worksheet)
 
         ' VB array bounds are upper indexes, so this holds Rows.Count+1 by Columns.Count+1 cells.
         ' The extra row and column stay Nothing.
@@ -49,7 +48,7 @@ Partial Public Class Exportar
         ' 3 rows and 4 columns give "A2:D5" for a 4x5 array. Excel writes only the first 4
         ' columns, and row 5 stays blank. An empty table still writes one blank row at row 2.
         Dim datos_04 As String = String.Format("A2:{0}{1}", lastColumnAlphabet_04, Resumen_Asunto.table04.Rows.Count + 2)
-        objWS1 = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS1 = CType(objWB.Sheets(1), Excel.Worksheet)
         objWS1(datos_04).Value2 = Datatable_04
         Dim colum_4 As Integer = 1
         ' Headers are written cell by cell into row 1, starting at column 1, in the DataTable's
@@ -84,7 +83,7 @@ Partial Public Class Exportar
         Dim letraCtrl As Integer
         Dim straux As String
         Threading.Thread.Sleep(7000)
-        objWS = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS = CType(objWB.Sheets(1), Excel.Worksheet)
 
         Dim Datatable_04(Resumen_Asunto.table09.Rows.Count, Resumen_Asunto.table09.Columns.Count) As Object
         For columnA = 0 To Resumen_Asunto.table09.Columns.Count - 1
@@ -96,7 +95,7 @@ Partial Public Class Exportar
         lastColumnAlphabet_04 = ExcelColName(Resumen_Asunto.table09.Columns.Count)
 
         Dim datos_04 As String = String.Format("A2:{0}{1}", lastColumnAlphabet_04, Resumen_Asunto.table09.Rows.Count + 2)
-        objWS1 = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS1 = CType(objWB.Sheets(1), Excel.Worksheet)
         objWS1(datos_04).Value2 = Datatable_04
         Dim colum_4 As Integer = 1
         For Each column4 As DataColumn In Resumen_Asunto.table09.Columns
@@ -191,7 +190,7 @@ Partial Public Class Exportar
         Dim letraCtrl As Integer
         Dim straux As String
         Threading.Thread.Sleep(5000)
-        objWS = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS = CType(objWB.Sheets(1), Excel.Worksheet)
 
         Dim Datatable_04(Resumen_Asunto.todosInfProduccion.Rows.Count, Resumen_Asunto.todosInfProduccion.Columns.Count) As Object
         For columnA = 0 To Resumen_Asunto.todosInfProduccion.Columns.Count - 1
@@ -203,7 +202,7 @@ Partial Public Class Exportar
         lastColumnAlphabet_04 = ExcelColName(Resumen_Asunto.todosInfProduccion.Columns.Count)
 
         Dim datos_04 As String = String.Format("A2:{0}{1}", lastColumnAlphabet_04, Resumen_Asunto.todosInfProduccion.Rows.Count + 2)
-        objWS1 = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS1 = CType(objWB.Sheets(1), Excel.Worksheet)
         objWS1(datos_04).Value2 = Datatable_04
         Dim colum_4 As Integer = 1
         For Each column4 As DataColumn In Resumen_Asunto.todosInfProduccion.Columns
@@ -235,7 +234,7 @@ Partial Public Class Exportar
         Dim letraCtrl As Integer
         Dim straux As String
         Threading.Thread.Sleep(5000)
-        objWS = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS = CType(objWB.Sheets(1), Excel.Worksheet)
 
         Dim Datatable_04(Resumen_Asunto.table_desglose_ot.Rows.Count, Resumen_Asunto.table_desglose_ot.Columns.Count) As Object
         For columnA = 0 To Resumen_Asunto.table_desglose_ot.Columns.Count - 1
@@ -247,7 +246,7 @@ Partial Public Class Exportar
         lastColumnAlphabet_04 = ExcelColName(Resumen_Asunto.table_desglose_ot.Columns.Count)
 
         Dim datos_04 As String = String.Format("A2:{0}{1}", lastColumnAlphabet_04, Resumen_Asunto.table_desglose_ot.Rows.Count + 2)
-        objWS1 = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS1 = CType(objWB.Sheets(1), Excel.Worksheet)
         objWS1(datos_04).Value2 = Datatable_04
         Dim colum_4 As Integer = 1
         For Each column4 As DataColumn In Resumen_Asunto.table_desglose_ot.Columns
@@ -280,7 +279,7 @@ Partial Public Class Exportar
         Dim letraCtrl As Integer
         Dim straux As String
         Threading.Thread.Sleep(5000)
-        objWS = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS = CType(objWB.Sheets(1), Excel.Worksheet)
 
         Dim Datatable_04(Rendimientos.tb_resultado.Rows.Count, Rendimientos.tb_resultado.Columns.Count) As Object
         For columnA = 0 To Rendimientos.tb_resultado.Columns.Count - 1
@@ -292,7 +291,7 @@ Partial Public Class Exportar
         lastColumnAlphabet_04 = ExcelColName(Rendimientos.tb_resultado.Columns.Count)
 
         Dim datos_04 As String = String.Format("A2:{0}{1}", lastColumnAlphabet_04, Rendimientos.tb_resultado.Rows.Count + 2)
-        objWS1 = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS1 = CType(objWB.Sheets(1), Excel.Worksheet)
         objWS1(datos_04).Value2 = Datatable_04
         Dim colum_4 As Integer = 1
         For Each column4 As DataColumn In Rendimientos.tb_resultado.Columns
@@ -324,7 +323,7 @@ Partial Public Class Exportar
         Dim letraCtrl As Integer
         Dim straux As String
         Threading.Thread.Sleep(5000)
-        objWS = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS = CType(objWB.Sheets(1), Excel.Worksheet)
 
         Dim Datatable_04(Resumen_Asunto.EjecutadoCertificadolineasContrato.Rows.Count, Resumen_Asunto.EjecutadoCertificadolineasContrato.Columns.Count) As Object
         For columnA = 0 To Resumen_Asunto.EjecutadoCertificadolineasContrato.Columns.Count - 1
@@ -336,7 +335,7 @@ Partial Public Class Exportar
         lastColumnAlphabet_04 = ExcelColName(Resumen_Asunto.EjecutadoCertificadolineasContrato.Columns.Count)
 
         Dim datos_04 As String = String.Format("A2:{0}{1}", lastColumnAlphabet_04, Resumen_Asunto.EjecutadoCertificadolineasContrato.Rows.Count + 2)
-        objWS1 = CType(objWB.Sheets("Hoja1"), Excel.Worksheet)
+        objWS1 = CType(objWB.Sheets(1), Excel.Worksheet)
         objWS1(datos_04).Value2 = Datatable_04
         Dim colum_4 As Integer = 1
         For Each column4 As DataColumn In Resumen_Asunto.EjecutadoCertificadolineasContrato.Columns

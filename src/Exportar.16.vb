@@ -228,8 +228,8 @@ SELECT e.texto, DATE_FORMAT(e.fecha,'%d-%m-%Y') as fecha, p.linea, ROUND(p.preci
         xlsWorkbook = xlsWorkbooks.Add()
         System.Threading.Thread.Sleep(5000)
 
-        ' This relies on the default first-sheet name of a Spanish-language Excel.
-        xlsWorksheet = xlsWorkbook.Sheets("Hoja1")
+        ' The first sheet is fetched by position, so its localized name does not matter.
+        xlsWorksheet = xlsWorkbook.Sheets(1)
 
         ' If the grid is empty, the sub returns and leaves the blank workbook open.
         If Subcontratas_Mantenimiento.DataGridView1.Columns.Count = 0 Or Subcontratas_Mantenimiento.DataGridView1.Rows.Count = 0 Then

@@ -82,9 +82,8 @@ WHERE n.id_not = @id_not"
 
         Thread.Sleep(5000)
 
-        ' The sheet is looked up by Excel's default sheet name, which depends on Excel's display
-        ' language.
-        Hoja_de_calculo = libro_De_trabajo.Sheets("Hoja1")
+        ' The first sheet is fetched by position, so its localized name does not matter.
+        Hoja_de_calculo = libro_De_trabajo.Sheets(1)
 
         If Not conect.isOpen Then conect.abrirConexion
 
@@ -182,7 +181,7 @@ GROUP BY x.PERIODO ORDER BY x._AÑO, x._MES"
                 Next
             Next
 
-            Hoja_de_calculo = libro_De_trabajo.Sheets("Hoja1")
+            Hoja_de_calculo = libro_De_trabajo.Sheets(1)
             Dim cl = String.Empty
             cl = ExcelColName(tbl1.Columns.Count)
             ' Data starts two rows below the title, after the header row. Its columns run from A

@@ -1178,9 +1178,8 @@ WHERE dp.id_prod_parte = " & id_parte & " GROUP BY dp.cod_empleado ORDER BY id_p
 
             ' Blocks the calling thread for five seconds before the sheet is fetched.
             System.Threading.Thread.Sleep(5000)
-            ' "Hoja1" is the default name of the first sheet only in Spanish-language Excel; with
-            ' another name the lookup fails and the catch returns False.
-            hoja_trabajo = CType(libro_trabajo.Sheets("Hoja1"), Microsoft.Office.Interop.Excel.Worksheet)
+            ' The first sheet is fetched by position, so its localized name does not matter.
+            hoja_trabajo = CType(libro_trabajo.Sheets(1), Microsoft.Office.Interop.Excel.Worksheet)
 
             Dim iColumnas As Integer
             Dim iFila As Integer
