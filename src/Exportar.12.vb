@@ -108,8 +108,9 @@ Partial Public Class Exportar
         Using ms As MemoryStream = New MemoryStream()
 
             Resumen_Asunto.Chart11.SaveImage(ms, DataVisualization.Charting.ChartImageFormat.Bmp)
-            Dim bm As Bitmap = New Bitmap(ms)
-            Clipboard.SetImage(bm)
+            Using bm As Bitmap = New Bitmap(ms)
+                Clipboard.SetImage(bm)
+            End Using
 
         End Using
 
@@ -124,8 +125,9 @@ Partial Public Class Exportar
         Using ms As MemoryStream = New MemoryStream()
 
             Resumen_Asunto.Chart14.SaveImage(ms, DataVisualization.Charting.ChartImageFormat.Bmp)
-            Dim bm As Bitmap = New Bitmap(ms)
-            Clipboard.SetImage(bm)
+            Using bm As Bitmap = New Bitmap(ms)
+                Clipboard.SetImage(bm)
+            End Using
 
         End Using
 
@@ -137,8 +139,9 @@ Partial Public Class Exportar
         Using ms As MemoryStream = New MemoryStream()
 
             Resumen_Asunto.Chart12.SaveImage(ms, DataVisualization.Charting.ChartImageFormat.Bmp)
-            Dim bm As Bitmap = New Bitmap(ms)
-            Clipboard.SetImage(bm)
+            Using bm As Bitmap = New Bitmap(ms)
+                Clipboard.SetImage(bm)
+            End Using
 
         End Using
 
@@ -148,8 +151,9 @@ Partial Public Class Exportar
         Using ms As MemoryStream = New MemoryStream()
 
             Resumen_Asunto.Chart13.SaveImage(ms, DataVisualization.Charting.ChartImageFormat.Bmp)
-            Dim bm As Bitmap = New Bitmap(ms)
-            Clipboard.SetImage(bm)
+            Using bm As Bitmap = New Bitmap(ms)
+                Clipboard.SetImage(bm)
+            End Using
 
         End Using
 
@@ -161,8 +165,9 @@ Partial Public Class Exportar
         Using ms As MemoryStream = New MemoryStream()
 
             Resumen_Asunto.Chart16.SaveImage(ms, DataVisualization.Charting.ChartImageFormat.Bmp)
-            Dim bm As Bitmap = New Bitmap(ms)
-            Clipboard.SetImage(bm)
+            Using bm As Bitmap = New Bitmap(ms)
+                Clipboard.SetImage(bm)
+            End Using
 
         End Using
 

@@ -328,7 +328,13 @@ Namespace Microsoft.Office.Interop.Excel
 
         ''' <summary>Pastes the picture on the clipboard at the selected cell (A1 if nothing was selected).</summary>
         Public Sub PasteSpecial()
-            Dim img = System.Windows.Forms.Clipboard.GetImage()
+            Dim img As System.Drawing.Image = Nothing
+            ' Mono's clipboard keeps the Image object it was given, not a copy as .NET's does, so one the code has
+            ' disposed since throws here.
+            Try
+                img = System.Windows.Forms.Clipboard.GetImage()
+            Catch ex As ArgumentException
+            End Try
             ' Mono's clipboard hands no image back: the picture the code put there is the chart it saved last.
             If img Is Nothing Then img = System.Windows.Forms.DataVisualization.Charting.Chart.Imagen
             If img Is Nothing Then Return
