@@ -23,12 +23,13 @@ Partial Public Class Exportar
         Dim altoCelda As Double
 
         App = New Excel.Application
+        Try
         App.Visible = True
         App.DisplayAlerts = False
         wrkbooks = App.Workbooks
         wrkbook = wrkbooks.Add
         Thread.Sleep(5000)
-        wrksheet = wrkbook.Sheets("Hoja1")
+        wrksheet = wrkbook.Sheets(1)
         ' The sheet-wide height of 15 must be set before rows 1-4 are raised to 27, or it would
         ' overwrite them.
         wrksheet.Rows.RowHeight = 15
@@ -94,7 +95,7 @@ Partial Public Class Exportar
         celdas2.Cells.MergeCells = True
 
         celdas2 = wrksheet.Range(wrksheet.Cells(1, "a"), wrksheet.Cells(4, "U"))
-        celdas2.Interior.Color = System.Drawing.Color.AliceBlue()
+        celdas2.Interior.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.AliceBlue)
         With celdas2.Borders
             .LineStyle = Excel.XlLineStyle.xlContinuous
         End With
@@ -116,7 +117,7 @@ Partial Public Class Exportar
         celdas2.Cells.MergeCells = True
 
         celdas2 = wrksheet.Range(wrksheet.Cells(6, "a"), wrksheet.Cells(7, "U"))
-        celdas2.Interior.Color = System.Drawing.Color.AliceBlue()
+        celdas2.Interior.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.AliceBlue)
         With celdas2.Borders
             .LineStyle = Excel.XlLineStyle.xlContinuous
         End With
@@ -265,7 +266,7 @@ Partial Public Class Exportar
 
         celdas2 = wrksheet.Range(wrksheet.Cells(fil, "a"), wrksheet.Cells(fil + 2, "u"))
 
-        celdas2.Interior.Color = System.Drawing.Color.AliceBlue()
+        celdas2.Interior.Color = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.AliceBlue)
         celdas2.Cells.Font.Bold = True
         With celdas2.Borders
             .LineStyle = Excel.XlLineStyle.xlContinuous
@@ -335,8 +336,10 @@ Partial Public Class Exportar
         ' With DisplayAlerts off, SaveAs does not ask before replacing an existing file of the
         ' same name.
         wrkbook.SaveAs(path_archivo)
-        wrkbook.Close()
-        App.Quit()
+        Finally
+            If wrkbook IsNot Nothing Then wrkbook.Close(False)
+            App.Quit()
+        End Try
     End Sub
 
 End Class
