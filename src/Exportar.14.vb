@@ -23,7 +23,10 @@ Partial Public Class Exportar
 
         'OPEN EXCEL FILE
         With Form_Produccion.OpenFileDialog1
-            .ShowDialog()
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+                oApp.Quit()
+                Exit Sub
+            End If
         End With
         Dim filePath As String = Form_Produccion.OpenFileDialog1.FileName
 
@@ -42,7 +45,7 @@ Partial Public Class Exportar
         Dim m_mes As String = oSheet.cells(1, 1).value.ToString.Split(":")(1).Split("/")(0)
         Dim m_dia As String = oSheet.cells(1, 1).value.ToString.Split(":")(1).Split("/")(1)
         Dim m_ano As String = oSheet.cells(1, 1).value.ToString.Split(":")(1).Split("/")(2).Split(" ")(0)
-        Dim fecha_certificacion As Date = m_ano & "-" & m_dia & "-" & m_mes
+        Dim fecha_certificacion As Date = m_ano & "-" & m_mes & "-" & m_dia
 
         Dim fecha_visible_entrada As String = Format(fecha_certificacion.Year, "0000") & "-" & Format(fecha_certificacion.Month, "00") & "-" & Format(fecha_certificacion.Day, "00")
 
@@ -64,6 +67,7 @@ Partial Public Class Exportar
 
         Dim x As Integer
         For x = 0 To total_rows - 3
+            If valores(x + 1, 1) Is Nothing Then Continue For
 
             valores_ot(x) = valores(x + 1, 1).ToString
 
@@ -94,7 +98,7 @@ fecha,
 fecha_fin,
 certificacion
 FROM gstpr_prod_not
-WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", order_ot.ToArray) & ") AND id_asunto= " & id_asunto_ & " GROUP BY id_not"
+WHERE fecha_eliminacion IS NULL AND n_ot IN (" & If(order_ot.Count = 0, "NULL", String.Join(", ", order_ot.ToArray)) & ") AND id_asunto= " & id_asunto_ & " GROUP BY id_not"
 
         Dim da01 = New MySqlDataAdapter(qry, c.conexion)
         tabla01.Clear()
@@ -102,6 +106,7 @@ WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", order_ot.ToAr
 
 
         Dim id_otp As New ArrayList
+        Dim ot_creadas As New ArrayList
         ' Every insert below shares this transaction. Any exception rolls back the whole sheet.
         c.mytrans = c.conexion.BeginTransaction
 
@@ -157,14 +162,14 @@ WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", order_ot.ToAr
 
                         ' Unregistered orders are created only if they passed the sheet filter.
                         ' All other rows are skipped.
-                        If order_ot.Contains("'" & MySqlHelper.EscapeString(vv) & "'") Then
+                        If order_ot.Contains("'" & MySqlHelper.EscapeString(vv) & "'") AndAlso Not ot_creadas.Contains(vv) Then
                             Dim id_supervisor_1, id_par, tipo_actividad_id_clte, ult_id_not As Integer
                             Dim id_contrato As String
+                            id_supervisor_1 = 0 : tipo_actividad_id_clte = 0
                             Dim qry_ext As String = "SELECT id_supervisor FROM gstpr_prod_supervisores WHERE cod_supervisor = '" & MySqlHelper.EscapeString(If(coordinador, "")) & "'"
                             dr = c.consulta(qry_ext)
-                            ' Each lookup keeps the last row read. On no match, the variable keeps
-                            ' its value from an earlier order in this loop, or 0/Nothing the first
-                            ' time.
+                            ' Each lookup keeps the last row read. On no match, the variable stays
+                            ' 0/Nothing.
                             While dr.Read()
                                 id_supervisor_1 = dr("id_supervisor")
                             End While
@@ -201,6 +206,7 @@ WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", order_ot.ToAr
                             ' The new id is read right after its insert, because the scheduling
                             ' row below needs it.
                             ult_id_not = c.ultimo_id("gstpr_prod_not")
+                            ot_creadas.Add(vv)
 
                             If Not c.isOpen Then
                                 c.abrirConexion()
