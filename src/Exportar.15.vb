@@ -34,6 +34,7 @@ Partial Public Class Exportar
         Dim rutaArchivo1 As String = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORME_MTO\CONTROL DIARIO MTO_"
 
         exc = New Microsoft.Office.Interop.Excel.Application()
+        Try
 
         exc.Visible = True
         ' With alerts off, SaveAs overwrites an earlier report for the same asunto and fecha
@@ -165,9 +166,11 @@ Partial Public Class Exportar
         ' The template is only opened and then saved under the new name, so the file at
         ' rutaArchivo itself is never written.
         libro_trabajo.SaveAs(rutaArchivo1)
-        libro_trabajo.Close()
+        Finally
+        If libro_trabajo IsNot Nothing Then libro_trabajo.Close()
         ' Closes the Excel instance started for this report.
         exc.Quit()
+        End Try
 
     End Sub
 
