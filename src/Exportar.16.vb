@@ -44,6 +44,7 @@ Partial Public Class Exportar
         End If
 
         xls = New Excel.Application()
+        Try
         xls.Visible = True
         ' With alerts off, SaveAs replaces an existing file of the same name without prompting.
         xls.DisplayAlerts = False
@@ -176,20 +177,20 @@ SELECT e.texto, DATE_FORMAT(e.fecha,'%d-%m-%Y') as fecha, p.linea, ROUND(p.preci
         ' texts, so any other value leaves the cost totals unchanged.
         For Each row2 As Object In tbl11.Rows()
 
-            SUM_horas = SUM_horas + Double.Parse(row2("horas"))
+            If Not IsDBNull(row2("horas")) Then SUM_horas = SUM_horas + Double.Parse(row2("horas"))
 
 
             If row2("Clasif") = "Materiales" Then
 
-                SUM_Materiales = SUM_Materiales + Double.Parse(row2("Importe"))
+                If Not IsDBNull(row2("Importe")) Then SUM_Materiales = SUM_Materiales + Double.Parse(row2("Importe"))
 
 
             ElseIf row2("Clasif") = "Medios Elevación" Then
-                Sum_MedEle = Sum_MedEle + Double.Parse(row2("Importe"))
+                If Not IsDBNull(row2("Importe")) Then Sum_MedEle = Sum_MedEle + Double.Parse(row2("Importe"))
 
 
             ElseIf row2("Clasif") = "Precios Unitarios" Then
-                Sum_PU = Sum_PU + Double.Parse(row2("Importe"))
+                If Not IsDBNull(row2("Importe")) Then Sum_PU = Sum_PU + Double.Parse(row2("Importe"))
 
             End If
 
@@ -207,6 +208,11 @@ SELECT e.texto, DATE_FORMAT(e.fecha,'%d-%m-%Y') as fecha, p.linea, ROUND(p.preci
 
         xls.DisplayAlerts = True
         xls.Quit()
+        Catch
+            If xlsWorkbook IsNot Nothing Then xlsWorkbook.Close(False)
+            xls.Quit()
+            Throw
+        End Try
 
     End Function
     ''' <summary>
