@@ -23,6 +23,7 @@ Partial Public Class Exportar
 
         Dim libro_bi As String = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\GESTION_PARADAS.xlsm"
 
+        Try
         xlApp = New Excel.Application
         xlApp.Visible = True
         ' Keeps Excel dialogs from blocking the automation.
@@ -103,7 +104,9 @@ WHERE p.id_asunto= @id_asunto AND pn.fecha_eliminacion IS NULL AND p.fecha_elimi
         ' written.
         obrero.Range("Tabla912").Rows.Delete()
 
-        obrero.Range(rango_tabla).Value2 = matriz
+        If tbl4.Rows.Count > 0 Then
+            obrero.Range(rango_tabla).Value2 = matriz
+        End If
 
         obrero.Range("EH2").Value = Form_Produccion.fecha_parterepsol
         obrero.Range("EG2").Value = Form_Produccion.n_ot_parterepsol
@@ -111,8 +114,11 @@ WHERE p.id_asunto= @id_asunto AND pn.fecha_eliminacion IS NULL AND p.fecha_elimi
         obrero.Range("N1").Value = Form_Produccion.tipo_parterepsol
         obrero.Range("DZ1").Value = "1"
 
-        xlWorkBook.Close()
-        xlApp.Quit()
+        Finally
+            If cnn.isOpen Then cnn.cerrarConexion()
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close()
+            If xlApp IsNot Nothing Then xlApp.Quit()
+        End Try
 
     End Sub
 End Class
