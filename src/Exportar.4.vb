@@ -261,7 +261,7 @@ IF(SUM(IF(p.id_tipohora IN (2, 3, 4, 5, 16, 17), p.hcl, NULL)) IS NULL, NULL, tc
                         If row_13("num_linea") = 1 Then
                             select_hcl_n = "SUM(IF(p.id_tipohora IN (1, 6, 9), p.hcl, NULL)) AS hcl_N,
 '0' as hcl_E,
-'Null' AS Tipo_HE,"
+NULL AS Tipo_HE,"
 
                             where_hcl = "HAVING hcl_N>0"
                         Else
@@ -428,6 +428,9 @@ AND p.fecha= @fecha AND p.id_not=" & id_not & separar_nlinea_NN & " GROUP BY p.i
             ' Saves the workbook holding this group's remaining work orders.
             guardar_parte_norravex_nuevo()
         Next
+        If c.isOpen = True Then
+            c.cerrarConexion()
+        End If
     End Sub
 
 
