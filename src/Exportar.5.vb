@@ -74,7 +74,11 @@ Partial Public Class Exportar
         apli_certificacion = CreateObject("Excel.Application")
         libro_certificacion = apli_certificacion.Workbooks.Add
 
-        Form_Produccion.OpenFileDialog1.ShowDialog()
+        If Form_Produccion.OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            libro_certificacion.Close(SaveChanges:=False)
+            apli_certificacion.Quit()
+            Exit Sub
+        End If
         ruta_archivo_certificacion = Form_Produccion.OpenFileDialog1.FileName
         libro_certificacion = apli_certificacion.Workbooks.Open(ruta_archivo_certificacion, True, True)
         ' The workbook must contain a sheet named "Certificaciones".
@@ -92,9 +96,9 @@ Partial Public Class Exportar
 
 
         For i = 0 To ultima_fila_certificacion - 2
-            ' An empty column A cell inside the range gives Nothing here, and ToString then
-            ' throws.
-            certificaciones(i) = rango_certificacion_Array.GetValue(i + 1, 1).ToString
+            ' An empty column A cell inside the range gives Nothing here, which is kept as an
+            ' empty string.
+            certificaciones(i) = Convert.ToString(rango_certificacion_Array.GetValue(i + 1, 1))
 
         Next i
         ' The values were already copied into the array, so closing without saving loses nothing

@@ -7,7 +7,10 @@ Partial Public Class Exportar
         Dim c As New Conexion
         Dim APP = CreateObject("Excel.Application")
         Dim libro = APP.Workbooks.Add
-        Form_Produccion.OpenFileDialog1.ShowDialog()
+        If Form_Produccion.OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            APP.Quit()
+            Exit Sub
+        End If
         Dim archivo1 As String = Form_Produccion.OpenFileDialog1.FileName()
         ' The spreadsheet is opened read-only. Worksheets below resolves against this active
         ' workbook, so it must contain a sheet named "Certificaciones".

@@ -14,7 +14,10 @@ Partial Public Class Exportar
         Dim rango As Excel.Range
         objWorkExcel = CreateObject("Excel.Application")
         objWorkBook = objWorkExcel.Workbooks.Add
-        Form_Produccion.OpenFileDialog1.ShowDialog()
+        If Form_Produccion.OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            objWorkExcel.Quit()
+            Exit Sub
+        End If
         nombre = Form_Produccion.OpenFileDialog1.FileName ' selecionamos documento 
         objWorkBook = objWorkExcel.Workbooks.Open(nombre, True, True, , "")
         objWorkSheets = objWorkExcel.Worksheets("Hoja1")

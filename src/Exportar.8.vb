@@ -15,7 +15,10 @@ Partial Public Class Exportar
         Dim app_excel = CreateObject("Excel.Application")
         Dim excel_workbok = app_excel.Workbooks.Add()
 
-        Form_Produccion.OpenFileDialog1.ShowDialog()
+        If Form_Produccion.OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            app_excel.Quit()
+            Exit Sub
+        End If
         Dim ruta_archivo As String = Form_Produccion.OpenFileDialog1.FileName
 
         excel_workbok = app_excel.Workbooks.Open(ruta_archivo, True, True, , "")

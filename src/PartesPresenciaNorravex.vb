@@ -360,11 +360,13 @@ GROUP BY p.parte_presencia_norravex) as z"
 
         app_excel = CreateObject("Excel.Application")
         libro = app_excel.Workbooks.Add()
-        Resumen_Asunto.OpenFileDialog1.ShowDialog()
+        If Resumen_Asunto.OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            app_excel.Quit()
+            Exit Sub
+        End If
         Dim fileNameToLoad As String = Resumen_Asunto.OpenFileDialog1.FileName
 
-        ' The file opens read-only (third argument). The dialog result is not checked, so a
-        ' cancelled dialog still reaches Open with the previous FileName.
+        ' The file opens read-only (third argument).
         libro = app_excel.Workbooks.Open(fileNameToLoad, True, True, , "")
 
         Dim rango_datos As Excel.Range

@@ -65,8 +65,9 @@ Public Class ExportarTests
         CType(dialogo.GetValue(v), OpenFileDialog).FileName = ruta
         Return Contestando(Sub() Pulsar(v, boton), Sub(f)
                                                        Dim texto = VentanasTests.Todos(f).OfType(Of TextBox)().FirstOrDefault()
-                                                       If f.GetType().Name.Contains("FileDialog") Then
-                                                           f.Close()
+                                                       Dim abrir = VentanasTests.Todos(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Open")
+                                                       If abrir IsNot Nothing Then
+                                                           abrir.PerformClick()
                                                        ElseIf texto IsNot Nothing Then
                                                            texto.Text = respuesta
                                                            VentanasTests.Todos(f).OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.OK).PerformClick()

@@ -310,6 +310,8 @@ Public Class ResumenAsuntoTests
         CType(ra.GetType().GetField("_OpenFileDialog1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(ra), OpenFileDialog).FileName = libro
         Dim b = CType(C(ra, "Button56"), Button)
         Dim mensajes = Contestando(Sub() b.PerformClick(), Sub(d)
+                                                               Dim abrir = VentanasTests.Todos(d).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = "Open")
+                                                               If abrir IsNot Nothing Then abrir.PerformClick() : Return
                                                                If d.GetType().Name.Contains("MsgBox") OrElse d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) IsNot Nothing Then Responder(d, DialogResult.Yes)
                                                                d.Close()
                                                            End Sub)
