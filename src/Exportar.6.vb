@@ -30,10 +30,10 @@ Partial Public Class Exportar
         For xy As Integer = 0 To rows - 2
             ' Excel returns a 1-based array, so matriz(xy + 1, …) is sheet row xy + 2. The OT
             ' comes from the second-to-last column of the block and the certification from column
-            ' 1. An empty cell in either column has no value to call ToString on.
-            ots_fichero_certificaciones(xy) = matriz(xy + 1, cols - 1).ToString()
+            ' 1. An empty cell in either column is read as an empty string.
+            ots_fichero_certificaciones(xy) = Convert.ToString(matriz(xy + 1, cols - 1))
 
-            certificaciones_fichero_certificaciones(xy) = matriz(xy + 1, 1).ToString()
+            certificaciones_fichero_certificaciones(xy) = Convert.ToString(matriz(xy + 1, 1))
         Next
         '_____________________________________________________________________________________________________________
         If Not c.isOpen Then
@@ -82,6 +82,12 @@ WHERE orden= 1 AND fecha_eliminacion IS NULL AND certificacion IS NULL AND id_as
         ' Mono stacks a panel first shown after its form opened under the controls beside it.
         Form_Produccion.Panel7.BringToFront()
         Form_Produccion.Panel7.Location = New Point(715, 90)
+        For k As Integer = Form_Produccion.Panel7.Controls.Count - 1 To 0 Step -1
+            Dim ctl As Control = Form_Produccion.Panel7.Controls(k)
+            If "certificacion_faltante".Equals(ctl.Tag) Then
+                ctl.Dispose()
+            End If
+        Next
 
 
         Dim consultasForm_Produccion As Consultas_Form_Produccion
@@ -100,8 +106,8 @@ WHERE orden= 1 AND fecha_eliminacion IS NULL AND certificacion IS NULL AND id_as
 
         Dim certificaciones_faltantes_list As New ArrayList
         For i As Integer = 0 To rows - 2
-            If Not certificaciones_list.Contains(matriz(i + 1, 1).ToString()) Then
-                certificaciones_faltantes_list.Add(matriz(i + 1, 1))
+            If Not certificaciones_list.Contains(Convert.ToString(matriz(i + 1, 1))) Then
+                certificaciones_faltantes_list.Add(Convert.ToString(matriz(i + 1, 1)))
             End If
         Next
 
@@ -123,6 +129,7 @@ WHERE orden= 1 AND fecha_eliminacion IS NULL AND certificacion IS NULL AND id_as
             label.Width = 200
             label.Location = New Point(10, alturaLabel)
             label.Visible = True
+            label.Tag = "certificacion_faltante"
             label.Text = certificacion_label & " " & n_ot_certificacion_label
             label.TextAlign = ContentAlignment.TopRight
             label.Font = New Font(False, tamanioFuente, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel)
@@ -135,12 +142,12 @@ WHERE orden= 1 AND fecha_eliminacion IS NULL AND certificacion IS NULL AND id_as
 
                     Dim chk As New CheckBox
 
-                    ' EventoClick splits this name on "_" and takes parts 0 and 1, so it must stay
-                    ' id_not_certification. A certification that itself contains "_" is read back
-                    ' only up to its first underscore.
+                    ' EventoClick reads the id before the first "_" and the certification after it,
+                    ' so it must stay id_not_certification.
                     chk.Name = not_a("id_not") & "_" & certificacion_label
                     chk.Text = not_a("not_nueva")
                     chk.Location = New Point(idChk, alturaLabel)
+                    chk.Tag = "certificacion_faltante"
                     ' The handler runs on every click, whether it leaves the box checked or
                     ' unchecked.
                     AddHandler chk.Click, AddressOf EventoClick
@@ -158,6 +165,9 @@ WHERE orden= 1 AND fecha_eliminacion IS NULL AND certificacion IS NULL AND id_as
         Next
         c.cerrarConexion()
 
+        libro.Close(False)
+        APP.DisplayAlerts = False
+        APP.Quit()
         hoja = Nothing
         libro = Nothing
         APP = Nothing
@@ -260,6 +270,7 @@ WHERE v.fecha_eliminacion IS NULL AND v.id_not = " & NOT_Cliente.id_not_valoraci
         libro.Close()
         libroExcel.DisplayAlerts = True
         libroExcel.Quit()
+        c.cerrarConexion()
         '_____________________________________FIN DE GENERAR VALORACIONES
 
     End Sub
@@ -268,7 +279,7 @@ WHERE v.fecha_eliminacion IS NULL AND v.id_not = " & NOT_Cliente.id_not_valoraci
         Dim c As New Conexion
         Dim chk As CheckBox = DirectCast(sender, CheckBox)
 
-        Dim not_nueva As String = chk.Name.Split("_")(1)
+        Dim not_nueva As String = chk.Name.Substring(chk.Name.IndexOf("_") + 1)
         Dim idNot As Integer = chk.Name.Split("_")(0)
 
         If Not c.isOpen Then
@@ -277,7 +288,7 @@ WHERE v.fecha_eliminacion IS NULL AND v.id_not = " & NOT_Cliente.id_not_valoraci
 
         Dim CONSULTA As String = "UPDATE gstpr_prod_not SET certificacion= @certificacion WHERE id_not= " & idNot
         Dim cmd As New MySqlConnector.MySqlCommand(CONSULTA, c.conexion)
-        cmd.Parameters.AddWithValue("@certificacion", not_nueva)
+        cmd.Parameters.AddWithValue("@certificacion", IIf(chk.Checked, not_nueva, DBNull.Value))
         cmd.ExecuteNonQuery()
 
         c.cerrarConexion()
