@@ -30,7 +30,7 @@ Partial Public Class Exportar
         For i As Integer = 0 To filas - 2
             ' obj is 1-based, so data row i (sheet row i + 2) sits at obj(i + 1, ...); column 28
             ' holds the order number matched later.
-            o_t(i) = obj(i + 1, 28).ToString
+            o_t(i) = CStr(obj(i + 1, 28))
         Next
         objWorkBook.Close(SaveChanges:=False)
         objWorkExcel.Quit()
@@ -55,6 +55,7 @@ WHERE (descripcion IS NULL OR tipo_actividad IS NULL OR estado_ot <> 'TT') AND i
         Dim texto_actividad, descripcion, capitulo, estado_ot As String
         Dim n_ot As String
         Dim id_not As Integer
+        Try
         For Each row In tabla01.Rows
             n_ot = row("n_ot")
             id_not = row("id_not")
@@ -88,7 +89,10 @@ WHERE (descripcion IS NULL OR tipo_actividad IS NULL OR estado_ot <> 'TT') AND i
             End If
 
         Next
-        c.cerrarConexion()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            c.cerrarConexion()
+        End Try
 
         objWorkSheets = Nothing
         objWorkBook = Nothing

@@ -73,11 +73,11 @@ Partial Public Class Exportar
 
         For i As Integer = 0 To ultima_fila - 3 Step 1
 
-            cadena(i) = arrayObject(i + 1, col_num).ToString
+            cadena(i) = CStr(arrayObject(i + 1, col_num))
 
             If arrayObject(i + 1, col_fecha_inicio_progr) > fecha_critica_lector And arrayObject(i + 1, col_desc).ToString.Contains("SOLVIREL") Then
 
-                arrayList.Add("'" & MySqlConnector.MySqlHelper.EscapeString(arrayObject(i + 1, col_num).ToString) & "'")
+                arrayList.Add("'" & MySqlConnector.MySqlHelper.EscapeString(CStr(arrayObject(i + 1, col_num)) & "") & "'")
 
             End If
 
