@@ -37,15 +37,23 @@ Partial Public Class Exportar
         Dim values As Excel.Range
         Dim values_header As Excel.Range
 
+        Dim fecha_critica_lector As Date
+        Dim fecha_carga_replace As String
+        Dim cadena() As String
+        Dim arrayList As New ArrayList
+        Dim arrayObject As Object
+
+        Try
+
         ultima_fila = hoja.Range("A1000000").End(Excel.XlDirection.xlUp).Row
 
         values = hoja.Range(hoja.Cells(3, 1), hoja.Cells(ultima_fila, 27))
 
         Dim texto_fecha = InputBox("introduzca fecha de carga en formato yyyy-mm-dd", "N+1 y N+2", Format(Now(), "yyyy-MM-dd"))
 
-        Dim fecha_critica_lector = DateTime.Parse(texto_fecha)
+        fecha_critica_lector = DateTime.Parse(texto_fecha)
 
-        Dim fecha_carga_replace As String = MySqlConnector.MySqlHelper.EscapeString(texto_fecha)
+        fecha_carga_replace = MySqlConnector.MySqlHelper.EscapeString(texto_fecha)
 
         Dim ult_col = hoja.Range("XFD2").End(Excel.XlDirection.xlToLeft).column
 
@@ -65,11 +73,9 @@ Partial Public Class Exportar
 
         col_unidad = values_header.Find("UNIDAD").Column
 
-        Dim cadena(ultima_fila - 3) As String
+        ReDim cadena(ultima_fila - 3)
 
-        Dim arrayList As New ArrayList
-
-        Dim arrayObject = values.Value
+        arrayObject = values.Value
 
         For i As Integer = 0 To ultima_fila - 3 Step 1
 
@@ -85,9 +91,13 @@ Partial Public Class Exportar
         Next
 
 
+        Finally
+
         excel_workbok.Close(False)
 
         app_excel.Quit()
+
+        End Try
 
 
         If c.isOpen = False Then
@@ -103,7 +113,7 @@ fecha,
 fecha_fin,
 certificacion
 FROM gstpr_prod_not
-WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", arrayList.ToArray()) & ") AND id_asunto= " & id_asunto_ & " GROUP BY id_not"
+WHERE fecha_eliminacion IS NULL AND n_ot IN (" & If(arrayList.Count = 0, "NULL", String.Join(", ", arrayList.ToArray())) & ") AND id_asunto= " & id_asunto_ & " GROUP BY id_not"
 
 
         Dim data_adap As New MySqlConnector.MySqlDataAdapter(consulta, c.conexion)
@@ -124,19 +134,23 @@ WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", arrayList.ToA
 
             Next
 
+            Dim posicion As Integer = -1
+
             For Each palabra As String In cadena
+
+                posicion += 1
 
                 If Not IsNothing(palabra) Then
 
                     Dim palabraStr = palabra.ToString()
 
 
-                    Dim indice = Array.IndexOf(cadena, palabraStr)
+                    Dim indice = posicion
 
 
-                    Dim fecha_num1_replace As String = Format(arrayObject(indice + 1, col_fecha_inicio_progr).Year, "0000") & "-" &
+                    Dim fecha_num1_replace As String = If(IsNothing(arrayObject(indice + 1, col_fecha_inicio_progr)), "", Format(arrayObject(indice + 1, col_fecha_inicio_progr).Year, "0000") & "-" &
                         Format(arrayObject(indice + 1, col_fecha_inicio_progr).Month, "00") & "-" &
-                        Format(arrayObject(indice + 1, col_fecha_inicio_progr).Day, "00")
+                        Format(arrayObject(indice + 1, col_fecha_inicio_progr).Day, "00"))
 
 
                     Dim tag_replace As String = MySqlConnector.MySqlHelper.EscapeString(CStr(arrayObject(indice + 1, col_tag)) & "")
@@ -150,8 +164,8 @@ WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", arrayList.ToA
                     Dim n_ot_replace As String
                     Dim id_not_existe As Integer
 
-                    Dim id_supervisor_replace As Integer
-                    Dim id_tipo_actividad As Integer
+                    Dim id_supervisor_replace As Integer = 0
+                    Dim id_tipo_actividad As Integer = 0
                     Dim contrato_replace As String
                     Dim id_subasunto_replace As Integer
 
@@ -247,6 +261,12 @@ WHERE fecha_eliminacion IS NULL AND n_ot IN (" & String.Join(", ", arrayList.ToA
                             c.manipuladorDatos(consulta)
 
                             Dim id_agregar_n1_n2 As Integer = c.ultimo_id("gstpr_prod_not")
+
+                            Dim fila_nueva As DataRow = tabla01.NewRow()
+                            fila_nueva("id_not") = id_agregar_n1_n2
+                            fila_nueva("n_ot") = palabraStr
+                            tabla01.Rows.Add(fila_nueva)
+                            arrayto_comp.Add(palabraStr)
 
                             If fecha_num1_replace = dia_critico_num1 Then
 

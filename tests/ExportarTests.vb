@@ -371,16 +371,15 @@ Public Class ExportarTests
         VentanasTests.Cerrar()
     End Sub
 
-    <Fact>
-    Public Sub E13_lee_la_programacion_N1_N2_de_OT_existentes_y_crea_las_nuevas()
-        Dim v = Produccion()
+    ' The client's N+1/N+2 schedule: a title row, the header, and an existing OT and a new one with the given descriptions.
+    Private Shared Function Libro_de_programacion(nombre As String, descripcion_existente As String, descripcion_nueva As String) As String
         Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
         Dim s = wb.CreateSheet("Programación")
         Dim fecha = wb.CreateCellStyle()
         fecha.DataFormat = wb.CreateDataFormat().GetFormat("dd/mm/yyyy")
         Dim filas = {({"COORDINADOR", "NUM. ST", "DESCRIPCION", "TAG", "FECHA INICIO PROGR.", "T. ACT.", "UNIDAD"}),
-                     ({"SUP-01", "OT-I14-A", "Cambio SOLVIREL", "TAG-I14-A", "2026-05-05", "Mecánica", "U-I14"}),
-                     ({"SUP-01", "ST-I14-N", "Bomba nueva SOLVIREL", "TAG-I14-N", "2026-05-06", "Mecánica", "U-I14"})}
+                     ({"SUP-01", "OT-I14-A", descripcion_existente, "TAG-I14-A", "2026-05-05", "Mecánica", "U-I14"}),
+                     ({"SUP-01", "ST-I14-N", descripcion_nueva, "TAG-I14-N", "2026-05-06", "Mecánica", "U-I14"})}
         s.CreateRow(0).CreateCell(0).SetCellValue("Programación N+1 N+2")
         For r = 0 To 2
             Dim fila = s.CreateRow(r + 1)
@@ -393,14 +392,32 @@ Public Class ExportarTests
                 End If
             Next
         Next
-        Dim ruta = IO.Path.GetFullPath("cliente_programacion.xlsx")
+        Dim ruta = IO.Path.GetFullPath(nombre)
         Using f = IO.File.Create(ruta)
             wb.Write(f)
         End Using
-        Dim m = Leer(v, "Button27", ruta, "2026-05-04")
+        Return ruta
+    End Function
+
+    <Fact>
+    Public Sub E13_lee_la_programacion_N1_N2_de_OT_existentes_y_crea_las_nuevas()
+        Dim v = Produccion()
+        Dim m = Leer(v, "Button27", Libro_de_programacion("cliente_programacion.xlsx", "Cambio SOLVIREL", "Bomba nueva SOLVIREL"), "2026-05-04")
         Assert.Contains("El proceso ha terminado", m)
         Assert.Equal("2026-05-05|U-I14", AccesoTests.Escalar("SELECT CONCAT(g.fecha_n1, '|', g.unidad) FROM gstpr_prod_programacion_n1_n2 g JOIN gstpr_prod_not n ON n.id_not = g.id_not WHERE n.n_ot = 'OT-I14-A' AND g.fecha_carga = '2026-05-04'"))
         Assert.Equal("TAG-I14-N Bomba nueva SOLVIREL|2026-05-06", AccesoTests.Escalar("SELECT CONCAT(n.descripcion, '|', g.fecha_n2) FROM gstpr_prod_not n JOIN gstpr_prod_programacion_n1_n2 g ON g.id_not = n.id_not WHERE n.n_ot = 'ST-I14-N' AND n.id_asunto = 1 ORDER BY n.id_not DESC LIMIT 1"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    ' Guards that a load with no SOLVIREL row after the date ends normally (no "IN ()" query) and creates nothing.
+    <Fact>
+    Public Sub E13_sin_filas_SOLVIREL_tras_la_fecha_termina_sin_crear_OT_ni_programacion()
+        Dim v = Produccion()
+        Dim m = Leer(v, "Button27", Libro_de_programacion("cliente_programacion_sin_solvirel.xlsx", "Cambio de válvula", "Bomba nueva"), "2026-05-04")
+        Assert.Equal("El proceso ha terminado", m.Last())
+        Assert.Equal(2, m.Count)
+        Assert.Equal(0L, AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_prod_programacion_n1_n2 WHERE fecha_carga = '2026-05-04'"))
+        Assert.Equal(0L, AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_prod_not WHERE n_ot = 'ST-I14-N'"))
         VentanasTests.Cerrar()
     End Sub
 
