@@ -19,7 +19,10 @@ Partial Public Class Exportar
 
         dts = docs.Add()
 
-        Form_Produccion.OpenFileDialog1.ShowDialog()
+        If Form_Produccion.OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            appWord.Quit()
+            Exit Sub
+        End If
 
         Dim archivo As String = Form_Produccion.OpenFileDialog1.FileName
         ' The chosen file is opened read-only; the loop below adds the rows of the chosen order to it
@@ -93,9 +96,11 @@ WHERE n.id_not = @id_not"
 
         For i As Integer = 1 To 3
 
-            ' Each block starts at the last filled cell in column A. On the first pass the sheet
+            ' Each later block starts two rows below the last filled cell in column A, leaving one
+            ' blank row. On the first pass the sheet
             ' is empty, End(xlUp) stops at row 1, and the first title goes in A1.
             Dim lastRow_2 As Integer = Hoja_de_calculo.Range("A1000000").End(Excel.XlDirection.xlUp).Row
+            If i > 1 Then lastRow_2 += 2
 
             If i = 1 Then
                 Hoja_de_calculo.Cells(lastRow_2, "A") = "RESUMEN ORDENES FACTURADAS"
@@ -186,7 +191,7 @@ GROUP BY x.PERIODO ORDER BY x._AÑO, x._MES"
             cl = ExcelColName(tbl1.Columns.Count)
             ' Data starts two rows below the title, after the header row. Its columns run from A
             ' to the letter for the column count: 3 columns gives A:C.
-            Dim AutoRange = String.Format("A{0}:{1}{2}", lastRow_2 + 2, cl, tbl1.Rows.Count + 1 + (lastRow_2 + 2))
+            Dim AutoRange = String.Format("A{0}:{1}{2}", lastRow_2 + 2, cl, tbl1.Rows.Count + (lastRow_2 + 2))
             Hoja_de_calculo.Range(AutoRange, Type.Missing).Value2 = arrayData
 
             'tabla 2
@@ -241,7 +246,7 @@ GROUP BY x.PERIODO ORDER BY x._AÑO, x._MES) AS z"
             ' The +1 skips the blank column D: 9 + 3 + 1 = 13 gives "M", so the nine columns fill
             ' E:M.
             cl_2 = ExcelColName(tbl2.Columns.Count + tbl1.Columns.Count + 1)
-            Dim AutoRange_2 = String.Format("E{0}:{1}{2}", lastRow_2 + 2, cl_2, tbl2.Rows.Count + 1 + (lastRow_2 + 2))
+            Dim AutoRange_2 = String.Format("E{0}:{1}{2}", lastRow_2 + 2, cl_2, tbl2.Rows.Count + (lastRow_2 + 2))
             Hoja_de_calculo.Range(AutoRange_2, Type.Missing).Value2 = arrayData_2
 
         Next
