@@ -134,7 +134,7 @@ GROUP_CONCAT(DISTINCT IF( cr.id_ensayo = 17, IFNULL(re.fecha_ensayo,''), '') SEP
 GROUP_CONCAT(DISTINCT IF( cr.id_ensayo = 17, IFNULL(inf.informe,''), '') SEPARATOR '') AS INFORME_LP_BISEL,
 '' as placas_req,
 '' as placas_a_na,
-GROUP_CONCAT(IF(dr.id_tipo_ensayo = 1 AND ISNULL(dr.fecha_eliminacion) and dr.requerida = 1, '', 'X') SEPARATOR '') AS REQ_RXATT,
+GROUP_CONCAT(DISTINCT IF(dr.id_tipo_ensayo = 1 AND ISNULL(dr.fecha_eliminacion) and dr.requerida = 1, 'X', '') SEPARATOR '') AS REQ_RXATT,
 GROUP_CONCAT(DISTINCT IF( cr.id_ensayo = 1 AND ISNULL(cr.id_revision_realizacion), IFNULL(re.fecha_ensayo,''), '') SEPARATOR '') AS FECHA_RXATT,
 GROUP_CONCAT(DISTINCT IF( cr.id_ensayo = 1 AND ISNULL(cr.id_revision_realizacion), IFNULL(inf.informe,''), '') SEPARATOR '') AS INFORME_RXATT,
 FORMAT(SUM(IF( cr.id_ensayo = 1 AND ISNULL(cr.id_revision_realizacion), IF (cr.Resultado = 1, cr.placas, 0), '')),'N','es-ES') AS PLACAS_A_RXATT,
