@@ -48,7 +48,7 @@ Partial Public Class FormParteDiario
                 Exit Sub
             End If
 
-            ' If no header matches, the group falls back to column 0.
+            ' If no header matches, columna_parte_horas stays 0 and nothing is written.
             fila_parte_horas = 0
             columna_parte_horas = 0
 
@@ -68,6 +68,10 @@ Partial Public Class FormParteDiario
 
             Next col
 
+            If columna_parte_horas = 0 Then
+                MsgBox("No se encontró la columna para el Subasunto y OT seleccionados")
+                Exit Sub
+            End If
 
             Dim fila As String
             Dim kk As Integer
@@ -325,7 +329,10 @@ Partial Public Class FormParteDiario
 
         Dim loadedvalor As Integer
         Dim value As Integer
-        ' Implicit conversion: a TextBox94 value that is empty or not numeric throws here.
+        ' A TextBox94 value that is empty or not numeric loads nothing.
+        If Not IsNumeric(TextBox94.Text) Then
+            Exit Sub
+        End If
         value = TextBox94.Text
         Dim date_p As String = DateTimePicker6.Value.ToString("yyyy-MM-dd")
 
@@ -402,6 +409,7 @@ Partial Public Class FormParteDiario
         For Each item As Control In Panel11.Controls.Cast(Of Control)().ToList()
             If TypeOf item Is Label Then
                 Panel11.Controls.Remove(item)
+                item.Dispose()
 
             End If
 
