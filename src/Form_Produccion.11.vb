@@ -94,9 +94,8 @@ Partial Public Class Form_Produccion
                 ' 1,000.00 + (200.00 + 300.00) gives 1,500.00.
                 TextBox25.Text = Format(decimal.Parse(TextBox28.Text) + decimal.Parse(TextBox30.Text), "N")
             Case "Definir"
-                ' With no rate entered, the method clears the totals and returns. A non-numeric rate
-                ' makes Decimal.Parse throw.
-                If TextBox8.Text = "" Then
+                ' With no numeric rate entered, the method clears the totals and returns.
+                If Not IsNumeric(TextBox8.Text) Then
                     TextBox28.Text = ""
                     TextBox39.Text = ""
                     TextBox30.Text = ""

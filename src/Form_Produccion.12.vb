@@ -3,7 +3,8 @@ Partial Public Class Form_Produccion
 
     Private Sub TextBox8_TextChanged(sender As Object, e As EventArgs) Handles TextBox8.TextChanged
 
-        If Me.TextBox8.Text = "" Then Exit Sub
+        Dim cantidad As Decimal
+        If Me.TextBox8.Text = "" OrElse Not Decimal.TryParse(Me.TextBox8.Text, cantidad) Then Exit Sub
 
         'ORIGINAL
         TextBox28.Text = Format(Decimal.Multiply(Decimal.Parse(TextBox41.Text), Decimal.Parse(TextBox8.Text)), "N")
@@ -64,6 +65,7 @@ Partial Public Class Form_Produccion
 
     Private Sub Abrir_Formulario_Resumen_Asuntos(sender As Object, e As EventArgs) Handles Label21.DoubleClick, Label47.DoubleClick, Label46.DoubleClick, Label45.DoubleClick, Label49.DoubleClick, Label48.DoubleClick, Label35.DoubleClick, Label34.DoubleClick, Label25.DoubleClick, Label29.DoubleClick, Label28.DoubleClick, Label24.DoubleClick, Label22.DoubleClick
         Dim rb = Panel1.Controls.OfType(Of RadioButton).FirstOrDefault(Function(r) r.Checked)
+        If rb Is Nothing Then Exit Sub
         Resumen_Asunto.resumen_ = sender.text
         Resumen_Asunto.id_asunto_ = asunto
         Resumen_Asunto.asunto_ = rb.Text
@@ -74,11 +76,11 @@ Partial Public Class Form_Produccion
     End Sub
 
     Private Sub GroupBox12_DoubleClick(sender As Object, e As EventArgs) Handles GroupBox12.DoubleClick
-        BackgroundWorker_ActualizarAsunto.RunWorkerAsync()
+        If Not BackgroundWorker_ActualizarAsunto.IsBusy Then BackgroundWorker_ActualizarAsunto.RunWorkerAsync()
 
     End Sub
     Private Sub GroupBox1_DoubleClick(sender As Object, e As EventArgs) Handles GroupBox1.DoubleClick
-        BackgroundWorker_ActualizarAsunto.RunWorkerAsync()
+        If Not BackgroundWorker_ActualizarAsunto.IsBusy Then BackgroundWorker_ActualizarAsunto.RunWorkerAsync()
     End Sub
 
     Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
@@ -334,7 +336,7 @@ WHERE p.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_elimi
 
     Private Sub ComboBox12_MouseHover(sender As Object, e As EventArgs) Handles ComboBox12.MouseHover
 
-        Dim toolTip1 As New ToolTip()
+        Static toolTip1 As New ToolTip()
         toolTip1.SetToolTip(Me.ComboBox12, Me.ComboBox12.SelectedText)
     End Sub
 
