@@ -150,7 +150,7 @@ WHERE p.id_asunto = " & asunto & txts_d & " AND p.fecha_elimina IS NULL"
             Dim fecha_not As String = DateTimePicker1.Value.ToString("yyyy-MM-dd")
             Dim resul As DialogResult = MsgBox("Va a cambiar ejecutado, previsto a fin o certificado de la OT " & ComboBox5.Text & " a la OT " & ComboBox4.Text & ", se mantienen las mismas fechas de ejecutado, previsto a fin y certificado, 
 ¿Es correcto?", vbYesNo)
-            If resul = vbYes Then
+            If resul = vbYes AndAlso var_id_not_fin <> var_id_not_ini Then
                 If CheckBox19.Checked = True Then
                     If conex.isOpen = False Then
                         conex.abrirConexion()
@@ -217,9 +217,11 @@ WHERE fecha_eliminacion IS NULL AND id_not = " & var_id_not_ini
             GroupBox12.Visible = False
             GroupBox1.Visible = False
         Else
-            ' RunWorkerAsync throws if the worker is still busy. Reopening the group boxes before
-            ' the previous refresh finishes raises an exception.
-            BackgroundWorker_ActualizarAsunto.RunWorkerAsync()
+            ' RunWorkerAsync throws if the worker is still busy, so a refresh still running is left
+            ' to finish instead of starting another.
+            If Not BackgroundWorker_ActualizarAsunto.IsBusy Then
+                BackgroundWorker_ActualizarAsunto.RunWorkerAsync()
+            End If
             GroupBox12.Visible = True
             GroupBox1.Visible = True
             GroupBox12.BringToFront()
@@ -336,6 +338,7 @@ LEFT JOIN gstpr_prod_preciario as p on p.id_preciario=c.linea WHERE c.fecha_elim
             End If
             ' Ctrl+G saves every row in the grid, edited or not. Each row is its own UPDATE
             ' stamped with the current user.
+            Try
             For Each fila In DataGridView6.Rows
                 ' Cells are read by position, so the SELECT in DataGridView2_CellContentClick must
                 ' keep the order fecha, cantidad, observaciones, id_ejecutado. Reordering it
@@ -355,7 +358,9 @@ cantidad = " & var_cantidad.ToString.Replace(",", ".") & ", observaciones= @obse
                 cmd_modificar.Parameters.AddWithValue("@observaciones", IIf(var_observaciones = "x", DBNull.Value, var_observaciones))
                 cmd_modificar.ExecuteNonQuery()
             Next
-            conex.cerrarConexion()
+            Finally
+                conex.cerrarConexion()
+            End Try
         End If
     End Sub
     Private Sub DataGridView8_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView8.KeyDown
