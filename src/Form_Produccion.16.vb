@@ -384,6 +384,7 @@ FROM gstpr_prod_produccion AS p
             If IsDBNull(reader.Item("fecha_fin")) Then
                 MsgBox("No se puede certificar, la OT no tiene fecha de fin")
                 reader.Close()
+                conn.cerrarConexion()
                 Exit Sub
             End If
         End While
