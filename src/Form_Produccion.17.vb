@@ -224,10 +224,12 @@ Partial Public Class Form_Produccion
             sql = "UPDATE gstpr_prod_descripciones_tipo SET concepto = '" & concepto & "', empleado_modificar = " & _auth_id & ", fecha_modificar = Now() WHERE id_concepto_predefinido = " & id_concepto
         End If
 
+        Dim confirmado As Boolean = False
         Try
             conn.mytrans = conn.conexion.BeginTransaction()
             conn.manipuladorDatos(sql)
             conn.mytrans.Commit()
+            confirmado = True
             conn.cerrarConexion()
             Dim consultas As New Consultas_Form_Produccion(asunto, _auth_id, id_cliente)
             todosConceptosTipo = consultas.GetConceptosTipo()
@@ -236,7 +238,7 @@ Partial Public Class Form_Produccion
             ComboBox7.ValueMember = "codigo"
             ComboBox7.ResetText()
         Catch ex As Exception
-            conn.mytrans.Rollback()
+            If Not confirmado AndAlso conn.mytrans IsNot Nothing Then conn.mytrans.Rollback()
             MsgBox("No se ha podido llevar a cabo la acción: " & ex.Message)
             conn.cerrarConexion()
         End Try

@@ -200,7 +200,7 @@ hora_envio_documento) VALUES (@id_responsable, @id_produccion, @id_contrato, @pe
             c.mytrans.Commit()
             c.cerrarConexion()
         Catch ex As Exception
-            c.mytrans.Rollback()
+            If c.mytrans IsNot Nothing Then c.mytrans.Rollback()
             MsgBox("No se ha podido insertar el picaje: " & ex.Message)
             c.cerrarConexion()
         End Try
@@ -279,7 +279,7 @@ hora_envio_documento) VALUES (@id_responsable, @id_produccion, @id_contrato, @pe
             c.cerrarConexion()
 
         Catch ex As Exception
-            c.mytrans.Rollback()
+            If c.mytrans IsNot Nothing Then c.mytrans.Rollback()
             MsgBox("No se ha podido insertar el picaje: " & ex.Message)
             c.cerrarConexion()
         End Try
