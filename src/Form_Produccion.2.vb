@@ -123,6 +123,10 @@ Partial Public Class Form_Produccion
     End Sub
 
     Private Sub BackgroundWorker_ActualizarAsunto_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_ActualizarAsunto.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Exit Sub
+        End If
         calcular_resumen_asunto()
 
         ' Setting DataSource and ResetText raises these events, so they are detached while
@@ -191,7 +195,7 @@ Partial Public Class Form_Produccion
         comando_.Parameters.AddWithValue("@usuario", _auth_id)
         lector = comando_.ExecuteReader()
         While lector.Read
-            delegacion_ = lector("nivel")
+            If Not IsDBNull(lector("nivel")) Then delegacion_ = lector("nivel")
         End While
         lector.Close()
 
@@ -265,7 +269,7 @@ WHERE cc.obra_generica = @obra_generica" & sql_delegacion & " ORDER BY a.asunto"
         Label_subasunto.Text = "Subasunto"
         Label_subasunto.Height = 18
         Label_subasunto.Width = 97
-        Label_subasunto.Font = New Font(Me.Font.Size, 11.25)
+        Label_subasunto.Font = New Font(Me.Font.FontFamily, 11.25F)
         Label_subasunto.Font = New Font(Label_subasunto.Font, FontStyle.Bold)
         Label_subasunto.Location = New Point(16, 9)
         Label_subasunto.Visible = True
@@ -350,7 +354,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
                 End If
 
             Next
-            sender.DataSource = seleccionarDentroTabla(where, todosEmpleados)
+            sender.DataSource = seleccionarDentroTabla(where, todosEmpleados1)
             sender.DisplayMember = "nombre"
             sender.ValueMember = "codigo"
         End If
@@ -371,7 +375,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
                 End If
 
             Next
-            sender.DataSource = seleccionarDentroTabla(where, todosEmpleados)
+            sender.DataSource = seleccionarDentroTabla(where, todosEmpleados2)
             sender.DisplayMember = "nombre"
             sender.ValueMember = "codigo"
         End If
