@@ -324,7 +324,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -346,7 +346,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -367,7 +367,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -387,7 +387,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -407,7 +407,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -427,7 +427,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -450,7 +450,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else
@@ -491,7 +491,7 @@ WHERE s.id_asunto = @asunto ORDER BY s.subasunto"
             Dim palabras As Integer = sender.Text.ToString.Split(" ").Count
             Dim where As String = ""
             For i As Integer = 0 To palabras - 1
-                Dim palabra = sender.Text.ToString.Split(" ")(i)
+                Dim palabra = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
                 If i = 0 Then
                     where = "nombre like '%" & palabra & "%'"
                 Else

@@ -26,7 +26,7 @@ Partial Public Class Form_Produccion
 
             For i As Integer = 0 To ((words) - 1)
 
-                Dim searchValue As String = sender.Text.ToString.Split(" ")(i)
+                Dim searchValue As String = sender.Text.ToString.Split(" ")(i).Replace("'", "''")
 
                 If i = 0 Then
 
