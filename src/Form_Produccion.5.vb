@@ -338,7 +338,6 @@ WHERE n.fecha_eliminacion IS NULL AND p.fecha= '" & fecha_entera & "' AND p.id_e
         calculo_horas_dia()
         consulta_ult_dia()
         actualizar_empleados()
-        consulta_ultimo_responsable(ListBox1)
 
 
         ' The missing-hours counter and its list restart whenever the date changes.
@@ -351,6 +350,7 @@ WHERE n.fecha_eliminacion IS NULL AND p.fecha= '" & fecha_entera & "' AND p.id_e
 
 
         TextBox6.Text = cuenta
+        consulta_ultimo_responsable(ListBox1)
         comprobar_hora_firma_permisos(ComboBox5.SelectedValue, DateTimePicker1.Value.ToString("yyyy-MM-dd"))
     End Sub
 
