@@ -253,10 +253,12 @@ hora_envio_documento) VALUES (@id_responsable, @id_produccion, @id_contrato, @pe
                 cmd_picaje.Parameters.AddWithValue("@id_parte_hora", id_parte_hora)
                 cmd_picaje.ExecuteNonQuery()
 
-                ' The new record's id is read back as the highest id in the table, and the
-                ' breakdown below is attached to it. Appending "" turns a NULL maximum into an
-                ' empty string.
-                consulta = c.consulta("SELECT Max(s.id_hist_picaje) AS ult FROM historico_picajes AS s")
+                ' The new record's id is read back with LAST_INSERT_ID() inside the transaction,
+                ' and the breakdown below is attached to it. Appending "" turns a NULL value into
+                ' an empty string.
+                Dim cmd_ult As New MySqlCommand("SELECT LAST_INSERT_ID() AS ult", c.conexion)
+                cmd_ult.Transaction = c.mytrans
+                consulta = cmd_ult.ExecuteReader()
                 While consulta.Read
                     id_hist_picaje = consulta.Item("ult") & ""
                 End While
@@ -455,7 +457,7 @@ WHERE p.id_preciario= " & IIf(IsNothing(ComboBox12.SelectedValue), -1, ComboBox1
         Dim id_not As Integer = -1
 
         ' p1 = 1 means TextBox1_TextChanged has already resolved the work order, so the reload is
-        ' skipped. p1 is set back to 0 only at the end of this block.
+        ' skipped. p1 is set back to 0 at the end of this block and by TextBox1_TextChanged.
         If p1 <> 1 And ComboBox5.Text <> "" Then
 
             If id_not_nuevo_alta_ = -1 Then
@@ -515,10 +517,13 @@ WHERE p.id_preciario= " & IIf(IsNothing(ComboBox12.SelectedValue), -1, ComboBox1
             ComboBox12.ResetText()
 
             p1 = 0
+        ElseIf p1 = 1 Then
+            id_not = n_ot
         End If
 
         ' These checkboxes are cleared on every selection change, including when the reload above
-        ' is skipped. In that case id_not is still -1 when it is passed on.
+        ' is skipped. When it is skipped because p1 = 1, id_not is taken from n_ot; otherwise it is
+        ' still -1 when it is passed on.
         CheckBox1.Checked = False
         CheckBox3.Checked = False
         CheckBox4.Checked = False
@@ -567,8 +572,13 @@ WHERE p.id_preciario= " & IIf(IsNothing(ComboBox12.SelectedValue), -1, ComboBox1
                 Exit Sub
             End If
 
-            ' The text must be a whole number or Integer.Parse throws.
-            If Integer.Parse(TextBox1.Text) > max_orden Then
+            ' Text that is not a whole number ends the handler.
+            Dim orden_tecleado As Integer
+            If Not Integer.TryParse(TextBox1.Text, orden_tecleado) Then
+                c.cerrarConexion()
+                Exit Sub
+            End If
+            If orden_tecleado > max_orden Then
                 ' The revision is capped at the highest one that exists. The handler is detached
                 ' while the text is reset.
                 MsgBox("el orden maximo que puede introducior es " & max_orden)
@@ -589,8 +599,10 @@ WHERE p.id_preciario= " & IIf(IsNothing(ComboBox12.SelectedValue), -1, ComboBox1
                 consulta.Close()
 
                 ' Setting SelectedValue raises ComboBox5_SelectedIndexChanged. Because p1 is
-                ' already 1, that handler skips its reload block and only clears the checkboxes.
+                ' already 1, that handler skips its reload block, clears the checkboxes and runs
+                ' its checks with n_ot. p1 is then set back to 0.
                 ComboBox5.SelectedValue = n_ot
+                p1 = 0
                 c.cerrarConexion()
 
                 actualizar_not(n_ot)
