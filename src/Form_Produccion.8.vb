@@ -33,6 +33,7 @@ Partial Public Class Form_Produccion
         End If
 
         If CONN.isOpen = False Then : CONN.abrirConexion() : End If
+        Try
         ' Only price lines with at least one executed, forecast or certified entry are kept by the
         ' HAVING clause. Lines without entries show 0 quantities and totals, and executed
         ' quantities are summed per line.
@@ -40,8 +41,8 @@ Partial Public Class Form_Produccion
 	p.linea AS Linea,
 	p.descripcion AS Descripcion,
 	p.precio_unitario AS P_Unit,
-	IF(e.id_ejecutado IS NULL, 0, SUM(e.cantidad)) AS Cant_e,
-	IF(e.id_ejecutado IS NULL, 0, SUM(e.cantidad))* p.precio_unitario AS Total_e,
+	IF(e.id_ejecutado IS NULL, 0, (SELECT SUM(x.cantidad) FROM gstpr_prod_ejecutado AS x WHERE x.id_not = n.id_not AND x.linea = p.id_preciario AND x.fecha_eliminacion IS NULL)) AS Cant_e,
+	IF(e.id_ejecutado IS NULL, 0, (SELECT SUM(x.cantidad) FROM gstpr_prod_ejecutado AS x WHERE x.id_not = n.id_not AND x.linea = p.id_preciario AND x.fecha_eliminacion IS NULL))* p.precio_unitario AS Total_e,
 	IF(pf.id_previsto_a_fin IS NULL, 0, pf.cantidad) AS Cant_pf,
 	IF(pf.id_previsto_a_fin IS NULL, 0, pf.cantidad) * p.precio_unitario AS Total_pf,
 	IF(c.id_certificado IS NULL, 0, c.cantidad) AS Cant_c,
@@ -209,8 +210,8 @@ FROM
             ' A row counts here only when it has a C_Impr code, and it adds its hcl, not its hr.
             hrcliente += IIf(IsDBNull(row.Cells(7).Value), 0, row.Cells(5).Value)
             ' Direct and indirect totals add hcl, split by the client category labour type.
-            total_directos += IIf(row.Cells(8).Value = "Directo", row.Cells(5).Value, 0)
-            total_indirectos += IIf(row.Cells(8).Value = "Indirecto", row.Cells(5).Value, 0)
+            total_directos += IIf(Not IsDBNull(row.Cells(8).Value) AndAlso row.Cells(8).Value = "Directo", row.Cells(5).Value, 0)
+            total_indirectos += IIf(Not IsDBNull(row.Cells(8).Value) AndAlso row.Cells(8).Value = "Indirecto", row.Cells(5).Value, 0)
 
             ' tot_hr is cumulative, so the split below skips every row read before the first one
             ' with nonzero client hours.
@@ -249,8 +250,8 @@ SELECT
 	n.fecha_fin,
 	n.certificacion,
 	n.estado_norravex,
-	SUM(p.hr) AS hr,
-	SUM(p.hcl) AS hcl,
+	(SELECT SUM(p2.hr) FROM gstpr_prod_produccion AS p2 WHERE p2.id_not = n.id_not AND p2.fecha_elimina IS NULL) AS hr,
+	(SELECT SUM(p2.hcl) FROM gstpr_prod_produccion AS p2 WHERE p2.id_not = n.id_not AND p2.fecha_elimina IS NULL) AS hcl,
 	(c.cantidad * pc.precio_unitario) As Total_c
 FROM
 	gstpr_prod_not AS n
@@ -274,7 +275,9 @@ FROM
         da.Fill(DT)
         bs.DataSource = DT
         DataGridView4.DataSource = bs
-        CONN.cerrarConexion()
+        Finally
+            CONN.cerrarConexion()
+        End Try
         DataGridView4.Columns("id_not").Visible = False
         DataGridView4.Columns("n_ot").Visible = True
         DataGridView4.Columns("orden").Visible = True

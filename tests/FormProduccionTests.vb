@@ -446,6 +446,17 @@ Public Class FormProduccionTests
         VentanasTests.Cerrar()
     End Sub
 
+    ' Guards that an employee whose category is not among the client's leaves his hours out of the totals instead of throwing.
+    <Fact>
+    Public Sub OT_con_empleado_de_categoria_desconocida_suma_solo_las_directas_de_los_demas()
+        AccesoTests.Escalar("UPDATE gstpr_prod_empleadosmeisa SET Categoria_zalreto = 9999 WHERE id_empleados = 1202 AND obra_generica = 1")
+        Dim v = Abrir()
+        C(Of ComboBox)(v, "ComboBox5").SelectedValue = 1201
+        Assert.Equal("8", VentanasTests.Texto(v, "TextBox92"))
+        Assert.Equal("0", VentanasTests.Texto(v, "TextBox91"))
+        VentanasTests.Cerrar()
+    End Sub
+
     <Fact>
     Public Sub Guardar_sin_jefe_de_equipo_lo_pide_y_no_graba()
         Dim v = Abrir()
