@@ -19,7 +19,7 @@ Public Class Funciones
 
     'FUNCIONES UTILES PARA SISTEMA
     Public Function Redondeo(Numero, Decimales)
-        Return Math.Round(((Numero * (10 ^ Decimales)) + 0.5) / (10 ^ Decimales), MidpointRounding.ToEven)
+        Return Math.Round(CDbl(Numero), CInt(Decimales), MidpointRounding.AwayFromZero)
     End Function
 
     Private Sub crear_directorio()
