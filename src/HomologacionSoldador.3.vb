@@ -61,6 +61,10 @@ Partial Public Class HomologacionSoldador
     ''' allowed here.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox("Error al cargar los datos: " & e.Error.Message)
+            Exit Sub
+        End If
 
         ComboBox4.DataSource = TodosWPS
         ComboBox4.DisplayMember = "nombre"
