@@ -45,8 +45,8 @@ Partial Public Class HomologacionSoldador
                 ' 1, so in that case the e_todos value read just above does not remain.
                 CheckBox1.Checked = True
             End If
-            ' This block runs after the espesor1 block, so the espesor2 value alone decides the
-            ' final checkbox state and wps_espesort. For example, a null espesor1 with espesor2
+            ' This block runs after the espesor1 block; the box is only checked here when both
+            ' thicknesses are null. For example, a null espesor1 with espesor2
             ' present ends unchecked with wps_espesort 0.
             If Not IsDBNull(datos("espesor2")) Then
                 wps_espesor2 = datos("espesor2")
@@ -54,8 +54,10 @@ Partial Public Class HomologacionSoldador
                 CheckBox1.Checked = False
                 wps_espesort = 0
             Else
+                If IsDBNull(datos("espesor1")) Then
+                    CheckBox1.Checked = True
+                End If
                 wps_espesort = datos("e_todos")
-                CheckBox1.Checked = True
             End If
 
             '... DATOS material 2
@@ -71,6 +73,7 @@ Partial Public Class HomologacionSoldador
             ctrl = SplitContainer6.Panel2.Controls(i)
             If TypeOf ctrl Is TableLayoutPanel Then
                 SplitContainer6.Panel2.Controls.Remove(ctrl)
+                ctrl.Dispose()
             End If
             i -= 1
         End While
@@ -373,6 +376,7 @@ Partial Public Class HomologacionSoldador
                 ' Detached before removal so the dropped grid no longer calls configurar_dtg.
                 RemoveHandler dtgsoldador.DataBindingComplete, New DataGridViewBindingCompleteEventHandler(AddressOf configurar_dtg)
                 SplitContainer8.Panel1.Controls.Remove(dtgsoldador)
+                dtgsoldador.Dispose()
 
 
             End If
