@@ -17,6 +17,7 @@ Partial Public Class HomologacionSoldador
                 Dim dtg_borrar As DataGridView = CType(ctrl, DataGridView)
                 RemoveHandler dtg_borrar.DataBindingComplete, AddressOf configurar_dtg
                 SplitContainer8.Panel1.Controls.Remove(ctrl)
+                ctrl.Dispose()
             End If
         Next
 
@@ -85,6 +86,7 @@ Partial Public Class HomologacionSoldador
                 Dim dtg_borrar As DataGridView = CType(ctrl, DataGridView)
                 RemoveHandler dtg_borrar.DataBindingComplete, AddressOf configurar_dtg_homologaciones_individuales
                 SplitContainer8.Panel2.Controls.Remove(ctrl)
+                ctrl.Dispose()
             End If
         Next
 
@@ -106,9 +108,9 @@ Partial Public Class HomologacionSoldador
             ' Here the bounds are compared against Now, including the time of day, not against
             ' whole days as in the welder list.
             If IsDBNull(fila.Cells(6).Value) = True Or IsNothing(fila.Cells(6).Value) Then
-            ElseIf (DateTime.Parse(fila.Cells(6).Value) >= Now.AddDays(11) And DateTime.Parse(fila.Cells(6).Value) <= Now.AddDays(20)) Then
+            ElseIf (DateTime.Parse(fila.Cells(6).Value) > Now.AddDays(10) And DateTime.Parse(fila.Cells(6).Value) <= Now.AddDays(20)) Then
                 fila.DefaultCellStyle.BackColor = Color.PaleGoldenrod
-            ElseIf (DateTime.Parse(fila.Cells(6).Value) >= Now.AddDays(1) And DateTime.Parse(fila.Cells(6).Value) <= Now.AddDays(10)) Then
+            ElseIf (DateTime.Parse(fila.Cells(6).Value) > Now And DateTime.Parse(fila.Cells(6).Value) <= Now.AddDays(10)) Then
                 fila.DefaultCellStyle.BackColor = Color.OrangeRed
             ElseIf DateTime.Parse(fila.Cells(6).Value) <= Now Then
                 fila.DefaultCellStyle.BackColor = Color.Red
@@ -136,6 +138,7 @@ Partial Public Class HomologacionSoldador
                 Dim dtg_borrar As DataGridView = CType(ctrl, DataGridView)
                 RemoveHandler dtg_borrar.DataBindingComplete, AddressOf configurar_dtg
                 SplitContainer8.Panel1.Controls.Remove(ctrl)
+                ctrl.Dispose()
             End If
         Next
         Dim texto_seleccionado_Combo As String = ""
@@ -197,6 +200,7 @@ Partial Public Class HomologacionSoldador
             Dim ctrl As Control = SplitContainer6.Panel1.Controls(c)
             If TypeOf ctrl Is TableLayoutPanel Then
                 SplitContainer6.Panel1.Controls.Remove(ctrl)
+                ctrl.Dispose()
             End If
         Next
 
