@@ -13,6 +13,7 @@ Partial Public Class HomologacionSoldador
         ' Starts a separate Excel instance through late binding, so calls on it are resolved at
         ' run time.
         aplicacion_excel = CreateObject("Excel.Application")
+        Try
         libros = aplicacion_excel.Workbooks.Add
         If OpenFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         Dim hojas As Object
@@ -39,6 +40,7 @@ Partial Public Class HomologacionSoldador
                 ' match the row numbers in contador.
                 Dim array_origen As Array = rango_origen.Value
                 For contador = 1 To ultima_fila
+                    If array_origen(contador, 1) Is Nothing Then Continue For
                     ' The ElseIf chain stops at the first matching label, so order matters. A line
                     ' holding two labels is read only by the earlier branch. For example,
                     ' "Temperatura" with both "precalentamiento" and "pasadas" goes to preheat.
@@ -129,10 +131,10 @@ Partial Public Class HomologacionSoldador
                         gradiente_calentamiento = array_origen(contador, 1).Split("o")(1).Trim
                         gradiente_calentamiento_inferior = array_origen(contador + 1, 1).Split("h")(0).Split("e")(2).Trim
                         velocidad_gradiente_calentamiento = array_origen(contador + 1, 1).Split("h")(1).Split("a ")(2).Split("V")(0).Trim
-                        ' Starting at LastIndexOf(" ") - 1 keeps the character before the last
-                        ' space and the space itself. For "a b xy" the last space is at 3, so the
-                        ' result is "b xy". Elsewhere + 1 keeps only the last word.
-                        gradiente_calentamiento_superior = array_origen(contador + 1, 1).Substring(array_origen(contador + 1, 1).LastIndexOf(" ") - 1)
+                        ' Starting at LastIndexOf(" ") + 1 keeps only the last word. For "a b xy"
+                        ' the last space is at 3, so the
+                        ' result is "xy".
+                        gradiente_calentamiento_superior = array_origen(contador + 1, 1).Substring(array_origen(contador + 1, 1).LastIndexOf(" ") + 1)
                     ElseIf array_origen(contador, 1).Contains("Temperatura de mantenimiento") Then
                         temperatura_mantenimiento = array_origen(contador, 1).Split("o ")(1).Trim
                     ElseIf array_origen(contador, 1).Contains("Mínimo Máximo Tiempo") Then
@@ -143,9 +145,8 @@ Partial Public Class HomologacionSoldador
                     ElseIf array_origen(contador, 1).Contains("Gradiente de enfriamiento") Then
                         gradiente_enfriamiento_interpases_inferior = array_origen(contador, 1).Split("o ")(1).Trim
                         gradiente_enfriamiento_inferior = array_origen(contador + 1, 1).Split("h")(0).Split("e ")(1).Trim
-                        ' Same offset as above: the result includes the character before the last
-                        ' space.
-                        velocidad_gradiente_enfriamiento = array_origen(contador + 1, 1).Substring(array_origen(contador + 1, 1).LastIndexOf(" ") - 1)
+                        ' Same offset as above: + 1 keeps only the last word.
+                        velocidad_gradiente_enfriamiento = array_origen(contador + 1, 1).Substring(array_origen(contador + 1, 1).LastIndexOf(" ") + 1)
                     ElseIf array_origen(contador, 1).Contains("Enfriamiento libre desde") Then
                         gradiente_enfriamiento_inferior_libre = array_origen(contador, 1).Substring(array_origen(contador, 1).LastIndexOf(" ") + 1)
                     ElseIf array_origen(contador, 1).Contains("Gas de protección") Then
@@ -275,8 +276,10 @@ Partial Public Class HomologacionSoldador
         ' chosen source file is left as it was on disk.
         destinoxlsx = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\resultados_wps.xlsx"
         libros.SaveAs(destinoxlsx)
-        aplicacion_excel.Quit()
         libros.Close()
-        aplicacion_excel.Quit()
+        Finally
+            aplicacion_excel.DisplayAlerts = False
+            aplicacion_excel.Quit()
+        End Try
     End Sub
 End Class
