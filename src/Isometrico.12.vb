@@ -201,6 +201,9 @@ Partial Public Class Isometrico
                                                         Dim sql3 As String = "INSERT INTO gstpr_calidad_datos_remesa (remesa, id_isometrico, id_union, id_tipo_ensayo, id_usuario_modif, fecha_modificacion, requerida) VALUES (" & id_remesa & ", " & id_isometrico & ", " & id_union & ", " & id_tipo_ensayo & ", " & _auth_id & ", STR_TO_DATE('" & fecha_ens.ToShortDateString & "', '%d/%m/%Y'),'1')"
                                                         cnx3.manipuladorDatos(sql3)
                                                         cnx3.cerrarConexion()
+                                                    Else
+                                                        lect.Close()
+                                                        cnx.cerrarConexion()
                                                     End If
 
                                                     contador = contador + 1
