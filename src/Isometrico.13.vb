@@ -41,6 +41,9 @@ Partial Public Class Isometrico
         res = CInt(Val(Split(ensayo.Name, "_")(1)))
         Panel1.VerticalScroll.Visible = True
         ' The panel is rebuilt from scratch, so the previous listing is removed first.
+        For Each c As Control In Panel1.Controls.Cast(Of Control)().ToList()
+            c.Dispose()
+        Next
         Panel1.Controls.Clear()
 
         If Not cnx.isOpen Then cnx.abrirConexion()
