@@ -37,8 +37,11 @@ Partial Public Class Isometrico
             Dim comando As New MySqlCommand(query, cnx.conexion)
             comando.Parameters.AddWithValue("@circuito", circuito)
             comando.Parameters.AddWithValue("@presion", presion)
-            comando.ExecuteNonQuery()
-            cnx.cerrarConexion()
+            Try
+                comando.ExecuteNonQuery()
+            Finally
+                cnx.cerrarConexion()
+            End Try
             ' The new circuit joins the circuit lists of this page and of the new joints.
             RemoveHandler ComboBox35.SelectedIndexChanged, AddressOf ComboBox35_SelectedIndexChanged
             cargar_circuito(ComboBox35, tabla36)
@@ -193,6 +196,9 @@ WHERE u.id_isometrico = " & ComboBox36.SelectedValue & " AND u.fecha_eliminar IS
     Private Sub dibujar_circuito()
         Panel2.VerticalScroll.Visible = True
         ' Removes the previous circuit's drawing before rebuilding it.
+        For Each ctl As Control In Panel2.Controls.Cast(Of Control)().ToList()
+            ctl.Dispose()
+        Next
         Panel2.Controls.Clear()
         Dim circuito As Integer = ComboBox35.SelectedValue
         If cnx.isOpen Then
@@ -270,7 +276,7 @@ WHERE u.id_circuito= " & circuito & " ORDER BY i.id_isometrico, u.id_union"
         ' Grouping gives one row, and so one checkbox, per test type of the joint.
         Dim lammia As String = "SELECT d.id_union, d.id_tipo_ensayo, t.orden, e.liberado AS liberado FROM gstpr_calidad_datos_remesa AS d
         LEFT JOIN gstpr_calidad_tipos_ensayos AS t ON t.id_ensayo=d.id_tipo_ensayo
-        LEFT JOIN gstpr_calidad_resultados_ensayos AS e ON e.id_ensayo = d.id_tipo_ensayo
+        LEFT JOIN gstpr_calidad_resultados_ensayos AS e ON e.id_ensayo = d.id_tipo_ensayo AND e.id_union = d.id_union
         WHERE d.id_union = " & arianna & " GROUP BY d.id_union, d.id_tipo_ensayo"
         Dim abreme As New MySqlDataAdapter(lammia, cnx.conexion)
         tabla38.Clear()
