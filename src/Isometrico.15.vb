@@ -239,6 +239,9 @@ Partial Public Class Isometrico
 
         ' Clearing first means repeated loads rebuild the list instead of stacking controls.
         Panel5.VerticalScroll.Visible = True
+        While Panel5.Controls.Count > 0
+            Panel5.Controls(0).Dispose()
+        End While
         Panel5.Controls.Clear()
 
         Dim codigo As Integer, consulta As String
