@@ -35,9 +35,8 @@ Partial Public Class FormParteDiario
     Private Sub Button66_Click(sender As Object, e As EventArgs) Handles Button66.Click
 
         Dim dt As New DataTable
-        ' The text entered must be a numeric employee code. Cancelling or typing letters makes the
-        ' conversion to Integer fail.
-        Dim codigo As Integer = InputBox("Introduce tu codigo de empleado", "CAMBIAR RESPONSABLE DE PARTE DIARIO", TextBox94.Text)
+        ' The text entered must be a numeric employee code. Cancelling or typing letters gives 0.
+        Dim codigo As Integer = Val(InputBox("Introduce tu codigo de empleado", "CAMBIAR RESPONSABLE DE PARTE DIARIO", TextBox94.Text))
 
         Dim p As New Parte_Diario(asunto, _auth_id, id_cliente, id_obra_generica)
 

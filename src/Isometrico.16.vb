@@ -288,7 +288,7 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & isometrico_numero & ubic
         ' Detached while the search dialog is open and attached again once it closes.
         RemoveHandler ComboBox22.SelectedIndexChanged, AddressOf ComboBox22_SelectedIndexChanged
 
-        Dim opcion As Integer = InputBox("Introduce un criterio de busqueda (1)Isométrico, (2)Linea o (3)Cod. Circuito", "BUSCAR REMESA", 1)
+        Dim opcion As Integer = Val(InputBox("Introduce un criterio de busqueda (1)Isométrico, (2)Linea o (3)Cod. Circuito", "BUSCAR REMESA", 1))
         If opcion = 1 Then
         ElseIf opcion = 2 Then
         ElseIf opcion = 3 Then
