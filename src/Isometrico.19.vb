@@ -20,6 +20,11 @@ Partial Public Class Isometrico
 
     Private Sub guardar_rechazos_rx_primeravez()
 
+        If hay_grupos_sin_resultado() Then
+            MsgBox("Falta seleccionar el resultado de alguna unión", MsgBoxStyle.Exclamation, "GUARDAR INFORME")
+            Exit Sub
+        End If
+
         Dim tabla As Integer = 0
 
         Dim array_informes As ArrayList = New ArrayList()
@@ -46,8 +51,8 @@ Partial Public Class Isometrico
                 Dim rbSeleccionado = groupbox.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
 
                 ' Each group box needs one checked radio button whose name carries the result code
-                ' after the first underscore. With none checked, rbSeleccionado is Nothing and
-                ' reading its Name throws.
+                ' after the first underscore. The save stops before this loop if any box has none
+                ' checked.
                 Dim cod_resultado As Integer = Split(rbSeleccionado.Name, "_")(1)
                 Dim informar As Integer = IIf(cod_resultado = 1, 1, 0)
                 ' tabla counts only group boxes whose result code is not 1. Each box adds one, and
@@ -163,6 +168,11 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub guardar_rechazos_rx_nveces()
+
+        If hay_grupos_sin_resultado() Then
+            MsgBox("Falta seleccionar el resultado de alguna unión", MsgBoxStyle.Exclamation, "GUARDAR INFORME")
+            Exit Sub
+        End If
 
         Dim tabla As Integer = 0
 
@@ -300,6 +310,10 @@ Partial Public Class Isometrico
         dibujar_remesa_resultados_informes()
 
     End Sub
+
+    Private Function hay_grupos_sin_resultado() As Boolean
+        Return TabPage8.Controls.OfType(Of GroupBox)().Any(Function(g) Not g.Controls.OfType(Of RadioButton)().Any(Function(r) r.Checked))
+    End Function
 
     Private Sub Button28_Click(sender As Object, e As EventArgs) Handles Button28.Click
 
