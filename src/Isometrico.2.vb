@@ -323,8 +323,8 @@ Partial Public Class Isometrico
             sender.DisplayMember = "nombre"
             sender.ValueMember = "codigo"
             sender.ResetText()
-            cnx.cerrarConexion()
         End If
+        cnx.cerrarConexion()
     End Sub
 
     Private Sub cargar_categoria(sender As ComboBox, tbl As DataTable)
