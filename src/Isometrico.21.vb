@@ -10,6 +10,7 @@ Partial Public Class Isometrico
     ''' GroupBox6 rather than on sender.
     ''' </summary>
     Private Sub RadioButton5_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton6.CheckedChanged, RadioButton5.CheckedChanged
+        If Not DirectCast(sender, RadioButton).Checked Then Exit Sub
         If cnx.isOpen = False Then
             cnx.abrirConexion()
         End If
@@ -309,19 +310,20 @@ WHERE r.id_union = " & union & " AND r.id_ensayo = " & ensayo & " AND r.liberado
                                             End If
 
                                             ' Only tests 1 and 15 force plates to 1 and read the
-                                            ' revision. rev_rel is declared at method scope, so
-                                            ' other tests reuse its last value, or 0.
+                                            ' revision. Other tests use revision 0.
                                             If ensayo = 1 Or ensayo = 15 Then   'Calculo aneados para realizar el ensayo de liquidos penetrantes 
                                                 placas = 1
                                                 rev_rel = IIf(IsDBNull(ls("id_revision_realizacion")), 0, ls("id_revision_realizacion"))
                                             Else
                                                 placas = 0
+                                                rev_rel = 0
                                             End If
 
                                             ' A revision of 0 is passed as -1.
                                             calculo_de_fechas(union, IIf(rev_rel = 0, -1, rev_rel), ensayo)
                                             If fecha_soldado > radio_informe Then
                                                 MsgBox("El ensayo está realizando con anterioridad a la fecha de produccion, no se puede grabar este informe para esta union")
+                                                cnx_2.cerrarConexion()
                                             Else
                                                 sentencia = "INSERT INTO gstpr_calidad_resultados_ensayos (id_ensayo, id_informe, id_union, Resultado, id_usuario_modif, fecha_modificacion, liberado, id_linea_remesa, placas, id_revision_realizacion) VALUES (" & ensayo &
                                                 ", " & informe &
