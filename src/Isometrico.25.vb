@@ -118,7 +118,7 @@ WHERE d.pasa_a_despiece IS NULL AND d.id_resto IS NULL AND l.id_lista = @id_list
         ' change. With no radio button checked it keeps its default of 0 and the click acts as a
         ' deadline change.
         Dim ud As Integer
-        Dim fecha = DateTimePicker13.Value
+        Dim fecha = DateTimePicker13.Value.Date
         If RadioButton33.Checked = True Then
             estado = ""
             ud = 0
@@ -139,6 +139,7 @@ WHERE d.pasa_a_despiece IS NULL AND d.id_resto IS NULL AND l.id_lista = @id_list
         If cnx.isOpen = False Then
             cnx.abrirConexion()
         End If
+        Try
 
         For Each fila As Object In DataGridView9.SelectedRows
             Dim hay_error = 0
@@ -146,7 +147,7 @@ WHERE d.pasa_a_despiece IS NULL AND d.id_resto IS NULL AND l.id_lista = @id_list
             Dim id_elemento As Integer = CInt(DataGridView9.Rows(fila.index).Cells(0).Value)
             ' One row per state already recorded for the element, each carrying its deadline. With
             ' none recorded the table is empty, none of the checks below run and the insert goes
-            ' ahead.
+            ' ahead, except for a deadline change, which is written directly.
             Dim sql3 = "SELECT e.id_estado, e.fecha, l.cantidad, l.fecha_limite FROM gstpr_prod_list_estadoselementos  as e
 LEFT JOIN gstpr_prod_list_elementosdelalista as l on l.id_elementos_lista=e.id_elemento
 WHERE id_elemento= " & id_elemento
@@ -200,9 +201,17 @@ WHERE id_elemento= " & id_elemento
                 Next
             End If
             ' The deadline is rewritten once per state row whose stored deadline differs, and
-            ' hay_error stops a state 0 row being inserted. An element with no state rows skips
-            ' this loop, keeps its deadline and gets a state 0 row.
+            ' hay_error stops a state 0 row being inserted. An element with no state rows has its
+            ' deadline written once directly.
             If ud = 0 Then
+                hay_error = 1
+                If tabla7.Rows.Count = 0 Then
+                    Dim sql9 As String = "UPDATE gstpr_prod_list_elementosdelalista SET fecha_limite= STR_TO_DATE('" & fecha.ToShortDateString & "', '%d/%m/%Y') WHERE
+        id_elementos_lista = " & id_elemento
+                    cnx.manipuladorDatos(sql9)
+                    MsgBox("Se ha modificado la fecha límite")
+                    hay_error = 1
+                End If
                 For Each r5 As DataRow In tabla7.Rows
                     If fecha <> CDate(r5.Item("fecha_limite")) Then
                         ' STR_TO_DATE reads day/month/year, so the PC's short date format must be
@@ -215,14 +224,16 @@ WHERE id_elemento= " & id_elemento
                     End If
                 Next
             End If
-            ' Still 0 only when no blocking conflict was found and no deadline was changed.
+            ' Still 0 only when no blocking conflict was found and the state is not a deadline (ud 0).
             If hay_error = 0 Then
                 Dim sql4 As String = "INSERT INTO gstpr_prod_list_estadoselementos (id_elemento, id_estado, fecha)
         VALUES (" & id_elemento & ", " & ud & ", STR_TO_DATE('" & fecha.ToShortDateString & "', '%d/%m/%Y'))"
                 cnx.manipuladorDatos(sql4)
             End If
         Next
-        cnx.cerrarConexion()
+        Finally
+            cnx.cerrarConexion()
+        End Try
         rellenar_tabla_lista_materiales()
     End Sub
 End Class
