@@ -9,6 +9,9 @@ Partial Public Class Isometrico
 
     Private Sub dibujar_materiales()
         Panel13.VerticalScroll.Visible = True
+        For Each ctl As Control In Panel13.Controls.Cast(Of Control)().ToList()
+            ctl.Dispose()
+        Next
         Panel13.Controls.Clear()
 
         'Obtenemos el radiobutton activo (Ver spool - Ver Isometrico)
@@ -124,6 +127,7 @@ WHERE u.fecha_eliminar IS NULL " & where_usar
         ' codigo_despiece is 0 until a row of DataGridView13 has been double-clicked, so an
         ' earlier click writes "0". The box is locked so the value stays until it is
         ' double-clicked.
+        If sender.ReadOnly Then Exit Sub
         sender.Text = codigo_despiece
         sender.ReadOnly = True
     End Sub
@@ -151,6 +155,7 @@ WHERE u.fecha_eliminar IS NULL " & where_usar
 
 
     Private Sub DataGridView9_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView9.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         'cuando seleccionamos un elemento de la lista de materiales, nos tiene que marcar en el combobox el elemento de material que sea
         Dim radio_b_check As RadioButton = GroupBox42.Controls.OfType(Of RadioButton).FirstOrDefault(Function(r) r.Checked)
         'si está marcado el radiobutton deseleccionamos material
@@ -178,6 +183,7 @@ WHERE u.fecha_eliminar IS NULL " & where_usar
     End Sub
 
     Private Sub DataGridView13_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView13.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         'primero comprobamos si hay id materia
         Dim existe As Integer = 0
         ' A null in column 0 means the row has no cut-piece record yet, so -1 marks it and a
