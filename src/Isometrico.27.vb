@@ -36,6 +36,8 @@ Partial Public Class Isometrico
                 ' Welded joints are shown checked and disabled, so only unchecked joints are
                 ' processed.
                 If Not checkbox.Checked Then
+                    cantidad_material1 = -1
+                    cantidad_material2 = -1
                     For Each c2 As Control In Panel13.Controls
                         If TypeOf c2 Is TextBox Then
                             ' Only enabled boxes are read. consultar_uniones_con_materiales
@@ -134,7 +136,7 @@ WHERE id_material2= " & IIf(cantidad_material2 = -1, "Null", cantidad_material2)
 
 
                                     Dim consulta_de_insert2 As String = "INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_material2, id_usuario, fecha)
-            VALUES (" & id_union_aux & ", " & IIf(cantidad_material1 = -1, "Null", cantidad_material1) & ", " & IIf(cantidad_material2 = -1, "Null", cantidad_material2) & ", " & _auth_id & ", STR_TO_DATE('" & Now.ToShortDateString & "', '%d/%m/%Y'))"
+            VALUES (" & id_union_aux & ", " & IIf(cantidad_material1 = -1, "Null", cantidad_material1) & ", " & IIf(cantidad_material2 = -1, "Null", cantidad_material2) & ", " & _auth_id & ", CURDATE())"
                                     cnx.manipuladorDatos(consulta_de_insert2)
                                 Else
                                     While lect.Read
@@ -178,7 +180,7 @@ WHERE id_material2= " & IIf(cantidad_material2 = -1, "Null", cantidad_material2)
 
 
                                     Dim consulta_de_insert2 As String = "INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_material2, id_usuario, fecha)
-            VALUES (" & id_union_aux & ", " & IIf(cantidad_material1 = -1, "Null", cantidad_material1) & ", " & IIf(cantidad_material2 = -1, "Null", cantidad_material2) & ", " & _auth_id & ", STR_TO_DATE('" & Now.ToShortDateString & "', '%d/%m/%Y'))"
+            VALUES (" & id_union_aux & ", " & IIf(cantidad_material1 = -1, "Null", cantidad_material1) & ", " & IIf(cantidad_material2 = -1, "Null", cantidad_material2) & ", " & _auth_id & ", CURDATE())"
                                     cnx.manipuladorDatos(consulta_de_insert2)
                                 Else
                                     While lect.Read
@@ -220,7 +222,7 @@ WHERE id_material2= " & IIf(cantidad_material2 = -1, "Null", cantidad_material2)
 
 
                                 Dim consulta_de_insert2 As String = "INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_material2, id_usuario, fecha)
-            VALUES (" & id_union_aux & ", " & IIf(cantidad_material1 = -1, "Null", cantidad_material1) & ", " & IIf(cantidad_material2 = -1, "Null", cantidad_material2) & ", " & _auth_id & ", STR_TO_DATE('" & Now.ToShortDateString & "', '%d/%m/%Y'))"
+            VALUES (" & id_union_aux & ", " & IIf(cantidad_material1 = -1, "Null", cantidad_material1) & ", " & IIf(cantidad_material2 = -1, "Null", cantidad_material2) & ", " & _auth_id & ", CURDATE())"
                                 cnx.manipuladorDatos(consulta_de_insert2)
                             Else
                                 While lect.Read
@@ -250,10 +252,10 @@ WHERE id_material2= " & IIf(cantidad_material2 = -1, "Null", cantidad_material2)
                         dibujar_estado_proyecto()
                     Catch ex As Exception
 
-                        ' Any exception in this joint gets this same message. The connection is
+                        ' Any exception in this joint is shown with its own message. The connection is
                         ' closed, and the check at the top of the loop reopens it for the next
                         ' control.
-                        MsgBox("El material de la union " & linea & " ya está asignado en su totalidad")
+                        MsgBox("Error en la union " & linea & ": " & ex.Message)
                         cnx.cerrarConexion()
                     End Try
 
