@@ -162,9 +162,9 @@ Partial Public Class Isometrico
         Dim lh_h As Long = IIf(IsNothing(ComboBox4.SelectedValue), -1, ComboBox4.SelectedValue)
         Dim hh_h As Long = IIf(IsNothing(ComboBox7.SelectedValue), -1, ComboBox7.SelectedValue)
         Dim eh_h As Long = IIf(IsNothing(ComboBox6.SelectedValue), -1, ComboBox6.SelectedValue)
-        ' This conversion runs before the Try, so a non-numeric revision is not caught by the
+        ' This conversion runs inside the Try, so a non-numeric revision is caught by the
         ' handler below.
-        Dim revision As Long = TextBox1.Text
+        Dim revision As Long
         Dim fecha_creacion As DateTime = DateTimePicker26.Value
         Dim fecha_revision As DateTime = DateTimePicker2.Value
         Dim categoria_i As Long = IIf(IsNothing(ComboBox58.SelectedValue), -1, ComboBox58.SelectedValue)
@@ -178,6 +178,7 @@ Partial Public Class Isometrico
         Dim codigo_completo As String = ComboBox2.Text & "-" & ComboBox55.Text & "-" & ComboBox7.Text & "-" & ComboBox57.Text & numero_i & "-" & ComboBox6.Text
 
         Try
+            revision = TextBox1.Text
             If Not cnx.isOpen Then
                 cnx.abrirConexion()
             End If
@@ -220,7 +221,6 @@ Partial Public Class Isometrico
         Dim lh_h As Long = IIf(IsNothing(ComboBox4.SelectedValue), -1, ComboBox4.SelectedValue)
         Dim hh_h As Long = IIf(IsNothing(ComboBox7.SelectedValue), -1, ComboBox7.SelectedValue)
         Dim eh_h As Long = IIf(IsNothing(ComboBox6.SelectedValue), -1, ComboBox6.SelectedValue)
-        Dim revision As Long = TextBox1.Text
         Dim fecha_creacion As DateTime = DateTimePicker26.Value
         Dim fecha_revision As DateTime = DateTimePicker2.Value
         Dim categoria_i As Long = IIf(IsNothing(ComboBox58.SelectedValue), -1, ComboBox58.SelectedValue)
@@ -245,13 +245,14 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub ComboBox26_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox26.SelectedIndexChanged
+        Dim cnx2 As Conexion = Nothing
         Try
             ' Both handlers are detached while ComboBox1 is rebound, so that changing its
             ' DataSource does not fire ComboBox1_SelectedIndexChanged. If an exception occurs
-            ' before the AddHandler lines, both stay detached.
+            ' before the AddHandler lines, the Catch attaches both again.
             RemoveHandler Button1.Click, AddressOf Button1_Click
             RemoveHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
-            Dim cnx2 As New Conexion
+            cnx2 = New Conexion
             If Not cnx2.isOpen Then
                 cnx2.abrirConexion()
             End If
@@ -280,19 +281,23 @@ Partial Public Class Isometrico
             AddHandler Button1.Click, AddressOf Button1_Click
             AddHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
         Catch ex As Exception
+            If cnx2 IsNot Nothing Then cnx2.cerrarConexion()
+            AddHandler Button1.Click, AddressOf Button1_Click
+            AddHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
             MsgBox("Error numero: " & Err.Number & " - " & Err.Description)
         End Try
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         ' The revision number comes from TextBox4 and must be an integer. The conversion runs
-        ' before the Try.
-        Dim revis As Long = TextBox4.Text
+        ' inside the Try.
+        Dim revis As Long
         Dim fech As DateTime = DateTimePicker2.Value
         Dim iso As Long = ComboBox1.SelectedValue
         Dim obs As String = TextBox51.Text
 
         Try
+            revis = TextBox4.Text
             If Not cnx.isOpen Then
                 cnx.abrirConexion()
             End If
