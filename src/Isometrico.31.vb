@@ -17,12 +17,19 @@ Partial Public Class Isometrico
         ' Shows the vertical scroll bar for charts taller than the panel.
         Panel18.VerticalScroll.Visible = True
         ' Removes the labels of a previous drawing so a redraw does not stack on top of them.
+        For i As Integer = Panel18.Controls.Count - 1 To 0 Step -1
+            Dim ctl As Control = Panel18.Controls(i)
+            Dim fuente As System.Drawing.Font = ctl.Font
+            ctl.Dispose()
+            If fuente IsNot Panel18.Font Then fuente.Dispose()
+        Next
         Panel18.Controls.Clear()
         ' Opens only if needed, yet the connection is closed at the end either way, even when it
         ' was open on entry.
         If Not cnx.isOpen Then
             cnx.abrirConexion()
         End If
+        Try
 
         Dim lista_id As New ArrayList
         Dim Query As String
@@ -55,8 +62,8 @@ Partial Public Class Isometrico
             Next
             If valido = 0 Then
                 ' A row whose position has no cargo match, left by the LEFT JOIN, brings DBNull
-                ' here, and the Integer conversion throws.
-                Dim orden As Integer = row("orden")
+                ' here, which is read as 0.
+                Dim orden As Integer = If(IsDBNull(row("orden")), 0, row("orden"))
                 Dim myLabel1 As New Label
                 ' Because each code is drawn once, this name stays unique inside Panel18.
                 myLabel1.Name = "label_" & row("cod_empleado") & "_Panel18"
@@ -105,7 +112,7 @@ Partial Public Class Isometrico
                         End If
                     Next
                     If id_aux2 = 0 Then
-                        Dim orden2 As Integer = row2("orden")
+                        Dim orden2 As Integer = If(IsDBNull(row2("orden")), 0, row2("orden"))
                         Dim myLabel2 As New Label
                         myLabel2.Name = "label_" & row2("cod_empleado") & "_Panel18"
                         myLabel2.Text = row2("nombre_completo") & " (" & row2("cargo") & ")"
@@ -142,7 +149,7 @@ Partial Public Class Isometrico
                                 End If
                             Next
                             If id_aux3 = 0 Then
-                                Dim orden3 As Integer = row3("orden")
+                                Dim orden3 As Integer = If(IsDBNull(row3("orden")), 0, row3("orden"))
                                 Dim myLabel3 As New Label
                                 myLabel3.Name = "label_" & row3("cod_empleado") & "_Panel18"
                                 myLabel3.Text = row3("nombre_completo") & " (" & row3("cargo") & ")"
@@ -177,7 +184,7 @@ Partial Public Class Isometrico
                                         End If
                                     Next
                                     If id_aux4 = 0 Then
-                                        Dim orden4 As Integer = row4("orden")
+                                        Dim orden4 As Integer = If(IsDBNull(row4("orden")), 0, row4("orden"))
                                         Dim myLabel4 As New Label
                                         myLabel4.Name = "label_" & row4("cod_empleado") & "_Panel18"
                                         myLabel4.Text = row4("nombre_completo") & " (" & row4("cargo") & ")"
@@ -213,7 +220,7 @@ Partial Public Class Isometrico
                                                 End If
                                             Next
                                             If id_aux5 = 0 Then
-                                                Dim orden5 As Integer = row5("orden")
+                                                Dim orden5 As Integer = If(IsDBNull(row5("orden")), 0, row5("orden"))
                                                 Dim myLabel5 As New Label
                                                 myLabel5.Name = "label_" & row5("cod_empleado") & "_Panel18"
                                                 myLabel5.Text = row5("nombre_completo") & " (" & row5("cargo") & ")"
@@ -249,7 +256,7 @@ Partial Public Class Isometrico
                                                         End If
                                                     Next
                                                     If id_aux6 = 0 Then
-                                                        Dim orden6 As Integer = row6("orden")
+                                                        Dim orden6 As Integer = If(IsDBNull(row6("orden")), 0, row6("orden"))
                                                         Dim myLabel6 As New Label
                                                         myLabel6.Name = "label_" & row6("cod_empleado") & "_Panel18"
                                                         myLabel6.Text = row6("nombre_completo") & " (" & row6("cargo") & ")"
@@ -285,9 +292,11 @@ Partial Public Class Isometrico
                 Next
             End If
         Next
-        ' Runs only when drawing finishes. An exception thrown partway through leaves the
-        ' connection open and the panel partly filled.
+        Finally
+        ' Runs whether drawing finishes or throws. An exception thrown partway through leaves
+        ' the panel partly filled.
         cnx.cerrarConexion()
+        End Try
     End Sub
 
 End Class
