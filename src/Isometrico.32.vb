@@ -9,6 +9,12 @@ Partial Public Class Isometrico
     Private Sub dibujar_organigrama_calidad()
         Panel19.VerticalScroll.Visible = True
         ' Removes the labels of a previous draw, so repeated calls do not stack entries.
+        For i As Integer = Panel19.Controls.Count - 1 To 0 Step -1
+            Dim fuente As Font = Panel19.Controls(i).Font
+            Dim heredada As Boolean = fuente Is Panel19.Font
+            Panel19.Controls(i).Dispose()
+            If Not heredada Then fuente.Dispose()
+        Next
         Panel19.Controls.Clear()
 
         ' The connection is opened only if needed, but it is closed at the end even if it was
@@ -51,7 +57,7 @@ WHERE o.id_asunto = " & _asunto & " AND o.id_departamento = 2 ORDER BY c.orden"
             Next
 
             If existe = 0 Then
-                Dim c1 As Integer = CInt(r.Item("orden"))
+                Dim c1 As Integer = If(IsDBNull(r.Item("orden")), 0, CInt(r.Item("orden")))
                 Dim lb1 As New Label
                 ' Codes are drawn at most once, so these names are unique within Panel19.
                 lb1.Name = "label_" & r.Item("cod_empleado") & "_panel19"
@@ -96,7 +102,7 @@ WHERE o.id_asunto = " & _asunto & " AND o.id_departamento = 2 ORDER BY c.orden"
                     Next
 
                     If existe1 = 0 Then
-                        Dim c11 As Integer = CInt(r1.Item("orden"))
+                        Dim c11 As Integer = If(IsDBNull(r1.Item("orden")), 0, CInt(r1.Item("orden")))
                         Dim lb11 As New Label
                         lb11.Name = "label_" & r1.Item("cod_empleado") & "_panel19"
                         lb11.Text = r1.Item("nombre_completo") & " (" & r1.Item("cargo") & ")"
@@ -131,7 +137,7 @@ WHERE o.id_asunto = " & _asunto & " AND o.id_departamento = 2 ORDER BY c.orden"
                             Next
 
                             If existe2 = 0 Then
-                                Dim c12 As Integer = CInt(r2.Item("orden"))
+                                Dim c12 As Integer = If(IsDBNull(r2.Item("orden")), 0, CInt(r2.Item("orden")))
                                 Dim lb12 As New Label
                                 lb12.Name = "label_" & r2.Item("cod_empleado") & "_panel19"
                                 lb12.Text = r2.Item("nombre_completo") & " (" & r2.Item("cargo") & ")"
@@ -166,7 +172,7 @@ WHERE o.id_asunto = " & _asunto & " AND o.id_departamento = 2 ORDER BY c.orden"
                                     Next
 
                                     If existe3 = 0 Then
-                                        Dim c13 As Integer = CInt(r3.Item("orden"))
+                                        Dim c13 As Integer = If(IsDBNull(r3.Item("orden")), 0, CInt(r3.Item("orden")))
                                         Dim lb13 As New Label
                                         lb13.Name = "label_" & r3.Item("cod_empleado") & "_panel19"
                                         lb13.Text = r3.Item("nombre_completo") & " (" & r3.Item("cargo") & ")"
@@ -201,7 +207,7 @@ WHERE o.id_asunto = " & _asunto & " AND o.id_departamento = 2 ORDER BY c.orden"
                                             Next
 
                                             If existe4 = 0 Then
-                                                Dim c14 As Integer = CInt(r4.Item("orden"))
+                                                Dim c14 As Integer = If(IsDBNull(r4.Item("orden")), 0, CInt(r4.Item("orden")))
                                                 Dim lb14 As New Label
                                                 lb14.Name = "label_" & r4.Item("cod_empleado") & "_panel19"
                                                 lb14.Text = r4.Item("nombre_completo") & " (" & r4.Item("cargo") & ")"
@@ -241,7 +247,7 @@ WHERE o.id_asunto = " & _asunto & " AND o.id_departamento = 2 ORDER BY c.orden"
                                                     Next
 
                                                     If existe5 = 0 Then
-                                                        Dim c15 As Integer = CInt(r5.Item("orden"))
+                                                        Dim c15 As Integer = If(IsDBNull(r5.Item("orden")), 0, CInt(r5.Item("orden")))
                                                         Dim lb15 As New Label
                                                         lb15.Name = "label_" & r5.Item("cod_empleado") & "_panel19"
                                                         lb15.Text = r5.Item("nombre_completo") & " (" & r5.Item("cargo") & ")"
