@@ -118,6 +118,11 @@ Partial Public Class Isometrico
                 id_config = lect("id_config")
             End While
             lect.Close()
+            If id_config = 0 Then
+                cnx.cerrarConexion()
+                MsgBox("El empleado no está generado en este asunto.")
+                Exit Sub
+            End If
 
             sql = "UPDATE gstpr_config_organigrama SET id_cargo = " & cargo & ", superior= " & superior & ", id_departamento = " & departamento & ", empleado_modifica = " _
                                 & _auth_id & ", fecha_modifica = Now() WHERE id_config = " & id_config
@@ -162,6 +167,9 @@ WHERE c.id_config = " & id_config
                     cnx.manipuladorDatos(sql)
                 End If
             Next
+        Else
+            cnx.cerrarConexion()
+            Exit Sub
         End If
 
         cnx.cerrarConexion()
