@@ -428,6 +428,7 @@ WHERE p.id_union= " & id_union
         Dim adaptador As New MySqlDataAdapter(consultacod, NCN.conexion)
         tabla76.Clear()
         adaptador.Fill(tabla76)
+        NCN.cerrarConexion()
 
         ' The text returned is what was read, a line each (the mail is HTML).
         Dim primerparrafo As String = motivo & "<br>Unión: " & union & "<br>Isométrico: " & isometrico & "<br>Circuito: " & circuito &
