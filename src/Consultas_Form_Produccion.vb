@@ -1177,6 +1177,7 @@ WHERE fecha_eliminacion IS NULL AND id_asunto= " & asunto
         ''''ENVIO CORREO
         Dim correo As New MailMessage
         Dim smtp As New SmtpClient
+        Try
 
         ' The sender address and the SMTP login are both the logged-in user. A bare user name has
         ' the mail domain appended, and the stored password is sent as the credential.
@@ -1220,6 +1221,10 @@ WHERE fecha_eliminacion IS NULL AND id_asunto= " & asunto
         smtp.Host = My.Settings.ServidorCorreo
         smtp.EnableSsl = True
         smtp.Send(correo)
+        Finally
+            correo.Dispose()
+            smtp.Dispose()
+        End Try
     End Sub
     Function Get_imagen_documento(ByVal id_not As Integer, ByVal id_documento As Integer) As Object
         Dim conexionBD As Conexion = New Conexion

@@ -16,6 +16,7 @@ Partial Public Class Isometrico
     Public Sub EnvioMail(ByVal destinatarios_correo As ArrayList, ByVal ast As String, ByVal cm As String)
         Dim Correo As New System.Net.Mail.MailMessage
         Dim Servidor As New System.Net.Mail.SmtpClient
+        Try
         Dim remitente As String
         If Formulario_Acceso.usuario.Contains("@") Then
             remitente = Formulario_Acceso.usuario
@@ -73,6 +74,10 @@ Partial Public Class Isometrico
 
         ' Sending email 
         Servidor.Send(Correo)
+        Finally
+            Correo.Dispose()
+            Servidor.Dispose()
+        End Try
 
     End Sub
     ''' <summary>
@@ -105,6 +110,10 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub BackgroundWorker_soportes_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_soportes.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Exit Sub
+        End If
         ' Binding a DataSource fires SelectedIndexChanged. The handlers are detached so that
         ' loading the lists does not run the database lookups and image loading in ComboBox78's
         ' handler.
@@ -223,7 +232,9 @@ Partial Public Class Isometrico
         ' ComboBox80 uses the same codigo keys, so it is kept on the same support.
         ComboBox80.SelectedValue = ComboBox78.SelectedValue
         ' The path comes from the database. Image.FromFile throws if the file does not exist.
+        Dim imagenAnterior As Image = PictureBox4.Image
         PictureBox4.Image = Image.FromFile(imagen)
+        If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
         Dim dimension2 As Object
         ' -1 and "nulo" are what the query receives when no diameter or no project support is
         ' chosen.
@@ -269,6 +280,7 @@ Partial Public Class Isometrico
             contador_filas = row("id_diametro_ppal")
 
             ComboBox78.SelectedValue = row("id_soporte_standart")
+            todosvariantes = mysoportes.GetVariante(ComboBox78.SelectedValue)
             ComboBox84.DataSource = todosvariantes
             ComboBox84.DisplayMember = "nombre"
             ComboBox84.ValueMember = "codigo"
@@ -301,7 +313,9 @@ Partial Public Class Isometrico
         Next
 
         Dim imagen As String = mysoportes.Get_imagen_soporte(ComboBox78.SelectedValue)
+        Dim imagenAnterior As Image = PictureBox4.Image
         PictureBox4.Image = Image.FromFile(imagen)
+        If imagenAnterior IsNot Nothing Then imagenAnterior.Dispose()
 
         todosdatosfabricacion.Clear()
         ' This overload is given the revision id and the diameter taken from the rows, not the
@@ -327,15 +341,13 @@ Partial Public Class Isometrico
                 IdRevisionSoporte = mysoportes.GetIdRevisionSoprteProyecto(ComboBox92.Text, sender.Value)
                 todosDatosSoportesProyecto = mysoportes.GetDatosSoprteProyecto(ComboBox92.Text, sender.Value)
                 Dim contador_filas2 As Integer
-                todosdatosfabricacion.Clear()
-                ' Uses the diameter selected before the rows below are applied.
-                todosdatosfabricacion = mysoportes.GetCargarDatosFabricacion(IdRevisionSoporte, ComboBox83.SelectedValue, ComboBox92.Text)
                 RemoveHandler ComboBox78.SelectedIndexChanged, AddressOf ComboBox78_SelectedIndexChanged
                 RemoveHandler ComboBox83.SelectedIndexChanged, AddressOf ComboBox83_SelectedIndexChanged
                 ' Loads the older revision's stored values with the selection handlers detached,
                 ' as in ComboBox92's handler.
                 For Each row In todosDatosSoportesProyecto.Rows
                     ComboBox78.SelectedValue = row("id_soporte_standart")
+                    todosvariantes = mysoportes.GetVariante(ComboBox78.SelectedValue)
                     ComboBox84.DataSource = todosvariantes
                     ComboBox84.DisplayMember = "nombre"
                     ComboBox84.ValueMember = "codigo"
@@ -351,6 +363,9 @@ Partial Public Class Isometrico
 
                     contador_filas2 = row("id_diametro_ppal")
                 Next
+                todosdatosfabricacion.Clear()
+                ' Uses the main diameter of the loaded rows.
+                todosdatosfabricacion = mysoportes.GetCargarDatosFabricacion(IdRevisionSoporte, contador_filas2, ComboBox92.Text)
                 AddHandler ComboBox78.SelectedIndexChanged, AddressOf ComboBox78_SelectedIndexChanged
                 AddHandler ComboBox83.SelectedIndexChanged, AddressOf ComboBox83_SelectedIndexChanged
                 pintar_elemento_en_formulario()
