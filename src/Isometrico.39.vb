@@ -168,7 +168,7 @@ Partial Public Class Isometrico
         For Each ctr_boton In Panel28.Controls
             If TypeOf ctr_boton Is PictureBox Then
                 Dim ctrl_boton_obj As PictureBox = DirectCast(ctr_boton, PictureBox)
-                If ctrl_boton_obj.Name.Contains((CStr(id_elemento)) & "_PB") Then
+                If ctrl_boton_obj.Name.StartsWith((CStr(id_elemento)) & "_PB") Then
                     ' The element type is the third part of the "<id>_PB_<tipo>" PictureBox name.
                     ' With no match it stays 0 and the weight comes out as 0.
                     tipo_elemento = CInt(ctrl_boton_obj.Name.Split("_")(2))
@@ -178,7 +178,7 @@ Partial Public Class Isometrico
         For Each ctr_boton In Panel28.Controls
             If TypeOf ctr_boton Is TextBox Then
                 Dim ctrl_boton_obj As TextBox = DirectCast(ctr_boton, TextBox)
-                If ctrl_boton_obj.Name.Contains((CStr(id_elemento)) & "_TB_0_peso_") Then
+                If ctrl_boton_obj.Name.StartsWith((CStr(id_elemento)) & "_TB_0_peso_") Then
                     ctrl_boton_obj.Text = GetCalculoPeso(id_elemento, tipo_elemento)
                 End If
             End If
@@ -192,7 +192,7 @@ Partial Public Class Isometrico
         If selectedIndex = -1 Then
             ' This only changes the selection; the local selectedIndex is still -1, so no move
             ' happens on this click.
-            Orden_prioridad.SelectedIndex = 2
+            Orden_prioridad.SelectedIndex = Math.Min(2, Orden_prioridad.Items.Count - 1)
         End If
         If selectedIndex > 0 Then
             ' After the insert, the original item has shifted down one place, hence

@@ -737,6 +737,17 @@ Public Class IsometricoMaterialesSoportesTests
     End Sub
 
     <Fact>
+    Public Sub Prioridad_vacia_subir_no_elige_un_soporte_que_no_hay()
+        ' Guards "Subir" on the empty list the program leaves: it chose a third item that is not there.
+        Dim v = Soportes()
+        Dim lista = C(Of ListBox)(v, "Orden_prioridad")
+        Assert.Empty(lista.Items)
+        Assert.Empty(Contestando(Sub() Clic(v, "Button87")))
+        Assert.Equal(-1, lista.SelectedIndex)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub Rueda_del_raton_amplia_la_imagen_del_soporte()
         Dim v = Soportes()
         Dim imagen = C(Of PictureBox)(v, "PictureBox4")
