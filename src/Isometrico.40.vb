@@ -65,7 +65,7 @@ Partial Public Class Isometrico
     End Sub
     Private Sub Button84_Click(sender As Object, e As EventArgs) Handles Button84.Click
 
-        If IsNothing(ComboBox86.SelectedValue) Or IsNothing(ComboBox87.SelectedValue) Or DateTimePicker18.Value > DateTimePicker17.Value Then
+        If IsNothing(ComboBox86.SelectedValue) Or IsNothing(ComboBox87.SelectedValue) Or DateTimePicker18.Value.Date > DateTimePicker17.Value.Date Then
             MsgBox("Faltan datos por rellenar")
             Exit Sub
         End If
@@ -95,7 +95,7 @@ Partial Public Class Isometrico
     End Sub
     Private Sub Button90_Click(sender As Object, e As EventArgs) Handles Button90.Click
 
-        If IsNothing(ComboBox86.SelectedValue) Or IsNothing(ComboBox87.SelectedValue) Or CheckBox6.Checked = False Or CheckBox7.Checked = False Or DateTimePicker18.Value > DateTimePicker17.Value Then
+        If IsNothing(ComboBox86.SelectedValue) Or IsNothing(ComboBox87.SelectedValue) Or CheckBox6.Checked = False Or CheckBox7.Checked = False Or DateTimePicker18.Value.Date > DateTimePicker17.Value.Date Then
             MsgBox("Faltan datos por rellenar")
             Exit Sub
         End If
