@@ -192,7 +192,9 @@ Partial Public Class Isometrico
                     PictureBox_imagen.SizeMode = PictureBoxSizeMode.StretchImage
                     ' FromFile throws when the path does not exist, which ends the loop and leaves
                     ' the panel partly built.
-                    PictureBox_imagen.Image = System.Drawing.Image.FromFile(imagen)
+                    Using img_archivo As System.Drawing.Image = System.Drawing.Image.FromFile(imagen)
+                        PictureBox_imagen.Image = New System.Drawing.Bitmap(img_archivo)
+                    End Using
                     Me.Panel42.Controls.Add(PictureBox_imagen)
 
                     contador_tipoelementos += 1
@@ -307,6 +309,7 @@ Partial Public Class Isometrico
             Dim ctl As Control = Me.Panel42.Controls(index)
             If TypeOf ctl Is Button = False Then
                 Me.Panel42.Controls.Remove(ctl)
+                If TypeOf ctl Is PictureBox AndAlso DirectCast(ctl, PictureBox).Image IsNot Nothing Then DirectCast(ctl, PictureBox).Image.Dispose()
                 ctl.Dispose()
             End If
         Next

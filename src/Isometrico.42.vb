@@ -306,6 +306,7 @@ Partial Public Class Isometrico
                 Dim con1 = Me.Panel42.Controls.Item(contador)
                 If (TypeOf con1 Is Button) = False Then
                     Me.Panel42.Controls.Remove(con1)
+                    If TypeOf con1 Is PictureBox AndAlso DirectCast(con1, PictureBox).Image IsNot Nothing Then DirectCast(con1, PictureBox).Image.Dispose()
                     con1.Dispose()
                 End If
             Next
