@@ -9,6 +9,7 @@ Partial Public Class Isometrico
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView15_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView15.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Dim _id_soporte As Integer = Me.DataGridView15.Rows(e.RowIndex).Cells(11).Value
         ' A DBNull main diameter becomes -1. The branch below uses -1 to mean the row is a support
         ' rather than a diameter.
@@ -51,11 +52,10 @@ Partial Public Class Isometrico
             ' This runs after the page settings are assigned, so the final orientation is
             ' landscape despite the False set above.
             doc.DefaultPageSettings.Landscape = True 'papel horizontal
+            ' The preview opens only when the print dialog is accepted.
+            Me.PrintPreviewDialog1.Document = doc
+            Me.PrintPreviewDialog1.ShowDialog()
         End If
-        ' The preview opens whether or not the print dialog was accepted, but the page handler is
-        ' only attached on OK.
-        Me.PrintPreviewDialog1.Document = doc
-        Me.PrintPreviewDialog1.ShowDialog()
 
     End Sub
 
@@ -153,6 +153,7 @@ Partial Public Class Isometrico
 
         '-- Dibuja la imagen
         e.Graphics.DrawImage(mImage, mRectf)
+        mImage.Dispose()
 
         '---------------------------
 
@@ -164,6 +165,7 @@ Partial Public Class Isometrico
 
         '-- Dibuja la imagen
         e.Graphics.DrawImage(mImage, mRectf)
+        mImage.Dispose()
 
         'TEXTO #
         text = "ANGULO"
@@ -189,6 +191,11 @@ Partial Public Class Isometrico
         text = "2 Kg"
         e.Graphics.DrawRectangle(Pens.Blue, 235, 225, 80, 20)
         e.Graphics.DrawString(text, fuente2, Brushes.Blue, 250, 230)
+
+        fuente.Dispose()
+        fuente2.Dispose()
+        fuente3.Dispose()
+        fuente4.Dispose()
 
 
     End Sub
