@@ -5,6 +5,16 @@ Partial Public Class Isometrico
 
         ' The weight pass below scans every control in Panel28, so controls left from an earlier
         ' paint would be matched too.
+        For i As Integer = Panel28.Controls.Count - 1 To 0 Step -1
+            Dim c As Control = Panel28.Controls(i)
+            Dim f As Font = c.Font
+            If TypeOf c Is PictureBox AndAlso DirectCast(c, PictureBox).Image IsNot Nothing Then
+                DirectCast(c, PictureBox).Image.Dispose()
+            End If
+            Dim heredada As Boolean = f Is Panel28.Font
+            c.Dispose()
+            If Not heredada Then f.Dispose()
+        Next
         Panel28.Controls.Clear()
 
         Dim _top As Integer = 10
@@ -133,11 +143,12 @@ Partial Public Class Isometrico
                 Panel28.Controls.Add(TextBox_peso)
 
                 id_elemento_soporte_aux = dr("id_elemento_soporte")
+                id_variable_aux = 0
                 _top_unidad_peso = _top_unidad_peso + 23
 
             End If
 
-            ' This is also compared only with the previous row, and the last id is not reset when
+            ' This is also compared only with the previous row, and the last id is reset when
             ' the element changes.
             If (dr("id_variable") <> id_variable_aux) Then
 
