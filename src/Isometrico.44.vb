@@ -13,7 +13,7 @@ Partial Public Class Isometrico
     ''' 16 deletes.
     ''' </summary>
     Private Sub DataGridView22_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView22.CellClick
-        If e.ColumnIndex >= 13 And e.ColumnIndex <= 15 Then
+        If e.ColumnIndex >= 13 And e.ColumnIndex <= 15 And e.RowIndex >= 0 Then
             ' The + M - buttons (columns 13 to 15) are actions 14 to 16 of acciones_materiales.
             Dim id_columna As Integer = e.ColumnIndex + 1
             Dim id_partida As String = DataGridView22.Rows(e.RowIndex).Cells(0).Value.ToString
@@ -294,7 +294,7 @@ Partial Public Class Isometrico
     Private Sub DataGridView24_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView24.CellClick
         ' Columns 3 to 5 are the + M - buttons, after codigo, nombre and fecha_limite. The fixed 1
         ' and padre -1 below mark a first-level list with no parent.
-        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 Then
+        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 And e.RowIndex >= 0 Then
             Dim id_columna As Integer = e.ColumnIndex
             Dim id As String = DataGridView24.Rows(e.RowIndex).Cells(0).Value.ToString
             Dim nombre As String = DataGridView24.Rows(e.RowIndex).Cells(1).Value.ToString
@@ -324,7 +324,7 @@ Partial Public Class Isometrico
 
     Private Sub DataGridView25_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView25.CellClick
 
-        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 Then
+        If e.ColumnIndex >= 3 And e.ColumnIndex <= 5 And e.RowIndex >= 0 Then
             Dim id_padre As Integer
 
             ' Exactly one first-level row must be selected, and its first cell becomes the parent
