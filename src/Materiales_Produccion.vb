@@ -122,7 +122,9 @@ FROM gstpr_prod_list_material_cliente WHERE f_eliminar IS NULL " & cliente_cli &
             c.abrirConexion()
         End If
         todosTipoMaterialesCliente.Clear()
-        todosTipoMaterialesCliente.Columns.Add("tipo", GetType(String))
+        If Not todosTipoMaterialesCliente.Columns.Contains("tipo") Then
+            todosTipoMaterialesCliente.Columns.Add("tipo", GetType(String))
+        End If
         todosTipoMaterialesCliente.Rows.Add("Chapa")
         todosTipoMaterialesCliente.Rows.Add("Tuberia")
         todosTipoMaterialesCliente.Rows.Add("Accesorio")
@@ -140,7 +142,9 @@ FROM gstpr_prod_list_material_cliente WHERE f_eliminar IS NULL " & cliente_cli &
             c.abrirConexion()
         End If
         todosUnidadesMedida.Clear()
-        todosUnidadesMedida.Columns.Add("tipo", GetType(String))
+        If Not todosUnidadesMedida.Columns.Contains("tipo") Then
+            todosUnidadesMedida.Columns.Add("tipo", GetType(String))
+        End If
         todosUnidadesMedida.Rows.Add("Kg")
         todosUnidadesMedida.Rows.Add("Mts")
         todosUnidadesMedida.Rows.Add("Lt")
@@ -442,7 +446,7 @@ FROM gstpr_prod_list_material_cliente WHERE f_eliminar IS NULL " & cliente_cli &
         If c.isOpen = False Then
             c.abrirConexion()
         End If
-        Dim sql_pendiente As String = "SELECT id_material FROM gstpr_prod_list_material_cliente WHERE f_eliminar IS NULL AND cod_material_cliente= '" & texto_sql(cod_cliente) & "' OR descripcion = '" & texto_sql(descripcion) & "'"
+        Dim sql_pendiente As String = "SELECT id_material FROM gstpr_prod_list_material_cliente WHERE f_eliminar IS NULL AND (cod_material_cliente= '" & texto_sql(cod_cliente) & "' OR descripcion = '" & texto_sql(descripcion) & "')"
         Dim q_pendiente As New MySqlDataAdapter(sql_pendiente, c.conexion)
         lect = c.consulta(sql_pendiente)
         If Not lect.HasRows Then
@@ -521,6 +525,7 @@ fecha, id_unidad_medida, tipo_pieza, Estandar) VALUES
                         MsgBox("Acción no permitida, codigo cliente o descripcion ya existen")
                     End If
 
+                    c.cerrarConexion()
                     Exit Sub
                 End If
 
@@ -560,6 +565,8 @@ WHERE id_material = @id_material"
             c.cerrarConexion()
             ' Raises Button100's Click so its handler runs after the change.
             ControlMateriales.Button100.PerformClick()
+        Else
+            c.cerrarConexion()
         End If
 
 
@@ -606,7 +613,7 @@ WHERE id_material = @id_material"
     ''' <summary>
     ''' The IN list comes from the "codigo" cell of every row in DataGridView24, so that grid must
     ''' already show the first-level lists. With codes 3, 7 and 9 it reads "IN (3, 7, 9)". The grid
-    ''' needs at least one row; with none the list is empty.
+    ''' may be empty; with no rows the list is NULL, which matches nothing.
     ''' </summary>
     Function GetListasdeMateriales2nivel(ByVal asunto As Integer)
         'Conectar con base de datos
@@ -620,7 +627,7 @@ WHERE id_material = @id_material"
             Dim codigolistamateriales As String = Row.Cells("codigo").Value
             lista_todaslasmatsdeunasub.Add(codigolistamateriales)
         Next
-        Dim lista_todaslasmatsdeunasub_coma As String = Nothing
+        Dim lista_todaslasmatsdeunasub_coma As String = "NULL"
         Dim a84 As Integer = 0
 
         For Each o In lista_todaslasmatsdeunasub
@@ -660,7 +667,7 @@ WHERE id_material = @id_material"
             If nivel = 1 Then
 
                 If accion = 3 Then 'añadir
-                    If GetExisteMaterial(lista_materiales, lista_materiales) = 0 Then
+                    If Not existe_lista(1, lista_materiales, valor_sql(asunto_l)) Then
                         sql = "INSERT INTO gstpr_prod_list_listademateriales (lista_materiales, id_asunto, id_usuario, fecha_limite, id_isometrico, fecha_creacion) VALUES (@lista_materiales, 
 @id_asunto, " & _auth_id & ", @fecha_limite, @id_isometrico, Now())"
                         ' "#" as fecha_limite and -1 as id_isometrico are stored as NULL.
@@ -677,12 +684,14 @@ WHERE id_material = @id_material"
                     Else
                         If ControlMateriales.bloqueo_acciones = 1 Then
                             confirmacion_acciones(3)
+                            c.cerrarConexion()
                             Exit Sub
                         Else
                             confirmacion_acciones(3)
                             MsgBox("Acción no permitida, lista de material ya existe")
                         End If
 
+                        c.cerrarConexion()
                         Exit Sub
                     End If
 
@@ -718,7 +727,7 @@ fecha_limite = @fecha_limite, id_isometrico = @id_isometrico WHERE id_lista_mat 
             ElseIf nivel = 2 Then
 
                 If accion = 3 Then 'añadir
-                    If GetExisteMaterial(lista_materiales, lista_materiales) = 0 Then
+                    If Not existe_lista(2, lista_materiales, lista_original) Then
                         ' lista_original is an Integer, so it is concatenated rather than passed
                         ' as a parameter.
                         sql = "INSERT INTO gstpr_prod_list_listademateriales_2_nivel (lista_materiales2, solvirel_cliente, id_lista_original, id_proveeor, albaran, e_crear, f_crear) VALUES (@lista_materiales2, 
@@ -740,6 +749,7 @@ fecha_limite = @fecha_limite, id_isometrico = @id_isometrico WHERE id_lista_mat 
                             MsgBox("Acción no permitida, lista de material ya existe")
                         End If
 
+                        c.cerrarConexion()
                         Exit Sub
                     End If
 
@@ -773,6 +783,8 @@ solvirel_cliente = @solvirel_cliente, id_lista_original = " & lista_original & "
                 ControlMateriales.Button119.PerformClick()
 
             End If
+        Else
+            c.cerrarConexion()
         End If
     End Sub
     ''' <summary>
@@ -845,6 +857,7 @@ WHERE l.id_lista = " & id_lista_material & " GROUP BY l.id_elementos_lista"
             lb.Items.Add(New LBItem(ROW("nombre"), ROW("codigo")))
         Next
         txt.Parent.Controls.Add(lb)
+        lb.BringToFront()
         Get_Listbox = 1
     End Function
     ''' <summary>
@@ -1156,5 +1169,26 @@ WHERE e.fecha_fin_estado IS NULL AND e.id_elemento= " & id_elemento
         ' The backslash is doubled because MySQL string literals treat it as an escape character
         ' by default. Nothing is returned as is and concatenates as an empty string.
         Return valor.Replace("\", "\\").Replace("'", "''")
+    End Function
+    'Indica si ya existe una lista no eliminada con ese nombre (nivel 1 por asunto, nivel 2 por lista original)
+    Private Function existe_lista(ByVal nivel As Integer, ByVal nombre As String, ByVal ambito As Object) As Boolean
+        Dim c As New Conexion
+        If c.isOpen = False Then
+            c.abrirConexion()
+        End If
+        Dim sql As String
+        If nivel = 1 Then
+            sql = "SELECT COUNT(*) FROM gstpr_prod_list_listademateriales WHERE f_eliminar IS NULL AND lista_materiales = @nombre AND id_asunto = @ambito"
+        Else
+            sql = "SELECT COUNT(*) FROM gstpr_prod_list_listademateriales_2_nivel WHERE f_eliminar IS NULL AND lista_materiales2 = @nombre AND id_lista_original = @ambito"
+        End If
+        Dim existe As Boolean
+        Using cmd As New MySqlCommand(sql, c.conexion)
+            cmd.Parameters.AddWithValue("@nombre", nombre)
+            cmd.Parameters.AddWithValue("@ambito", ambito)
+            existe = Convert.ToInt64(cmd.ExecuteScalar()) > 0
+        End Using
+        c.cerrarConexion()
+        Return existe
     End Function
 End Class
