@@ -92,6 +92,10 @@ Partial Public Class NOT_Cliente
     ''' Runs on the UI thread once DoWork has finished, so controls can be touched here.
     ''' </summary>
     Private Sub BackgroundWorkerNOTCliente_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerNOTCliente.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Exit Sub
+        End If
         ComboBox3.DataSource = todossupervisores
         ComboBox3.DisplayMember = "nombre"
         ComboBox3.ValueMember = "codigo"
@@ -158,7 +162,7 @@ Partial Public Class NOT_Cliente
             conex.cerrarConexion()
         Catch ex As Exception
             conex.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
 
         End Try
 
@@ -195,7 +199,7 @@ Partial Public Class NOT_Cliente
 
         Catch ex As Exception
             conex.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
 
         End Try
 
@@ -224,7 +228,7 @@ Partial Public Class NOT_Cliente
 
         Catch ex As Exception
             conex.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
 
         End Try
     End Sub
@@ -288,7 +292,7 @@ Partial Public Class NOT_Cliente
             End If
         Catch ex As Exception
             conex.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
         End Try
 
     End Sub
@@ -308,7 +312,7 @@ Partial Public Class NOT_Cliente
             Dim selectedButton As RadioButton = GroupBox2.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
             Dim selectedDeptartamento As RadioButton = GroupBox3.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
             Dim departamento_ As String = selectedDeptartamento.Text
-            If (IsNothing(selectedDeptartamento)) Then
+            If (IsNothing(selectedDeptartamento)) OrElse IsNothing(selectedButton) Then
 
             Else
                 Dim servicio_ As String = selectedButton.Text
@@ -349,7 +353,7 @@ Partial Public Class NOT_Cliente
             End If
         Catch ex As Exception
             conex.cerrarConexion()
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
         End Try
 
     End Sub
@@ -379,7 +383,7 @@ Partial Public Class NOT_Cliente
 
             End If
         Catch ex As Exception
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
 
         End Try
     End Sub
@@ -398,7 +402,7 @@ Partial Public Class NOT_Cliente
 
         Catch ex As Exception
 
-            MsgBox("Error numero: ", Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description)
 
         End Try
     End Sub

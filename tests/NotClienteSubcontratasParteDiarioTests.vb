@@ -316,6 +316,19 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub NOT_Cliente_cesta_departamento_elegido_antes_que_el_servicio()
+        ' Guards a department checked before any service: it ended in an error box instead of waiting for the service.
+        Dim v = AbrirNotCliente()
+        CType(C(v, "TabControl1"), TabControl).SelectedIndex = 1
+        Application.DoEvents()
+        Assert.Empty(Contestando(Sub() CType(C(v, "RadioButton12"), RadioButton).Checked = True))
+        CType(C(v, "RadioButton17"), RadioButton).Checked = True
+        Dim lineas = CType(C(v, "ComboBox6"), ComboBox)
+        Assert.Contains("L-13A", lineas.Items.Cast(Of Object)().Select(Function(i) lineas.GetItemText(i)))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub NOT_Cliente_previsto_a_fin_pide_la_linea_de_contrato_y_la_guarda()
         Dim v = NotClienteDeLaOt()
         C(v, "TextBox11").Text = "3,5"
