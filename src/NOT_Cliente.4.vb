@@ -26,9 +26,9 @@ Partial Public Class NOT_Cliente
                     query = "INSERT INTO gstpr_prod_previsto_a_fin (asunto, linea, cantidad, fecha, id_not)
         VALUES (" & id_asunto & ", " & linea & ", " & Decimal.Parse(cantidad.Replace(",", "."), NumberStyles.Number, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture) & ", STR_TO_DATE('" & fecha.ToShortDateString & "', '%d/%m/%Y'), " & n_ot & ")"
                     conn.manipuladorDatos(query)
-                    conn.cerrarConexion()
                 End If
             Next
+            conn.cerrarConexion()
             actualizar_previsto_a_fin()
         Catch ex As Exception
             conn.cerrarConexion()
@@ -49,9 +49,9 @@ Partial Public Class NOT_Cliente
                     Dim id As Long = row.Cells(5).Value
                     Dim query As String = "UPDATE gstpr_prod_previsto_a_fin SET fecha_eliminacion= Now(), empleado_eliminacion= " & _auth_id & " WHERE id_previsto_a_fin = " & id
                     conn.manipuladorDatos(query)
-                    conn.cerrarConexion()
                 End If
             Next
+            conn.cerrarConexion()
             actualizar_previsto_a_fin()
         Catch ex As Exception
             conn.cerrarConexion()
@@ -129,10 +129,12 @@ Partial Public Class NOT_Cliente
 
                 If actividad_dorranix = -1 Or actividad_dorranix = 0 Then
                     MsgBox("No ha introducido supervisor")
+                    conn.cerrarConexion()
                     Exit Sub
                 End If
                 If subasunto = -1 Or subasunto = 0 Then
                     MsgBox("No ha introducido subasunto")
+                    conn.cerrarConexion()
                     Exit Sub
                 End If
 

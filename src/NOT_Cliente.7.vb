@@ -209,9 +209,9 @@ Partial Public Class NOT_Cliente
                         sSQL = "INSERT INTO gstpr_lineas_valoracion (id_revision_valoracion, id_not, id_linea_preciario, cantidad, horas, texto, clasificacion_trabajos)
             VALUES (" & id_val_rev & ", " & not_ & ", " & linea_preciario & ", " & cantidad.ToString.Replace(",", ".") & ", " & horas.ToString.Replace(",", ".") & ", " & texto_rev & ", '" & clasificacion & "')"
                         c.manipuladorDatos(sSQL)
-                        c.cerrarConexion()
                     End If
                 Next
+                c.cerrarConexion()
                 TextBox25.ResetText()
                 Dim valoracion As Integer = IIf(ComboBox9.Text = "", -1, ComboBox9.SelectedValue)
                 actualizar_valoracion(valoracion)
