@@ -200,9 +200,9 @@ WHERE id_elemento= " & id_elemento
                     End If
                 Next
             End If
-            ' The deadline is rewritten once per state row whose stored deadline differs, and
-            ' hay_error stops a state 0 row being inserted. An element with no state rows has its
-            ' deadline written once directly.
+            ' A deadline change (ud 0) inserts no state row, so hay_error is set. The deadline is
+            ' rewritten once per state row whose stored deadline differs; an element with no state
+            ' rows has it written once directly.
             If ud = 0 Then
                 hay_error = 1
                 If tabla7.Rows.Count = 0 Then
@@ -210,7 +210,6 @@ WHERE id_elemento= " & id_elemento
         id_elementos_lista = " & id_elemento
                     cnx.manipuladorDatos(sql9)
                     MsgBox("Se ha modificado la fecha límite")
-                    hay_error = 1
                 End If
                 For Each r5 As DataRow In tabla7.Rows
                     If fecha <> CDate(r5.Item("fecha_limite")) Then
