@@ -76,6 +76,7 @@ Partial Public Class NOT_Cliente
         ' A revision cannot be created without a reason. An empty box only shows the message and
         ' writes nothing.
         If TextBox25.Text = "" Then
+            c.cerrarConexion()
             MsgBox("Por favor indique el motivo de la revisión o modificación y vuelva a pulsar modificar")
         Else
             Try
@@ -146,7 +147,7 @@ Partial Public Class NOT_Cliente
         End If
         Try
             Dim not_ As Integer = ComboBox5_1.SelectedValue
-            Dim id_val_rev As Integer = IIf(ComboBox18.Text = "", "Null", ComboBox18.SelectedValue)
+            Dim id_val_rev As String = IIf(ComboBox18.Text = "", "Null", ComboBox18.SelectedValue)
             Dim linea_preciario As Integer = ComboBox8.SelectedValue
             ' Dots become commas before parsing, so this assumes a comma decimal separator in the
             ' current culture. Example: "1.5" becomes "1,5" and parses to 1.5.
@@ -178,6 +179,7 @@ Partial Public Class NOT_Cliente
         End If
         Dim texto_motivo As String = TextBox25.Text
         If TextBox25.Text = "" Then
+            c.cerrarConexion()
             MsgBox("Por favor indique el motivo de la revisión o modificación y vuelva a pulsar modificar")
         Else
             Try
@@ -188,7 +190,10 @@ Partial Public Class NOT_Cliente
                         ' This creates a new revision, which is then read from ComboBox18 below.
                         ' Button14 clears TextBox25 on success, so for a second selected row it
                         ' finds the reason empty, shows its message and creates no revision.
+                        ' Button14 leaves the reason in the box only when it failed; the loop
+                        ' then stops and the row is left as it is.
                         Button14.PerformClick()
+                        If TextBox25.Text <> "" Then Exit For
                         Dim not_ As Integer = ComboBox5_1.SelectedValue
                         Dim id_val_rev As Integer = ComboBox18.SelectedValue
                         Dim linea_preciario As Integer = ComboBox8.SelectedValue
@@ -269,7 +274,9 @@ WHERE fecha_eliminacion IS NULL AND id_linea_valoracion = " & id_linea_val
         WHERE fecha_eliminacion IS NULL AND id_valoracion= " & valoracion_1 & ") WHERE v.fecha_eliminacion IS NULL AND v.id_valoracion = " & valoracion_1
                 r = c.consulta(sSQl_val)
                 While r.Read = True
-                    DateTimePicker4.Value = CDate(r.Item("fecha"))
+                    If Not IsDBNull(r.Item("fecha")) Then
+                        DateTimePicker4.Value = CDate(r.Item("fecha"))
+                    End If
                     If IsDBNull(r.Item("texto")) Then
                         TextBox17.Text = ""
                     Else
@@ -336,7 +343,7 @@ WHERE fecha_eliminacion IS NULL AND id_linea_valoracion = " & id_linea_val
                     ' Cell 3 is P_U, cell 4 is cantidad and cell 5 is horas, by query order. Each
                     ' product is rounded to two decimals through "N" before it is added. Example:
                     ' 10.333 × 3 = 30.999 adds 31.00. Lines without a price-list price add 0.
-                    precio_total = precio_total + IIf(IsDBNull(dr.Cells(3).Value), 0, Format(Decimal.Parse((dr.Cells(3).Value * dr.Cells(4).Value)), "N"))
+                    precio_total = precio_total + If(IsDBNull(dr.Cells(3).Value), "0", Format(Decimal.Parse((dr.Cells(3).Value * dr.Cells(4).Value)), "N"))
                 Next
                 TextBox18.Text = Format(Decimal.Parse(precio_total), "N") & " €"
                 Dim total_horas As Decimal
@@ -355,7 +362,7 @@ WHERE fecha_eliminacion IS NULL AND id_linea_valoracion = " & id_linea_val
     End Sub
 
     ''' <summary>
-    ''' Selects the live revision returned with the highest revision number. The aggregate query
+    ''' Selects the live revision returned with the highest revision number. The outer query
     ''' always yields one row, so with no live revisions the id is NULL and the selection is set to
     ''' -1.
     ''' </summary>
@@ -366,7 +373,7 @@ WHERE fecha_eliminacion IS NULL AND id_linea_valoracion = " & id_linea_val
         End If
         Try
             Dim id_valoracion As Integer = IIf(ComboBox9.Text = "", -1, ComboBox9.SelectedValue)
-            Dim sSQL As String = "SELECT max(revision) AS orden, id_revision_valoracion FROM gstpr_prod_revision_valoraciones WHERE fecha_eliminacion IS NULL AND id_valoracion = " & id_valoracion
+            Dim sSQL As String = "SELECT (SELECT id_revision_valoracion FROM gstpr_prod_revision_valoraciones WHERE fecha_eliminacion IS NULL AND id_valoracion = " & id_valoracion & " ORDER BY revision DESC LIMIT 1) AS id_revision_valoracion"
             Dim r As MySqlDataReader
             r = c.consulta(sSQL)
             While r.Read = True
