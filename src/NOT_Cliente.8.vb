@@ -116,6 +116,7 @@ Partial Public Class NOT_Cliente
         Dim id_valoracion As Integer = IIf(ComboBox9.Text = "", -1, ComboBox9.SelectedValue)
 
         If id_valoracion = -1 Then
+            conn3.cerrarConexion()
             Exit Sub
         End If
 
@@ -139,6 +140,7 @@ Partial Public Class NOT_Cliente
         ' No rows means the valuation does not exist or has been soft-deleted.
         If registros.HasRows = False Then
             registros.Close()
+            conn3.cerrarConexion()
             MsgBox("no hay datos que mostrar")
             Exit Sub
         End If
@@ -154,15 +156,16 @@ Partial Public Class NOT_Cliente
         ' If the joins return more than one row, for example several contracts for the matter, the
         ' last row's values are used.
         While registros.Read
-            tag_valoracion = registros.Item("nombre")
-            fecha_valoracion = Format(registros.Item("fecha"), "dd-MM-yyyy")
-            contrato_valoracion = registros.Item("contrato")
-            numero_ot_valoracion = registros.Item("n_ot")
-            id_not_valoracion = registros.Item("id_not")
-            texto = registros.Item("texto")
-            revision = registros.Item("revision")
+            tag_valoracion = registros.Item("nombre").ToString()
+            fecha_valoracion = If(IsDBNull(registros.Item("fecha")), "", Format(registros.Item("fecha"), "dd-MM-yyyy"))
+            contrato_valoracion = registros.Item("contrato").ToString()
+            numero_ot_valoracion = registros.Item("n_ot").ToString()
+            id_not_valoracion = If(IsDBNull(registros.Item("id_not")), 0, registros.Item("id_not"))
+            texto = registros.Item("texto").ToString()
+            revision = registros.Item("revision").ToString()
         End While
         registros.Close()
+        conn3.cerrarConexion()
 
         Dim Exportar As New Exportar(id_asunto_, _auth_id, id_cliente_)
         Exportar.generar_TNP_norravex(tag_valoracion, fecha_valoracion, contrato_valoracion, numero_ot_valoracion, texto, revision, id_valoracion, id_not_valoracion)
@@ -205,6 +208,7 @@ Partial Public Class NOT_Cliente
 
     Private Sub DataGridView3_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellClick
         Dim index As Integer = e.RowIndex
+        If index < 0 Then Exit Sub
 
         ' The cell indexes are fixed to the grid's column layout: 7 id, 2 description, 4 hours, 5
         ' amount, 6 acceptance text. Reordering the columns breaks this mapping.
@@ -293,11 +297,13 @@ Partial Public Class NOT_Cliente
             consulta = "UPDATE gstpr_prod_descripciones_tipo SET concepto = '" & MySqlConnector.MySqlHelper.EscapeString(descripcion) & "', empleado_modificar = " & _auth_id & ", fecha_modificar = Now() WHERE id_concepto_predefinido = " & id_concepto
         End If
 
+        Dim confirmada As Boolean = False
         Try
             ' The list is reloaded only after the commit, so it shows the change just made.
             conn.mytrans = conn.conexion.BeginTransaction
             conn.manipuladorDatos(consulta)
             conn.mytrans.Commit()
+            confirmada = True
             conn.cerrarConexion()
 
             Dim frm As New Consultas_Form_Produccion(id_asunto_, _auth_id, id_cliente_)
@@ -308,8 +314,8 @@ Partial Public Class NOT_Cliente
             ComboBox21.ValueMember = "codigo"
             ComboBox21.ResetText()
         Catch ex As Exception
-            ' On failure the transaction is rolled back and the list is left as it was before.
-            conn.mytrans.Rollback()
+            ' On failure before the commit the transaction is rolled back and the list is left as it was before.
+            If Not confirmada Then conn.mytrans.Rollback()
             MsgBox("No se ha podido llevar a cabo la acción: " & ex.Message)
             conn.cerrarConexion()
         End Try
