@@ -31,6 +31,7 @@ Partial Public Class NorlalorWeldingBook
 
             End If
             Me.TableLayoutPanel5.Controls.Remove(ctrl)
+            ctrl.Dispose()
         Next
 
         '*********** Si se accede a calidad * Significa que solo ha accedido asociado a una zona de trabajo
