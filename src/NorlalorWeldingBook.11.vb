@@ -86,6 +86,7 @@ Partial Public Class NorlalorWeldingBook
 
             ' Finalmente eliminar el control
             TableLayoutPanel5.Controls.Remove(ctrl)
+            ctrl.Dispose()
         Next
 
 
