@@ -19,6 +19,9 @@ Partial Public Class NorlalorWeldingBook
                     Dim cb As ComboBox = DirectCast(ctrl, ComboBox)
                     If cb.Name.Contains(columna) Then
                         col = cb.SelectedValue
+                        If cb.Text = "" Then
+                            col = 0
+                        End If
                         Exit For
 
                     End If
@@ -58,10 +61,10 @@ Partial Public Class NorlalorWeldingBook
                 pr_soldador1 = col
             Case "soldador2"
                 pr_soldador2 = col
-            ' eliminarproduccion is set to 1 on every click, whether the toggle is turned on or
+            ' eliminarproduccion is 1 while the toggle is on and returns to 0 when it is turned
             ' off.
             Case "eliminarproduccion"
-                eliminarproduccion = 1
+                eliminarproduccion = If(sender.Name.Contains("_1"), 1, 0)
         End Select
     End Sub
     Private Sub combobox_guardar_produccion_Click(sender As ComboBox, e As EventArgs)
@@ -131,6 +134,7 @@ Partial Public Class NorlalorWeldingBook
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim consultas As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
         Dim fecha As String
+        Me.Invoke(New MethodInvoker(Sub()
         For Each tlp As Control In TableLayoutPanel5.Controls
             If TypeOf tlp Is TableLayoutPanel Then
                 Dim ds As TableLayoutPanel = DirectCast(tlp, TableLayoutPanel)
@@ -146,11 +150,13 @@ Partial Public Class NorlalorWeldingBook
                 End If
             End If
         Next
+        End Sub))
         todosEmpleados1 = consultas.GetEmpleados1(fecha)
     End Sub
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         Dim consultas As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
         Dim fecha As String
+        Me.Invoke(New MethodInvoker(Sub()
         For Each tlp As Control In TableLayoutPanel5.Controls
             If TypeOf tlp Is TableLayoutPanel Then
                 Dim ds As TableLayoutPanel = DirectCast(tlp, TableLayoutPanel)
@@ -166,6 +172,7 @@ Partial Public Class NorlalorWeldingBook
                 End If
             End If
         Next
+        End Sub))
         todosEmpleados2 = consultas.GetEmpleados2(fecha)
 
         ' Both welder lists are loaded for the same soldador date.
@@ -176,6 +183,10 @@ Partial Public Class NorlalorWeldingBook
     ''' bound to the combo.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Return
+        End If
         For Each tlp As Control In TableLayoutPanel5.Controls
             If TypeOf tlp Is TableLayoutPanel Then
                 Dim ds As TableLayoutPanel = DirectCast(tlp, TableLayoutPanel)
@@ -278,12 +289,14 @@ Partial Public Class NorlalorWeldingBook
             Dim control As Control = SplitContainer13.Panel1.Controls(i)
             If TypeOf control Is TableLayoutPanel Then
                 SplitContainer13.Panel1.Controls.Remove(control)
+                If control IsNot TableLayoutPanel10 Then control.Dispose()
             End If
         Next i
         For i As Integer = SplitContainer13.Panel2.Controls.Count - 1 To 0 Step -1
             Dim control As Control = SplitContainer13.Panel2.Controls(i)
             If TypeOf control Is TableLayoutPanel Then
                 SplitContainer13.Panel2.Controls.Remove(control)
+                If control IsNot TableLayoutPanel6 Then control.Dispose()
             End If
         Next i
         Dim tlp_imprimir_welding As New TableLayoutPanel
@@ -410,8 +423,9 @@ Partial Public Class NorlalorWeldingBook
             NombreArchivo = "asunto_" & asunto_ & "isometrico_" & TextBox1.Text
         End If
 
-        If TextBox4.Text = "" Then
+        If TextBox4.Text = "" AndAlso (imprimir_NormalReducido <> 0 OrElse imprimir_IsoCircuitoLineaSpool = 1) Then
             MsgBox("Introduce un isometrico")
+            Exit Sub
         End If
 
         Dim ex As New Exportar(id_asunto_, _auth_id, id_cliente_)
@@ -448,8 +462,9 @@ Partial Public Class NorlalorWeldingBook
             NombreArchivo = "asunto_" & asunto_
         End If
 
-        If TextBox4.Text = "" Then
+        If TextBox4.Text = "" AndAlso imprimir_IsoCircuitoLineaSpool = 1 Then
             MsgBox("Introduce un isometrico")
+            Exit Sub
         End If
 
         Dim ex As New Exportar(id_asunto_, _auth_id, id_cliente_)
