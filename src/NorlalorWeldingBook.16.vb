@@ -115,7 +115,7 @@ Partial Public Class NorlalorWeldingBook
         tb_inicio.Text = "Inicio(mm)"
         tb_inicio.Dock = DockStyle.Fill
         tb_inicio.Margin = New Padding(1)
-        tb_inicio.Enabled = False
+        tb_inicio.Enabled = True
         AddHandler tb_inicio.Click, AddressOf sector_mm
 
         Dim tb_fin As New TextBox
@@ -123,7 +123,7 @@ Partial Public Class NorlalorWeldingBook
         tb_fin.Text = "Fin(mm)"
         tb_fin.Dock = DockStyle.Fill
         tb_fin.Margin = New Padding(1)
-        tb_fin.Enabled = False
+        tb_fin.Enabled = True
         AddHandler tb_fin.Click, AddressOf sector_mm
 
 
@@ -176,11 +176,11 @@ Partial Public Class NorlalorWeldingBook
     Private Function sector_mm(sender As TextBox, e As EventArgs)
 
         sender.Enabled = True
-        Select Case sender.Name
+        Select Case True
             Case sender.Name.Contains("inicio")
-                sector_inicio = Integer.Parse(sender.Text)
+                sector_inicio = Val(sender.Text)
             Case sender.Name.Contains("fin")
-                sector_fin = Integer.Parse(sender.Text)
+                sector_fin = Val(sender.Text)
         End Select
 
 
@@ -346,13 +346,13 @@ Partial Public Class NorlalorWeldingBook
                         ' The placeholder text counts as no value and is sent as "#".
                         If tb_sector.Name.Contains("inicio") And tb_sector.Text <> "Inicio(mm)" Then
                             sector_inicio = tb_sector.Text
-                        Else
+                        ElseIf tb_sector.Name.Contains("inicio") Then
                             sector_inicio = "#"
                         End If
 
                         If tb_sector.Name.Contains("fin") And tb_sector.Text <> "Fin(mm)" Then
                             sector_fin = tb_sector.Text
-                        Else
+                        ElseIf tb_sector.Name.Contains("fin") Then
                             sector_fin = "#"
                         End If
 
