@@ -210,9 +210,9 @@ Partial Public Class NorlalorWeldingBook
         Next
 
 
-        ' Both kinds of batch take their text from cb_produccion_Colada1. The flag tells the
-        ' insert which kind it is.
-        Dim result = inserts.NuevoColada(cmb_colada1.Text, coladamaporte_testing)
+        ' Weld-material batches take their text from cb_produccion_Colada1, filler batches from
+        ' cb_produccion_Coladamaporte. The flag tells the insert which kind it is.
+        Dim result = inserts.NuevoColada(If(coladamaporte_testing = 0, cmb_colada1, cmb_coladamaporte).Text, coladamaporte_testing)
 
 
         If Not result = -1 Then
@@ -269,6 +269,7 @@ Partial Public Class NorlalorWeldingBook
                 Formulario_Acceso.Quitar_rejilla(dtg)
             End If
             TableLayoutPanel9.Controls.Remove(control)
+            If TypeOf control Is DataGridView Then control.Dispose()
         Next
 
 
