@@ -13,9 +13,14 @@ Partial Public Class NorlalorWeldingBook
         AddHandler Me.btndoc_1.Click, AddressOf Button_SubirDocumentacion
         AddHandler Me.btnvisor_1.Click, AddressOf visor_de_documentos
         AddHandler Me.btndown_1.Click, AddressOf Button_DescargarDocumentacion
+    End Sub
 
+    ''' <summary>
+    ''' Runs once per form instance, when the form is first shown.
+    ''' </summary>
+    Private Sub GestionIsometrico_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' PerformClick raises Click only when Button1 is enabled and visible. It runs after the
-        ' assignment and wiring above, so Button1's handler already sees them.
+        ' assignment and wiring in Load, so Button1's handler already sees them.
         Button1.PerformClick()
         ' Set after PerformClick, so it overwrites any text Button1's handler gives Button2.
         Button2.Text = asunto_
