@@ -90,8 +90,10 @@ Partial Public Class NorlalorWeldingBook
                     If TypeOf c Is DataGridView Then
                         Dim dg As DataGridView = DirectCast(c, DataGridView)
 
-                        TextBox1.Text = dg.Rows(0).Cells(1).Value 'Obra
-                        TextBox4.Text = dg.Rows(0).Cells(0).Value 'Isometrico
+                        If dg.Rows.Count > 0 Then
+                            TextBox1.Text = dg.Rows(0).Cells(1).Value 'Obra
+                            TextBox4.Text = dg.Rows(0).Cells(0).Value 'Isometrico
+                        End If
 
 
                     End If
@@ -104,8 +106,10 @@ Partial Public Class NorlalorWeldingBook
 
                 ' CInt needs TextBox4 to hold a number, so this must follow the loop that fills
                 ' it. An empty box makes CInt throw.
-                dtg_resumen_iso_por_uniones(CInt(TextBox4.Text), -1, TableLayoutPanel5, 0, 0, 1, 1)
-                dtg_resumen_iso_por_uniones_vista_completa(CInt(TextBox4.Text), -1, TableLayoutPanel9, 0, 0, 2, 1)
+                If IsNumeric(TextBox4.Text) Then
+                    dtg_resumen_iso_por_uniones(CInt(TextBox4.Text), -1, TableLayoutPanel5, 0, 0, 1, 1)
+                    dtg_resumen_iso_por_uniones_vista_completa(CInt(TextBox4.Text), -1, TableLayoutPanel9, 0, 0, 2, 1)
+                End If
 
             End If
 
