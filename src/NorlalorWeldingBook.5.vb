@@ -27,6 +27,9 @@ Partial Public Class NorlalorWeldingBook
                 ' Label buttons are created anew on every call. Clearing Panel2 keeps them from
                 ' piling up in the same container, and it also drops the previous buttons along
                 ' with their handlers, so Click handlers never accumulate on one button.
+                For j As Integer = spl.Panel2.Controls.Count - 1 To 0 Step -1
+                    spl.Panel2.Controls(j).Dispose()
+                Next
                 spl.Panel2.Controls.Clear()
             End If
 
@@ -41,6 +44,7 @@ Partial Public Class NorlalorWeldingBook
         For i As Integer = TableLayoutPanel11.Controls.Count - 1 To 0 Step -1
             Dim bt As Control = TableLayoutPanel11.Controls(i)
             TableLayoutPanel11.Controls.Remove(bt)
+            bt.Dispose()
         Next
 
 
