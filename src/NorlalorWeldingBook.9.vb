@@ -17,7 +17,9 @@ Partial Public Class NorlalorWeldingBook
         'vamos a borrar todos los controles que no sean del diseñedor
         For index = (TableLayoutPanel7.Controls.Count - 1) To 0 Step -1
             If TypeOf TableLayoutPanel7.Controls(index) Is TableLayoutPanel Then
-                TableLayoutPanel7.Controls.Remove(TableLayoutPanel7.Controls(index))
+                Dim tlp_viejo As Control = TableLayoutPanel7.Controls(index)
+                TableLayoutPanel7.Controls.Remove(tlp_viejo)
+                tlp_viejo.Dispose()
             End If
         Next
         ' Row 1 of TableLayoutPanel7 sets the height of the whole grid; the material rows are
@@ -368,6 +370,7 @@ Partial Public Class NorlalorWeldingBook
             ' Every child of TableLayoutPanel5 is removed, not only grids; grids are emptied of
             ' columns first.
             TableLayoutPanel5.Controls.Remove(crtl)
+            crtl.Dispose()
         Next
 
         sender.BackColor = Color.PaleGreen
