@@ -20,6 +20,7 @@ Partial Public Class OrdenFabricacionIsometrico
                 use.Columns.Clear()
             End If
             SplitContainer6.Panel2.Controls.Remove(_cntr)
+            If TypeOf _cntr Is DataGridView Then _cntr.Dispose()
         Next
         Dim bs As New BindingSource
         bs.DataSource = todosUnion
@@ -134,6 +135,7 @@ Partial Public Class OrdenFabricacionIsometrico
     End Sub
     Private Sub dgv_click_abrir_form(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Dim dtg As DataGridView = sender
+        If e.RowIndex < 0 Then Exit Sub
         id_union = dtg.Rows(e.RowIndex).Cells(12).Value
         Dim c As New Consultas_OrdenFabricacion(id_asunto, _auth_id, id_cliente, _obra_generica)
         estado = dtg.Rows(e.RowIndex).Cells(9).Value
