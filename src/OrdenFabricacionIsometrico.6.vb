@@ -274,6 +274,7 @@ Partial Public Class OrdenFabricacionIsometrico
                     ' click before any row is written.
                     If datos = -6 Then
                         MsgBox("No hay datos para modificar")
+                        comandoSQL.cerrarConexion()
                         Exit Sub
                     End If
 
