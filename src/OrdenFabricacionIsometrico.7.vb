@@ -116,6 +116,7 @@ Partial Public Class OrdenFabricacionIsometrico
             End If
 
             SplitContainer6.Panel2.Controls.Remove(c)
+            c.Dispose()
 
         Next
 
@@ -196,6 +197,10 @@ Partial Public Class OrdenFabricacionIsometrico
 
                 Case "estado"
                     dgv_columnas.Visible = False
+
+            End Select
+
+            Select Case dgv_columnas.DataPropertyName
 
                 Case "Isometrico"
                     dgv_columnas.Width = 70
