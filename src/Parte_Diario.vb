@@ -142,7 +142,7 @@ FROM empleados WHERE cod_empleado = " & id_empleado
                         FormParteDiario.DataGridView10.Columns(a - 2).Name = FormParteDiario.DataGridView10.Columns(a - 2).Name & " " & n_ot
                         For Each columna2 As DataGridViewColumn In FormParteDiario.DataGridView10.Columns
                             If columna2.Name.Contains(id_subasunto & "_0") Then
-                                columna2.Name.Replace("_0", id_ot)
+                                columna2.Name = columna2.Name.Replace("_0", "_" & id_ot)
                             End If
                         Next
                         sin_ot = 1
@@ -199,7 +199,7 @@ FROM empleados WHERE cod_empleado = " & id_empleado
         ' a is the column count before any of these are added, so the 12 display indexes follow on
         ' one after another from the current end of the grid.
         textbox_columna1.DisplayIndex = a
-        textbox_columna1.DefaultCellStyle.Format = FormatNumber(5, 2)
+        textbox_columna1.DefaultCellStyle.Format = "N2"
         FormParteDiario.DataGridView10.Columns.Add(textbox_columna1)
 
 
@@ -554,7 +554,7 @@ WHERE responsable = " & responsable & " AND fecha = '" & MySqlHelper.EscapeStrin
         ' Distinct asunto ids are joined with "; " and split on ";", giving one INSERT per asunto
         ' for this report.
         Dim lista_subasuntos_string As String = String.Join("; ", lista_subasuntos.ToArray())
-        Dim array_horas As Array = lista_subasuntos_string.Split(";")
+        Dim array_horas As Array = lista_subasuntos_string.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Each linea As String In array_horas
             Dim consulta As String = "INSERT INTO gstpr_prod_partes_horas_asuntos (id_prod_parte, id_asunto) 
 VALUES (" & id_parte & ", " & linea & ")"
@@ -653,6 +653,7 @@ WHERE p.id_prod_parte = " & id_parte
 
         End If
 
+        conexion.cerrarConexion()
         Return resultado
 
     End Function
@@ -1109,6 +1110,7 @@ WHERE pd.linea_conformada IS Null AND pd.id_prod_parte = " & parte & "  AND a.id
             consulta = "UPDATE gstpr_prod_partes_horas_asuntos SET conformado= '1',  cod_empleado_conforma = " & _auth_id & ", fecha_conforma= Now() WHERE id_prod_parte= " & parte & " AND id_asunto = " & asunto_conformar
 
             conexion2.manipuladorDatos(consulta)
+            conexion2.cerrarConexion()
 
         End If
         reader.Close()
@@ -1124,7 +1126,7 @@ WHERE pd.linea_conformada IS Null AND pd.id_prod_parte = " & parte & "  AND a.id
         If conexion.isOpen = False Then
             conexion.abrirConexion()
         End If
-        Dim consulta As String = "SELECT dp.cod_empleado, dep.observaciones p.id_subasunto, dp.id_mot, dp.normales, dp.dato_parte
+        Dim consulta As String = "SELECT dp.cod_empleado, dp.observaciones, dp.id_subasunto, dp.id_not AS id_mot, dp.normales, dp.dato_parte
 FROM gstpr_prod_datos_partes_horas AS dp 
 WHERE dp.id_prod_parte = " & id_parte
         Dim adp As New MySqlDataAdapter(consulta, conexion.conexion)
