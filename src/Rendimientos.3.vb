@@ -31,13 +31,16 @@ Partial Public Class Rendimientos
 
         sqlcon = "SELECT obra_generica as codigo FROM gstpr_prod_contrato_cliente WHERE id_asunto= " & id_asunto
         Dim mySqlCmd As MySqlDataAdapter = New MySqlDataAdapter(sqlcon, conexion.conexion)
-        Dim reader As MySqlDataReader
-        reader = conexion.consulta(sqlcon)
-        While reader.Read
-            obragenerica = reader.Item("codigo")
-        End While
-        reader.Close()
-        conexion.cerrarConexion()
+        Dim reader As MySqlDataReader = Nothing
+        Try
+            reader = conexion.consulta(sqlcon)
+            While reader.Read
+                obragenerica = reader.Item("codigo")
+            End While
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            conexion.cerrarConexion()
+        End Try
         Return obragenerica
     End Function
     ''' <summary>
