@@ -277,9 +277,9 @@ Partial Public Class Rendimientos
         If rdto_btn_consultaEconomica = 1 Then
             tipo_consulta_economica = "Solo Certificado"
         ElseIf rdto_btn_consultaEconomica = 2 Then
-            tipo_consulta_economica = "Combinar Certificado y Ejecutado"
-        ElseIf rdto_btn_consultaEconomica = 3 Then
             tipo_consulta_economica = "Solo Ejecutado"
+        ElseIf rdto_btn_consultaEconomica = 3 Then
+            tipo_consulta_economica = "Combinar Certificado y Ejecutado"
         End If
 
         Dim objeto As New Consultas_Resumen_Asunto(id_asunto_, _auth_id, id_cliente_)
@@ -337,7 +337,7 @@ LEFT JOIN gstpr_prod_not as n on n.id_supervisor=e.id_supervisor "
         ' has to have run first.
         If ot_consulta = 0 Then
             Dim listar As String = listar_registros_unicos(ConsultaEconomica, 0)
-            consulta_OT = " AND p.id_not IN (" & listar & ") "
+            consulta_OT = " AND p.id_not IN (" & If(listar, "NULL") & ") "
         End If
 
         Dim db As New Conexion
@@ -367,19 +367,22 @@ GROUP BY z.codigo HAVING hr>0 or hcl>0"
 
         ' ver_sql = 0 only stores a readable copy of the query with the dates written inline and
         ' returns Nothing. ver_sql = 1 runs it with bound parameters.
-        If ver_sql = 0 Then
-            texto_sql_consulta_seleccionada = texto_sql.Replace("@f_inicio", literal_fecha(f_inicio)).Replace("@f_fin", literal_fecha(f_fin))
-        ElseIf ver_sql = 1 Then
-            Dim db_comand As New MySqlDataAdapter(texto_sql, db.conexion)
-            If rdto_btn_periodo = 1 Then
-                db_comand.SelectCommand.Parameters.AddWithValue("@f_inicio", f_inicio)
-                db_comand.SelectCommand.Parameters.AddWithValue("@f_fin", f_fin)
+        Try
+            If ver_sql = 0 Then
+                texto_sql_consulta_seleccionada = texto_sql.Replace("@f_inicio", literal_fecha(f_inicio)).Replace("@f_fin", literal_fecha(f_fin))
+            ElseIf ver_sql = 1 Then
+                Dim db_comand As New MySqlDataAdapter(texto_sql, db.conexion)
+                If rdto_btn_periodo = 1 Then
+                    db_comand.SelectCommand.Parameters.AddWithValue("@f_inicio", f_inicio)
+                    db_comand.SelectCommand.Parameters.AddWithValue("@f_fin", f_fin)
+                End If
+                ConsultaGetSeleccionada.Clear()
+                db_comand.Fill(ConsultaGetSeleccionada)
+                Return ConsultaGetSeleccionada
             End If
-            ConsultaGetSeleccionada.Clear()
-            db_comand.Fill(ConsultaGetSeleccionada)
+        Finally
             db.cerrarConexion()
-            Return ConsultaGetSeleccionada
-        End If
+        End Try
 
     End Function
 
@@ -439,20 +442,23 @@ WHERE p.fecha_elimina is null and n.id_asunto= " & id_asunto_ & periodo & consul
 
         ' Same split as in GetConsultaSeleccionada: 0 keeps the text only, 1 fills and returns the
         ' table.
-        If ver_sql = 0 Then
-            texto_sql_datos_ot_intervenida = texto_sql.Replace("@f_inicio", literal_fecha(f_inicio)).Replace("@f_fin", literal_fecha(f_fin))
-        ElseIf ver_sql = 1 Then
-            Dim db_comand As New MySqlDataAdapter(texto_sql, db.conexion)
-            If rdto_btn_periodo = 1 Then
-                db_comand.SelectCommand.Parameters.AddWithValue("@f_inicio", f_inicio)
-                db_comand.SelectCommand.Parameters.AddWithValue("@f_fin", f_fin)
+        Try
+            If ver_sql = 0 Then
+                texto_sql_datos_ot_intervenida = texto_sql.Replace("@f_inicio", literal_fecha(f_inicio)).Replace("@f_fin", literal_fecha(f_fin))
+            ElseIf ver_sql = 1 Then
+                Dim db_comand As New MySqlDataAdapter(texto_sql, db.conexion)
+                If rdto_btn_periodo = 1 Then
+                    db_comand.SelectCommand.Parameters.AddWithValue("@f_inicio", f_inicio)
+                    db_comand.SelectCommand.Parameters.AddWithValue("@f_fin", f_fin)
+                End If
+                DatosOtIntervenidas.Clear()
+                DatosOtIntervenidas.Columns.Clear()
+                db_comand.Fill(DatosOtIntervenidas)
+                Return DatosOtIntervenidas
             End If
-            DatosOtIntervenidas.Clear()
-            DatosOtIntervenidas.Columns.Clear()
-            db_comand.Fill(DatosOtIntervenidas)
+        Finally
             db.cerrarConexion()
-            Return DatosOtIntervenidas
-        End If
+        End Try
 
     End Function
 
@@ -517,13 +523,13 @@ WHERE p.fecha_elimina is null and n.id_asunto= " & id_asunto_ & periodo & consul
         texto_sql = "
 SELECT
 COUNT(DISTINCT z.fecha) as dias_trabajados,
-COUNT(DISTINCT if(z.id_tipohora IN (1, 2, 4, 5, 6, 9, 17) and (WEEKDAY(z.fecha) + 1) <= 5, z.fecha, 0))-1 AS dias_normales,
-COUNT(DISTINCT if(z.id_tipohora IN (2, 4) and (WEEKDAY(z.fecha) + 1) <= 5, z.fecha, 0)) -1 AS dias_con_extras,
-COUNT(DISTINCT if(z.Nocturno = 1, z.fecha, 0)) -1 as dias_nocturno,
-COUNT(DISTINCT if(z.festiva = 1 or (WEEKDAY(z.fecha) + 1) >= 6, z.fecha, 0)) -1 AS dias_festiva,
-COUNT(DISTINCT if(z.id_tipohora = 7, z.fecha, 0)) -1 AS dias_IT,
-COUNT(DISTINCT if(z.id_tipohora = 9, z.fecha, 0)) -1 AS dias_DC,
-COUNT(DISTINCT if(z.id_tipohora IN(8, 14, 15), z.fecha, 0)) -1 AS dias_V
+COUNT(DISTINCT if(z.id_tipohora IN (1, 2, 4, 5, 6, 9, 17) and (WEEKDAY(z.fecha) + 1) <= 5, z.fecha, NULL)) AS dias_normales,
+COUNT(DISTINCT if(z.id_tipohora IN (2, 4) and (WEEKDAY(z.fecha) + 1) <= 5, z.fecha, NULL)) AS dias_con_extras,
+COUNT(DISTINCT if(z.Nocturno = 1, z.fecha, NULL)) as dias_nocturno,
+COUNT(DISTINCT if(z.festiva = 1 or (WEEKDAY(z.fecha) + 1) >= 6, z.fecha, NULL)) AS dias_festiva,
+COUNT(DISTINCT if(z.id_tipohora = 7, z.fecha, NULL)) AS dias_IT,
+COUNT(DISTINCT if(z.id_tipohora = 9, z.fecha, NULL)) AS dias_DC,
+COUNT(DISTINCT if(z.id_tipohora IN(8, 14, 15), z.fecha, NULL)) AS dias_V
 FROM
 (SELECT
 p.fecha,
@@ -621,7 +627,7 @@ WHERE p.fecha_elimina is NULL and p.id_asunto = " & id_asunto_ & " and " & funci
                 If c.HasChildren Then
                     For Each hijo As Control In c.Controls
                         If IsNothing(ControlBuscado) Then
-                            ControlBuscado = BuscaControl(Nombre, hijo)
+                            ControlBuscado = If(hijo.Name = Nombre, hijo, BuscaControl(Nombre, hijo))
                         End If
                     Next
                 End If
