@@ -75,16 +75,16 @@ Partial Public Class Rendimientos
                     M_OI = CDec(tb_consulta_desviacion.AsEnumerable.Where(Function(x) x("id_not").ToString = elemento).Sum(Function(x) Convert.ToDouble(x("M_OI").ToString.Trim)).ToString)
 
                     ' total and h_dir_contr are reassigned from every selected row, with
-                    ' unparseable text counted as 0. The next three lines add onto the sums from
-                    ' above rather than replacing them.
+                    ' unparseable text counted as 0. The next three lines likewise replace the
+                    ' sums from above.
                     total = tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("total").ToString, 0.0), Double.Parse(x("total").ToString), 0.0))
                     h_dir_contr = tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("h_dir_contr").ToString, 0.0), Double.Parse(x("h_dir_contr").ToString), 0.0))
-                    h_ind_contr += tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("h_ind_contr").ToString, 0.0), Double.Parse(x("h_ind_contr").ToString), 0.0))
-                    M_OD += tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("M_OD").ToString, 0.0), Double.Parse(x("M_OD").ToString), 0.0))
-                    M_OI += tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("M_OI").ToString, 0.0), Double.Parse(x("M_OI").ToString), 0.0))
+                    h_ind_contr = tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("h_ind_contr").ToString, 0.0), Double.Parse(x("h_ind_contr").ToString), 0.0))
+                    M_OD = tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("M_OD").ToString, 0.0), Double.Parse(x("M_OD").ToString), 0.0))
+                    M_OI = tb_consulta_desviacion.AsEnumerable.Sum(Function(x) If(Double.TryParse(x("M_OI").ToString, 0.0), Double.Parse(x("M_OI").ToString), 0.0))
 
-                    Dim desviacion_mod, desviacion_moi As String
-                    Dim precio_hora_dir_cert As Decimal
+                    Dim desviacion_mod As String = Nothing, desviacion_moi As String = Nothing
+                    Dim precio_hora_dir_cert As Decimal = 0.0
                     ' Ratio is rounded to two decimals before scaling. For example, 200 contracted
                     ' and 150 executed gives 0.25, shown as "25%". With zero contracted hours the
                     ' cell stays empty.
@@ -121,8 +121,9 @@ Partial Public Class Rendimientos
             Next
             TextBox17.Text = Format(Decimal.Parse(precio_hora_mod), "N") & " €"
             TextBox19.Text = Format(Decimal.Parse(suma_horas_directas_total), "N")
-            ' Skips the division on zero, and TextBox18 keeps its previous text.
+            ' Skips the division on zero, and TextBox18 shows zero.
             If suma_horas_directas_total = 0 Or precio_hora_mod = 0 Then
+                TextBox18.Text = Format(0D, "N") & " €/h"
             Else
                 TextBox18.Text = Format(Decimal.Parse(precio_hora_mod / suma_horas_directas_total), "N") & " €/h"
             End If
@@ -131,6 +132,7 @@ Partial Public Class Rendimientos
         Return tb_consulta
     End Function
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         GetVaciarDataGridView(DataGridView3)
         GetVaciarDataGridView(DataGridView2)
         Dim id_agrupado As Integer = DataGridView1.Rows(e.RowIndex).Cells(0).Value
@@ -208,26 +210,29 @@ Partial Public Class Rendimientos
             rdto_tipo_periodo = " AND p.fecha >= '" & f_inicio & "' AND p.fecha <= '" & f_fin & "'"
         End If
 
-        ' not_uno maps notes that do not start and end on the same date to 0, and that 0 itself
-        ' counts as one distinct value when such rows exist.
-        Dim consulta As String = "SELECT " & rdto_tipo_select & " COUNT(DISTINCT p.id_not) as cuenta_not, COUNT(DISTINCT p.id_not, p.fecha) as cuenta_not_fecha, COUNT(DISTINCT if(n.fecha=n.fecha_fin, n.id_not, 0)) as not_uno " & vbCrLf &
+        ' not_uno maps notes that do not start and end on the same date to NULL, which the
+        ' distinct count ignores.
+        Dim consulta As String = "SELECT " & rdto_tipo_select & " COUNT(DISTINCT p.id_not) as cuenta_not, COUNT(DISTINCT p.id_not, p.fecha) as cuenta_not_fecha, COUNT(DISTINCT if(n.fecha=n.fecha_fin, n.id_not, NULL)) as not_uno " & vbCrLf &
                                     "FROM gstpr_prod_produccion AS p " & vbCrLf &
                                     "LEFT JOIN gstpr_prod_not as n on n.id_not=p.id_not and n.fecha_eliminacion is null" & vbCrLf &
                                     "WHERE p.fecha_elimina IS NULL AND p.id_asunto = " & id_asunto_ &
                                     rdto_tipo_periodo & rdto_error_periodo & rdto_tipo_group_by
 
-        If ver_sql = 0 Then
-            texto_sql_cuenta_ot = consulta
-        ElseIf ver_sql = 1 Then
-            Dim da As New MySqlDataAdapter(consulta, myconexion.conexion)
+        Try
+            If ver_sql = 0 Then
+                texto_sql_cuenta_ot = consulta
+            ElseIf ver_sql = 1 Then
+                Dim da As New MySqlDataAdapter(consulta, myconexion.conexion)
 
-            ' Clear removes rows but keeps the columns, so Fill reuses the existing schema.
-            ' ResumenCuentaOT must already be created.
-            ResumenCuentaOT.Clear()
-            da.Fill(ResumenCuentaOT)
+                ' Clear removes rows but keeps the columns, so Fill reuses the existing schema.
+                ' ResumenCuentaOT must already be created.
+                ResumenCuentaOT.Clear()
+                da.Fill(ResumenCuentaOT)
+
+                Return ResumenCuentaOT
+            End If
+        Finally
             myconexion.cerrarConexion()
-
-            Return ResumenCuentaOT
-        End If
+        End Try
     End Function
 End Class
