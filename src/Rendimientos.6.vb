@@ -98,7 +98,7 @@ GROUP BY z1.codigo"
             mod_ot = 0
             moi_ot = 0
             Dim linea As String = ConsultaCompletaRow("codigo")
-            Dim horas As Decimal = IIf(ConsultaCompletaRow("horas") = 0, 0.01, ConsultaCompletaRow("horas"))
+            Dim horas As Decimal = IIf(IsDBNull(ConsultaCompletaRow("horas")) OrElse ConsultaCompletaRow("horas") = 0, 0.01, ConsultaCompletaRow("horas"))
 
             ' codigo goes into the IN list unquoted, so it must be numeric.
             Dim resultado_queryxtabla As DataTable = seleccionarDentroTabla(titulo & " IN (" & linea & ")", datos_ot_intervenidas)
@@ -151,7 +151,7 @@ GROUP BY z1.codigo"
         Dim column5 As New DataColumn("Horas_Prev_Contr", Type.GetType("System.Decimal"))
         ' The contract's direct hours are scaled by this code's share of the OT's MOD. Example:
         ' horas 40, M_OD 100 and h_dir_contr 80 give 32.
-        column5.Expression = "horas / M_OD * h_dir_contr"
+        column5.Expression = "IIF(M_OD = 0, 0, horas / M_OD * h_dir_contr)"
         ConsultaCompleta.Columns.Add(column5)
 
         Dim column6 As New DataColumn("Rdto", Type.GetType("System.Decimal"))
@@ -201,7 +201,7 @@ GROUP BY z1.codigo"
         crear_columnas(consultadatosseleccionados, "Facturacion", "System.Decimal")
         crear_columnas(consultadatosseleccionados, "H_Dir_Contrato", "System.Decimal")
         crear_columnas(consultadatosseleccionados, "Rendimiento_Horas", "System.String")
-        consultadatosseleccionados.Columns("Rendimiento_Horas").Expression = "1 - (horas_ejecutadas / H_Dir_Contrato) %"
+        consultadatosseleccionados.Columns("Rendimiento_Horas").Expression = "(1 - (horas_ejecutadas / H_Dir_Contrato)) * 100"
         crear_columnas(consultadatosseleccionados, "Precio_Hora", "System.Decimal")
         consultadatosseleccionados.Columns("Precio_Hora").Expression = "Facturacion / horas_ejecutadas"
 
@@ -252,14 +252,17 @@ GROUP BY z1.codigo"
                                                                                                 Dim num = 0R
                                                                                                 Return If(Double.TryParse(m_oi, num), Double.Parse(x("M_OI").ToString), 0)
                                                                                             End Function)
-            consultadatosseleccionados.Rows.Add()
+            consultadatosseleccionadosRow("Facturacion") = total_importe
+            consultadatosseleccionadosRow("H_Dir_Contrato") = total_h_direc
 
         Next
         crear_columnas(consultadatosseleccionados, "%_1_Interv", "System.Decimal")
-        consultadatosseleccionados.Columns("%_1_Interv").Expression = "Facturacion / horas_ejecutadas"
+        consultadatosseleccionados.Columns("%_1_Interv").Expression = "OT_1_Interv / OT_Intervenidas * 100"
 
         crear_columnas(consultadatosseleccionados, "Interv/OT", "System.Decimal")
-        consultadatosseleccionados.Columns("Interv/OT").Expression = "Facturacion / horas_ejecutadas"
+        consultadatosseleccionados.Columns("Interv/OT").Expression = "Total_Intervenciones / OT_Intervenidas"
+
+        cn.cerrarConexion()
 
     End Sub
 
@@ -280,6 +283,7 @@ GROUP BY z1.codigo"
     Private Function rendimientos_individuales(ByVal id As Integer, ByVal titulo As String, consultadatosotintervenidas As DataTable, ByVal consultacuentaot As DataTable, ByVal ConsultaEconomica As DataTable) As DataTable
 
         'datos_ind_rendimiento
+        datos_ind_rendimiento.Columns.Clear()
         crear_columnas(datos_ind_rendimiento, "horas_ejecutadas", "System.Decimal")
         crear_columnas(datos_ind_rendimiento, "h_improductivas", "System.Decimal")
         crear_columnas(datos_ind_rendimiento, "OT_Intervenidas", "System.Decimal")
@@ -288,16 +292,16 @@ GROUP BY z1.codigo"
         crear_columnas(datos_ind_rendimiento, "Facturacion", "System.Decimal")
         crear_columnas(datos_ind_rendimiento, "H_Dir_Contrato", "System.Decimal")
         crear_columnas(datos_ind_rendimiento, "Rendimiento_Horas", "System.String")
-        datos_ind_rendimiento.Columns("Rendimiento_Horas").Expression = "1 - (horas_ejecutadas / H_Dir_Contrato) %"
+        datos_ind_rendimiento.Columns("Rendimiento_Horas").Expression = "(1 - (horas_ejecutadas / H_Dir_Contrato)) * 100"
         crear_columnas(datos_ind_rendimiento, "Precio_Hora", "System.Decimal")
         datos_ind_rendimiento.Columns("Precio_Hora").Expression = "Facturacion / horas_ejecutadas"
 
         Dim listar_registros1 As String
-        Dim resultado_queryxtablas1 As DataTable
+        Dim resultado_queryxtablas1 As New DataTable
         resultado_queryxtablas1.Columns.Clear()
-        Dim resultado_queryxtablas2 As DataTable
+        Dim resultado_queryxtablas2 As New DataTable
         resultado_queryxtablas2.Columns.Clear()
-        Dim resultado_queryxtablas3 As DataTable
+        Dim resultado_queryxtablas3 As New DataTable
         resultado_queryxtablas3.Columns.Clear()
         listar_registros1 = listar_registros_unicos(consultadatosotintervenidas, 1)
         resultado_queryxtablas1 = seleccionarDentroTabla(titulo & " IN (" & id & ")", consultacuentaot)
