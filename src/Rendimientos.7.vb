@@ -103,8 +103,11 @@ GROUP BY w." & cnslt_comparar2.Substring(cnslt_comparar2.IndexOf(" as ") + 4) & 
 
         Dim consulta_DA As New MySqlDataAdapter(consulta, conex.conexion)
         Dim _tabla As New DataTable
-        consulta_DA.Fill(_tabla)
-        conex.cerrarConexion()
+        Try
+            consulta_DA.Fill(_tabla)
+        Finally
+            conex.cerrarConexion()
+        End Try
         Return _tabla
     End Function
 
@@ -200,8 +203,11 @@ GROUP BY w.id_not_empl HAVING importe > 0"
 
         Dim consulta_DA As New MySqlDataAdapter(consulta, conex.conexion)
         Dim _tabla As New DataTable
-        consulta_DA.Fill(_tabla)
-        conex.cerrarConexion()
+        Try
+            consulta_DA.Fill(_tabla)
+        Finally
+            conex.cerrarConexion()
+        End Try
         Return _tabla
 
     End Function
@@ -237,7 +243,7 @@ GROUP BY w.id_not_empl HAVING importe > 0"
             cadena = "SELECT DISTINCT c.id_not
 FROM gstpr_prod_certificado as c 
 LEFT JOIN gstpr_prod_not as n on n.id_not=c.id_not AND n.fecha_eliminacion IS NULL
-LEFT JOIN gstpr_prod_produccion as p on p.id_not=c.id_not AND n.fecha_eliminacion IS NULL 
+LEFT JOIN gstpr_prod_produccion as p on p.id_not=c.id_not AND p.fecha_elimina IS NULL 
 WHERE c.asunto = " & id_asunto_ & " and c.fecha_eliminacion IS NULL " & cnslt_periodo1
 
         ElseIf rdto_btn_ejecutado = 1 Then
@@ -254,19 +260,20 @@ WHERE c.asunto = " & id_asunto_ & " and c.fecha_eliminacion IS NULL " & cnslt_pe
         Dim consulta_DA3 As New MySqlDataAdapter(cadena, conex.conexion)
 
         tabla2.Clear()
-        consulta_DA3.Fill(tabla2)
-
-        conex.cerrarConexion()
+        Try
+            consulta_DA3.Fill(tabla2)
+        Finally
+            conex.cerrarConexion()
+        End Try
 
         'bucle para cadena ot
         For Each ligas As Object In tabla2.Rows
-            ' At least one row is needed: with none, cutting the last comma with Length - 1 throws
-            ' ArgumentOutOfRangeException.
+            ' With no rows the list stays empty and no trailing comma is cut.
             cadena_ot += ligas("id_not") & ","
         Next
 
         'quita la última coma
-        cadena_ot = cadena_ot.Substring(0, cadena_ot.Length - 1)
+        If cadena_ot.Length > 0 Then cadena_ot = cadena_ot.Substring(0, cadena_ot.Length - 1)
 
         'liberar memoria
         tabla2.Columns.Clear()
@@ -281,8 +288,8 @@ WHERE c.asunto = " & id_asunto_ & " and c.fecha_eliminacion IS NULL " & cnslt_pe
         Button11.Enabled = False
     End Sub
     ''' <summary>
-    ''' The branches are checked in order, so any column name containing "hr" or "hcl" gets N2. That
-    ''' includes prec_medio_hr_mod and prec_medio_hcl_mod, which therefore never reach the C2
+    ''' The branches are checked in order, so any column name containing "hr" or "hcl" gets N2 unless
+    ''' it contains "prec". prec_medio_hr_mod and prec_medio_hcl_mod therefore reach the C2
     ''' branch. Every column is restyled on each formatting event.
     ''' </summary>
     Private Sub dgv_CellFormatting_selecciona(sender As Object, e As DataGridViewCellFormattingEventArgs)
@@ -291,7 +298,7 @@ WHERE c.asunto = " & id_asunto_ & " and c.fecha_eliminacion IS NULL " & cnslt_pe
         ' Recorrer las columnas del DataGridView
         For Each columna As DataGridViewColumn In miDataGridView.Columns
             ' Verificar si el nombre de la columna contiene "hr", "hcl" o "rdto"
-            If columna.Name.Contains("hr") Or columna.Name.Contains("hcl") Or columna.Name.Contains("rdto") Then
+            If (columna.Name.Contains("hr") Or columna.Name.Contains("hcl") Or columna.Name.Contains("rdto")) And Not columna.Name.Contains("prec") Then
                 ' Alinear los datos a la derecha
                 columna.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ' Establecer el formato de número de la celda con 2 decimales
