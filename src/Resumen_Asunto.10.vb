@@ -8,6 +8,7 @@ Partial Public Class Resumen_Asunto
         Dim meses As Integer = Int(TextBox13.Text)
 
         If Not c.isOpen Then c.abrirConexion()
+        Try
 
         Dim importe As Decimal
         Dim Hcl_ANT As Decimal
@@ -43,23 +44,22 @@ WHERE c.id_asunto= " + id_asunto_.ToString
 
         r1 = c.consulta(sql)
 
-        Dim inicio_contrato As Date
-        Dim fin_contrato As Date
+        Dim inicio_contrato As Date = Now().Date
+        Dim fin_contrato As Date = Now().Date
         While r1.Read()
             ' A NULL date falls back to today.
             inicio_contrato = If(IsDBNull(r1("inicio_contrato")), Now().ToShortDateString(), r1("inicio_contrato"))
             fin_contrato = If(IsDBNull(r1("fin_contrato")), Now().ToShortDateString(), r1("fin_contrato"))
         End While
         r1.Close()
-        ' If no contract row exists, both dates keep Date's default value. That value is below
-        ' DateTimePicker's minimum, so this assignment throws.
+        ' If no contract row exists, both dates keep today's date.
         DateTimePicker5.Value = inicio_contrato
         DateTimePicker6.Value = fin_contrato
 
         'PRESPUESTO TOTAL
         Dim x_mes As Decimal
         'Presupuesto medio por mes
-        x_mes = Format(Decimal.Parse((importe / meses).ToString()), "N")
+        If meses <> 0 Then x_mes = Format(Decimal.Parse((importe / meses).ToString()), "N")
 
         ' The pickers must be set first because these strings are read from them. Building
         ' yyyy-MM-dd by hand keeps the SQL literal the same under any culture.
@@ -214,6 +214,10 @@ GROUP BY PERIODO) as z GROUP BY _AÑO, _MES ORDER BY _AÑO, _MES) as y GROUP BY 
             Chart7.Series("TT_no_certif").XValueMember = "PERIODO"
             Chart7.Series("TT_no_certif").YValueMembers = "TT_no_certif"
         End If
+        Finally
+            If r1 IsNot Nothing AndAlso Not r1.IsClosed Then r1.Close()
+            If c.isOpen Then c.cerrarConexion()
+        End Try
     End Sub
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
@@ -365,7 +369,7 @@ GROUP BY y.PERIODO ORDER BY y._AÑO, y._MES"
         Chart9.Series("hr").YAxisType = DataVisualization.Charting.AxisType.Secondary
 
         Chart9.ChartAreas(0).AxisX.Interval = 1
-        Chart9.ChartAreas(0).AxisX.Enabled = True
+        Chart9.ChartAreas(0).AxisX.Enabled = DataVisualization.Charting.AxisEnabled.True
         Chart9.ChartAreas(0).AxisY.Enabled = DataVisualization.Charting.AxisEnabled.Auto
 
         Chart9.Series("hcl").ChartType = DataVisualization.Charting.SeriesChartType.Line
