@@ -211,9 +211,10 @@ ORDER BY " & group_asunt1
             adap.SelectCommand.Parameters.AddWithValue("@filtro", ComboBox3.SelectedValue)
         End If
 
-        ' Clearing first makes a new run replace the previous rows instead of appending to them;
-        ' table09 must already exist before the first run.
+        ' Clearing rows and columns first makes a new run replace the previous result instead of
+        ' appending to it; table09 must already exist before the first run.
         table09.Clear()
+        table09.Columns.Clear()
         table09.Locale = Globalization.CultureInfo.InvariantCulture
         adap.Fill(table09)
 
@@ -273,10 +274,15 @@ ORDER BY " & group_asunt1
         TextBox57.Text = Format(Decimal.Parse(suma_montos), "N")
         TextBox60.Text = Format(Decimal.Parse(import_improduct), "N")
         ' Totals follow the same ratio-of-sums rule as the query: total amount over total hours.
-        TextBox61.Text = Format(Decimal.Parse(suma_import / suma_montos), "N") & " €/h"
-        ' Here the fraction is multiplied by 100 by hand, unlike the grid column, which relies on
-        ' "P".
-        TextBox62.Text = Format(Decimal.Parse(import_improduct / suma_montos) * 100, "N") & " %"
+        If suma_montos <> 0 Then
+            TextBox61.Text = Format(Decimal.Parse(suma_import / suma_montos), "N") & " €/h"
+            ' Here the fraction is multiplied by 100 by hand, unlike the grid column, which relies on
+            ' "P".
+            TextBox62.Text = Format(Decimal.Parse(import_improduct / suma_montos) * 100, "N") & " %"
+        Else
+            TextBox61.Text = ""
+            TextBox62.Text = ""
+        End If
 
         Chart11.DataSource = table09
         Chart11.Series.Clear()
