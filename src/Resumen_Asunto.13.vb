@@ -49,6 +49,7 @@ Partial Public Class Resumen_Asunto
 
         End If
 
+        Try
         ' The inner query gives one row per order and load date; MIN(p.fecha) is the first
         ' production day, and it is NULL when the order has no production rows.
         Dim comando As String = "SELECT
@@ -96,7 +97,9 @@ LEFT JOIN gstpr_prod_produccion as p on p.id_not=n.id_not " & result1 & " GROUP 
         bs.DataSource = table10
         DataGridView13.DataSource = bs
 
-        cn.cerrarConexion()
+        Finally
+            cn.cerrarConexion()
+        End Try
 
         ' With no rows the method stops before formatting, so the totals text boxes and Button19
         ' keep their previous state.
@@ -195,8 +198,8 @@ LEFT JOIN gstpr_prod_produccion as p on p.id_not=n.id_not " & result1 & " GROUP 
 
         ' Overall rates come from the summed counts, not from averaging the monthly percentages.
         ' For example, 64 on-day n1 starts out of 250 scheduled gives 0.256, shown as "25.60%".
-        TextBox65.Text = Format(Decimal.Parse((Total_n1 / Total_NOT_n1)), "00.00%")
-        TextBox67.Text = Format(Decimal.Parse((Total_n2 / Total_NOT_n2)), "00.00%")
+        TextBox65.Text = Format(Decimal.Parse(If(Total_NOT_n1 = 0, 0.0, Total_n1 / Total_NOT_n1)), "00.00%")
+        TextBox67.Text = Format(Decimal.Parse(If(Total_NOT_n2 = 0, 0.0, Total_n2 / Total_NOT_n2)), "00.00%")
         ' The combined on-day rate divides n1 plus n2 starts by the total order count.
         TextBox73.Text = Format(Decimal.Parse(((Total_n1 + Total_n2) / (total_total))), "00.00%")
         TextBox76.Text = Format(Decimal.Parse((Total_Total_No / (total_total))), "00.00%")
