@@ -226,12 +226,14 @@ Partial Public Class Resumen_Asunto
         TextBox107.ResetText()
         TextBox109.ResetText()
         TextBox110.ResetText()
-        ' This uses the same fijar_empleado flag as Button30. If the employee view is already on,
+        ' This uses the same fijar_empleado flag as Button30. If the incidents view is already on,
         ' this click only turns the flag off and clears this button's colour.
-        If fijar_empleado = 0 Then
+        If fijar_empleado = 0 OrElse sender.BackColor <> Color.BlueViolet Then
             sender.BackColor = Color.BlueViolet
             sender.ForeColor = Color.White
             fijar_empleado = 1
+            Button30.BackColor = Color.Transparent
+            Button30.ForeColor = SystemColors.ControlText
             fijar_subasunto = 0
             Button31.BackColor = Color.Transparent
             Button31.ForeColor = SystemColors.ControlText
@@ -303,6 +305,8 @@ Partial Public Class Resumen_Asunto
             fijar_empleado = 0
             Button30.BackColor = Color.Transparent
             Button30.ForeColor = SystemColors.ControlText
+            Button48.BackColor = Color.Transparent
+            Button48.ForeColor = SystemColors.ControlText
             fijar_ot = 0
             Button32.BackColor = Color.Transparent
             Button32.ForeColor = SystemColors.ControlText
@@ -370,6 +374,8 @@ Partial Public Class Resumen_Asunto
             fijar_empleado = 0
             Button30.BackColor = Color.Transparent
             Button30.ForeColor = SystemColors.ControlText
+            Button48.BackColor = Color.Transparent
+            Button48.ForeColor = SystemColors.ControlText
 
             Dim C_Resumen_Asunto As New Consultas_Resumen_Asunto(id_asunto_, _auth_id, id_cliente)
             Dim mes_inicio = C_Resumen_Asunto.PrimerDiaDelMes(DateTimePicker18.Value).ToString("yyyy-MM-dd")
