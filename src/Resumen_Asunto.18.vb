@@ -276,8 +276,8 @@ Partial Public Class Resumen_Asunto
 
     ' Idle hours as a percentage of direct hours only, not direct plus indirect. For example,
     ' 12.50 idle over 250 direct gives "5.00 %".
-    TextBox257.Text = Format(Decimal.Parse(Decimal.Parse(TextBox186.Text) * 100 / Decimal.Parse(TextBox187.Text)), "N") & " %"
-    TextBox256.Text = Format(Decimal.Parse(Decimal.Parse(TextBox216.Text) * 100 / Decimal.Parse(TextBox189.Text)), "N") & " %"
+    TextBox257.Text = Format(If(Decimal.Parse(TextBox187.Text) = 0, 0D, Decimal.Parse(Decimal.Parse(TextBox186.Text) * 100 / Decimal.Parse(TextBox187.Text))), "N") & " %"
+    TextBox256.Text = Format(If(Decimal.Parse(TextBox189.Text) = 0, 0D, Decimal.Parse(Decimal.Parse(TextBox216.Text) * 100 / Decimal.Parse(TextBox189.Text))), "N") & " %"
 
     If CheckBox6.Checked = True Then
       Dim xlsObj As New Exportar(id_asunto_, _auth_id, id_cliente)
