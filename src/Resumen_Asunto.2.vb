@@ -144,6 +144,10 @@ Partial Public Class Resumen_Asunto
 
 
     Private Sub BackgroundWorker_cargarDatos_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_cargarDatos.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("Error al cargar los datos: " & e.Error.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         ' SelectedIndexChanged is detached while the data source is bound, because binding changes
         ' the selection and would run the handler on half-loaded data. It is attached again once
         ' both lists are filled.
