@@ -232,6 +232,7 @@ Partial Public Class Resumen_Asunto
         Dim WordDocumentAutomatic As Microsoft.Office.Interop.Word.Document = Nothing
 
 
+        Try
         WordAppAutomatic = New Microsoft.Office.Interop.Word.Application
         WordDocumentsAutomatic = WordAppAutomatic.Documents
         ' The omitted argument is ConfirmConversions, and False opens the file as not read-only so
@@ -256,9 +257,11 @@ Partial Public Class Resumen_Asunto
 
         WordDocumentAutomatic.ExportAsFixedFormat(ruta_pdf, WdExportFormat.wdExportFormatPDF)
 
-        ' Close comes before Quit so the document is released before the Word process ends.
-        WordDocumentAutomatic.Close()
-        WordAppAutomatic.Quit()
+        Finally
+            ' Close comes before Quit so the document is released before the Word process ends.
+            If WordDocumentAutomatic IsNot Nothing Then WordDocumentAutomatic.Close(WdSaveOptions.wdDoNotSaveChanges)
+            If WordAppAutomatic IsNot Nothing Then WordAppAutomatic.Quit(WdSaveOptions.wdDoNotSaveChanges)
+        End Try
         ' The return value is always Nothing, and callers ignore it.
         Return Nothing
     End Function

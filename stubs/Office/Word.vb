@@ -18,6 +18,10 @@ Namespace Microsoft.Office.Interop.Word
         wdExportFormatPDF = 17
     End Enum
 
+    Public Enum WdSaveOptions
+        wdDoNotSaveChanges = 0
+    End Enum
+
     ''' <summary>Word.Application. CreateObject("Word.Application") finds it by its ProgId.</summary>
     <ComVisible(True), ProgId("Word.Application")>
     Public Class Application
@@ -29,7 +33,7 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Public Sub Quit()
+        Public Sub Quit(Optional SaveChanges As Object = Nothing)
         End Sub
     End Class
 
@@ -128,7 +132,7 @@ Namespace Microsoft.Office.Interop.Word
             SimplePdf.Write(OutputFileName, PlainLines(), Sections(1).PageSetup.LeftMargin)
         End Sub
 
-        Public Sub Close()
+        Public Sub Close(Optional SaveChanges As Object = Nothing)
         End Sub
 
         Private Function PlainLines() As List(Of String)
