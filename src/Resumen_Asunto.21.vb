@@ -44,19 +44,21 @@ WHERE id_produccion = @id_produccion;"
                 mi_consulta.abrirConexion()
             End If
 
-            Using cmd As New MySqlCommand(sql, mi_consulta.conexion)
-                cmd.Parameters.AddWithValue("@auth_id", _auth_id)
-                cmd.Parameters.AddWithValue("@id_produccion", dtg_lineas_modificar.Rows(mod_line.Index).Cells("id_produccion").Value)
-                If num_subasunto <> -1 Then
-                    cmd.Parameters.AddWithValue("@id_subasunto", num_subasunto)
-                End If
-                If num_jefeequipo <> -1 Then
-                    cmd.Parameters.AddWithValue("@id_jefeequipo", num_jefeequipo)
-                End If
-                cmd.ExecuteNonQuery()
-            End Using
-
-            mi_consulta.cerrarConexion()
+            Try
+                Using cmd As New MySqlCommand(sql, mi_consulta.conexion)
+                    cmd.Parameters.AddWithValue("@auth_id", _auth_id)
+                    cmd.Parameters.AddWithValue("@id_produccion", dtg_lineas_modificar.Rows(mod_line.Index).Cells("id_produccion").Value)
+                    If num_subasunto <> -1 Then
+                        cmd.Parameters.AddWithValue("@id_subasunto", num_subasunto)
+                    End If
+                    If num_jefeequipo <> -1 Then
+                        cmd.Parameters.AddWithValue("@id_jefeequipo", num_jefeequipo)
+                    End If
+                    cmd.ExecuteNonQuery()
+                End Using
+            Finally
+                mi_consulta.cerrarConexion()
+            End Try
 
         Next mod_line
 
@@ -76,8 +78,11 @@ WHERE id_produccion = @id_produccion;"
 
         Dim compSQL As New MySqlDataAdapter(sql, mi_consulta.conexion)
         dt_busquedasql.Clear()
-        compSQL.Fill(dt_busquedasql)
-        mi_consulta.cerrarConexion()
+        Try
+            compSQL.Fill(dt_busquedasql)
+        Finally
+            mi_consulta.cerrarConexion()
+        End Try
 
         Return dt_busquedasql
     End Function
@@ -93,14 +98,17 @@ WHERE id_produccion = @id_produccion;"
         ' This separates the appended statement, so "INSERT ... (1)" becomes "INSERT ... (1);
         ' SELECT LAST_INSERT_ID()". An empty string throws here, because Substring gets a start of
         ' -1.
-        If sql.Substring(sql.Length - 1, 1) = ";" Then
-            sql &= " SELECT LAST_INSERT_ID()"
-        Else
-            sql &= "; SELECT LAST_INSERT_ID()"
-        End If
+        Try
+            If sql.Substring(sql.Length - 1, 1) = ";" Then
+                sql &= " SELECT LAST_INSERT_ID()"
+            Else
+                sql &= "; SELECT LAST_INSERT_ID()"
+            End If
 
-        id_res = mi_consulta.manipuladorDatos(sql)
-        mi_consulta.cerrarConexion()
+            id_res = mi_consulta.manipuladorDatos(sql)
+        Finally
+            mi_consulta.cerrarConexion()
+        End Try
         Return id_res
     End Function
 End Class
