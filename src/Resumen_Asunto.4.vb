@@ -169,16 +169,16 @@ Partial Public Class Resumen_Asunto
             TextBox8.Text = Format(Decimal.Parse(CStr(ejecutado)), "N") & " €"
             ' Executed amount per hour: for example 12,000 executed over 400 hr gives 30.00 €. The
             ' next line does the same per hcl hour.
-            TextBox9.Text = Format(Decimal.Parse(CStr(ejecutado)) / Decimal.Parse(CStr(hr)), "N") & " €"
-            TextBox10.Text = Format(Decimal.Parse(CStr(ejecutado)) / Decimal.Parse(CStr(hcl)), "N") & " €"
+            TextBox9.Text = Format(If(hr = 0, 0D, Decimal.Parse(CStr(ejecutado)) / Decimal.Parse(CStr(hr))), "N") & " €"
+            TextBox10.Text = Format(If(hcl = 0, 0D, Decimal.Parse(CStr(ejecutado)) / Decimal.Parse(CStr(hcl))), "N") & " €"
 
             TextBox17.Text = Format(Decimal.Parse(CStr(certificado)), "N") & " €"
-            TextBox18.Text = Format(Decimal.Parse(CStr(certificado)) / Decimal.Parse(CStr(hr)), "N") & " €"
-            TextBox19.Text = Format(Decimal.Parse(CStr(certificado)) / Decimal.Parse(CStr(hcl)), "N") & " €"
+            TextBox18.Text = Format(If(hr = 0, 0D, Decimal.Parse(CStr(certificado)) / Decimal.Parse(CStr(hr))), "N") & " €"
+            TextBox19.Text = Format(If(hcl = 0, 0D, Decimal.Parse(CStr(certificado)) / Decimal.Parse(CStr(hcl))), "N") & " €"
 
             ' Certified amount per hr_directos_solvirel hour, the column shown in orange-red in
             ' the grid.
-            TextBox77.Text = Format(Decimal.Parse(CStr(certificado)) / Decimal.Parse(CStr(HPRev)), "N") & " €"
+            TextBox77.Text = Format(If(HPRev = 0, 0D, Decimal.Parse(CStr(certificado)) / Decimal.Parse(CStr(HPRev))), "N") & " €"
 
             TextBox280.Text = Format(Decimal.Parse(CStr(ejec_MO)), "N") & " €"
             TextBox281.Text = Format(Decimal.Parse(CStr(ejec_subc)), "N") & " €"
