@@ -136,17 +136,17 @@ Partial Public Class Resumen_Asunto
             TextBox92.Text = Format(Decimal.Parse(hcl_imp), "N")
             TextBox8.Text = Format(Decimal.Parse(ejecutado), "N") & " €"
             ' This is the executed amount per client hour. For example, 12000 executed over 400
-            ' hcl gives 30,00 €. If the hcl total is zero, Decimal division throws
-            ' DivideByZeroException and the boxes after this one are left unset.
-            TextBox9.Text = Format(Decimal.Parse(ejecutado) / Decimal.Parse(hcl), "N") & " €"
-            ' This divides by the summed hr_imp, not hr. A zero total throws here as well.
-            TextBox10.Text = Format(Decimal.Parse(ejecutado) / Decimal.Parse(hr_imp), "N") & " €"
+            ' hcl gives 30,00 €. If the hcl total is zero, the box shows 0,00 € instead of a
+            ' ratio.
+            TextBox9.Text = Format(If(hcl = 0, 0D, Decimal.Parse(ejecutado) / Decimal.Parse(hcl)), "N") & " €"
+            ' This divides by the summed hr_imp, not hr. A zero total shows 0,00 € here as well.
+            TextBox10.Text = Format(If(hr_imp = 0, 0D, Decimal.Parse(ejecutado) / Decimal.Parse(hr_imp)), "N") & " €"
             TextBox17.Text = Format(Decimal.Parse(certificado_), "N") & " €"
-            TextBox18.Text = Format(Decimal.Parse(certificado_) / Decimal.Parse(hcl), "N") & " €"
-            TextBox19.Text = Format(Decimal.Parse(certificado_) / Decimal.Parse(hr_imp), "N") & " €"
-            ' This is the only ratio that divides by hcl_imp, so a zero in that total stops only
+            TextBox18.Text = Format(If(hcl = 0, 0D, Decimal.Parse(certificado_) / Decimal.Parse(hcl)), "N") & " €"
+            TextBox19.Text = Format(If(hr_imp = 0, 0D, Decimal.Parse(certificado_) / Decimal.Parse(hr_imp)), "N") & " €"
+            ' This is the only ratio that divides by hcl_imp, so a zero in that total affects only
             ' this last box.
-            TextBox77.Text = Format(Decimal.Parse(certificado_) / Decimal.Parse(hcl_imp), "N") & " €"
+            TextBox77.Text = Format(If(hcl_imp = 0, 0D, Decimal.Parse(certificado_) / Decimal.Parse(hcl_imp)), "N") & " €"
             ' Button11 is enabled only after a non-empty production report has been totalled.
             Button11.Enabled = True
         End If
