@@ -167,11 +167,11 @@ n.id_not,
 c1.cantidad,
 p1.precio_unitario,
 p1.tiempo_estimado_dorranix,
-" & sub_agrupado1 & " SUM(p.hcl) AS hcl
+" & sub_agrupado1 & " SUM(p." & groupBy_ & ") AS hcl
 FROM
 gstpr_prod_not AS n
 LEFT JOIN " & tabla_cetificacion & " AS c1 ON c1.id_not=n.id_not AND c1.fecha_eliminacion IS NULL
-LEFT JOIN gstpr_prod_produccion AS p ON p.id_not=n.id_not AND p.grabar_cliente = 'S' AND p.fecha_elimina IS NULL
+LEFT JOIN gstpr_prod_produccion AS p ON p.id_not=n.id_not" & opcion & " AND p.fecha_elimina IS NULL
 LEFT JOIN gstpr_prod_preciario AS p1 ON p1.id_preciario=c1.linea AND c1.asunto= @id_asunto
 WHERE n.fecha_eliminacion IS NULL " & opcion_tabla_certificacion & " AND n.certificacion IS NOT NULL 
 AND n.id_not IN (SELECT c.id_not FROM " & tabla_cetificacion & " AS c WHERE c.fecha_eliminacion IS NULL AND c.asunto= @id_asunto)
@@ -294,7 +294,7 @@ GROUP BY x.id_not) as y " & join_empleado & " GROUP BY y.id_not) as z " & sub_ag
             .ChartAreas(0).Area3DStyle.Enable3D = True
             .Series(0).XValueMember = "nombre"
             .Series(0).YValueMembers = "hcl_contrato"
-            .Series(0).ToolTip = "hcl_contrato"
+            .Series(0).ToolTip = "#VALY"
 
         End With
 
@@ -331,7 +331,7 @@ GROUP BY x.id_not) as y " & join_empleado & " GROUP BY y.id_not) as z " & sub_ag
             c.abrirConexion()
         End If
 
-        Dim empleado_grafica As Integer
+        Dim empleado_grafica As Integer = CInt(ComboBox1.SelectedValue)
         Dim sql_segmentacion As String = "SELECT
 z.PERIODO,
 z.id_supervisor,
