@@ -69,13 +69,13 @@ Partial Public Class Resumen_Asunto
             ' ToString follows the current culture and may write a comma. Replace turns it into
             ' the dot that SQL number literals need. The price's comma is changed first because
             ' Val only reads a dot as the decimal separator.
-            tot = "IF(z.HE-((z.HN_Dir+z.HE) * " & (Val(bol) / 100).ToString().Replace(",", ".") & ") <= 0, 0, z.HE-((z.HN_Dir+z.HE) * " & (Val(bol) / 100).ToString().Replace(",", ".") & ")) AS diferencia,
-                        IF((z.HE-((z.HN_Dir+z.HE) * " & (Val(bol) / 100).ToString().Replace(",", ".") & "))* " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & " <= 0, 0, (z.HE-((z.HN_Dir+z.HE) * " & (Val(bol) / 100).ToString().Replace(",", ".") & "))* " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & ") AS total "
+            tot = "IF(z.HE-((z.HN_Dir+z.HE) * " & (Val(bol.Replace(",", ".")) / 100).ToString().Replace(",", ".") & ") <= 0, 0, z.HE-((z.HN_Dir+z.HE) * " & (Val(bol.Replace(",", ".")) / 100).ToString().Replace(",", ".") & ")) AS diferencia,
+                        IF((z.HE-((z.HN_Dir+z.HE) * " & (Val(bol.Replace(",", ".")) / 100).ToString().Replace(",", ".") & "))* " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & " <= 0, 0, (z.HE-((z.HN_Dir+z.HE) * " & (Val(bol.Replace(",", ".")) / 100).ToString().Replace(",", ".") & "))* " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & ") AS total "
         Else
             ' Fixed mode subtracts bol hours straight from HE. For example, bol 10 and HE 20 give
             ' diferencia 10 and total 10 * 20.40 = 204. Months with HE at or below bol show 0.
-            tot = "IF(z.HE- " & Val(bol).ToString().Replace(",", ".") & "<= 0, 0, z.HE- " & Val(bol).ToString().Replace(",", ".") & ") AS diferencia,
-                        IF((z.HE- " & Val(bol).ToString().Replace(",", ".") & ") * " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & "<= 0, 0, (z.HE- " & Val(bol).ToString().Replace(",", ".") & ") * " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & ") AS total "
+            tot = "IF(z.HE- " & Val(bol.Replace(",", ".")).ToString().Replace(",", ".") & "<= 0, 0, z.HE- " & Val(bol.Replace(",", ".")).ToString().Replace(",", ".") & ") AS diferencia,
+                        IF((z.HE- " & Val(bol.Replace(",", ".")).ToString().Replace(",", ".") & ") * " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & "<= 0, 0, (z.HE- " & Val(bol.Replace(",", ".")).ToString().Replace(",", ".") & ") * " & Val(precio.Replace(",", ".")).ToString().Replace(",", ".") & ") AS total "
         End If
 
         If c.isOpen = False Then
@@ -106,11 +106,14 @@ WHERE p.id_asunto= " & id_asunto_ & " AND p.fecha_elimina IS NULL GROUP BY PERIO
         }
 
 
-        miAdaptador.Fill(dt)
+        Try
+            miAdaptador.Fill(dt)
 
-        miBindingSource.DataSource = dt
-        DataGridView9.DataSource = miBindingSource
-        c.cerrarConexion()
+            miBindingSource.DataSource = dt
+            DataGridView9.DataSource = miBindingSource
+        Finally
+            c.cerrarConexion()
+        End Try
 
         ' When no months are found the grid is bound empty and the total boxes keep their previous
         ' values.
