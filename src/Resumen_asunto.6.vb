@@ -35,11 +35,14 @@ WHERE c.fecha_eliminacion IS NULL AND c.asunto= @id_asunto)"
             condicion = " WHERE n.fecha_eliminacion IS NULL AND n.fecha_fin IS NULL AND n.id_asunto= @id_asunto"
         End If
 
+        For k As Integer = Panel2.Controls.Count - 1 To 0 Step -1
+            Panel2.Controls(k).Dispose()
+        Next
         Panel2.Controls.Clear()
 
-        For Each ctrl As Control In TabPage3.Controls        'Recorremos todos los controles del formulario que sean Labels para eliminarlos
-            If TypeOf ctrl Is Label Then
-                Me.Controls.Remove(ctrl)
+        For k As Integer = TabPage3.Controls.Count - 1 To 0 Step -1        'Recorremos todos los controles del formulario que sean Labels para eliminarlos
+            If TypeOf TabPage3.Controls(k) Is Label AndAlso TabPage3.Controls(k) IsNot Label4 Then
+                TabPage3.Controls(k).Dispose()
             End If
         Next
         'Creamos los NOMBRES de columnas: Label
@@ -166,7 +169,7 @@ MONTH(n.fecha) AS _MES,
 CONCAT(YEAR(n.fecha), '-', MONTH(n.fecha)) as PERIODO,
 COUNT(n.id_not) AS total_ot,
 n.id_not,
-c1.cantidad,
+SUM(c1.cantidad) AS cantidad,
 p1.precio_unitario
 FROM
 gstpr_prod_not AS n
@@ -185,8 +188,11 @@ GROUP BY y.PERIODO ORDER BY y._AÑO, y._MES"
         ' Fill appends rows to an existing table, so without this the rows of the previous run
         ' would stay and add extra grid rows.
         tabla01.Clear()
-        da.Fill(tabla01)
-        c.cerrarConexion()
+        Try
+            da.Fill(tabla01)
+        Finally
+            c.cerrarConexion()
+        End Try
 
         ' Rows are 26 px apart starting at 3, so row k sits at 3 + 26k and the third row is at 55.
         ' z starts even, so the first row is Aquamarine and the colours then alternate.
@@ -337,7 +343,7 @@ MONTH(n.fecha) AS _MES,
 CONCAT(YEAR(n.fecha), '-', MONTH(n.fecha)) as PERIODO,
 COUNT(n.id_not) AS total_ot,
 n.id_not,
-c1.cantidad,
+SUM(c1.cantidad) AS cantidad,
 p1.precio_unitario,
 ta.id_tipo_actividad_cliente AS t_act
 FROM
@@ -357,8 +363,11 @@ GROUP BY y.PERIODO ORDER BY y._AÑO, y._MES) as u
         Dim DataAdapter As New MySqlDataAdapter(sql, c.conexion)
         DataAdapter.SelectCommand.Parameters.AddWithValue("@id_asunto", id_asunto_)
         tabla02.Clear()
-        DataAdapter.Fill(tabla02)
-        c.cerrarConexion()
+        Try
+            DataAdapter.Fill(tabla02)
+        Finally
+            c.cerrarConexion()
+        End Try
 
         ' These start values match y and z in the first loop, so the category boxes line up on the
         ' same rows as the period boxes.
