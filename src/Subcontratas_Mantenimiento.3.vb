@@ -56,6 +56,11 @@ Partial Public Class Subcontratas_Mantenimiento
     ''' </summary>
     Private Sub BackgroundWorker_SubcontratasMantenimiento_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_SubcontratasMantenimiento.RunWorkerCompleted
         '
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("No se pudieron cargar los datos: " & e.Error.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+        '
         RemoveHandler ComboBox14.SelectedIndexChanged, AddressOf ComboBox14_SelectedIndexChanged
         RemoveHandler ComboBox4.SelectedIndexChanged, AddressOf ComboBox4_SelectedIndexChanged
         RemoveHandler ComboBox2.SelectedIndexChanged, AddressOf ComboBox2_SelectedIndexChanged
