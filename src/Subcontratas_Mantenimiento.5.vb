@@ -69,11 +69,11 @@ Partial Public Class Subcontratas_Mantenimiento
                                 tm3Manual = Decimal.Parse(TextBox11.Text)
                             End If
 
-                            ' Position 1 takes the manual figure as the quantity and does not call
-                            ' CalculoIncremento. valorIncremento keeps the value it already had in
-                            ' this call, which is zero before any other box sets it.
+                            ' Position 1 takes the manual figure as the quantity and computes its
+                            ' own amount from it.
                             If nuevaposicion = 1 Then
                                 tm3 = tm3Manual
+                                valorIncremento = Decimal.Round(consultaSubcontrat.CalculoIncremento(id_transportes, tm3, tm3Manual), 2)
                             ElseIf nuevaposicion = 2 Then
                                 ' A quantity typed in TextBox4 takes precedence over the computed
                                 ' area or volume, both for the amount and for the quantity shown.
