@@ -174,8 +174,6 @@ Partial Public Class Subcontratas_Mantenimiento
                                     End If
                                 End If
                             Next
-                        Else
-                            boton_ck.Checked = False
                         End If
                     End If
                 Next
