@@ -16,6 +16,7 @@ Public Class autenticarLDAP
         If email.Contains("@") Then
             Dim correo_split() As String = Split(email, "@")
             Dim correo_based() As String = Split(correo_split(1), ".")
+            If correo_based.Length < 2 Then Return False
             dominio_based = "dc=" + EscaparValorDN(correo_based(0)) + ",dc=" + EscaparValorDN(correo_based(1))
             usuario = correo_split(0)
             correo_domain = correo_based(0) + "." + correo_based(1)
@@ -33,7 +34,7 @@ Public Class autenticarLDAP
             obj = dominio_.Name
 
             validado = True
-            lect = cnx.consulta("SELECT cod_empleado FROM empleados WHERE email LIKE '" + (usuario + "@" + correo_domain).Replace("\", "\\").Replace("'", "''") + "'")
+            lect = cnx.consulta("SELECT cod_empleado FROM empleados WHERE email = '" + (usuario + "@" + correo_domain).Replace("\", "\\").Replace("'", "''") + "'")
             While lect.Read
                 id_empleado_auth = Long.Parse(lect.Item("cod_empleado"))
             End While
@@ -41,6 +42,8 @@ Public Class autenticarLDAP
             cnx.cerrarConexion()
         Catch ex As Exception
             Return False
+        Finally
+            dominio_.Dispose()
         End Try
 
         Return True
