@@ -158,10 +158,10 @@ Public Class completar_empleado
     End Sub
 
     Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
-        If IsNothing(ComboBox17.Text) Or
-            IsNothing(ComboBox9.Text) Or
-            IsNothing(ComboBox5.Text) Or
-            IsNothing(ComboBox20.Text) Or
+        If String.IsNullOrEmpty(ComboBox17.Text) Or
+            String.IsNullOrEmpty(ComboBox9.Text) Or
+            String.IsNullOrEmpty(ComboBox5.Text) Or
+            String.IsNullOrEmpty(ComboBox20.Text) Or
             IsNothing(ComboBox19.Text) Then
             MsgBox("Faltan datos por introducir", MsgBoxStyle.OkCancel)
             Exit Sub
@@ -245,10 +245,9 @@ Public Class completar_empleado
             Dim fecha As String = año & "-" & mes & "-" & dia
             Dim festivos As String = "SELECT festivo FROM gstpr_prod_calendario WHERE fecha= '" & fecha & "' AND id_asunto= " & id_hutsh
             lect = cnx.consulta(festivos)
-            ' e_festivo is declared inside the loop without an initializer. When the calendar has
-            ' no row, it keeps the previous grid row's value. For the first row it starts at 0,
+            ' e_festivo starts at 0 for every grid row. When the calendar has no row, it stays 0,
             ' which counts as a working day.
-            Dim e_festivo As Integer
+            Dim e_festivo As Integer = 0
             While lect.Read
                 e_festivo = lect.Item("festivo")
             End While
@@ -334,14 +333,14 @@ Public Class completar_empleado
                             " VALUES (STR_TO_DATE('" & myFecha.ToShortDateString & "', '%d/%m/%Y'), " & permiso & ", " & ot & ", " & id_hutsh & ", " & id_subasunto & ", " & id_empleado & ", " & tipo_hora_3 & ", " & add_hR_Extra.ToString.Replace(",", ".") & ", " & add_hCL_Extra.ToString.Replace(",", ".") & ", " & IIf(id_improductivo_aux = -1, "Null", id_improductivo_aux) & ", " & taller & ", " & nocturno & ", " & administracion & ", " & jefe_equipo & ", " & id_tipo_hora_cliente_10 & ")"
                         cnx.manipuladorDatos(Sql)
                     End If
-                ElseIf DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 2).Value < DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra).Value Then
+                ElseIf Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 2).Value) < Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra).Value) Then
                     Dim id_improductivo_aux As Integer = DataGridView5.Rows(fila.index).Cells(15).Value
                     Dim tipo_hora_3 As Integer = 1
                     Dim add_hR_Extra As Double = DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 2).Value
                     Dim add_hCL_Extra As Double = DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 2).Value
 
                     'comprobar si se supera el maximo diario
-                    If added_hr_mayor + add_hR_Extra > e_max_hr_added Or added_hcl_mayor + add_hCL_Extra > i_max_hr_added Then
+                    If added_hr_mayor + Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra).Value) > e_max_hr_added Or added_hcl_mayor + Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 1).Value) > i_max_hr_added Then
 
                         MsgBox(n_subasunto & " tiene " & added_hr_mayor & " horas  normales en base de datos, si introduce " & add_hR_Extra & " horas mas, supera las horas maximas establecidas para la fecha indicada", MsgBoxStyle.OkCancel, "Horas Solvirel")
                         MsgBox(n_subasunto & " tiene " & added_hcl_mayor & " horas  normales en base de datos, si introduce " & add_hCL_Extra & " horas mas, supera las horas maximas establecidas para la fecha indicada", MsgBoxStyle.OkCancel, "Horas Cliente")
@@ -417,14 +416,14 @@ Public Class completar_empleado
                             " VALUES (STR_TO_DATE('" & myFecha.ToShortDateString & "', '%d/%m/%Y'), " & permiso & ", " & ot & ", " & id_hutsh & ", " & id_subasunto & ", " & id_empleado & ", " & tipo_hora_3 & ", " & add_hR_improd.ToString.Replace(",", ".") & ", " & add_hCL_improd.ToString.Replace(",", ".") & ", " & IIf(id_improductivo_aux = -1, "Null", id_improductivo_aux) & ", " & taller & ", " & nocturno & ", " & administracion & ", " & jefe_equipo & ", " & id_tipo_hora_cliente_10 & ")"
                         cnx.manipuladorDatos(Sql)
                     End If
-                ElseIf DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 5).Value < DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 3).Value Then
+                ElseIf Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 5).Value) < Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 3).Value) Then
                     Dim id_improductivo_aux As Integer = DataGridView5.Rows(fila.index).Cells(15).Value
                     Dim tipo_hora_3 As Integer = 2
                     Dim add_hR_improd As Double = Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 5).Value)
                     Dim add_hCL_improd As Double = Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 5).Value)
 
                     'comprobar si se supera el maximo diario
-                    If added_hr_extra + add_hR_improd > e_max_hcl_added Or added_hcl_extra + add_hCL_improd > i_max_hcl_added Then
+                    If added_hr_extra + Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 3).Value) > e_max_hcl_added Or added_hcl_extra + Convert.ToDecimal(DataGridView5.Rows(fila.index).Cells(col_hR_cl_extra + 4).Value) > i_max_hcl_added Then
 
                         MsgBox(n_subasunto & " tiene " & added_hr_extra & " horas  normales en base de datos, si introduce " & add_hR_improd & " horas mas, supera las horas maximas establecidas para la fecha indicada", MsgBoxStyle.OkCancel, "Horas Solvirel")
                         MsgBox(n_subasunto & " tiene " & added_hcl_extra & " horas  normales en base de datos, si introduce " & add_hCL_improd & " horas mas, supera las horas maximas establecidas para la fecha indicada", MsgBoxStyle.OkCancel, "Horas Cliente")
