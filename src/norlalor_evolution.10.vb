@@ -44,6 +44,7 @@ Partial Public Class norlalor_evolution
         For c = sc_elemento_general.Panel1.Controls.Count - 1 To 0 Step -1
             Dim objeto = sc_elemento_general.Panel1.Controls(c)
             sc_elemento_general.Panel1.Controls.Remove(objeto)
+            objeto.Dispose()
         Next
 
         Dim spl_crear_panel As SplitContainer = New SplitContainer
@@ -183,7 +184,7 @@ Partial Public Class norlalor_evolution
             If objeto.Name.Contains("Nombre") Then
                 cb_nombre_pintura = objeto
                 nombre_pintura = cb_nombre_pintura.Text
-                If cb_nombre_pintura.SelectedText = "0" Then
+                If cb_nombre_pintura.SelectedText = "0" Or cb_nombre_pintura.Text = "" Then
                     MsgBox("Seleccione " & "Nombre" & ". Proceso cancelado")
                     Exit Sub
                 Else
