@@ -39,6 +39,8 @@ Partial Public Class norlalor_evolution
             id_lista_ddcc = insert.ejecutar_insert("INSERT INTO gstpr_wm_listas_ddcc (cod_lista_ddcc, id_asunto, f_crear, e_crear) VALUES ('" & Replace(Replace(nombre, "\", "\\"), "'", "''") & "', " & id_asunto & ", Now(), " & _auth_id & ");", "gstpr_wm_listas_ddcc")
             cargar_combobox(combo_nombre_lista_ddcc, cons.consulta_datatable("SELECT l.id_lista_ddcc as codigo, l.cod_lista_ddcc as nombre FROM gstpr_wm_listas_ddcc as l WHERE l.f_eliminar IS NULL AND l.id_asunto = " & id_asunto))
             combo_nombre_lista_ddcc.SelectedValue = id_lista_ddcc
+        Else
+            id_lista_ddcc = Integer.Parse(cons.consulta_string("SELECT id_lista_ddcc FROM gstpr_wm_listas_ddcc WHERE f_eliminar IS NULL AND cod_lista_ddcc = '" & Replace(Replace(nombre, "\", "\\"), "'", "''") & "' AND id_asunto = " & id_asunto, "id_lista_ddcc"))
         End If
 
         Dim caracteristicas_lista As New DataTable
@@ -77,7 +79,7 @@ Partial Public Class norlalor_evolution
             If a.Name.Contains("Nombre") Then
                 combo_nombre_ddcc = CType(a, ComboBox)
                 nombre = combo_nombre_ddcc.Text
-                If combo_nombre_ddcc.SelectedText = "0" Then
+                If combo_nombre_ddcc.SelectedText = "0" Or combo_nombre_ddcc.Text = "" Then
                     MsgBox("Seleccione Nombre. Proceso cancelado")
 
                     Exit Sub
@@ -117,6 +119,7 @@ Partial Public Class norlalor_evolution
             Next
             caracteristicas_lista = Nothing
         Else
+            id_ddcc = Integer.Parse(cons.consulta_string("SELECT id_ddcc FROM gstpr_wm_ddcc WHERE f_eliminar IS NULL AND cod_ddcc = '" & Replace(Replace(nombre, "\", "\\"), "'", "''") & "' AND id_lista_ddcc = " & id_lista_ddcc, "id_ddcc"))
             Dim caracteristicas_lista As New DataTable
             caracteristicas_lista = cons.GetCaracteristicas(13, "1,2,3,4,5,6")
 
