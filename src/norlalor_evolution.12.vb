@@ -124,7 +124,7 @@ Partial Public Class norlalor_evolution
                     Case "ddcc_autorizado_colocacion"
                         For Each control As Control In ObtenerControles(Of Button)(sender.Parent)
                             Dim bt_colocacion As Button = CType(control, Button)
-                            If control.Name = "btFecha_autoriza_colocacion" Or control.Name = "btFecha_autoriza_colocacion" Then
+                            If control.Name = "btFecha_autoriza_colocacion" Or control.Name = "btSupervisor_autoriza_colocacion" Then
                                 ' A button counts as filled only when its Tag equals 1. A button
                                 ' whose Tag was never set compares as 0, so it blocks the action.
                                 If Not bt_colocacion.Tag = 1 Then
@@ -217,6 +217,7 @@ Partial Public Class norlalor_evolution
         For control As Integer = spc.Panel2.Controls.Count - 1 To 0 Step -1
             Dim c = spc.Panel2.Controls(control)
             spc.Panel2.Controls.Remove(c)
+            c.Dispose()
         Next
         'Antes de cargar las preguntas del check control hay que averiguar cuál es el check control vinculado al botón
         Dim id_button As Integer = Integer.Parse(_newConnector_s.consulta_string("SELECT id_button FROM gstpr_wm_button WHERE cod_button = '" & sender.Text.Replace("\", "\\").Replace("'", "''") & "'", "id_button"))
