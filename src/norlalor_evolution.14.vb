@@ -114,15 +114,15 @@ Partial Public Class norlalor_evolution
         For Each x In tbl_estados.Rows
             If x("estado") = "id_estado_activo" And Not IsDBNull(x("id_estado")) Then
                 For Each y As DataRow In tbl_bloqueos.Rows
-                    ' The block list is read as text and tested for the state id as a substring.
+                    ' The block list is read as comma-separated text and each entry is compared with the state id.
                     ' For example, with state 3 and a list of "1,3,5", the state blocks.
-                    If y.Item("bloqueo_estados_activos").ToString.Contains(x("id_estado")) Then
+                    If ConsultaBloqueoContieneEstado(y.Item("bloqueo_estados_activos").ToString, x("id_estado")) Then
                         bloqueo = "bloqueo_estados_activos"
                     End If
                 Next
             ElseIf x("estado") = "id_estado_fabricacion" And Not IsDBNull(x("id_estado")) Then
                 For Each y As DataRow In tbl_bloqueos.Rows
-                    If y.Item("bloqueo_estados_fabricacion").ToString.Contains(x("id_estado")) Then
+                    If ConsultaBloqueoContieneEstado(y.Item("bloqueo_estados_fabricacion").ToString, x("id_estado")) Then
                         If bloqueo = "" Then
                             bloqueo = "bloqueo_estados_fabricacion"
                         Else
@@ -132,7 +132,7 @@ Partial Public Class norlalor_evolution
                 Next
             ElseIf x("estado") = IIf(id_elemento_general = 15, "id_estado_end_requerido", "id_estado_ensayo") And Not IsDBNull(x("id_estado")) Then
                 For Each y As DataRow In tbl_bloqueos.Rows
-                    If y.Item("bloqueo_estados_ensayos").ToString.Contains(x("id_estado")) Then
+                    If ConsultaBloqueoContieneEstado(y.Item("bloqueo_estados_ensayos").ToString, x("id_estado")) Then
                         If bloqueo = "" Then
                             bloqueo = "bloqueo_estados_ensayos"
                         Else
@@ -147,8 +147,8 @@ Partial Public Class norlalor_evolution
             If id_elemento_general = 11 Then
                 If x("estado") = "id_estado_pintura" Then
                     For Each y As DataRow In tbl_bloqueos.Rows
-                        If y.Item("bloqueo_estados_pintura").ToString.Contains(x("id_estado")) Then
-                            bloqueo = "bloqueo_estados_pintura"
+                        If ConsultaBloqueoContieneEstado(y.Item("bloqueo_estados_pintura").ToString, x("id_estado")) Then
+                            bloqueo = If(bloqueo = "", "", bloqueo & ", ") & "bloqueo_estados_pintura"
                         End If
                     Next
                 End If
@@ -157,8 +157,8 @@ Partial Public Class norlalor_evolution
             If id_elemento_general = 12 Then
                 If x("estado") = "id_estado_tratamiento_termico" Then
                     For Each y As DataRow In tbl_bloqueos.Rows
-                        If y.Item("bloqueo_estados_tratamiento_termico").ToString.Contains(x("id_estado")) Then
-                            bloqueo = "bloqueo_estados_tratamiento_termico"
+                        If ConsultaBloqueoContieneEstado(y.Item("bloqueo_estados_tratamiento_termico").ToString, x("id_estado")) Then
+                            bloqueo = If(bloqueo = "", "", bloqueo & ", ") & "bloqueo_estados_tratamiento_termico"
                         End If
                     Next
                 End If
@@ -167,7 +167,7 @@ Partial Public Class norlalor_evolution
             If id_elemento_general = 13 Then
                 If x("estado") = "id_estado_ddcc" Then
                     For Each y As DataRow In tbl_bloqueos.Rows
-                        If y.Item("bloqueo_estados_ddcc").ToString.Contains(x("id_estado")) Then
+                        If ConsultaBloqueoContieneEstado(y.Item("bloqueo_estados_ddcc").ToString, x("id_estado")) Then
                             bloqueo = "bloqueo_estados_ddcc"
                         End If
                     Next
@@ -177,5 +177,17 @@ Partial Public Class norlalor_evolution
 
         Return bloqueo
 
+    End Function
+
+    ''' <summary>
+    ''' True when one comma-separated entry of the list equals the state id.
+    ''' </summary>
+    Private Function ConsultaBloqueoContieneEstado(ByVal lista As String, ByVal id_estado As Object) As Boolean
+        Dim buscado As String = If(id_estado Is Nothing OrElse IsDBNull(id_estado), "", id_estado.ToString.Trim)
+        If buscado = "" Then Return False
+        For Each parte As String In lista.Split(","c)
+            If parte.Trim = buscado Then Return True
+        Next
+        Return False
     End Function
 End Class
