@@ -213,8 +213,7 @@ Partial Public Class norlalor_evolution
                     ' 3, whatever wm_numero_placas returned.
                     If dt_rechazos.Rows.Count > 0 Then
                         numero_placas = dt_rechazos.Rows.Count
-                        ' Only the last row's result id is kept, so the closing update below
-                        ' touches the rejections of that one result.
+                        ' Only the last row's result id is kept in id_end_resultado.
                         For Each row_rechazo In dt_rechazos.Rows
                             id_end_resultado = row_rechazo("id_end_resultado")
                         Next
@@ -230,8 +229,10 @@ Partial Public Class norlalor_evolution
                         If dt_rechazos.Rows.Count > 0 Then
                             ' Open rejections are closed by stamping them with the accepting
                             ' requirement and soft-deleting them.
-                            insert.ejecutar_update("UPDATE gstpr_wm_end_rechazos SET id_end_requerido = " & id_end_requerido &
-                                                   ", f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE f_eliminar IS NULL AND id_end_resultado = " & id_end_resultado & ";")
+                            For Each row_rechazo In dt_rechazos.Rows
+                                insert.ejecutar_update("UPDATE gstpr_wm_end_rechazos SET id_end_requerido = " & id_end_requerido &
+                                                       ", f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE f_eliminar IS NULL AND id_end_rechazo = " & row_rechazo("id_end_rechazo") & ";")
+                            Next
                         End If
 
                         If id_union <> id_padres_actualizar Then
