@@ -99,6 +99,7 @@ WHERE z.f_eliminar IS NULL and r.id_end_requerido = (SELECT max(q.id_end_requeri
                             For i = sc_crear_workbook.Panel2.Controls.Count - 1 To 0 Step -1
                                 Dim ctl As Control = sc_crear_workbook.Panel2.Controls(i)
                                 sc_crear_workbook.Panel2.Controls.Remove(ctl)
+                                ctl.Dispose()
                             Next
                             Dim tl_datos_panel As New TableLayoutPanel
                             tl_datos_panel.Name = "datos_rechazo"
@@ -197,6 +198,10 @@ WHERE z.f_eliminar IS NULL and r.id_end_requerido = (SELECT q.id_end_requerido F
                 informe = cb.SelectedValue
             End If
         Next
+        If informe = Nothing Then
+            MsgBox("Introduzca un informe válido")
+            Exit Sub
+        End If
 
         Try
             For Each row In dgv_activo.SelectedRows
@@ -285,10 +290,12 @@ INSERT INTO gstpr_wm_end_requeridos (id_union, id_end, id_end_remesa, f_crear, e
             For i = .Panel1.Controls.Count - 1 To 0 Step -1
                 Dim ctl As Control = .Panel1.Controls(i)
                 .Panel1.Controls.Remove(ctl)
+                ctl.Dispose()
             Next
             For i = .Panel2.Controls.Count - 1 To 0 Step -1
                 Dim ctl As Control = .Panel2.Controls(i)
                 .Panel2.Controls.Remove(ctl)
+                ctl.Dispose()
             Next
             ' construye el elemento del formato
             Dim tabla As New DataTable
