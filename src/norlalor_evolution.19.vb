@@ -99,16 +99,16 @@ Partial Public Class norlalor_evolution
 
         Dim id_end_rechazo() As String = objeto.Tag.ToString.Split("_")
 
+        ' Takes the id_end of the live result 0 for this union. Integer.Parse throws if no number
+        ' comes back, and that happens before the resultado 2 update below is written.
+        Dim id_end As Integer = Integer.Parse(consultas.consulta_string("SELECT r.id_end FROM gstpr_wm_end_requeridos as r " &
+                                                          "LEFT JOIN gstpr_wm_end_resultados as rs on rs.id_end_requerido=r.id_end_requerido " &
+                                                          "WHERE r.id_union = " & id_end_rechazo(1) & " AND rs.resultado = 0 AND rs.f_eliminar IS NULL", "id_end"))
+
         conectar.ejecutar_update("UPDATE gstpr_wm_end_rechazos " &
                                  "SET " &
                                  "resultado = 2 " &
                                  "WHERE f_eliminar IS NULL AND id_end_rechazo = " & id_end_rechazo(0) & ";")
-
-        ' Takes the id_end of the live result 0 for this union. Integer.Parse throws if no number
-        ' comes back, and by then the resultado 2 update above is already written.
-        Dim id_end As Integer = Integer.Parse(consultas.consulta_string("SELECT r.id_end FROM gstpr_wm_end_requeridos as r " &
-                                                          "LEFT JOIN gstpr_wm_end_resultados as rs on rs.id_end_requerido=r.id_end_requerido " &
-                                                          "WHERE r.id_union = " & id_end_rechazo(1) & " AND rs.resultado = 0 AND rs.f_eliminar IS NULL", "id_end"))
 
         ' Secondary state 15 goes on the new required-test row, not on the union.
         Dim id_end_requerido As Integer = conectar.ejecutar_insert("INSERT INTO gstpr_wm_end_requeridos (id_union, id_end, f_crear, e_crear) " &
@@ -224,7 +224,7 @@ Partial Public Class norlalor_evolution
             If c.Name.Contains("Seleccionado") Then
                 combo_material = c
                 descr_material = combo_material.Text
-                If combo_material.SelectedText = "0" Then
+                If IsNothing(combo_material.SelectedValue) OrElse combo_material.SelectedValue.ToString = "0" Then
                     MsgBox("no hay material seleccionado. Proceso cancelado")
                     Return
                 Else
@@ -247,9 +247,8 @@ Partial Public Class norlalor_evolution
 
         Dim id_union As Integer
 
-        ' More than one selected row cancels. With no row selected, id_union stays 0 and the steps
-        ' below still run.
-        If data.SelectedRows.Count > 1 Then
+        ' Anything other than exactly one selected row cancels.
+        If data.SelectedRows.Count <> 1 Then
             MsgBox("Solo puede seleccionar una union. Proceso cancelado")
             Return
         End If
@@ -262,42 +261,50 @@ Partial Public Class norlalor_evolution
         Dim DT_caracteristicas_panel_union As New DataTable
         DT_caracteristicas_panel_union = consultas.GetCaracteristicas(19, "1,2,3,4,5,6")
 
-        ' The body never uses the row, so the checks and the length prompt repeat once per
-        ' characteristic row and once per matching button. Matching buttons turn green with Tag 1
-        ' before validation, so a cancel leaves them marked.
+        ' Matching buttons are collected first; the checks and the length prompt run once, and the
+        ' buttons turn green with Tag 1 only after validation passes.
+        Dim botones_obligatorios As New List(Of Button)
         For Each c In DT_caracteristicas_panel_union.Rows
 
             For Each b In ObtenerControles(Of Button)(sender.Parent)
                 If b.Text.Contains("Material_Seleccionado") Or b.Text.Contains("Longitud") Or b.Text.Contains("Pieza_entera") Then
 
                     Dim bt_obligatorio As Button = b
-                    bt_obligatorio.BackColor = Color.PaleGreen
-                    bt_obligatorio.Tag = 1
-
-                    For Each t In ObtenerControles(Of ComboBox)(sender.Parent)
-                        If t.Name.Contains("Material_Seleccionado") Then
-                            Dim combo As ComboBox = t
-                            If combo.Text = "" Then
-                                MsgBox("No ha seleccionado un matereial valido. Proceso cancelado")
-                                Return
-                            End If
-                        End If
-                    Next
-
-                    For Each t In ObtenerControles(Of TextBox)(sender.Parent)
-                        If t.Name.Contains("Longitud") Then
-                            Dim longitud_seleccionada As TextBox = t
-                            Dim resultado As MsgBoxResult = MsgBox("es correcto el valor introducido en el campo logitud", MsgBoxStyle.YesNo)
-                            If resultado = MsgBoxResult.No Then
-                                Return
-
-                            End If
-                        End If
-                    Next
+                    If Not botones_obligatorios.Contains(bt_obligatorio) Then
+                        botones_obligatorios.Add(bt_obligatorio)
+                    End If
 
                 End If
             Next
         Next
+
+        If botones_obligatorios.Count > 0 Then
+            For Each t In ObtenerControles(Of ComboBox)(sender.Parent)
+                If t.Name.Contains("Material_Seleccionado") Then
+                    Dim combo As ComboBox = t
+                    If combo.Text = "" Then
+                        MsgBox("No ha seleccionado un matereial valido. Proceso cancelado")
+                        Return
+                    End If
+                End If
+            Next
+
+            For Each t In ObtenerControles(Of TextBox)(sender.Parent)
+                If t.Name.Contains("Longitud") Then
+                    Dim longitud_seleccionada As TextBox = t
+                    Dim resultado As MsgBoxResult = MsgBox("es correcto el valor introducido en el campo logitud", MsgBoxStyle.YesNo)
+                    If resultado = MsgBoxResult.No Then
+                        Return
+
+                    End If
+                End If
+            Next
+
+            For Each bt_obligatorio As Button In botones_obligatorios
+                bt_obligatorio.BackColor = Color.PaleGreen
+                bt_obligatorio.Tag = 1
+            Next
+        End If
 
         '-- creamos el panel --'
         For Each c In DT_caracteristicas_panel_union.Rows
@@ -342,7 +349,7 @@ Partial Public Class norlalor_evolution
 
         Dim id_union As Integer
 
-        ' Same selection rule as in anadir_mto.
+        ' More than one selected row cancels. With no row selected, id_union stays 0.
         If data.SelectedRows.Count > 1 Then
             MsgBox("Solo puede seleccionar una union. Proceso cancelado")
             Return
@@ -370,7 +377,7 @@ Partial Public Class norlalor_evolution
             Dim comprobarcion_ens As String = consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro " &
                                                                                  "WHERE id_estado_suministro = 1", "bloqueo_estados_ensayos")
 
-            If comprobarcion_fab.Contains(id_estado_fabricacion) Or comprobarcion_ens.Contains(id_estado_ensayo) Then
+            If estado_en_lista(comprobarcion_fab, id_estado_fabricacion) Or estado_en_lista(comprobarcion_ens, id_estado_ensayo) Then
                 MsgBox("La union se encuentra fabricada o liberada. Proceso cancelado")
                 Return
             End If
@@ -425,6 +432,15 @@ Partial Public Class norlalor_evolution
         End If
 
     End Sub
+
+    Private Function estado_en_lista(lista As String, id_estado As Integer) As Boolean
+        For Each item As String In lista.Split(","c)
+            If item.Trim() = id_estado.ToString() Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
 
 #End Region
