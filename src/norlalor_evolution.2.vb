@@ -415,7 +415,7 @@ Partial Public Class norlalor_evolution
 
             ' Tags 4, 11, 12, 13, 16 and 17 have no state rows, so the state controls are filled
             ' for every other tab tag.
-            If "4,11,12,13,16,17".Contains(tag) = False Then
+            If Array.IndexOf("4,11,12,13,16,17".Split(","c), tag.ToString) = -1 Then
                 Dim t_estados_individuales As DataTable = consulta.estados_individuales(tag, id_codigo)
                 For Each registro_general As DataRow In t_estados_individuales.Rows
                     For Each bt As Button In ObtenerControles(Of Button)(panel_escogido.Panel1)
