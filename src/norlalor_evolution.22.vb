@@ -29,19 +29,21 @@ Partial Public Class norlalor_evolution
                 nombre_nuevo = (InputBox("Seleccione nombre del nuevo isometrico", "NOMBRE NUEVO", "Introduce nombre"))
                 If nombre_nuevo <> "" Then
                     id_nuevo_isometrico = metodos.wm_anadir_elemento(1, nombre_nuevo, id_padre, CInt(id_isometrico))
-                    metodos.wm_anadir_estado(1, id_nuevo_isometrico, 1, 1, 1, -1)
-                    Dim dt As New DataTable
-                    ' Only characteristics without a deletion date are copied.
-                    dt = clase.consulta_datatable("SELECT id_caracteristica, id_valor, valor FROM gstpr_wm_datos_caracteristicas_isometrico WHERE f_eliminar IS NULL AND id_isometrico = " & CInt(id_isometrico))
-                    For Each dr As Object In dt.Rows
-                        Dim id_caracteristica As Integer = dr("id_caracteristica")
-                        Dim id_valor As String = dr("id_valor")
-                        Dim valor As String = dr("valor")
-                        metodos.wm_anadir_caracteristicas(1, id_nuevo_isometrico, id_caracteristica, id_valor, valor, 1)
-                    Next
-                    dt = Nothing
-                    ' wm_anadir_elemento returning -1 is reported as a failed copy.
-                    If id_nuevo_isometrico = -1 Then
+                    If id_nuevo_isometrico > 0 Then
+                        metodos.wm_anadir_estado(1, id_nuevo_isometrico, 1, 1, 1, -1)
+                        Dim dt As New DataTable
+                        ' Only characteristics without a deletion date are copied.
+                        dt = clase.consulta_datatable("SELECT id_caracteristica, id_valor, valor FROM gstpr_wm_datos_caracteristicas_isometrico WHERE f_eliminar IS NULL AND id_isometrico = " & CInt(id_isometrico))
+                        For Each dr As Object In dt.Rows
+                            Dim id_caracteristica As Integer = dr("id_caracteristica")
+                            Dim id_valor As String = dr("id_valor")
+                            Dim valor As String = dr("valor")
+                            metodos.wm_anadir_caracteristicas(1, id_nuevo_isometrico, id_caracteristica, id_valor, valor, 1)
+                        Next
+                        dt = Nothing
+                    End If
+                    ' wm_anadir_elemento returns 0 when its insert fails.
+                    If id_nuevo_isometrico <= 0 Then
                         MsgBox("Error al generar el isométrico")
                     Else
                         MsgBox("El isométrico " & nombre_nuevo & " se ha generado correctamente")
