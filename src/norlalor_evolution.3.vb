@@ -426,8 +426,8 @@ Partial Public Class norlalor_evolution
         '//busca los que contengan *asunto* en el nombre y los elimina
         ' Mono's TabPages enumerator skips the page after each one removed (.NET's walks a copy): walk a copy.
         For Each page As TabPage In TCInicio.TabPages.Cast(Of TabPage).ToList()
-            ' This is a substring test, so an asunto "12" also closes tabs whose text holds "123".
-            If page.Text.Contains(asunto) Then
+            ' Only whole space-separated words of the tab text are compared with the asunto.
+            If Array.IndexOf(page.Text.Split(" "c), asunto) >= 0 Then
                 TCInicio.TabPages.Remove(page)
             End If
         Next
