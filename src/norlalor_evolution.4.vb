@@ -27,9 +27,13 @@ Partial Public Class norlalor_evolution
                                     dt_empleado_new = class_ow.GetEmpleados1(sender.Value.ToString("yyyy-MM-dd"))
                                     cargar_combobox(cm, dt_empleado_new)
                                     ' With no earlier choice, the second column of the first row
-                                    ' is selected. This requires the query to return at least one
-                                    ' row for the date.
-                                    cm.SelectedValue = IIf(selected_value = -1, dt_empleado_new.Rows(0).Item(1).ToString, selected_value)
+                                    ' is selected, when the query returns at least one row for
+                                    ' the date.
+                                    If selected_value <> -1 Then
+                                        cm.SelectedValue = selected_value
+                                    ElseIf dt_empleado_new.Rows.Count > 0 Then
+                                        cm.SelectedValue = dt_empleado_new.Rows(0).Item(1).ToString
+                                    End If
                                 End If
                             Next
                         End If
