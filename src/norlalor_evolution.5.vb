@@ -82,7 +82,8 @@ Partial Public Class norlalor_evolution
                     Next
                     caracteristicas = Nothing
                 Else
-                    If (Integer.Parse(cantidad) < 1 Or Integer.Parse(cantidad) > 100) Or IsNumeric(numero_inicial) = False Then
+                    Dim valor_entero As Integer
+                    If Integer.TryParse(cantidad, valor_entero) = False OrElse Integer.TryParse(numero_inicial, valor_entero) = False OrElse (Integer.Parse(cantidad) < 1 Or Integer.Parse(cantidad) > 100) Then
                         MsgBox("la cantidad y el numero inicial no tienen el formato correcto, proceso cancelado")
                         Exit Sub
                     ElseIf Integer.Parse(cantidad) > 0 And Integer.Parse(cantidad) < 101 And IsNumeric(numero_inicial) = True Then
