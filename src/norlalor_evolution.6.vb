@@ -42,7 +42,7 @@ Partial Public Class norlalor_evolution
             End If
 
             If panel_i <> "" And panel_i <> "_" Then
-                insertar.ejecutar_insert("INSERT INTO " & tabla_caracteristica & " (" & campo_nombre & campo_asunto & ") VALUES ('" & panel_i.Split("_"c)(1).Replace("'", "''") & IIf(asunto_ = -1, "')", "', " & asunto_ & ")"), tabla_caracteristica)
+                insertar.ejecutar_insert("INSERT INTO " & tabla_caracteristica & " (" & campo_nombre & campo_asunto & ") VALUES ('" & panel_i.Split(New Char() {"_"c}, 2)(1).Replace("'", "''") & IIf(asunto_ = -1, "')", "', " & asunto_ & ")"), tabla_caracteristica)
 
                 Dim _splitcontainer_i As New SplitContainer
                 For Each c_control As Control In ObtenerControles(Of SplitContainer)(TCInicio.TabPages(TCInicio.SelectedIndex))
@@ -98,7 +98,7 @@ Partial Public Class norlalor_evolution
             End If
 
             If panel_i <> "" And panel_i <> "_" Then
-                insertar.ejecutar_insert("INSERT INTO " & tabla_carateristica2 & " (" & campo_nombre & campo_asunto & ") VALUES ('" & panel_i.Split("_"c)(1).Replace("'", "''") & IIf(asunto_ = -1, "')", "', " & asunto_ & ")"), tabla_carateristica2)
+                insertar.ejecutar_insert("INSERT INTO " & tabla_carateristica2 & " (" & campo_nombre & campo_asunto & ") VALUES ('" & panel_i.Split(New Char() {"_"c}, 2)(1).Replace("'", "''") & IIf(asunto_ = -1, "')", "', " & asunto_ & ")"), tabla_carateristica2)
 
                 Dim _splitcontainer_i As New SplitContainer
                 For Each c_control As Control In ObtenerControles(Of SplitContainer)(TCInicio.TabPages(TCInicio.SelectedIndex))
