@@ -47,6 +47,7 @@ Partial Public Class norlalor_evolution
         For i = scParent.Panel1.Controls.Count - 1 To 0 Step -1
             Dim ctr = scParent.Panel1.Controls(i)
             scParent.Panel1.Controls.Remove(ctr)
+            ctr.Dispose()
         Next
         Dim scNewChild = New SplitContainer()
         scNewChild.Name = scParent.Name & "modificar_fabr"
