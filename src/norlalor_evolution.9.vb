@@ -128,6 +128,7 @@ Partial Public Class norlalor_evolution
             ' Removing from the last index down keeps the controls not yet visited from shifting.
             Dim ctrl As Control = ctn.Panel1.Controls(n)
             ctn.Panel1.Controls.Remove(ctrl)
+            ctrl.Dispose()
         Next
         'Crear nuevo tlp para crear nuevos controles
 
