@@ -343,10 +343,9 @@ Partial Public Class NorlalorWeldingBook
                 btn_spool.Margin = New System.Windows.Forms.Padding(1)
                 AddHandler btn_spool.Click, AddressOf Botones_crear_uniones_Click
                 SplitContainer19.Panel2.Controls.Add(btn_spool)
-                ' CInt throws if TextBox4 is empty or not numeric, so case 2 needs a number in
-                ' TextBox4 before this panel is rebuilt. A decimal value is rounded to the nearest
-                ' whole number before it is passed to GetSpool.
-                todosSpool = consultas_pdb.GetSpool(CInt(TextBox4.Text))
+                ' An empty TextBox4 (a project with no drawing) gives 0, so no spool is listed. A
+                ' decimal value is rounded to the nearest whole number before it is passed to GetSpool.
+                todosSpool = consultas_pdb.GetSpool(CInt(Val(TextBox4.Text)))
                 consultas_pdb.cargar_combobox(ComboBox6, todosSpool)
                 ComboBox6.Visible = True
 
