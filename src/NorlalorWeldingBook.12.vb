@@ -214,6 +214,10 @@ Partial Public Class NorlalorWeldingBook
         Next
     End Sub
     Private Sub BackgroundWorker2_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Return
+        End If
         For Each tlp As Control In TableLayoutPanel5.Controls
             If TypeOf tlp Is TableLayoutPanel Then
                 Dim ds As TableLayoutPanel = DirectCast(tlp, TableLayoutPanel)
