@@ -187,6 +187,7 @@ Partial Public Class norlalor_evolution
 
                     ' One new segment with the same name is added per selected drawing.
                     Dim id_elemento As Integer = consultas.wm_anadir_elemento(cod_remesa, nombre, -1, id_isometrico) 'añade el nuevo tramo
+                    If id_elemento <= 0 Then Exit For
 
                     consultas.wm_anadir_estado(cod_remesa, id_elemento, 1, 1, 1, -1)
 

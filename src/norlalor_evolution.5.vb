@@ -47,6 +47,7 @@ Partial Public Class norlalor_evolution
                 Exit Sub
             End If
             Dim id_elemento = insert.wm_anadir_elemento(tag, nuevo_nombre, id_asunto_del_padre, iso_padre_sel)
+            If id_elemento <= 0 Then Exit Sub
             insert.wm_anadir_estado(tag, id_elemento, 1, 1, 1, -1)
             Dim caracteristicas As New DataTable
             caracteristicas = consulta.GetCaracteristicas(tag, "1,2,3,4,5,6")
@@ -69,6 +70,7 @@ Partial Public Class norlalor_evolution
                         Exit Sub
                     End If
                     Dim id_elemento = insert.wm_anadir_elemento(tag, nuevo_nombre, id_asunto_del_padre, iso_padre_sel)
+                    If id_elemento <= 0 Then Exit Sub
                     insert.wm_anadir_estado(tag, id_elemento, 1, 1, 1, -1)
                     Dim caracteristicas As New DataTable
                     caracteristicas = consulta.GetCaracteristicas(tag, "1,2,3,4,5,6")
@@ -90,6 +92,7 @@ Partial Public Class norlalor_evolution
                         Dim cantidad_iter As Integer = Integer.Parse(cantidad)
                         For i As Integer = 1 To cantidad_iter Step 1
                             Dim id_elemento = insert.wm_anadir_elemento(tag, Integer.Parse(numero_inicial), id_asunto_del_padre, iso_padre_sel)
+                            If id_elemento <= 0 Then Exit For
                             insert.wm_anadir_estado(tag, id_elemento, 1, 1, 1, -1)
                             Dim caracteristicas As New DataTable
                             caracteristicas = consulta.GetCaracteristicas(tag, "1,2,3,4,5,6")
@@ -119,6 +122,7 @@ Partial Public Class norlalor_evolution
                 Exit Sub
             End If
             Dim id_elemento = insert.wm_anadir_elemento(tag, nuevo_nombre, id_asunto_del_padre, iso_padre_sel)
+            If id_elemento <= 0 Then Exit Sub
             insert.wm_anadir_estado(tag, id_elemento, 1, 1, 1, -1)
             Dim caracteristicas As New DataTable
             caracteristicas = consulta.GetCaracteristicas(tag, "1,2,3,4,5,6")
