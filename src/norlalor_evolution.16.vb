@@ -395,7 +395,7 @@ UPDATE gstpr_wm_datos_estados_end_requerido SET f_eliminar = Now(), e_eliminar =
             If cstxt.Name.Contains("Nombre") Then
                 cmb = cstxt
                 NuevoNombre = cmb.Text
-                If cmb.SelectedText = "0" Then
+                If cmb.SelectedText = "0" Or cmb.Text = "" Then
                     MsgBox("Seleccione Nombre. Proceso cancelado")
                     Exit Sub
                 End If
