@@ -227,12 +227,12 @@ Partial Public Class Resumen_Asunto
         TextBox8.Text = Format(Decimal.Parse(importe_ofertado), "N") & " €"
         ' Averages divide a total amount by a summed quantity. For example, 1000 offered over 40
         ' pending certification shows 25.00 €.
-        TextBox9.Text = Format(Decimal.Parse(importe_ofertado) / Decimal.Parse(ptes_certificacion), "N") & " €"
-        TextBox10.Text = Format(Decimal.Parse(importe_ofertado) / Decimal.Parse(cantidad_pte_ejecutar), "N") & " €"
+        TextBox9.Text = Format(If(ptes_certificacion = 0, 0D, Decimal.Parse(importe_ofertado) / Decimal.Parse(ptes_certificacion)), "N") & " €"
+        TextBox10.Text = Format(If(cantidad_pte_ejecutar = 0, 0D, Decimal.Parse(importe_ofertado) / Decimal.Parse(cantidad_pte_ejecutar)), "N") & " €"
         TextBox17.Text = Format(Decimal.Parse(importe_cert_adm), "N") & " €"
-        TextBox18.Text = Format(Decimal.Parse(importe_cert_adm) / Decimal.Parse(ptes_certificacion), "N") & " €"
-        TextBox19.Text = Format(Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_pte_ejecutar), "N") & " €"
-        TextBox77.Text = Format(Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_limpia), "N") & " €"
+        TextBox18.Text = Format(If(ptes_certificacion = 0, 0D, Decimal.Parse(importe_cert_adm) / Decimal.Parse(ptes_certificacion)), "N") & " €"
+        TextBox19.Text = Format(If(cantidad_pte_ejecutar = 0, 0D, Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_pte_ejecutar)), "N") & " €"
+        TextBox77.Text = Format(If(cantidad_limpia = 0, 0D, Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_limpia)), "N") & " €"
 
         ' Button11 becomes usable only after one of the filters has loaded the grid.
         Button11.Enabled = True
@@ -276,12 +276,12 @@ Partial Public Class Resumen_Asunto
         TextBox7.Text = Format(Decimal.Parse(cantidad_pte_ejecutar), "N")
         TextBox92.Text = Format(Decimal.Parse(cantidad_limpia), "N")
         TextBox8.Text = Format(Decimal.Parse(importe_ofertado), "N") & " €"
-        TextBox9.Text = Format(Decimal.Parse(importe_ofertado) / Decimal.Parse(ptes_certificacion), "N") & " €"
-        TextBox10.Text = Format(Decimal.Parse(importe_ofertado) / Decimal.Parse(cantidad_pte_ejecutar), "N") & " €"
+        TextBox9.Text = Format(If(ptes_certificacion = 0, 0D, Decimal.Parse(importe_ofertado) / Decimal.Parse(ptes_certificacion)), "N") & " €"
+        TextBox10.Text = Format(If(cantidad_pte_ejecutar = 0, 0D, Decimal.Parse(importe_ofertado) / Decimal.Parse(cantidad_pte_ejecutar)), "N") & " €"
         TextBox17.Text = Format(Decimal.Parse(importe_cert_adm), "N") & " €"
-        TextBox18.Text = Format(Decimal.Parse(importe_cert_adm) / Decimal.Parse(ptes_certificacion), "N") & " €"
-        TextBox19.Text = Format(Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_pte_ejecutar), "N") & " €"
-        TextBox77.Text = Format(Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_limpia), "N") & " €"
+        TextBox18.Text = Format(If(ptes_certificacion = 0, 0D, Decimal.Parse(importe_cert_adm) / Decimal.Parse(ptes_certificacion)), "N") & " €"
+        TextBox19.Text = Format(If(cantidad_pte_ejecutar = 0, 0D, Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_pte_ejecutar)), "N") & " €"
+        TextBox77.Text = Format(If(cantidad_limpia = 0, 0D, Decimal.Parse(importe_cert_adm) / Decimal.Parse(cantidad_limpia)), "N") & " €"
 
         Button11.Enabled = True
     End Sub
