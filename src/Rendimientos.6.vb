@@ -412,8 +412,11 @@ WHERE n.id_asunto = " & id_asunto_ & " And n.fecha_eliminacion Is NULL " & cnslt
         ' A new DataTable is filled on each call, so earlier results are not affected.
         Dim da = New MySqlDataAdapter(sql, cn.conexion)
         Dim dt = New DataTable
-        da.Fill(dt)
-        cn.cerrarConexion()
+        Try
+            da.Fill(dt)
+        Finally
+            cn.cerrarConexion()
+        End Try
 
         tabla_base = dt
 
