@@ -391,10 +391,12 @@ GROUP BY p.parte_presencia_norravex) as z"
         'Crear array que resume la fecha y el tecnico
         ReDim fechas_tecnicos(fila_final - 1)
         For columna As Integer = 0 To fila_final - 2
-            fechaesxel(columna) = obbArray(columna + 1, 8).ToString
-            grupoexcel(columna) = obbArray(columna + 1, 9).ToString
-            n_parteexcel(columna) = obbArray(columna + 1, 1).ToString
-            fechas_tecnicos(columna) = Format(CDate(fechaesxel(columna)), "yyyy-MM-dd") & "_" & grupoexcel(columna)
+            fechaesxel(columna) = Convert.ToString(obbArray(columna + 1, 8))
+            grupoexcel(columna) = Convert.ToString(obbArray(columna + 1, 9))
+            n_parteexcel(columna) = Convert.ToString(obbArray(columna + 1, 1))
+            If fechaesxel(columna) <> "" Then
+                fechas_tecnicos(columna) = Format(CDate(fechaesxel(columna)), "yyyy-MM-dd") & "_" & grupoexcel(columna)
+            End If
         Next
         If Not conexion.isOpen Then
             conexion.abrirConexion()
