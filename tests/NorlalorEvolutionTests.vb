@@ -297,6 +297,17 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
+    Public Sub S6_duplicar_con_un_nombre_que_no_se_guarda_avisa_y_no_copia_nada()
+        Dim v = Abrir()
+        Abrir_isometricos(v)
+        Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
+        Dim m = Contestando(Sub() Menu(v, "Duplicar"), Escribiendo("I6-ISO-D'1"))
+        Assert.Contains("Error al generar el isométrico", m)
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM gstpr_wm_datos_caracteristicas_isometrico WHERE id_isometrico = 0"))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub S7_revision_isometrico_crea_la_siguiente_revision()
         Dim v = Abrir()
         Abrir_isometricos(v)
@@ -595,6 +606,10 @@ Public Class NorlalorEvolutionTests
         Assert.Equal({"Indicar fecha y supervisor que autoriza la colocacion de los ddcc"}, Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
         Hallar(Of Button)(v, "btFecha_autoriza_colocacion").PerformClick()
         Hallar(Of DateTimePicker)(v, "cbFecha_autoriza_colocacion").Value = New Date(2024, 6, 3)
+        ' The date alone does not authorise it: the supervisor is needed too.
+        Assert.Equal({"Indicar fecha y supervisor que autoriza la colocacion de los ddcc"}, Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
+        Hallar(Of Button)(v, "btSupervisor_autoriza_colocacion").PerformClick()
+        Hallar(Of ComboBox)(v, "cbSupervisor_autoriza_colocacion").SelectedValue = 1
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "ddcc_autorizado_colocacion").PerformClick()))
         Assert.Equal(2, Escalar("SELECT id_estado_ddcc FROM gstpr_wm_datos_estados_ddcc WHERE f_eliminar IS NULL AND id_ddcc = " & ddcc))
         Assert.Equal("2024-06-03", Escalar("SELECT valor FROM gstpr_wm_datos_caracteristicas_ddcc WHERE f_eliminar IS NULL AND id_caracteristica = 82 AND id_ddcc = " & ddcc))

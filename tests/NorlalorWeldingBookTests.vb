@@ -84,6 +84,15 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
+    Public Sub N1_un_asunto_sin_isometricos_abre_el_modo_union()
+        Escalar("UPDATE gstpr_iso_isometricos SET fecha_eliminar = NOW() WHERE id_asunto = 1")
+        Dim v = Abrir()
+        Clic(v, "Button5")
+        Assert.Equal("", C(v, "TextBox4").Text)
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub N2_N3_crea_despliega_modifica_anula_y_borra_un_isometrico()
         Dim v = Abrir()
         C(v, "TextBox9").Text = "PL-33"
@@ -688,9 +697,12 @@ Public Class NorlalorWeldingBookTests
         Pulsar_celda(g, 2, g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "R1").Index)
         ' The first sector accepted, the second left without a result.
         Boton(v, "btnaceptado_1_Sector 0 - 1").PerformClick()
+        Nombrado(Of TextBox)(v, "tb_inicio_Sector 0 - 1").Text = "15"
+        Nombrado(Of TextBox)(v, "tb_fin_Sector 0 - 1").Text = "40"
         Dim guardar = VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Name.StartsWith("btnGuardar_"))
         Assert.Contains("Rechazo guardado", Contestando(Sub() guardar.PerformClick()))
         Assert.Equal("Sector 0 - 1=1,Sector 1 - 2=0,Sector 2 - 0=0", Escalar("SELECT GROUP_CONCAT(CONCAT(r.Sector, '=', r.Resultado) ORDER BY r.Sector) FROM gstpr_calidad_resultados_ensayos r JOIN gstpr_iso_informe i ON i.id_informe = r.id_informe WHERE i.informe = 'I7-INF-RX'"))
+        Assert.Equal("15|40", Escalar("SELECT CONCAT(r.inicio, '|', r.fin) FROM gstpr_calidad_resultados_ensayos r JOIN gstpr_iso_informe i ON i.id_informe = r.id_informe WHERE i.informe = 'I7-INF-RX' AND r.Sector = 'Sector 0 - 1'"))
         VentanasTests.Cerrar()
     End Sub
 End Class

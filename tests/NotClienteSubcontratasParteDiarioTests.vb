@@ -294,6 +294,24 @@ Public Class NotClienteSubcontratasParteDiarioTests
     End Sub
 
     <Fact>
+    Public Sub NOT_Cliente_linea_sin_revision_se_guarda()
+        Dim v = NotClienteDeLaOt()
+        CType(C(v, "TabControl1"), TabControl).SelectedIndex = 2
+        Application.DoEvents()
+        C(v, "TextBox17").Text = "Valoración i46"
+        Elegir(C(v, "ComboBox3"), "SUP-01")
+        Contestando(Sub() Clic(v, "Button13"))
+        C(v, "ComboBox18").Text = ""
+        Elegir(C(v, "ComboBox8"), "L-02 - Plataforma elevadora")
+        C(v, "TextBox19").Text = "2"
+        C(v, "TextBox20").Text = "4,5"
+        C(v, "Panel3").Controls.OfType(Of RadioButton)().Single(Function(r) r.Text = "Medios Elevación").Checked = True
+        Assert.Empty(Contestando(Sub() Clic(v, "Button10")))
+        Assert.Equal(1, CInt(AccesoTests.Escalar("SELECT COUNT(*) FROM gstpr_lineas_valoracion WHERE horas = 4.5 AND id_revision_valoracion IS NULL")))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub NOT_Cliente_cesta_de_actividades_del_servicio_y_departamento()
         Dim v = AbrirNotCliente()
         CType(C(v, "TabControl1"), TabControl).SelectedIndex = 1
@@ -580,6 +598,17 @@ Public Class NotClienteSubcontratasParteDiarioTests
                                           Assert.Equal("", rejilla.Rows(1).Cells(4).Value)
                                       End Sub)
         Assert.Equal({"Introduzca un empleado, por favor"}, mensajes)
+    End Sub
+
+    <Fact>
+    Public Sub Parte_diario_sin_horas_se_guarda()
+        Dim fecha = New Date(2065, 1, 1).AddDays(Now.Ticks \ 10000000 Mod 3000)
+        Dim mensajes = ConParteDiario(Sub(f)
+                                          CType(C(f, "DateTimePicker6"), DateTimePicker).Value = fecha
+                                          Clic(f, "Button77")
+                                      End Sub)
+        Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
+        Assert.Equal({"Se ha guardado el parte con número " & id}, mensajes)
     End Sub
 
     <Fact>

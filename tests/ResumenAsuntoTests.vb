@@ -122,6 +122,15 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
+    Public Sub R2_informe_de_produccion_sin_horas_de_cliente_da_cero()
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET hcl = 0 WHERE id_asunto = 1")
+        Dim ra = Abrir("TC")
+        Assert.Empty(Pulsar(ra, "Button1"))
+        Assert.Equal("0,00 €", C(ra, "TextBox10").Text)
+        Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub R4_horas_MOD_MOI_descuentan_el_reten_solo_de_las_directas()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button6")
@@ -211,6 +220,10 @@ Public Class ResumenAsuntoTests
         ' Finished without certification: OT-R12B's 2 client hours at the rate of TextBox11 (30) under type 2 (R-M).
         Pulsar(ra, "Button3")
         Assert.Equal("2026-10|1|60,00 €|60,00 €|0,00 €|0,00 €|0,00 €|0,00 €|0,00 €|0,00 €|60,00 €|2,00", String.Join("|", Fila_de_Panel2(ra, "2026-10")))
+        ' The second summary's headers replace the first one's; the caption of the rate box stays.
+        Dim rotulos = C(ra, "TabPage3").Controls.OfType(Of Label)().Select(Function(l) l.Text).ToList()
+        Assert.Single(rotulos.Where(Function(t) t = "PERIODO"))
+        Assert.Contains("Precio hcl", rotulos)
         Pulsar(ra, "Button5")
         Cerrar()
     End Sub
@@ -302,6 +315,8 @@ Public Class ResumenAsuntoTests
         For i = 0 To 8
             fila.CreateCell(i).SetCellValue(valores(i))
         Next
+        ' A row with no date nor supervisor does not stop the import.
+        hoja.CreateRow(2).CreateCell(0).SetCellValue("P-R12-0002")
         Using fs = IO.File.Create(libro)
             wb.Write(fs)
         End Using
@@ -427,6 +442,8 @@ Public Class ResumenAsuntoTests
         Dim libro = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)).GetFiles("Libro*.xlsx").Where(Function(f) f.LastWriteTime >= desde).
             Select(Function(f) New NPOI.XSSF.UserModel.XSSFWorkbook(f.FullName)).Single(Function(w) w.GetSheet("Hoja1")?.GetRow(0)?.Cells.Any(Function(c) c.ToString() = "Importe_Cert"))
         Assert.Equal(5, libro.GetAllPictures().Count)
+        C(ra, "TextBox13").Text = "0"
+        Assert.Empty(Pulsar(ra, "Button8"))
         Cerrar()
     End Sub
 
@@ -538,6 +555,11 @@ Public Class ResumenAsuntoTests
         Fecha(r, "DateTimePicker2") = New Date(2026, 3, 31)
         b("Button26").PerformClick()
         Assert.Contains("Amaia Rendimiento", Filas(C(r, "DataGridView1")).SelectMany(Function(f) f.Cells.Cast(Of DataGridViewCell)()).Select(Function(c) CStr(If(c.Value, "").ToString())))
+        ' The detail of a row, in a period with no certified order, is empty.
+        Fecha(r, "DateTimePicker1") = New Date(2026, 4, 1)
+        Fecha(r, "DateTimePicker2") = New Date(2026, 4, 30)
+        Evento(C(r, "DataGridView1"), "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Empty(Filas(C(r, "DataGridView3")))
         Cerrar()
     End Sub
 
