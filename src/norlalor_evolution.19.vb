@@ -377,7 +377,7 @@ Partial Public Class norlalor_evolution
             Dim comprobarcion_ens As String = consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro " &
                                                                                  "WHERE id_estado_suministro = 1", "bloqueo_estados_ensayos")
 
-            If estado_en_lista(comprobarcion_fab, id_estado_fabricacion) Or estado_en_lista(comprobarcion_ens, id_estado_ensayo) Then
+            If ConsultaBloqueoContieneEstado(comprobarcion_fab, id_estado_fabricacion) Or ConsultaBloqueoContieneEstado(comprobarcion_ens, id_estado_ensayo) Then
                 MsgBox("La union se encuentra fabricada o liberada. Proceso cancelado")
                 Return
             End If
@@ -432,15 +432,6 @@ Partial Public Class norlalor_evolution
         End If
 
     End Sub
-
-    Private Function estado_en_lista(lista As String, id_estado As Integer) As Boolean
-        For Each item As String In lista.Split(","c)
-            If item.Trim() = id_estado.ToString() Then
-                Return True
-            End If
-        Next
-        Return False
-    End Function
 
 
 #End Region

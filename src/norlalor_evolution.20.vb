@@ -40,7 +40,7 @@ Partial Public Class norlalor_evolution
                 Dim valores_bloqueo_fabricacion As String = consultas.consulta_string("SELECT bloqueo_estados_fabricacion FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = 6", "bloqueo_estados_fabricacion")
                 Dim valores_bloqueo_ensayos As String = consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = 6", "bloqueo_estados_ensayos")
 
-                If estado_en_lista(valores_bloqueo_fabricacion, estado) Or estado_en_lista(valores_bloqueo_ensayos, estado_ensayo) Then
+                If ConsultaBloqueoContieneEstado(valores_bloqueo_fabricacion, estado) Or ConsultaBloqueoContieneEstado(valores_bloqueo_ensayos, estado_ensayo) Then
                     MsgBox("La union se encuentra fabricada o liberada. Proceso cancelado")
                     Exit Sub
                 End If
@@ -109,7 +109,7 @@ UPDATE gstpr_wm_reserva_materiales SET f_eliminar = Now(), e_eliminar = " & _aut
                 Dim valores_bloqueo_fabricacion As String = consultas.consulta_string("SELECT bloqueo_estados_fabricacion FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = " & estado_anterior, "bloqueo_estados_fabricacion")
                 Dim valores_bloqueo_ensayos As String = consultas.consulta_string("SELECT bloqueo_estados_ensayos FROM gstpr_wm_estados_suministro WHERE id_estado_suministro = " & estado_anterior, "bloqueo_estados_ensayos")
 
-                If estado_en_lista(valores_bloqueo_fabricacion, estado) Or estado_en_lista(valores_bloqueo_ensayos, estado_ensayo) Then
+                If ConsultaBloqueoContieneEstado(valores_bloqueo_fabricacion, estado) Or ConsultaBloqueoContieneEstado(valores_bloqueo_ensayos, estado_ensayo) Then
                     MsgBox("La union se encuentra fabricada o liberada. Proceso cancelado")
                     Exit Sub
                 End If
