@@ -79,7 +79,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_calidad_circuitos` (
   `id_circuito` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `agrupacion_01` VARCHAR(255),
   `agrupacion_02` VARCHAR(255),
-  -- The circuit list (GetDesgloseIsometricos, mode 5) reads a circuit's id and number under the isometric's names (issue 19).
+  -- The circuit list (GetDesgloseIsometricos, mode 5) reads a circuit's id and number under the isometric's names.
   `cod_isometrico` VARCHAR(255) AS (`numero_circuito`) VIRTUAL,
   `empleado_anular` INT,
   `empleado_crear` INT,
@@ -1268,7 +1268,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_prod_previsto_a_fin` (
   `id_not` INT,
   `linea` INT,
   `observaciones` VARCHAR(255),
-  -- Issue 23: one live forecast per OT and contract line (deleted rows keep NULL here and do not
+  -- One live forecast per OT and contract line (deleted rows keep NULL here and do not
   -- count), so NOT_Cliente's insert of a line already forecast merges its quantity (error 1062).
   `vigente` TINYINT AS (IF(`fecha_eliminacion` IS NULL, 1, NULL)) PERSISTENT,
   UNIQUE KEY `previsto_vigente` (`id_not`, `linea`, `vigente`)
@@ -2040,7 +2040,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_wm_uniones` (
   `id_isometrico` INT,
   `id_tramo` INT
 );
--- Issue 6, welding-book shell norlalor_evolution: the columns and keys its gstpr_wm_* SQL reads
+-- Welding-book shell norlalor_evolution: the columns and keys its gstpr_wm_* SQL reads
 -- and writes that the tables above lack. Characteristic values are text (codes, yyyy-MM-dd dates,
 -- 0/1), each values and secondary-state table has the key the code names after campo_id, and the
 -- rows the code inserts without an id get one.

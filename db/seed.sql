@@ -66,7 +66,7 @@ INSERT IGNORE INTO gstpr_iso_tipo_union (id_tipo_union, tipo_union) VALUES
   (1, 'Unión tipo 1'), (2, 'Unión tipo 2'), (3, 'Unión tipo 3'), (4, 'Unión tipo 4'), (5, 'Unión tipo 5'),
   (6, 'Unión tipo 6'), (7, 'Unión tipo 7'), (8, 'Unión tipo 8'), (9, 'Unión tipo 9'), (11, 'Unión tipo 11'),
   (12, 'Unión tipo 12'), (13, 'Unión tipo 13'), (14, 'Unión tipo 14'), (15, 'Unión tipo 15');
--- Issue 9, OrdenFabricacionIsometrico (with CompararDatosUnion) and ControlMateriales: two fitter-welders
+-- OrdenFabricacionIsometrico (with CompararDatosUnion) and ControlMateriales: two fitter-welders
 -- under contract for the crew buttons, an isometric of project 1 with its revision, one spool and three
 -- joints that already have production rows (the joint grid lists production rows), a client material
 -- (6000 mm bar) in a material list of project 1 with three elements and their stock pieces for the
@@ -118,7 +118,7 @@ INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_mat
   (9907, 903, 903, 1, '2026-01-12 08:00:00');
 INSERT INTO murano.murano_Proveedores (CodigoProveedor, CodigoEmpresa, RazonSocial) VALUES ('9901', 1001, 'Tubos del Norte SL');
 INSERT INTO gstpr_prod_subc_albaranes (albaran, fecha, id_asunto, id_subcontratista) VALUES ('ALB-9901', '2026-01-12', 1, 9901);
--- Issue 10, HomologacionSoldador: welders SW001, SW002 and SW004 on staff and SW003 whose contract has ended,
+-- HomologacionSoldador: welders SW001, SW002 and SW004 on staff and SW003 whose contract has ended,
 -- WPS-I10-A with the compatible WPS-I10-B and WPS-I10-C (same materials, rod, electrode, joint and
 -- design, thicknesses inside 3-12) beside WPS-I10-D of another material, a second test-piece material,
 -- joint type and design for the value buttons, a PQR, a laboratory, the qualifications of process 1001
@@ -149,7 +149,7 @@ INSERT IGNORE INTO gstpr_calidad_homol_homologacionesSoldadores (id_homologacion
 INSERT INTO gstpr_calidad_documentacion (id_tabla_documentacion, tabla, campo_id, campo_nombre, id_tipo_fichero) VALUES
   (3, 'gstpr_calidad_wps', 'id_wps', 'procedimiento', 1), (4, 'gstpr_calidad_homol_homologacionesSoldadores', 'id_homologacion', 'nombre', 1),
   (5, 'gstpr_calidad_homol_pqr', 'id_pqr', 'pqr', 1), (6, 'gstpr_calidad_homol_pqr', 'id_pqr', 'pqr', 1);
--- Issue 12, Resumen_Asunto, Rendimientos and PartesPresenciaNorravex: two workers under contract,
+-- Resumen_Asunto, Rendimientos and PartesPresenciaNorravex: two workers under contract,
 -- the hour types 1 (N), 2 (E) and 7 (IT), the labour types MOD/MOI, a price list line, three OTs
 -- of project 1 (one certified and accepted, one finished without certification, one open) with
 -- their production, executed, certified and forecast amounts, a retén, an unproductive code, the
@@ -195,17 +195,17 @@ INSERT IGNORE INTO fechas (fecha) SELECT DATE_ADD('2026-01-01', INTERVAL n DAY) 
   (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3 UNION SELECT 4 UNION SELECT 5 UNION SELECT 6 UNION SELECT 7 UNION SELECT 8 UNION SELECT 9) b,
   (SELECT 0 i UNION SELECT 1 UNION SELECT 2 UNION SELECT 3) c) d WHERE n < 365 AND NOT EXISTS (SELECT 1 FROM fechas WHERE YEAR(fecha) = 2026);
 UPDATE gstpr_prod_contrato_cliente SET inicio_contrato = '2026-01-01', fin_contrato = '2026-12-31' WHERE id_asunto = 1;
--- NorlalorWeldingBook (issue 7): a welder with a contract, whom the production panel lists among
+-- NorlalorWeldingBook: a welder with a contract, whom the production panel lists among
 -- the welders of a day (GetEmpleados2 keeps employees with a welder code).
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES (7071, 'Soldador', 'Prueba', 'Soldador Prueba', 'S-7071');
 INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (7071, 7071, '2020-01-01');
--- NorlalorWeldingBook (issue 7): the NDT material groups of the joint summary matrix (rows
+-- NorlalorWeldingBook: the NDT material groups of the joint summary matrix (rows
 -- 1 carbon steel, 2 stainless, 3 alloy, as its material buttons read them).
 INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
   WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);
--- NorlalorWeldingBook (issue 7): a second laboratory to pick in the batch panel.
+-- NorlalorWeldingBook: a second laboratory to pick in the batch panel.
 INSERT IGNORE INTO gstpr_calidad_laboratorios (id_laboratorio, laboratorio) VALUES (7071, 'Norte Ensayos');
--- Issue 11, Form_Produccion (with Cybenor and Tipo_mo_solvirel): employees with an open contract
+-- Form_Produccion (with Cybenor and Tipo_mo_solvirel): employees with an open contract
 -- (1101 and 1102 classified for obra genérica 1, 1103 not yet, so choosing him opens
 -- Tipo_mo_solvirel), the client's categories (one indirect), the Solvirel labour types, the hour
 -- types 1-17 the hours entry resolves to, a client hour type and an unproductive code, two OTs of
@@ -234,11 +234,11 @@ INSERT IGNORE INTO gstpr_prod_partes_horas_asuntos (id_prod_parte, id_asunto) VA
 INSERT IGNORE INTO gstpr_prod_datos_partes_horas (id_prod_datos_parte, id_prod_parte, cod_empleado, id_subasunto, id_not, id_tipo_hora, normales, observaciones, dato_parte) VALUES
   (1101, 1101, 1101, 1, 1101, 1, 6.00, 'Parte I11', '6_1_0_0_0_0_0_0_0_0_0_-1_0_0'), (1102, 1101, 1102, 1, 1101, 1, 7.50, 'Parte I11', '7,5_1_0_0_0_0_0_0_0_0_0_-1_0_0');
 UPDATE asuntos SET mtto_cybenor = 0 WHERE id_asunto = 1 AND mtto_cybenor IS NULL;
--- Issue 11, Form_Produccion documents: a quality document of project 1 whose notice goes to two
+-- Form_Produccion documents: a quality document of project 1 whose notice goes to two
 -- addresses.
 INSERT IGNORE INTO gstpr_prod_documento_ot (id_documento, nombre_documento, asunto, requerido, calidad, correo) VALUES
   (1101, 'Certificado de calibración I11', 1, 1, '1', 'calidad.i11@empresa.example;obra.i11@empresa.example');
--- Issue 14, CertificacionesNorravex and Exportar (called from Form_Produccion): the contractor code of
+-- CertificacionesNorravex and Exportar (called from Form_Produccion): the contractor code of
 -- the project's contract, two price lines (one for preventive work), two orders ended on 2026-03-17
 -- with certified lines and the client hours of the seed user, and a preventive order (type 9) ended on 2026-04-10.
 UPDATE gstpr_prod_contrato_cliente SET cod_contratista = '1014', id_contrato = 14 WHERE id_asunto = 1 AND cod_contratista IS NULL;
@@ -253,18 +253,18 @@ INSERT INTO gstpr_prod_certificado (asunto, id_not, linea, cantidad, fecha)
   WHERE n.n_ot IN ('OT-I14-A', 'OT-I14-B');
 INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, grabar_cliente)
   SELECT 1, 1, 1, id_not, fecha_fin, IF(n_ot = 'OT-I14-P', 12, 6.5), 'S' FROM gstpr_prod_not WHERE n_ot IN ('OT-I14-A', 'OT-I14-B', 'OT-I14-P');
--- Issue 14, Exportar (called from NOT_Cliente): a valuation of OT-I14-A with one revision and one
+-- Exportar (called from NOT_Cliente): a valuation of OT-I14-A with one revision and one
 -- valued price line, for the valuation and TNP workbooks.
 INSERT INTO gstpr_prod_valoraciones (id_asunto, id_not, nombre, fecha) SELECT 1, id_not, 'TNP-I14', '2026-03-20' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';
 INSERT INTO gstpr_prod_revision_valoraciones (id_valoracion, revision, fecha, texto) SELECT id_valoracion, 1, '2026-03-20', 'Reparación de bomba I14' FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14';
 INSERT INTO gstpr_lineas_valoracion (id_not, id_revision_valoracion, id_linea_preciario, cantidad, horas, clasificacion_trabajos)
   SELECT v.id_not, r.id_revision_valoracion, p.id_preciario, 3, 5, 'Precios Unitarios' FROM gstpr_prod_valoraciones v
   JOIN gstpr_prod_revision_valoraciones r ON r.id_valoracion = v.id_valoracion JOIN gstpr_prod_preciario p ON p.linea = 'L-I14-01' WHERE v.nombre = 'TNP-I14';
--- Issue 14, Exportar (Form_Produccion's certification and workload imports): OT-I14-B carries the client's
+-- Exportar (Form_Produccion's certification and workload imports): OT-I14-B carries the client's
 -- certification number and has no record (acta) yet; OT-I14-P is in progress.
 UPDATE gstpr_prod_not SET certificacion = 'CI14-7-1' WHERE n_ot = 'OT-I14-B';
 UPDATE gstpr_prod_not SET estado_ot = 'EC' WHERE n_ot = 'OT-I14-P';
--- Issue 14, Exportar (called from Resumen_Asunto's daily JR report): a direct-labour worker of the
+-- Exportar (called from Resumen_Asunto's daily JR report): a direct-labour worker of the
 -- project's generic works with 8 hours on OT-I14-A on 2026-03-18.
 INSERT INTO gstpr_prod_tipo_mano_obra_solvirel (id_tipo_mo_solvirel, tipo_mo_solvirel, mod_moi)
   SELECT 1, 'Oficial', 'MOD' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM gstpr_prod_tipo_mano_obra_solvirel WHERE id_tipo_mo_solvirel = 1);
@@ -272,17 +272,17 @@ INSERT INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, dni_sf)
 INSERT INTO gstpr_prod_empleadosmeisa (id_empleados, obra_generica, tipo_mo_solvirel, entra_listado_zalreto) VALUES (1401, 1, 1, '2026-03-01');
 INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, hr, grabar_cliente)
   SELECT 1, 1401, 1, id_not, '2026-03-18', 8, 8, 'S' FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A';
--- Issue 14, Exportar (Form_Produccion's matching of unique certifications): OT-I14-C exists only as
+-- Exportar (Form_Produccion's matching of unique certifications): OT-I14-C exists only as
 -- its second order, open and without certification.
 INSERT INTO gstpr_prod_not (n_ot, orden, not_nueva, fecha, id_asunto, contrato, id_subasunto, descripcion, id_supervisor) VALUES
   ('OT-I14-C', 2, 'OT-I14-C-2', '2026-03-05', 1, 'C-0001', 1, 'Segunda orden I14', 1);
--- Issue 22: workers 1201, 1202 and 1401 classified for obra genérica 1 as the Tipo_mo_solvirel dialog
+-- Workers 1201, 1202 and 1401 classified for obra genérica 1 as the Tipo_mo_solvirel dialog
 -- saves them (a client category, origin SOLVIREL, listed), and 1401 under contract as the others.
 UPDATE gstpr_prod_empleadosmeisa SET Categoria_zalreto = 1101, origen = 'SOLVIREL', listado_zalreto = 1
   WHERE id_empleados IN (1201, 1202, 1401) AND obra_generica = 1 AND Categoria_zalreto IS NULL;
 INSERT IGNORE INTO historico_contratos (id_historico_contrato, cod_empleado, f_alta) VALUES (1401, 1401, '2026-03-01');
 
--- Issue 6, welding-book shell norlalor_evolution: its menu ribbon (one button per cod_submenu the
+-- Welding-book shell norlalor_evolution: its menu ribbon (one button per cod_submenu the
 -- shell handles; tag = the element a panel button opens; only the Listas menu, which opens the
 -- project's lists, is live on the home page), the elements it lists (tag_texto is a tab
 -- caption, so no spaces), their characteristics (the codes and ids the code names), the state
@@ -356,7 +356,7 @@ INSERT INTO gstpr_wm_datos_caracteristicas_isometrico (id_isometrico, id_caracte
 INSERT INTO gstpr_wm_uniones (id_union, cod_union, id_isometrico, f_crear, e_crear) VALUES (1, 'I6-U1', 1, '2024-01-10', 1);
 INSERT INTO gstpr_wm_datos_estados_union (id_union, id_estado_activo, id_estado_fabricacion, id_estado_ensayo, f_crear, e_crear) VALUES (1, 1, 1, 1, '2024-01-10', 1);
 INSERT INTO gstpr_wm_datos_caracteristicas_union (id_union, id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (1, 17, 2, '2', '2024-01-10', 1);
--- Issue 6, shell paint and heat-treatment panels (on a tramo list): the batch name combo (a code with
+-- Shell paint and heat-treatment panels (on a tramo list): the batch name combo (a code with
 -- "Nombre"), one more field, the panel buttons (name_button = the state the action writes), and the
 -- paint and heat-treatment states with what locks them.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
@@ -377,7 +377,7 @@ INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, blo
   (6, 'liberado', '2,3', '', '', '');
 INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
   (3, 'enviado a tratamiento', '2,3', '', '', '3'), (4, 'recogido de tratamiento', '2,3', '', '', '4,5'), (5, 'tratado en obra', '2,3', '', '', '4,5');
--- Issue 6: a tramo cut with "Sub_pintura"/"Sub_tratamiento_termico" checked waits in state 1 of the
+-- A tramo cut with "Sub_pintura"/"Sub_tratamiento_termico" checked waits in state 1 of the
 -- paint/heat-treatment batches, the state the batch actions move on from.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
   id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
@@ -387,9 +387,9 @@ INSERT INTO gstpr_wm_estados_pintura (id_estado_pintura, cod_estado_pintura, blo
   (1, 'pendiente de pintura', '2,3', '', '', '');
 INSERT INTO gstpr_wm_estados_tratamiento_termico (id_estado_tratamiento_termico, cod_estado_tratamiento_termico, bloqueo_estados_activos, bloqueo_estados_fabricacion, bloqueo_estados_ensayos, bloqueo_estados_tratamiento_termico) VALUES
   (1, 'pendiente de tratamiento', '2,3', '', '', '');
--- Issue 6, shell NDT (Marcar Requerido, batches, reports): the test types, one button each.
+-- Shell NDT (Marcar Requerido, batches, reports): the test types, one button each.
 INSERT INTO gstpr_wm_end (id_end, cod_end) VALUES (1, 'RX'), (2, 'LP'), (3, 'PM'), (4, 'US'), (5, 'VT');
--- Issue 6, shell NDT batches (Abrir Remesa) and reports (Abrir Informe): the name combo, one field,
+-- Shell NDT batches (Abrir Remesa) and reports (Abrir Informe): the name combo, one field,
 -- the panel buttons (name_button picks what the view buttons list), and X-ray sectors per plate count.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
   id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
@@ -406,7 +406,7 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (17, 'bt_aceptar_end', 'ACEPTAR', 'aceptar_end', 2, 0), (17, 'bt_rechazar_end', 'RECHAZAR', 'rechazar_end', 2, 1),
   (17, 'bt_cambiar_informe_end', 'CAMBIAR DE INFORME', 'cambiar_informe_end', 3, 0);
 INSERT INTO gstpr_wm_sectores_rx (id_sector_rx, cod_sector_rx, placas) VALUES (1, '0-1', 1), (2, '0-1', 2), (3, '1-2', 2);
--- Issue 6, shell DDCC tab (DDCC) and its list panel (Listado_DDCC): names, the list of a DDCC, the
+-- Shell DDCC tab (DDCC) and its list panel (Listado_DDCC): names, the list of a DDCC, the
 -- authorisation fields acciones_ddcc asks for, the buttons, the DDCC states with their locks and the
 -- checklist of the DDCC checklist button.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
@@ -434,7 +434,7 @@ INSERT INTO gstpr_wm_check_control (id_check_control, id_button) VALUES (1, 66);
 INSERT INTO gstpr_wm_check_control_capitulos (id_capitulo_check_control, id_check_control, cod_capitulo_check_control) VALUES (1, 1, 'Colocacion');
 INSERT INTO gstpr_wm_check_control_preguntas (id_pregunta_check_control, id_capitulo_check_control, cod_pregunta_check_control) VALUES
   (1, 1, 'Superficie limpia'), (2, 1, 'Soporte fijado');
--- Issue 6, shell materials tab (Materiales) and its material-list panel (Lista Material): fields, the
+-- Shell materials tab (Materiales) and its material-list panel (Lista Material): fields, the
 -- buttons acciones_material tells apart by caption, the list name combo and its button.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
   id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
@@ -446,7 +446,7 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (4, 'bt_anadir_material', 'Añadir Material', 'acciones_material', 0, 0), (4, 'bt_modificar_material', 'Modificar Material', 'acciones_material', 0, 1),
   (4, 'bt_eliminar_material', 'Eliminar Material', 'acciones_material', 1, 0),
   (5, 'bt_crear_lista_material', 'CREAR LISTA', 'crear_lista_materiales', 0, 0);
--- Issue 6, shell material-list tab (double-click on a list): one field of its items and its buttons.
+-- Shell material-list tab (double-click on a list): one field of its items and its buttons.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
   id_cuadro_herramienta, tabla_caracteristica, campoid, campo_nombre, filtro_asunto, filtro_isometrico, addhandler, elemento_general_secundario) VALUES
   (120, 6, 1, 'Cantidad', 1, 2, NULL, NULL, NULL, 0, 0, NULL, NULL);
@@ -454,14 +454,14 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (6, 'bt_acciones_materiales_de_lista', 'ACCIONES', 'acciones_materiales_de_lista', 0, 0),
   (6, 'bt_reservar_materiales_de_lista', 'RESERVAR', 'reservar_materiales_de_lista', 0, 1),
   (6, 'bt_anadir_materiales_de_lista', 'AÑADIR MATERIAL', 'añadir_materiales_de_lista', 1, 0);
--- Issue 6: the AÑADIR REFERENCIA buttons read the look-up table of every field, so fields without one
+-- The AÑADIR REFERENCIA buttons read the look-up table of every field, so fields without one
 -- carry empty names; the paint panel gets that button (bt_añadir_referencia2), and Uniones Bridadas
 -- lists the tests required on the unions with a panel button to show the marked ones.
 UPDATE gstpr_wm_caracteristicas SET tabla_caracteristica = '', campoid = '', campo_nombre = '' WHERE tabla_caracteristica IS NULL;
 INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addhandler, fila, columna) VALUES
   (11, 'bt_anadir_referencia', 'AÑADIR REFERENCIA', 'bt_añadir_referencia2', 2, 0),
   (18, 'ver_marcados', 'VER MARCADOS SIN REMESA', 'end_ver_remesas', 0, 0);
--- Issue 6, shell MTO panel (on a union tab): the material picked from the catalogue, its length
+-- Shell MTO panel (on a union tab): the material picked from the catalogue, its length
 -- (characteristic 128, which the scrap and list actions read by id), whole piece, the search box that
 -- filters the catalogue, the button, and the supply states.
 INSERT INTO gstpr_wm_caracteristicas (id_caracteristica, id_elemento_general, id_tipo_caracteristica, cod_caracteristica, orden,
@@ -474,13 +474,13 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
   (19, 'bt_anadir_mto', 'AÑADIR MTO', 'anadir_mto', 0, 0);
 INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
   (1, 'material requerido', '', ''), (6, 'asignado de lista', '', '');
--- Isometrico, jobs 1-37 (issue 8): a fitter and a welder (with welder code) for the production page,
+-- Isometrico: a fitter and a welder (with welder code) for the production page,
 -- and the material classes 1 (AC), 2 (Aleado) and 3 (Inox) the NDT-percentage page reads.
 INSERT IGNORE INTO empleados (cod_empleado, nombre, apellidos, nombre_completo, cod_soldador) VALUES
   (8801, 'Tubero', 'I8A', 'Tubero I8A', NULL), (8802, 'Soldador', 'I8A', 'Soldador I8A', 'S-8802');
 INSERT INTO gstpr_iso_materiales_end (id_materiales_porcentaje_end) SELECT n FROM (SELECT 1 AS n UNION SELECT 2 UNION SELECT 3) AS g
   WHERE NOT EXISTS (SELECT 1 FROM gstpr_iso_materiales_end AS e WHERE e.id_materiales_porcentaje_end = g.n);
--- Issue 8 (second half), Isometrico pages 6-13: the rating and schedule lists the client-material
+-- Isometrico pages 6-13: the rating and schedule lists the client-material
 -- fields of the materials page bind to.
 INSERT IGNORE INTO gstpr_iso_rating (id_rating, rating) VALUES (1, '150#'), (2, '300#');
 INSERT IGNORE INTO gstpr_iso_schedule (id_schedule, schedule) VALUES (1, 'STD'), (2, '40');
@@ -520,7 +520,7 @@ INSERT IGNORE INTO gstpr_prod_list_despiece (id_despiece, id_elementos_lista, ca
 -- A second client material, to be deleted from the material-list page.
 INSERT IGNORE INTO gstpr_prod_list_material_cliente (id_material, cod_material_cliente, descripcion, cliente, Estandar, id_unidad_medida, tipo_pieza) VALUES
   (852, 'MC-I8B-852', 'Codo 4 pulgadas', 1, 1, 'ud', 'Accesorio');
--- Issue 8, Isometrico jobs 52-53 and 58: a standard support (STD-I8B-853, variant VAR-I8B-853) of one element,
+-- Isometrico supports: a standard support (STD-I8B-853, variant VAR-I8B-853) of one element,
 -- two units of a seamless horizontal pipe (element type 5, whose weight is per metre of L + H) with its
 -- variables L and H, its weight table entry (12.5 kg/m) and its dimensions for diameter 1 (L 800, H 200); a
 -- second variant (VAR-I8B-854) with no template yet.
@@ -537,15 +537,15 @@ INSERT INTO gstpr_iso_ing_dimensiones_elementos_soportes (id_dimensiones, id_sop
   (853, 853, 853, 5, 1, 853, 856, 800, 200);
 INSERT INTO gstpr_iso_ing_diametros_aplicacion (id_soporte, id_variante, id_diametro, fecha_crea) VALUES (853, 853, 1, '2026-01-12 08:00:00');
 
--- Issue 13, NOT_Cliente (opened from Form_Produccion's Label7): the client of the contracts, whose name
+-- NOT_Cliente (opened from Form_Produccion's Label7): the client of the contracts, whose name
 -- the opening reads beside the contract.
 INSERT INTO clientes (id_cliente, cliente) SELECT 1, 'Norravex' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM clientes WHERE id_cliente = 1);
 
--- Issue 13, NOT_Cliente: two lines of the project's price list, for the contract-line combo of the
+-- NOT_Cliente: two lines of the project's price list, for the contract-line combo of the
 -- "previsto a fin" and the valuation lines (their classification is one the TNP sheet sums).
 INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, clas_linea) VALUES
   (1, 'L-01', 'Hora de oficial', 'h', 30.00, 'Precios Unitarios'), (1, 'L-02', 'Plataforma elevadora', 'día', 120.00, 'Medios Elevación');
--- Issue 13, Subcontratas_Mantenimiento: one subcontractor's purchase order for the project, whose
+-- Subcontratas_Mantenimiento: one subcontractor's purchase order for the project, whose
 -- article falls in position 5 (scaffold assembly) through its subfamily.
 INSERT INTO murano.murano_Articulos (CodigoArticulo, CodigoEmpresa, CodigoFamilia, CodigoSubfamilia, DescripcionArticulo) VALUES
   ('AND-001', 1001, 'AND', 'TUB', 'Montaje andamio tubular');
@@ -557,18 +557,18 @@ INSERT INTO murano.murano_CabeceraPedidoProveedor (CodigoEmpresa, CodigoProveedo
 INSERT INTO murano.murano_LineasPedidoProveedor (CodigoArticulo, CodigoEmpresa, CodigoProyecto, EjercicioPedido, NumeroPedido, SeriePedido) VALUES
   ('AND-001', 1001, 'OBRA-PRUEBA', '2026', '77', '1');
 
--- Issue 13, NOT_Cliente activity basket: the service "Correctivo" and the department "Mecánica" of its
+-- NOT_Cliente activity basket: the service "Correctivo" and the department "Mecánica" of its
 -- radio buttons, and two price lines of that service and department.
 INSERT INTO gstpr_prod_clasificaciones_basicas (elemento, id_clasificacion, id_cliente, orden, titulo) VALUES
   ('Correctivo', 1321, 2, '1', 'Servicio'), ('Mecánica', 1331, 2, '1', 'Departamento');
 INSERT INTO gstpr_prod_preciario (id_asunto, linea, descripcion, unidad, precio_unitario, servicio_dorranix, departamento_dorranix) VALUES
   (1, 'L-13A', 'Revisión de bomba', 'ud', 50.00, '1321', '1331'), (1, 'L-13B', 'Cambio de cierre', 'ud', 80.00, '1321', '1331');
 
--- Issue 6, shell Tramear: the seed isometric I6-ISO-100 has its first revision (0), as every isometric
+-- Shell Tramear: the seed isometric I6-ISO-100 has its first revision (0), as every isometric
 -- of the seed has; cutting a tramo of an isometric reads the isometric's revision.
 INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (1, 0, '2024-01-10 08:00:00', 'Emisión inicial');
 
--- Issue 6, shell MTO list actions (on a union tab): the list item assigned to the union (characteristic
+-- Shell MTO list actions (on a union tab): the list item assigned to the union (characteristic
 -- 130, a combo of the list items by id, which the assignment, scrap and removal read), the scrap box,
 -- their buttons, and the supply state 4 (material received) after which a union's material may be
 -- taken from a list.
@@ -582,10 +582,10 @@ INSERT INTO gstpr_wm_button (id_elemento_general, name_button, cod_button, addha
 INSERT INTO gstpr_wm_estados_suministro (id_estado_suministro, cod_estado_suministro, bloqueo_estados_fabricacion, bloqueo_estados_ensayos) VALUES
   (4, 'material recibido', '', '');
 
--- Isometrico job 12 (issue 8): the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
+-- Isometrico: the equivalent-inch coefficient of a 6" butt weld (type 1) of schedule STD.
 INSERT INTO gstpr_calidad_coeficientes_equivalentes (coeficiente, id_tipo_union, id_diametro, id_sch) VALUES (1.50, 1, 3, 1);
 
--- Issue 20, Isometrico supports page: the Delegación list takes the delegations of type 'Delegacion' (the seed's
+-- Isometrico supports page: the Delegación list takes the delegations of type 'Delegacion' (the seed's
 -- Central, and 11, the one the page chooses first); an engineering with its support standard, a class of that
 -- standard (the seed's standard support STD-I8B-853 is of it) and the standard's revision 0.
 UPDATE delegaciones SET cod_tipo = 'Delegacion' WHERE id_delegacion = 1;
@@ -596,11 +596,11 @@ INSERT INTO gstpr_iso_ing_clases_standar_ing (id_clases_standar_soportes, id_sta
 INSERT INTO gstpr_iso_ing_revision_standar_ing (id_revision_standar_ing, id_standar, orden) VALUES (2001, 2001, 0);
 UPDATE gstpr_iso_ing_soportes_standar SET id_clase = 2001, id_revision = 2001 WHERE id_soporte_ingenieria = 853;
 
--- Isometrico (issue 20, item 7): a heat for the element of a material list.
+-- Isometrico: a heat for the element of a material list.
 INSERT INTO gstpr_calidad_coladas (id_colada, colada) VALUES (851, 'COL-I8B-851');
 
--- Isometrico (issue 20, item 9): a report of the project for the inspections of a support's fabrication order.
+-- Isometrico: a report of the project for the inspections of a support's fabrication order.
 INSERT INTO gstpr_iso_informe (id_informe, asunto, informe) VALUES (851, 1, 'INF-I8B-851');
 
--- Issue 18, shell Fabricar panel: a heat of filler material (tipo_colada 1) of project 1 for its Material Aporte list.
+-- Shell Fabricar panel: a heat of filler material (tipo_colada 1) of project 1 for its Material Aporte list.
 INSERT INTO gstpr_calidad_coladas (asunto, colada, tipo_colada) VALUES (1, 'ER70S-6 C-1801', 1);

@@ -127,14 +127,14 @@ Public Class ExportarTests
     End Function
 
     <Fact>
-    Public Sub E1_welding_book_normal_del_asunto_en_la_carpeta_elegida()
+    Public Sub welding_book_normal_del_asunto_en_la_carpeta_elegida()
         Dim carpeta = Imprimir_welding_book("btn3_imprimir")
         Assert.Contains("ISO-001", Celdas(carpeta & "\Welding Book- Bilingue_asunto_OBRA-PRUEBA.xlsx", "WB"))
         VentanasTests.Cerrar()
     End Sub
 
     <Fact>
-    Public Sub E2_weld_map_Huelva_del_asunto_y_borra_su_copia_temporal()
+    Public Sub weld_map_Huelva_del_asunto_y_borra_su_copia_temporal()
         Dim carpeta = Imprimir_welding_book("btn4_imprimir")
         Assert.Contains("ISO-001", Celdas(carpeta & "\WMappPlantilla Rev2Huelva_asunto_OBRA-PRUEBA.xlsx", "WMAP BASE"))
         Assert.False(IO.File.Exists("c:\temporal\test1.xlsx"))
@@ -154,7 +154,7 @@ Public Class ExportarTests
     End Function
 
     <Fact>
-    Public Sub E3_hoja_de_la_remesa_elegida_en_isometricos()
+    Public Sub hoja_de_la_remesa_elegida_en_isometricos()
         AccesoTests.Escalar("INSERT INTO gstpr_calidad_remesas (remesa, id_asunto, id_laboratorio, fecha_ensayo) VALUES ('REM-I14-E3', 1, 1, '2026-03-19')")
         AccesoTests.Escalar("INSERT INTO gstpr_calidad_datos_remesa (remesa, id_union, id_isometrico, id_tipo_ensayo) SELECT r.id_remesa, u.id_union, u.id_isometrico, 1 FROM gstpr_calidad_remesas r JOIN gstpr_iso_union u JOIN gstpr_iso_isometricos i ON i.id_isometrico = u.id_isometrico WHERE r.remesa = 'REM-I14-E3' AND i.cod_isometrico = 'ISO-001' AND u.cod_union = '1'")
         Dim documentos = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
@@ -179,7 +179,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E4_lista_de_materiales_del_isometrico_en_un_libro_nuevo()
+    Public Sub lista_de_materiales_del_isometrico_en_un_libro_nuevo()
         Dim v = Materiales(851)
         Dim desde = Now.AddSeconds(-1)
         Assert.Empty(Contestando(Sub() Pulsar(v, "Button48")))
@@ -190,7 +190,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E5_orden_de_fabricacion_de_las_uniones_marcadas_de_la_zona()
+    Public Sub orden_de_fabricacion_de_las_uniones_marcadas_de_la_zona()
         AccesoTests.Escalar("INSERT INTO gstpr_iso_zonas_trabajo (id_zona_trabajo, zona_trabajo) VALUES (1405, 'FW')")
         AccesoTests.Escalar("UPDATE gstpr_iso_union SET id_zona_trabajo = 1405 WHERE id_union = 9904")
         Dim v = Materiales(901)
@@ -209,11 +209,11 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E14_carta_de_valoracion_de_la_OT_terminada_con_su_previsto_a_fin()
+    Public Sub carta_de_valoracion_de_la_OT_terminada_con_su_previsto_a_fin()
         Dim v = Produccion()
         Dim id_not = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-B'"))
         AccesoTests.Escalar("INSERT INTO gstpr_prod_previsto_a_fin (asunto, linea, cantidad, fecha, id_not) SELECT 1, id_preciario, 4.5, '2026-03-17', " & id_not & " FROM gstpr_prod_preciario WHERE linea = 'L-I14-01'")
-        ' Form_Produccion's own reload of the chosen OT is its issue's; the OT's header is what counts here.
+        ' A fault of Form_Produccion's own reload of the chosen OT is not this test's; the OT's header is what counts here.
         Try
             CType(AccesoTests.Control(v, "ComboBox5"), ComboBox).SelectedValue = id_not
         Catch ex As NullReferenceException
@@ -236,7 +236,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub C1_certifica_las_OT_de_la_fecha_fin_una_por_libro_y_su_listado()
+    Public Sub certifica_las_OT_de_la_fecha_fin_una_por_libro_y_su_listado()
         Dim v = Produccion()
         CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
         CType(AccesoTests.Control(v, "RadioButton9"), RadioButton).Checked = True
@@ -259,7 +259,7 @@ Public Class ExportarTests
     <Theory>
     <InlineData(False)>
     <InlineData(True)>
-    Public Sub C2_certifica_el_preventivo_del_periodo_reparte_las_horas_y_lo_guarda(con_orden_sin_horas As Boolean)
+    Public Sub certifica_el_preventivo_del_periodo_reparte_las_horas_y_lo_guarda(con_orden_sin_horas As Boolean)
         If con_orden_sin_horas Then AccesoTests.Escalar("INSERT INTO gstpr_prod_not (n_ot, orden, fecha, fecha_fin, id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not) SELECT 'OT-I14-P0', orden, fecha, '2026-04-20', id_asunto, contrato, id_subasunto, descripcion, tag, id_supervisor, tipo_actividad, id_tipo_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-P'")
         Dim v = Produccion()
         CType(AccesoTests.Control(v, "RadioButton5"), RadioButton).Checked = True
@@ -289,7 +289,7 @@ Public Class ExportarTests
     End Function
 
     <Fact>
-    Public Sub E15_valoracion_de_la_OT_en_su_libro()
+    Public Sub valoracion_de_la_OT_en_su_libro()
         Dim n = Valoraciones()
         CType(AccesoTests.Control(n, "ComboBox5_1"), ComboBox).SelectedValue = CInt(AccesoTests.Escalar("SELECT id_not FROM gstpr_prod_not WHERE n_ot = 'OT-I14-A'"))
         CType(AccesoTests.Control(n, "DateTimePicker4"), DateTimePicker).Value = New Date(2026, 3, 20)
@@ -309,7 +309,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E15_TNP_de_la_valoracion_con_su_ultima_revision()
+    Public Sub TNP_de_la_valoracion_con_su_ultima_revision()
         Dim n = Valoraciones()
         Dim valoracion = CType(AccesoTests.Control(n, "ComboBox9"), ComboBox)
         valoracion.SelectedValue = CInt(AccesoTests.Escalar("SELECT id_valoracion FROM gstpr_prod_valoraciones WHERE nombre = 'TNP-I14'"))
@@ -324,8 +324,8 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E9_parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()
-        ' Issue 24: 6 h normal and 3 h extra of a worker with a DNI on OT-I14-A that day.
+    Public Sub parte_Norravex_del_dia_un_libro_por_supervisor_con_su_personal_y_sus_OT()
+        ' 6 h normal and 3 h extra of a worker with a DNI on OT-I14-A that day.
         AccesoTests.Escalar("INSERT INTO gstpr_prod_produccion (id_asunto, id_empleado, id_tipohora, id_not, fecha, hcl, grabar_cliente) SELECT 1, 1401, t.id, id_not, fecha_fin, t.h, 'S' FROM gstpr_prod_not JOIN (SELECT 1 AS id, 6 AS h UNION SELECT 2, 3) AS t WHERE n_ot = 'OT-I14-A'")
         Dim v = Produccion()
         CType(AccesoTests.Control(v, "DateTimePicker1"), DateTimePicker).Value = New Date(2026, 3, 17)
@@ -344,7 +344,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E10_lee_las_certificaciones_del_cliente_y_pone_estado_y_acta_a_sus_OT()
+    Public Sub lee_las_certificaciones_del_cliente_y_pone_estado_y_acta_a_sus_OT()
         Dim v = Produccion()
         Dim ruta = Libro_del_cliente("Certificaciones",
             {"Certificación", "Nº", "Descripción", "", "", "", "", "Estado", "", "", "", "Acta", "Estado acta", ""},
@@ -356,7 +356,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E12_lee_la_carga_de_trabajo_y_pone_descripcion_tipo_y_estado_a_sus_OT()
+    Public Sub lee_la_carga_de_trabajo_y_pone_descripcion_tipo_y_estado_a_sus_OT()
         Dim v = Produccion()
         Dim cabecera = Enumerable.Range(1, 35).Select(Function(i) "C" & i).ToArray()
         Dim fila = Enumerable.Repeat("", 35).ToArray()
@@ -400,7 +400,7 @@ Public Class ExportarTests
     End Function
 
     <Fact>
-    Public Sub E13_lee_la_programacion_N1_N2_de_OT_existentes_y_crea_las_nuevas()
+    Public Sub lee_la_programacion_N1_N2_de_OT_existentes_y_crea_las_nuevas()
         Dim v = Produccion()
         Dim m = Leer(v, "Button27", Libro_de_programacion("cliente_programacion.xlsx", "Cambio SOLVIREL", "Bomba nueva SOLVIREL"), "2026-05-04")
         Assert.Contains("El proceso ha terminado", m)
@@ -411,7 +411,7 @@ Public Class ExportarTests
 
     ' Guards that a load with no SOLVIREL row after the date ends normally (no "IN ()" query) and creates nothing.
     <Fact>
-    Public Sub E13_sin_filas_SOLVIREL_tras_la_fecha_termina_sin_crear_OT_ni_programacion()
+    Public Sub sin_filas_SOLVIREL_tras_la_fecha_termina_sin_crear_OT_ni_programacion()
         Dim v = Produccion()
         Dim m = Leer(v, "Button27", Libro_de_programacion("cliente_programacion_sin_solvirel.xlsx", "Cambio de válvula", "Bomba nueva"), "2026-05-04")
         Assert.Equal("El proceso ha terminado", m.Last())
@@ -422,7 +422,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E8_informe_diario_JR_del_resumen_en_su_libro()
+    Public Sub informe_diario_JR_del_resumen_en_su_libro()
         Dim v = Produccion()
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AccesoTests.Control(v, "Label21"), {EventArgs.Empty})
         Dim r = Application.OpenForms.OfType(Of Resumen_Asunto)().Last()
@@ -439,7 +439,7 @@ Public Class ExportarTests
     End Sub
 
     <Fact>
-    Public Sub E11_casa_las_certificaciones_unicas_y_ofrece_las_demas_a_sus_ordenes()
+    Public Sub casa_las_certificaciones_unicas_y_ofrece_las_demas_a_sus_ordenes()
         Dim v = Produccion()
         Dim cabecera = Enumerable.Range(1, 14).Select(Function(i) "C" & i).ToArray()
         Dim unica = Enumerable.Repeat("-", 14).ToArray()

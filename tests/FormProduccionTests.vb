@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Form_Produccion opened from the start form's "Producción" button (seed user, project OBRA-PRUEBA),
-''' with the windows it opens: Tipo_mo_solvirel and Cybenor. Each test uses the issue-11 rows of
+''' with the windows it opens: Tipo_mo_solvirel and Cybenor. Each test uses these rows of
 ''' db/seed.sql: employees 1101-1103, OTs OT-I11A (1101) and OT-I11P (1102, preventive), contract
 ''' line 1101 and daily part 1101.
 ''' </summary>

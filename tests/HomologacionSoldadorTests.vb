@@ -4,7 +4,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The jobs of HomologacionSoldador as the start form opens it ("Homologación" button), on the
-''' welders, WPS, processes and document types that db/seed.sql adds for issue 10.
+''' welders, WPS, processes and document types that db/seed.sql adds for it.
 ''' </summary>
 Public Class HomologacionSoldadorTests
 

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports Xunit
 
 ''' <summary>
-''' Isometrico's jobs 1-37 (header and pages 0-5: isometrics and joints, production, NDT batches and
+''' Isometrico's jobs (header and pages 0-5: isometrics and joints, production, NDT batches and
 ''' reports, circuits, NDT percentages), each through the window as the start form opens it with the
 ''' seed project OBRA-PRUEBA chosen. Each test works on its own isometric (codes with "I8A").
 ''' </summary>
@@ -147,7 +147,7 @@ Public Class IsometricoUnionesEndTests
     End Function
 
     <Fact>
-    Public Sub Job01_buscar_por_palabras_y_elegir_muestra_las_uniones_y_la_revision()
+    Public Sub buscar_por_palabras_y_elegir_muestra_las_uniones_y_la_revision()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 0)
         Dim iso = C(Of ComboBox)(v, "ComboBox1")
@@ -168,7 +168,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job02_05_crear_modificar_revisar_y_eliminar_un_isometrico()
+    Public Sub crear_modificar_revisar_y_eliminar_un_isometrico()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         C(Of TextBox)(v, "TextBox51").Text = "Emisión I8A"
         Dim id = Nuevo_isometrico(v, "801")
@@ -190,7 +190,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job02_el_unico_sistema_elegido_con_el_raton_se_guarda()
+    Public Sub el_unico_sistema_elegido_con_el_raton_se_guarda()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim sistema = C(Of ComboBox)(v, "ComboBox3")
         sistema.Text = "SYS-I8A"
@@ -209,7 +209,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job07_10_11_generar_guardar_y_eliminar_uniones()
+    Public Sub generar_guardar_y_eliminar_uniones()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "810")
         Dim circuito = Nuevo_circuito(v, "CI8A-10")
@@ -230,7 +230,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job06_doble_clic_en_la_etiqueta_añade_el_valor_escrito_una_vez()
+    Public Sub doble_clic_en_la_etiqueta_añade_el_valor_escrito_una_vez()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 0)
         For Each vez In {1, 2}
@@ -256,7 +256,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job13_crear_un_spool_con_su_fecha_de_trameado()
+    Public Sub crear_un_spool_con_su_fecha_de_trameado()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "813")
         C(Of ComboBox)(v, "ComboBox47").Text = "SP-I8A-1"
@@ -270,7 +270,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job15_19_produccion_armado_soldado_coladas_y_wps()
+    Public Sub produccion_armado_soldado_coladas_y_wps()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "815")
         Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-15"), 1, 2)
@@ -313,7 +313,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job29_33_circuito_subcircuitos_uniones_cambio_y_prueba()
+    Public Sub circuito_subcircuitos_uniones_cambio_y_prueba()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         C(Of ComboBox)(v, "ComboBox7").Text = "LIN-I8A-29"
         DobleClic(v, "Label6")
@@ -358,7 +358,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job30_el_ensayo_liberado_de_la_union_sale_en_cian_en_el_circuito()
+    Public Sub el_ensayo_liberado_de_la_union_sale_en_cian_en_el_circuito()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Remesa_de_laboratorio(v, "830", New Date(2031, 3, 30))
         Dim circuito = CInt(Num("SELECT MAX(id_circuito) FROM gstpr_calidad_circuitos WHERE numero_circuito = 'CI8A-830'"))
@@ -374,7 +374,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job34_37_21_26_porcentajes_marcado_remesa_de_laboratorio_y_resultado()
+    Public Sub porcentajes_marcado_remesa_de_laboratorio_y_resultado()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "834")
         Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-34"), 1, 4)
@@ -398,7 +398,7 @@ Public Class IsometricoUnionesEndTests
         marcas(0).Checked = True
         Assert.Contains("Se han desmarcado las uniones seleccionadas. Total 1", Contestando(Sub() Clic(v, "Button35"), Sub(d) Responder(d, DialogResult.Yes)))
         Assert.Equal(2L, Num(requeridas))
-        ' Job 21: the two marked joints go from the requirement to a laboratory batch.
+        ' The two marked joints go from the requirement to a laboratory batch.
         Pagina(v, 2)
         Dim fecha = New Date(2032, 1, 1).AddDays(Now.Ticks \ TimeSpan.TicksPerSecond Mod 3000)
         C(Of DateTimePicker)(v, "DateTimePicker7").Value = fecha
@@ -413,7 +413,7 @@ Public Class IsometricoUnionesEndTests
         Next
         Assert.Contains("las uniones seleccionadas se han agregado a la remesa", Contestando(Sub() Clic(v, "Button24"), Sub(d) Responder(d, DialogResult.Yes)))
         Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE id_tipo_ensayo = 3 AND fecha_eliminacion IS NULL AND remesa = " & remesa & " AND id_isometrico = " & id))
-        ' Job 26: a report of the batch, then the result of one joint: accepted, and the tick taken back.
+        ' A report of the batch, then the result of one joint: accepted, and the tick taken back.
         C(Of TabControl)(v, "TabControl4").SelectedIndex = 1
         Dim carpeta = "CARP-I8A-" & fecha.ToString("yyyyMMdd")
         C(Of ComboBox)(v, "ComboBox14").Text = carpeta
@@ -435,7 +435,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job20_25_remesa_carpeta_informe_y_su_pdf()
+    Public Sub remesa_carpeta_informe_y_su_pdf()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 2)
         ' A batch for the laboratory, named by the test date and the window.
@@ -474,7 +474,7 @@ Public Class IsometricoUnionesEndTests
         ' The report is picked from its list: the upload reads the name the box shows.
         Elegir(v, "ComboBox54", CInt(Num("SELECT id_informe FROM gstpr_iso_informe WHERE informe = 'INF-I8A-1'")))
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_informe i JOIN gstpr_ubicacion_carpetas c USING (id_carpeta) WHERE c.carpeta = '" & carpeta & "' AND i.informe = 'INF-I8A-1' AND i.id_remesa = " & remesa))
-        ' Job 25: a PDF picked for the report goes to the SFTP server's upload folder (the report
+        ' A PDF picked for the report goes to the SFTP server's upload folder (the report
         ' takes the upload only once the file is sent).
         Dim pdf = IO.Path.Combine(IO.Path.GetTempPath(), "informe_i8a_" & nombre & ".pdf")
         IO.File.WriteAllText(pdf, "%PDF-1.4 I8A")
@@ -491,7 +491,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job35_36_requeridas_por_linea_y_marcado_automatico()
+    Public Sub requeridas_por_linea_y_marcado_automatico()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 0)
         Dim linea = "L36-" & (Now.Ticks \ TimeSpan.TicksPerSecond Mod 100000)
@@ -518,7 +518,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job08_09_copiar_atributos_y_quitar_filas()
+    Public Sub copiar_atributos_y_quitar_filas()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "808")
         Elegir(v, "ComboBox19", 3)
@@ -551,7 +551,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job09_duplicar_dos_veces_la_union_elegida()
+    Public Sub duplicar_dos_veces_la_union_elegida()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 0)
         C(Of ComboBox)(v, "ComboBox1").Text = "ISO 001"
@@ -567,7 +567,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job12_pulgadas_equivalentes_de_la_union_y_de_los_atributos_elegidos()
+    Public Sub pulgadas_equivalentes_de_la_union_y_de_los_atributos_elegidos()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "812")
         Dim circuito = Nuevo_circuito(v, "CI8A-12")
@@ -585,7 +585,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job14_pegar_filas_en_la_lista_de_materiales_del_cliente()
+    Public Sub pegar_filas_en_la_lista_de_materiales_del_cliente()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Pagina(v, 13)
         Clic(v, "Button100")
@@ -607,7 +607,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job22_remesa_de_laboratorio_a_excel()
+    Public Sub remesa_de_laboratorio_a_excel()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim remesa = Remesa_de_laboratorio(v, "822", New Date(2034, 2, 2))
         Dim nombre = CStr(AccesoTests.Escalar("SELECT remesa FROM gstpr_calidad_remesas WHERE id_remesa = " & remesa))
@@ -633,7 +633,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job27_28_resultados_de_un_informe_a_otro_informe_y_a_otra_remesa_e_historial_de_la_union()
+    Public Sub resultados_de_un_informe_a_otro_informe_y_a_otra_remesa_e_historial_de_la_union()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim remesa = Remesa_de_laboratorio(v, "827", New Date(2034, 2, 7))
         Dim nombre = CStr(AccesoTests.Escalar("SELECT remesa FROM gstpr_calidad_remesas WHERE id_remesa = " & remesa))
@@ -662,7 +662,7 @@ Public Class IsometricoUnionesEndTests
         Clic(v, "Button12")
         Dim uniones = VentanasTests.Todos(AccesoTests.Control(v, "Panel4")).OfType(Of CheckBox)().Where(Function(c) c.Name.Contains("_union_")).ToList()
         Assert.Equal(2, uniones.Count)
-        ' Job 28: a click on a joint shows its batch and report under its test (ultrasonics, order 3).
+        ' A click on a joint shows its batch and report under its test (ultrasonics, order 3).
         Pulsar(uniones(0))
         VentanasTests.Esperar(Function() C(Of RichTextBox)(v, "RichTextBox3").Text <> "")
         Assert.Equal(nombre & vbLf & "INF-I8A-27A", C(Of RichTextBox)(v, "RichTextBox3").Text)
@@ -683,7 +683,7 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
-    Public Sub Job37_la_casilla_del_isometrico_elige_sus_uniones_y_limpiar_las_deja()
+    Public Sub la_casilla_del_isometrico_elige_sus_uniones_y_limpiar_las_deja()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "837")
         Nuevas_uniones(v, Nuevo_circuito(v, "CI8A-37"), 1, 3)

@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' The welding-book shell norlalor_evolution as the start form's "Welding Book nuevo" button opens
 ''' it for the seed project OBRA-PRUEBA, driven through its menu ribbon, its list tabs and their side
-''' panels, with the seed rows of issue 6 (isometric I6-ISO-100 with union I6-U1).
+''' panels, with the seed rows made for it (isometric I6-ISO-100 with union I6-U1).
 ''' </summary>
 Public Class NorlalorEvolutionTests
 
@@ -161,7 +161,7 @@ Public Class NorlalorEvolutionTests
     End Function
 
     <Fact>
-    Public Sub S1_la_cinta_de_menus_se_activa_segun_la_pestaña()
+    Public Sub la_cinta_de_menus_se_activa_segun_la_pestaña()
         Dim v = Abrir()
         Assert.Equal({"General", "Listas", "Fabricacion", "Calidad", "Materiales"}, Menus(v).TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray())
         Assert.False(Hallar(Of Button)(Menus(v), "Refresh").Enabled)
@@ -177,7 +177,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S2_el_asunto_elegido_abre_su_lista_de_isometricos()
+    Public Sub el_asunto_elegido_abre_su_lista_de_isometricos()
         Dim v = Abrir()
         Assert.Equal("OBRA-PRUEBA", Hallar(Of Button)(v, "BT_asunto").Text)
         Assert.Equal(1, CInt(Hallar(Of Button)(v, "BT_asunto").Tag))
@@ -191,7 +191,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S3_doble_clic_en_un_isometrico_abre_sus_uniones()
+    Public Sub doble_clic_en_un_isometrico_abre_sus_uniones()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Dim g = Lista(v)
@@ -203,7 +203,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S4_refresca_cierra_la_hoja_y_cierra_el_asunto()
+    Public Sub refresca_cierra_la_hoja_y_cierra_el_asunto()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Pestañas(v).SelectedIndex = 0
@@ -223,7 +223,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S5_el_editor_añade_un_isometrico_con_la_caracteristica_marcada()
+    Public Sub el_editor_añade_un_isometrico_con_la_caracteristica_marcada()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Menu(v, "Editar")
@@ -241,7 +241,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S5_sin_nombre_no_añade_nada_y_lo_dice()
+    Public Sub sin_nombre_no_añade_nada_y_lo_dice()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Menu(v, "Editar")
@@ -253,7 +253,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S5_anular_un_isometrico_anula_tambien_sus_uniones()
+    Public Sub anular_un_isometrico_anula_tambien_sus_uniones()
         Dim v = Abrir()
         Dim cod = "I6-AN-" & Now.ToString("HHmmssfff")
         Escalar("INSERT INTO gstpr_wm_isometricos (cod_isometrico, id_asunto, f_crear, e_crear) VALUES ('" & cod & "', 1, Now(), 1)")
@@ -273,7 +273,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S5_añadir_referencia_da_su_id_a_la_zona_de_trabajo_nueva()
+    Public Sub añadir_referencia_da_su_id_a_la_zona_de_trabajo_nueva()
         Dim v = Abrir()
         Dim zona = "Prefabricado " & Now.ToString("HHmmssfff")
         Abrir_uniones(v)
@@ -286,7 +286,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S6_duplicar_copia_el_isometrico_con_sus_caracteristicas()
+    Public Sub duplicar_copia_el_isometrico_con_sus_caracteristicas()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
@@ -297,7 +297,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S6_duplicar_con_un_nombre_que_no_se_guarda_avisa_y_no_copia_nada()
+    Public Sub duplicar_con_un_nombre_que_no_se_guarda_avisa_y_no_copia_nada()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
@@ -308,7 +308,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S7_revision_isometrico_crea_la_siguiente_revision()
+    Public Sub revision_isometrico_crea_la_siguiente_revision()
         Dim v = Abrir()
         Abrir_isometricos(v)
         Menu(v, "Editar")
@@ -329,7 +329,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S8_crea_una_orden_de_fabricacion_con_fecha_y_responsable()
+    Public Sub crea_una_orden_de_fabricacion_con_fecha_y_responsable()
         Dim v = Abrir()
         Menu(v, "Orden de Fabricacion")
         Assert.Equal("OBRA-PRUEBA Ordenes_Fabricacion", Pestañas(v).SelectedTab.Text)
@@ -349,7 +349,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S9_fabricar_pone_la_union_en_la_orden()
+    Public Sub fabricar_pone_la_union_en_la_orden()
         Dim v = Abrir()
         Dim u = Nueva_union("I6-UF-" & Now.ToString("HHmmssfff"))
         ' The one open order of the project, as the list starts on it.
@@ -380,7 +380,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S10_gestion_de_la_orden_marca_la_union_montada_y_pide_soldador_para_fabricada()
+    Public Sub gestion_de_la_orden_marca_la_union_montada_y_pide_soldador_para_fabricada()
         Dim v = Abrir()
         Dim cod = "I6-OF-G" & Now.ToString("HHmmssfff")
         Dim u = Nueva_union("I6-UG-" & Now.ToString("HHmmssfff"))
@@ -417,7 +417,7 @@ Public Class NorlalorEvolutionTests
 
 
     <Fact>
-    Public Sub S11_tramear_corta_un_tramo_del_isometrico_con_su_responsable()
+    Public Sub tramear_corta_un_tramo_del_isometrico_con_su_responsable()
         Dim v = Abrir()
         Dim cod = "I6-TR-" & Now.ToString("HHmmssfff")
         Abrir_isometricos(v)
@@ -453,7 +453,7 @@ Public Class NorlalorEvolutionTests
     End Function
 
     <Fact>
-    Public Sub S21_sube_ve_y_descarga_el_documento_del_isometrico()
+    Public Sub sube_ve_y_descarga_el_documento_del_isometrico()
         Dim v = Abrir()
         Dim carpeta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "i6-documentos-" & Now.Ticks)).FullName
         Dim fichero = IO.Path.Combine(carpeta, "i6-plano-" & Now.ToString("HHmmssfff") & ".pdf")
@@ -480,7 +480,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S12_remesa_de_pintura_envia_el_tramo_y_no_dos_veces()
+    Public Sub remesa_de_pintura_envia_el_tramo_y_no_dos_veces()
         Dim v = Abrir()
         Dim cod = "I6-TP-" & Now.ToString("HHmmssfff")
         Dim t = Nuevo_tramo(cod)
@@ -495,7 +495,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S13_remesa_de_tratamiento_termico_envia_el_tramo_y_no_dos_veces()
+    Public Sub remesa_de_tratamiento_termico_envia_el_tramo_y_no_dos_veces()
         Dim v = Abrir()
         Dim cod = "I6-TT-" & Now.ToString("HHmmssfff")
         Dim t = Nuevo_tramo(cod)
@@ -510,7 +510,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S15_marcar_requerido_pide_el_ensayo_a_la_union_y_desmarcar_lo_quita()
+    Public Sub marcar_requerido_pide_el_ensayo_a_la_union_y_desmarcar_lo_quita()
         Dim v = Abrir()
         Dim u = Nueva_union("I6-UR-" & Now.ToString("HHmmssfff"))
         Abrir_uniones(v)
@@ -533,7 +533,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S16_remesa_de_ensayos_recibe_y_devuelve_el_requerido()
+    Public Sub remesa_de_ensayos_recibe_y_devuelve_el_requerido()
         Dim v = Abrir()
         Dim cod = "I6-REM-" & Now.ToString("HHmmssfff")
         Dim r = Nuevo_requerido(cod)
@@ -570,7 +570,7 @@ Public Class NorlalorEvolutionTests
     End Function
 
     <Fact>
-    Public Sub S17_informe_acepta_el_ensayo_de_la_remesa()
+    Public Sub informe_acepta_el_ensayo_de_la_remesa()
         Dim v = Abrir()
         Dim informe As Object = Nothing
         Dim r = Informe_de_remesa(v, "I6-INF-" & Now.ToString("HHmmssfff"), informe)
@@ -586,7 +586,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S14_lista_de_ddcc_ddcc_y_autorizacion_de_colocacion()
+    Public Sub lista_de_ddcc_ddcc_y_autorizacion_de_colocacion()
         Dim v = Abrir()
         Dim cod = "I6-DD-" & Now.ToString("HHmmssfff")
         Menu(v, "DDCC")
@@ -620,7 +620,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S18_materiales_añade_y_elimina_un_material()
+    Public Sub materiales_añade_y_elimina_un_material()
         Dim v = Abrir()
         Dim cod = "I6-MAT-" & Now.ToString("HHmmssfff")
         Menu(v, "Materiales")
@@ -638,7 +638,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S19_crea_una_lista_de_material_y_la_abre_en_su_pestaña()
+    Public Sub crea_una_lista_de_material_y_la_abre_en_su_pestaña()
         Dim v = Abrir()
         Dim cod = "I6-LM-" & Now.ToString("HHmmssfff")
         Menu(v, "Materiales")
@@ -663,7 +663,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S22_uniones_bridadas_lista_los_ensayos_requeridos()
+    Public Sub uniones_bridadas_lista_los_ensayos_requeridos()
         Dim v = Abrir()
         Dim r = Nuevo_requerido("I6-UB-" & Now.ToString("HHmmssfff"))
         Menu(v, "Uniones Bridadas")
@@ -678,7 +678,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S24_añadir_referencia_añade_el_valor_a_la_lista_del_campo()
+    Public Sub añadir_referencia_añade_el_valor_a_la_lista_del_campo()
         Dim v = Abrir()
         Dim cod = "I6-REF-" & Now.ToString("HHmmssfff")
         Nuevo_tramo(cod)
@@ -693,7 +693,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S20_mto_asigna_a_la_union_el_material_buscado_con_su_longitud()
+    Public Sub mto_asigna_a_la_union_el_material_buscado_con_su_longitud()
         Dim v = Abrir()
         Dim cod = "I6-MTO-" & Now.ToString("HHmmssfff")
         Escalar("INSERT INTO gstpr_wm_materiales (cod_material, cod_material_cliente, id_cliente) VALUES ('" & cod & "', 'C-" & cod & "', 1)")
@@ -722,7 +722,7 @@ Public Class NorlalorEvolutionTests
     ' for the isometric) has been received, taken from the list in the MTO panel, given back, taken
     ' from the rest of the bar and scrapped.
     <Fact>
-    Public Sub S20_mto_toma_el_material_de_la_lista_lo_devuelve_y_lo_da_por_chatarra()
+    Public Sub mto_toma_el_material_de_la_lista_lo_devuelve_y_lo_da_por_chatarra()
         Dim v = Abrir()
         Dim cod = "I6-MTL-" & Now.ToString("HHmmssfff")
         Escalar("INSERT INTO gstpr_wm_materiales (cod_material, cod_material_cliente, id_cliente) VALUES ('" & cod & "', 'C-" & cod & "', 1)")
@@ -767,7 +767,7 @@ Public Class NorlalorEvolutionTests
     End Sub
 
     <Fact>
-    Public Sub S17_rechazo_no_aceptable_reabre_la_union_para_soldar()
+    Public Sub rechazo_no_aceptable_reabre_la_union_para_soldar()
         Dim v = Abrir()
         Dim informe As Object = Nothing
         Dim r = Informe_de_remesa(v, "I6-RCH-" & Now.ToString("HHmmssfff"), informe)

@@ -69,7 +69,7 @@ Public Class NorlalorWeldingBookTests
     End Function
 
     <Fact>
-    Public Sub N1_cada_modo_lista_lo_suyo_del_asunto()
+    Public Sub cada_modo_lista_lo_suyo_del_asunto()
         Dim v = Abrir()
         Assert.Contains("ISO-001", Rejilla(v, "dtg_isometrico").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
         Clic(v, "Button17")
@@ -84,7 +84,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N1_un_asunto_sin_isometricos_abre_el_modo_union()
+    Public Sub un_asunto_sin_isometricos_abre_el_modo_union()
         Escalar("UPDATE gstpr_iso_isometricos SET fecha_eliminar = NOW() WHERE id_asunto = 1")
         Dim v = Abrir()
         Clic(v, "Button5")
@@ -93,7 +93,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N2_N3_crea_despliega_modifica_anula_y_borra_un_isometrico()
+    Public Sub crea_despliega_modifica_anula_y_borra_un_isometrico()
         Dim v = Abrir()
         C(v, "TextBox9").Text = "PL-33"
         C(v, "TextBox12").Text = "Primera emisión"
@@ -134,7 +134,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N4_el_mas_anade_la_linea_escrita_y_la_elige()
+    Public Sub el_mas_anade_la_linea_escrita_y_la_elige()
         Dim v = Abrir()
         Dim linea = CType(C(v, "ComboBox6"), ComboBox)
         linea.Text = "L-I7-100"
@@ -145,7 +145,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N5_duplica_el_isometrico_con_sus_uniones()
+    Public Sub duplica_el_isometrico_con_sus_uniones()
         Dim v = Abrir()
         Desplegar(v, "ISO-001")
         C(v, "TextBox11").Text = "ISO-I7-DUP"
@@ -157,7 +157,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N6_nueva_revision_del_isometrico_elegido()
+    Public Sub nueva_revision_del_isometrico_elegido()
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-REV")
         Clic(v, "Button1")
@@ -192,7 +192,7 @@ Public Class NorlalorWeldingBookTests
     End Function
 
     <Fact>
-    Public Sub N7_N11_crea_modifica_y_lee_una_union()
+    Public Sub crea_modifica_y_lee_una_union()
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-UNI")
         Modo_union(v, "ISO-I7-UNI")
@@ -215,7 +215,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N8_N9_N10_crea_varias_uniones_y_les_pone_los_campos_marcados()
+    Public Sub crea_varias_uniones_y_les_pone_los_campos_marcados()
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-MAS")
         Modo_union(v, "ISO-I7-MAS")
@@ -255,7 +255,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N13_spool_y_linea_se_crean_con_los_campos_del_modo_anterior()
+    Public Sub spool_y_linea_se_crean_con_los_campos_del_modo_anterior()
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-SPL")
         Modo_union(v, "ISO-I7-SPL")
@@ -277,7 +277,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N12_crea_un_circuito_de_prueba_aceptado()
+    Public Sub crea_un_circuito_de_prueba_aceptado()
         Dim v = Abrir()
         Clic(v, "Button17")
         Assert.Contains("Seleccione un circuito", Contestando(Sub() Boton(v, "btn_prueba_pasada").PerformClick()))
@@ -321,7 +321,7 @@ Public Class NorlalorWeldingBookTests
     End Function
 
     <Fact>
-    Public Sub N21_el_ensayo_par_de_apriete_abre_las_uniones_bridadas()
+    Public Sub el_ensayo_par_de_apriete_abre_las_uniones_bridadas()
         Dim v = Abrir()
         Modo_union(v, "ISO-001")
         Dim par = VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Text = "Par de apriete")
@@ -337,7 +337,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N22_sube_ve_y_descarga_el_documento_del_isometrico()
+    Public Sub sube_ve_y_descarga_el_documento_del_isometrico()
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-DOC")
         Clic(v, "Button1")
@@ -366,7 +366,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N23_cerrar_vacia_y_pliega_el_panel_lateral()
+    Public Sub cerrar_vacia_y_pliega_el_panel_lateral()
         Dim v = Abrir()
         Modo_union(v, "ISO-001")
         VentanasTests.Todos(v).OfType(Of Button)().First(Function(b) b.Text = "Par de apriete").PerformClick()
@@ -387,7 +387,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N19_crea_una_colada_si_se_confirma()
+    Public Sub crea_una_colada_si_se_confirma()
         Dim v = Abrir()
         Fabricacion(v, "ISO-001")
         Nombrado(Of ComboBox)(v, "cb_produccion_Colada1").Text = "I7-COL-1"
@@ -400,7 +400,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N18_guarda_tubero_soldador_y_colada_de_una_union()
+    Public Sub guarda_tubero_soldador_y_colada_de_una_union()
         Dim v = Abrir()
         Dim id = Crear_isometrico(v, "ISO-I7-FAB")
         Modo_union(v, "ISO-I7-FAB")
@@ -444,7 +444,7 @@ Public Class NorlalorWeldingBookTests
     End Function
 
     <Fact>
-    Public Sub N20_imprime_el_welding_book_reducido_del_isometrico()
+    Public Sub imprime_el_welding_book_reducido_del_isometrico()
         Dim v = Abrir()
         Desplegar(v, "ISO-001")
         Clic(v, "Button11")
@@ -469,7 +469,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N20_imprime_el_welding_book_normal_y_el_de_huelva_en_la_carpeta_elegida()
+    Public Sub imprime_el_welding_book_normal_y_el_de_huelva_en_la_carpeta_elegida()
         Dim v = Abrir()
         Desplegar(v, "ISO-001")
         Clic(v, "Button11")
@@ -530,7 +530,7 @@ Public Class NorlalorWeldingBookTests
     End Function
 
     <Fact>
-    Public Sub N14_el_resumen_cuenta_las_uniones_por_tipo_y_material_y_filtra_por_zona()
+    Public Sub el_resumen_cuenta_las_uniones_por_tipo_y_material_y_filtra_por_zona()
         Dim v = Abrir()
         Copia_abierta(v, "ISO-I7-RES")
         Boton(v, "btn1_0_marcar_end").PerformClick()
@@ -549,7 +549,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N15_marca_y_desmarca_un_ensayo_requerido_y_el_par_de_apriete_solo_en_bridas()
+    Public Sub marca_y_desmarca_un_ensayo_requerido_y_el_par_de_apriete_solo_en_bridas()
         Dim v = Abrir()
         Dim id = Copia_abierta(v, "ISO-I7-END")
         Boton(v, "btn1_0_marcar_end").PerformClick()
@@ -606,7 +606,7 @@ Public Class NorlalorWeldingBookTests
     End Sub
 
     <Fact>
-    Public Sub N16_crea_una_remesa_le_asigna_el_ensayo_y_la_imprime()
+    Public Sub crea_una_remesa_le_asigna_el_ensayo_y_la_imprime()
         Dim v = Abrir()
         Dim id = Copia_abierta(v, "ISO-I7-REM")
         Dim fila = Requerir_rx_union_1(v, "btn1_1_remesa")
@@ -635,7 +635,7 @@ Public Class NorlalorWeldingBookTests
         VentanasTests.Cerrar()
     End Sub
     <Fact>
-    Public Sub N17_crea_un_informe_registra_el_resultado_y_lo_borra()
+    Public Sub crea_un_informe_registra_el_resultado_y_lo_borra()
         Dim v = Abrir()
         Dim id = Copia_abierta(v, "ISO-I7-INF")
         Dim fila = Requerir_rx_union_1(v, "btn1_1_remesa")
@@ -666,7 +666,7 @@ Public Class NorlalorWeldingBookTests
         VentanasTests.Cerrar()
     End Sub
     <Fact>
-    Public Sub N17_un_rx_no_aceptado_guarda_el_resultado_de_cada_sector()
+    Public Sub un_rx_no_aceptado_guarda_el_resultado_de_cada_sector()
         Dim v = Abrir()
         Copia_abierta(v, "ISO-I7-RX")
         ' A butt joint R1 of 6" (three plates): RxATT required, put in a batch, and a report made.

@@ -124,7 +124,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
     ' NOT_Cliente opened on the seed work order OT-001, picked first in Form_Produccion's OT combo.
     Private Shared Function NotClienteDeLaOt() As NOT_Cliente
         Dim p = Produccion()
-        ' Form_Produccion's own reload of the chosen OT (actualizar_not) is its issue's; the value is set before it runs.
+        ' A fault of Form_Produccion's own reload of the chosen OT (actualizar_not) is not this test's; the value is set before it runs.
         Try
             CType(C(p, "ComboBox5"), ComboBox).SelectedValue = IdOt()
         Catch ex As NullReferenceException

@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Resumen_Asunto as Form_Produccion's summary labels open it, Rendimientos as Resumen_Asunto opens
-''' it, and the attendance sheets of PartesPresenciaNorravex, on the issue-12 rows of db/seed.sql:
+''' it, and the attendance sheets of PartesPresenciaNorravex, on these rows of db/seed.sql:
 ''' OTs OT-R12A (finished, certified, accepted), OT-R12B (finished, not certified) and OT-R12C
 ''' (open) of project 1, worked in March 2026 by Amaia Rendimiento (MOD) and Bruno Jornada (MOI).
 ''' </summary>
@@ -92,7 +92,7 @@ Public Class ResumenAsuntoTests
     End Function
 
     <Fact>
-    Public Sub R1_desglose_de_OT_terminadas_con_descripcion_suma_cada_columna_por_su_nombre()
+    Public Sub desglose_de_OT_terminadas_con_descripcion_suma_cada_columna_por_su_nombre()
         Dim ra = Abrir("TT")
         Assert.Equal("TT", C(ra, "Label2").Text)
         Evento(C(ra, "Label22"), "OnDoubleClick", EventArgs.Empty)
@@ -107,7 +107,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R2_informe_de_produccion_totales_de_terminadas_por_columna()
+    Public Sub informe_de_produccion_totales_de_terminadas_por_columna()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button1")
         Dim g = C(ra, "DataGridView2")
@@ -122,7 +122,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R2_informe_de_produccion_sin_horas_de_cliente_da_cero()
+    Public Sub informe_de_produccion_sin_horas_de_cliente_da_cero()
         AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET hcl = 0 WHERE id_asunto = 1")
         Dim ra = Abrir("TC")
         Assert.Empty(Pulsar(ra, "Button1"))
@@ -131,7 +131,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R4_horas_MOD_MOI_descuentan_el_reten_solo_de_las_directas()
+    Public Sub horas_MOD_MOI_descuentan_el_reten_solo_de_las_directas()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button6")
         Dim ot = Fila(C(ra, "DataGridView3"), "not_nueva", "OT-R12A-1")
@@ -141,7 +141,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R5_consulta_general_agrupa_por_carga_de_trabajo()
+    Public Sub consulta_general_agrupa_por_carga_de_trabajo()
         Dim ra = Abrir("TC")
         CType(C(ra, "RadioButton8"), RadioButton).Checked = True
         Pulsar(ra, "Button9")
@@ -155,7 +155,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R7_previsto_a_fin_de_contrato_por_mes()
+    Public Sub previsto_a_fin_de_contrato_por_mes()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button10")
         Dim g = CType(C(ra, "DataGridView6"), DataGridView)
@@ -169,7 +169,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R10_certifica_horas_de_administracion_de_una_OT_y_no_de_dos()
+    Public Sub certifica_horas_de_administracion_de_una_OT_y_no_de_dos()
         AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET cert_administracion = NULL, administracion = 1 WHERE id_produccion IN (1203, 1204)")
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button22")
@@ -191,7 +191,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R16_informe_diario_de_las_OT_que_terminan_el_dia_en_Word_y_PDF()
+    Public Sub informe_diario_de_las_OT_que_terminan_el_dia_en_Word_y_PDF()
         Dim ra = Abrir("TC")
         Fecha(ra, "DateTimePicker24") = New Date(2026, 3, 6)
         Dim carpeta = "C:\GESTION_DE_PPRODUCCION_SOLVIREL\INFORMES_MANTENIMIENTO\C-0001\marzo-2026\06-03-2026\SOLVIREL_INFORME_NOT_OT-R12A_U12-BOMBA"
@@ -211,7 +211,7 @@ Public Class ResumenAsuntoTests
     End Function
 
     <Fact>
-    Public Sub R3_resumen_por_tipo_de_actividad_de_las_certificadas_y_de_las_terminadas_sin_certificar()
+    Public Sub resumen_por_tipo_de_actividad_de_las_certificadas_y_de_las_terminadas_sin_certificar()
         Mes_propio()
         Dim ra = Abrir("TC")
         ' Certified: OT-R12A's 400 € under its activity type 1 (BB), and its 16 hours.
@@ -228,7 +228,7 @@ Public Class ResumenAsuntoTests
         Cerrar()
     End Sub
 
-    ' The OTs of the issue-12 rows begin in October 2026, a month no other OT of the project begins in,
+    ' The OTs of those rows begin in October 2026, a month no other OT of the project begins in,
     ' so that the month rows of the summaries hold them alone.
     Private Shared Sub Mes_propio()
         AccesoTests.Escalar("UPDATE gstpr_prod_not SET fecha = fecha + INTERVAL 7 MONTH WHERE id_not IN (1201, 1202, 1203)")
@@ -242,7 +242,7 @@ Public Class ResumenAsuntoTests
     End Function
 
     <Fact>
-    Public Sub R8_horas_extra_por_mes_piden_valor_y_precio()
+    Public Sub horas_extra_por_mes_piden_valor_y_precio()
         Dim ra = Abrir("TC")
         Assert.Empty(Pulsar(ra, "Button13"))
         Assert.Equal("8", C(ra, "TextBox39").Text)
@@ -253,7 +253,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R13_horas_del_mes_dia_a_dia_por_empleado_y_sus_incidencias()
+    Public Sub horas_del_mes_dia_a_dia_por_empleado_y_sus_incidencias()
         Dim ra = Abrir("TC")
         Fecha(ra, "DateTimePicker18") = New Date(2026, 3, 2)
         Pulsar(ra, "Button30")
@@ -268,7 +268,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R15_improductivos_de_un_dia()
+    Public Sub improductivos_de_un_dia()
         Dim ra = Abrir("TC")
         Fecha(ra, "DateTimePicker21") = New Date(2026, 3, 4)
         Pulsar(ra, "Button44")
@@ -279,7 +279,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R16_P2_P4_P6_partes_de_presencia_control_para_certificar_y_horas_del_dia()
+    Public Sub partes_de_presencia_control_para_certificar_y_horas_del_dia()
         Dim ra = Abrir("TC")
         ra.Size = New Drawing.Size(800, 600)
         Pulsar(ra, "Button59")
@@ -302,7 +302,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub P3_P5_importa_el_libro_de_partes_y_numera_el_parte_del_dia_y_supervisor()
+    Public Sub importa_el_libro_de_partes_y_numera_el_parte_del_dia_y_supervisor()
         AccesoTests.Escalar("UPDATE gstpr_prod_partes_presencia_norravex SET parte_presencia_norravex = NULL, estado_parte_norravex = NULL, asignado = 0 WHERE id_parte_presencia_norravex = 1201")
         Dim libro = IO.Path.Combine(IO.Path.GetTempPath(), "partes_r12.xlsx")
         Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
@@ -342,7 +342,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R18_mueve_lineas_de_una_OT_a_otro_subasunto()
+    Public Sub mueve_lineas_de_una_OT_a_otro_subasunto()
         AccesoTests.Escalar("DELETE FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201")
         AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET fecha_elimina = NULL WHERE id_produccion = 12001")
         Dim ra = Abrir("TC")
@@ -365,7 +365,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R17_Rendimientos_por_empleado_frente_a_jefes_de_equipo_del_certificado_con_detalle_y_exportacion()
+    Public Sub Rendimientos_por_empleado_frente_a_jefes_de_equipo_del_certificado_con_detalle_y_exportacion()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button51")
         Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
@@ -390,7 +390,7 @@ Public Class ResumenAsuntoTests
     End Function
 
     <Fact>
-    Public Sub R2_produccion_frente_a_ejecutado_por_dia()
+    Public Sub produccion_frente_a_ejecutado_por_dia()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button52")
         Assert.Contains("OT-R12C-1", Columna(C(ra, "DataGridView2"), "not_nueva"))
@@ -403,7 +403,7 @@ Public Class ResumenAsuntoTests
 
     ' Guards that the period view keeps the rows dated on the first and on the last day of the period.
     <Fact>
-    Public Sub R2_produccion_frente_a_ejecutado_del_periodo_incluye_su_primer_y_ultimo_dia()
+    Public Sub produccion_frente_a_ejecutado_del_periodo_incluye_su_primer_y_ultimo_dia()
         Dim ra = Abrir("TC")
         CType(C(ra, "RadioButton2"), RadioButton).Checked = True
         Fecha(ra, "DateTimePicker1") = New Date(2026, 3, 2)
@@ -416,7 +416,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R6_R9_evolucion_mensual_frente_al_contrato_y_por_mes()
+    Public Sub evolucion_mensual_frente_al_contrato_y_por_mes()
         Mes_propio()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button8")
@@ -448,7 +448,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R11_carga_de_trabajo_N1_N2_por_mes_de_carga()
+    Public Sub carga_de_trabajo_N1_N2_por_mes_de_carga()
         Dim ra = Abrir("TC")
         Fecha(ra, "DateTimePicker14") = New Date(2026, 2, 1)
         CType(C(ra, "RadioButton56"), RadioButton).Checked = True
@@ -462,7 +462,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R12_produccion_frente_a_fichajes_de_un_dia()
+    Public Sub produccion_frente_a_fichajes_de_un_dia()
         Dim ra = Abrir("TC")
         Fecha(ra, "DateTimePicker17") = New Date(2026, 3, 2)
         Pulsar(ra, "Button24")
@@ -474,7 +474,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R14_informe_diario_de_mantenimiento_y_su_libro_sin_produccion_avisa()
+    Public Sub informe_diario_de_mantenimiento_y_su_libro_sin_produccion_avisa()
         Dim plantilla As New NPOI.XSSF.UserModel.XSSFWorkbook()
         plantilla.CreateSheet("Hoja1")
         Using fs = IO.File.Create("C:\GESTION_DE_PPRODUCCION_SOLVIREL\CONTROL DIARIO MTO.xlsx")
@@ -500,7 +500,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R19_lineas_de_contrato_ejecutadas_y_certificadas()
+    Public Sub lineas_de_contrato_ejecutadas_y_certificadas()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button16")
         Dim a = Fila(C(ra, "DataGridView10"), "not_nueva", "OT-R12A-1")
@@ -511,7 +511,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R10_observaciones_jefe_de_equipo_y_desmarcar_administracion()
+    Public Sub observaciones_jefe_de_equipo_y_desmarcar_administracion()
         AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET administracion = 1 WHERE id_produccion IN (1203, 1204)")
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button22")
@@ -531,7 +531,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R20_doble_clic_en_el_fondo_cierra_la_ventana()
+    Public Sub doble_clic_en_el_fondo_cierra_la_ventana()
         Dim ra = Abrir("TC")
         Evento(ra, "OnDoubleClick", EventArgs.Empty)
         Assert.True(ra.IsDisposed)
@@ -539,7 +539,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R17_Rendimientos_limitado_a_un_periodo()
+    Public Sub Rendimientos_limitado_a_un_periodo()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button51")
         Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
@@ -564,7 +564,7 @@ Public Class ResumenAsuntoTests
     End Sub
 
     <Fact>
-    Public Sub R17_Rendimientos_por_supervisor_y_frente_a_supervisores()
+    Public Sub Rendimientos_por_supervisor_y_frente_a_supervisores()
         Dim ra = Abrir("TC")
         Pulsar(ra, "Button51")
         Dim r = Application.OpenForms.OfType(Of Rendimientos)().Last()
