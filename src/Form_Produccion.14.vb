@@ -427,7 +427,7 @@ WHERE e.linea = " & identificador_asunto & " AND e.id_not= " & identificador_not
         respuesta = MsgBox("Va a poner numero de certificación al preventivo seleccionado. ¿Desea Continuar?", vbYesNoCancel)
 
         ' 6 is MsgBoxResult.Yes. No and Cancel leave everything unchanged.
-        If respuesta = 6 Then
+        If respuesta = MsgBoxResult.Yes Then
             Dim tabla_preventivos As New DataTable
             ' The dates are built as yyyy-MM-dd text so they can go inside quotes in the SQL. Both
             ' ends of the range are inclusive on n.fecha.
@@ -476,7 +476,7 @@ GROUP BY n.id_not"
         Dim year As String
         respuesta = MsgBox("Va a poner fecha de fin al preventivo seleccionado. ¿Desea Continuar?", vbYesNoCancel)
 
-        If respuesta = 6 Then
+        If respuesta = MsgBoxResult.Yes Then
             year = DateTimePicker4.Value.Year
             month = Format(DateTimePicker4.Value.Month, "00")
             day = Format(DateTimePicker4.Value.Day, "00")
@@ -528,7 +528,7 @@ GROUP BY n.id_not"
 
         If Not nueva_not = "x" Then
             respuesta = MsgBox("Es este el número correcto de OT (" & nueva_not & ")", vbYesNoCancel, "MODIFICAR Nº OT")
-            If respuesta = 6 Then
+            If respuesta = MsgBoxResult.Yes Then
                 ' not_nueva is the new number joined to TextBox1 with a dash. For example, "4500"
                 ' and "02" give "4500-02".
                 Dim consulta As String = "UPDATE gstpr_prod_not SET n_ot= '" & MySqlHelper.EscapeString(nueva_not) & "', not_nueva= '" & MySqlHelper.EscapeString(nueva_not & "-" & TextBox1.Text) & "' WHERE id_not= " & id_not
