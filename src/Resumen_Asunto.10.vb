@@ -449,12 +449,12 @@ GROUP BY y.PERIODO ORDER BY y._AÑO, y._MES"
             ' Every space-separated word must appear somewhere in nombre_completo, joined with
             ' AND. Example: "ana lop" gives nombre_completo like '%ana%' and nombre_completo like
             ' '%lop%'. Repeated spaces produce an empty word, and '%%' matches every row.
-            Dim VecesEspacio = ComboBox1.Text.ToString().Split(New Char() {" "c}).Count
+            Dim VecesEspacio = ComboBox1.Text.Split(New Char() {" "c}).Count
             Dim FiltroConsulta As String
             For k As Integer = 0 To VecesEspacio - 1
                 ' Single quotes are doubled so a name like O'Neil stays inside the
                 ' DataTable.Select string literal.
-                Dim test1 = ComboBox1.Text.ToString().Split(New Char() {" "c})(k).Replace("'", "''")
+                Dim test1 = ComboBox1.Text.Split(New Char() {" "c})(k).Replace("'", "''")
                 If k = 0 Then
                     FiltroConsulta = "nombre_completo" + " like " + "'%" + test1 + "%'"
                 Else
