@@ -27,6 +27,8 @@ Public Class autenticarLDAP
 
         Dim path_user As String = "uid=" + EscaparValorDN(usuario) + ",ou=people," + dominio_based
 
+        ' An empty password would make the simple bind an anonymous one, which a server may accept.
+        If contrasena = "" Then Return False
         Dim dominio_ As New DirectoryEntry("LDAP://" + dominio, path_user, contrasena, AuthenticationTypes.None)
         Dim obj As Object
 
