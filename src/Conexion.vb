@@ -37,6 +37,23 @@ Public Class Conexion
         Return Convert.ToInt64(New MySqlCommand(sql, conexion).ExecuteScalar())
     End Function
 
+    ' The same, with the values of the statement's @names given in pairs: "@name", value, "@name", value, ...
+    Public Function manipuladorDatos(sql As String, ParamArray parametros() As Object) As Long
+        Dim cmd As New MySqlCommand(sql, conexion)
+        For i = 0 To parametros.Length - 2 Step 2
+            cmd.Parameters.AddWithValue(parametros(i), parametros(i + 1))
+        Next
+        Return Convert.ToInt64(cmd.ExecuteScalar())
+    End Function
+
+    Public Function consulta(sql As String, ParamArray parametros() As Object) As MySqlDataReader
+        Dim cmd As New MySqlCommand(sql, conexion)
+        For i = 0 To parametros.Length - 2 Step 2
+            cmd.Parameters.AddWithValue(parametros(i), parametros(i + 1))
+        Next
+        Return cmd.ExecuteReader()
+    End Function
+
     ' The id of the last INSERT (or UPDATE ... AND last_insert_id(id)) run on this connection.
     Public Function ultimo_id(tabla As String) As Long
         Return Convert.ToInt64(New MySqlCommand("SELECT LAST_INSERT_ID()", conexion).ExecuteScalar())

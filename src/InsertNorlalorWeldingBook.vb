@@ -35,20 +35,20 @@ Public Class InsertNorlalorWeldingBook
                     conexion.mytrans = conexion.conexion.BeginTransaction
 
                     sql = "INSERT INTO gstpr_iso_isometricos (cod_isometrico, id_diametro, id_system, id_unidad, id_modulo, id_linea, id_hoja, id_empleado_crear, fecha_creacion, id_asunto, " & vbCrLf &
-                           "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) VALUES ('" & cod_isometrico & "', " & id_diametro & ", " &
+                           "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) VALUES (@cod_isometrico, " & id_diametro & ", " &
                            IIf(id_system = -1, "Null", id_system) & ", " & vbCrLf &
                            IIf(id_unidad = -1, "Null", id_unidad) & ", " & IIf(id_modulo = -1, "Null", id_modulo) & ", " & IIf(id_linea = -1, "Null", id_linea) & ", " & IIf(id_hoja = -1, "Null", id_hoja) & ", " & vbCrLf &
                     _auth_id & ", Now(), " & asunto & ", " & _obra_generica & ", " & IIf(id_categoria = -1, "Null", id_categoria) & ", " & IIf(id_servicio = -1, "Null", id_servicio) & ", " & vbCrLf &
-                    IIf(id_especificacion = -1, "Null", id_especificacion) & ", " & IIf(id_material = -1, "Null", id_material) & ", '" & plano & "', " &
-                    IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & vbCrLf &
-                    IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
+                    IIf(id_especificacion = -1, "Null", id_especificacion) & ", " & IIf(id_material = -1, "Null", id_material) & ", @plano, " &
+                    "@observaciones, " & vbCrLf &
+                    IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular)"
 
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@cod_isometrico", cod_isometrico, "@plano", plano, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_iso_isometricos")
 
-                    sql = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & ultimo_id & ", " & revision & ", Now(), '" & observ_revision & "')"
-                    conexion.manipuladorDatos(sql)
+                    sql = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & ultimo_id & ", " & revision & ", Now(), @observ_revision)"
+                    conexion.manipuladorDatos(sql, "@observ_revision", observ_revision)
 
                     conexion.mytrans.Commit()
                     conexion.cerrarConexion()
@@ -72,20 +72,20 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_iso_isometricos (cod_isometrico, id_diametro, id_system, id_unidad, id_modulo, id_linea, id_hoja, id_empleado_crear, fecha_creacion, id_asunto, " & vbCrLf &
-                           "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) VALUES ('" & cod_isometrico & "', " & id_diametro & ", " &
+                           "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) VALUES (@cod_isometrico, " & id_diametro & ", " &
                            IIf(id_system = -1, "Null", id_system) & ", " & vbCrLf &
                            IIf(id_unidad = -1, "Null", id_unidad) & ", " & IIf(id_modulo = -1, "Null", id_modulo) & ", " & IIf(id_linea = -1, "Null", id_linea) & ", " & IIf(id_hoja = -1, "Null", id_hoja) & ", " & vbCrLf &
                     _auth_id & ", Now(), " & asunto & ", " & _obra_generica & ", " & IIf(id_categoria = -1, "Null", id_categoria) & ", " & IIf(id_servicio = -1, "Null", id_servicio) & ", " & vbCrLf &
-                    IIf(id_especificacion = -1, "Null", id_especificacion) & ", " & IIf(id_material = -1, "Null", id_material) & ", '" & plano & "', " &
-                    IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & vbCrLf &
-                    IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
+                    IIf(id_especificacion = -1, "Null", id_especificacion) & ", " & IIf(id_material = -1, "Null", id_material) & ", @plano, " &
+                    "@observaciones, " & vbCrLf &
+                    IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular)"
 
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@cod_isometrico", cod_isometrico, "@plano", plano, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_iso_isometricos")
 
-                    sql = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & ultimo_id & ", " & revision & ", Now(), '" & observ_revision & "')"
-                    conexion.manipuladorDatos(sql)
+                    sql = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & ultimo_id & ", " & revision & ", Now(), @observ_revision)"
+                    conexion.manipuladorDatos(sql, "@observ_revision", observ_revision)
 
                     conexion.mytrans.Commit()
                     conexion.cerrarConexion()
@@ -146,20 +146,20 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_iso_isometricos (cod_isometrico, id_diametro, id_system, id_unidad, id_modulo, id_linea, id_hoja, id_empleado_crear, fecha_creacion, id_asunto, " & vbCrLf &
-                           "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) VALUES ('" & cod_isometrico & "', " & id_diametro & ", " &
+                           "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) VALUES (@cod_isometrico, " & id_diametro & ", " &
                            IIf(id_system = -1, "Null", id_system) & ", " & vbCrLf &
                            IIf(id_unidad = -1, "Null", id_unidad) & ", " & IIf(id_modulo = -1, "Null", id_modulo) & ", " & IIf(id_linea = -1, "Null", id_linea) & ", " & IIf(id_hoja = -1, "Null", id_hoja) & ", " & vbCrLf &
                     _auth_id & ", Now(), " & asunto & ", " & _obra_generica & ", " & IIf(id_categoria = -1, "Null", id_categoria) & ", " & IIf(id_servicio = -1, "Null", id_servicio) & ", " & vbCrLf &
-                    IIf(id_especificacion = -1, "Null", id_especificacion) & ", " & IIf(id_material = -1, "Null", id_material) & ", '" & plano & "', " &
-                    IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & vbCrLf &
-                    IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
+                    IIf(id_especificacion = -1, "Null", id_especificacion) & ", " & IIf(id_material = -1, "Null", id_material) & ", @plano, " &
+                    "@observaciones, " & vbCrLf &
+                    IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular)"
 
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@cod_isometrico", cod_isometrico, "@plano", plano, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_iso_isometricos")
 
-                    sql = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & ultimo_id & ", " & revision & ", Now(), '" & observ_revision & "')"
-                    conexion.manipuladorDatos(sql)
+                    sql = "INSERT INTO gstpr_iso_revision (id_isometrico, revision, fecha_revision, observaciones) VALUES (" & ultimo_id & ", " & revision & ", Now(), @observ_revision)"
+                    conexion.manipuladorDatos(sql, "@observ_revision", observ_revision)
 
                     conexion.mytrans.Commit()
                     conexion.cerrarConexion()
@@ -192,16 +192,16 @@ Public Class InsertNorlalorWeldingBook
                 Try
 
                     sql = "INSERT INTO gstpr_iso_union (cod_union, id_isometrico, id_diametro, Observaciones, id_tipo_union, id_zona_trabajo, id_schedule, id_rating, id_material, id_circuito, spool, " & vbCrLf &
-                "Pieza1, Pieza2, Tie_in, pulgadas_equivalentes, id_revision_creacion, empleado_crear, fecha_creacion, empleado_anular, fecha_anular, id_union_critica, id_tipo_conexion) VALUES ('" & cod_union & "', " & vbCrLf &
-                id_isometrico & ", " & IIf(id_diametro = -1, "Null", id_diametro) & ", " & IIf(observaciones = "", "Null", "'" & observaciones & "'") &
+                "Pieza1, Pieza2, Tie_in, pulgadas_equivalentes, id_revision_creacion, empleado_crear, fecha_creacion, empleado_anular, fecha_anular, id_union_critica, id_tipo_conexion) VALUES (@cod_union, " & vbCrLf &
+                id_isometrico & ", " & IIf(id_diametro = -1, "Null", id_diametro) & ", @observaciones" &
                 ", " & IIf(id_tipo_union = -1, "Null", id_tipo_union) & ", " & vbCrLf &
                 IIf(id_zona_trabajo = -1, "Null", id_zona_trabajo) & ", " & IIf(id_schedule = -1, "Null", id_schedule) & ", " & IIf(id_rating = -1, "Null", id_rating) & ", " & IIf(id_material = -1, "Null", id_material) & ", " & vbCrLf &
                 IIf(id_circuito = -1, "Null", id_circuito) & ", " & IIf(spool = -1, "Null", spool) & ", " & IIf(pieza1 = -1, "Null", pieza1) & ", " & IIf(pieza2 = -1, "Null", pieza2) &
-                ", " & vbCrLf & IIf(Tie_in = "", "Null", "'" & Tie_in & "'") & ", " & IIf(pulgadas_equiv = -1, "Null", pulgadas_equiv).ToString.Replace(",", ".") & ", " & IIf(revision_modificar = -1, "Null", revision_modificar) & ", " & vbCrLf &
-                _auth_id & ", Now(), " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ", " & IIf(union_critica = -1, "Null", union_critica) & ", " & vbCrLf &
+                ", " & vbCrLf & "@Tie_in, " & IIf(pulgadas_equiv = -1, "Null", pulgadas_equiv).ToString.Replace(",", ".") & ", " & IIf(revision_modificar = -1, "Null", revision_modificar) & ", " & vbCrLf &
+                _auth_id & ", Now(), " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular, " & IIf(union_critica = -1, "Null", union_critica) & ", " & vbCrLf &
                 IIf(tipo_conexion = -1, "Null", tipo_conexion) & ")"
 
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@cod_union", cod_union, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@Tie_in", IIf(Tie_in = "", DBNull.Value, Tie_in), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_iso_union")
                     conexion.cerrarConexion()
@@ -222,14 +222,14 @@ Public Class InsertNorlalorWeldingBook
                         "id_empleado_eliminar = " & _auth_id & ", fecha_eliminar = Now() WHERE id_union = " & id_union
                     conexion.manipuladorDatos(sql)
                     sql = "INSERT INTO gstpr_iso_union (cod_union, id_isometrico, id_diametro, Observaciones, id_tipo_union, id_zona_trabajo, id_schedule, id_rating, id_material, id_circuito, " & vbCrLf &
-                        "spool, Pieza1, Pieza2, Tie_in, pulgadas_equivalentes, id_revision_creacion, empleado_crear, fecha_creacion, id_cod_repeticion, id_union_critica, id_tipo_conexion) SELECT '" & cod_union & "', " & vbCrLf &
-                        "id_isometrico, " & IIf(id_diametro = -1, "id_diametro", id_diametro) & ", " & IIf(IsNothing(observaciones), "Observaciones", "'" & observaciones & "'") & ", " & IIf(id_tipo_union = -1, "id_tipo_union", id_tipo_union) & ", " & vbCrLf &
+                        "spool, Pieza1, Pieza2, Tie_in, pulgadas_equivalentes, id_revision_creacion, empleado_crear, fecha_creacion, id_cod_repeticion, id_union_critica, id_tipo_conexion) SELECT @cod_union, " & vbCrLf &
+                        "id_isometrico, " & IIf(id_diametro = -1, "id_diametro", id_diametro) & ", " & IIf(IsNothing(observaciones), "Observaciones", "@observaciones") & ", " & IIf(id_tipo_union = -1, "id_tipo_union", id_tipo_union) & ", " & vbCrLf &
                         "" & IIf(id_zona_trabajo = -1, "id_zona_trabajo", id_zona_trabajo) & ", " & IIf(id_schedule = -1, "id_schedule", id_schedule) & ", " & IIf(id_rating = -1, "id_rating", id_rating) & ", " & vbCrLf &
                         "" & IIf(id_material = -1, "id_material", id_material) & ", " & IIf(id_circuito = -1, "id_circuito", id_circuito) & ", " & IIf(spool = -1, "spool", spool) & ", " & IIf(pieza1 = -1, "Pieza1", pieza1) & ", " & IIf(pieza2 = -1, "Pieza2", pieza2) & ", " & vbCrLf &
-                        "" & IIf(IsNothing(Tie_in), "Tie_in", "'" & Tie_in & "'") & ", " & pulgadas_equiv.ToString.Replace(",", ".") & ", " & IIf(revision_modificar = -1, "Null", revision_modificar) & ", " & _auth_id & ", Now(), id_cod_repeticion, " & vbCrLf &
+                        "" & IIf(IsNothing(Tie_in), "Tie_in", "@Tie_in") & ", " & pulgadas_equiv.ToString.Replace(",", ".") & ", " & IIf(revision_modificar = -1, "Null", revision_modificar) & ", " & _auth_id & ", Now(), id_cod_repeticion, " & vbCrLf &
                         "" & IIf(union_critica = -1, "id_union_critica", union_critica) & ", " & IIf(tipo_conexion = -1, "id_tipo_conexion", tipo_conexion) & " FROM gstpr_iso_union " &
                             "WHERE id_union = " & id_union
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@cod_union", cod_union, "@observaciones", observaciones, "@Tie_in", Tie_in)
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_iso_union")
                     conexion.cerrarConexion()
@@ -315,11 +315,11 @@ Public Class InsertNorlalorWeldingBook
             Case 1
                 Try
                     sql = "INSERT INTO gstpr_calidad_circuitos (numero_circuito, agrupacion_01, agrupacion_02, presion, tipo_prueba, prueba_realizada, fecha_prueba, observaciones, empleado_crear, fecha_crear, " & vbCrLf &
-                    "id_asunto, id_obra_generica) VALUES ('" & numero_circuito & "', " & IIf(agrupacion_1 = "#", "Null", "'" & agrupacion_1 & "'") & ", " & IIf(agrupacion_2 = "#", "Null", "'" & agrupacion_2 & "'") & ", " & vbCrLf &
-                    IIf(presion = "#", "Null", "'" & presion & "'") & ", " & IIf(tipo_prueba = -1, "Null", tipo_prueba) & ", " & IIf(prueba_realizada = -1, "Null", prueba_realizada) & ", " & vbCrLf &
-                    IIf(fecha_prueba = "#", "Null", "'" & fecha_prueba & "'") & ", " & IIf(Observaciones = "", "Null", "'" & Observaciones & "'") & ", " & _auth_id & ", Now(), " & vbCrLf &
+                    "id_asunto, id_obra_generica) VALUES (@numero_circuito, @agrupacion_1, @agrupacion_2, " & vbCrLf &
+                    "@presion, " & IIf(tipo_prueba = -1, "Null", tipo_prueba) & ", " & IIf(prueba_realizada = -1, "Null", prueba_realizada) & ", " & vbCrLf &
+                    "@fecha_prueba, @Observaciones, " & _auth_id & ", Now(), " & vbCrLf &
                     asunto & ", " & _obra_generica & ")"
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@numero_circuito", numero_circuito, "@agrupacion_1", IIf(agrupacion_1 = "#", DBNull.Value, agrupacion_1), "@agrupacion_2", IIf(agrupacion_2 = "#", DBNull.Value, agrupacion_2), "@presion", IIf(presion = "#", DBNull.Value, presion), "@fecha_prueba", IIf(fecha_prueba = "#", DBNull.Value, fecha_prueba), "@Observaciones", IIf(Observaciones = "", DBNull.Value, Observaciones))
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_calidad_circuitos")
                     conexion.cerrarConexion()
@@ -339,11 +339,11 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_calidad_circuitos (numero_circuito, agrupacion_01, agrupacion_02, presion, tipo_prueba, prueba_realizada, fecha_prueba, observaciones, empleado_crear, " & vbCrLf &
-                        "fecha_crear, id_asunto, id_obra_generica) Select '" & numero_circuito & "', " & IIf(agrupacion_1 = "-1", "agrupacion_01", "'" & agrupacion_1 & "'") & ", " & IIf(agrupacion_2 = "-1", "agrupacion_02", "'" & agrupacion_2 & "'") & "," & vbCrLf &
-                        "" & IIf(presion = "#", "presion", "'" & presion & "'") & ", " & IIf(tipo_prueba = -1, "tipo_prueba", tipo_prueba) & ", " & IIf(prueba_realizada = -1, "prueba_realizada", prueba_realizada) & ", " & vbCrLf &
-                        "" & IIf(prueba_realizada = -1, "fecha_prueba", "'" & fecha_prueba & "'") & ", " & IIf(Observaciones = "#", "observaciones", "'" & Observaciones & "'") & ", " & _auth_id & ", Now(), id_asunto, id_obra_generica " & vbCrLf &
+                        "fecha_crear, id_asunto, id_obra_generica) Select @numero_circuito, " & IIf(agrupacion_1 = "-1", "agrupacion_01", "@agrupacion_1") & ", " & IIf(agrupacion_2 = "-1", "agrupacion_02", "@agrupacion_2") & "," & vbCrLf &
+                        "" & IIf(presion = "#", "presion", "@presion") & ", " & IIf(tipo_prueba = -1, "tipo_prueba", tipo_prueba) & ", " & IIf(prueba_realizada = -1, "prueba_realizada", prueba_realizada) & ", " & vbCrLf &
+                        "" & IIf(prueba_realizada = -1, "fecha_prueba", "@fecha_prueba") & ", " & IIf(Observaciones = "#", "observaciones", "@Observaciones") & ", " & _auth_id & ", Now(), id_asunto, id_obra_generica " & vbCrLf &
                         "FROM gstpr_calidad_circuitos WHERE id_circuito = " & id_circuito
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@numero_circuito", numero_circuito, "@agrupacion_1", agrupacion_1, "@agrupacion_2", agrupacion_2, "@presion", presion, "@fecha_prueba", fecha_prueba, "@Observaciones", Observaciones)
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_calidad_circuitos")
                     conexion.cerrarConexion()
@@ -394,11 +394,11 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_calidad_circuitos (numero_circuito, agrupacion_01, agrupacion_02, presion, tipo_prueba, prueba_realizada, fecha_prueba, observaciones, empleado_crear, " & vbCrLf &
-                        "fecha_crear, id_asunto, id_obra_generica) Select '" & numero_circuito & "', " & IIf(agrupacion_1 = "-1", "agrupacion_01", "'" & agrupacion_1 & "'") & ", " & IIf(agrupacion_2 = "-1", "agrupacion_02", "'" & agrupacion_2 & "'") & "," & vbCrLf &
-                        "" & IIf(presion = "#", "presion", "'" & presion & "'") & ", " & IIf(tipo_prueba = -1, "tipo_prueba", tipo_prueba) & ", " & IIf(prueba_realizada = -1, "prueba_realizada", prueba_realizada) & ", " & vbCrLf &
-                        "" & IIf(prueba_realizada = -1, "fecha_prueba", "'" & fecha_prueba & "'") & ", " & IIf(Observaciones = "#", "observaciones", "'" & Observaciones & "'") & ", " & _auth_id & ", Now(), id_asunto, id_obra_generica " & vbCrLf &
+                        "fecha_crear, id_asunto, id_obra_generica) Select @numero_circuito, " & IIf(agrupacion_1 = "-1", "agrupacion_01", "@agrupacion_1") & ", " & IIf(agrupacion_2 = "-1", "agrupacion_02", "@agrupacion_2") & "," & vbCrLf &
+                        "" & IIf(presion = "#", "presion", "@presion") & ", " & IIf(tipo_prueba = -1, "tipo_prueba", tipo_prueba) & ", " & IIf(prueba_realizada = -1, "prueba_realizada", prueba_realizada) & ", " & vbCrLf &
+                        "" & IIf(prueba_realizada = -1, "fecha_prueba", "@fecha_prueba") & ", " & IIf(Observaciones = "#", "observaciones", "@Observaciones") & ", " & _auth_id & ", Now(), id_asunto, id_obra_generica " & vbCrLf &
                         "FROM gstpr_calidad_circuitos WHERE id_circuito = " & id_circuito
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@numero_circuito", numero_circuito, "@agrupacion_1", agrupacion_1, "@agrupacion_2", agrupacion_2, "@presion", presion, "@fecha_prueba", fecha_prueba, "@Observaciones", Observaciones)
 
                     Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_calidad_circuitos")
                     conexion.cerrarConexion()
@@ -426,9 +426,9 @@ Public Class InsertNorlalorWeldingBook
             Case 1
                 Try
                     sql = "INSERT INTO gstpr_iso_linea (linea, id_empleado_crear, fecha_crear, Observaciones, empleado_anular, fecha_anular) " & vbCrLf &
-                        "VALUES ('" & cod_linea & "', " & _auth_id & ", Now(), " & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & vbCrLf &
-                        "" & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
-                    conexion.manipuladorDatos(sql)
+                        "VALUES (@cod_linea, " & _auth_id & ", Now(), @observaciones, " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & vbCrLf &
+                        "@fecha_anular)"
+                    conexion.manipuladorDatos(sql, "@cod_linea", cod_linea, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     conexion.cerrarConexion()
 
@@ -445,9 +445,9 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_iso_linea (linea, id_empleado_crear, fecha_crear, Observaciones, empleado_anular, fecha_anular) " & vbCrLf &
-                        "VALUES ('" & cod_linea & "', " & _auth_id & ", Now(), " & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & vbCrLf &
-                        "" & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
-                    conexion.manipuladorDatos(sql)
+                        "VALUES (@cod_linea, " & _auth_id & ", Now(), @observaciones, " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & vbCrLf &
+                        "@fecha_anular)"
+                    conexion.manipuladorDatos(sql, "@cod_linea", cod_linea, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
                     conexion.cerrarConexion()
 
                     Return "La línea " & cod_linea & " ha sido modificado"
@@ -494,9 +494,9 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_iso_linea (linea, id_empleado_crear, fecha_crear, Observaciones, empleado_anular, fecha_anular) " & vbCrLf &
-                        "VALUES ('" & cod_linea & "', " & _auth_id & ", Now(), " & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & vbCrLf &
-                        "" & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
-                    conexion.manipuladorDatos(sql)
+                        "VALUES (@cod_linea, " & _auth_id & ", Now(), @observaciones, " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & vbCrLf &
+                        "@fecha_anular)"
+                    conexion.manipuladorDatos(sql, "@cod_linea", cod_linea, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     conexion.cerrarConexion()
 
@@ -522,9 +522,9 @@ Public Class InsertNorlalorWeldingBook
             Case 1
                 Try
                     sql = "INSERT INTO gstpr_iso_spool (spool, empleado_tramear, fecha_trameado, id_isometrico, id_empleado_crear, fecha_creacion, Observaciones, empleado_anular, fecha_anular) " & vbCrLf &
-                        "VALUES ('" & cod_spool & "', " & IIf(empleado_tramear = -1, "Null", empleado_tramear) & ", " & IIf(fecha_trameado = "#", "Null", "'" & fecha_trameado & "'") & ", " & id_isometrico & ", " & _auth_id & ", Now(), " & vbCrLf &
-                        "" & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
-                    conexion.manipuladorDatos(sql)
+                        "VALUES (@cod_spool, " & IIf(empleado_tramear = -1, "Null", empleado_tramear) & ", @fecha_trameado, " & id_isometrico & ", " & _auth_id & ", Now(), " & vbCrLf &
+                        "@observaciones, " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular)"
+                    conexion.manipuladorDatos(sql, "@cod_spool", cod_spool, "@fecha_trameado", IIf(fecha_trameado = "#", DBNull.Value, fecha_trameado), "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     conexion.cerrarConexion()
 
@@ -541,9 +541,9 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_iso_spool (spool, empleado_tramear, fecha_trameado, id_isometrico, id_empleado_crear, fecha_creacion, Observaciones, empleado_anular, fecha_anular) " & vbCrLf &
-                        "VALUES ('" & cod_spool & "', " & IIf(empleado_tramear = -1, "Null", empleado_tramear) & ", " & IIf(fecha_trameado = "#", "Null", "'" & fecha_trameado & "'") & ", " & id_isometrico & ", " & _auth_id & ", Now(), " & vbCrLf &
-                        "" & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
-                    conexion.manipuladorDatos(sql)
+                        "VALUES (@cod_spool, " & IIf(empleado_tramear = -1, "Null", empleado_tramear) & ", @fecha_trameado, " & id_isometrico & ", " & _auth_id & ", Now(), " & vbCrLf &
+                        "@observaciones, " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular)"
+                    conexion.manipuladorDatos(sql, "@cod_spool", cod_spool, "@fecha_trameado", IIf(fecha_trameado = "#", DBNull.Value, fecha_trameado), "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     conexion.cerrarConexion()
 
@@ -590,9 +590,9 @@ Public Class InsertNorlalorWeldingBook
                     conexion.manipuladorDatos(sql)
 
                     sql = "INSERT INTO gstpr_iso_spool (spool, empleado_tramear, fecha_trameado, id_isometrico, id_empleado_crear, fecha_creacion, Observaciones, empleado_anular, fecha_anular) " & vbCrLf &
-                        "VALUES ('" & cod_spool & "', " & IIf(empleado_tramear = -1, "Null", empleado_tramear) & ", " & IIf(fecha_trameado = "#", "Null", "'" & fecha_trameado & "'") & ", " & id_isometrico & ", " & _auth_id & ", Now(), " & vbCrLf &
-                        "" & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", " & IIf(fecha_anular = "#", "Null", "'" & fecha_anular & "'") & ")"
-                    conexion.manipuladorDatos(sql)
+                        "VALUES (@cod_spool, " & IIf(empleado_tramear = -1, "Null", empleado_tramear) & ", @fecha_trameado, " & id_isometrico & ", " & _auth_id & ", Now(), " & vbCrLf &
+                        "@observaciones, " & IIf(empleado_anular = -1, "Null", empleado_anular) & ", @fecha_anular)"
+                    conexion.manipuladorDatos(sql, "@cod_spool", cod_spool, "@fecha_trameado", IIf(fecha_trameado = "#", DBNull.Value, fecha_trameado), "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@fecha_anular", IIf(fecha_anular = "#", DBNull.Value, fecha_anular))
 
                     conexion.cerrarConexion()
 
@@ -741,14 +741,14 @@ Public Class InsertNorlalorWeldingBook
             conexion.manipuladorDatos(sql)
 
             sql = "INSERT INTO gstpr_iso_union (cod_union, id_isometrico, id_diametro, Observaciones, id_tipo_union, id_zona_trabajo, id_schedule, id_rating, id_material, id_circuito, spool, " & vbCrLf &
-                "Pieza1, Pieza2, Tie_in, pulgadas_equivalentes, id_revision_creacion, empleado_crear, fecha_creacion, id_union_critica, id_tipo_conexion) VALUES ('" & cod_union & "', " & vbCrLf &
-                id_isometrico & ", " & IIf(diametro = -1, "Null", diametro) & ", " & IIf(observaciones = "", "Null", "'" & observaciones & "'") & ", " & IIf(tipounion = -1, "Null", tipounion) & ", " & vbCrLf &
+                "Pieza1, Pieza2, Tie_in, pulgadas_equivalentes, id_revision_creacion, empleado_crear, fecha_creacion, id_union_critica, id_tipo_conexion) VALUES (@cod_union, " & vbCrLf &
+                id_isometrico & ", " & IIf(diametro = -1, "Null", diametro) & ", @observaciones, " & IIf(tipounion = -1, "Null", tipounion) & ", " & vbCrLf &
                 IIf(ubicacion = -1, "Null", ubicacion) & ", " & IIf(schedule = -1, "Null", schedule) & ", " & IIf(rating = -1, "Null", rating) & ", " & IIf(material = -1, "Null", material) & ", " & vbCrLf &
                 IIf(circuito = -1, "Null", circuito) & ", " & IIf(spool = -1, "Null", spool) & ", " & IIf(pieza1 = -1, "Null", pieza1) & ", " & IIf(pieza2 = -1, "Null", pieza2) & ", " & vbCrLf &
-                IIf(Tie_in = "", "Null", "'" & Tie_in & "'") & ", " & IIf(pulgadas_equivalentes = -1, "Null", pulgadas_equivalentes).ToString.Replace(",", ".") & ", " & IIf(revision = -1, "Null", revision) & ", " & vbCrLf &
+                "@Tie_in, " & IIf(pulgadas_equivalentes = -1, "Null", pulgadas_equivalentes).ToString.Replace(",", ".") & ", " & IIf(revision = -1, "Null", revision) & ", " & vbCrLf &
                 _auth_id & ", Now(), " & IIf(union_critica = -1, "Null", union_critica) & ", " & IIf(tipo_conexion = -1, "Null", tipo_conexion) & ")"
 
-            conexion.manipuladorDatos(sql)
+            conexion.manipuladorDatos(sql, "@cod_union", cod_union, "@observaciones", IIf(observaciones = "", DBNull.Value, observaciones), "@Tie_in", IIf(Tie_in = "", DBNull.Value, Tie_in))
 
             Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_iso_union")
 
@@ -771,8 +771,8 @@ Public Class InsertNorlalorWeldingBook
         Dim ultimo_id As Integer
         Try
             sql = "INSERT INTO gstpr_calidad_remesas (remesa, fecha_aviso, fecha_ensayo, id_usuario_modif, fecha_modificacion, id_asunto, id_obra_generica, id_laboratorio) VALUES " & vbCrLf &
-                "('" & remesa & "', " & IIf(fecha_aviso = "#", "Null", "'" & fecha_aviso & "'") & ", " & IIf(fecha_ensayo = "#", "Null", "'" & fecha_ensayo & "'") & ", " & _auth_id & ", Now(), " & asunto & ", " & _obra_generica & ", " & IIf(laboratorio = -1, "Null", laboratorio) & ")"
-            conexion.manipuladorDatos(sql)
+                "(@remesa, @fecha_aviso, @fecha_ensayo, " & _auth_id & ", Now(), " & asunto & ", " & _obra_generica & ", " & IIf(laboratorio = -1, "Null", laboratorio) & ")"
+            conexion.manipuladorDatos(sql, "@remesa", remesa, "@fecha_aviso", IIf(fecha_aviso = "#", DBNull.Value, fecha_aviso), "@fecha_ensayo", IIf(fecha_ensayo = "#", DBNull.Value, fecha_ensayo))
             ultimo_id = conexion.ultimo_id("gstpr_calidad_remesas")
             conexion.cerrarConexion()
             Return ultimo_id
@@ -846,12 +846,12 @@ Public Class InsertNorlalorWeldingBook
             Else
                 If insert_update = "insert" Then
                     Dim sql As String = "INSERT INTO gstpr_iso_produccion (id_union, armado1, fecha_armado, soldado1, soldado2, fecha_soldado, material_aporte, id_wps, id_colada1, id_colada2) VALUES (" & id_union & ", " & vbCrLf &
-            "" & IIf(armado1 = -1, "Null", armado1) & ", " & IIf(armado1 = -1, "Null", "'" & fecha_armado & "'") & ", " &
+            "" & IIf(armado1 = -1, "Null", armado1) & ", " & IIf(armado1 = -1, "Null", "@fecha_armado") & ", " &
             "" & IIf(soldado1 = -1, "Null", soldado1) & ", " & IIf(soldado2 = -1, "Null", soldado2) & ", " & vbCrLf &
-            "" & IIf(soldado1 = -1, "Null", "'" & fecha_soldado & "'") & ", " & IIf(coladamaporte = -1, "Null", coladamaporte) & ", " & IIf(wps = -1, "Null", wps) & ", " & IIf(colada1 = -1, "Null", colada1) & ", " & vbCrLf &
+            "" & IIf(soldado1 = -1, "Null", "@fecha_soldado") & ", " & IIf(coladamaporte = -1, "Null", coladamaporte) & ", " & IIf(wps = -1, "Null", wps) & ", " & IIf(colada1 = -1, "Null", colada1) & ", " & vbCrLf &
             "" & IIf(colada2 = -1, "Null", colada2) & ")"
 
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@fecha_armado", fecha_armado, "@fecha_soldado", fecha_soldado)
                     id_datoproduccion = conexion.ultimo_id("gstpr_iso_produccion")
                     conexion.cerrarConexion()
                 Else
@@ -862,7 +862,7 @@ Public Class InsertNorlalorWeldingBook
                         campo_armador1_fecha = ", fecha_armado = Null"
                     ElseIf armado1 <> -1 Then
                         campo_armador1 = ", armado1= " & armado1
-                        campo_armador1_fecha = ", fecha_armado = '" & fecha_armado & "'"
+                        campo_armador1_fecha = ", fecha_armado = @fecha_armado"
                     End If
                     Dim campo_soldador1 As String
                     Dim campo_soldador1_fecha As String = ""
@@ -871,7 +871,7 @@ Public Class InsertNorlalorWeldingBook
                         campo_soldador1_fecha = ", fecha_soldado = Null"
                     ElseIf soldado1 <> -1 Then
                         campo_soldador1 = ", soldado1= " & soldado1
-                        campo_soldador1_fecha = ", fecha_soldado= '" & fecha_soldado & "'"
+                        campo_soldador1_fecha = ", fecha_soldado= @fecha_soldado"
                     End If
                     Dim campo_soldador2 As String
                     Dim campo_soldador2_fecha As String = ""
@@ -880,7 +880,7 @@ Public Class InsertNorlalorWeldingBook
                         campo_soldador2_fecha = ", fecha_soldado = Null"
                     ElseIf soldado2 <> -1 Then
                         campo_soldador2 = ", soldado2= " & soldado2
-                        campo_soldador2_fecha = ", fecha_soldado= '" & fecha_soldado & "'"
+                        campo_soldador2_fecha = ", fecha_soldado= @fecha_soldado"
                     End If
 
                     Dim campo_id_colada1 As String
@@ -915,7 +915,7 @@ Public Class InsertNorlalorWeldingBook
                         "" & campo_armador1 & campo_armador1_fecha & campo_soldador1 & campo_soldador1_fecha & campo_soldador2 & campo_soldador2_fecha & campo_id_colada1 & campo_id_colada2 &
                         campo_id_coladamaporte & campo_wps & " WHERE id_produccion_iso = " & id_datoproduccion
 
-                    conexion.manipuladorDatos(sql)
+                    conexion.manipuladorDatos(sql, "@fecha_armado", fecha_armado, "@fecha_soldado", fecha_soldado)
                     conexion.cerrarConexion()
 
                 End If
@@ -936,9 +936,9 @@ Public Class InsertNorlalorWeldingBook
         Dim sql As String
         Dim ultimo_id As Integer
         Try
-            sql = "INSERT INTO gstpr_iso_informe (informe, id_remesa, id_laboratorio, fecha, asunto, obra_generica, empleado_crear, fecha_crear) VALUES ('" & informe & "', " & vbCrLf &
-                "" & id_remesa & ", " & id_laboratorio & ", '" & fecha_informe & "', " & asunto & ", " & _obra_generica & ", " & _auth_id & ", Now())"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_informe (informe, id_remesa, id_laboratorio, fecha, asunto, obra_generica, empleado_crear, fecha_crear) VALUES (@informe, " & vbCrLf &
+                "" & id_remesa & ", " & id_laboratorio & ", @fecha_informe, " & asunto & ", " & _obra_generica & ", " & _auth_id & ", Now())"
+            conexion.manipuladorDatos(sql, "@informe", informe, "@fecha_informe", fecha_informe)
             ultimo_id = conexion.ultimo_id("gstpr_iso_informe")
             conexion.cerrarConexion()
             Return ultimo_id
@@ -962,9 +962,9 @@ Public Class InsertNorlalorWeldingBook
             Dim sql As String = "INSERT INTO gstpr_calidad_resultados_ensayos (id_ensayo, id_informe, id_union, " & vbCrLf &
                 "Resultado, empleado_crear, fecha_crear, liberado, id_linea_remesa, placas, id_revision_realizacion, Sector, inicio, fin) " & vbCrLf &
                 "VALUES (" & id_tipo_ensayo & ", " & id_informe & ", " & id_union & ", " & resultado & ", " & _auth_id & ", Now(), " & liberado & ", " & linea_remesa & ", " & placas & ", " & revision & ", " & vbCrLf &
-                "" & IIf(sector = "#", "Null", "'" & sector & "'") & ", " & IIf(inicio = "#", "Null", "'" & inicio & "'") & ", " & IIf(fin = "#", "Null", "'" & fin & "'") & ")"
+                "@sector, @inicio, @fin)"
 
-            conexion.manipuladorDatos(sql)
+            conexion.manipuladorDatos(sql, "@sector", IIf(sector = "#", DBNull.Value, sector), "@inicio", IIf(inicio = "#", DBNull.Value, inicio), "@fin", IIf(fin = "#", DBNull.Value, fin))
             Dim ultimo_id As Integer = conexion.ultimo_id("gstpr_calidad_resultados_ensayos")
             sql = "UPDATE gstpr_calidad_datos_remesa SET " & remesa_sql & " realizado = " & resultado & ", empleado_modificar = " & _auth_id & ", fecha_modificar = Now() WHERE id_ensayo_union = " & linea_remesa
             conexion.manipuladorDatos(sql)
@@ -1040,13 +1040,13 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_system FROM gstpr_iso_system" & vbCrLf &
-            "WHERE system = '" & nombre & "' AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
-        mydatareader = conexion.consulta(sql)
+            "WHERE system = @nombre AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_system (system, id_asunto, cliente, centro) VALUES ('" & nombre & "', " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_system (system, id_asunto, cliente, centro) VALUES (@nombre, " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_system")
         End If
         mydatareader.Close()
@@ -1060,14 +1060,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_unidad FROM gstpr_iso_unidad " & vbCrLf &
-            "WHERE unidad = '" & nombre & "' AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
+            "WHERE unidad = @nombre AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_unidad (unidad, id_asunto, cliente, centro) VALUES ('" & nombre & "', " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_unidad (unidad, id_asunto, cliente, centro) VALUES (@nombre, " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_unidad")
         End If
         mydatareader.Close()
@@ -1083,14 +1083,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_modulo FROM gstpr_iso_modulo" & vbCrLf &
-            "WHERE modulo = '" & nombre & "' AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
+            "WHERE modulo = @nombre AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_modulo (modulo, id_asunto, cliente, centro) VALUES ('" & nombre & "', " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_modulo (modulo, id_asunto, cliente, centro) VALUES (@nombre, " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_modulo")
         End If
         mydatareader.Close()
@@ -1106,14 +1106,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_linea FROM gstpr_iso_linea" & vbCrLf &
-            "WHERE linea = '" & nombre & "' AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
+            "WHERE linea = @nombre AND cliente = " & id_cliente & " AND id_asunto = " & asunto & " AND centro = " & _obra_generica
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_linea (linea, id_asunto, cliente, centro) VALUES ('" & nombre & "', " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_linea (linea, id_asunto, cliente, centro) VALUES (@nombre, " & asunto & ", " & id_cliente & ", " & _obra_generica & ")"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_linea")
         End If
         mydatareader.Close()
@@ -1129,14 +1129,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_hoja FROM gstpr_iso_hoja" & vbCrLf &
-            "WHERE hoja = '" & nombre & "' AND id_asunto = " & asunto
+            "WHERE hoja = @nombre AND id_asunto = " & asunto
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_hoja (hoja, id_asunto, obra_generica) VALUES ('" & nombre & "', " & asunto & ", " & _obra_generica & ")"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_hoja (hoja, id_asunto, obra_generica) VALUES (@nombre, " & asunto & ", " & _obra_generica & ")"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_hoja")
         End If
         mydatareader.Close()
@@ -1153,14 +1153,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_categoria FROM gstpr_iso_categoria" & vbCrLf &
-            "    WHERE categoria = '" & nombre & "'"
+            "    WHERE categoria = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_categoria (categoria) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_categoria (categoria) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_categoria")
         End If
         mydatareader.Close()
@@ -1176,14 +1176,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_servicio FROM gstpr_iso_servicio" & vbCrLf &
-            "    WHERE servicio = '" & nombre & "'"
+            "    WHERE servicio = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_servicio (servicio) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_servicio (servicio) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_servicio")
         End If
         mydatareader.Close()
@@ -1199,14 +1199,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_material FROM gstpr_iso_material" & vbCrLf &
-            "    WHERE material = '" & nombre & "'"
+            "    WHERE material = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_material (material) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_material (material) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_material")
         End If
         mydatareader.Close()
@@ -1222,14 +1222,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_especificacion FROM gstpr_iso_especificacion" & vbCrLf &
-            "    WHERE especificacion = '" & nombre & "'"
+            "    WHERE especificacion = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_especificacion (especificacion) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_especificacion (especificacion) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_especificacion")
         End If
         mydatareader.Close()
@@ -1245,14 +1245,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_tipo_aislamiento_isometrico FROM gstpr_iso_tipo_aislamiento" & vbCrLf &
-            "    WHERE tipo_aislamiento = '" & nombre.Split("_"c)(0) & "' AND codigo_aislamiento = '" & nombre.Split("_"c)(1) & "'"
+            "    WHERE tipo_aislamiento = @tipo_aislamiento AND codigo_aislamiento = @codigo_aislamiento"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@tipo_aislamiento", nombre.Split("_"c)(0), "@codigo_aislamiento", nombre.Split("_"c)(1))
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_tipo_aislamiento (tipo_aislamiento, codigo_aislamiento) VALUES ('" & nombre.Split("_"c)(0) & "', '" & nombre.Split("_"c)(1) & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_tipo_aislamiento (tipo_aislamiento, codigo_aislamiento) VALUES (@tipo_aislamiento, @codigo_aislamiento)"
+            conexion.manipuladorDatos(sql, "@tipo_aislamiento", nombre.Split("_"c)(0), "@codigo_aislamiento", nombre.Split("_"c)(1))
             id = conexion.ultimo_id("id_tipo_aislamiento_isometrico")
         End If
         mydatareader.Close()
@@ -1268,14 +1268,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_espesor_aislamiento FROM gstpr_iso_espesor_aislamiento" & vbCrLf &
-            "    WHERE espesor_aislamiento = '" & nombre & "'"
+            "    WHERE espesor_aislamiento = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_espesor_aislamiento (espesor_aislamiento) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_espesor_aislamiento (espesor_aislamiento) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_espesor_aislamiento")
         End If
         mydatareader.Close()
@@ -1291,14 +1291,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_sec_ejecucion_isometrico FROM gstpr_iso_sec_ejecucion" & vbCrLf &
-            "    WHERE sec_ejecucion = '" & nombre & "'"
+            "    WHERE sec_ejecucion = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_iso_sec_ejecucion (sec_ejecucion) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_iso_sec_ejecucion (sec_ejecucion) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_iso_sec_ejecucion")
         End If
         mydatareader.Close()
@@ -1314,14 +1314,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_tipo_pieza FROM gstpr_prod_list_tipos_piezas" & vbCrLf &
-            "    WHERE tipo_pieza = '" & nombre & "'"
+            "    WHERE tipo_pieza = @nombre"
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_prod_list_tipos_piezas (tipo_pieza) VALUES ('" & nombre & "')"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_prod_list_tipos_piezas (tipo_pieza) VALUES (@nombre)"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_prod_list_tipos_piezas")
         End If
         mydatareader.Close()
@@ -1337,14 +1337,14 @@ Public Class InsertNorlalorWeldingBook
 
         Dim mydatareader As MySqlDataReader
         Dim sql As String = "SELECT id_colada FROM gstpr_calidad_coladas" & vbCrLf &
-            "    WHERE colada = '" & nombre & "' AND asunto = " & asunto
+            "    WHERE colada = @nombre AND asunto = " & asunto
 
-        mydatareader = conexion.consulta(sql)
+        mydatareader = conexion.consulta(sql, "@nombre", nombre)
         If mydatareader.HasRows = False Then
             conexion.cerrarConexion()
             If conexion.isOpen = False Then conexion.abrirConexion()
-            sql = "INSERT INTO gstpr_calidad_coladas (colada, tipo_colada, asunto) VALUES ('" & nombre & "', " & tipo_colada & ", " & asunto & ")"
-            conexion.manipuladorDatos(sql)
+            sql = "INSERT INTO gstpr_calidad_coladas (colada, tipo_colada, asunto) VALUES (@nombre, " & tipo_colada & ", " & asunto & ")"
+            conexion.manipuladorDatos(sql, "@nombre", nombre)
             id = conexion.ultimo_id("gstpr_calidad_coladas")
         End If
         mydatareader.Close()
@@ -1365,10 +1365,10 @@ Public Class InsertNorlalorWeldingBook
 
 
             Dim sql As String = "INSERT INTO gstpr_iso_isometricos (cod_isometrico, id_diametro, id_system, id_unidad, id_modulo, id_linea, id_hoja, id_empleado_crear, fecha_creacion, id_asunto, " & vbCrLf &
-                "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) SELECT '" & cod_nuevo_isometrico & "', id_diametro, id_system, id_unidad, " & vbCrLf &
+                "id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, empleado_anular, fecha_anular) SELECT @cod_nuevo_isometrico, id_diametro, id_system, id_unidad, " & vbCrLf &
                 "id_modulo, id_linea, id_hoja, " & _auth_id & ", Now(), id_asunto, id_obra_generica, id_categoria, id_servicio, id_especificacion, id_material, plano, Observaciones, Null, Null " & vbCrLf &
                 "FROM gstpr_iso_isometricos WHERE id_isometrico = " & id_isometrico
-            conexion.manipuladorDatos(sql)
+            conexion.manipuladorDatos(sql, "@cod_nuevo_isometrico", cod_nuevo_isometrico)
 
             id = conexion.ultimo_id("gstpr_iso_isometricos")
 
@@ -1447,27 +1447,27 @@ Public Class InsertNorlalorWeldingBook
         If id_elemento = 1 Then
             tabla = "gstpr_wm_isometricos"
             columna_id = "cod_isometrico"
-            sql = "INSERT INTO " & tabla & " (" & columna_id & ", f_crear, e_crear, id_asunto) VALUES ('" & codigo_elemento & "', Now(), " & _auth_id & ", " & id_asunto & ")"
+            sql = "INSERT INTO " & tabla & " (" & columna_id & ", f_crear, e_crear, id_asunto) VALUES (@codigo_elemento, Now(), " & _auth_id & ", " & id_asunto & ")"
         ElseIf id_elemento = 2 Then
             tabla = "gstpr_wm_circuitos"
             columna_id = "cod_circuito"
-            sql = "INSERT INTO " & tabla & " (" & columna_id & ", f_crear, e_crear, id_asunto) VALUES ('" & codigo_elemento & "', Now(), " & _auth_id & ", " & id_asunto & ")"
+            sql = "INSERT INTO " & tabla & " (" & columna_id & ", f_crear, e_crear, id_asunto) VALUES (@codigo_elemento, Now(), " & _auth_id & ", " & id_asunto & ")"
         ElseIf id_elemento = 3 Then
             tabla = "gstpr_wm_uniones"
             columna_id = "cod_union"
-            sql = "INSERT INTO " & tabla & " (" & columna_id & ", id_isometrico, f_crear, e_crear) VALUES ('" & codigo_elemento & "', " & id_isometrico & ", Now(), " & _auth_id & ")"
+            sql = "INSERT INTO " & tabla & " (" & columna_id & ", id_isometrico, f_crear, e_crear) VALUES (@codigo_elemento, " & id_isometrico & ", Now(), " & _auth_id & ")"
         ElseIf id_elemento = 7 Then
             tabla = "gstpr_wm_ordenes_fabricacion"
             columna_id = "cod_orden_fabricacion"
-            sql = "INSERT INTO " & tabla & " (" & columna_id & ", f_crear, e_crear, id_asunto) VALUES ('" & codigo_elemento & "', Now(), " & _auth_id & ", " & id_asunto & ")"
+            sql = "INSERT INTO " & tabla & " (" & columna_id & ", f_crear, e_crear, id_asunto) VALUES (@codigo_elemento, Now(), " & _auth_id & ", " & id_asunto & ")"
         ElseIf id_elemento = 9 Then
             tabla = "gstpr_wm_tramos"
             columna_id = "cod_tramo"
-            sql = "INSERT INTO " & tabla & " (" & columna_id & ", id_isometrico, f_crear, e_crear) VALUES ('" & codigo_elemento & "', " & id_isometrico & ", Now(), " & _auth_id & ")"
+            sql = "INSERT INTO " & tabla & " (" & columna_id & ", id_isometrico, f_crear, e_crear) VALUES (@codigo_elemento, " & id_isometrico & ", Now(), " & _auth_id & ")"
         End If
 
         Try
-            conexion.manipuladorDatos(sql)
+            conexion.manipuladorDatos(sql, "@codigo_elemento", codigo_elemento)
             id_nuevo = conexion.ultimo_id(tabla)
             ' A new isometric gets its revision 0, as GetDuplicarIsometrico gives it: the unions and tramos added under it read it.
             If id_elemento = 1 Then
@@ -1531,15 +1531,15 @@ Public Class InsertNorlalorWeldingBook
                 conexion_elemento.manipuladorDatos(sql)
 
                 sql = "INSERT INTO " & tabla_caracteristicas & " (" & campo_cod & ",id_caracteristica, id_valor, valor, f_crear, e_crear) SELECT " & id_ & ", " & vbCrLf &
-            "            " & IIf(id_caracteristica = -1, "id_caracteristica", id_caracteristica) & ", " & IIf(id_valor = -1, "id_valor", id_valor) & ", '" & IIf(id_valor = -1, "valor", valor) & "', " & vbCrLf &
+            "            " & IIf(id_caracteristica = -1, "id_caracteristica", id_caracteristica) & ", " & IIf(id_valor = -1, "id_valor", id_valor) & ", @valor, " & vbCrLf &
             "            Now(), " & _auth_id & " FROM " & tabla_caracteristicas & " WHERE " & campo_id_dato & " = " & id_dato
-                conexion_elemento.manipuladorDatos(sql)
+                conexion_elemento.manipuladorDatos(sql, "@valor", IIf(id_valor = -1, "valor", valor))
 
             Else
                 sql = "INSERT INTO " & tabla_caracteristicas & " (" & campo_cod & ", id_caracteristica, id_valor, valor, f_crear, e_crear) VALUES (" & id_ & ", " & vbCrLf &
-            "            " & IIf(id_caracteristica = -1, "Null", id_caracteristica) & ", " & IIf(id_valor = -1, "Null", id_valor) & ", '" & IIf(id_valor = -1, "Null", valor) & "', " & vbCrLf &
+            "            " & IIf(id_caracteristica = -1, "Null", id_caracteristica) & ", " & IIf(id_valor = -1, "Null", id_valor) & ", @valor, " & vbCrLf &
             "            Now(), " & _auth_id & ")"
-                conexion_elemento.manipuladorDatos(sql)
+                conexion_elemento.manipuladorDatos(sql, "@valor", IIf(id_valor = -1, "Null", valor))
             End If
 
             conexion_elemento.cerrarConexion()

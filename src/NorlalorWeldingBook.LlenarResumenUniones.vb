@@ -94,7 +94,7 @@ Partial Public Class NorlalorWeldingBook
         Dim Conexion = New Conexion
 
         ' TextBox4 must hold the drawing id and TextBox10 the revision number, both integers.
-        If TextBox4.Text = "" Then
+        If TextBox4.Text = "" Or TextBox10.Text = "" Then
             MsgBox("Indicar numero de revisión")
             Exit Sub
         End If

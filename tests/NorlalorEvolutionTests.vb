@@ -301,7 +301,9 @@ Public Class NorlalorEvolutionTests
         Dim v = Abrir()
         Abrir_isometricos(v)
         Elegir(Lista(v), Fila(Lista(v), "cod_isometrico", "I6-ISO-100"))
-        Dim m = Contestando(Sub() Menu(v, "Duplicar"), Escribiendo("I6-ISO-D'1"))
+        ' A database that refuses the new isometric.
+        Escalar("CREATE TRIGGER rechazar_isometrico BEFORE INSERT ON gstpr_wm_isometricos FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'rechazado'")
+        Dim m = Contestando(Sub() Menu(v, "Duplicar"), Escribiendo("I6-ISO-D1"))
         Assert.Contains("Error al generar el isométrico", m)
         Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM gstpr_wm_datos_caracteristicas_isometrico WHERE id_isometrico = 0"))
         VentanasTests.Cerrar()

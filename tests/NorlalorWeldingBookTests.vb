@@ -107,11 +107,12 @@ Public Class NorlalorWeldingBookTests
         Assert.Equal(id.ToString(), C(v, "TextBox4").Text)
         Assert.Equal("ISO-I7-A", C(v, "TextBox5").Text)
 
-        C(v, "TextBox7").Text = "Obs I7"
+        ' A quote in the text is stored as typed.
+        C(v, "TextBox7").Text = "Obs I7 tramo de 6'"
         Mensajes(v, "Button14")
         Dim nuevo = CInt(Escalar("SELECT id_isometrico FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NULL AND cod_isometrico = 'ISO-I7-A'"))
         Assert.NotEqual(id, nuevo)
-        Assert.Equal("Obs I7", Escalar("SELECT Observaciones FROM gstpr_iso_isometricos WHERE id_isometrico = " & nuevo))
+        Assert.Equal("Obs I7 tramo de 6'", Escalar("SELECT Observaciones FROM gstpr_iso_isometricos WHERE id_isometrico = " & nuevo))
 
         ' Emptied observations are stored as no observation.
         C(v, "TextBox7").Text = ""
@@ -162,6 +163,8 @@ Public Class NorlalorWeldingBookTests
         Dim id = Crear_isometrico(v, "ISO-I7-REV")
         Clic(v, "Button1")
         Desplegar(v, "ISO-I7-REV")
+        ' Without a revision number it says so.
+        Assert.Contains("Indicar numero de revisión", Mensajes(v, "Button27"))
         C(v, "TextBox10").Text = "1"
         CType(C(v, "DateTimePicker1"), DateTimePicker).Value = Today.AddDays(1)
         C(v, "TextBox12").Text = "Cambio de trazado I7"
