@@ -144,7 +144,7 @@ Partial Public Class ConsultasNorlalorWeldingBook
             ' derived from its joints. Matching values cause no write.
             If Not row.Item(cmp_tabla) = row.Item("id_estado_" & cmp_dosier) Then
                 Dim dwb As NorlaLor.InsertNorlalorWeldingBook = New InsertNorlalorWeldingBook(asunto, _auth_id, id_cliente, id_ObraGenerica)
-                dwb.wm_anadir_estado(id_elememto_general, row.Item(cmp_id), -1, row.Item("id_estado_" & cmp_dosier), -1, -1)
+                dwb.wm_anadir_estado(id_elememto_general, row.Item(cmp_id), -1, IIf(estado = 0, row.Item("id_estado_" & cmp_dosier), -1), IIf(estado = 1, row.Item("id_estado_" & cmp_dosier), -1), IIf(estado = 2, row.Item("id_estado_" & cmp_dosier), -1))
             End If
         Next
 
