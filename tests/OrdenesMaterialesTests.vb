@@ -320,6 +320,16 @@ Public Class OrdenesMaterialesTests
         ClicSi(v, "Button42")
         Assert.Equal("9907", Valor("SELECT id_union FROM gstpr_prod_pint_pintura WHERE id_spool = 902 AND estado = 0 AND id_ral_pintura = 1 AND observaciones = 'OT-PINT-901'"))
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM gstpr_prod_pint_pintura WHERE id_spool = 901"))
+        ' Received back: SP-902 has two painting rows and still its one joint, fabricated.
+        Clic(v, "Button11")
+        Elegir(g, Fila(g, "spool", "SP-902"))
+        ClicSi(v, "Button42")
+        Clic(v, "Button10")
+        Clic(v, "Button10")
+        Application.DoEvents()
+        g = Rejilla(v, "dtg_pintar_spool")
+        Assert.Equal("1", Fila(g, "spool", "SP-902").Cells(Columna(g, "Total_uniones")).Value.ToString())
+        Assert.Equal("FABRICADO", Fila(g, "spool", "SP-902").Cells(Columna(g, "estado_fabricacion")).Value.ToString())
         VentanasTests.Cerrar()
     End Sub
     ' The user drags the grid's scroll bar, as the window has laid it out, to its right end.
