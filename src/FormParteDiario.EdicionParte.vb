@@ -361,6 +361,11 @@ Partial Public Class FormParteDiario
             p.cargar_asuntos_parte(id_parte)
 
 
+        Else
+            ' A shown number is the report loaded for this date: the rows are saved under it.
+            id_parte = Integer.Parse(TextBox101.Text)
+            Dim p As New Parte_Diario(asunto, _auth_id, id_cliente, id_obra_generica)
+            p.guardar_parte_de_produccion2(id_parte)
         End If
 
         MsgBox("Se ha guardado el parte con número " & id_parte)

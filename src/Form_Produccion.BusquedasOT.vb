@@ -54,7 +54,7 @@ FROM
 	LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not
 	LEFT JOIN gstpr_prod_certificado AS c ON c.id_not = n.id_not AND c.fecha_eliminacion IS NULL
 	LEFT JOIN gstpr_prod_preciario AS pc ON pc.id_asunto = n.id_asunto And pc.id_preciario = c.linea
-	WHERE n.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_eliminacion IS NULL AND n.tag LIKE '%" & MySqlHelper.EscapeString(TextBox74.Text) & "%' GROUP BY n.id_not, n.orden) as s
+	WHERE n.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_eliminacion IS NULL AND n.tag LIKE '%" & MySqlHelper.EscapeString(TextBox74.Text) & "%' GROUP BY n.id_not, n.orden, c.id_certificado) as s
 	GROUP BY s.id_not"
 
         Dim constring As String = c.conectionString
@@ -159,7 +159,7 @@ FROM
 	LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not
 	LEFT JOIN gstpr_prod_certificado AS c ON c.id_not = n.id_not AND c.fecha_eliminacion IS NULL
 	LEFT JOIN gstpr_prod_preciario AS pc ON pc.id_asunto = n.id_asunto And pc.id_preciario = c.linea
-	WHERE n.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_eliminacion IS NULL AND n.descripcion LIKE '%" & MySqlHelper.EscapeString(If(descripcion, "")) & "%' GROUP BY n.id_not, n.orden) as s
+	WHERE n.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_eliminacion IS NULL AND n.descripcion LIKE '%" & MySqlHelper.EscapeString(If(descripcion, "")) & "%' GROUP BY n.id_not, n.orden, c.id_certificado) as s
 	GROUP BY s.id_not"
 
         Dim constring As String = c.conectionString
@@ -256,7 +256,7 @@ FROM
 	LEFT JOIN gstpr_prod_produccion AS p ON p.id_not = n.id_not
 	LEFT JOIN gstpr_prod_certificado AS c ON c.id_not = n.id_not AND c.fecha_eliminacion IS NULL
 	LEFT JOIN gstpr_prod_preciario AS pc ON pc.id_asunto = n.id_asunto And pc.id_preciario = c.linea
-	WHERE n.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_eliminacion IS NULL GROUP BY n.id_not, n.orden) as s
+	WHERE n.id_asunto = " & asunto & " AND p.fecha_elimina IS NULL AND n.fecha_eliminacion IS NULL GROUP BY n.id_not, n.orden, c.id_certificado) as s
     LEFT JOIN gstpr_prod_supervisores AS sp ON sp.id_supervisor = s.id_supervisor
     WHERE sp.cod_supervisor= '" & MySqlHelper.EscapeString(TextBox78.Text) & "' GROUP BY s.id_not"
 
@@ -327,9 +327,9 @@ FROM
 	n.fecha_fin,
 	n.certificacion,
 	n.estado_norravex,
-	SUM(p.hr) AS hr,
-	SUM(p.hcl) AS hcl,
-	(c.cantidad * pc.precio_unitario) As Total_c,
+	(SELECT SUM(p2.hr) FROM gstpr_prod_produccion AS p2 WHERE p2.id_not = n.id_not AND p2.fecha_elimina IS NULL AND p2.id_jefeequipo = p.id_jefeequipo) AS hr,
+	(SELECT SUM(p2.hcl) FROM gstpr_prod_produccion AS p2 WHERE p2.id_not = n.id_not AND p2.fecha_elimina IS NULL AND p2.id_jefeequipo = p.id_jefeequipo) AS hcl,
+	(SELECT SUM(c2.cantidad * pc2.precio_unitario) FROM gstpr_prod_certificado AS c2 LEFT JOIN gstpr_prod_preciario AS pc2 ON pc2.id_asunto = n.id_asunto And pc2.id_preciario = c2.linea WHERE c2.id_not = n.id_not AND c2.fecha_eliminacion IS NULL) As Total_c,
 	n.id_supervisor
 FROM
 	gstpr_prod_not AS n

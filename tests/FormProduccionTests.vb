@@ -333,11 +333,20 @@ Public Class FormProduccionTests
         Elegir(v, 1101, #2026-02-25#, 1101)
         Horas(v, 2)
         Guardar(v)
+        ' Two certified lines of the order: 1 and 2 units at 40.
+        Valor("INSERT INTO gstpr_prod_certificado (asunto, linea, cantidad, fecha, id_not) VALUES (1, 1101, 1, '2026-02-25', 1101), (1, 1101, 2, '2026-02-26', 1101)")
         C(Of TextBox)(v, "TextBox74").Text = "V11-"
         DobleClic(C(Of Label)(v, "Label54"))
         Dim ots = Columna(C(Of DataGridView)(v, "DataGridView4"), "n_ot")
         Assert.Contains("OT-I11A", ots)
         Assert.DoesNotContain("OT-I11P", ots)
+        ' The order's total adds every certified line, and its hours are counted once; by team leader too.
+        For Each etiqueta In {"Label54", "Label3"}
+            DobleClic(C(Of Label)(v, etiqueta))
+            Dim ot = C(Of DataGridView)(v, "DataGridView4").Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("n_ot").Value) = "OT-I11A")
+            Assert.Equal(120D, CDec(ot.Cells("Total_c").Value))
+            Assert.Equal(2D, CDec(ot.Cells("hr").Value))
+        Next
         VentanasTests.Cerrar()
     End Sub
 

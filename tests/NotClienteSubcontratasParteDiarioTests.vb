@@ -737,7 +737,7 @@ Public Class NotClienteSubcontratasParteDiarioTests
                            Clic(f, "Button77")
                        End Sub)
         Dim id = AccesoTests.Escalar("SELECT id_prod_parte FROM gstpr_prod_partes_horas WHERE responsable = 1 AND fecha = '" & fecha.ToString("yyyy-MM-dd") & "'")
-        ConParteDiario(Sub(f)
+        Dim mensajes = ConParteDiario(Sub(f)
                            Dim fecha_ = CType(C(f, "DateTimePicker6"), DateTimePicker)
                            fecha_.Value = fecha.AddDays(1)
                            Assert.Equal("", C(f, "TextBox101").Text)
@@ -757,7 +757,12 @@ Public Class NotClienteSubcontratasParteDiarioTests
                            fecha_.Value = fecha
                            Assert.Equal(CStr(id), C(f, "TextBox101").Text)
                            Assert.Equal(1, CInt(CType(C(f, "DataGridView10"), DataGridView).Rows(0).Cells("Nombre").Value))
+                           ' Hours added to the loaded report are saved under its number.
+                           OchoHoras(f)
+                           Clic(f, "Button77")
                        End Sub)
+        Assert.Equal("Se ha guardado el parte con número " & id, mensajes.Last())
+        Assert.Equal(16D, CDec(AccesoTests.Escalar("SELECT SUM(normales) FROM gstpr_prod_datos_partes_horas WHERE id_prod_parte = " & id)))
     End Sub
 
     <Fact>
