@@ -670,7 +670,7 @@ CREATE TABLE IF NOT EXISTS `gstpr_iso_repeticion_ensayos` (
   `cod_repeticion_siguiente` INT,
   `fecha` DATETIME,
   `id_informe` INT,
-  `id_repeticion` INT,
+  `id_repeticion` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `id_union` INT
 );
 CREATE TABLE IF NOT EXISTS `gstpr_iso_revision` (

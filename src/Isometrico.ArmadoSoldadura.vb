@@ -162,15 +162,15 @@ WHERE re.id_union= " & id_union & " AND re.id_repeticion = ( SELECT max( s.id_re
                             End While
                             lect.Close()
                             '-----------Extraemos el identificador del codigo de repeticion mas actual---------------
-                            consult = "SELECT re.id_repeticion FROM gstpr_iso_repeticion_ensayos AS re WHERE re.id_union= " & id_union
+                            consult = "SELECT re.id_repeticion FROM gstpr_iso_repeticion_ensayos AS re WHERE re.id_union= " & id_union & " ORDER BY re.id_repeticion"
                             lect = cnx.consulta(consult)
                             If Not lect.HasRows Then
                                 id_cod = -1
 
                             Else
 
-                                ' No ORDER BY, so id_cod ends as whatever id_repeticion the last
-                                ' returned row holds.
+                                ' Rows come in id_repeticion order, so id_cod ends as the highest,
+                                ' the joint's latest repetition.
                                 While lect.Read
                                     id_cod = lect.Item("id_repeticion")
 

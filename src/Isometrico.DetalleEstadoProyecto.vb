@@ -15,11 +15,11 @@ Partial Public Class Isometrico
 
         ' Cell 0 of the isometric grid holds id_isometrico.
         Dim _id_isometrico As Integer = DataGridView11.Rows(_fila1).Cells(0).Value
-        Dim columna_orden4 As String
+        Dim columna_orden4 As String = ", '' as fecha"
         Dim consulta_orden As String
         Dim columna_orden6 As String
         ' Only columns 3 to 10 set a filter, the date column and the sort column for the joint
-        ' list.
+        ' list; any other column lists all the drawing's joints with an empty date.
         If _columna1 = 3 Then
             columna_orden4 = ", p.fecha_armado as fecha"
             ' Keeps joints with an assembly or a welding date. Welded only gives id_union > 0, so

@@ -27,15 +27,15 @@ Partial Public Class Isometrico
         ' Union type counts as missing when the combo text is empty, whatever its SelectedValue.
         Dim tipo_union As Long = IIf(ComboBox53.Text = "", -1, ComboBox53.SelectedValue)
         Dim tipo_pieza As Long = IIf(IsNothing(ComboBox52.SelectedValue), -1, ComboBox52.SelectedValue)
-        Dim estandar As String = IIf(IsNothing(TextBox7.Text), "Null", TextBox7.Text.Replace(",", "."))
+        Dim estandar As String = IIf(TextBox7.Text = "", "Null", TextBox7.Text.Replace(",", "."))
         Dim tipo_material As String = IIf(ComboBox48.Text = "", "Null", ComboBox48.Text)
         Dim radio As RadioButton
         ' One radio button in GroupBox39 must be checked; with none, radio is Nothing and the next
         ' line throws before the Try is reached.
         radio = GroupBox39.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
         Dim diametro As String = radio.Text
-        ' Diameter and rating are not part of this check. After Yes, rating, material type, unit,
-        ' union and piece type left at -1 are written as Null.
+        ' Diameter and rating are not part of this check. After Yes, every id left at -1, an empty
+        ' unit and an empty standard are written as Null.
         If id_schedule = -1 Or id_tipo_material = -1 Or id_unidad_medida = -1 Or tipo_union = -1 Or tipo_pieza = -1 Then
             If MsgBox("Faltan datos por rellenar (diametro, schedule, rating ...), desea continuar", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 Exit Sub
@@ -50,7 +50,7 @@ Partial Public Class Isometrico
             End If
             Dim query As String =
                 "INSERT INTO gstpr_prod_list_material_cliente (cod_material_cliente, descripcion, cliente, id_material_solvirel, id_tipo_union, id_diametro, id_schedule, id_rating, id_tipo_material, id_usuario, fecha, id_unidad_medida, tipo_pieza, Estandar) VALUES 
-('" & MySqlHelper.EscapeString(material) & "', '" & MySqlHelper.EscapeString(material_descripcion) & "', " & id_cliente & ", " & id_schedule & ", " & IIf(id_rating = -1, "Null", id_rating) & ", " & IIf(id_tipo_material = -1, "Null", id_tipo_material) & ", " & IIf(id_unidad_medida = -1, "Null", id_unidad_medida) & ", " & IIf(tipo_union = -1, "Null", tipo_union) & ", " & IIf(tipo_pieza = -1, "Null", tipo_pieza) & ", " & _auth_id & ", Now(), '" & MySqlHelper.EscapeString(tipo_material) & "', '" & MySqlHelper.EscapeString(diametro) & "', " & estandar & ")"
+('" & MySqlHelper.EscapeString(material) & "', '" & MySqlHelper.EscapeString(material_descripcion) & "', " & id_cliente & ", " & IIf(id_schedule = -1, "Null", id_schedule) & ", " & IIf(id_rating = -1, "Null", id_rating) & ", " & IIf(id_tipo_material = -1, "Null", id_tipo_material) & ", " & IIf(id_unidad_medida = -1, "Null", id_unidad_medida) & ", " & IIf(tipo_union = -1, "Null", tipo_union) & ", " & IIf(tipo_pieza = -1, "Null", tipo_pieza) & ", " & _auth_id & ", Now(), " & IIf(ComboBox48.Text = "", "Null", "'" & MySqlHelper.EscapeString(tipo_material) & "'") & ", '" & MySqlHelper.EscapeString(diametro) & "', " & estandar & ")"
             cnx.manipuladorDatos(query)
             ' Read right after the insert and before the connection is closed, keeping both calls
             ' on the same open connection.

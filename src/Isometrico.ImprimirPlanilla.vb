@@ -230,6 +230,7 @@ Partial Public Class Isometrico
         If Not cnx.isOpen() Then
             cnx.abrirConexion()
         End If
+        cnx.mytrans = cnx.conexion.BeginTransaction
 
         Try
             For Each control As Control In Me.Panel42.Controls
@@ -281,7 +282,7 @@ Partial Public Class Isometrico
                                     ' decimal is turned into a dot for the SQL literal. For
                                     ' example, "12,5" becomes "12,50" and then "12.50". Text that
                                     ' does not parse throws, and rows inserted for earlier combos
-                                    ' remain.
+                                    ' are rolled back.
                                     val = ", '" & Format(Decimal.Parse(controlAux.Text), "0.00").ToString.Replace(",", ".") & "'" & val
                                 End If
                             Else
@@ -305,6 +306,7 @@ Partial Public Class Isometrico
                 End If
             Next
 
+            Me.cnx.mytrans.Commit()
             Me.cnx.cerrarConexion()
 
             ' The loop runs backwards because removing a control shifts the indexes of the ones
@@ -323,8 +325,9 @@ Partial Public Class Isometrico
 
         Catch ex As Exception
             MsgBox(ex.Message, vbExclamation, Me.Text)
-            ' The connection is closed on failure too. The panel stays visible with its controls,
-            ' so the entered values remain on screen.
+            ' The inserts are rolled back and the connection is closed on failure too. The panel
+            ' stays visible with its controls, so the entered values remain on screen.
+            Me.cnx.mytrans.Rollback()
             Me.cnx.cerrarConexion()
         End Try
     End Sub

@@ -95,6 +95,17 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.Equal(6.5D, CDec(Escalar("SELECT Estandar FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'")))
         Assert.Equal("Mts", Escalar("SELECT id_unidad_medida FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
         Assert.Equal("Tuberia", Escalar("SELECT tipo_pieza FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        ' The internal material left blank is stored as none; so are a blank unit and standard.
+        Assert.IsType(Of DBNull)(Escalar("SELECT id_material_solvirel FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-39'"))
+        Contestando(Sub()
+                        C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-40"
+                        C(Of TextBox)(v, "TextBox7").Text = ""
+                        C(Of ComboBox)(v, "ComboBox48").SelectedIndex = -1
+                        C(Of ComboBox)(v, "ComboBox48").Text = ""
+                    End Sub)
+        m = Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal("Se ha creado un nuevo material", m.Last())
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'MC-I8B-40' AND Estandar IS NULL AND id_unidad_medida IS NULL"))
         VentanasTests.Cerrar()
     End Sub
 
@@ -169,9 +180,12 @@ Public Class IsometricoMaterialesSoportesTests
         Dim revs = C(Of DataGridView)(v, "DataGridView19")
         Assert.NotEmpty(revs.Rows)
         Assert.All(revs.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal(851, CInt(r.Cells(0).Value)))
+        ' The drawing's one joint is not annulled.
+        Assert.Equal(0, CInt(revs.Rows(0).Cells("ANULADAS").Value))
         DobleClic(v, "DataGridView19", 0)
         Assert.True(C(Of DataGridView)(v, "DataGridView21").Visible)
         Assert.NotEmpty(C(Of DataGridView)(v, "DataGridView21").Rows)
+        Assert.Equal(0, CInt(C(Of DataGridView)(v, "DataGridView21").Rows(0).Cells("ANULADAS").Value))
         VentanasTests.Cerrar()
     End Sub
 
@@ -436,6 +450,11 @@ Public Class IsometricoMaterialesSoportesTests
         Contestando(Sub() g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(g, {New DataGridViewCellEventArgs(6, fila.Index)}))
         Assert.Equal("pte_soldar", C(Of GroupBox)(v, "GroupBox41").Text)
+        Assert.Contains("1", Columna(C(Of DataGridView)(v, "DataGridView12"), "cod_union"))
+        ' On the total of joints it lists them all.
+        Contestando(Sub() g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(g, {New DataGridViewCellEventArgs(2, fila.Index)}))
+        Assert.Equal("total_uniones", C(Of GroupBox)(v, "GroupBox41").Text)
         Assert.Contains("1", Columna(C(Of DataGridView)(v, "DataGridView12"), "cod_union"))
         VentanasTests.Cerrar()
     End Sub
@@ -704,6 +723,15 @@ Public Class IsometricoMaterialesSoportesTests
         Dim elemento = CInt(Escalar("SELECT id_elemento_soporte FROM gstpr_iso_ing_elementos_soporte WHERE id_variante = 854 AND unidades = 3"))
         ' The measures of the element at diameters 2 and 3, a row of the dimensions each.
         Dim medidas = C(Of Panel)(v, "Panel42").Controls.OfType(Of TextBox)()
+        ' A measure that is not a number, at the diameter saved last, keeps the rows of the others out too.
+        Dim ultimo = C(Of Panel)(v, "Panel42").Controls.OfType(Of ComboBox)().Last().Name.Split("_"c)(0)
+        Assert.Single(Contestando(Sub()
+                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_853_L_valorvariable_").Text = "1000"
+                                      medidas.Single(Function(t) t.Name = "3_5_" & elemento & "_853_L_valorvariable_").Text = "500"
+                                      medidas.Single(Function(t) t.Name = ultimo & "_5_" & elemento & "_853_L_valorvariable_").Text = "5x"
+                                      Clic(v, "Button98")
+                                  End Sub))
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_iso_ing_dimensiones_elementos_soportes WHERE id_variante = 854")))
         Assert.Empty(Contestando(Sub()
                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_853_L_valorvariable_").Text = "1000"
                                      medidas.Single(Function(t) t.Name = "2_5_" & elemento & "_854_H_valorvariable_").Text = "300"

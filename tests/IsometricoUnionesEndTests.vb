@@ -309,6 +309,18 @@ Public Class IsometricoUnionesEndTests
         Elegir(v, "ComboBox34", CInt(Num("SELECT MAX(id_wps) FROM gstpr_calidad_wps WHERE procedimiento = 'WPS-I8A'")))
         Contestando(Sub() Clic(v, "Button16"), Sub(d) Responder(d, DialogResult.Yes))
         Assert.Equal(2L, Num("SELECT COUNT(*) FROM gstpr_iso_union u JOIN gstpr_iso_produccion p USING (id_union) JOIN gstpr_calidad_wps w ON w.id_wps = p.id_wps WHERE w.procedimiento = 'WPS-I8A' AND u.colada1 = " & colada & " AND u.colada2 = " & colada & " AND u.id_isometrico = " & id))
+        ' A joint tested twice, its repetitions recorded as the program records them: the WPS goes to the
+        ' production row of the latest one.
+        Dim union = Num("SELECT MIN(id_union) FROM gstpr_iso_union WHERE id_isometrico = " & id)
+        For Each r In {1, 2}
+            Num("INSERT INTO gstpr_iso_repeticion_ensayos (fecha, id_union, id_informe, cod_repeticion, cod_repeticion_siguiente) VALUES (Now(), " & union & ", 1, " & r & ", " & r + 1 & ")")
+            Num("INSERT INTO gstpr_iso_produccion (id_union, id_cod_repeticion) SELECT " & union & ", MAX(id_repeticion) FROM gstpr_iso_repeticion_ensayos WHERE id_union = " & union)
+        Next
+        For Each u In Casillas(v, "Panel5").Values
+            u.Checked = True
+        Next
+        Contestando(Sub() Clic(v, "Button16"), Sub(d) Responder(d, DialogResult.Yes))
+        Assert.Equal(2L, Num("SELECT p.cod_repeticion FROM gstpr_iso_produccion x JOIN gstpr_iso_repeticion_ensayos p ON p.id_repeticion = x.id_cod_repeticion WHERE x.id_wps IS NOT NULL AND x.id_union = " & union))
         VentanasTests.Cerrar()
     End Sub
 
