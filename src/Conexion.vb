@@ -39,19 +39,19 @@ Public Class Conexion
 
     ' The same, with the values of the statement's @names given in pairs: "@name", value, "@name", value, ...
     Public Function manipuladorDatos(sql As String, ParamArray parametros() As Object) As Long
-        Dim cmd As New MySqlCommand(sql, conexion)
-        For i = 0 To parametros.Length - 2 Step 2
-            cmd.Parameters.AddWithValue(parametros(i), parametros(i + 1))
-        Next
-        Return Convert.ToInt64(cmd.ExecuteScalar())
+        Return Convert.ToInt64(comando(sql, parametros).ExecuteScalar())
     End Function
 
     Public Function consulta(sql As String, ParamArray parametros() As Object) As MySqlDataReader
+        Return comando(sql, parametros).ExecuteReader()
+    End Function
+
+    Private Function comando(sql As String, parametros() As Object) As MySqlCommand
         Dim cmd As New MySqlCommand(sql, conexion)
         For i = 0 To parametros.Length - 2 Step 2
             cmd.Parameters.AddWithValue(parametros(i), parametros(i + 1))
         Next
-        Return cmd.ExecuteReader()
+        Return cmd
     End Function
 
     ' The id of the last INSERT (or UPDATE ... AND last_insert_id(id)) run on this connection.
