@@ -59,7 +59,7 @@ Partial Public Class NorlalorWeldingBook
                                         id_datos_r = PSO_functions_Produccion.Añadir_Datos_Remesa_Calidad("update", id_remesa, isometrico, fila_enc_sap, tipo_ensayo, id_datos_r)
                                     End If
                                 ElseIf dgv.Rows(i).Cells(e.ColumnIndex).Value = "Realizado" Then
-                                    Exit Sub
+                                    Continue For
                                 End If
                         End Select
                     End If

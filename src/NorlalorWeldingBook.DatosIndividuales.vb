@@ -21,10 +21,9 @@ Partial Public Class NorlalorWeldingBook
             Dim L As Integer
             Dim K As Integer
             L = CInt(TextBox4.Text) 'filtro_zona 2 y 4 iso
-            ' TextBox6 holds the joint id that datos_individuales_union writes there. It is parsed
-            ' even when the refresh below filters by isometric, so a non-numeric value stops the
-            ' save before any joint is written.
-            K = CInt(TextBox6.Text) '
+            ' TextBox6 holds the joint id that datos_individuales_union writes there. Until a joint
+            ' is loaded it holds no number, and K is then -1.
+            K = IIf(Val(TextBox6.Text) > 0, TextBox6.Text, -1) '
 
             ' These -1 values, and Nothing for the two text fields, are what gets passed on for
             ' every field whose cofigurar flag is not 1.
@@ -355,6 +354,7 @@ Partial Public Class NorlalorWeldingBook
     ''' joint by the id in its first cell.
     ''' </summary>
     Private Sub datos_individuales_union(sender As DataGridView, e As DataGridViewCellMouseEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
 
         If btn_seleccionado = 2 Then
 

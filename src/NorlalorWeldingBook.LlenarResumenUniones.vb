@@ -16,6 +16,7 @@ Partial Public Class NorlalorWeldingBook
     ''' drawing id (1, 2) or a circuit id (5). Cases 3 and 4 only select the row.
     ''' </summary>
     Private Sub desplegar_datos_zona2(sender As DataGridView, e As DataGridViewCellMouseEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Dim consultas_norlalor_ As New ConsultasNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
         sender.Rows(e.RowIndex).Selected = True
         Dim id_iso_ As Integer = sender.Rows(e.RowIndex).Cells(0).Value

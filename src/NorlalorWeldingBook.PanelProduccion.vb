@@ -421,7 +421,7 @@ Partial Public Class NorlalorWeldingBook
         }
 
         cb1_produccion_orden.ResetText()
-        cb1_produccion_orden.DataSource = todosColadas1
+        cb1_produccion_orden.DataSource = New Consultas_OrdenFabricacion(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica).GetOrdenFabricacion()
         cb1_produccion_orden.DisplayMember = "nombre"
         cb1_produccion_orden.ValueMember = "codigo"
 

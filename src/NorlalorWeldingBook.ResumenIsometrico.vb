@@ -398,15 +398,14 @@ Partial Public Class NorlalorWeldingBook
 
 
     ''' <summary>
-    ''' Empty or non-numeric text makes Convert.ToInt32 throw a FormatException, for example when
-    ''' the box is cleared before typing a new number. Otherwise the field keeps the last value that
-    ''' parsed.
+    ''' Val reads the leading number of the text, so an empty or non-numeric box gives 0, for
+    ''' example when the box is cleared before typing a new number.
     ''' </summary>
     Private Sub tb_cantidad_uniones_a_crear_TextChanged(sender As System.Windows.Forms.TextBox, e As System.EventArgs)
         If sender.Name.Contains("uniones_a_crear") Then
-            cantidad = Convert.ToInt32(sender.Text)
+            cantidad = CInt(Val(sender.Text))
         ElseIf sender.Name.Contains("num_inicial") Then
-            inicial = Convert.ToInt32(sender.Text)
+            inicial = CInt(Val(sender.Text))
         End If
 
     End Sub

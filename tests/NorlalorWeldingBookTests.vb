@@ -223,9 +223,14 @@ Public Class NorlalorWeldingBookTests
         Dim id = Crear_isometrico(v, "ISO-I7-MAS")
         Modo_union(v, "ISO-I7-MAS")
         Dim cantidad = VentanasTests.Todos(v).First(Function(t) t.Name = "uniones_a_crear")
+        ' A box left empty, or with no number, before the number is typed.
+        cantidad.Text = ""
+        Perder_foco(cantidad)
         cantidad.Text = "3"
         Perder_foco(cantidad)
         Dim inicial = VentanasTests.Todos(v).First(Function(t) t.Name = "num_inicial")
+        inicial.Text = "x"
+        Perder_foco(inicial)
         inicial.Text = "10"
         Perder_foco(inicial)
         Contestando(Sub() Boton(v, "Crear_Uniones").PerformClick())
@@ -243,6 +248,10 @@ Public Class NorlalorWeldingBookTests
         Mensajes(v, "Button14")
         Assert.Equal("10=TI-MAS,11=TI-MAS,12=-", Uniones(id, "Tie_in"))
 
+        ' Back in mode Unión no joint is loaded and the ID box is empty; the save still writes the selected joints.
+        Clic(v, "Button1")
+        Modo_union(v, "ISO-I7-MAS")
+        Assert.Equal("", C(v, "TextBox6").Text)
         ' After "Reset Etiquetas", "Cód Unión / Guardar" writes the switched-on observations onto the selected joints.
         Boton(v, "Configurar_Uniones").PerformClick()
         Boton(v, "btn_Observaciones_0").PerformClick()
@@ -398,6 +407,11 @@ Public Class NorlalorWeldingBookTests
         Assert.Null(Escalar("SELECT id_colada FROM gstpr_calidad_coladas WHERE colada = 'I7-COL-1'"))
         Contestando(Sub() Boton(v, "btn_crear_colada").PerformClick(), Sub(d) Responder(d, DialogResult.Yes))
         Dim id = Escalar("SELECT id_colada FROM gstpr_calidad_coladas WHERE tipo_colada = 0 AND asunto = 1 AND colada = 'I7-COL-1'")
+        Assert.Equal(CInt(id), CInt(Nombrado(Of ComboBox)(v, "cb_produccion_Colada1").SelectedValue))
+        ' The order combo lists the project's fabrication orders, and a pick in it leaves the heat alone.
+        Dim orden = Nombrado(Of ComboBox)(v, "cb1_produccion_orden")
+        orden.SelectedValue = 902
+        Assert.Equal("902", orden.Text)
         Assert.Equal(CInt(id), CInt(Nombrado(Of ComboBox)(v, "cb_produccion_Colada1").SelectedValue))
         VentanasTests.Cerrar()
     End Sub
@@ -558,6 +572,8 @@ Public Class NorlalorWeldingBookTests
         Boton(v, "btn1_0_marcar_end").PerformClick()
         Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Dim fila = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "1").Index
+        ' L.P. Final (test 2) of the first joint is already done.
+        Escalar("INSERT INTO gstpr_calidad_datos_remesa (id_isometrico, id_union, id_tipo_ensayo, requerida, realizado) VALUES (" & id & ", " & CInt(g.Rows(0).Cells(38).Value) & ", 2, '1', 1)")
         Pulsar_celda(g, 2, fila)
         ' The grid the click replaced gave its focus on: the window still takes keys.
         Assert.True(v.ContainsFocus)
@@ -574,6 +590,7 @@ Public Class NorlalorWeldingBookTests
         Dim uniones = g.Rows.Count
         Pulsar_celda(g, 3, -1)
         Assert.Equal(CLng(uniones), CLng(Escalar(requeridos & "2")))
+        Assert.NotSame(g, Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"))
         ' A press released on the header, or on the header released on a joint, is no click.
         g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
         Pulsar_celda(g, 4, fila, soltar_en_fila:=-1)
