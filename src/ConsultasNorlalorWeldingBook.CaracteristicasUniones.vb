@@ -224,10 +224,10 @@ GROUP BY
     FROM gstpr_wm_uniones AS u LEFT JOIN gstpr_wm_tramos AS t ON t.id_tramo = u.id_tramo LEFT JOIN gstpr_wm_datos_estados_pintura AS ep ON ep.id_tramo = t.id_tramo and ep.f_eliminar IS NULL
 	LEFT JOIN gstpr_wm_estados_pintura AS e ON e.id_estado_pintura = ep.id_estado_pintura AND ep.f_eliminar IS NULL WHERE u.f_eliminar IS NULL GROUP BY u.id_union window w as 
     (PARTITION BY e.cod_estado_pintura ORDER BY u.id_union ASC ROWS BETWEEN UNBOUNDED PRECEDING AND CURRENT ROW ))
-    SELECT z.id_union, z.cod_union, z.cod_isometrico, z.cod_circuito, z.cod_tramo, z.est_activo, if(z.est_fabricacion='pintad@' AND (z.est_pintura <> 'liberado' OR NOT ISNULL(z.est_pintura)) , z.est_pintura, z.est_fabricacion) as est_fabricacion, z.est_ensayo, z.cod_orden_fabricacion, "
-        ' In sql0, the if() condition holds whenever est_pintura is not NULL, because NULL <>
-        ' 'liberado' gives NULL. So a 'pintad@' union with any paint status, 'liberado' included,
-        ' shows that paint status, and one without a paint status keeps 'pintad@'.
+    SELECT z.id_union, z.cod_union, z.cod_isometrico, z.cod_circuito, z.cod_tramo, z.est_activo, if(z.est_fabricacion='pintad@' AND (z.est_pintura <> 'liberado' AND NOT ISNULL(z.est_pintura)) , z.est_pintura, z.est_fabricacion) as est_fabricacion, z.est_ensayo, z.cod_orden_fabricacion, "
+        ' In sql0, the if() condition holds only when est_pintura is set and is not 'liberado'.
+        ' So a 'pintad@' union shows its paint status until that status is 'liberado', and one
+        ' with 'liberado' or without a paint status keeps 'pintad@'.
         Dim sql1 As String = Nothing
         Dim sql5 As String = " FROM("
         Dim sql6 As String = "SELECT u.id_union, u.cod_union, t.cod_tramo, i.cod_isometrico, c.cod_circuito, cr.cod_caracteristica, car.id_valor, w.cod_orden_fabricacion, 
@@ -319,7 +319,7 @@ FIRST_VALUE(e3.cod_estado_ensayo) over w2 AS est_ensayo, "
         Dim sql0 As String = "WITH w as (SELECT t.id_isometrico, MIN( ep.id_estado_pintura ) over w as id_est_pintura, FIRST_VALUE(e.cod_estado_pintura) over w AS est_pintura 
     FROM gstpr_wm_datos_estados_pintura AS ep LEFT JOIN gstpr_wm_tramos AS t ON t.id_tramo = ep.id_tramo LEFT JOIN gstpr_wm_estados_pintura AS e ON e.id_estado_pintura = ep.id_estado_pintura 
     AND ep.f_eliminar IS NULL WHERE t.f_eliminar IS NULL AND ep.f_eliminar IS NULL window w as (PARTITION BY t.id_isometrico ORDER BY ep.id_estado_pintura ASC ROWS BETWEEN UNBOUNDED PRECEDING AND CURRENT ROW )) 
-    SELECT z.id_isometrico, z.cod_isometrico, z.est_activo, if(z.est_fabricacion='pintad@' AND (z.est_pintura <> 'liberado' OR NOT ISNULL(z.est_pintura)) , z.est_pintura, z.est_fabricacion) as est_fabricacion, 
+    SELECT z.id_isometrico, z.cod_isometrico, z.est_activo, if(z.est_fabricacion='pintad@' AND (z.est_pintura <> 'liberado' AND NOT ISNULL(z.est_pintura)) , z.est_pintura, z.est_fabricacion) as est_fabricacion, 
     z.est_ensayo, "
         Dim sql1 As String = Nothing
         Dim sql5 As String = " FROM("

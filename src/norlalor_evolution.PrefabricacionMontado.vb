@@ -135,7 +135,8 @@ WHERE NOT EXISTS (SELECT id_end_requerido FROM gstpr_wm_end_requeridos WHERE id_
     ''' <summary>
     ''' Replaces each selected joint's active production row. The old row is soft-deleted and a copy
     ''' is inserted. A combo left at 0 keeps the old column value, because its column name is
-    ''' written instead of a number. The fabrication order always stays as it was.
+    ''' written instead of a number; a second pipefitter or welder chosen alone goes to the first
+    ''' column only if that one is empty. The fabrication order always stays as it was.
     ''' </summary>
     Public Sub modificar_prefabricacion()
         Dim insert As New InsertNorlalorWeldingBook(id_asunto_, _auth_id, id_cliente_, id_ObraGenerica)
@@ -165,19 +166,13 @@ WHERE NOT EXISTS (SELECT id_end_requerido FROM gstpr_wm_end_requeridos WHERE id_
                 End Select
             End If
         Next
-        If tubero1 = 0 And tubero2 <> 0 Then
-            tubero1 = tubero2
-            tubero2 = 0
-        ElseIf tubero1 = 0 And tubero2 = 0 Then
+        If tubero1 = 0 And tubero2 = 0 Then
             If MsgBox("No ha seleccionado tuberos, continuar?", vbYesNo) = vbNo Then
                 Exit Sub
             End If
         End If
 
-        If soldador1 = 0 And soldador2 <> 0 Then
-            soldador1 = soldador2
-            soldador2 = 0
-        ElseIf soldador1 = 0 And soldador2 = 0 Then
+        If soldador1 = 0 And soldador2 = 0 Then
             If MsgBox("No ha seleccionado soldadores, continuar?", vbYesNo) = vbNo Then
                 Exit Sub
             End If
@@ -204,8 +199,8 @@ WHERE NOT EXISTS (SELECT id_end_requerido FROM gstpr_wm_end_requeridos WHERE id_
                 ' Both statements run in one call. The INSERT copies from the row that was just
                 ' soft-deleted, so it must stay second.
                 insert.ejecutar_update("UPDATE gstpr_wm_datos_produccion_union SET f_eliminar = Now(), e_eliminar = " & _auth_id & " WHERE id_datos_produccion_union = " & Integer.Parse(id_dat_prod_union) & "; 
-INSERT INTO gstpr_wm_datos_produccion_union (id_union, id_orden_fabricacion, soldador1, soldador2, tubero1, tubero2, material_aporte, wps, f_crear, e_crear) SELECT id_union, id_orden_fabricacion, " & IIf(soldador1 = 0, "soldador1", soldador1) & ", " & IIf(soldador2 = 0, "soldador2", soldador2) & ", 
-                    " & IIf(tubero1 = 0, "tubero1", tubero1) & ", " & IIf(tubero2 = 0, "tubero2", tubero2) & ", " & IIf(material_aporte = 0, "material_aporte", material_aporte) & ", 
+INSERT INTO gstpr_wm_datos_produccion_union (id_union, id_orden_fabricacion, soldador1, soldador2, tubero1, tubero2, material_aporte, wps, f_crear, e_crear) SELECT id_union, id_orden_fabricacion, " & IIf(soldador1 = 0, IIf(soldador2 = 0, "soldador1", "IFNULL(soldador1, " & soldador2 & ")"), soldador1) & ", " & IIf(soldador2 = 0, "soldador2", IIf(soldador1 = 0, "IF(soldador1 IS NULL, soldador2, " & soldador2 & ")", soldador2)) & ", 
+                    " & IIf(tubero1 = 0, IIf(tubero2 = 0, "tubero1", "IFNULL(tubero1, " & tubero2 & ")"), tubero1) & ", " & IIf(tubero2 = 0, "tubero2", IIf(tubero1 = 0, "IF(tubero1 IS NULL, tubero2, " & tubero2 & ")", tubero2)) & ", " & IIf(material_aporte = 0, "material_aporte", material_aporte) & ", 
                     " & IIf(wps = 0, "wps", wps) & ", Now(), " & _auth_id & " FROM gstpr_wm_datos_produccion_union WHERE id_datos_produccion_union = " & Integer.Parse(id_dat_prod_union) & ";")
 
             Next

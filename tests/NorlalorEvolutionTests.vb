@@ -414,6 +414,14 @@ Public Class NorlalorEvolutionTests
         Dim m = Contestando(Sub() Hallar(Of Button)(v, "btunion_fabricada").PerformClick())
         Assert.Equal({"Introduzca al menos un soldador. Proceso cancelado"}, m)
         Assert.Equal(3, Escalar("SELECT id_estado_fabricacion FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        ' Modificar with only the second pipefitter keeps the first; a lone welder fills the empty first slot.
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Hallar(Of ComboBox)(v, "emp_cbtubero2").SelectedValue = 901
+        Hallar(Of ComboBox)(v, "emp_cbsoldador2").SelectedValue = 902
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btmodificar").PerformClick()))
+        Assert.Equal("1/901/902/", Escalar("SELECT concat(IFNULL(tubero1, ''), '/', IFNULL(tubero2, ''), '/', IFNULL(soldador1, ''), '/', IFNULL(soldador2, '')) FROM gstpr_wm_datos_produccion_union WHERE f_eliminar IS NULL AND id_union = " & u))
         VentanasTests.Cerrar()
     End Sub
 
@@ -493,6 +501,11 @@ Public Class NorlalorEvolutionTests
         Assert.Equal(3, Escalar("SELECT id_estado_pintura FROM gstpr_wm_datos_estados_pintura WHERE f_eliminar IS NULL AND id_tramo = " & t))
         Assert.Equal(7, Escalar("SELECT e.id_estado_fabricacion FROM gstpr_wm_datos_estados_union AS e JOIN gstpr_wm_uniones AS u ON u.id_union = e.id_union WHERE e.f_eliminar IS NULL AND u.id_tramo = " & t))
         Assert.Equal({"bloqueo_estados_pintura"}, m)
+        ' Once its spool's painting is released, the joint shows 'pintad@' again.
+        Escalar("UPDATE gstpr_wm_datos_estados_pintura SET id_estado_pintura = 6 WHERE f_eliminar IS NULL AND id_tramo = " & t)
+        Pestañas(v).SelectedIndex = 0
+        Abrir_uniones(v)
+        Assert.Equal("pintad@", Fila(Lista(v), "cod_union", cod & "-U").Cells("est_fabricacion").Value)
         VentanasTests.Cerrar()
     End Sub
 
