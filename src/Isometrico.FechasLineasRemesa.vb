@@ -44,19 +44,19 @@ WHERE dr.id_union= " & union & rep & vardefinida & " GROUP BY dr.id_tipo_ensayo"
             tabla48.Clear()
             tbl.Fill(tabla48)
 
-            ' Starts far in the future so the loop keeps the earliest test date among the rows;
+            ' Starts far in the future so the loop keeps the earliest test date among the dated rows;
             ' "01/01" reads the same whether the culture puts day or month first.
             fecha_ensayo = CDate("01/01/2050")
             For Each row In tabla48.Rows
-                If row("fecha_ensayo") < fecha_ensayo Then
+                If Not IsDBNull(row("fecha_ensayo")) AndAlso row("fecha_ensayo") < fecha_ensayo Then
                     fecha_ensayo = row("fecha_ensayo")
                 End If
             Next
 
             ' Only the first row is read: every row shares the same joint and so the same
-            ' production join. A missing date becomes 01/01/2000.
-            fecha_armado = IIf(IsDBNull(tabla48.Rows(0).Item("fecha_armado")), CDate("01/01/2000"), tabla48.Rows(0).Item("fecha_armado"))
-            fecha_soldado = IIf(IsDBNull(tabla48.Rows(0).Item("fecha_soldado")), CDate("01/01/2000"), tabla48.Rows(0).Item("fecha_soldado"))
+            ' production join. A missing date, or no row at all, becomes 01/01/2000.
+            fecha_armado = If(tabla48.Rows.Count = 0 OrElse IsDBNull(tabla48.Rows(0).Item("fecha_armado")), CDate("01/01/2000"), tabla48.Rows(0).Item("fecha_armado"))
+            fecha_soldado = If(tabla48.Rows.Count = 0 OrElse IsDBNull(tabla48.Rows(0).Item("fecha_soldado")), CDate("01/01/2000"), tabla48.Rows(0).Item("fecha_soldado"))
 
             cnx.mytrans.Commit()
             cnx.cerrarConexion()

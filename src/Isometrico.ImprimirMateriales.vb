@@ -209,8 +209,8 @@ LEFT JOIN gstpr_prod_list_listademateriales as lm on lm.id_lista_mat=le.id_lista
 LEFT JOIN gstpr_iso_isometricos as i on i.id_isometrico=lm.id_isometrico
 LEFT JOIN gstpr_prod_list_material_cliente as lc on lc.id_material=le.id_material
 WHERE lm.id_asunto= @id_asunto" & condicion_isometrico & " GROUP BY le.id_elementos_lista " & condicion_estado & ") as z
-LEFT JOIN gstpr_prod_list_asignacionmateriales as lg on lg.id_material1=z.id_elementos_lista
-LEFT JOIN gstpr_prod_list_asignacionmateriales as lg2 on lg2.id_material2=z.id_elementos_lista
+LEFT JOIN gstpr_prod_list_asignacionmateriales as lg on lg.id_material1 IN (SELECT d1.id_despiece FROM gstpr_prod_list_despiece as d1 WHERE d1.id_elementos_lista=z.id_elementos_lista)
+LEFT JOIN gstpr_prod_list_asignacionmateriales as lg2 on lg2.id_material2 IN (SELECT d2.id_despiece FROM gstpr_prod_list_despiece as d2 WHERE d2.id_elementos_lista=z.id_elementos_lista)
 LEFT JOIN gstpr_iso_union as u on u.id_union=lg.id_union
 LEFT JOIN gstpr_iso_union as u2 on u2.id_union=lg2.id_union
 GROUP BY z.id_elementos_lista"

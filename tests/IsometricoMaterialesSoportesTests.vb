@@ -431,11 +431,16 @@ Public Class IsometricoMaterialesSoportesTests
                                                                       C(Of RadioButton)(v, "RadioButton44").Checked = True
                                                                       Clic(v, "Button48")
                                                                   End Sub))
-        ' Without it, the button exports the material list of the isometric to Excel.
+        ' Without it, the button exports the material list of the isometric to Excel, with the joint
+        ' that each element's cut piece is assigned to.
+        Escalar("INSERT INTO gstpr_prod_list_asignacionmateriales (id_union, id_material1, id_material2, id_usuario, fecha) VALUES (851, 852, 852, 1, Now())")
         Assert.Empty(Contestando(Sub()
                                      C(Of RadioButton)(v, "RadioButton44").Checked = False
                                      Clic(v, "Button48")
                                  End Sub))
+        Dim fila = v.tabla03.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("lista_materiales")) = "LISTA-I8B-851")
+        Assert.Equal("1", CStr(fila("cod_union")))
+        Assert.Equal("1", CStr(fila("union2")))
         VentanasTests.Cerrar()
     End Sub
 

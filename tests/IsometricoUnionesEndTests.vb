@@ -695,6 +695,34 @@ Public Class IsometricoUnionesEndTests
     End Sub
 
     <Fact>
+    Public Sub todo_A_mira_la_soldadura_de_cada_union()
+        Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
+        Dim remesa = Remesa_de_laboratorio(v, "838", New Date(2034, 2, 11))
+        Dim u = Num("SELECT MIN(id_union) FROM gstpr_calidad_datos_remesa WHERE id_tipo_ensayo = 3 AND remesa = " & remesa)
+        ' The first joint was welded after the test date; the second one's batch line is a repetition's.
+        Num("INSERT INTO gstpr_iso_produccion (id_union, fecha_soldado) VALUES (" & u & ", '2034-02-16')")
+        Num("UPDATE gstpr_calidad_datos_remesa SET id_cod_repeticion = 1 WHERE id_tipo_ensayo = 3 AND remesa = " & remesa & " AND id_union > " & u)
+        C(Of TabControl)(v, "TabControl4").SelectedIndex = 1
+        C(Of ComboBox)(v, "ComboBox14").Text = "CARP-I8A-38"
+        Clic(v, "Button59")
+        Elegir(v, "ComboBox22", remesa)
+        Elegir(v, "ComboBox29", 1)
+        C(Of ComboBox)(v, "ComboBox54").Text = "INF-I8A-38"
+        Clic(v, "Button53")
+        Dim informe = CInt(Num("SELECT id_informe FROM gstpr_iso_informe WHERE informe = 'INF-I8A-38'"))
+        Elegir(v, "ComboBox54", informe)
+        Clic(v, "Button55")
+        For Each b In VentanasTests.Todos(AccesoTests.Control(v, "Panel4")).OfType(Of CheckBox)().Where(Function(c) c.Name.Contains("_union_"))
+            b.Checked = True
+        Next
+        Dim m = Contestando(Sub() Pulsar(AccesoTests.Control(v, "Label159")), Sub(d) Responder(d, DialogResult.Yes))
+        ' Only the joint welded late is refused.
+        Assert.Contains("Ha introducido 1 resultados con valor A", m)
+        Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_calidad_resultados_ensayos WHERE id_ensayo = 3 AND id_informe = " & informe & " AND id_union > " & u))
+        VentanasTests.Cerrar()
+    End Sub
+
+    <Fact>
     Public Sub la_casilla_del_isometrico_elige_sus_uniones_y_limpiar_las_deja()
         Dim v = VentanasTests.Abrir(Of Isometrico)("Button3")
         Dim id = Nuevo_isometrico(v, "837")
