@@ -293,6 +293,7 @@ WHERE d.calidad = '1' AND d.id_documento= " & id_documento
             End While
             Data.Close()
         End If
+        conexionBD.cerrarConexion()
         Return calidad
     End Function
     Function GetDocumentosSubidosOt(ByVal id_not As Integer, ByVal id_documento As Integer) As DataTable 'Gestión_de_documentos

@@ -155,7 +155,7 @@ Partial Public Class Resumen_Asunto
                     administracion) VALUES (" & id_asunto_ & ", " & id_detalle & ", " & Str(cantidad_total_cert) & ", " & fecha_certificada & ", 
                     " & id_not & ", '" & MySqlHelper.EscapeString(If(observaciones_cert, "")) & "', 1)"
             c.manipuladorDatos(sql)
-            ' The value read here is the filter for every production update in the loop below.
+            ' The value read here is written into every production row updated in the loop below.
             Dim id_ejecutado As Integer = c.ultimo_id("gstpr_prod_ejecutado")
             Dim id_produccion As Integer
             ' Each selected production row is tied to the execution record. A non-numeric

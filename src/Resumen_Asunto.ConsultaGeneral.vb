@@ -244,7 +244,7 @@ GROUP BY y.id_not " & campo1 & ") as w " & group_by_2 & ordenar
             Next
             ' The average price comes from the column totals, not from the average of the per-row
             ' prices.
-            Dim pmedio = totalCertificado / totalhoras
+            Dim pmedio = If(totalhoras = 0, 0.0, totalCertificado / totalhoras)
             'Mostramos el resultado
             TextBox51.Text = Format(Decimal.Parse(totalCertificado), "N") & " €"
             TextBox52.Text = Format(Decimal.Parse(totalhoras), "N")

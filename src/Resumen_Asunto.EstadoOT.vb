@@ -303,7 +303,7 @@ SUM(p.hr) AS hr,
 SUM(IF(p.grabar_cliente= 'S',p.hcl, NULL)) AS hcl
 FROM gstpr_prod_not as n
 LEFT JOIN gstpr_prod_produccion AS p ON p.id_not=n.id_not AND p.fecha_elimina IS NULL AND p.id_tipohora IN (1,2,3,4,5,6,9,16,17)
-WHERE (n.id_asunto= @id_asunto AND n.fecha_fin IS NULL And n.id_not Not IN (SELECT 
+WHERE (n.fecha_eliminacion IS NULL AND n.id_asunto= @id_asunto AND n.fecha_fin IS NULL And n.id_not Not IN (SELECT 
             c.id_not
         From gstpr_prod_certificado As c
             Where c.fecha_eliminacion IS NULL AND c.asunto = @id_asunto)) 

@@ -222,6 +222,14 @@ Public Class FormProduccionTests
             Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("calidad.i11@empresa.example"))
         Assert.Contains("obra.i11@empresa.example", correo)
         Assert.Contains("tecnico@empresa.example", correo)
+        ' Asking for the quality mail again and again holds no more server sessions.
+        Dim q As New Consultas_Form_Produccion("1", "1", "1")
+        Dim sesiones = "SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER = 'norlalor'"
+        Dim abiertas = CLng(Valor(sesiones))
+        For i = 1 To 5
+            q.GetDocumentosOtCalidad(1101)
+        Next
+        Assert.True(CLng(Valor(sesiones)) <= abiertas + 1)
         VentanasTests.Cerrar()
     End Sub
 

@@ -103,6 +103,11 @@ Public Class ResumenAsuntoTests
         Assert.Equal(Suma(g, "certificado"), Numero(C(ra, "TextBox4")))
         Assert.Equal(Suma(g, "hr"), Numero(C(ra, "TextBox93")))
         Pulsar(ra, "Button55")
+        ' "Dias sin actividad" leaves out a deleted order.
+        AccesoTests.Escalar("UPDATE gstpr_prod_not SET fecha_eliminacion = NOW() WHERE id_not = 1203")
+        Evento(C(ra, "Label3"), "OnDoubleClick", EventArgs.Empty)
+        Assert.Contains("OT-I14-C", Columna(g, "n_ot"))
+        Assert.DoesNotContain("OT-R12C", Columna(g, "n_ot"))
         Cerrar()
     End Sub
 
@@ -151,6 +156,10 @@ Public Class ResumenAsuntoTests
         ' The pie has a slice per group of Panel3, of the group's contract hours.
         Dim grupo = Textos(ra, "Panel3")
         Assert.Equal(Numero(C(ra, "Hcl_contrato10")), Punto(ra, "Chart1", "Series1", grupo(0)))
+        ' With no hours recorded the average price is 0.
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET hr = 0")
+        Pulsar(ra, "Button9")
+        Assert.Equal(0D, Numero(C(ra, "TextBox56")))
         Cerrar()
     End Sub
 
