@@ -20,11 +20,12 @@ Partial Public Class ConsultasNorlalorWeldingBook
         Dim filtro_pieza2 As String = Nothing
 
 
-        ' 1 and 2 both filter by drawing. segunda_consulta also goes into each GROUP BY, so counts
-        ' are split per filtered drawing, spool, line or circuit. Only values 1 to 5 set these
-        ' strings.
+        ' 1 to 4 filter by drawing: in modes Spool (3) and Línea (4) the window still passes the
+        ' isometric of TextBox4, so the spool and line cases are not reached. segunda_consulta also
+        ' goes into each GROUP BY, so counts are split per filtered drawing or circuit. Only values
+        ' 1 to 5 set these strings.
         Select Case filtro
-            Case 1, 2
+            Case 1, 2, 3, 4
                 consult_filtro = "i.id_isometrico = " & id_
                 segunda_consulta = " i.id_isometrico"
 
@@ -160,8 +161,9 @@ FROM
         Dim filtro_pieza2 As String = Nothing
 
 
+        ' 1 to 4 filter by drawing, as in calculo_uniones_totales_requeridas.
         Select Case filtro
-            Case 1, 2
+            Case 1, 2, 3, 4
                 consult_filtro = "i.id_isometrico = " & id_
                 segunda_consulta = " i.id_isometrico"
 

@@ -341,6 +341,8 @@ Partial Public Class norlalor_evolution
 WHERE id_end_requerido = " & existe_req & ";", "id_estado_end_requerido")
                             If estado_id > 3 Then
                                 MsgBox("El ensayo esta realizado, no se puede eliminar.Proceso Cancelado")
+                                query.estado_padre_end(id_tramo)
+                                actualizar_grid_iso_circ_unio_tramo(TCInicio.TabPages(TCInicio.SelectedIndex).Tag, TCInicio.TabPages(TCInicio.SelectedIndex).Text, TCInicio.TabPages(TCInicio.SelectedIndex).Name)
                                 Exit Sub
                             End If
 

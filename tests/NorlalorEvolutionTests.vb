@@ -544,6 +544,19 @@ Public Class NorlalorEvolutionTests
         Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btbt_desmarcar").PerformClick()))
         Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_end_requeridos WHERE f_eliminar IS NULL AND id_union = " & u)))
         Assert.Equal(1, Escalar("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
+        ' RX still to do and LP already reported: Desmarcar drops RX, stops at LP and leaves the joint as LP says.
+        Hallar(Of Button)(v, "bt2").PerformClick()
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Assert.Empty(Contestando(Sub() Hallar(Of Button)(v, "btbt_marcar").PerformClick()))
+        Escalar("UPDATE gstpr_wm_datos_estados_end_requerido AS d JOIN gstpr_wm_end_requeridos AS r ON r.id_end_requerido = d.id_end_requerido SET d.id_estado_end_requerido = 6 WHERE d.f_eliminar IS NULL AND r.f_eliminar IS NULL AND r.id_end = 2 AND r.id_union = " & u)
+        g = Lista(v)
+        g.ClearSelection()
+        Fila(g, "id_union", u.ToString()).Selected = True
+        Assert.Equal({"El ensayo esta realizado, no se puede eliminar.Proceso Cancelado"}, Contestando(Sub() Hallar(Of Button)(v, "btbt_desmarcar").PerformClick()))
+        Assert.Equal(0L, Convert.ToInt64(Escalar("SELECT COUNT(*) FROM gstpr_wm_end_requeridos WHERE f_eliminar IS NULL AND id_end = 1 AND id_union = " & u)))
+        Assert.Equal(6, Escalar("SELECT id_estado_ensayo FROM gstpr_wm_datos_estados_union WHERE f_eliminar IS NULL AND id_union = " & u))
         VentanasTests.Cerrar()
     End Sub
 

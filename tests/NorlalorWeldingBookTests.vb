@@ -562,6 +562,11 @@ Public Class NorlalorWeldingBookTests
         Assert.Null(Casilla(v, "tlp_uniones_1_1tb_total"))
         CType(C(v, "rb_1"), RadioButton).Checked = True
         Assert.Equal("2", Casilla(v, "tlp_uniones_1_1tb_total"))
+        ' In mode Spool the isometric of mode Unión stays, and the summary still counts its joints.
+        Clic(v, "Button9")
+        CType(C(v, "rb_3"), RadioButton).Checked = True
+        CType(C(v, "rb_1"), RadioButton).Checked = True
+        Assert.Equal("2", Casilla(v, "tlp_uniones_1_1tb_total"))
         VentanasTests.Cerrar()
     End Sub
 
