@@ -204,7 +204,7 @@ dr.id_union,
 dr.id_isometrico,
 COUNT(IF(dr.requerida, dr.id_tipo_ensayo, NULL)) as requeridos,
 COUNT(IF(dr.realizado=1, dr.id_tipo_ensayo, NULL)) as realizados,
-COUNT(IF(re.liberado=1, re.id_linea_remesa, NULL)) as end_liberados
+IF(COUNT(IF(dr.requerida, dr.id_tipo_ensayo, NULL))=COUNT(IF(re.liberado=1, re.id_linea_remesa, NULL)),1,0) as end_liberados
 FROM gstpr_calidad_datos_remesa as dr
 LEFT JOIN gstpr_calidad_resultados_ensayos as re on re.id_linea_remesa=dr.id_ensayo_union
 WHERE dr.fecha_eliminacion IS NULL GROUP BY dr.id_union) as y

@@ -7,13 +7,13 @@ Partial Public Class Isometrico
         'botonañadir a lista de materiales
         'comprobar campos
 
-        Dim material As String = IIf(IsNothing(ComboBox46.Text), "x", ComboBox46.Text)
+        Dim material As String = IIf(ComboBox46.Text = "", "x", ComboBox46.Text)
         ' A code typed literally as x is treated as missing too.
         If material = "x" Then
             MsgBox("Falta codigo de cliente")
             Exit Sub
         End If
-        Dim material_descripcion As String = IIf(IsNothing(TextBox50.Text), "x", TextBox50.Text)
+        Dim material_descripcion As String = IIf(TextBox50.Text = "", "x", TextBox50.Text)
         If material_descripcion = "x" Then
             MsgBox("Falta descripción de material")
             Exit Sub

@@ -103,8 +103,8 @@ Partial Public Class Isometrico
                     End If
                 Next
             Else
-                ' No and Cancel write nothing, but the commit, list reload and order steps after
-                ' the Select still run.
+                ' No and Cancel write nothing, but the commit and list reload after the Select
+                ' still run; the fabrication order is left as it is.
                 Dim Pregunta As MsgBoxResult = MsgBox("El soporte ya existe, ¿desea crear una revision?", MsgBoxStyle.YesNoCancel)
                 Select Case Pregunta
                     Case MsgBoxResult.Yes
@@ -168,7 +168,7 @@ Partial Public Class Isometrico
             OrdenFabricacion = ph.GetExisteOrdenFabricacion(id)
 
 
-            If OrdenFabricacion <> -1 Then 'Si existe la orden de fabricacion cuando aprobamos la revision matamos lo que se esta fabricando y lo que esta en pendiente pasaria a la nueva revision
+            If OrdenFabricacion <> -1 And existePrototipo <> id Then 'Si existe la orden de fabricacion cuando aprobamos la revision matamos lo que se esta fabricando y lo que esta en pendiente pasaria a la nueva revision
                 anular_orden_fabricacion(id)
 
                 DatosOrdenFabricacion = ph.GetDatosOrdenFabricacion(OrdenFabricacion)

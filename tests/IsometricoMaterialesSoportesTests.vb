@@ -74,6 +74,10 @@ Public Class IsometricoMaterialesSoportesTests
     Public Sub Crea_material_de_cliente_con_su_longitud_estandar()
         Dim m As List(Of String) = Nothing
         Dim v = Pagina(8, m)
+        ' A blank code, then a blank description, is refused before anything is asked.
+        Assert.Equal({"Falta codigo de cliente"}, Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.No)))
+        Contestando(Sub() C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-39")
+        Assert.Equal({"Falta descripción de material"}, Contestando(Sub() Clic(v, "Button44"), Sub(d) Responder(d, DialogResult.No)))
         Contestando(Sub()
                         C(Of ComboBox)(v, "ComboBox46").Text = "MC-I8B-39"
                         C(Of TextBox)(v, "TextBox50").Text = "Tubo 2 pulgadas"
@@ -182,10 +186,14 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.All(revs.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal(851, CInt(r.Cells(0).Value)))
         ' The drawing's one joint is not annulled.
         Assert.Equal(0, CInt(revs.Rows(0).Cells("ANULADAS").Value))
+        ' Joint 851 needs RX and LP, and both are released.
+        Escalar("INSERT INTO gstpr_calidad_datos_remesa (id_ensayo_union, id_isometrico, id_union, id_tipo_ensayo, requerida, realizado) VALUES (8511, 851, 851, 1, '1', 1), (8512, 851, 851, 2, '1', 1)")
+        Escalar("INSERT INTO gstpr_calidad_resultados_ensayos (id_linea_remesa, id_union, id_ensayo, liberado) VALUES (8511, 851, 1, 1), (8512, 851, 2, 1)")
         DobleClic(v, "DataGridView19", 0)
         Assert.True(C(Of DataGridView)(v, "DataGridView21").Visible)
         Assert.NotEmpty(C(Of DataGridView)(v, "DataGridView21").Rows)
         Assert.Equal(0, CInt(C(Of DataGridView)(v, "DataGridView21").Rows(0).Cells("ANULADAS").Value))
+        Assert.Equal(1, CInt(C(Of DataGridView)(v, "DataGridView21").Rows(0).Cells("END_LIBERADAS").Value))
         VentanasTests.Cerrar()
     End Sub
 
@@ -487,6 +495,11 @@ Public Class IsometricoMaterialesSoportesTests
         Assert.IsType(Of Date)(Escalar("SELECT o.fecha_cancelacion_fabricacion FROM gstpr_iso_sop_orden_fabricacion o JOIN gstpr_iso_sop_soportes_proyecto s ON s.id_soporte = o.id_soporte WHERE s.nombre = 'SOP-I8B-54' AND s.revision_del_soporte = 0"))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 1 AND fecha_elimina IS NULL"))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND fecha_elimina IS NOT NULL"))
+        ' Saved again with No to the revision, the support and its fabrication order stay as they are.
+        Contestando(Sub() C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54")
+        m = Contestando(Sub() Clic(v, "Button76"), Sub(d) Responder(d, DialogResult.No))
+        Assert.Equal({"El soporte ya existe, ¿desea crear una revision?", "El soporte se ha guardado"}, m)
+        Assert.IsType(Of DBNull)(Escalar("SELECT o.fecha_cancelacion_fabricacion FROM gstpr_iso_sop_orden_fabricacion o JOIN gstpr_iso_sop_soportes_proyecto s ON s.id_soporte = o.id_soporte WHERE s.nombre = 'SOP-I8B-54' AND s.revision_del_soporte = 1"))
         VentanasTests.Cerrar()
     End Sub
 

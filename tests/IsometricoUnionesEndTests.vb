@@ -266,6 +266,16 @@ Public Class IsometricoUnionesEndTests
         Clic(v, "Button47")
         Assert.Equal(New Date(2026, 3, 2), AccesoTests.Escalar("SELECT fecha_trameado FROM gstpr_iso_spool WHERE spool = 'SP-I8A-1' AND empleado_tramear = 8801 AND responsable_ejecucion = 1 AND id_isometrico = " & id))
         Assert.Equal("SP-I8A-1", C(Of DataGridView)(v, "DataGridView20").Rows(0).Cells("spool").Value)
+        ' Another spool with two joints, one fitted and welded and one with no dates yet, counts one done
+        ' and one still to do of each.
+        AccesoTests.Escalar("INSERT INTO gstpr_iso_spool (spool, id_isometrico) VALUES ('SP-I8A-2', " & id & ")")
+        Dim sp = AccesoTests.Escalar("SELECT id_spool FROM gstpr_iso_spool WHERE spool = 'SP-I8A-2' AND id_isometrico = " & id)
+        AccesoTests.Escalar("INSERT INTO gstpr_iso_union (cod_union, id_isometrico, spool) VALUES ('S1', " & id & ", " & sp & "), ('S2', " & id & ", " & sp & ")")
+        AccesoTests.Escalar("INSERT INTO gstpr_iso_produccion (id_union, fecha_armado, fecha_soldado) SELECT id_union, IF(cod_union = 'S1', '2026-03-03', NULL), IF(cod_union = 'S1', '2026-03-04', NULL) FROM gstpr_iso_union WHERE spool = " & sp)
+        Elegir_isometrico(v, id)
+        C(Of ComboBox)(v, "ComboBox47").SelectedValue = sp
+        Assert.Equal({"2", "1", "1", "1", "1"}, {"TextBox21", "TextBox14", "TextBox12", "TextBox13", "TextBox10"}.Select(Function(t) C(Of TextBox)(v, t).Text).ToArray())
+        Assert.Equal(1L, C(Of DataGridView)(v, "DataGridView20").Rows(1).Cells("total_fabricadas").Value)
         VentanasTests.Cerrar()
     End Sub
 
