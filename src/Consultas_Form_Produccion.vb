@@ -572,11 +572,11 @@ SUM(p.hr) AS hr,
 SUM(IF(p.grabar_cliente= 'S',p.hcl, NULL)) AS hcl
 FROM gstpr_prod_not as n
 LEFT JOIN gstpr_prod_produccion AS p ON p.id_not=n.id_not AND p.fecha_elimina IS NULL
-WHERE (n.id_asunto=  " & asunto & "  AND n.fecha_fin IS NULL AND p.fecha < DATE_SUB(now(),interval " & dias & " DAY) And n.id_not Not IN (SELECT 
+WHERE (n.fecha_eliminacion IS NULL AND n.id_asunto=  " & asunto & "  AND n.fecha_fin IS NULL And n.id_not Not IN (SELECT 
             c.id_not
         From gstpr_prod_certificado As c
             Where c.fecha_eliminacion IS NULL AND c.asunto =  " & asunto & " )) 
-GROUP BY n.id_not) AS p
+GROUP BY n.id_not HAVING IFNULL(MAX( p.fecha ), n.fecha) < DATE_SUB(now(),interval " & dias & " DAY)) AS p
 LEFT JOIN gstpr_prod_ejecutado AS c3 ON c3.id_not=p.id_not AND c3.fecha_eliminacion IS NULL 
 LEFT JOIN gstpr_prod_preciario AS p3 ON p3.id_preciario=c3.linea
 GROUP BY p.id_not) as q
@@ -1317,8 +1317,8 @@ LEFT JOIN gstpr_prod_not as n on n.tipo_actividad = t.id_tipo_actividad_cliente 
                     Data.Close()
                 End If
             End If
-            conexionBD.cerrarConexion()
         End If
+        conexionBD.cerrarConexion()
         Return num_linea
     End Function
     Public Function GetCod_contratista() As Integer

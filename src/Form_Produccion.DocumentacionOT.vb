@@ -369,10 +369,10 @@ Partial Public Class Form_Produccion
             cliente.UploadFile(fileStream, id_Upload & "." & extension_fichero)
             fileStream.Close()
 
-            ' This links the upload to an existing gestion row. If the document was never checked
-            ' for this work order, no row matches and nothing is updated.
-            Dim sql2 As String = "UPDATE gstpr_prod_documentacion_gestion SET id_upload = " & id_Upload & " WHERE id_not = " & id_not & " AND id_documento = " & id_documento
-            c.manipuladorDatos(sql2)
+            ' This links the upload to the order's gestion row. A document never checked for this
+            ' work order gets its row here, not required (requerido 0), so the upload is kept.
+            Dim sql2 As String = "INSERT INTO gstpr_prod_documentacion_gestion (id_not, id_documento, requerido, empleado_creacion, fecha_creacion, id_upload) VALUES (@id_not, @id_documento, '0', @empleado, Now(), @id_upload) ON DUPLICATE KEY UPDATE id_upload = @id_upload"
+            c.manipuladorDatos(sql2, "@id_not", id_not, "@id_documento", id_documento, "@empleado", _auth_id, "@id_upload", id_Upload)
 
 
             ' The commit happens only after the transfer and the link succeed. Any exception

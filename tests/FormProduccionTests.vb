@@ -222,12 +222,13 @@ Public Class FormProduccionTests
             Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains("calidad.i11@empresa.example"))
         Assert.Contains("obra.i11@empresa.example", correo)
         Assert.Contains("tecnico@empresa.example", correo)
-        ' Asking for the quality mail again and again holds no more server sessions.
+        ' Asking for the quality mail, or the Tarragona line of another contract, again and again holds no more server sessions.
         Dim q As New Consultas_Form_Produccion("1", "1", "1")
         Dim sesiones = "SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER = 'norlalor'"
         Dim abiertas = CLng(Valor(sesiones))
         For i = 1 To 5
             q.GetDocumentosOtCalidad(1101)
+            q.GetNum_linea_tarragona(1101, 1, 0)
         Next
         Assert.True(CLng(Valor(sesiones)) <= abiertas + 1)
         VentanasTests.Cerrar()
@@ -280,6 +281,11 @@ Public Class FormProduccionTests
         Assert.Equal(IO.File.ReadAllText(pdf), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
         Assert.Equal({"Documento descargado: OT-I11A-1_V11-001_Certificado de calibración I11.pdf"}, Documento(v, "1101_bt2"))
         Assert.True(IO.File.Exists(descargado))
+        ' Uploaded for an order whose document was never ticked, the file is linked to it all the same.
+        Elegir(v, 1102, #2026-03-05#)
+        Assert.Equal({"Documento subido"}, Documento(v, "1101_bt1", pdf))
+        id_upload = Valor("SELECT id_upload FROM gstpr_prod_documentacion_gestion WHERE id_not = 1102 AND id_documento = 1101")
+        Assert.Equal(IO.File.ReadAllText(pdf), IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/darwing/" & id_upload & ".pdf"))
         VentanasTests.Cerrar()
     End Sub
 
@@ -399,6 +405,14 @@ Public Class FormProduccionTests
         Dim ots = Columna(C(Of DataGridView)(v, "DataGridView7"), "not_nueva")
         Assert.Contains("OT-I11A-1", ots)
         Assert.Equal(ots.Count & " OT con más de 30 días sin actividad", VentanasTests.Texto(v, "Label76"))
+        ' Worked again today, the order is no longer idle; the preventive one, never worked since it began, is.
+        Elegir(v, 1101, Today, 1101)
+        Horas(v, 1)
+        Guardar(v)
+        C(Of Button)(v, "Button31").PerformClick()
+        ots = Columna(C(Of DataGridView)(v, "DataGridView7"), "not_nueva")
+        Assert.DoesNotContain("OT-I11A-1", ots)
+        Assert.Contains("OT-I11P-1", ots)
         VentanasTests.Cerrar()
     End Sub
 
