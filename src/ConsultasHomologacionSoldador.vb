@@ -253,6 +253,7 @@ WHERE w.fecha_eliminar IS NULL AND id_wps = " & id_wps
             dato = días
         End While
         datos.Close()
+        c.cerrarConexion()
         Return dato
     End Function
     Dim TodosLaboratorios As New DataTable

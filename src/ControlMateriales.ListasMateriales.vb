@@ -83,7 +83,9 @@ Partial Public Class ControlMateriales
                     ' Only rows with exactly as many cells as the grid has columns are added; all
                     ' other rows are skipped without a message.
                     If cells.Length = DataGridView22.ColumnCount Then
-                        DataGridView22.Rows.Add(cells)
+                        ' The grid is bound to the materials' table and takes no row of its own: the row goes to
+                        ' the table, each field from the grid column that shows it, blank cells as nulls.
+                        todoslistaMateriales.Rows.Add(todoslistaMateriales.Columns.Cast(Of DataColumn)().Select(Function(d) If(cells(DataGridView22.Columns(d.ColumnName).Index) = "", DBNull.Value, CObj(cells(DataGridView22.Columns(d.ColumnName).Index)))).ToArray())
                     End If
                 Next
             Catch ex As System.Exception

@@ -77,8 +77,9 @@ Partial Public Class HomologacionSoldador
                 Exit Sub
             End If
 
-            ' This runs outside the transaction opened below, so it stays in effect even if the
-            ' upload then rolls back.
+            ' The upload's transaction starts here, so this removal is rolled back with it if a
+            ' later step fails.
+            conn.mytrans = conn.conexion.BeginTransaction()
             sSQL = "UPDATE gstpr_gestor_documental SET fecha_eliminar = Now(), empleado_eliminar = @empleado WHERE id_gestor_documentacion = @id_gestor"
             Using cmd As New MySqlCommand(sSQL, conn.conexion)
                 cmd.Parameters.AddWithValue("@empleado", _auth_id)
@@ -93,7 +94,7 @@ Partial Public Class HomologacionSoldador
         End If
 
         If (insertar = 1) Then
-            conn.mytrans = conn.conexion.BeginTransaction()
+            If (conn.mytrans Is Nothing) Then conn.mytrans = conn.conexion.BeginTransaction()
             Try
                 ' With "#" the lookup goes by record and document type only. An existing current
                 ' document is marked historic before the new one is inserted.
@@ -158,6 +159,7 @@ Partial Public Class HomologacionSoldador
                 MsgBox("Documento subido")
             Catch ex As Exception
                 MsgBox(ex.Message(), vbExclamation, Me.Text)
+                If (Arch IsNot Nothing) Then Arch.Close()
                 conn.mytrans.Rollback()
                 conn.cerrarConexion()
             End Try

@@ -180,6 +180,14 @@ Public Class HomologacionSoldadorTests
         Dim resultado = "SELECT concat(resultado, ' ', ifnull(date(fecha_renovacion), '-')) FROM gstpr_calidad_homol_homologacionesSoldadores WHERE id_proceso_homologacion = 1003 AND fecha_eliminar IS NULL AND cod_empleado = "
         Assert.Equal("1 2025-07-11", AccesoTests.Escalar(resultado & "1004"))
         Assert.Equal("0 -", AccesoTests.Escalar(resultado & "1003"))
+        ' Asking for the process's renewal date again and again holds no more server sessions.
+        Dim q As New ConsultasHomologacionSoldador("1", "1", "1")
+        Dim sesiones = "SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER = 'norlalor'"
+        Dim abiertas = CLng(AccesoTests.Escalar(sesiones))
+        For i = 1 To 5
+            Assert.Equal("2025-07-11", q.GetFechaRenovacionProcesoHomologacion(1003))
+        Next
+        Assert.True(CLng(AccesoTests.Escalar(sesiones)) <= abiertas + 1)
         VentanasTests.Cerrar()
     End Sub
 
@@ -204,6 +212,17 @@ Public Class HomologacionSoldadorTests
         Pulsar(v, "btnvisor_3")
         Dim visto = Path.Combine(temporal, "OBRA-PRUEBA_WPS-I10-A.pdf")
         Assert.Equal(visto, CObj(C(v, "AxAcroPDF2")).src)
+        ' The same move while the server can't take the file (a folder has the next upload's name there): the
+        ' upload fails, and the WPS keeps its document.
+        Dim ocupado = "/var/www/html/portalSolvirel/uploads/darwing/" & (CLng(id_upload) + 1) & ".pdf"
+        File.Delete(ocupado)
+        Directory.CreateDirectory(ocupado)
+        Pulsar(v, "btpqrend_6")
+        Dim fallo = Pulsar(v, "btndoc_6", pdf)
+        Directory.Delete(ocupado)
+        Assert.Equal(2, fallo.Count)
+        Assert.NotEqual("Documento subido", fallo(1))
+        Assert.Equal(id_upload, AccesoTests.Escalar("SELECT id_upload FROM gstpr_gestor_documental WHERE tabla = 'gstpr_calidad_wps' AND id_tabla = 1001 AND id_elemento_general = 3 AND fecha_eliminar IS NULL"))
         ' The same file as the PQR's NDT report: it moves from the WPS to the PQR.
         Pulsar(v, "btpqrend_6")
         Dim mensajes = Pulsar(v, "btndoc_6", pdf)

@@ -432,6 +432,16 @@ Public Class OrdenesMaterialesTests
         g = Rejilla(v, "DataGridView22")
         Assert.Empty(Contestando(Sub() ClicCelda(g, 16, Fila(g, "id_material", nuevo).Index)))
         Assert.NotEqual("", Valor("SELECT f_eliminar FROM gstpr_prod_list_material_cliente WHERE id_material = " & nuevo))
+        ' A row pasted with Ctrl+V (as many cells as the grid has columns, the buttons' texts last) joins the
+        ' catalogue, and its "+" saves each field from its own column.
+        g = Rejilla(v, "DataGridView22")
+        Dim pegada = {"0", "CM9-PEGADO", "Brida pegada CM9", "1", "", "Accesorio", "", "", "", "", "", "", "2", "Ud", "+", "M", "-", "B"}
+        Assert.Equal(g.ColumnCount, pegada.Length)
+        Clipboard.SetText(String.Join(vbTab, pegada) & vbCrLf)
+        Assert.Empty(Mensajes(v, Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New KeyEventArgs(Keys.Control Or Keys.V)})))
+        Clipboard.Clear()
+        Assert.Empty(Mensajes(v, Sub() ClicCelda(g, 14, Fila(g, "Cod_cliente", "CM9-PEGADO").Index)))
+        Assert.Equal("Brida pegada CM9|Accesorio|Ud|2.00", Valor("SELECT CONCAT_WS('|', descripcion, tipo_pieza, id_unidad_medida, Estandar) FROM gstpr_prod_list_material_cliente WHERE cod_material_cliente = 'CM9-PEGADO'"))
         VentanasTests.Cerrar()
     End Sub
 
