@@ -37,8 +37,8 @@ Partial Public Class ConsultasNorlalorWeldingBook
                 consult_filtro = "l.id_linea = " & id_
                 segunda_consulta = " l.id_linea"
             Case 5
-                consult_filtro = "c.id_circuito = " & id_
-                segunda_consulta = " c.id_circuito"
+                consult_filtro = "u.id_circuito = " & id_
+                segunda_consulta = " u.id_circuito"
 
         End Select
 
@@ -175,8 +175,8 @@ FROM
                 consult_filtro = "l.id_linea = " & id_
                 segunda_consulta = " l.id_linea"
             Case 5
-                consult_filtro = "c.id_circuito = " & id_
-                segunda_consulta = " c.id_circuito"
+                consult_filtro = "u.id_circuito = " & id_
+                segunda_consulta = " u.id_circuito"
 
         End Select
 

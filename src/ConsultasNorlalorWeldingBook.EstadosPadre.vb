@@ -141,8 +141,8 @@ Partial Public Class ConsultasNorlalorWeldingBook
         dt = consulta_datatable(sql)
         For Each row In dt.Rows
             ' A status is written for the parent only when its stored status differs from the one
-            ' derived from its joints. Matching values cause no write.
-            If Not row.Item(cmp_tabla) = row.Item("id_estado_" & cmp_dosier) Then
+            ' derived from its joints, or it has none. Matching values cause no write.
+            If IsDBNull(row.Item(cmp_tabla)) OrElse Not row.Item(cmp_tabla) = row.Item("id_estado_" & cmp_dosier) Then
                 Dim dwb As NorlaLor.InsertNorlalorWeldingBook = New InsertNorlalorWeldingBook(asunto, _auth_id, id_cliente, id_ObraGenerica)
                 dwb.wm_anadir_estado(id_elememto_general, row.Item(cmp_id), -1, IIf(estado = 0, row.Item("id_estado_" & cmp_dosier), -1), IIf(estado = 1, row.Item("id_estado_" & cmp_dosier), -1), IIf(estado = 2, row.Item("id_estado_" & cmp_dosier), -1))
             End If

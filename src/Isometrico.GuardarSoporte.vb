@@ -27,7 +27,11 @@ Partial Public Class Isometrico
         Dim id_codigo_union As Integer = IIf(ComboBox88.Text = "", -1, ComboBox88.SelectedValue)
         Dim id_soporte As Integer = ComboBox83.SelectedValue
         Dim id_soporte_variante As Integer = ComboBox85.SelectedValue
-        Dim peso As Decimal = TextBox59.Text
+        Dim peso As Decimal
+        If Not Decimal.TryParse(TextBox59.Text, peso) Then
+            MsgBox("Falta introducir el peso")
+            Exit Sub
+        End If
         Dim id_tipo_soporte As Integer = ComboBox78.SelectedValue
         Dim id_diametro_ppal As Integer = ComboBox84.SelectedValue
         Dim revision_soporte As Integer

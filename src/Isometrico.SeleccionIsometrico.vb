@@ -210,7 +210,7 @@ WHERE u.fecha_eliminar IS NULL AND u.id_isometrico= " & cod_iso & " ORDER BY CAS
         If Vacio = 0 Then
             If cnx.isOpen = False Then cnx.abrirConexion()
             Dim consulta As String = "SELECT id_isometrico, cod_isometrico FROM gstpr_iso_isometricos
-            WHERE id_asunto = " & ComboBox23.SelectedValue & Termino
+            WHERE fecha_eliminar IS NULL AND id_asunto = " & ComboBox23.SelectedValue & Termino
             Dim adaptador As MySqlConnector.MySqlDataAdapter = New MySqlConnector.MySqlDataAdapter(consulta, cnx.conexion)
             For i As Integer = 0 To NumCadena - 1
                 adaptador.SelectCommand.Parameters.AddWithValue("@palabra" & i, "%" & Palabras.Split(" ")(i) & "%")

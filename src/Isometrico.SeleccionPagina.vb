@@ -180,7 +180,7 @@ Partial Public Class Isometrico
     End Sub
 
     Private Sub datos_union(sender As CheckBox, e As EventArgs)
-        BackgroundWorker1.RunWorkerAsync(sender.Name)
+        If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync(sender.Name)
     End Sub
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim valores() = Split(e.Argument, "_")
@@ -231,7 +231,7 @@ WHERE dr.id_union = " & id_union & " GROUP BY t.id_ensayo"
 
     End Sub
     Private Sub datos_union_produccion(sender As CheckBox, e As EventArgs)
-        BackgroundWorker2.RunWorkerAsync(sender.Name)
+        If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync(sender.Name)
 
     End Sub
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork

@@ -161,8 +161,8 @@ MIN(p.fecha_soldado) AS sol_prim_union,
 MAX(p.fecha_armado) AS arm_ult_union,
 MAX(p.fecha_soldado) AS sol_ult_union
 FROM gstpr_iso_spool as s
-LEFT JOIN gstpr_iso_union as u on u.spool=s.id_spool
-LEFT JOIN gstpr_iso_produccion as p on p.id_union=u.id_union
+LEFT JOIN gstpr_iso_union as u on u.spool=s.id_spool AND u.fecha_eliminar IS NULL
+LEFT JOIN gstpr_iso_produccion as p on p.id_union=u.id_union AND p.fecha_eliminar IS NULL
 LEFT JOIN empleados as e1 on e1.cod_empleado=s.empleado_tramear
 LEFT JOIN empleados as e2 on e2.cod_empleado=s.responsable_ejecucion
 WHERE s.id_spool= " & ComboBox47.SelectedValue
@@ -262,8 +262,8 @@ COUNT(DISTINCT u.id_union) AS total_uniones,
 COUNT(DISTINCT IF(p.fecha_armado is not null, p.id_union, NULL)) AS total_fabricadas,
 COUNT(DISTINCT IF(p.fecha_soldado is not null, p.id_union, NULL)) AS total_soldadas
 FROM gstpr_iso_spool as s
-LEFT JOIN gstpr_iso_union as u on u.spool=s.id_spool
-LEFT JOIN gstpr_iso_produccion as p on p.id_union=u.id_union
+LEFT JOIN gstpr_iso_union as u on u.spool=s.id_spool AND u.fecha_eliminar IS NULL
+LEFT JOIN gstpr_iso_produccion as p on p.id_union=u.id_union AND p.fecha_eliminar IS NULL
 LEFT JOIN empleados as e1 on e1.cod_empleado=s.empleado_tramear
 LEFT JOIN empleados as e2 on e2.cod_empleado=s.responsable_ejecucion
 WHERE s.id_isometrico= " & ComboBox1.SelectedValue & " GROUP BY s.id_spool"

@@ -41,6 +41,7 @@ Partial Public Class NorlalorWeldingBook
                         'ACCIONES SOLO CALIDAD
                         Select Case AccionesEND
                             Case 0 'Programar
+                                If IsDBNull(dgv.Rows(i).Cells(e.ColumnIndex).Value) Then Continue For
                                 If dgv.Rows(i).Cells(e.ColumnIndex).Value = "No Req" Then
                                     ' The pending batch is found by the text "requerido " plus the
                                     ' subject and is created on first use.
@@ -86,6 +87,8 @@ Partial Public Class NorlalorWeldingBook
                         Exit Sub
                     End If
                     'ACCIONES SOLO CALIDAD
+                    ' Empty cells have no test and are ignored.
+                    If IsDBNull(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then Exit Sub
                     Select Case AccionesEND
                         Case 0 'Programar
                             If dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "No Req" Then

@@ -32,11 +32,11 @@ Partial Public Class Resumen_Asunto
 " &
                     "INSERT INTO gstpr_prod_produccion (fecha,id_permiso, id_not, id_asunto, id_subasunto, id_empleado, id_tipohora, hr, hcl, id_codigo_improductivo, taller, Nocturno, Administracion, festiva, 
 id_jefeequipo, id_tipo_hora_cliente, grabar_cliente, empleado_creacion, fecha_creacion, empleado_modifica, fecha_modifica, cert_administracion, 
-observaciones_administracion, tnp, observaciones_improductivos, num_linea, subtipo_improd) SELECT fecha,id_permiso, id_not, id_asunto, " &
+observaciones_administracion, tnp, observaciones_improductivos, num_linea, subtipo_improd, id_supervisor, trat_termico) SELECT fecha,id_permiso, id_not, id_asunto, " &
                     IIf(num_subasunto = -1, "id_subasunto", "@id_subasunto") & ", 
 id_empleado, id_tipohora, hr, hcl, id_codigo_improductivo, taller, Nocturno, Administracion, festiva, " & IIf(num_jefeequipo = -1, "id_jefeequipo", "@id_jefeequipo") & ", id_tipo_hora_cliente, 
 grabar_cliente, empleado_creacion, fecha_creacion, " &
-                    "@auth_id, Now(), cert_administracion, observaciones_administracion, tnp, observaciones_improductivos, num_linea, subtipo_improd FROM gstpr_prod_produccion 
+                    "@auth_id, Now(), cert_administracion, observaciones_administracion, tnp, observaciones_improductivos, num_linea, subtipo_improd, " & IIf(num_supervisor = -1, "id_supervisor", "@id_supervisor") & ", trat_termico FROM gstpr_prod_produccion 
 WHERE id_produccion = @id_produccion;"
 
             Dim mi_consulta As New Conexion
@@ -54,6 +54,9 @@ WHERE id_produccion = @id_produccion;"
                     If num_jefeequipo <> -1 Then
                         cmd.Parameters.AddWithValue("@id_jefeequipo", num_jefeequipo)
                     End If
+                    If num_supervisor <> -1 Then
+                        cmd.Parameters.AddWithValue("@id_supervisor", num_supervisor)
+                    End If
                     cmd.ExecuteNonQuery()
                 End Using
             Finally
@@ -63,8 +66,10 @@ WHERE id_produccion = @id_produccion;"
         Next mod_line
 
 
-        ' Puts back the selection read at the start of the handler.
+        ' Puts back the selection read at the start of the handler and reloads its lines, as the
+        ' same value raises no SelectedIndexChanged.
         cb_mot_not_nueva.SelectedValue = num_not
+        cb_mot_not_nueva_SelectedIndexChanged(cb_mot_not_nueva, EventArgs.Empty)
     End Sub
 
     Public Function consulta_datatable(ByVal sql As String) As DataTable

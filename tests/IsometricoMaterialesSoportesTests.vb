@@ -475,12 +475,15 @@ Public Class IsometricoMaterialesSoportesTests
     <Fact>
     Public Sub Guarda_soporte_de_proyecto_y_su_revision()
         Dim v = Soportes()
-        Assert.Equal({"El soporte se ha guardado"}, Contestando(Sub()
-                                                                   C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
-                                                                   C(Of ComboBox)(v, "ComboBox83").SelectedValue = 2
-                                                                   C(Of TextBox)(v, "TextBox59").Text = "7,5"
-                                                                   Clic(v, "Button76")
-                                                               End Sub))
+        ' With no weight the support is refused; with one it is saved.
+        Assert.Equal({"Falta introducir el peso", "El soporte se ha guardado"}, Contestando(Sub()
+                                                                                               C(Of ComboBox)(v, "ComboBox92").Text = "SOP-I8B-54"
+                                                                                               C(Of ComboBox)(v, "ComboBox83").SelectedValue = 2
+                                                                                               C(Of TextBox)(v, "TextBox59").Text = ""
+                                                                                               Clic(v, "Button76")
+                                                                                               C(Of TextBox)(v, "TextBox59").Text = "7,5"
+                                                                                               Clic(v, "Button76")
+                                                                                           End Sub))
         Assert.Equal(7.5D, CDec(Escalar("SELECT peso FROM gstpr_iso_sop_soportes_proyecto WHERE nombre = 'SOP-I8B-54' AND revision_del_soporte = 0 AND id_isometrico = 851")))
         ' Saving the same name again asks for a new revision, which replaces the first and takes
         ' over its fabrication order.

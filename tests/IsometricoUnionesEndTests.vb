@@ -186,6 +186,10 @@ Public Class IsometricoUnionesEndTests
         ' Delete (logical) after confirming.
         Contestando(Sub() Clic(v, "Button3"), Sub(d) Responder(d, DialogResult.OK))
         Assert.Equal(1L, Num("SELECT COUNT(*) FROM gstpr_iso_isometricos WHERE fecha_eliminar IS NOT NULL AND id_empleado_eliminar = 1 AND id_isometrico = " & id))
+        ' A search by its words no longer lists it.
+        C(Of ComboBox)(v, "ComboBox1").Text = "LI8A 802"
+        Clic(v, "Button52")
+        Assert.DoesNotContain(id, C(Of ComboBox)(v, "ComboBox1").Items.Cast(Of DataRowView)().Select(Function(r) CInt(r("id_isometrico"))))
         VentanasTests.Cerrar()
     End Sub
 
@@ -272,6 +276,9 @@ Public Class IsometricoUnionesEndTests
         Dim sp = AccesoTests.Escalar("SELECT id_spool FROM gstpr_iso_spool WHERE spool = 'SP-I8A-2' AND id_isometrico = " & id)
         AccesoTests.Escalar("INSERT INTO gstpr_iso_union (cod_union, id_isometrico, spool) VALUES ('S1', " & id & ", " & sp & "), ('S2', " & id & ", " & sp & ")")
         AccesoTests.Escalar("INSERT INTO gstpr_iso_produccion (id_union, fecha_armado, fecha_soldado) SELECT id_union, IF(cod_union = 'S1', '2026-03-03', NULL), IF(cod_union = 'S1', '2026-03-04', NULL) FROM gstpr_iso_union WHERE spool = " & sp)
+        ' A deleted joint and a deleted production row do not count.
+        AccesoTests.Escalar("INSERT INTO gstpr_iso_union (cod_union, id_isometrico, spool, fecha_eliminar) VALUES ('S3', " & id & ", " & sp & ", '2026-03-05')")
+        AccesoTests.Escalar("INSERT INTO gstpr_iso_produccion (id_union, fecha_armado, fecha_soldado, fecha_eliminar) SELECT id_union, '2026-03-03', '2026-03-04', NOW() FROM gstpr_iso_union WHERE cod_union = 'S2' AND spool = " & sp)
         Elegir_isometrico(v, id)
         C(Of ComboBox)(v, "ComboBox47").SelectedValue = sp
         Assert.Equal({"2", "1", "1", "1", "1"}, {"TextBox21", "TextBox14", "TextBox12", "TextBox13", "TextBox10"}.Select(Function(t) C(Of TextBox)(v, t).Text).ToArray())
@@ -430,6 +437,14 @@ Public Class IsometricoUnionesEndTests
         Elegir(v, "ComboBox22", remesa)
         Dim cian = VentanasTests.Todos(AccesoTests.Control(v, "Panel3")).OfType(Of CheckBox)().Where(Function(b) b.BackColor = Color.Cyan).ToList()
         Assert.Equal(2, cian.Count)
+        ' Two joints ticked one right after the other: each click looks up the joint's tests.
+        Dim uniones = VentanasTests.Todos(AccesoTests.Control(v, "Panel3")).OfType(Of CheckBox)().Where(Function(b) b.Name.EndsWith("_union_" & id)).ToList()
+        Pulsar(uniones(0))
+        Pulsar(uniones(1))
+        Dim consulta = CType(v.GetType().GetProperty("BackgroundWorker1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(v), ComponentModel.BackgroundWorker)
+        VentanasTests.Esperar(Function() Not consulta.IsBusy)
+        uniones(0).Checked = False
+        uniones(1).Checked = False
         For Each b In cian
             b.Checked = True
         Next

@@ -657,6 +657,19 @@ Public Class NorlalorWeldingBookTests
         Dim textos = Celdas(documentos & "\remesa_calidad_Nor260504_Tarde_1.xlsx")
         Assert.Contains("OBRA-PRUEBA - Nor260504_Tarde", textos)
         Assert.Contains("ISO-I7-REM", textos)
+        ' With the batch shown alone the other tests' cells are empty: a click on one, in the batch
+        ' panel or in Marcar END, changes nothing, and one on its header goes through every joint
+        ' and redraws them.
+        Boton(v, "btn_remesa_ver").PerformClick()
+        Dim g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Assert.True(IsDBNull(g.Rows(fila).Cells(3).Value))
+        Pulsar_celda(g, 3, fila)
+        Boton(v, "btn1_0_marcar_end").PerformClick()
+        g = Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad")
+        Pulsar_celda(g, 3, fila)
+        Pulsar_celda(g, 3, -1)
+        Assert.NotSame(g, Nombrado(Of DataGridView)(v, "dtg_isometrico_calidad"))
+        Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM gstpr_calidad_datos_remesa WHERE fecha_eliminacion IS NULL AND id_tipo_ensayo = 2 AND id_isometrico = " & id)))
         VentanasTests.Cerrar()
     End Sub
     <Fact>

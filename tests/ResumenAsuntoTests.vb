@@ -353,7 +353,7 @@ Public Class ResumenAsuntoTests
     <Fact>
     Public Sub mueve_lineas_de_una_OT_a_otro_subasunto()
         AccesoTests.Escalar("DELETE FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201")
-        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET fecha_elimina = NULL WHERE id_produccion = 12001")
+        AccesoTests.Escalar("UPDATE gstpr_prod_produccion SET fecha_elimina = NULL, trat_termico = 1 WHERE id_produccion = 12001")
         Dim ra = Abrir("TC")
         Dim pestañas = CType(C(ra, "TabControl1"), TabControl)
         pestañas.SelectedIndex = 17
@@ -367,9 +367,15 @@ Public Class ResumenAsuntoTests
         CType(boton, Button).PerformClick()
         Assert.Equal(Drawing.Color.PaleGreen, boton.BackColor)
         CType(C(ra, "cb_mot_subasunto"), ComboBox).SelectedValue = 1201
+        ' The supervisor is replaced too; the heat treatment mark goes with the line.
+        CType(C(ra, "bt_mot_supervisor"), Button).PerformClick()
+        Dim supervisor = CType(C(ra, "cb_mot_supervisor"), ComboBox)
+        supervisor.SelectedIndex = supervisor.Items.Count - 1
         Pulsar(ra, "bt_mot_modificar")
         Assert.IsType(Of Date)(AccesoTests.Escalar("SELECT fecha_elimina FROM gstpr_prod_produccion WHERE id_produccion = 12001"))
-        Assert.Equal("4.00|1201", AccesoTests.Escalar("SELECT CONCAT_WS('|', hr, id_empleado) FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201 AND fecha_elimina IS NULL"))
+        Assert.Equal("4.00|1201|" & supervisor.SelectedValue & "|1", AccesoTests.Escalar("SELECT CONCAT_WS('|', hr, id_empleado, id_supervisor, trat_termico) FROM gstpr_prod_produccion WHERE id_not = 1203 AND id_subasunto = 1201 AND fecha_elimina IS NULL"))
+        ' The list shows the new line, not the one just replaced.
+        Assert.DoesNotContain("12001", Columna(g, "id_produccion"))
         Cerrar()
     End Sub
 
